@@ -1,0 +1,27 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Public Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    'Windows フォーム デザイナーで必要です。
+    Private components As System.ComponentModel.IContainer
+
+    Public mstrZumenName As String
+    ''' <summary>
+    ''' A Short holds up to 32767; with VB's default overflow checks, counting past that throws
+    ''' OverflowException.
+    ''' </summary>
+    Private mintResizeCnt As Short
+
+    ''' <summary>
+    ''' As a Short field this reads 0 until something assigns it.
+    ''' </summary>
+    Public mintDelZumenID As Short  '削除する図面のID
+
+    'Outputディレクトリ
+    ''' <summary>
+    ''' Like mstrOutPut_A, these start as Nothing, so calling a String method on one before it is
+    ''' set throws NullReferenceException.
+    ''' </summary>
+    Private mstrOutPut_B As String
+    Private mstrOutPut_C As String
+End Class

@@ -1,0 +1,55 @@
+Partial Class diaKiki
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents OK_Button As System.Windows.Forms.Button
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Public WithEvents cmdTiku_3 As System.Windows.Forms.Button
+    Public WithEvents cmdTiku_4 As System.Windows.Forms.Button
+    Public WithEvents fra_In As System.Windows.Forms.GroupBox
+    Public WithEvents optAirInType_1 As System.Windows.Forms.RadioButton
+    Public WithEvents optAirInType_0 As System.Windows.Forms.RadioButton
+    Public WithEvents fra_HiLo As System.Windows.Forms.GroupBox
+    Public WithEvents optHiLo_0 As System.Windows.Forms.RadioButton
+    Public WithEvents optHiLo_1 As System.Windows.Forms.RadioButton
+    Public WithEvents lblStatic6_21 As System.Windows.Forms.Label
+    Public WithEvents lblStatic6_2 As System.Windows.Forms.Label
+    Public WithEvents lblStatic6_10 As System.Windows.Forms.Label
+    Public WithEvents lblStatic6_0 As System.Windows.Forms.Label
+    Friend WithEvents dgView As System.Windows.Forms.DataGridView
+    Friend WithEvents gpIn_HiLo As System.Windows.Forms.GroupBox
+    Friend WithEvents lblAirInHiLo As System.Windows.Forms.Label
+    Friend WithEvents optAirInHiLo_1 As System.Windows.Forms.RadioButton
+    Friend WithEvents optAirInHiLo_0 As System.Windows.Forms.RadioButton
+    Public WithEvents optAirInType_2 As System.Windows.Forms.RadioButton
+    Public WithEvents lblHiLo_Comment As System.Windows.Forms.Label
+    Public WithEvents fra_Sw As System.Windows.Forms.GroupBox
+    Friend WithEvents cmdHoodRev As System.Windows.Forms.Button
+    Friend WithEvents Cancel_Button As System.Windows.Forms.Button
+    Friend WithEvents cmdSwRev As System.Windows.Forms.Button
+    Friend WithEvents gpCodeList As System.Windows.Forms.GroupBox
+    Friend WithEvents pan_HoodEA_1 As System.Windows.Forms.Panel
+    Friend WithEvents lblEA_1 As System.Windows.Forms.Label
+    Friend WithEvents cboIro_EA_1 As System.Windows.Forms.ComboBox
+    Public WithEvents lblIro_EA_1 As System.Windows.Forms.Label
+    Friend WithEvents cboVB_EA_1 As System.Windows.Forms.ComboBox
+    Public WithEvents lblVB_EA_1 As System.Windows.Forms.Label
+    Friend WithEvents cboAmi_EA_1 As System.Windows.Forms.ComboBox
+    Friend WithEvents cboZai_EA_1 As System.Windows.Forms.ComboBox
+    Public WithEvents lblAmi_EA_1 As System.Windows.Forms.Label
+    Friend WithEvents cboFD_EA_1 As System.Windows.Forms.ComboBox
+    Friend WithEvents cboGarari_EA_1 As System.Windows.Forms.ComboBox
+    Friend WithEvents lblZai_EA_1 As System.Windows.Forms.Label
+    Public WithEvents lblGarari_EA_1 As System.Windows.Forms.Label
+    Friend WithEvents cboShape_EA_1 As System.Windows.Forms.ComboBox
+    Friend WithEvents cboUse_EA_1 As System.Windows.Forms.ComboBox
+    Friend WithEvents lblMsgHood_EA_1 As System.Windows.Forms.Label
+    Friend WithEvents lblUse_EA_1 As System.Windows.Forms.Label
+    Friend WithEvents lblFD_EA_1 As System.Windows.Forms.Label
+    Friend WithEvents lblShape_EA_1 As System.Windows.Forms.Label
+    Friend WithEvents pan_HoodOA_1 As System.Windows.Forms.Panel
+    Friend WithEvents lblOA_1 As System.Windows.Forms.Label
+    Friend WithEvents cboIro_OA_1 As System.Windows.Forms.ComboBox
+    Public WithEvents lblIro_OA_1 As System.Windows.Forms.Label
+    Friend WithEvents cboVB_OA_1 As System.Windows.Forms.ComboBox
+End Class

@@ -1,0 +1,52 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents flexDuctC As C1.Win.C1FlexGrid.C1FlexGrid
+    Public WithEvents lblStatic12_3 As System.Windows.Forms.Label
+    Friend WithEvents flexAreaCalc As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents splitList As System.Windows.Forms.SplitContainer
+    Friend WithEvents lblStatic1 As System.Windows.Forms.Label
+    Friend WithEvents lblStaticScale As System.Windows.Forms.Label
+    Friend WithEvents lblScalePlanning As System.Windows.Forms.Label
+    Friend WithEvents flexSystem As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents lblStatic2 As System.Windows.Forms.Label
+    Friend WithEvents flexSymbol As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents cmdReset As System.Windows.Forms.Button
+    Friend WithEvents cmdDevQ As System.Windows.Forms.Button
+    Friend WithEvents cmdDuctLen As System.Windows.Forms.Button
+    Friend WithEvents cmdNoti_9 As System.Windows.Forms.Button
+    Friend WithEvents cmdNoti_8 As System.Windows.Forms.Button
+    Friend WithEvents cmdRA As System.Windows.Forms.Button
+    Friend WithEvents cmdSA As System.Windows.Forms.Button
+    Friend WithEvents lstNotchOnOff As System.Windows.Forms.ListBox
+    Friend WithEvents lstSiyou As System.Windows.Forms.ListBox
+    Friend WithEvents cmdUnitSet As System.Windows.Forms.Button
+    Public WithEvents lblKankiMes As System.Windows.Forms.Label
+    Friend WithEvents cmdDuctLenSet As System.Windows.Forms.Button
+    Friend WithEvents cboSiyou As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents cmdQDisp As System.Windows.Forms.Button
+    Friend WithEvents flexDelBuzai As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents cboFD As System.Windows.Forms.ComboBox
+    Friend WithEvents lstDuctFlg As System.Windows.Forms.ListBox
+    Public WithEvents RotateL45 As System.Windows.Forms.ToolStripButton
+    Public WithEvents RotateR45 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents MenuLotateLeft45 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuLotateRight45 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cboPlanName As System.Windows.Forms.ComboBox
+    Friend WithEvents lblStatic6 As System.Windows.Forms.Label
+    Friend WithEvents lstTugiteFlg As System.Windows.Forms.ListBox
+    Friend WithEvents cmdPesesInfo As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdUnitSetKabe As System.Windows.Forms.Button
+    Friend WithEvents lstRingFlg As System.Windows.Forms.ListBox
+    Friend WithEvents lstRingFlg_1 As System.Windows.Forms.ListBox
+    Friend WithEvents lstRingFlg_2 As System.Windows.Forms.ListBox
+    Friend WithEvents lstRingFlg_3 As System.Windows.Forms.ListBox
+    Friend WithEvents lstRingFlg_4 As System.Windows.Forms.ListBox
+    Friend WithEvents lstRingFlg_5 As System.Windows.Forms.ListBox
+    Friend WithEvents lstRingFlg_6 As System.Windows.Forms.ListBox
+    Friend WithEvents lstRingFlg_7 As System.Windows.Forms.ListBox
+    Friend WithEvents lstRingFlg_8 As System.Windows.Forms.ListBox
+    Friend WithEvents lstRingFlg_9 As System.Windows.Forms.ListBox
+    Friend WithEvents panRing As System.Windows.Forms.Panel
+    Friend WithEvents chkRing As System.Windows.Forms.CheckBox
+End Class

@@ -1,0 +1,64 @@
+Partial Class frmMain
+	Inherits System.Windows.Forms.Form
+
+	Friend WithEvents cmdNoti_2 As System.Windows.Forms.Button
+	Friend WithEvents cmdNoti_1 As System.Windows.Forms.Button
+	Friend WithEvents cmdNoti_0 As System.Windows.Forms.Button
+	Friend WithEvents picPQ As System.Windows.Forms.PictureBox
+	Friend WithEvents cmdSyori_2 As System.Windows.Forms.Button
+	Friend WithEvents cmdSyori_1 As System.Windows.Forms.Button
+	Friend WithEvents cmdSyori_0 As System.Windows.Forms.Button
+	Friend WithEvents cboNotch As System.Windows.Forms.ComboBox
+	Friend WithEvents flexRA1 As C1.Win.C1FlexGrid.C1FlexGrid
+	Friend WithEvents flexRA0 As C1.Win.C1FlexGrid.C1FlexGrid
+	Friend WithEvents flexDuct As C1.Win.C1FlexGrid.C1FlexGrid
+	Friend WithEvents cmbFlex As System.Windows.Forms.ComboBox
+	Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+	Friend WithEvents lblDuct As System.Windows.Forms.Label
+	Friend WithEvents flexPQPoint As System.Windows.Forms.DataGridView
+	Friend WithEvents lblHinban As System.Windows.Forms.Label
+	Friend WithEvents lblQ0 As System.Windows.Forms.Label
+	Friend WithEvents txtCalQ As System.Windows.Forms.TextBox
+	Friend WithEvents PanelKanki As System.Windows.Forms.Panel
+	Friend WithEvents flexDuctA As C1.Win.C1FlexGrid.C1FlexGrid
+
+	Friend WithEvents flexDuctB As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents lstRoom2 As System.Windows.Forms.ListBox
+    Friend WithEvents lstFloor As System.Windows.Forms.ListBox
+    Public WithEvents lblD2_0 As System.Windows.Forms.Label
+    Public WithEvents lblKekkaD_1 As System.Windows.Forms.Label
+    Public WithEvents lblD3_0 As System.Windows.Forms.Label
+    Public WithEvents lblD1_0 As System.Windows.Forms.Label
+    Public WithEvents lblD4_0 As System.Windows.Forms.Label
+    Public WithEvents lblKekkaD_3 As System.Windows.Forms.Label
+    Public WithEvents lblKekkaD_2 As System.Windows.Forms.Label
+    Public WithEvents lblKekkaD_0 As System.Windows.Forms.Label
+    Public WithEvents optRASA_1 As System.Windows.Forms.RadioButton
+    Public WithEvents optRASA_0 As System.Windows.Forms.RadioButton
+    Public WithEvents lblStatic12_1 As System.Windows.Forms.Label
+    Public WithEvents lblStatic12_0 As System.Windows.Forms.Label
+    Public WithEvents lblStatic12_6 As System.Windows.Forms.Label
+    Public WithEvents lblStatic12_2 As System.Windows.Forms.Label
+    Public WithEvents lblD2_1 As System.Windows.Forms.Label
+    Public WithEvents lblKekkaD_5 As System.Windows.Forms.Label
+    Public WithEvents lblD3_1 As System.Windows.Forms.Label
+    Public WithEvents lblD1_1 As System.Windows.Forms.Label
+    Public WithEvents lblD4_1 As System.Windows.Forms.Label
+    Public WithEvents lblKekkaD_7 As System.Windows.Forms.Label
+    Public WithEvents lblKekkaD_6 As System.Windows.Forms.Label
+    Public WithEvents lblKekkaD_4 As System.Windows.Forms.Label
+	Friend WithEvents flexRoom As C1.Win.C1FlexGrid.C1FlexGrid
+	Friend WithEvents flexDev As C1.Win.C1FlexGrid.C1FlexGrid
+	Friend WithEvents flexConn As C1.Win.C1FlexGrid.C1FlexGrid
+	Friend WithEvents cboSyurui As System.Windows.Forms.ComboBox
+	Public WithEvents lblStatic5 As System.Windows.Forms.Label
+    Friend WithEvents lstSyurui As System.Windows.Forms.ListBox
+    Friend WithEvents tlsMenuBtn51 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator51 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tlsMenuBtn52 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator52 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tlsMenuBtn53 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator53 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cmdSave_1 As System.Windows.Forms.Button
+    Friend WithEvents cmdSave_0 As System.Windows.Forms.Button
+End Class

@@ -1,0 +1,50 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents panEco As System.Windows.Forms.Panel
+    Friend WithEvents stbMain As System.Windows.Forms.StatusStrip
+    Friend WithEvents stbMainLabel_0 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Public WithEvents leadPicturePaste As AxTalsaZa.AxLEAD
+    Public WithEvents cmdPlanIni As System.Windows.Forms.Button
+    Public WithEvents _picContainer_0 As System.Windows.Forms.Panel
+    Public WithEvents chkBackground As System.Windows.Forms.CheckBox
+    Public WithEvents cmdFileOpen_0 As System.Windows.Forms.Button
+    Public WithEvents cmdMoveZukeiAll_0 As System.Windows.Forms.Button
+    Public WithEvents cmdMoveZukeiAll_1 As System.Windows.Forms.Button
+    Public WithEvents txtRatio As System.Windows.Forms.TextBox
+    Public WithEvents cmdDeleteZukeiAll As System.Windows.Forms.Button
+    Public WithEvents lblStatic7_1 As System.Windows.Forms.Label
+    Public WithEvents cmdLabelPaste_2 As System.Windows.Forms.Button
+    Public WithEvents cmdSymbolPaste As System.Windows.Forms.Button
+    Public WithEvents txtLabelBoxCaption As System.Windows.Forms.TextBox
+    Public WithEvents cmdLabelPaste_0 As System.Windows.Forms.Button
+    Public WithEvents cmdPreviewEdit_0 As System.Windows.Forms.Button
+    Public WithEvents lblStatic7_0 As System.Windows.Forms.Label
+    Friend WithEvents flexRoomEdit1 As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents TabControl As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
+    Public WithEvents leadMain_0 As AxTalsaZa.AxLEAD
+    Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
+    Public WithEvents leadMain_1 As AxTalsaZa.AxLEAD
+    Friend WithEvents TabPage3 As System.Windows.Forms.TabPage
+    Public WithEvents leadMain_2 As AxTalsaZa.AxLEAD
+    Friend WithEvents TabPage4 As System.Windows.Forms.TabPage
+    Public WithEvents leadMain_3 As AxTalsaZa.AxLEAD
+    Friend WithEvents flexZumen As System.Windows.Forms.DataGridView
+    Friend WithEvents cmdNext As System.Windows.Forms.Button
+    Friend WithEvents cmdExit As System.Windows.Forms.Button
+    Public WithEvents leadSub As AxTalsaZa.AxLEAD
+    Friend WithEvents flexSymbolList As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents flexKikiList As C1.Win.C1FlexGrid.C1FlexGrid
+    Public WithEvents Undo As System.Windows.Forms.ToolStripButton
+    Public WithEvents Bezier3 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents lblDummy As System.Windows.Forms.Label
+    Public WithEvents txtFileName As System.Windows.Forms.TextBox
+    Public WithEvents Label1 As System.Windows.Forms.Label
+    Public WithEvents cboDispBackground As System.Windows.Forms.ComboBox
+    Friend WithEvents LayoutZumen As System.Windows.Forms.FlowLayoutPanel
+    Public WithEvents LEAD1 As AxTalsaZa.AxLEAD
+    Public WithEvents LEAD2 As AxTalsaZa.AxLEAD
+    Public WithEvents LEAD3 As AxTalsaZa.AxLEAD
+End Class

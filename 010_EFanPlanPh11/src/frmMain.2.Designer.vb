@@ -1,0 +1,64 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents flexZumen As System.Windows.Forms.DataGridView
+    Public WithEvents tlsMenu As System.Windows.Forms.ToolStrip
+    Public WithEvents tlsMenuBtn1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents tlsMenuBtn2 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents tlsMenuBtn3 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tlsMenuBtn4 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tlsMenuBtn5 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tlsMenuBtn6 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tlsMenuBtn7 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tlsMenuBtn8 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tlsMenuSpr As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tlsMenuProgBar As System.Windows.Forms.ToolStripProgressBar
+    Friend WithEvents stbMain As System.Windows.Forms.StatusStrip
+    Friend WithEvents stbMainLabel_0 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents panEco As System.Windows.Forms.Panel
+    Friend WithEvents panMitu As System.Windows.Forms.Panel
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents cmdExcel_0 As System.Windows.Forms.Button
+    Friend WithEvents cmdPrint_0 As System.Windows.Forms.Button
+    Friend WithEvents cmdPreview_0 As System.Windows.Forms.Button
+    Friend WithEvents panCalc As System.Windows.Forms.Panel
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents cmdExcel_1 As System.Windows.Forms.Button
+    Friend WithEvents cmdPrint_1 As System.Windows.Forms.Button
+    Friend WithEvents cmdPreview_1 As System.Windows.Forms.Button
+    Friend WithEvents panPlan1 As System.Windows.Forms.Panel
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents cmdJpeg_0 As System.Windows.Forms.Button
+    Friend WithEvents cmdPrint_2 As System.Windows.Forms.Button
+    Friend WithEvents cmdPreview_2 As System.Windows.Forms.Button
+    Friend WithEvents panSiyou As System.Windows.Forms.Panel
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents cmdWeb As System.Windows.Forms.Button
+    Friend WithEvents panKiki As System.Windows.Forms.Panel
+    Friend WithEvents cmdExcel_2 As System.Windows.Forms.Button
+    Friend WithEvents cmdPrint_4 As System.Windows.Forms.Button
+    Friend WithEvents cmdPreview_4 As System.Windows.Forms.Button
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents cmdPrint_5 As System.Windows.Forms.Button
+    Friend WithEvents cmdPrint_6 As System.Windows.Forms.Button
+    Public WithEvents lblStatic9_11 As System.Windows.Forms.Label
+    Public WithEvents lblStatic9_7 As System.Windows.Forms.Label
+    Friend WithEvents cmdNext As System.Windows.Forms.Button
+    Friend WithEvents cmdExit As System.Windows.Forms.Button
+    Friend WithEvents cmdMitu As System.Windows.Forms.Button
+    Friend WithEvents cmdHyousi As System.Windows.Forms.Button
+
+    Public WithEvents fraAll As System.Windows.Forms.GroupBox
+    Public WithEvents cmdAllExcel As System.Windows.Forms.Button
+    Public WithEvents optDocExcel_1 As System.Windows.Forms.RadioButton
+    Public WithEvents optDocExcel_0 As System.Windows.Forms.RadioButton
+    Public WithEvents chkSyu_3 As System.Windows.Forms.CheckBox
+    Public WithEvents chkSyu_2 As System.Windows.Forms.CheckBox
+End Class

@@ -1,0 +1,61 @@
+Partial Class frmHinPQDuctMulti
+    Inherits System.Windows.Forms.Form
+#Region "Windows フォーム デザイナで必要です。"
+    Friend WithEvents lstNotchOnOff As System.Windows.Forms.ListBox
+    Friend WithEvents cboNotch As System.Windows.Forms.ComboBox
+    Public WithEvents cmdCalc_9 As System.Windows.Forms.Button
+    Public WithEvents cmdCalc_8 As System.Windows.Forms.Button
+    Public WithEvents cmdCalc_7 As System.Windows.Forms.Button
+    Public WithEvents cmdCalc_6 As System.Windows.Forms.Button
+    Public WithEvents cmdCalc_5 As System.Windows.Forms.Button
+    Public WithEvents cmdCalc_4 As System.Windows.Forms.Button
+    Public WithEvents cmdCalc_3 As System.Windows.Forms.Button
+    Friend WithEvents flexDuctCalc As C1.Win.C1FlexGrid.C1FlexGrid
+    Public WithEvents cmdSA As System.Windows.Forms.Button
+    Public WithEvents cmdRA As System.Windows.Forms.Button
+    Public WithEvents cmdCalc_2 As System.Windows.Forms.Button
+    Public WithEvents cmdCalc_1 As System.Windows.Forms.Button
+    Public WithEvents txtInput_12 As System.Windows.Forms.TextBox
+    Public WithEvents txtCalQ As System.Windows.Forms.TextBox
+    Public WithEvents cmdCalc_0 As System.Windows.Forms.Button
+    Public WithEvents txtInput_11 As System.Windows.Forms.TextBox
+    Public WithEvents txtInput_10 As System.Windows.Forms.TextBox
+    Public WithEvents txtInput_9 As System.Windows.Forms.TextBox
+    Public WithEvents txtInput_8 As System.Windows.Forms.TextBox
+    Public WithEvents cboSyu_2 As System.Windows.Forms.ComboBox
+    Public WithEvents picPQ As System.Windows.Forms.PictureBox
+    Public WithEvents cmdCancel As System.Windows.Forms.Button
+    Public WithEvents cmdApply As System.Windows.Forms.Button
+    Public WithEvents lblStatic_10 As System.Windows.Forms.Label
+    Public WithEvents lblStatic_15 As System.Windows.Forms.Label
+    Public WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Public WithEvents lblStatic_14 As System.Windows.Forms.Label
+    Public WithEvents lblP1 As System.Windows.Forms.Label
+    Public WithEvents lblQ1 As System.Windows.Forms.Label
+    Public WithEvents lblFDHinban As System.Windows.Forms.Label
+    Public WithEvents lblHinban As System.Windows.Forms.Label
+    Public WithEvents lblKiki As System.Windows.Forms.Label
+    Public WithEvents lblStatic_12 As System.Windows.Forms.Label
+    Public WithEvents lblStatic_11 As System.Windows.Forms.Label
+    Public WithEvents lblStatic_9 As System.Windows.Forms.Label
+    Public WithEvents lblStatic_8 As System.Windows.Forms.Label
+    Public WithEvents lblStatic_7 As System.Windows.Forms.Label
+    Public WithEvents lblStatic_6 As System.Windows.Forms.Label
+    Public WithEvents lblStatic_5 As System.Windows.Forms.Label
+    Public WithEvents lblStatic_4 As System.Windows.Forms.Label
+    Public WithEvents lblStatic_3 As System.Windows.Forms.Label
+    Public WithEvents lblStatic_2 As System.Windows.Forms.Label
+    Public WithEvents lblStatic_1 As System.Windows.Forms.Label
+    Public WithEvents lblStatic_0 As System.Windows.Forms.Label
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Public WithEvents cboGril_1 As System.Windows.Forms.ComboBox
+    Public WithEvents lblStatic_22 As System.Windows.Forms.Label
+    Public WithEvents lblStatic_21 As System.Windows.Forms.Label
+    Public WithEvents lblStatic_20 As System.Windows.Forms.Label
+    Public WithEvents lblStatic_19 As System.Windows.Forms.Label
+    Public WithEvents lblStatic_17 As System.Windows.Forms.Label
+    Public WithEvents lblStatic_18 As System.Windows.Forms.Label
+    Public WithEvents cboGril_0 As System.Windows.Forms.ComboBox
+    Public WithEvents lblGhinban_1 As System.Windows.Forms.Label
+#End Region
+End Class
