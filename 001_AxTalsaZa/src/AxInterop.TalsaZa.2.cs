@@ -71,7 +71,7 @@ namespace AxTalsaZa {
             // GetColorFromOleColor turns the control's OLE color value into a
             // System.Drawing.Color. Callers get a Color here, while set_Pixel takes a raw uint. A
             // Color read here must be converted back to an OLE color value before it is written.
-            System.Drawing.Color retVal = System.Windows.Forms.AxHost.GetColorFromOleColor(retVal_cast);
+            System.Drawing.Color retVal = AxHost.GetColorFromOleColor(retVal_cast);
             return retVal;
         }
         public virtual void set_Pixel(float x, float y, uint param0) {
@@ -89,7 +89,7 @@ namespace AxTalsaZa {
             // Same conversion as get_Pixel. iIndex is an int here, while the palette accessors
             // take a short.
             uint retVal_cast = ((uint)(this.ocx.get_LevelLUT(iIndex)));
-            System.Drawing.Color retVal = System.Windows.Forms.AxHost.GetColorFromOleColor(retVal_cast);
+            System.Drawing.Color retVal = AxHost.GetColorFromOleColor(retVal_cast);
             return retVal;
         }
         /// <summary>
@@ -524,7 +524,7 @@ namespace AxTalsaZa {
             }
             // Same uint-to-Color conversion as get_Pixel. The matching setter takes a uint.
             uint retVal_cast = ((uint)(this.ocx.get_BitmapPalette(iIndex)));
-            System.Drawing.Color retVal = System.Windows.Forms.AxHost.GetColorFromOleColor(retVal_cast);
+            System.Drawing.Color retVal = AxHost.GetColorFromOleColor(retVal_cast);
             return retVal;
         }
         public virtual void set_BitmapPalette(short iIndex, uint param0) {
@@ -566,7 +566,7 @@ namespace AxTalsaZa {
             // Same conversion as get_BitmapPalette. Keep both in step if the conversion is ever
             // changed.
             uint retVal_cast = ((uint)(this.ocx.get_UserPalette(iIndex)));
-            System.Drawing.Color retVal = System.Windows.Forms.AxHost.GetColorFromOleColor(retVal_cast);
+            System.Drawing.Color retVal = AxHost.GetColorFromOleColor(retVal_cast);
             return retVal;
         }
         public virtual void set_UserPalette(short iIndex, uint param0) {

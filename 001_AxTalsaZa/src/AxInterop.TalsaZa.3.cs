@@ -7,7 +7,7 @@ namespace AxTalsaZa
     using System.Windows.Forms;
 
 
-    public partial class AxLEAD : System.Windows.Forms.AxHost
+    public partial class AxLEAD : AxHost
     {
         public virtual void dbMoveLast()
         {
@@ -625,7 +625,7 @@ namespace AxTalsaZa
             StdType.IPictureDisp pPicture = this.ocx.GetPicture();
             // The control hands back a COM picture object. AxHost.GetPictureFromIPicture turns it
             // into a managed Image, so callers never deal with the COM interface.
-            System.Drawing.Image retVal = ((System.Drawing.Image)(System.Windows.Forms.AxHost.GetPictureFromIPicture((object)pPicture)));
+            System.Drawing.Image retVal = ((System.Drawing.Image)(AxHost.GetPictureFromIPicture((object)pPicture)));
             return retVal;
         }
         /// <summary>
@@ -638,7 +638,7 @@ namespace AxTalsaZa
             // This is the reverse of GetPicture: the managed Image is wrapped as a COM picture
             // before the control sees it. The conversion runs before the control call, so any
             // failure it raises comes out of this method and the control is not called.
-            StdType.IPictureDisp pPicture_cast = ((StdType.IPictureDisp)(System.Windows.Forms.AxHost.GetIPictureFromPicture(pPicture)));
+            StdType.IPictureDisp pPicture_cast = ((StdType.IPictureDisp)(AxHost.GetIPictureFromPicture(pPicture)));
             short resVal = this.ocx.SetPicture(pPicture_cast);
             return resVal;
         }

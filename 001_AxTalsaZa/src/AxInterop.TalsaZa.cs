@@ -39,17 +39,11 @@ namespace AxTalsaZa
 
         private EventHandler AnnDestroyEvent = null;
 
-        private _DLeadEvents_KeyDownEventHandler KeyDownEvent = null;
 
-        private _DLeadEvents_KeyPressEventHandler KeyPressEvent = null;
 
-        private _DLeadEvents_KeyUpEventHandler KeyUpEvent = null;
 
-        private _DLeadEvents_MouseDownEventHandler MouseDownEvent = null;
 
-        private _DLeadEvents_MouseMoveEventHandler MouseMoveEvent = null;
 
-        private _DLeadEvents_MouseUpEventHandler MouseUpEvent = null;
 
         private _DLeadEvents_ReadyStateChangeEventHandler ReadyStateChangeEvent = null;
 

@@ -5,10 +5,9 @@ namespace AxTalsaZa {
     using System.ComponentModel.Design;
     using System.ComponentModel;
     using System.Windows.Forms;
-    using AxHost = System.Windows.Forms.AxHost;
     
     
-    public partial class AxLEAD : System.Windows.Forms.AxHost {
+    public partial class AxLEAD : AxHost {
         
         /// <summary>
         /// Every property below is a pass-through to the hosted ActiveX instance held in ocx.

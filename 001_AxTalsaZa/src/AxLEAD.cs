@@ -4,7 +4,7 @@ namespace AxTalsaZa
 {
     using System.Runtime.InteropServices;
 
-    public partial class AxLEAD : System.Windows.Forms.AxHost
+    public partial class AxLEAD : AxHost
     {
         /// <summary>
         /// Each property below follows one pattern: the DispId attribute carries the dispatch
@@ -664,7 +664,7 @@ namespace AxTalsaZa
                 // The control hands back a COM picture object; GetPictureFromIPicture turns it
                 // into a System.Drawing.Image, and the cast is needed because that helper returns
                 // object.
-                return ((System.Drawing.Image)(System.Windows.Forms.AxHost.GetPictureFromIPicture(this.ocx.MouseIcon)));
+                return ((System.Drawing.Image)(AxHost.GetPictureFromIPicture(this.ocx.MouseIcon)));
             }
             set
             {
@@ -675,7 +675,7 @@ namespace AxTalsaZa
                 // The conversion runs the other way on write: the Image is wrapped as a COM
                 // picture before being handed to the control, and the cast to the StdType
                 // interface is needed because the helper returns object.
-                this.ocx.MouseIcon = ((StdType.IPictureDisp)(System.Windows.Forms.AxHost.GetIPictureFromPicture(value)));
+                this.ocx.MouseIcon = ((StdType.IPictureDisp)(AxHost.GetIPictureFromPicture(value)));
             }
         }
 

@@ -10,9 +10,6 @@ namespace AxTalsaZa
 	/// <summary>
 	///    Represents the ActiveX instance of LEAD Technologies' LEADTOOLS
 	/// </summary>
-	[DefaultEvent("PaintEvent")]
-    [DesignTimeVisible(true)]
-    [ClsidAttribute("{00100000-b1ba-11ce-abc6-f5b2e79d9e3f}")]
     public partial class AxLEAD : AxHost
 	{
 		#region Methods

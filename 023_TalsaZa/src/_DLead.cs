@@ -13,7 +13,7 @@ namespace TalsaZa
 	[InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
 	[TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDispatchable)]
 	[Guid("00100001-B1BA-11CE-ABC6-F5B2E79D9E3F")]
-	public interface _DLead
+	public partial interface _DLead
 	{
 		/// <summary>
 		/// PreserveSig is set on every member, so results come back as the raw return value instead

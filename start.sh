@@ -1,0 +1,26 @@
+#!/usr/bin/env bash
+# Lays out a run folder from the repo and starts one program of the product under Mono.
+#   ./start.sh [Program.exe [args...]]     (default EFanPlan.exe, the main program)
+# RUN=<folder> picks the run folder (default ./run). Without a DISPLAY an Xvfb display :7 is started.
+set -e
+top=$(cd "$(dirname "$0")" && pwd)
+run=${RUN:-$top/run}
+prog=${1:-EFanPlan.exe}; shift || true
+[ -f "$top/bin/EFanPlan.exe" ] || dotnet build "$top/EFanPlan.slnx" -nologo -v:q
+mkdir -p "$run"
+cd "$run"
+mkdir -p Msta User Data Work Doc Tmp Pict PictWeb JpgPQ
+cp -u "$top"/bin/*.exe "$top"/bin/*.dll "$run"/ 2>/dev/null || true
+# The databases: each data/<Folder>/<Name>.sql becomes <run>/<Folder>/<Name>.mdb (an SQLite file) once.
+bash "$top/data/build-dbs.sh" "$run"
+# Doc\EULA.VDE3: a plain zip holding EULA.rtf.
+[ -f Doc/EULA.VDE3 ] || (cd "$top/data/Doc" && python3 -c "import zipfile,sys; z=zipfile.ZipFile(sys.argv[1],'w'); z.write('EULA.rtf'); z.close()" "$run/Doc/EULA.VDE3")
+# The settings file points every folder variable inside the run folder.
+if [ ! -f EFanPlan_10.ini ]; then
+  sed "s#@RUN@#$run#g" "$top/data/EFanPlan_10.ini" > EFanPlan_10.ini
+fi
+export MONO_IOMAP=all
+if [ -z "${DISPLAY:-}" ]; then
+  Xvfb :7 -screen 0 1280x1024x24 >/dev/null 2>&1 & export DISPLAY=:7; sleep 1
+fi
+exec mono "$run/$prog" "$@"
