@@ -11,8 +11,9 @@ mkdir -p "$run"
 cd "$run"
 mkdir -p Msta User Data Work Doc Tmp Pict PictWeb JpgPQ
 cp -u "$top"/bin/*.exe "$top"/bin/*.dll "$run"/ 2>/dev/null || true
-# The databases: each data/<Folder>/<Name>.sql becomes <run>/<Folder>/<Name>.mdb (an SQLite file) once.
-bash "$top/data/build-dbs.sh" "$run"
+# The databases: each data/<Folder>/<Name>.sql becomes <run>/<Folder>/<Name>.mdb (an SQLite file),
+# where that file is not there yet (a run folder keeps its data between starts).
+dbs=$(mktemp -d); bash "$top/data/build-dbs.sh" "$dbs"; cp -rn "$dbs"/. "$run"/; rm -rf "$dbs"
 # Doc\EULA.VDE3: a plain zip holding EULA.rtf.
 [ -f Doc/EULA.VDE3 ] || (cd "$top/data/Doc" && python3 -c "import zipfile,sys; z=zipfile.ZipFile(sys.argv[1],'w'); z.write('EULA.rtf'); z.close()" "$run/Doc/EULA.VDE3")
 # The settings file points every folder variable inside the run folder.

@@ -1,0 +1,771 @@
+-- Msta\MstHinE.mdb: the master part database (parts, prices, fan curves and fittings).
+-- Columns and types are those the parts' SQL and reads use (Jet INTEGER = SQLite INTEGER, Jet
+-- SINGLE = REAL, text = TEXT(n)); numbers default to 0 as Access number fields do.
+
+CREATE TABLE CodeIndex (
+  Code1 TEXT(255),
+  RecNo INTEGER DEFAULT 0,
+  Name TEXT(255),
+  MESC INTEGER DEFAULT 0
+);
+
+CREATE TABLE CodeIndexD (
+  RecNo INTEGER DEFAULT 0,
+  Code1 TEXT(255),
+  MESC INTEGER DEFAULT 0,
+  Code2 TEXT(255),
+  Name TEXT(255)
+);
+
+CREATE TABLE MstHin0New (
+  Hinban TEXT(255),
+  MainPN TEXT(255),
+  Tanka1 INTEGER DEFAULT 0,
+  Tanka2 INTEGER DEFAULT 0,
+  TDate1 TEXT(255),
+  TDate2 TEXT(255),
+  TDate3 TEXT(255),
+  Hinmei TEXT(255),
+  Tanka3 INTEGER DEFAULT 0,
+  NoEstimate INTEGER DEFAULT 0,
+  OEM_Kbn TEXT(255),
+  PicFile TEXT(255),
+  ReleaseDate TEXT(255),
+  separately TEXT(255),
+  Hinmei_L TEXT(255),
+  KikiSheetFlg INTEGER DEFAULT 0,
+  Check_stock TEXT(255),
+  ProduceEnd TEXT(255),
+  flg_stock INTEGER DEFAULT 0,
+  NoHinban INTEGER DEFAULT 0,
+  Hinban_P TEXT(255),
+  KikiFlg_N INTEGER DEFAULT 0,
+  addPN TEXT(255),
+  MainPN_D TEXT(255),
+  D_Name TEXT(255),
+  D_Data INTEGER DEFAULT 0,
+  Zumen INTEGER DEFAULT 0
+);
+
+CREATE TABLE MstHinQ9 (
+  Hinban TEXT(255),
+  Qbase REAL DEFAULT 0
+);
+
+CREATE TABLE MstHinS0New (
+  MainPN TEXT(255),
+  KikiFlg_N INTEGER DEFAULT 0,
+  Kokei INTEGER DEFAULT 0,
+  HDType TEXT(255),
+  CRType INTEGER DEFAULT 0,
+  LVType TEXT(255),
+  CRName TEXT(255),
+  GHinban TEXT(255),
+  LVMainPN TEXT(255),
+  GHinban_INI TEXT(255),
+  wind INTEGER DEFAULT 0,
+  GNum INTEGER DEFAULT 0,
+  HDNum INTEGER DEFAULT 0,
+  SWType TEXT(255),
+  SWNum INTEGER DEFAULT 0,
+  SWHinban TEXT(255),
+  HDHinban TEXT(255),
+  grille INTEGER DEFAULT 0,
+  Flg_Jouji INTEGER DEFAULT 0,
+  SWCHinban TEXT(255),
+  T1 INTEGER DEFAULT 0,
+  T2 INTEGER DEFAULT 0,
+  T3 INTEGER DEFAULT 0,
+  HDHinbanFD TEXT(255),
+  PName1 TEXT(255),
+  PName2 TEXT(255),
+  PName3 TEXT(255)
+);
+
+CREATE TABLE MstHinS1 (
+  Hinban TEXT(255)
+);
+
+CREATE TABLE MstHinS10 (
+  MIN_KikiFlg_N INTEGER DEFAULT 0,
+  MAX_KikiFlg_N INTEGER DEFAULT 0
+);
+
+CREATE TABLE MstHinS11 (
+  MIN_KikiFlg_N INTEGER DEFAULT 0,
+  MAX_KikiFlg_N INTEGER DEFAULT 0
+);
+
+CREATE TABLE MstHinS12 (
+  SW_Hinban TEXT(255),
+  KikiFlg_N INTEGER DEFAULT 0,
+  Comment TEXT(255)
+);
+
+CREATE TABLE MstHinS14 (
+  Old_Hinban TEXT(255),
+  New_Hinban TEXT(255)
+);
+
+CREATE TABLE MstHinS15 (
+  UP_KikiFlg_N INTEGER DEFAULT 0,
+  DOWN_KikiFlg_N INTEGER DEFAULT 0,
+  Comment TEXT(255),
+  FLG_Output_Sheet INTEGER DEFAULT 0,
+  UP_TablePosition INTEGER DEFAULT 0,
+  DOWN_TablePosition INTEGER DEFAULT 0
+);
+
+CREATE TABLE MstHinS16 (
+  ODU_Hinban TEXT(255),
+  KikiFlg_N INTEGER DEFAULT 0,
+  Comment TEXT(255)
+);
+
+CREATE TABLE MstHinS17 (
+  KikiFlg_N INTEGER DEFAULT 0,
+  Q9 INTEGER DEFAULT 0,
+  Q1 INTEGER DEFAULT 0,
+  Q0 INTEGER DEFAULT 0,
+  Q90 INTEGER DEFAULT 0
+);
+
+CREATE TABLE MstHinS18 (
+  KikiFlg_N INTEGER DEFAULT 0,
+  EquivalentLength INTEGER DEFAULT 0
+);
+
+CREATE TABLE MstHinS19 (
+  Hinban TEXT(255),
+  conect INTEGER DEFAULT 0,
+  C0 INTEGER DEFAULT 0,
+  C1 INTEGER DEFAULT 0,
+  C2 INTEGER DEFAULT 0,
+  C3 INTEGER DEFAULT 0,
+  C4 INTEGER DEFAULT 0,
+  C5 INTEGER DEFAULT 0,
+  C6 INTEGER DEFAULT 0,
+  C7 INTEGER DEFAULT 0,
+  SA_zeta REAL DEFAULT 0
+);
+
+CREATE TABLE MstHinS1New (
+  MainPN TEXT(255),
+  Length_flg INTEGER DEFAULT 0,
+  MainPN_HD TEXT(255)
+);
+
+CREATE TABLE MstHinS20 (
+  MAX_a_SA REAL DEFAULT 0,
+  MAX_a_RA REAL DEFAULT 0
+);
+
+CREATE TABLE MstHinS22 (
+  Code2_K TEXT(255),
+  Code2_K_Name TEXT(255),
+  Code2_J_Name TEXT(255),
+  Code2_J INTEGER DEFAULT 0
+);
+
+CREATE TABLE MstHinS23 (
+  KikiFlg_N INTEGER DEFAULT 0
+);
+
+CREATE TABLE MstHinS2L (
+  HDType TEXT(255),
+  KikiFlg_N INTEGER DEFAULT 0
+);
+
+CREATE TABLE MstHinS3L (
+  SWHinban TEXT(255),
+  SWType TEXT(255),
+  cover_flg INTEGER DEFAULT 0
+);
+
+CREATE TABLE MstHinS4 (
+  LVHinban TEXT(255),
+  LVMainPN TEXT(255)
+);
+
+CREATE TABLE MstHinS4LNew (
+  LVType TEXT(255),
+  Hinban TEXT(255)
+);
+
+CREATE TABLE MstHinS5 (
+  EffectK50 REAL DEFAULT 0,
+  EffectK60 REAL DEFAULT 0,
+  MainPN TEXT(255),
+  LVMainPN TEXT(255)
+);
+
+CREATE TABLE MstHinS7 (
+  CRType TEXT(255),
+  CRMainPN TEXT(255),
+  CRName TEXT(255)
+);
+
+CREATE TABLE MstHinS8 (
+  MainPN TEXT(255),
+  notch INTEGER DEFAULT 0,
+  EffectK50 REAL DEFAULT 0,
+  EffectK60 REAL DEFAULT 0
+);
+
+CREATE TABLE MstHinSPEC (
+  MainPN TEXT(255),
+  notch INTEGER DEFAULT 0,
+  PowerConsumption50 INTEGER DEFAULT 0,
+  PowerConsumption60 INTEGER DEFAULT 0,
+  wind INTEGER DEFAULT 0,
+  grille INTEGER DEFAULT 0,
+  SensibleHeat50 REAL DEFAULT 0,
+  SensibleHeat60 REAL DEFAULT 0
+);
+
+CREATE TABLE tbl_AirDensity (
+  Code TEXT(255),
+  Set_Value INTEGER DEFAULT 0,
+  Kokei INTEGER DEFAULT 0,
+  zetaEA REAL DEFAULT 0,
+  zetaOA REAL DEFAULT 0,
+  zetaRA REAL DEFAULT 0,
+  zetaSA REAL DEFAULT 0,
+  grille INTEGER DEFAULT 0,
+  Hinban TEXT(255),
+  RA_Max INTEGER DEFAULT 0,
+  notch INTEGER DEFAULT 0,
+  notchtype TEXT(255)
+);
+
+CREATE TABLE tbl_branchY_V (
+  PN_branchY TEXT(255),
+  duct REAL DEFAULT 0,
+  connect INTEGER DEFAULT 0,
+  Code INTEGER DEFAULT 0,
+  duct1 REAL DEFAULT 0,
+  duct2 REAL DEFAULT 0,
+  zetaRA REAL DEFAULT 0,
+  duct3 REAL DEFAULT 0,
+  zetaSA REAL DEFAULT 0,
+  KikiFlg_N INTEGER DEFAULT 0,
+  Comment TEXT(255)
+);
+
+CREATE TABLE tbl_Buzai_20 (
+  Hinban TEXT(255),
+  SyuCode TEXT(255),
+  Bu_Hinban TEXT(255),
+  SyuCode2 TEXT(255),
+  Bu_Num INTEGER DEFAULT 0
+);
+
+CREATE TABLE tbl_Buzai_30 (
+  Bu_Hinban TEXT(255),
+  SyuCode TEXT(255),
+  SyuCode2 TEXT(255),
+  Hinban TEXT(255),
+  Bu_Flg INTEGER DEFAULT 0,
+  Bu_Num INTEGER DEFAULT 0
+);
+
+CREATE TABLE tbl_chamber (
+  PN_chamber TEXT(255),
+  duct REAL DEFAULT 0,
+  Shape INTEGER DEFAULT 0,
+  zetaSA7 REAL DEFAULT 0,
+  zetaRA7 REAL DEFAULT 0,
+  zetaSA6 REAL DEFAULT 0,
+  zetaRA6 REAL DEFAULT 0,
+  zetaSA5 REAL DEFAULT 0,
+  zetaRA5 REAL DEFAULT 0,
+  zetaSA4 REAL DEFAULT 0,
+  zetaRA4 REAL DEFAULT 0,
+  zetaRA2 REAL DEFAULT 0,
+  zetaRA3 REAL DEFAULT 0,
+  zetaSA2 REAL DEFAULT 0,
+  zetaSA3 REAL DEFAULT 0,
+  state TEXT(255),
+  oem TEXT(255),
+  KikiFlg_N INTEGER DEFAULT 0,
+  Comment TEXT(255)
+);
+
+CREATE TABLE tbl_Code_30 (
+  RecNo INTEGER DEFAULT 0,
+  Code1 TEXT(255),
+  Code3 TEXT(255)
+);
+
+CREATE TABLE tbl_damper (
+  duct REAL DEFAULT 0,
+  KikiFlg_N INTEGER DEFAULT 0,
+  PN_Damper TEXT(255),
+  PN_Tugite TEXT(255),
+  opt TEXT(255),
+  zeta REAL DEFAULT 0,
+  countFlg INTEGER DEFAULT 0,
+  NoList INTEGER DEFAULT 0,
+  symbol_Type INTEGER DEFAULT 0
+);
+
+CREATE TABLE tbl_damper_CD (
+  KikiFlg_N INTEGER DEFAULT 0,
+  Threshold INTEGER DEFAULT 0,
+  Low REAL DEFAULT 0,
+  High REAL DEFAULT 0
+);
+
+CREATE TABLE tbl_damper_VDFD (
+  KikiFlg_N INTEGER DEFAULT 0,
+  round_zeta REAL DEFAULT 0,
+  [200] REAL DEFAULT 0,
+  [350] REAL DEFAULT 0,
+  [400] REAL DEFAULT 0,
+  [500] REAL DEFAULT 0,
+  [700] REAL DEFAULT 0
+);
+
+CREATE TABLE tbl_Dev (
+  Hinban TEXT(255),
+  DevMin REAL DEFAULT 0,
+  Duct1 REAL DEFAULT 0,
+  Duct2 REAL DEFAULT 0,
+  Duct3 REAL DEFAULT 0,
+  Duct4 REAL DEFAULT 0,
+  Duct5 REAL DEFAULT 0,
+  Duct6 REAL DEFAULT 0,
+  Duct7 REAL DEFAULT 0,
+  Duct8 REAL DEFAULT 0,
+  Duct9 REAL DEFAULT 0,
+  Dev1 INTEGER DEFAULT 0,
+  Dev2 INTEGER DEFAULT 0,
+  Dev3 INTEGER DEFAULT 0,
+  Dev4 INTEGER DEFAULT 0,
+  Dev5 INTEGER DEFAULT 0,
+  Dev6 INTEGER DEFAULT 0,
+  Dev7 INTEGER DEFAULT 0,
+  Dev8 INTEGER DEFAULT 0,
+  Dev9 INTEGER DEFAULT 0
+);
+
+CREATE TABLE tbl_Dev51 (
+  MainPN_D TEXT(255),
+  Hz INTEGER DEFAULT 0,
+  K_Cnt INTEGER DEFAULT 0,
+  notch INTEGER DEFAULT 0,
+  QD REAL DEFAULT 0,
+  QK1 REAL DEFAULT 0,
+  QK2 REAL DEFAULT 0,
+  Q_Total REAL DEFAULT 0
+);
+
+CREATE TABLE tbl_Dev52T (
+  Pr_30 INTEGER DEFAULT 0,
+  Hinban TEXT(255),
+  Hz INTEGER DEFAULT 0,
+  A_Cnt INTEGER DEFAULT 0,
+  H_Cnt INTEGER DEFAULT 0,
+  QT1 INTEGER DEFAULT 0,
+  QT2 INTEGER DEFAULT 0,
+  QD REAL DEFAULT 0,
+  Q_Total REAL DEFAULT 0
+);
+
+CREATE TABLE tbl_Dev53T (
+  Pr_30 INTEGER DEFAULT 0,
+  Q_Total REAL DEFAULT 0,
+  Hinban TEXT(255),
+  Hz INTEGER DEFAULT 0,
+  A_Cnt INTEGER DEFAULT 0,
+  H_Cnt INTEGER DEFAULT 0,
+  notch INTEGER DEFAULT 0,
+  QT1 INTEGER DEFAULT 0,
+  QT2 INTEGER DEFAULT 0,
+  QD REAL DEFAULT 0
+);
+
+CREATE TABLE tbl_duct (
+  Syu INTEGER DEFAULT 0,
+  zeta3 INTEGER DEFAULT 0,
+  duct REAL DEFAULT 0,
+  lambda INTEGER DEFAULT 0,
+  zeta1 INTEGER DEFAULT 0,
+  zeta2 INTEGER DEFAULT 0,
+  PriceCheck INTEGER DEFAULT 0
+);
+
+CREATE TABLE tbl_Elbow (
+  Hinban_Elbow TEXT(255),
+  zetaRA REAL DEFAULT 0,
+  zetaSA REAL DEFAULT 0,
+  ElbowList INTEGER DEFAULT 0,
+  duct REAL DEFAULT 0
+);
+
+CREATE TABLE tbl_fan_pq (
+  PN TEXT(255),
+  SAEA TEXT(255),
+  Hz INTEGER DEFAULT 0,
+  notch INTEGER DEFAULT 0,
+  grille INTEGER DEFAULT 0,
+  Filter2 TEXT(255),
+  Filter1 TEXT(255),
+  QPa TEXT(255),
+  data INTEGER DEFAULT 0
+);
+
+CREATE TABLE tbl_fan_pq_M (
+  PN TEXT(255),
+  SAEA INTEGER DEFAULT 0,
+  data INTEGER DEFAULT 0,
+  QPa TEXT(255)
+);
+
+CREATE TABLE tbl_filterCombHin (
+  PN_filterunit TEXT(255),
+  FilterCode TEXT(255),
+  FilterHinban TEXT(255)
+);
+
+CREATE TABLE tbl_filterNOx (
+  Hinban_filter TEXT(255),
+  zeta REAL DEFAULT 0
+);
+
+CREATE TABLE tbl_filterunit (
+  PN_filterunit TEXT(255),
+  duct REAL DEFAULT 0,
+  flg_filter TEXT(255),
+  flg_Nox TEXT(255),
+  DefoFlg INTEGER DEFAULT 0,
+  zeta REAL DEFAULT 0,
+  KikiFlg_N INTEGER DEFAULT 0,
+  Comment TEXT(255)
+);
+
+CREATE TABLE tbl_grille_KITCHEN (
+  Hinban TEXT(255),
+  zetaRA REAL DEFAULT 0,
+  KikiFlg_N INTEGER DEFAULT 0,
+  width_A INTEGER DEFAULT 0,
+  width_B INTEGER DEFAULT 0,
+  width_C INTEGER DEFAULT 0,
+  GF_Pa REAL DEFAULT 0,
+  length_A INTEGER DEFAULT 0,
+  length_B INTEGER DEFAULT 0,
+  length_C INTEGER DEFAULT 0,
+  Comment TEXT(255),
+  zetaSA REAL DEFAULT 0
+);
+
+CREATE TABLE tbl_grille_V (
+  Hinban_GR TEXT(255),
+  zetaRA REAL DEFAULT 0,
+  zetaSA REAL DEFAULT 0,
+  duct REAL DEFAULT 0,
+  Elbow_Flg INTEGER DEFAULT 0,
+  Volume_Flg INTEGER DEFAULT 0,
+  filter_Flg INTEGER DEFAULT 0,
+  ElbowList INTEGER DEFAULT 0,
+  Shape INTEGER DEFAULT 0,
+  youto_Tenjo INTEGER DEFAULT 0,
+  MainPN_GR TEXT(255),
+  RingPlate INTEGER DEFAULT 0,
+  MAX_Q REAL DEFAULT 0,
+  MIN_Q REAL DEFAULT 0,
+  youto_Yokusitu INTEGER DEFAULT 0,
+  youto_Yuka INTEGER DEFAULT 0,
+  youto_Kabe INTEGER DEFAULT 0,
+  LVType TEXT(255),
+  LVMainPN TEXT(255)
+);
+
+CREATE TABLE tbl_grille_VHS (
+  Hinban TEXT(255),
+  zetaSA REAL DEFAULT 0,
+  zetaRA REAL DEFAULT 0,
+  KikiFlg_N INTEGER DEFAULT 0,
+  width INTEGER DEFAULT 0,
+  length INTEGER DEFAULT 0,
+  f INTEGER DEFAULT 0,
+  Comment TEXT(255),
+  youto_Tenjo INTEGER DEFAULT 0,
+  youto_Kabe INTEGER DEFAULT 0
+);
+
+CREATE TABLE tbl_Hontai (
+  MainPN TEXT(255),
+  KikiFlg_N INTEGER DEFAULT 0,
+  grille INTEGER DEFAULT 0,
+  SizeD INTEGER DEFAULT 0,
+  SizeW INTEGER DEFAULT 0,
+  notch INTEGER DEFAULT 0,
+  notchtype TEXT(255),
+  RA_Max INTEGER DEFAULT 0,
+  ceiling BIT DEFAULT 0,
+  Bath_SizeW INTEGER DEFAULT 0,
+  Bath_SizeD INTEGER DEFAULT 0,
+  Flg_rotation INTEGER DEFAULT 0,
+  RA1_SizeP INTEGER DEFAULT 0,
+  SA_Max INTEGER DEFAULT 0,
+  SA1_SizeP INTEGER DEFAULT 0,
+  WC_EA_JYOUGEN REAL DEFAULT 0,
+  EffectK50 REAL DEFAULT 0,
+  EffectK60 REAL DEFAULT 0,
+  SWType TEXT(255),
+  Flg_Syuhasu INTEGER DEFAULT 0,
+  Hinmei2 TEXT(255),
+  dc INTEGER DEFAULT 0,
+  Hinmei1 TEXT(255),
+  DispQ_Jouji50 INTEGER DEFAULT 0,
+  DispQ_Jouji60 INTEGER DEFAULT 0,
+  DispQ_Kyokusyo50 INTEGER DEFAULT 0,
+  DispQ_Kyokusyo60 INTEGER DEFAULT 0,
+  OA1_SizeP INTEGER DEFAULT 0,
+  EA1_SizeP INTEGER DEFAULT 0,
+  OA1_rect_sizeW INTEGER DEFAULT 0,
+  EA1_rect_sizeW INTEGER DEFAULT 0,
+  Filter1 INTEGER DEFAULT 0,
+  Filter2 TEXT(255),
+  Flg_Jouji INTEGER DEFAULT 0,
+  OA1_rect_sizeH INTEGER DEFAULT 0,
+  EA1_rect_sizeH INTEGER DEFAULT 0,
+  SWHinban TEXT(255)
+);
+
+CREATE TABLE tbl_Hontai_PAC (
+  Hinban TEXT(255),
+  SizeW INTEGER DEFAULT 0,
+  SizeD INTEGER DEFAULT 0,
+  PAC_WIND INTEGER DEFAULT 0,
+  KikiFlg_N INTEGER DEFAULT 0,
+  Hinmei2 TEXT(255),
+  Hinmei1 TEXT(255),
+  Condit_50 REAL DEFAULT 0,
+  Heat_50 REAL DEFAULT 0,
+  Condit_60 REAL DEFAULT 0,
+  Heat_60 REAL DEFAULT 0,
+  SA_Min INTEGER DEFAULT 0,
+  SA_Max INTEGER DEFAULT 0
+);
+
+CREATE TABLE tbl_hood (
+  Hinban_H TEXT(255),
+  duct REAL DEFAULT 0,
+  zetaEA REAL DEFAULT 0,
+  zetaOA REAL DEFAULT 0,
+  Fuzoku_FD INTEGER DEFAULT 0,
+  Zaisitu INTEGER DEFAULT 0,
+  Keijyou INTEGER DEFAULT 0,
+  Fuzoku_Musiami INTEGER DEFAULT 0,
+  Youto INTEGER DEFAULT 0,
+  Fuzoku_Garari INTEGER DEFAULT 0,
+  KikiFlg_N INTEGER DEFAULT 0,
+  VB INTEGER DEFAULT 0,
+  Iro_Name TEXT(255),
+  rect_size INTEGER DEFAULT 0,
+  Comment TEXT(255),
+  MIN_Q REAL DEFAULT 0,
+  MAX_Q REAL DEFAULT 0,
+  Iro TEXT(255)
+);
+
+CREATE TABLE tbl_Kousei_30 (
+  Kousei TEXT(255),
+  Flg INTEGER DEFAULT 0,
+  Hinban TEXT(255),
+  Daisu INTEGER DEFAULT 0,
+  Code1 INTEGER DEFAULT 0,
+  RecNo INTEGER DEFAULT 0,
+  Code3 TEXT(255),
+  Name TEXT(255)
+);
+
+CREATE TABLE tbl_notch (
+  a1 TEXT(255),
+  a2 TEXT(255),
+  a3 TEXT(255),
+  a4 TEXT(255),
+  a5 TEXT(255),
+  a6 TEXT(255),
+  a7 TEXT(255),
+  a8 TEXT(255),
+  a9 TEXT(255),
+  a10 TEXT(255),
+  a11 TEXT(255),
+  a12 TEXT(255),
+  a13 TEXT(255),
+  a14 TEXT(255),
+  a15 TEXT(255),
+  a16 TEXT(255),
+  id INTEGER DEFAULT 0
+);
+
+CREATE TABLE tbl_NotchKyokusho (
+  PN TEXT(255)
+);
+
+CREATE TABLE tbl_PAC_Order_Hinban (
+  SyuCode TEXT(255),
+  Hinban TEXT(255),
+  Order_No INTEGER DEFAULT 0
+);
+
+CREATE TABLE tbl_PAC_Order_Subtotal (
+  KikiFlg_N INTEGER DEFAULT 0,
+  Order_No INTEGER DEFAULT 0
+);
+
+CREATE TABLE tbl_PQ_Comment (
+  MainPN_D TEXT(255),
+  idx INTEGER DEFAULT 0,
+  Comment TEXT(255)
+);
+
+CREATE TABLE tbl_Price_Revision_Date (
+  Revision_id INTEGER DEFAULT 0,
+  EffectK50 REAL DEFAULT 0,
+  EffectK60 REAL DEFAULT 0,
+  Revision_Date TEXT(255),
+  SWHinban TEXT(255),
+  Display_Period INTEGER DEFAULT 0,
+  display_flg INTEGER DEFAULT 0,
+  SWType TEXT(255),
+  Comment_1 TEXT(255),
+  Comment_2 TEXT(255),
+  KikiFlg_N INTEGER DEFAULT 0,
+  Qbase REAL DEFAULT 0,
+  LVType TEXT(255),
+  LVMainPN TEXT(255)
+);
+
+CREATE TABLE tbl_reducer (
+  PN_reducer TEXT(255),
+  duct1 REAL DEFAULT 0,
+  duct2 REAL DEFAULT 0,
+  KikiFlg_N INTEGER DEFAULT 0,
+  zeta_Up REAL DEFAULT 0,
+  zeta_Down REAL DEFAULT 0,
+  duct REAL DEFAULT 0,
+  Comment TEXT(255)
+);
+
+CREATE TABLE tbl_reducer_AnySize (
+  KikiFlg_N INTEGER DEFAULT 0,
+  wind INTEGER DEFAULT 0,
+  [6] REAL DEFAULT 0,
+  [10] REAL DEFAULT 0,
+  [25] REAL DEFAULT 0,
+  [50] REAL DEFAULT 0,
+  [100] REAL DEFAULT 0,
+  [200] REAL DEFAULT 0,
+  [400] REAL DEFAULT 0,
+  [600] REAL DEFAULT 0,
+  [1000] REAL DEFAULT 0
+);
+
+CREATE TABLE tbl_SilenceBOX (
+  MainPN_SBOX TEXT(255),
+  SizeW INTEGER DEFAULT 0,
+  SizeD INTEGER DEFAULT 0,
+  duct_SizeP INTEGER DEFAULT 0,
+  zetaS REAL DEFAULT 0,
+  zetaL REAL DEFAULT 0,
+  zetaI REAL DEFAULT 0,
+  KikiFlg_N INTEGER DEFAULT 0,
+  Code INTEGER DEFAULT 0
+);
+
+CREATE TABLE tbl_T_Plus_Reducer (
+  duct REAL DEFAULT 0,
+  duct1 REAL DEFAULT 0,
+  zetaSA REAL DEFAULT 0,
+  zetaRA REAL DEFAULT 0
+);
+
+CREATE TABLE tbl_Tugite (
+  PN_Tugite TEXT(255),
+  duct INTEGER DEFAULT 0,
+  FYVB INTEGER DEFAULT 0,
+  Zaisitu INTEGER DEFAULT 0,
+  NonDuctCode INTEGER DEFAULT 0,
+  DuctCode_D INTEGER DEFAULT 0,
+  DuctCode_N INTEGER DEFAULT 0,
+  KikiFlg_N INTEGER DEFAULT 0,
+  PN_Damper TEXT(255),
+  zeta REAL DEFAULT 0,
+  Youto INTEGER DEFAULT 0,
+  Comment TEXT(255)
+);
+
+CREATE TABLE tbl_Tugite_PAC (
+  PN_Tugite TEXT(255),
+  duct REAL DEFAULT 0
+);
+
+CREATE TABLE tbl_Y_Join_Sub (
+  MainPN TEXT(255),
+  flg INTEGER DEFAULT 0
+);
+
+CREATE TABLE tbl_ZEN1 (
+  GroupNo INTEGER DEFAULT 0
+);
+
+CREATE TABLE tblBathToiletQ (
+  Hinban TEXT(255),
+  SubNo INTEGER DEFAULT 0,
+  Hz INTEGER DEFAULT 0
+);
+
+CREATE TABLE tblDuctHin (
+  Code INTEGER DEFAULT 0,
+  Syu INTEGER DEFAULT 0,
+  Hinban TEXT(255),
+  Dlen REAL DEFAULT 0,
+  ID INTEGER DEFAULT 0,
+  Hinmei2 TEXT(255)
+);
+
+CREATE TABLE tblKankiHelp (
+  KankiCode TEXT(255),
+  RecSyu TEXT(255),
+  RecNo INTEGER DEFAULT 0,
+  Syu_Name TEXT(255),
+  Val_Inp REAL DEFAULT 0,
+  DispKoumoku TEXT(255)
+);
+
+CREATE TABLE tblKikiFlg (
+  KikiFlg_N INTEGER DEFAULT 0,
+  ShapeNo INTEGER DEFAULT 0,
+  DuctCode TEXT(255),
+  TypeFlg REAL DEFAULT 0,
+  flg_Estimate INTEGER DEFAULT 0
+);
+
+CREATE TABLE tblKizyun (
+  Dsize REAL DEFAULT 0,
+  BaseFu INTEGER DEFAULT 0
+);
+
+CREATE TABLE tblProtectPASS (
+  SheetProtectPASS TEXT(255)
+);
+
+-- A few parts with prices (Tanka1 from TDate1), and the price revision they belong to.
+INSERT INTO MstHin0New (Hinban, MainPN, Hinmei, Hinmei_L, Tanka1, TDate1, Tanka2, TDate2, Tanka3, TDate3, KikiFlg_N, ReleaseDate)
+  VALUES ('VF-100A', 'VF-100A', '天井換気扇 100φ', '天井換気扇 100φ 24時間換気', 18000, '2024/04/01', 0, '', 0, '', 1, '2024/04/01');
+INSERT INTO MstHin0New (Hinban, MainPN, Hinmei, Hinmei_L, Tanka1, TDate1, Tanka2, TDate2, Tanka3, TDate3, KikiFlg_N, ReleaseDate)
+  VALUES ('VF-150B', 'VF-150B', '天井換気扇 150φ', '天井換気扇 150φ 局所換気', 26000, '2024/04/01', 0, '', 0, '', 1, '2024/04/01');
+INSERT INTO MstHin0New (Hinban, MainPN, Hinmei, Hinmei_L, Tanka1, TDate1, Tanka2, TDate2, Tanka3, TDate3, KikiFlg_N, ReleaseDate)
+  VALUES ('GR-100W', 'VF-100A', '丸形グリル 100φ', '丸形グリル 100φ ホワイト', 1500, '2024/04/01', 0, '', 0, '', 3, '2024/04/01');
+INSERT INTO MstHin0New (Hinban, MainPN, Hinmei, Hinmei_L, Tanka1, TDate1, Tanka2, TDate2, Tanka3, TDate3, KikiFlg_N, ReleaseDate)
+  VALUES ('DU-100', 'DU-100', '塩ビダクト 100φ', '塩ビダクト 100φ 4m', 2400, '2024/04/01', 0, '', 0, '', 9, '2024/04/01');
+INSERT INTO tbl_Hontai (MainPN, KikiFlg_N, grille, notch, SizeW, SizeD, Hinmei1, Hinmei2, EffectK50, EffectK60)
+  VALUES ('VF-100A', 1, 1, 2, 250, 250, '天井換気扇', '100φ', 1, 1);
+INSERT INTO tbl_Hontai (MainPN, KikiFlg_N, grille, notch, SizeW, SizeD, Hinmei1, Hinmei2, EffectK50, EffectK60)
+  VALUES ('VF-150B', 1, 1, 2, 300, 300, '天井換気扇', '150φ', 1, 1);
+INSERT INTO tbl_Price_Revision_Date (Revision_id, Revision_Date, Display_Period, display_flg, Comment_1, Comment_2)
+  VALUES (1, '2024/04/01', 0, 1, '', '');

@@ -1,0 +1,23 @@
+-- Msta\RunCostDB.mdb: running-cost settings (master copy). 002 copies it to User when the user has
+-- none, and copies tblColorName from here into an older user copy ([;database=...] SELECT INTO).
+CREATE TABLE tblCost (
+  RunCost REAL DEFAULT 0,
+  ConsTax INTEGER DEFAULT 0,
+  TaxDispFlg INTEGER DEFAULT 0
+);
+INSERT INTO tblCost (RunCost, ConsTax, TaxDispFlg) VALUES (31, 10, 0);
+
+-- Duct colour names by symbol (021 frmColorName edits B, C and P).
+CREATE TABLE tblColorName (
+  Kigou TEXT(10),
+  ColorName TEXT(50)
+);
+INSERT INTO tblColorName (Kigou, ColorName) VALUES ('B', 'ブラック');
+INSERT INTO tblColorName (Kigou, ColorName) VALUES ('C', 'シルバー');
+INSERT INTO tblColorName (Kigou, ColorName) VALUES ('P', 'ホワイト');
+
+-- Duct length added per floor (mm).
+CREATE TABLE tblDuctFloorLen (
+  DuctFloorLen INTEGER DEFAULT 0
+);
+INSERT INTO tblDuctFloorLen (DuctFloorLen) VALUES (500);
