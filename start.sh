@@ -23,5 +23,8 @@ fi
 export MONO_IOMAP=all
 if [ -z "${DISPLAY:-}" ]; then
   Xvfb :7 -screen 0 1280x1024x24 >/dev/null 2>&1 & export DISPLAY=:7; sleep 1
+  # A window manager: the programs start their work in Form.Activated, which Mono raises only when
+  # a window manager makes the window active.
+  openbox >/dev/null 2>&1 &
 fi
 exec mono "$run/$prog" "$@"

@@ -259,4 +259,19 @@ Exit_Proc:
 #End Region
 #End Region
 
+    ''' <summary>
+    ''' Lists the entries of m_Zip in ListView1 (name, date, sizes, ratio; Tag = the entry).
+    ''' </summary>
+    Private Sub UpdateDisplay()
+        ListView1.Items.Clear()
+        Dim ent As C1.C1Zip.C1ZipEntry
+        For Each ent In m_Zip.Entries
+            Dim rateCP As Double = 0
+            If ent.SizeUncompressed > 0 Then rateCP = 1 - ent.SizeCompressed / ent.SizeUncompressed
+            Dim lvi As New System.Windows.Forms.ListViewItem(New String() {ent.FileName, Format(ent.Date, "yyyy/MM/dd"), _
+                Format(ent.SizeUncompressed, "#,##0"), Format(ent.SizeCompressed, "#,##0"), Format(rateCP, "00 %")})
+            lvi.Tag = ent
+            ListView1.Items.Add(lvi)
+        Next
+    End Sub
 End Class

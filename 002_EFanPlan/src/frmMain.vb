@@ -11,6 +11,7 @@ Partial Public Class frmMain
     Dim mintStartINI_Chk As Short = 0       'C 1:中断処理 or IniFile 見なおし
     Dim mintInfoSw As Short = 0
     Dim mintINI_DelFg As Short = 0         '時管で1
+    Dim mstrMsg As String
 
     ''' <summary>
     ''' The WithEvents fields are Nothing until InitializeComponent assigns them. Any code added to

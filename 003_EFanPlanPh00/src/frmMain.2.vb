@@ -433,7 +433,7 @@ line9999:
         End Select
     End Sub
 
-    Private Sub frmMain_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub frmMain_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated
         ' The tag is set only in Load and cleared before any work, so the set-up runs once; the
         ' message boxes below re-activate the form and would otherwise run it again.
         If Me.Tag = "Initialize" Then
@@ -553,7 +553,7 @@ line0003:
     Private Sub frmMain_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
     End Sub
 
-    Private Sub frmMain_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub frmMain_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Dim Cancel As Boolean = eventArgs.Cancel
         Dim UnloadMode As System.Windows.Forms.CloseReason = eventArgs.CloseReason
 
@@ -646,7 +646,7 @@ line_Exit_Sub:
         eventArgs.Cancel = Cancel
     End Sub
 
-    Private Sub frmMain_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub frmMain_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         Dim blnRet As Boolean
 
         '-- 判定
@@ -692,7 +692,7 @@ line_Exit_Sub:
     '------------------''
     'Commandボタンの処理''
     '------------------''
-    Private Sub cmdSyori(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdSyori(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdExit.Click, cmdNext.Click, cmdSave.Click
         Dim CmdId As String
         Dim intID As Integer
         Dim blnUnload As Boolean
@@ -715,7 +715,7 @@ line_Exit_Sub:
             Me.Close()
         End If
     End Sub
-    Private Sub txtInputKeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtInputKeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtInput_0.KeyDown, txtInput_1.KeyDown, txtInput_2.KeyDown, txtInput_3.KeyDown, txtInput_4.KeyDown, txtInput_5.KeyDown, txtInput_6.KeyDown
         Dim KeyCode As Short = eventArgs.KeyCode
         Dim Shift As Short = eventArgs.KeyData \ &H10000
         Dim i, Ind As Integer
@@ -758,7 +758,7 @@ line_Exit_Sub:
                 End If
         End Select
     End Sub
-    Private Sub txtInput70KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtInput70KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtInput70_0.KeyDown, txtInput70_1.KeyDown, txtInput70_2.KeyDown, txtInput70_3.KeyDown, txtInput70_4.KeyDown, txtInput70_5.KeyDown, txtInput70_6.KeyDown, txtInput70_7.KeyDown, txtInput70_8.KeyDown, txtInput70_9.KeyDown, txtInput70_10.KeyDown, txtInput70_11.KeyDown, txtInput70_12.KeyDown, txtInput70_13.KeyDown
         Dim KeyCode As Short = eventArgs.KeyCode
         Dim Shift As Short = eventArgs.KeyData \ &H10000
         Dim i, Ind As Integer
@@ -808,7 +808,7 @@ line_Exit_Sub:
                 End If
         End Select
     End Sub
-    Private Sub cmdSyousai_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub cmdSyousai_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdSyousai.Click
         'データベース更新
         If UpdateBukkenData() = False Then
             Exit Sub
@@ -820,7 +820,7 @@ line_Exit_Sub:
         End If
     End Sub
 
-    Private Sub cmdExit70_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub cmdExit70_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdExit70.Click
         Call UpdateBukkenData70()
 
         ' Hiding the panel changes which save routine ProcessPageOutBukken and ChangePhase call.
@@ -836,7 +836,7 @@ line_Exit_Sub:
         'タイトルバー等の作成
         Call ProcessPageInBukken()
     End Sub
-    Private Sub cmdNext70_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub cmdNext70_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdNext70.Click, cmdSave70.Click
         Dim CmdId As String
         Dim intID As Integer
         Dim blnUnload As Boolean
@@ -858,7 +858,7 @@ line_Exit_Sub:
             Me.Close()
         End If
     End Sub
-    Private Sub cmdTiku70_0_Click(ByVal Sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdTiku70_0_Click(ByVal Sender As System.Object, ByVal e As System.EventArgs) Handles cmdTiku70_0.Click, cmdTiku.Click
         Dim CmdId As String
         Dim ResultID As System.Windows.Forms.DialogResult
 

@@ -8,6 +8,13 @@ Partial Module basZumen
         Dim Y As Integer
     End Structure
 
+    '論理ペン（GDI の LOGPEN と同じ並び）
+    Public Structure LOGPEN
+        Dim lopnStyle As Integer
+        Dim lopnWidth As POINTAPI
+        Dim lopnColor As Integer
+    End Structure
+
     Structure PAC_Set_DATA
         Dim SW As Short
         Dim HontID As Short
@@ -37,7 +44,6 @@ Partial Module basZumen
     End Structure
 
     ' 定数宣言                                                                                                                                      
-    Public Const LR_LOADFROMFILE As Integer = &H10
 
     ''' <summary>
     ''' Start and Drag values are not always adjacent: FillBoxStart is 10 but FillBoxDrag is 13. So

@@ -15,7 +15,6 @@ Partial Module basZumen
 	''' Drawing the same figure twice in R2_XORPEN mode restores the original pixels. R2_COPYPEN is
 	''' the normal mode to return to afterwards.
 	''' </summary>
-	Declare Function SetROP2 Lib "gdi32" (ByVal hdc As Integer, ByVal nDrawMode As Integer) As Integer
 	Declare Function GetROP2 Lib "gdi32" (ByVal hdc As Integer) As Integer
 	Public Const R2_XORPEN As Short = 7
 	Public Const R2_COPYPEN As Short = 13
@@ -34,71 +33,85 @@ Partial Module basZumen
 	Public gintKigouY As Short = 0
 
 
-	Declare Function CreatePen Lib "gdi32" (ByVal nPenStyle As Integer, ByVal nWidth As Integer, ByVal crColor As Integer) As Integer
-	Declare Function CreateSolidBrush Lib "gdi32" (ByVal crColor As Integer) As Integer
-	Declare Function CreateHatchBrush Lib "gdi32" (ByVal nIndex As Integer, ByVal crColor As Integer) As Integer
+	Public Function CreatePen(ByVal nPenStyle As Integer, ByVal nWidth As Integer, ByVal crColor As Integer) As Integer
+		Return WinApi.Gdi32.CreatePen(nPenStyle, nWidth, crColor)
+	End Function
+	Public Function CreateSolidBrush(ByVal crColor As Integer) As Integer
+		Return WinApi.Gdi32.CreateSolidBrush(crColor)
+	End Function
 	''' <summary>
 	''' SelectObject returns the object it replaces. That object must be selected back before the
 	''' new pen, brush or font is given to DeleteObject.
 	''' </summary>
-	Declare Function SelectObject Lib "gdi32" (ByVal hdc As Integer, ByVal hObject As Integer) As Integer
-	Declare Function DeleteObject Lib "gdi32" (ByVal hObject As Integer) As Integer
+	Public Function SelectObject(ByVal hdc As Integer, ByVal hObject As Integer) As Integer
+		Return WinApi.Gdi32.SelectObject(hdc, hObject)
+	End Function
+	Public Function DeleteObject(ByVal hObject As Integer) As Integer
+		Return WinApi.Gdi32.DeleteObject(hObject)
+	End Function
 	Declare Function LoadImage Lib "user32" Alias "LoadImageA" (ByVal hInst As Integer, ByVal lpsz As String, ByVal un1 As Integer, ByVal n1 As Integer, ByVal n2 As Integer, ByVal un2 As Integer) As Integer
 	Declare Function CreateCompatibleDC Lib "gdi32" (ByVal hdc As Integer) As Integer
 	Declare Function DeleteDC Lib "gdi32" (ByVal hdc As Integer) As Integer
 	Declare Function StretchBlt Lib "gdi32" (ByVal hdc As Integer, ByVal X As Integer, ByVal Y As Integer, ByVal nWidth As Integer, ByVal nHeight As Integer, ByVal hSrcDC As Integer, ByVal xSrc As Integer, ByVal ySrc As Integer, ByVal nSrcWidth As Integer, ByVal nSrcHeight As Integer, ByVal dwRop As Integer) As Integer
-	Declare Function BitBlt Lib "gdi32" (ByVal hDestDC As Integer, ByVal X As Integer, ByVal Y As Integer, ByVal nWidth As Integer, ByVal nHeight As Integer, ByVal hSrcDC As Integer, ByVal xSrc As Integer, ByVal ySrc As Integer, ByVal dwRop As Integer) As Integer
-	Declare Function GetDeviceCaps Lib "gdi32" (ByVal hdc As Integer, ByVal nIndex As Integer) As Integer
-	Declare Function SetBkMode Lib "gdi32" (ByVal hdc As Integer, ByVal nBkMode As Integer) As Integer
-	Declare Function SetBkColor Lib "gdi32" (ByVal hdc As Integer, ByVal crColor As Integer) As Integer
+	Public Function GetDeviceCaps(ByVal hdc As Integer, ByVal nIndex As Integer) As Integer
+		Return WinApi.Gdi32.GetDeviceCaps(hdc, nIndex)
+	End Function
+	Public Function SetBkMode(ByVal hdc As Integer, ByVal nBkMode As Integer) As Integer
+		Return WinApi.Gdi32.SetBkMode(hdc, nBkMode)
+	End Function
+	Public Function SetBkColor(ByVal hdc As Integer, ByVal crColor As Integer) As Integer
+		Return WinApi.Gdi32.SetBkColor(hdc, crColor)
+	End Function
 
-	Declare Function MoveToEx Lib "gdi32" (ByVal hdc As Integer, ByVal X As Integer, ByVal Y As Integer, ByRef lpPoint As POINTAPI) As Integer
-	Declare Function LineTo Lib "gdi32" (ByVal hdc As Integer, ByVal X As Integer, ByVal Y As Integer) As Integer
+	Public Function MoveToEx(ByVal hdc As Integer, ByVal X As Integer, ByVal Y As Integer, ByRef lpPoint As POINTAPI) As Integer
+
+		Return WinApi.Gdi32.MoveToEx(hdc, X, Y, lpPoint)
+
+	End Function
+	Public Function LineTo(ByVal hdc As Integer, ByVal X As Integer, ByVal Y As Integer) As Integer
+		Return WinApi.Gdi32.LineTo(hdc, X, Y)
+	End Function
 	Declare Function Arc Lib "gdi32" (ByVal hdc As Integer, ByVal X1 As Integer, ByVal Y1 As Integer, ByVal X2 As Integer, ByVal Y2 As Integer, ByVal X3 As Integer, ByVal Y3 As Integer, ByVal X4 As Integer, ByVal Y4 As Integer) As Integer
-	Declare Function Ellipse Lib "gdi32" (ByVal hdc As Integer, ByVal X1 As Integer, ByVal Y1 As Integer, ByVal X2 As Integer, ByVal Y2 As Integer) As Integer
+	Public Function Ellipse(ByVal hdc As Integer, ByVal X1 As Integer, ByVal Y1 As Integer, ByVal X2 As Integer, ByVal Y2 As Integer) As Integer
+		Return WinApi.Gdi32.Ellipse(hdc, X1, Y1, X2, Y2)
+	End Function
 	''' <summary>
 	''' Pass the first element of a POINTAPI array ByRef so GDI reads nCount consecutive points.
 	''' </summary>
-	Declare Function Polygon Lib "gdi32" (ByVal hdc As Integer, ByRef lpPoint As POINTAPI, ByVal nCount As Integer) As Integer
-	Declare Function Rectangle Lib "gdi32" (ByVal hdc As Integer, ByVal X1 As Integer, ByVal Y1 As Integer, ByVal X2 As Integer, ByVal Y2 As Integer) As Integer
-	Declare Function FillRect Lib "user32" (ByVal hdc As Integer, ByRef lpRect As RECT, ByVal hBrush As Integer) As Integer
-	Declare Function Pie Lib "gdi32" (ByVal hdc As Integer, ByVal X1 As Integer, ByVal Y1 As Integer, ByVal X2 As Integer, ByVal Y2 As Integer, ByVal X3 As Integer, ByVal Y3 As Integer, ByVal X4 As Integer, ByVal Y4 As Integer) As Integer
+	Public Function Polygon(ByVal hdc As Integer, ByRef lpPoint As POINTAPI, ByVal nCount As Integer) As Integer
+		Return WinApi.Gdi32.Polygon(hdc, lpPoint, nCount)
+	End Function
+	Public Function FillRect(ByVal hdc As Integer, ByRef lpRect As RECT, ByVal hBrush As Integer) As Integer
+		Return WinApi.Gdi32.FillRect(hdc, lpRect, hBrush)
+	End Function
+	Public Function Pie(ByVal hdc As Integer, ByVal X1 As Integer, ByVal Y1 As Integer, ByVal X2 As Integer, ByVal Y2 As Integer, ByVal X3 As Integer, ByVal Y3 As Integer, ByVal X4 As Integer, ByVal Y4 As Integer) As Integer
+		Return WinApi.Gdi32.Pie(hdc, X1, Y1, X2, Y2, X3, Y3, X4, Y4)
+	End Function
 	''' <summary>
 	''' cPoints must be 3n+1: one start point, then three points per curve.
 	''' </summary>
-	Declare Function PolyBezier Lib "gdi32" (ByVal hdc As Integer, ByRef lppt As POINTAPI, ByVal cPoints As Integer) As Integer
+	Public Function PolyBezier(ByVal hdc As Integer, ByRef lppt As POINTAPI, ByVal cPoints As Integer) As Integer
+		Return WinApi.Gdi32.PolyBezier(hdc, lppt, cPoints)
+	End Function
 	''' <summary>
 	''' Types holds one byte per point, passed as its first element, using the PT_ constants below.
 	''' </summary>
-	Declare Function PolyDraw Lib "gdi32" (ByVal hDC As Integer, ByRef lppt As POINTAPI, ByRef Types As Byte, ByVal cPoints As Integer) As Long
+	Public Function PolyDraw(ByVal hDC As Integer, ByRef lppt As POINTAPI, ByRef Types As Byte, ByVal cPoints As Integer) As Long
+		Return WinApi.Gdi32.PolyDraw(hDC, lppt, Types, cPoints)
+	End Function
 
 	''' <summary>
-	''' lpString is declared as Integer so that TextOut can pass a raw character address instead of
-	''' a marshalled string.
-	''' </summary>
-	Private Declare Auto Function TextOutW Lib "gdi32" (ByVal hdc As Integer, ByVal x As Integer, ByVal y As Integer, ByVal lpString As Integer, ByVal nCount As Integer) As Integer
-	''' <summary>
-	''' Draws a string with the Unicode TextOutW by passing the address of the string's own UTF-16
-	''' characters. The cbString argument is ignored, and the return value is never set, so callers
-	''' always get 0.
+	''' Draws a string with the Unicode TextOutW, passing the string itself. The cbString argument
+	''' is ignored, and the return value is never set, so callers always get 0.
 	''' </summary>
 	Public Function TextOut(ByVal hdc As Integer, ByVal x As Integer, ByVal y As Integer, ByVal s As String, ByVal cbString As Long) As Long
 		Dim length As Integer
-		Dim plock As Integer
-		Dim objHandle As System.Runtime.InteropServices.GCHandle
 		' Trailing spaces are trimmed so padded strings draw no extra blanks. Len then counts
 		' UTF-16 characters, which is the count TextOutW expects, not bytes.
 		s = RTrim(s)
 		length = Len(s)
 
-		'変換した文字バッファをピン固定する
-		objHandle = System.Runtime.InteropServices.GCHandle.Alloc(s, System.Runtime.InteropServices.GCHandleType.Pinned)
-		'ピン固定したバッファのポインタを取得する
-		plock = objHandle.AddrOfPinnedObject().ToInt32
-		'ピン固定を解除する
-		objHandle.Free()
-
-		Call TextOutW(hdc, x, y, plock, length)
+		Call TextOutW(hdc, x, y, s, length)
 
 	End Function
 
@@ -106,8 +119,9 @@ Partial Module basZumen
 	''' The ANSI alias passes the face name F as an ANSI string. The returned font handle must later
 	''' go to DeleteObject.
 	''' </summary>
-	Declare Function CreateFont Lib "gdi32" Alias "CreateFontA" (ByVal H As Integer, ByVal W As Integer, ByVal E As Integer, ByVal O As Integer, ByVal p4 As Integer, ByVal i As Integer, ByVal u As Integer, ByVal S As Integer, ByVal c As Integer, ByVal OP As Integer, ByVal CP As Integer, ByVal Q As Integer, ByVal PAF As Integer, ByVal F As String) As Integer
-	Declare Function SetTextColor Lib "gdi32" (ByVal hdc As Integer, ByVal crColor As Integer) As Integer
+	Public Function CreateFont(ByVal H As Integer, ByVal W As Integer, ByVal E As Integer, ByVal O As Integer, ByVal p4 As Integer, ByVal i As Integer, ByVal u As Integer, ByVal S As Integer, ByVal c As Integer, ByVal OP As Integer, ByVal CP As Integer, ByVal Q As Integer, ByVal PAF As Integer, ByVal F As String) As Integer
+		Return WinApi.Gdi32.CreateFont(H, W, E, O, p4, i, u, S, c, OP, CP, Q, PAF, F)
+	End Function
     Private Declare Function RoundRect Lib "gdi32" (ByVal hDC As Integer, ByVal Left As Integer, ByVal Top As Integer, ByVal Right As Integer, ByVal Bottom As Integer, ByVal Width As Integer, ByVal Height As Integer) As Integer
 
 	Public Const PS_SOLID As Short = 0

@@ -227,7 +227,7 @@ Partial Class frmMain
                         ' File removal errors are ignored so that a missing file cannot stop the
                         ' database cleanup below.
                         On Error Resume Next
-                        Kill(Trim(txtFileNamePre(intI).Text))
+                        Kill(gIni.strWorkFolder & "\" & L_W.KanriNo & "\" & Trim(txtFileNamePre(intI).Text))
                         On Error GoTo 0
 
                         Dim intRoomID(50) As Integer

@@ -405,6 +405,69 @@ Partial Public Class frmMain
         End If
 
     End Sub
+    '図面再編集（CaltaLia を "Edit" で起動し、読み込み済みの図面を編集し直す）
+    Private Sub cmdEdit_0_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdEdit_0.Click, cmdEdit_1.Click, cmdEdit_2.Click, cmdEdit_3.Click
+        Dim Index As Short
+        Dim SUB02Line() As String
+        Dim fn As Short
+        Dim ret As Short
+        Dim i As Short
+        Dim fnam As String
+
+        Index = L_W.ZumenID - 1
+        ReDim SUB02Line(4)
+
+        'SUB02.DAT 作成（図面読込と同じ並び、6行目 = "Edit"）
+        fnam = gIni.strUserFolder & "\SUB02.DAT"
+        If My.Computer.FileSystem.FileExists(fnam) Then
+            Kill(fnam)
+        End If
+        fn = FreeFile()
+        FileOpen(fn, fnam, OpenMode.Output, OpenAccess.Write, OpenShare.LockReadWrite, 256)
+        PrintLine(fn, Trim(L_W.KanriNo))                '1< 管理No.
+        PrintLine(fn, Trim(Str(Index)))                 '2< Index = L_W.ZumenId-1
+        PrintLine(fn, Trim(txtFileName(Index).Text))    '3< 編集する図面（ファイル名）
+        PrintLine(fn, gIni.strWorkFolder & "\" & Trim(L_W.KanriNo)) '4< 図面のフォルダ
+        PrintLine(fn, "")                               '5<
+        PrintLine(fn, "Edit")                           '6< 再編集
+        For i = 7 To 13
+            PrintLine(fn, "")                           '7< - 13<
+        Next
+        FileClose(fn)
+
+        Call ExeStart("CaltaLia.exe")   'SUB02 を実行
+
+        ChDrive(My.Application.Info.DirectoryPath)
+        ChDir(My.Application.Info.DirectoryPath)
+
+        '返答：1行目 "-9" = 中止、5行目 = 編集後のファイル名
+        On Error Resume Next
+        fn = FreeFile()
+        FileOpen(fn, fnam, OpenMode.Input, OpenAccess.Read, OpenShare.LockReadWrite, 256)
+        For i = 0 To 4
+            If EOF(fn) Then Exit For
+            SUB02Line(i) = LineInput(fn)
+            If i = 0 Then
+                If Trim(SUB02Line(i)) = "-9" Then
+                    ret = -9
+                    Exit For
+                End If
+                ret = 0
+            ElseIf i = 4 Then
+                txtFileName(Index).Text = SUB02Line(i)
+                txtFileName(Index).SelectionStart = Len(txtFileName(Index).Text)
+                Call txtFileName_Changed(Index)     '図面画面を表示
+            End If
+        Next i
+        FileClose(fn)
+
+        If ret <> -9 Then
+            If My.Computer.FileSystem.FileExists(fnam) Then     'Kill if exist
+                Kill(fnam)
+            End If
+        End If
+
+    End Sub
     '[2016/10/17] START 縮尺サイズの変更を実寸情報に反映する
     Private Sub txtRealHeight_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtRealHeight_0.TextChanged, txtRealHeight_1.TextChanged, txtRealHeight_2.TextChanged, txtRealHeight_3.TextChanged
         Dim Index As Short

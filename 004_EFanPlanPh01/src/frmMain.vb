@@ -17,11 +17,4 @@ Partial Public Class frmMain
     ''' </summary>
     Public mintDelZumenID As Short  '削除する図面のID
 
-    'Outputディレクトリ
-    ''' <summary>
-    ''' Like mstrOutPut_A, these start as Nothing, so calling a String method on one before it is
-    ''' set throws NullReferenceException.
-    ''' </summary>
-    Private mstrOutPut_B As String
-    Private mstrOutPut_C As String
 End Class

@@ -6,8 +6,6 @@ Imports System.Math
 Imports System.Runtime.InteropServices
 Partial Module basZumen
         
-    'API༿The LoadImage function loads an icon, cursor, bitmap, or enhanced metafile.
-    Public Const LR_LOADFROMFILE As Integer = 16
 
     '************************* sub ***************************
     Public Sub DeleteZukei()
@@ -21,7 +19,7 @@ Partial Module basZumen
         Dim intActivSheet As Short
         Dim objLead As AxTalsaZa.AxLEAD
         intActivSheet = frmMain2.TabControl.SelectedIndex
-        objLead = frmMain2.leadMain.Item(intActivSheet)
+        objLead = frmMain2.leadMain(intActivSheet)
 
         For i = 1 To mcolZukeis.Count
 
@@ -102,7 +100,7 @@ Partial Module basZumen
         Dim intActivSheet As Short
         Dim objLead As AxTalsaZa.AxLEAD
         intActivSheet = frmMain2.TabControl.SelectedIndex
-        objLead = frmMain2.leadMain.Item(intActivSheet)
+        objLead = frmMain2.leadMain(intActivSheet)
 
         For Each objZukei In mcolZukeis
             If objZukei.blnSelect = True Then  '選択された
@@ -140,7 +138,7 @@ Partial Module basZumen
         Dim intActivSheet As Short
         Dim objLead As AxTalsaZa.AxLEAD
         intActivSheet = frmMain2.TabControl.SelectedIndex
-        objLead = frmMain2.leadMain.Item(intActivSheet)
+        objLead = frmMain2.leadMain(intActivSheet)
 
         For i = 1 To mcolZukeis.Count
             objZukei = mcolZukeis(i)
@@ -196,7 +194,7 @@ Partial Module basZumen
         Dim intActivSheet As Short
         Dim objLead As AxTalsaZa.AxLEAD
         intActivSheet = frmMain2.TabControl.SelectedIndex
-        objLead = frmMain2.leadMain.Item(intActivSheet)
+        objLead = frmMain2.leadMain(intActivSheet)
 
         ' The checked scale button is found at index intScaleType - 1, so the first toolbar items
         ' must be the scale buttons in scale-type order.
@@ -260,7 +258,7 @@ Partial Module basZumen
         Dim lngTemp As Integer
         Dim objLead As AxTalsaZa.AxLEAD
         intActiveSheet = frmMain2.TabControl.SelectedIndex
-        objLead = frmMain2.leadMain.Item(intActiveSheet)
+        objLead = frmMain2.leadMain(intActiveSheet)
 
         ' During a range selection (mode 1), stepping, copying, pasting, rotating and the drawing
         ' tools are ignored.
@@ -379,7 +377,7 @@ Partial Module basZumen
         ' With no sheet tab selected (-1) nothing changes, including mintCurrentMode.
         If intActivSheet = -1 Then
         Else
-            objLead = frmMain2.leadMain.Item(intActivSheet)
+            objLead = frmMain2.leadMain(intActivSheet)
             ' The previous mode's button highlight is reset before the new mode may set it again.
             If mintCurrentMode = 4 Then
                 frmMain2.cmdRoomArea.BackColor = System.Drawing.Color.LightGray

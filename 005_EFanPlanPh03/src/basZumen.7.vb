@@ -3,10 +3,6 @@ Option Explicit On
 Imports VB = Microsoft.VisualBasic
 Partial Module basZumen
 
-    ''' <summary>
-    ''' Win32 LoadImage flag (0x10) meaning the image name is a file path.
-    ''' </summary>
-    Public Const LR_LOADFROMFILE As Integer = 16
 
     Public Enum LabelCode
         mcintLabelCost0             'コスト表示

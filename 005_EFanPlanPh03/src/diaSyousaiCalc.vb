@@ -234,7 +234,7 @@ Public Class diaSyousaiCalc
             ' Detail rows directly follow the parent, and the scan stops at the first row whose
             ' Syousai is 0.
             For intFloorMin = CShort(intHenkoumae_Row + 1) To CShort(.flexRoom.Rows.Count - 1)
-                If basCommon.CIntSafty(.flexRoom.Item(intFloorMin, basFanPlanning.flexRoomTextMatrixIndex.Syousai)) = 0 Then
+                If basCommon.CIntSafty(.flexRoom.Item(intFloorMin, flexRoomTextMatrixIndex.Syousai)) = 0 Then
                     Exit For
                 End If
                 intFloorMax = intFloorMin
@@ -281,7 +281,7 @@ Public Class diaSyousaiCalc
                     intMyApplyKbnCode = CShort(.lstApplyKbnName.FindString(CStr(.flexRoom.Item(intHenkoumae_Row, 4))))
                     intApplyKbnCode = CShort(.lstApplyKbn.Items(intMyApplyKbnCode))
                     .flexRoom.Item(intFloorMin, 3) = intApplyKbnCode
-                    If basCommon.CIntSafty(.flexRoom.Item(intHenkoumae_Row, basFanPlanning.flexRoomTextMatrixIndex.ApplyKbnCode)) = 3 Then
+                    If basCommon.CIntSafty(.flexRoom.Item(intHenkoumae_Row, flexRoomTextMatrixIndex.ApplyKbnCode)) = 3 Then
                         .flexRoom.Item(intFloorMin, 3) = 3
                     End If
 
@@ -301,7 +301,7 @@ Public Class diaSyousaiCalc
 
                     ' A parent without a room ID gets the next mlngRoomID. Every detail row then
                     ' copies columns 23 and 24 from the parent.
-                    If basCommon.CLngSafty(.flexRoom.Item(intHenkoumae_Row, basFanPlanning.flexRoomTextMatrixIndex.RoomID)) = 0 Then
+                    If basCommon.CLngSafty(.flexRoom.Item(intHenkoumae_Row, flexRoomTextMatrixIndex.RoomID)) = 0 Then
                         '部屋IDがない場合
                         .mlngRoomID = .mlngRoomID + 1
                         .flexRoom.Item(intHenkoumae_Row, 23) = .mlngRoomID
@@ -398,7 +398,7 @@ Public Class diaSyousaiCalc
             ' intFloorS restarts at 1, so the first saved detail row replaces row 1, which
             ' OK_Button saved as the first detail row.
             For intKyotenNo_Next = CShort(intKyotenNo + 1) To CShort(frmMain.flexRoom.Rows.Count - 1)
-                If basCommon.CIntSafty(frmMain.flexRoom.Item(intKyotenNo_Next, basFanPlanning.flexRoomTextMatrixIndex.Syousai)) = 0 Then
+                If basCommon.CIntSafty(frmMain.flexRoom.Item(intKyotenNo_Next, flexRoomTextMatrixIndex.Syousai)) = 0 Then
                     Exit For
                 End If
                 If flexCalcRoom.Rows.Count < intFloorS + 1 Then

@@ -9,11 +9,11 @@ Partial Class frmMain
     Private mintVenti_AfterDispWith As Integer = 110
     Private lblMath(2) As System.Windows.Forms.Label
     Private mintSaveZumenChk As Integer = 0
-    Private flexAreaCalcArea(6) As C1.Win.C1FlexGrid.C1FlexGrid
+    Public flexAreaCalcArea(6) As C1.Win.C1FlexGrid.C1FlexGrid
     Private flexAreaCalcAreaWork(6) As C1.Win.C1FlexGrid.C1FlexGrid
-    Private optApplyKbn(6) As System.Windows.Forms.RadioButton
+    Public optApplyKbn(6) As System.Windows.Forms.RadioButton
     Private mintSaveRoomDataChk As Integer = 0
-    Private mintHeightDisplay As Integer = 0
+    Public mintHeightDisplay As Integer = 0
     Private mintNeedQChk As Integer = 0
     Private mintNextWindow As Integer = 0
     Private mintRoomAreaChk As Integer = 0

@@ -45,6 +45,7 @@ Partial Public Class frmMain
         '2017/06/21 EDIT START
         Dim intYuka As Short = 0
         Call ReadRoomData(flexRoom, intYuka)
+        Call ReadRoomCalcData()
         '2017/06/21 EDIT END
 
         gcmd.CommandText = "SELECT * FROM tblRoom ORDER BY RoomID ASC;"

@@ -425,6 +425,8 @@
 		'
 		'leadMain_0
 		'
+		' The control's extent lived in the OcxState that the .resx lacks: it fills its tab page.
+		Me.leadMain_0.Dock = System.Windows.Forms.DockStyle.Fill
 		Me.leadMain_0.Location = New System.Drawing.Point(1, 1)
 		Me.leadMain_0.Name = "leadMain_0"
 		Me.leadMain_0.OcxState = CType(resources.GetObject("leadMain_0.OcxState"), System.Windows.Forms.AxHost.State)
@@ -459,6 +461,7 @@
 		'
 		'leadMain_1
 		'
+		Me.leadMain_1.Dock = System.Windows.Forms.DockStyle.Fill
 		Me.leadMain_1.Location = New System.Drawing.Point(1, 0)
 		Me.leadMain_1.Name = "leadMain_1"
 		Me.leadMain_1.OcxState = CType(resources.GetObject("leadMain_1.OcxState"), System.Windows.Forms.AxHost.State)
@@ -493,6 +496,7 @@
 		'
 		'leadMain_2
 		'
+		Me.leadMain_2.Dock = System.Windows.Forms.DockStyle.Fill
 		Me.leadMain_2.Location = New System.Drawing.Point(1, 1)
 		Me.leadMain_2.Name = "leadMain_2"
 		Me.leadMain_2.OcxState = CType(resources.GetObject("leadMain_2.OcxState"), System.Windows.Forms.AxHost.State)
@@ -527,6 +531,7 @@
 		'
 		'leadMain_3
 		'
+		Me.leadMain_3.Dock = System.Windows.Forms.DockStyle.Fill
 		Me.leadMain_3.Location = New System.Drawing.Point(1, 1)
 		Me.leadMain_3.Name = "leadMain_3"
 		Me.leadMain_3.OcxState = CType(resources.GetObject("leadMain_3.OcxState"), System.Windows.Forms.AxHost.State)
@@ -572,6 +577,8 @@
 		'imlForToolbar
 		'
 		Me.imlForToolbar.ImageStream = CType(resources.GetObject("imlForToolbar.ImageStream"), System.Windows.Forms.ImageListStreamer)
+		' The .resx holds no pictures: without the stream, 31 blank 16x16 placeholders take the keys below.
+		If Me.imlForToolbar.Images.Count = 0 Then Me.imlForToolbar.Images.AddStrip(New System.Drawing.Bitmap(16 * 31, 16))
 		Me.imlForToolbar.TransparentColor = System.Drawing.Color.FromArgb(192, 192, 192)
 		Me.imlForToolbar.Images.SetKeyName(0, "AlignSource")
 		Me.imlForToolbar.Images.SetKeyName(1, "AlignAll")

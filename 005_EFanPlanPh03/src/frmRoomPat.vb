@@ -494,14 +494,14 @@ ERROR_GetDatabaseName:
             '複数行入れ子図面の比較
             sns = CShort(cnt - 1)
             Do Until sns < 1
-                If CIntSafty(frmMain.flexRoom.Item(sns, basFanPlanning.flexRoomTextMatrixIndex.Syousai)) = 0 Then
+                If CIntSafty(frmMain.flexRoom.Item(sns, flexRoomTextMatrixIndex.Syousai)) = 0 Then
                     intApplyKbn = CShort(frmMain.flexRoom.Item(sns, 3))     '適応区分コード
                     frmMain.flexRoom.Item(cnt, 3) = intApplyKbn
-                    intAreaNo = CIntSafty(frmMain.flexRoom.Item(sns, basFanPlanning.flexRoomTextMatrixIndex.Area))       ' 省シリーズ
+                    intAreaNo = CIntSafty(frmMain.flexRoom.Item(sns, flexRoomTextMatrixIndex.Area))       ' 省シリーズ
                     frmMain.flexRoom.Item(cnt, 1) = intAreaNo
 
-                    frmMain.flexRoom.Item(cnt, 23) = CIntSafty(frmMain.flexRoom.Item(sns, basFanPlanning.flexRoomTextMatrixIndex.RoomID))
-                    frmMain.flexRoom.Item(cnt, 24) = CIntSafty(frmMain.flexRoom.Item(sns, basFanPlanning.flexRoomTextMatrixIndex.RoomIDSub))
+                    frmMain.flexRoom.Item(cnt, 23) = CIntSafty(frmMain.flexRoom.Item(sns, flexRoomTextMatrixIndex.RoomID))
+                    frmMain.flexRoom.Item(cnt, 24) = CIntSafty(frmMain.flexRoom.Item(sns, flexRoomTextMatrixIndex.RoomIDSub))
 
                     Exit Do
                 End If
@@ -533,16 +533,16 @@ ERROR_GetDatabaseName:
         ' 0, so a detail row above every main row gets 0. The loop stops at Rows.Count - 2, so the
         ' last grid row is not visited.
         For sns = 1 To frmMain.flexRoom.Rows.Count - 2
-            If CIntSafty(frmMain.flexRoom.Item(sns, basFanPlanning.flexRoomTextMatrixIndex.Syousai)) = 0 Then
-                lngId = CLngSafty(frmMain.flexRoom.Item(sns, basFanPlanning.flexRoomTextMatrixIndex.RoomID))
+            If CIntSafty(frmMain.flexRoom.Item(sns, flexRoomTextMatrixIndex.Syousai)) = 0 Then
+                lngId = CLngSafty(frmMain.flexRoom.Item(sns, flexRoomTextMatrixIndex.RoomID))
                 If lngId = 0 Then
                     frmMain.mlngRoomID += 1
                     frmMain.flexRoom.Item(sns, 23) = frmMain.mlngRoomID
                     lngId = frmMain.mlngRoomID
                 End If
             Else
-                If CIntSafty(frmMain.flexRoom.Item(sns, basFanPlanning.flexRoomTextMatrixIndex.Syousai)) = 1 Then ' 室開始行の判断
-                    If CLngSafty(frmMain.flexRoom.Item(sns, basFanPlanning.flexRoomTextMatrixIndex.RoomID)) = 0 Then
+                If CIntSafty(frmMain.flexRoom.Item(sns, flexRoomTextMatrixIndex.Syousai)) = 1 Then ' 室開始行の判断
+                    If CLngSafty(frmMain.flexRoom.Item(sns, flexRoomTextMatrixIndex.RoomID)) = 0 Then
                         frmMain.flexRoom.Item(sns, 23) = lngId
                     End If
                 End If
@@ -710,7 +710,7 @@ ERROR_GetDatabaseName:
         ' is first inserted with its key only, then filled by an UPDATE on that key.
         For sns = 1 To frmMain.flexRoom.Rows.Count - 1
 
-            intIndex = CIntSafty(frmMain.flexRoom.Item(sns, basFanPlanning.flexRoomTextMatrixIndex.Syousai))
+            intIndex = CIntSafty(frmMain.flexRoom.Item(sns, flexRoomTextMatrixIndex.Syousai))
 
             If intIndex = 0 Then
 
@@ -853,11 +853,11 @@ ERROR_GetDatabaseName:
         ' neither table.
         For sns = 1 To frmMain.flexRoom.Rows.Count - 1
 
-            intIndex = CIntSafty(frmMain.flexRoom.Item(sns, basFanPlanning.flexRoomTextMatrixIndex.Syousai))
+            intIndex = CIntSafty(frmMain.flexRoom.Item(sns, flexRoomTextMatrixIndex.Syousai))
 
-            If CIntSafty(frmMain.flexRoom.Item(sns, basFanPlanning.flexRoomTextMatrixIndex.Syousai)) = 0 Then
+            If CIntSafty(frmMain.flexRoom.Item(sns, flexRoomTextMatrixIndex.Syousai)) = 0 Then
 
-                intKeyNum = CLngSafty(frmMain.flexRoom.Item(sns, basFanPlanning.flexRoomTextMatrixIndex.RoomID))
+                intKeyNum = CLngSafty(frmMain.flexRoom.Item(sns, flexRoomTextMatrixIndex.RoomID))
             Else
                 If intIndex = 1 Then ' 室開始行の判断
 
@@ -869,7 +869,7 @@ ERROR_GetDatabaseName:
                     Else
                         intApplyCode = 0
                     End If
-                    If CLngSafty(frmMain.flexRoom.Item(sns, basFanPlanning.flexRoomTextMatrixIndex.RoomID)) = 0 Then
+                    If CLngSafty(frmMain.flexRoom.Item(sns, flexRoomTextMatrixIndex.RoomID)) = 0 Then
                         frmMain.flexRoom.Item(sns, 23) = intKeyNum
                     End If
 

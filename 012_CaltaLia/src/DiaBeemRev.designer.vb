@@ -941,6 +941,8 @@ Partial Class DiaBeemRev
         'imlForToolbar
         '
         Me.imlForToolbar.ImageStream = CType(resources.GetObject("imlForToolbar.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        ' The .resx holds no pictures: without the stream, 31 blank 16x16 placeholders take the keys below.
+        If Me.imlForToolbar.Images.Count = 0 Then Me.imlForToolbar.Images.AddStrip(New System.Drawing.Bitmap(16 * 31, 16))
         Me.imlForToolbar.TransparentColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer))
         Me.imlForToolbar.Images.SetKeyName(0, "AlignSource")
         Me.imlForToolbar.Images.SetKeyName(1, "AlignAll")

@@ -86,6 +86,7 @@ Partial Class DiaSelect
         'LEAD_0
         '
         Me.LEAD_0.Location = New System.Drawing.Point(23, 56)
+        Me.LEAD_0.ClientSize = New System.Drawing.Size(200, 150) ' OcxState (with the extent) is not in the .resx
         Me.LEAD_0.Name = "LEAD_0"
         Me.LEAD_0.OcxState = CType(resources.GetObject("LEAD_0.OcxState"), System.Windows.Forms.AxHost.State)
         Me.LEAD_0.TabIndex = 3
@@ -93,6 +94,7 @@ Partial Class DiaSelect
         'LEAD_1
         '
         Me.LEAD_1.Location = New System.Drawing.Point(278, 56)
+        Me.LEAD_1.ClientSize = New System.Drawing.Size(200, 150) ' OcxState (with the extent) is not in the .resx
         Me.LEAD_1.Name = "LEAD_1"
         Me.LEAD_1.OcxState = CType(resources.GetObject("LEAD_1.OcxState"), System.Windows.Forms.AxHost.State)
         Me.LEAD_1.TabIndex = 7

@@ -136,7 +136,7 @@ Public Class DiaSelect
             .Filter = "画像ﾌｧｲﾙ（*.bmp;*.jpg;*.jpeg;*.tif;*.png;*.gif)|*.bmp;*.jpg;*.jpeg;*.tif;*.png;*.gif"
             ' If setting the folder fails, the dialog opens at its default folder.
             On Error Resume Next
-            .InitialDirectory = basImageTool.gIni.strImageFolder
+            .InitialDirectory = gIni.strImageFolder
             On Error GoTo 0
             On Error Resume Next
             If .ShowDialog() = DialogResult.OK Then

@@ -124,25 +124,24 @@ Module basZumenComp
     Public Const DEFAULT_QUALITY As Short = 0
     Public Const DEFAULT_PITCH As Short = 0
     Public Const FW_BOLD As Short = 700
+    ' Atn2 の円周率（004 の Atn2 と同じ値）
+    Public Const m_conPAI As Double = 3.141592
+    ' サイズハンドルのマウスポインタ（VB6 の MousePointer 番号。AxLEAD.MousePointer に渡す）
+    Public Enum MousePointerConstants
+        vbDefault = 0
+        vbSizeNESW = 6
+        vbSizeNWSE = 8
+    End Enum
 
-    Public Declare Function SetROP2 Lib "gdi32" (ByVal hdc As Integer, ByVal nDrawMode As Integer) As Integer
-    Public Declare Function CreatePen Lib "gdi32" (ByVal nPenStyle As Integer, ByVal nWidth As Integer, ByVal crColor As Integer) As Integer
-    Public Declare Function CreateHatchBrush Lib "gdi32" (ByVal nIndex As Integer, ByVal crColor As Integer) As Integer
-    Public Declare Function SelectObject Lib "gdi32" (ByVal hdc As Integer, ByVal hObject As Integer) As Integer
-    Public Declare Function DeleteObject Lib "gdi32" (ByVal hObject As Integer) As Integer
     ''' <summary>
-    ''' A Declare without Ansi or Unicode marshals strings as ANSI, which matches the A entry points
-    ''' named in LoadImageA, TextOutA and CreateFontA.
+    ''' A Declare without Ansi or Unicode marshals strings as ANSI, which matches the A entry point
+    ''' named in LoadImageA.
     ''' </summary>
     Public Declare Function LoadImage Lib "user32" Alias "LoadImageA" (ByVal hInst As Integer, ByVal lpsz As String, ByVal un1 As Integer, ByVal n1 As Integer, ByVal n2 As Integer, ByVal un2 As Integer) As Integer
     Public Declare Function CreateCompatibleDC Lib "gdi32" (ByVal hdc As Integer) As Integer
     Public Declare Function DeleteDC Lib "gdi32" (ByVal hdc As Integer) As Integer
     Public Declare Function StretchBlt Lib "gdi32" (ByVal hdc As Integer, ByVal X As Integer, ByVal Y As Integer, ByVal nWidth As Integer, ByVal nHeight As Integer, ByVal hSrcDC As Integer, ByVal xSrc As Integer, ByVal ySrc As Integer, ByVal nSrcWidth As Integer, ByVal nSrcHeight As Integer, ByVal dwRop As Integer) As Integer
-    Public Declare Function BitBlt Lib "gdi32" (ByVal hDestDC As Integer, ByVal X As Integer, ByVal Y As Integer, ByVal nWidth As Integer, ByVal nHeight As Integer, ByVal hSrcDC As Integer, ByVal xSrc As Integer, ByVal ySrc As Integer, ByVal dwRop As Integer) As Integer
-    Public Declare Function GetDeviceCaps Lib "gdi32" (ByVal hdc As Integer, ByVal nIndex As Integer) As Integer
-    Public Declare Function SetBkMode Lib "gdi32" (ByVal hdc As Integer, ByVal nBkMode As Integer) As Integer
-    Public Declare Function SetBkColor Lib "gdi32" (ByVal hdc As Integer, ByVal crColor As Integer) As Integer
-    Public Declare Function GetClientRect Lib "user32" (ByVal hwnd As Integer, ByRef lpRect As basImageTool.RECT) As Integer
+    Public Declare Function GetClientRect Lib "user32" (ByVal hwnd As Integer, ByRef lpRect As RECT) As Integer
 
     ''' <summary>
     ''' Two 32-bit fields give the same layout as the Win32 POINT structure expected by MoveToEx,
@@ -154,8 +153,6 @@ Module basZumenComp
     End Structure
 
     'EF-27 2006-01-06
-    Public Declare Function MoveToEx Lib "gdi32" (ByVal hdc As Integer, ByVal X As Integer, ByVal Y As Integer, ByRef lpPoint As POINTAPI) As Integer
-    Public Declare Function LineTo Lib "gdi32" (ByVal hdc As Integer, ByVal X As Integer, ByVal Y As Integer) As Integer
     'EF-27 2006-01-06End
 
 
@@ -171,22 +168,6 @@ Module basZumenComp
     Public mlngBeforeX As Integer
     Public mlngBeforeY As Integer
     Public Declare Function Arc Lib "gdi32" (ByVal hdc As Integer, ByVal X1 As Integer, ByVal Y1 As Integer, ByVal X2 As Integer, ByVal Y2 As Integer, ByVal X3 As Integer, ByVal Y3 As Integer, ByVal X4 As Integer, ByVal Y4 As Integer) As Integer
-    Public Declare Function Ellipse Lib "gdi32" (ByVal hdc As Integer, ByVal X1 As Integer, ByVal Y1 As Integer, ByVal X2 As Integer, ByVal Y2 As Integer) As Integer
-    ''' <summary>
-    ''' The function reads nCount points starting at lpPoint. The argument must therefore be the
-    ''' first of that many consecutive POINTAPI values.
-    ''' </summary>
-    Public Declare Function Polygon Lib "gdi32" (ByVal hdc As Integer, ByRef lpPoint As POINTAPI, ByVal nCount As Integer) As Integer
-    Public Declare Function Rectangle Lib "gdi32" (ByVal hdc As Integer, ByVal X1 As Integer, ByVal Y1 As Integer, ByVal X2 As Integer, ByVal Y2 As Integer) As Integer
-    Public Declare Function TextOut Lib "gdi32" Alias "TextOutA" (ByVal hdc As Integer, ByVal X As Integer, ByVal Y As Integer, ByVal lpString As String, ByVal nCount As Integer) As Integer
-    Public Declare Function Pie Lib "gdi32" (ByVal hdc As Integer, ByVal X1 As Integer, ByVal Y1 As Integer, ByVal X2 As Integer, ByVal Y2 As Integer, ByVal X3 As Integer, ByVal Y3 As Integer, ByVal X4 As Integer, ByVal Y4 As Integer) As Integer
-    ''' <summary>
-    ''' PolyBezier needs a point count of 3n+1, with one start point plus three points per curve
-    ''' segment.
-    ''' </summary>
-    Public Declare Function PolyBezier Lib "gdi32" (ByVal hdc As Integer, ByRef lppt As POINTAPI, ByVal cPoints As Integer) As Integer
-    Public Declare Function CreateFont Lib "gdi32" Alias "CreateFontA" (ByVal H As Integer, ByVal W As Integer, ByVal E As Integer, ByVal O As Integer, ByVal p4 As Integer, ByVal i As Integer, ByVal u As Integer, ByVal S As Integer, ByVal c As Integer, ByVal OP As Integer, ByVal CP As Integer, ByVal Q As Integer, ByVal PAF As Integer, ByVal F As String) As Integer
-    Public Declare Function SetTextColor Lib "gdi32" (ByVal hdc As Integer, ByVal crColor As Integer) As Integer
     Public mlngBezierSeqNumber As Integer
     Public mintLabelTextIndex As Short
     Public mzukeiClipboard As ZukeiComp

@@ -421,20 +421,6 @@ Public Class diaBeem
 
     End Function
 
-    Public Function CDblSafty(ByRef vntValue As String) As Double
-
-        If Not IsNumeric(vntValue) Then
-            CDblSafty = 0
-            Exit Function
-        End If
-        If Trim(vntValue) = "" Then
-            CDblSafty = 0
-            Exit Function
-        End If
-        CDblSafty = CDbl(vntValue)
-
-    End Function
-
     Public Function CSngSafty(ByRef vntValue As String) As Single
 
         ' Blank text fails IsNumeric, so it also returns 0 here.

@@ -265,6 +265,7 @@ Partial Class frmComp
         'LEAD1
         '
         Me.LEAD1.Location = New System.Drawing.Point(17, 40)
+        Me.LEAD1.ClientSize = New System.Drawing.Size(200, 200) ' OcxState (with the extent) is not in the .resx
         Me.LEAD1.Name = "LEAD1"
         Me.LEAD1.OcxState = CType(resources.GetObject("LEAD1.OcxState"), System.Windows.Forms.AxHost.State)
         Me.LEAD1.TabIndex = 12
@@ -273,6 +274,7 @@ Partial Class frmComp
         'LEAD2
         '
         Me.LEAD2.Location = New System.Drawing.Point(17, 269)
+        Me.LEAD2.ClientSize = New System.Drawing.Size(200, 200) ' OcxState (with the extent) is not in the .resx
         Me.LEAD2.Name = "LEAD2"
         Me.LEAD2.OcxState = CType(resources.GetObject("LEAD2.OcxState"), System.Windows.Forms.AxHost.State)
         Me.LEAD2.TabIndex = 11

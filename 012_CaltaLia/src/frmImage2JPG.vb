@@ -1192,46 +1192,6 @@ Friend Class frmImage2JPG
 
     End Sub
 
-    ''' <summary>
-    ''' Returns the folder part. "C:\a\b.jpg" gives "C:\a". "C:\b.jpg" gives "C:\", keeping the root
-    ''' backslash. "D:" gives "D:\". A string without a backslash gives "".
-    ''' </summary>
-    Public Function GetFilePath(ByVal strFullPath As String) As String
-        Dim intPos As Short
-        GetFilePath = ""
-
-        If Len(strFullPath) = 2 And Microsoft.VisualBasic.Right(strFullPath, 1) = ":" Then
-            '"D:" の形
-            strFullPath = strFullPath & "\"
-        End If
-
-
-        intPos = InStrRev(strFullPath, "\")
-        If intPos = 0 Then Exit Function
-
-        If Mid(strFullPath, intPos - 1, 1) = ":" Then
-            GetFilePath = Microsoft.VisualBasic.Left(strFullPath, intPos)
-        Else
-            GetFilePath = Microsoft.VisualBasic.Left(strFullPath, intPos - 1)
-        End If
-
-    End Function
-
-    ''' <summary>
-    ''' Returns the part after GetFilePath, allowing for a root folder that already ends in a
-    ''' backslash: "C:\a\b.jpg" and "C:\b.jpg" both give "b.jpg".
-    ''' </summary>
-    Public Function GetFileName(ByVal strFullPath As String) As String
-        Dim strDir As String
-        GetFileName = ""
-        strDir = GetFilePath(strFullPath)
-        If Microsoft.VisualBasic.Right(strDir, 1) = "\" Then
-            GetFileName = Microsoft.VisualBasic.Right(strFullPath, Len(strFullPath) - Len(strDir))
-        Else
-            GetFileName = Microsoft.VisualBasic.Right(strFullPath, Len(strFullPath) - Len(strDir) - 1)
-        End If
-    End Function
-
     Private Function ConvertDXF(ByRef strDXFFileName As String, ByRef strSourcePath As String, ByRef strPrevPath As String) As Boolean
 
         ConvertDXF = False
@@ -1391,7 +1351,7 @@ Friend Class frmImage2JPG
 
             strSoueFname = gIni.strWorkFolder & "\ZoomDown.jpg"
             ' cmdOK looks for this file. The file named by strFileName is left at full size.
-            picScaleDown.Image.Save(strSoueFname, System.Drawing.Imaging.ImageFormat.Jpeg)
+            picScaleDown.Image.Save(strSoueFname.Replace("\", "/"), System.Drawing.Imaging.ImageFormat.Jpeg)
 
             objImg.Dispose()
             objImg2.Dispose()

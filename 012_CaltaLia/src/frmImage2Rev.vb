@@ -67,8 +67,8 @@ Public Class frmImage2Rev
 
         TargetFolder = gIni.strWorkFolder
         TargetFilePath = Trim(txtFileName.Text)
-        TargetPath = frmImage2JPG.GetFilePath(Trim(txtFileName.Text))
-        TargetFileName = frmImage2JPG.GetFileName(TargetFilePath)
+        TargetPath = GetFilePath(Trim(txtFileName.Text))
+        TargetFileName = GetFileName(TargetFilePath)
         ' Removes a 4-character extension, or 5 when a dot is left over. "A.jpg" and "A.jpeg" both
         ' give "A", and the saved name becomes "A_REV.JPG".
         strSaveName = VB.Left(TargetFileName, Len(TargetFileName) - 4)
@@ -529,7 +529,7 @@ Public Class frmImage2Rev
                             leadMain.Save(strName, 10, intColorDepth, intQuality, 0)
                     End Select
                     ' Remembered so the next save dialog opens in this folder.
-                    gIni.strImageFolder = frmImage2JPG.GetFilePath(SaveFileDialog1.FileName)
+                    gIni.strImageFolder = GetFilePath(SaveFileDialog1.FileName)
                 End If
             End If
         End With

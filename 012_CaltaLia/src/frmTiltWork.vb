@@ -27,7 +27,7 @@ Public Class frmTiltWork
             ' A failed save only sets Err.Number, so mintOK stays 0 and cmdExit then closes with
             ' Cancel.
             On Error Resume Next
-            picTilt.Image.Save(file, System.Drawing.Imaging.ImageFormat.Jpeg)
+            picTilt.Image.Save(file.Replace("\", "/"), System.Drawing.Imaging.ImageFormat.Jpeg)
             If (Err.Number = 0) Then
                 mintOK = 1
             Else
@@ -65,7 +65,7 @@ Public Class frmTiltWork
 
     Private Sub cmdSyori_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSyori.Click
         'ファイルからBitmapオブジェクトを生成する
-        Dim bmp As Bitmap = New Bitmap(mstrFileNameOrg)
+        Dim bmp As Bitmap = New Bitmap(mstrFileNameOrg.Replace("\", "/"))
         'Bitmapオブジェクトをコピーして描画できるようにする
         org = New Bitmap(bmp, bmp.Width, bmp.Height)
         'リソースを解放する

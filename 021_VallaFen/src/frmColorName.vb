@@ -199,6 +199,7 @@ Public Class frmColorName
 
         usrField.Draw(hdc)
 
+        gr.ReleaseHdc()
         gr.Dispose()
         picZukei_B.Invalidate()
 

@@ -237,7 +237,7 @@ SearchMiss:
             flexDuctLenListCALROLIA.Redraw = False
             '
             'ダクト余裕率レコードセット作成
-            gcmdMstHinAuto.Connection = gcnMstHinAutoCALROLIADatabase
+            gcmdMstHinAuto.Connection = gcnMstHinAutoPESDatabase
             ' The standard group-1 rules are read into the hidden grid. They are used only to find
             ' entries the user table lacks.
             gcmdMstHinAuto.CommandText = "select * from " & t & " WHERE GroupNo=1" & " ORDER BY ID"
@@ -429,7 +429,7 @@ SearchMissCALROLIA:
         strDBname = "tblDuct_Method"
         '
         'ダクト余裕率レコードセット作成
-        gcmdMstHinAuto.Connection = gcnMstHinAutoCALROLIADatabase
+        gcmdMstHinAuto.Connection = gcnMstHinAutoPESDatabase
         gcmdMstHinAuto.CommandText = "select * from " & strDBname & " WHERE GroupNo=1" & " ORDER BY ID"
         gdbRDMstHinAuto = gcmdMstHinAuto.ExecuteReader()
         If gdbRDMstHinAuto.HasRows = False Then GoTo SearchMissCALROLIA1
@@ -460,6 +460,6 @@ SearchMissCALROLIA1:
             .Sort(eOrder, DuctList.Syu, DuctList.Code_S)
         End With
         flexDuctLenList.Redraw = True
-        gcnMstHinAutoCALROLIADatabase.Close()
+        gcnMstHinAutoPESDatabase.Close()
     End Sub
 End Class

@@ -60,7 +60,11 @@ Module basZipUtil
 		'*----------------------------*
 		
 		Dim lvs As System.Windows.Forms.ListView
+#If UP00 Then
+		lvs = My.Forms.EFanplanUp00.ListView1
+#Else
 		lvs = My.Forms.EFanplanUp00S.ListView1
+#End If
 		With lvs
 			.Items.Clear()
 			Dim ent As C1ZipEntry

@@ -381,6 +381,7 @@ Partial Class EFanplanUp00
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.Color.AliceBlue
         Me.ClientSize = New System.Drawing.Size(712, 542)
+        Me.KeyPreview = True
         Me.Controls.Add(Me.ListView1)
         Me.Controls.Add(Me.txtFileName)
         Me.Controls.Add(Me.Button1)

@@ -363,6 +363,8 @@ Public Class EFanplanUp00
             Case Keys.F8
                 If cmdRireki.Enabled Then Call cmdRireki_Click(cmdRireki, New System.EventArgs())
         End Select
+        ' With KeyPreview the form sees the key first; a handled F-key does not reach D_in_KeyDown a second time.
+        If KeyCode = Keys.F1 Or KeyCode = Keys.F4 Or KeyCode = Keys.F5 Or KeyCode = Keys.F8 Then eventArgs.Handled = True
 
     End Sub
     Private Sub frmUpdate_Load(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles MyBase.Load
@@ -594,30 +596,33 @@ Public Class EFanplanUp00
 
                 ' Extract files according to file attributes.
                 nRet = 0
+                ' A file at the top of the archive (the notes EFanPlanUp.txt that frmJYOHO2 lists) goes to tmp_up itself.
+                If fpath2 = "" And strTarget <> "" Then m_Zip.Entries.Extract(item.FileName, mstrTempDir & "\" & strTarget)
 
                 If fpath2 <> "" And strTarget <> "" Then    'ファイル指定有り
 
                     strFolder = "" : strTarget = ""
 
+                    ' Under the entry's own folder name: 024 copies from tmp_up\<entry name>, and file names are case-sensitive here.
                     Select Case UCase(fpath2)
                         Case "PROG"
-                            strFolder = mstrTempDir & "\Prog"
+                            strFolder = mstrTempDir & "\" & fpath2
                             strTarget = strFolder & System.IO.Path.DirectorySeparatorChar & System.IO.Path.GetFileName(item.FileName)
                         Case "MDATA"
-                            strFolder = mstrTempDir & "\Mdata"
+                            strFolder = mstrTempDir & "\" & fpath2
                             strTarget = strFolder & System.IO.Path.DirectorySeparatorChar & System.IO.Path.GetFileName(item.FileName)
                         Case "PICDATA"
-                            strFolder = mstrTempDir & "\PicData"
+                            strFolder = mstrTempDir & "\" & fpath2
                             strTarget = strFolder & System.IO.Path.DirectorySeparatorChar & System.IO.Path.GetFileName(item.FileName)
 
                         Case "DOC"
-                            strFolder = mstrTempDir & "\Doc"
+                            strFolder = mstrTempDir & "\" & fpath2
                             strTarget = strFolder & System.IO.Path.DirectorySeparatorChar & System.IO.Path.GetFileName(item.FileName)
                         Case "JPGPQ"
-                            strFolder = mstrTempDir & "\JpgPQ"
+                            strFolder = mstrTempDir & "\" & fpath2
                             strTarget = strFolder & System.IO.Path.DirectorySeparatorChar & System.IO.Path.GetFileName(item.FileName)
                         Case "PICWEB"
-                            strFolder = mstrTempDir & "\PicWeb"
+                            strFolder = mstrTempDir & "\" & fpath2
                             strTarget = strFolder & System.IO.Path.DirectorySeparatorChar & System.IO.Path.GetFileName(item.FileName)
 
                     End Select

@@ -130,7 +130,7 @@ namespace LeadStandIn
                 }
                 if (code == 0xCC)
                 {
-                    using (Graphics g = Graphics.FromImage(target)) { g.CompositingMode = CompositingMode.SourceCopy; g.DrawImage(s, dest.X, dest.Y, dest.Width, dest.Height); }
+                    using (Graphics g = Graphics.FromImage(target)) { g.SetClip(dest); g.CompositingMode = CompositingMode.SourceCopy; g.DrawImage(s, dest.X, dest.Y, dest.Width, dest.Height); }
                     return;
                 }
                 Rectangle clip = Rectangle.Intersect(dest, new Rectangle(0, 0, target.Width, target.Height));

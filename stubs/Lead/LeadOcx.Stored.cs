@@ -63,11 +63,11 @@ namespace LeadStandIn
         public float RubberBandWidth { get; set; }
         public short SavePage { get; set; }
         public short SaveResolutionCount { get; set; }
-        public float ScaleHeight { get; set; }
+        private float scaleHeight; public float ScaleHeight { get { return ScaleMode == 3 ? host.ClientSize.Height : scaleHeight; } set { scaleHeight = value; } }
         public float ScaleLeft { get; set; }
         public short ScaleMode { get; set; } = 3;
         public float ScaleTop { get; set; }
-        public float ScaleWidth { get; set; }
+        private float scaleWidth; public float ScaleWidth { get { return ScaleMode == 3 ? host.ClientSize.Width : scaleWidth; } set { scaleWidth = value; } }
         public uint ShadowColor { get; set; }
         public float ShadowXDepth { get; set; }
         public float ShadowYDepth { get; set; }

@@ -105,6 +105,7 @@ namespace LeadStandIn
         public short CreateBitmap(float fWidth, float fHeight, short iBitsPerPixel)
         {
             Bitmap b = new Bitmap(Math.Max(1, (int)fWidth), Math.Max(1, (int)fHeight), PixelFormat.Format24bppRgb);
+            b.SetResolution(96, 96);
             using (Graphics g = Graphics.FromImage(b)) g.Clear(Color.White);
             SetBitmap(b, true);
             return 0;
@@ -124,7 +125,7 @@ namespace LeadStandIn
             Bitmap b;
             try
             {
-                using (Image image = Image.FromFile(pszName)) { SetInfo(pszName, image); b = Copy24(image); }
+                using (FileStream fs = File.OpenRead(pszName)) using (Image image = Image.FromStream(fs)) { SetInfo(pszName, image); b = Copy24(image); }
             }
             catch (Exception ex) when (!(ex is COMException))
             {
@@ -139,7 +140,7 @@ namespace LeadStandIn
             if (!File.Exists(pszName)) return Fail(20010, "GetFileInfo: file not found: " + pszName);
             try
             {
-                using (Image image = Image.FromFile(pszName)) SetInfo(pszName, image);
+                using (FileStream fs = File.OpenRead(pszName)) using (Image image = Image.FromStream(fs)) SetInfo(pszName, image);
             }
             catch (Exception ex) when (!(ex is COMException))
             {
@@ -152,8 +153,8 @@ namespace LeadStandIn
         {
             InfoWidth = image.Width;
             InfoHeight = image.Height;
-            InfoXRes = (int)image.HorizontalResolution;
-            InfoYRes = (int)image.VerticalResolution;
+            InfoXRes = image.HorizontalResolution > 0 ? (int)image.HorizontalResolution : 96;
+            InfoYRes = image.VerticalResolution > 0 ? (int)image.VerticalResolution : 96;
             InfoBits = (short)Image.GetPixelFormatSize(image.PixelFormat);
             InfoSizeDisk = (int)new FileInfo(name).Length;
             InfoPage = 1;
@@ -190,11 +191,13 @@ namespace LeadStandIn
                     EncoderParameters ps = new EncoderParameters(1);
                     ps.Param[0] = new EncoderParameter(System.Drawing.Imaging.Encoder.Quality, (long)Math.Max(5, Math.Min(100, 100 - iQuality)));
                     ImageCodecInfo codec = Array.Find(ImageCodecInfo.GetImageEncoders(), c => c.FormatID == ImageFormat.Jpeg.Guid);
-                    bmp.Save(pszName, codec, ps);
+                    using (MemoryStream ms = new MemoryStream()) { bmp.Save(ms, codec, ps); byte[] j = ms.ToArray();
+                        if (j.Length > 18 && j[6] == 'J' && j[7] == 'F' && j[8] == 'I' && j[9] == 'F') { int xr = (int)bmp.HorizontalResolution, yr = (int)bmp.VerticalResolution; j[13] = 1; j[14] = (byte)(xr >> 8); j[15] = (byte)xr; j[16] = (byte)(yr >> 8); j[17] = (byte)yr; }
+                        File.WriteAllBytes(pszName, j); }
                 }
                 else
                 {
-                    bmp.Save(pszName, format);
+                    using (FileStream fs = File.Create(pszName)) bmp.Save(fs, format);
                 }
             }
             catch (Exception ex)
@@ -230,10 +233,11 @@ namespace LeadStandIn
         /// <summary>PASTE_ISREADY (16384) asks whether the clipboard holds a picture.</summary>
         public short Paste(short iFlags)
         {
-            bool ready = Clipboard.ContainsImage();
+            Image image = Clipboard.GetImage();
+            bool ready = image != null;
             if ((iFlags & 0x4000) != 0) return (short)(ready ? 1 : 0);
             if (!ready) return Fail(20002, "Paste: no picture on the clipboard");
-            using (Image image = Clipboard.GetImage()) SetBitmap(Copy24(image), true);
+            using (image) SetBitmap(Copy24(image), true);
             return 0;
         }
 
@@ -293,7 +297,17 @@ namespace LeadStandIn
         public short HistoContrast(short iChange)
         {
             float k = Math.Max(0, 1 + iChange / 1000f);
-            return Apply(Linear(k, 0.5f * (1 - k)));
+            if (bmp == null) return Fail(20002, "no bitmap");
+            byte[] lut = new byte[256];
+            for (int i = 0; i < 256; i++) lut[i] = (byte)Math.Max(0, Math.Min(255, (int)Math.Round(k * i + 127.5f * (1 - k))));
+            var d = bmp.LockBits(new Rectangle(0, 0, bmp.Width, bmp.Height), ImageLockMode.ReadWrite, PixelFormat.Format24bppRgb);
+            byte[] px = new byte[d.Stride * d.Height];
+            Marshal.Copy(d.Scan0, px, 0, px.Length);
+            for (int i = 0; i < px.Length; i++) px[i] = lut[px[i]];
+            Marshal.Copy(px, 0, d.Scan0, px.Length);
+            bmp.UnlockBits(d);
+            Changed();
+            return 0;
         }
 
         public short Contrast(short iChange) { return HistoContrast(iChange); }

@@ -1,6 +1,0 @@
-Public Class SmokeTests
-    <Xunit.Fact>
-    Public Sub Runs()
-        Xunit.Assert.True(True)
-    End Sub
-End Class
