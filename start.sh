@@ -10,7 +10,7 @@ prog=${1:-EFanPlan.exe}; shift || true
 mkdir -p "$run"
 cd "$run"
 mkdir -p Msta User Data Work Doc Tmp Pict PictWeb JpgPQ
-cp -u "$top"/bin/*.exe "$top"/bin/*.dll "$run"/ 2>/dev/null || true
+cp -u "$top"/bin/*.exe "$top"/bin/*.EXE "$top"/bin/*.dll "$run"/ 2>/dev/null || true
 # The databases: each data/<Folder>/<Name>.sql becomes <run>/<Folder>/<Name>.mdb (an SQLite file),
 # where that file is not there yet (a run folder keeps its data between starts).
 dbs=$(mktemp -d); bash "$top/data/build-dbs.sh" "$dbs"; cp -rn "$dbs"/. "$run"/; rm -rf "$dbs"

@@ -59,11 +59,11 @@ Friend Module TestRun
         Return Process.Start(psi)
     End Function
 
-    ''' <summary>Waits for a window whose title holds the text (read with xdotool), as a user sees it open.</summary>
-    Friend Function WaitWindow(ByVal strTitle As String, Optional ByVal intSeconds As Integer = 60) As Boolean
+    ''' <summary>Waits for a shown window of the process whose title holds the text (read with xdotool), as a user sees it open.</summary>
+    Friend Function WaitWindow(ByVal p As Process, ByVal strTitle As String, Optional ByVal intSeconds As Integer = 60) As Boolean
         Dim dtEnd As Date = Now.AddSeconds(intSeconds)
         Do
-            For Each strId As String In Xdotool("search --name .").Split(ChrW(10))
+            For Each strId As String In Xdotool("search --onlyvisible --pid " & p.Id & " --name .").Split(ChrW(10))
                 If strId.Trim() <> "" AndAlso Xdotool("getwindowname " & strId.Trim()).Contains(strTitle) Then Return True
             Next
             Thread.Sleep(500)
