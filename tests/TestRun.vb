@@ -84,6 +84,29 @@ Friend Module TestRun
         End Using
     End Function
 
+    ''' <summary>
+    ''' Hands a project over as LinkExe does: EFanLink_10.ini beside the exes with the [Link] keys given
+    ''' ("KanriNo=T1"...), and the project's work database Work\KanriNo\EFanPlan.mdb made from the template.
+    ''' </summary>
+    Friend Sub HandOver(ByVal strRoot As String, ByVal strKanriNo As String, ByVal ParamArray strKeys() As String)
+        File.WriteAllLines(Path.Combine(strRoot, "EFanLink_10.ini"), {"[Link]", "KanriNo=" & strKanriNo}.Concat(strKeys).ToArray())
+        Directory.CreateDirectory(Path.Combine(strRoot, "Work", strKanriNo))
+        File.Copy(Path.Combine(strRoot, "Msta", "EFanPlanOriginal.mdb"), Path.Combine(strRoot, "Work", strKanriNo, "EFanPlan.mdb"), True)
+    End Sub
+
+    ''' <summary>Runs a query on a database of the run folder with the sqlite3 command and returns its output.</summary>
+    Friend Function Sqlite(ByVal strDb As String, ByVal strSql As String) As String
+        Dim psi As New ProcessStartInfo("sqlite3", """" & strDb & """ """ & strSql & """")
+        psi.UseShellExecute = False
+        psi.RedirectStandardOutput = True
+        psi.StandardOutputEncoding = System.Text.Encoding.UTF8
+        Using p As Process = Process.Start(psi)
+            Dim strOut As String = p.StandardOutput.ReadToEnd()
+            p.WaitForExit()
+            Return strOut.Trim()
+        End Using
+    End Function
+
     ''' <summary>Points the folder variables of a part's gIni at the run folder, as the start script's ini does.</summary>
     Friend Sub PointIni(ByVal objIni As Object, ByVal strRoot As String)
         objIni.strMstaFolder = Path.Combine(strRoot, "Msta")
