@@ -20,7 +20,8 @@ dbs=$(mktemp -d); bash "$top/data/build-dbs.sh" "$dbs"; cp -rn "$dbs"/. "$run"/;
 if [ ! -f EFanPlan_10.ini ]; then
   sed "s#@RUN@#$run#g" "$top/data/EFanPlan_10.ini" > EFanPlan_10.ini
 fi
-export MONO_IOMAP=all
+# MONO_WINFORMS_XIM_STYLE: typed keys go straight to the controls (the X input method crashes Mono under Xvfb).
+export MONO_IOMAP=all MONO_WINFORMS_XIM_STYLE=disabled
 if [ -z "${DISPLAY:-}" ]; then
   Xvfb :7 -screen 0 1280x1024x24 >/dev/null 2>&1 & export DISPLAY=:7; sleep 1
   # A window manager: the programs start their work in Form.Activated, which Mono raises only when

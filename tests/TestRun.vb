@@ -56,6 +56,7 @@ Friend Module TestRun
         psi.UseShellExecute = False
         psi.WorkingDirectory = strRoot
         psi.EnvironmentVariables("MONO_IOMAP") = "all"
+        psi.EnvironmentVariables("MONO_WINFORMS_XIM_STYLE") = "disabled"
         Return Process.Start(psi)
     End Function
 

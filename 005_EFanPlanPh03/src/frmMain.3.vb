@@ -462,7 +462,7 @@ Partial Public Class frmMain
                                     "X1=" & CLngSafty(flexRoom.GetData(intRow, 26)) & "," & _
                                     "Y1=" & CLngSafty(flexRoom.GetData(intRow, 27)) & "," & _
                                     "X2=" & CLngSafty(flexRoom.GetData(intRow, 28)) & "," & _
-                                    "Y2=" & CLngSafty(flexRoom.GetData(intRow, 28)) & "," & _
+                                    "Y2=" & CLngSafty(flexRoom.GetData(intRow, 29)) & "," & _
                                     "AreaNo=" & bytAreaNo & "," & _
                                     "ApplyKbn=" & bytApply & "," & _
                                     "FloorID=" & CIntSafty(flexRoom.GetData(intRow, 2)) & "," & _

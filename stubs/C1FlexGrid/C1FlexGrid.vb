@@ -228,6 +228,22 @@ Namespace C1.Win.C1FlexGrid
             Return If(cd Is Nothing, Nothing, cd.Value)
         End Function
 
+        ' grid.GetData(r, "Name") / SetData(r, "Name", v): the column whose Name it is.
+        Public Function GetData(ByVal row As Integer, ByVal colName As String) As Object
+            Return GetData(row, ColIndexOf(colName))
+        End Function
+
+        Public Function SetData(ByVal row As Integer, ByVal colName As String, ByVal value As Object) As Boolean
+            Return SetData(row, ColIndexOf(colName), value)
+        End Function
+
+        Private Function ColIndexOf(ByVal colName As String) As Integer
+            For i As Integer = 0 To mCols.List.Count - 1
+                If String.Equals(mCols.List(i).Name, colName, StringComparison.OrdinalIgnoreCase) Then Return i
+            Next
+            Throw New ArgumentException("No column named '" & colName & "'.")
+        End Function
+
         ' Stores the value; a database null is stored as Nothing, and a value is changed to the cell's
         ' DataType where it can be.
         Public Function SetData(ByVal row As Integer, ByVal col As Integer, ByVal value As Object) As Boolean
