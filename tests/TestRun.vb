@@ -108,6 +108,17 @@ Friend Module TestRun
         End Using
     End Function
 
+    ''' <summary>Closes the process's shown window as a user does, with Alt+F4 through the window manager.</summary>
+    Friend Sub CloseWindow(ByVal p As Process)
+        For Each strId As String In Xdotool("search --onlyvisible --pid " & p.Id & " --name .").Split(ChrW(10))
+            If strId.Trim() <> "" Then
+                Xdotool("windowactivate --sync " & strId.Trim())
+                Xdotool("key --clearmodifiers alt+F4")
+                Exit For
+            End If
+        Next
+    End Sub
+
     ''' <summary>Points the folder variables of a part's gIni at the run folder, as the start script's ini does.</summary>
     Friend Sub PointIni(ByVal objIni As Object, ByVal strRoot As String)
         objIni.strMstaFolder = Path.Combine(strRoot, "Msta")
@@ -131,6 +142,7 @@ Friend Module TestRun
                                     exFail = ex
                                 End Try
                             End Sub)
+        t.IsBackground = True
         t.SetApartmentState(ApartmentState.STA)
         t.Start()
         If Not t.Join(TimeSpan.FromMinutes(3)) Then Throw New TimeoutException("the UI thread did not finish")

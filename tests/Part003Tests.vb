@@ -1,0 +1,407 @@
+Imports System.IO
+Imports Xunit
+Imports Ph00 = EFanPlanPh00
+
+''' <summary>003 EFanPlanPh00, project information 物件情報 (phase 3).</summary>
+Public Class Part003Tests
+    Private Const mcstrKanriNo As String = "T003"
+    ''' <summary>A project row that passes the page's required choices: 50Hz, 2F, region 4, F☆☆☆未満.</summary>
+    Private Const mcstrBukken As String = "INSERT INTO tblBukken (RecNo, Kenmei, PowerSourceCode, Floor, LocationCodeNew, KenzaiCode) VALUES (1, 'Kan House', 0, 2, 3, 0);"
+
+    ''' <summary>A run folder holding project T003 (handed over with PhaseNo 3) and its work database path.</summary>
+    Private Shared Function MakeProject(ByVal strRoot As String, ByVal strSql As String) As String
+        HandOver(strRoot, mcstrKanriNo, "JobNo=1", "PhaseNo=3")
+        Dim strDb As String = Path.Combine(strRoot, "Work", mcstrKanriNo, "EFanPlan.mdb")
+        If strSql <> "" Then Sqlite(strDb, strSql)
+        Return strDb
+    End Function
+
+    ''' <summary>In-process: the page shown on the project as the program starts it (Load, then Activated).</summary>
+    Private Shared Function ShowPage(ByVal strRoot As String) As Ph00.frmMain
+        PointIni(Ph00.basFanPlanning.gIni, strRoot)
+        With Ph00.basFanPlanning.L_W
+            .KanriNo = mcstrKanriNo : .PhaseNo = 3 : .JobNo = 1 : .PlanNo = 0 : .ZumenMode = 0
+        End With
+        Dim f As Ph00.frmMain = Ph00.My.MyProject.Forms.frmMain
+        f.Show()
+        Assert.True(PumpUntil(Function() CStr(f.Tag) = "" AndAlso f.Text.Contains(mcstrKanriNo)), "the page did not open")
+        Return f
+    End Function
+
+    ''' <summary>Closes the page as after a hand-over (no copy dialog); the databases are closed.</summary>
+    Private Shared Sub ClosePage(ByVal f As Ph00.frmMain)
+        Ph00.basFanPlanning.mintUploadStart = 1
+        f.Close()
+        Ph00.basFanPlanning.mintUploadStart = 0
+    End Sub
+
+    ''' <summary>Runs body while a timer hands the first modal window it opens to answer; returns that window's title and texts.</summary>
+    Private Shared Function Answer(ByVal answerWith As Action(Of Form), ByVal body As Action) As String
+        Dim strSeen As String = Nothing
+        Dim fMain As Form = Ph00.My.MyProject.Forms.frmMain
+        Dim tmr As New Timer With {.Interval = 200}
+        AddHandler tmr.Tick, Sub()
+                                 For Each w As Form In Application.OpenForms
+                                     If w IsNot fMain AndAlso w.Visible AndAlso w.Modal Then
+                                         tmr.Stop()
+                                         strSeen = w.Text
+                                         For Each fi As Reflection.FieldInfo In w.GetType().GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                                             If fi.FieldType Is GetType(String) Then strSeen &= "|" & CStr(fi.GetValue(w))
+                                         Next
+                                         answerWith(w)
+                                         Exit For
+                                     End If
+                                 Next
+                             End Sub
+        tmr.Start()
+        body()
+        tmr.Stop()
+        Return strSeen
+    End Function
+
+    ''' <summary>The first control of the type under a window (dialogs built by the runtime).</summary>
+    Private Shared Function Find(Of T As Control)(ByVal c As Control) As T
+        For Each child As Control In c.Controls
+            If TypeOf child Is T Then Return DirectCast(child, T)
+            Dim found As T = Find(Of T)(child)
+            If found IsNot Nothing Then Return found
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>Ends every program started in the run folder (003 and the phase it handed over to).</summary>
+    Private Shared Sub KillRun(ByVal strRoot As String)
+        For Each prc As Process In Process.GetProcesses()
+            Try
+                If File.ReadAllText("/proc/" & prc.Id & "/cmdline").Contains(strRoot) Then prc.Kill()
+            Catch
+            End Try
+        Next
+    End Sub
+
+    ''' <summary>Clicks the shown button (an X window named by its text) of the program.</summary>
+    Private Shared Sub ClickButton(ByVal p As Process, ByVal strText As String)
+        Dim strId As String = Xdotool("search --onlyvisible --pid " & p.Id & " --name ^" & strText & "$").Split(ChrW(10))(0).Trim()
+        Assert.NotEqual("", strId)
+        Xdotool("mousemove --window " & strId & " 8 8 click 1")
+    End Sub
+
+    ''' <summary>003-1: started as LinkExe starts it (PhaseNo 3, KanriNo in EFanLink_10.ini), the page opens on the project.</summary>
+    <Fact>
+    Public Sub Start_AsLinkExe_ShowsTheProject()
+        Dim strRoot As String = MakeRunFolderWithExes()
+        MakeProject(strRoot, mcstrBukken)
+        Using p As Process = StartExe(strRoot, "EFanPlanPh00.exe")
+            Try
+                Assert.True(WaitWindow(p, "物件情報 - (T003) - Kan House"), "the project page did not open")
+            Finally
+                KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>003-2: 保存 writes the page to tblBukken and tblBukken3 (メモ into ken_Memo).</summary>
+    <Fact>
+    Public Sub Save_WritesThePage()
+        Dim strRoot As String = MakeRunFolder()
+        Dim strDb As String = MakeProject(strRoot, "")
+        OnUi(Sub()
+                 Dim f As Ph00.frmMain = ShowPage(strRoot)
+                 Try
+                     f.txtInput_1.Text = "Save House" : f.txtInput_4.Text = "memo 1"
+                     f.optPowerSource_1.Checked = True : f.optFloor_3.Checked = True
+                     f.optLocation_5.Checked = True : f.optKenzai_1.Checked = True
+                     f.cmdSave.PerformClick()
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Equal("T003|Save House|1|3|5|1", Sqlite(strDb, "select KanriNo||'|'||Kenmei||'|'||PowerSourceCode||'|'||Floor||'|'||LocationCodeNew||'|'||KenzaiCode from tblBukken"))
+        Assert.Equal("memo 1", Sqlite(strDb, "select ken_Memo from tblBukken3"))
+    End Sub
+
+    ''' <summary>003-2, the mistake the page checks: saving with no floor, region or material chosen asks for them and writes nothing.</summary>
+    <Fact>
+    Public Sub Save_WithoutRequiredChoices_AsksAndWritesNothing()
+        Dim strRoot As String = MakeRunFolder()
+        Dim strDb As String = MakeProject(strRoot, "")
+        Dim strSeen As String = Nothing
+        OnUi(Sub()
+                 Dim f As Ph00.frmMain = ShowPage(strRoot)
+                 Try
+                     strSeen = Answer(Sub(w) w.Close(), Sub() f.cmdSave.PerformClick())
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.StartsWith("物件情報", strSeen)
+        Assert.Equal("0", Sqlite(strDb, "select count(*) from tblBukken"))
+    End Sub
+
+    ''' <summary>003-3: 次へ saves, marks the phase done and hands over to phase 4 (EFanPlanPh01), closing 003.</summary>
+    <Fact>
+    Public Sub Next_HandsOverToTheDrawingPhase()
+        Dim strRoot As String = MakeRunFolderWithExes()
+        Dim strDb As String = MakeProject(strRoot, mcstrBukken)
+        Using p As Process = StartExe(strRoot, "EFanPlanPh00.exe")
+            Try
+                Assert.True(WaitWindow(p, "物件情報 - (T003)"))
+                ClickButton(p, "次へ")
+                Assert.True(p.WaitForExit(30000), "003 did not close after the hand-over")
+                Assert.Contains("PhaseNo=4", File.ReadAllText(Path.Combine(strRoot, "EFanLink_10.ini")))
+                Assert.Equal("1", Sqlite(strDb, "select mcintPhaseBukken from tblPhase"))
+                Assert.NotEqual("", Xdotool("search --sync --onlyvisible --name ""縮尺設定 - \(T003\)""").Trim())
+            Finally
+                KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>003-4: choosing free design (ductless before) makes tblPlan PlanNo 80 換気システム; JobNo 10 becomes 1 with ZumenMode 1.</summary>
+    <Fact>
+    Public Sub FreeDesign_MakesPlan80()
+        Dim strRoot As String = MakeRunFolder()
+        Dim strDb As String = MakeProject(strRoot, mcstrBukken)
+        Dim strLw As String = ""
+        OnUi(Sub()
+                 Dim f As Ph00.frmMain = ShowPage(strRoot)
+                 Try
+                     Ph00.basFanPlanning.L_W.JobNo = 10
+                     f.optSystem_1.Checked = True
+                     Assert.True(f.ProcessPageOutBukken())
+                     strLw = Ph00.basFanPlanning.L_W.PlanNo & "|" & Ph00.basFanPlanning.L_W.JobNo
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Equal("80|1", strLw)
+        Assert.Equal("80|換気システム", Sqlite(strDb, "select PlanNo||'|'||PlanName from tblPlan"))
+        Assert.Equal("1", Sqlite(strDb, "select ZumenMode from tblBukken"))
+    End Sub
+
+    ''' <summary>003-5: in eco mode a save with no addressees seeds tblMituAite 1..6 from the CSV data (tblNots022, by field position).</summary>
+    <Fact>
+    Public Sub Save_SeedsAddresseesFromCsvData()
+        Dim strRoot As String = MakeRunFolder()
+        Dim strCols As String = String.Join(", ", Enumerable.Range(1, 54).Select(Function(i) "F" & i & " TEXT"))
+        Dim strDb As String = MakeProject(strRoot, mcstrBukken & " DROP TABLE tblNots022; CREATE TABLE tblNots022 (RecNo INTEGER, " & strCols & ");" &
+                                          " INSERT INTO tblNots022 (RecNo, F9, F10, F11, F50) VALUES (1, 'AiteA', 'Br', 'TanA', 'Head');")
+        OnUi(Sub()
+                 Dim f As Ph00.frmMain = ShowPage(strRoot)
+                 Try
+                     Ph00.basFanPlanning.gIni.intEcoMode = 1
+                     f.ProcessPageOutBukken()
+                 Finally
+                     Ph00.basFanPlanning.gIni.intEcoMode = 0
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Equal("6", Sqlite(strDb, "select count(*) from tblMituAite"))
+        Assert.Equal("AiteA|Head Br|TanA|1", Sqlite(strDb, "select Aite||'|'||Siten||'|'||Tan||'|'||OutSw from tblMituAite where RecNo=1"))
+    End Sub
+
+    ''' <summary>003-6: 物件情報詳細 saves and shows the detail page with the requester and the first addressee.</summary>
+    <Fact>
+    Public Sub Detail_ShowsRequesterAndAddressee()
+        Dim strRoot As String = MakeRunFolder()
+        MakeProject(strRoot, mcstrBukken & " UPDATE tblBukken SET Address='Addr 1'; INSERT INTO tblMituAite (RecNo, Aite) VALUES (1, 'AiteX');")
+        Dim strShown As String = ""
+        OnUi(Sub()
+                 Dim f As Ph00.frmMain = ShowPage(strRoot)
+                 Try
+                     f.cmdSyousai.PerformClick()
+                     strShown = f.picPageBukken70.Visible & "|" & f.txtInput70_9.Text & "|" & f.txtInput70_3.Text & "|" & f.txtInput70_2.Text
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Equal("True|Addr 1|AiteX|Kan House", strShown)
+    End Sub
+
+    ''' <summary>003-7: 戻る on the detail page saves it (tblBukken, tblMituAite RecNo 1) and shows the main page again.</summary>
+    <Fact>
+    Public Sub DetailBack_SavesAndReturns()
+        Dim strRoot As String = MakeRunFolder()
+        Dim strDb As String = MakeProject(strRoot, mcstrBukken)
+        Dim blnVisible As Boolean = True
+        OnUi(Sub()
+                 Dim f As Ph00.frmMain = ShowPage(strRoot)
+                 Try
+                     f.cmdSyousai.PerformClick()
+                     f.txtInput70_9.Text = "Addr 2" : f.txtInput70_3.Text = "AiteY"
+                     f.cmdExit70.PerformClick()
+                     blnVisible = f.picPageBukken70.Visible
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.False(blnVisible)
+        Assert.Equal("Addr 2", Sqlite(strDb, "select Address from tblBukken"))
+        Assert.Equal("AiteY", Sqlite(strDb, "select Aite from tblMituAite where RecNo=1"))
+    End Sub
+
+    ''' <summary>003-8: 地域を都道府県から選択 → zone, prefecture, town (AreaDB) sets the page's region and frequency.</summary>
+    <Fact>
+    Public Sub Tiku_SetsRegionAndFrequencyFromTheTown()
+        Dim strRoot As String = MakeRunFolder()
+        MakeProject(strRoot, mcstrBukken & " UPDATE tblBukken SET PowerSourceCode=1, LocationCodeNew=7;")
+        Dim strDb As String = Path.Combine(strRoot, "Msta", "AreaDB.mdb")
+        Dim strTown As String = Sqlite(strDb, "select LocationCode||'|'||Hz from Location where Area1='01' order by Area2 limit 1")
+        Dim strShown As String = ""
+        OnUi(Sub()
+                 Dim f As Ph00.frmMain = ShowPage(strRoot)
+                 Try
+                     Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+                     Answer(Sub(w)
+                                Dim dlg As Ph00.frmTiku = DirectCast(w, Ph00.frmTiku)
+                                dlg.GetType().GetMethod("cmdArea_Click", flags).Invoke(dlg, New Object() {dlg.cmdArea_0, EventArgs.Empty})
+                                For Each btn As Button In {dlg.cmdOK_3, dlg.cmdOK_5, dlg.cmdOK_7}
+                                    dlg.GetType().GetMethod("cmdOK_Click", flags).Invoke(dlg, New Object() {btn, EventArgs.Empty})
+                                Next
+                            End Sub, Sub() f.cmdTiku.PerformClick())
+                     For i As Integer = 0 To 7
+                         If f.optLocation(i).Checked Then strShown = CStr(i + 1)
+                     Next
+                     strShown &= "|" & If(f.optPowerSource_0.Checked, "50", "60")
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Equal(strTown, strShown)
+    End Sub
+
+    ''' <summary>003-9: a toolbar button (処理メニュー) saves and hands over to its phase (1, the main program with JobNo PhaseNo KanriNo).</summary>
+    <Fact>
+    Public Sub MenuButton_JumpsToThePhase()
+        Dim strRoot As String = MakeRunFolderWithExes()
+        MakeProject(strRoot, mcstrBukken)
+        Using p As Process = StartExe(strRoot, "EFanPlanPh00.exe")
+            Try
+                Assert.True(WaitWindow(p, "物件情報 - (T003)"))
+                Dim strId As String = Xdotool("search --onlyvisible --pid " & p.Id & " --name 物件情報").Split(ChrW(10))(0).Trim()
+                Xdotool("mousemove --window " & strId & " 40 30 click 1")
+                Assert.True(p.WaitForExit(30000), "003 did not close after the jump")
+                Assert.Contains("PhaseNo=1", File.ReadAllText(Path.Combine(strRoot, "EFanLink_10.ini")))
+            Finally
+                KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>003-10: Enter in 物件名 moves to コメント (the hidden field 2 is skipped).</summary>
+    <Fact>
+    Public Sub Enter_MovesToTheNextField()
+        Dim strRoot As String = MakeRunFolder()
+        MakeProject(strRoot, mcstrBukken)
+        Dim blnFocused As Boolean
+        OnUi(Sub()
+                 Dim f As Ph00.frmMain = ShowPage(strRoot)
+                 Try
+                     f.txtInput_1.Focus()
+                     f.GetType().GetMethod("txtInputKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, New Object() {f.txtInput_1, New KeyEventArgs(Keys.Enter)})
+                     blnFocused = PumpUntil(Function() f.ActiveControl Is f.txtInput_3, 5)
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.True(blnFocused)
+    End Sub
+
+    ''' <summary>003-11: closing the window asks (frmCopy); 保存して終了 copies Work\KanriNo to Data\KanriNo, clears the hand-over and ends.</summary>
+    <Fact>
+    Public Sub Close_CopiesTheProjectAndEnds()
+        Dim strRoot As String = MakeRunFolderWithExes()
+        MakeProject(strRoot, mcstrBukken)
+        Using p As Process = StartExe(strRoot, "EFanPlanPh00.exe")
+            Try
+                Assert.True(WaitWindow(p, "物件情報 - (T003)"))
+                Dim strId As String = Xdotool("search --onlyvisible --pid " & p.Id & " --name 物件情報").Split(ChrW(10))(0).Trim()
+                Xdotool("windowactivate --sync " & strId & " key alt+F4")
+                Assert.True(WaitWindow(p, "物件ファイル保存の確認"), "the copy dialog did not open")
+                ClickButton(p, "保存して終了")
+                Assert.True(p.WaitForExit(30000), "003 did not end")
+                Assert.True(File.Exists(Path.Combine(strRoot, "Data", mcstrKanriNo, "EFanPlan.mdb")))
+                Assert.DoesNotContain("KanriNo=T003", File.ReadAllText(Path.Combine(strRoot, "EFanLink_10.ini")))
+            Finally
+                KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>003-13: 記載文章変更 takes the building-material note and writes tblBukken.KenzaiNote.</summary>
+    <Fact>
+    Public Sub KenzaiNote_IsWritten()
+        Dim strRoot As String = MakeRunFolder()
+        Dim strDb As String = MakeProject(strRoot, mcstrBukken & " UPDATE tblBukken SET KenzaiCode=1;")
+        OnUi(Sub()
+                 Dim f As Ph00.frmMain = ShowPage(strRoot)
+                 Try
+                     Answer(Sub(w)
+                                Find(Of TextBox)(w).Text = "Note A"
+                                DirectCast(w.AcceptButton, Button).PerformClick()
+                            End Sub, Sub() f.cmdKenzai.PerformClick())
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Equal("Note A", Sqlite(strDb, "select KenzaiNote from tblBukken"))
+    End Sub
+
+    ''' <summary>003-14: 2ヶ所目以降の宛先表示 lists tblMituAite from RecNo 2 on.</summary>
+    <Fact>
+    Public Sub Addressees_AreListed()
+        Dim strRoot As String = MakeRunFolder()
+        MakeProject(strRoot, mcstrBukken & " INSERT INTO tblMituAite (RecNo, Aite) VALUES (1, 'First'); INSERT INTO tblMituAite (RecNo, Aite) VALUES (2, 'Second');")
+        Dim strSeen As String = ""
+        OnUi(Sub()
+                 Dim f As Ph00.frmMain = ShowPage(strRoot)
+                 Try
+                     f.cmdSyousai.PerformClick()
+                     strSeen = Answer(Sub(w) w.Close(), Sub() f.cmdAite.PerformClick())
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Contains("2ヶ所目： Second", strSeen)
+        Assert.DoesNotContain("First", strSeen)
+    End Sub
+
+    ''' <summary>003-15: 品番取得＆ダクト品番設定 writes the ≤10 m duct part-number switch to tblBukken.DuctHinSw.</summary>
+    <Fact>
+    Public Sub DuctHinSw_IsWritten()
+        Dim strRoot As String = MakeRunFolder()
+        Dim strDb As String = MakeProject(strRoot, mcstrBukken)
+        OnUi(Sub()
+                 Dim f As Ph00.frmMain = ShowPage(strRoot)
+                 Try
+                     f.chkDuctHinSw.Checked = True
+                     Answer(Sub(w) w.Close(), Sub() f.cmdDuctHin.PerformClick())
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Equal("1", Sqlite(strDb, "select DuctHinSw from tblBukken"))
+    End Sub
+
+    ''' <summary>003-16: the upgrade adds a column the project lacks, seeds the user room/floor/method/PrePN files and fills L_W.Floor_1..9.</summary>
+    <Fact>
+    Public Sub Upgrade_AddsColumnsAndSeedsUserFiles()
+        Dim strRoot As String = MakeRunFolder()
+        Dim strDb As String = MakeProject(strRoot, "ALTER TABLE tblBukken DROP COLUMN KenzaiNote;")
+        OnUi(Sub()
+                 PointIni(Ph00.basFanPlanning.gIni, strRoot)
+                 Ph00.basFanPlanning.L_W.Floor_1 = ""
+                 Ph00.basCommon.OpenKenDB(mcstrKanriNo, Ph00.basFanPlanning.gIni.strWorkFolder)
+                 Try
+                     Ph00.basFieldUpdate.ChkDBTable()
+                 Finally
+                     Ph00.basFanPlanning.gcnDatabase.Close()
+                 End Try
+             End Sub)
+        Assert.Equal("1", Sqlite(strDb, "select count(*) from pragma_table_info('tblBukken') where name='KenzaiNote'"))
+        For Each strFile As String In {"RoomDB.mdb", "FloorNameDB.mdb", "MethodDB.mdb", "PrePN.mdb"}
+            Assert.True(File.Exists(Path.Combine(strRoot, "User", strFile)), strFile)
+        Next
+        Assert.Equal("1F", Ph00.basFanPlanning.L_W.Floor_1)
+    End Sub
+End Class

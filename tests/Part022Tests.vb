@@ -1,0 +1,75 @@
+Imports System.IO
+Imports Xunit
+
+''' <summary>022 EFanPlanSub10, the annotation sheet (注記シート), started as 010's hidden button starts it.</summary>
+Public Class Part022Tests
+
+    Private Const mcstrKanriNo As String = "K0022"
+
+    ''' <summary>A run folder with the project, the [Link] hand-over and the template AttentionList.XLS (sheet B留意項目).</summary>
+    Private Shared Function MakeRun(ByVal blnProject As Boolean) As String
+        Dim strRoot As String = MakeRunFolderWithExes()
+        If blnProject Then
+            StandInRulesTests.MakeProject(strRoot, "Work", mcstrKanriNo, "注記テスト邸")
+        Else
+            Directory.CreateDirectory(Path.Combine(strRoot, "Work", mcstrKanriNo))
+        End If
+        File.WriteAllText(Path.Combine(strRoot, "EFanLink_10.ini"), "[Link]" & vbCrLf & "KanriNo=" & mcstrKanriNo & vbCrLf)
+        Dim app As New ExcelStandIn.XlApplication()
+        Dim book As ExcelStandIn.XlWorkbook = app.Workbooks.Add()
+        book.WorkSheets(1).Name = "B留意項目"
+        book.WorkSheets(1).Cells(1, 1).Value = "留意項目"
+        book.SaveAs(Path.Combine(strRoot, "Msta", "AttentionList.XLS"))
+        book.Close()
+        Return strRoot
+    End Function
+
+    ''' <summary>
+    ''' 022-1 (and the Excel stand-in path of issue 7): the sheet 留意項目 is made from the template with the
+    ''' management number in O3 and the project name in C5, the B sheets are dropped, the workbook is saved;
+    ''' read back through 022's own Excel_App_Open / CkExSheetName. 022-3: answering the closing question
+    ''' ends the program.
+    ''' </summary>
+    <Fact>
+    Public Sub Build_WritesAnnotationWorkbook()
+        Dim strRoot As String = MakeRun(True)
+        Dim strBook As String = Path.Combine(strRoot, "Work", mcstrKanriNo, mcstrKanriNo & "注記.XLS")
+        Using p As Process = StartExe(strRoot, "EFanPlanSub10.exe", mcstrKanriNo)
+            Try
+                Assert.True(WaitWindow(p, "注記ｼｰﾄ"), "the closing question did not come")
+                Xdotool("key Return")
+                Assert.True(p.WaitForExit(20000), "the program did not close")
+            Finally
+                If Not p.HasExited Then p.Kill()
+            End Try
+        End Using
+        Assert.True(File.Exists(strBook), "no workbook written")
+        Dim strRead As String = ""
+        OnUi(Sub()
+                 Using f As New Global.EFanplanSub10.frmMain()
+                     Assert.True(Global.EFanplanSub10.basExcel_IO.Excel_App_Open(f, "test"))
+                     Global.EFanplanSub10.basExcel.xlsBook = Global.EFanplanSub10.basExcel.xlsApp.Workbooks.Open(FileName:=strBook)
+                     Dim blnFree As Boolean = Global.EFanplanSub10.basExcel.CkExSheetName("留意項目")
+                     Dim blnFreeB As Boolean = Global.EFanplanSub10.basExcel.CkExSheetName("B留意項目")
+                     Dim sheet As Object = Global.EFanplanSub10.basExcel.xlsBook.WorkSheets("留意項目")
+                     strRead = blnFree & "|" & blnFreeB & "|" & CStr(sheet.Cells(3, 15).Value) & "|" & CStr(sheet.Cells(5, 3).Value)
+                     Global.EFanplanSub10.basExcel.xlsBook.Close()
+                 End Using
+             End Sub)
+        Assert.Equal("False|True|" & mcstrKanriNo & "|注記テスト邸", strRead)
+    End Sub
+
+    ''' <summary>022-1, error path: without the project database the program closes at once and writes nothing.</summary>
+    <Fact>
+    Public Sub Build_WithoutProjectDb_ClosesWithoutWorkbook()
+        Dim strRoot As String = MakeRun(False)
+        Using p As Process = StartExe(strRoot, "EFanPlanSub10.exe", mcstrKanriNo)
+            Try
+                Assert.True(p.WaitForExit(60000), "the program did not close")
+            Finally
+                If Not p.HasExited Then p.Kill()
+            End Try
+        End Using
+        Assert.False(File.Exists(Path.Combine(strRoot, "Work", mcstrKanriNo, mcstrKanriNo & "注記.XLS")))
+    End Sub
+End Class
