@@ -16,6 +16,7 @@ Partial Friend Class frmDuctMitu
 		End If
 		MyBase.Dispose(Disposing)
 	End Sub
+	Private components As System.ComponentModel.IContainer
 	Public WithEvents lstX0 As System.Windows.Forms.ListBox
 	Public WithEvents lstS1_3 As System.Windows.Forms.ListBox
 	Public WithEvents lstS1_2 As System.Windows.Forms.ListBox

@@ -120,20 +120,6 @@ Partial Module basPrint
     Public Const P_Bnm As Short = 13
     Public Const P_End As Short = 14
 
-    Public Structure KI_Print_DATA
-        ''' <summary>
-        ''' The attribute only sets the length used by VB file I/O. stDAT stays Nothing until
-        ''' the array is created, and then holds indexes 0 to 15.
-        ''' </summary>
-        <VBFixedArray(15)> Public stDAT() As String
-    End Structure
-
-
-    Public Structure KI_Print_DATA2
-        Dim st1 As Short
-        Dim st2 As String
-    End Structure
-
 
     ''' <summary>
     ''' These are a separate row layout. L2_TITLE shares row 5 with L_TITLE, but the other rows

@@ -1,5 +1,9 @@
 Module basPrinter
     Public gintPrnSw As Short
+    '出力先区分（gintPrnSw 2 = Excel、016 の「If gintPrnSw = 2 Then 'エクセルの場合」と同じ値）
+    Public Enum ePrn_Kbn
+        PrnSw_Excel = 2
+    End Enum
     Public gintLineMax As Short
     Public gintLineCnt As Short
     Public gintP_Top As Short

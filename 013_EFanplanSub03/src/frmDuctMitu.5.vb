@@ -16,6 +16,27 @@ Partial Friend Class frmDuctMitu
         End If
     End Sub
 
+    '自動計算値を適用／前回設定値を適用ボタンクリック
+    ' cmdCopy_0 copies the auto-calculated quantities and amounts (columns 6 and 7), cmdCopy_1 the
+    ' previous ones (8 and 9), into the 修正入力値 columns 10 and 11 of the duct rows; the joints
+    ' and totals are then recalculated from column 10 as after an edit.
+    Public Sub cmdCopy_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdCopy_0.Click, cmdCopy_1.Click
+        Dim intRow As Short
+        Dim intCol As Short
+
+        If eventSender Is cmdCopy_1 Then
+            intCol = 8
+        Else
+            intCol = 6
+        End If
+        For intRow = 2 To intLEnd
+            flexDuctList.Item(intRow, 10) = flexDuctList.Item(intRow, intCol)
+            flexDuctList.Item(intRow, 11) = flexDuctList.Item(intRow, intCol + 1)
+        Next intRow
+
+        SetTugite(1)
+    End Sub
+
     Private Sub flexNeedLen_ClickEvent(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
 
     End Sub

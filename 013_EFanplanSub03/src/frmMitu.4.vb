@@ -1,4 +1,4 @@
-Partial Public Class frmMitu
+Partial Friend Class frmMitu
     Inherits System.Windows.Forms.Form
 
     ''' <summary>

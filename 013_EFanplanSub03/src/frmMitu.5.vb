@@ -1,6 +1,6 @@
 Option Explicit On
 Imports System.Data.OleDb
-Partial Public Class frmMitu
+Partial Friend Class frmMitu
     Inherits System.Windows.Forms.Form
 
 #Region " Windows フォーム デザイナで生成されたコード "

@@ -627,9 +627,9 @@ CREATE TABLE tbl_Price_Revision_Date (
   Revision_id INTEGER DEFAULT 0,
   EffectK50 REAL DEFAULT 0,
   EffectK60 REAL DEFAULT 0,
-  Revision_Date TEXT(255),
+  Revision_Date DATETIME,
   SWHinban TEXT(255),
-  Display_Period INTEGER DEFAULT 0,
+  Display_Period DATETIME,
   display_flg INTEGER DEFAULT 0,
   SWType TEXT(255),
   Comment_1 TEXT(255),
@@ -755,17 +755,17 @@ CREATE TABLE tblProtectPASS (
 );
 
 -- A few parts with prices (Tanka1 from TDate1), and the price revision they belong to.
-INSERT INTO MstHin0New (Hinban, MainPN, Hinmei, Hinmei_L, Tanka1, TDate1, Tanka2, TDate2, Tanka3, TDate3, KikiFlg_N, ReleaseDate)
-  VALUES ('VF-100A', 'VF-100A', '天井換気扇 100φ', '天井換気扇 100φ 24時間換気', 18000, '2024/04/01', 0, '', 0, '', 1, '2024/04/01');
-INSERT INTO MstHin0New (Hinban, MainPN, Hinmei, Hinmei_L, Tanka1, TDate1, Tanka2, TDate2, Tanka3, TDate3, KikiFlg_N, ReleaseDate)
-  VALUES ('VF-150B', 'VF-150B', '天井換気扇 150φ', '天井換気扇 150φ 局所換気', 26000, '2024/04/01', 0, '', 0, '', 1, '2024/04/01');
-INSERT INTO MstHin0New (Hinban, MainPN, Hinmei, Hinmei_L, Tanka1, TDate1, Tanka2, TDate2, Tanka3, TDate3, KikiFlg_N, ReleaseDate)
-  VALUES ('GR-100W', 'VF-100A', '丸形グリル 100φ', '丸形グリル 100φ ホワイト', 1500, '2024/04/01', 0, '', 0, '', 3, '2024/04/01');
-INSERT INTO MstHin0New (Hinban, MainPN, Hinmei, Hinmei_L, Tanka1, TDate1, Tanka2, TDate2, Tanka3, TDate3, KikiFlg_N, ReleaseDate)
-  VALUES ('DU-100', 'DU-100', '塩ビダクト 100φ', '塩ビダクト 100φ 4m', 2400, '2024/04/01', 0, '', 0, '', 9, '2024/04/01');
+INSERT INTO MstHin0New (Hinban, Hinban_P, MainPN, Hinmei, Hinmei_L, Tanka1, TDate1, Tanka2, TDate2, Tanka3, TDate3, KikiFlg_N, ReleaseDate)
+  VALUES ('VF-100A', 'VF-100A', 'VF-100A', '天井換気扇 100φ', '天井換気扇 100φ 24時間換気', 18000, '2024/04/01', 0, NULL, 0, NULL, 1, '2024/04/01');
+INSERT INTO MstHin0New (Hinban, Hinban_P, MainPN, Hinmei, Hinmei_L, Tanka1, TDate1, Tanka2, TDate2, Tanka3, TDate3, KikiFlg_N, ReleaseDate)
+  VALUES ('VF-150B', 'VF-150B', 'VF-150B', '天井換気扇 150φ', '天井換気扇 150φ 局所換気', 26000, '2024/04/01', 0, NULL, 0, NULL, 1, '2024/04/01');
+INSERT INTO MstHin0New (Hinban, Hinban_P, MainPN, Hinmei, Hinmei_L, Tanka1, TDate1, Tanka2, TDate2, Tanka3, TDate3, KikiFlg_N, ReleaseDate)
+  VALUES ('GR-100W', 'GR-100W', 'GR-100W', '丸形グリル 100φ', '丸形グリル 100φ ホワイト', 1500, '2024/04/01', 0, NULL, 0, NULL, 3, '2024/04/01');
+INSERT INTO MstHin0New (Hinban, Hinban_P, MainPN, Hinmei, Hinmei_L, Tanka1, TDate1, Tanka2, TDate2, Tanka3, TDate3, KikiFlg_N, ReleaseDate)
+  VALUES ('DU-100', 'DU-100', 'DU-100', '塩ビダクト 100φ', '塩ビダクト 100φ 4m', 2400, '2024/04/01', 0, NULL, 0, NULL, 9, '2024/04/01');
 INSERT INTO tbl_Hontai (MainPN, KikiFlg_N, grille, notch, SizeW, SizeD, Hinmei1, Hinmei2, EffectK50, EffectK60)
   VALUES ('VF-100A', 1, 1, 2, 250, 250, '天井換気扇', '100φ', 1, 1);
 INSERT INTO tbl_Hontai (MainPN, KikiFlg_N, grille, notch, SizeW, SizeD, Hinmei1, Hinmei2, EffectK50, EffectK60)
   VALUES ('VF-150B', 1, 1, 2, 300, 300, '天井換気扇', '150φ', 1, 1);
 INSERT INTO tbl_Price_Revision_Date (Revision_id, Revision_Date, Display_Period, display_flg, Comment_1, Comment_2)
-  VALUES (1, '2024/04/01', 0, 1, '', '');
+  VALUES (1, '2024/04/01', '2030-12-31 00:00:00', 1, '', '');
