@@ -33,6 +33,7 @@ Public Class Part003Tests
         Ph00.basFanPlanning.mintUploadStart = 1
         f.Close()
         Ph00.basFanPlanning.mintUploadStart = 0
+        PumpUntil(Function() f.IsDisposed, 5)   ' lets the window go from the screen before the thread ends
     End Sub
 
     ''' <summary>Runs body while a timer hands the first modal window it opens to answer; returns that window's title and texts.</summary>
@@ -69,6 +70,11 @@ Public Class Part003Tests
         Return Nothing
     End Function
 
+    ''' <summary>Answers a message box with its (first) button, as a user does.</summary>
+    Private Shared Sub PressButton(ByVal w As Form)
+        Find(Of Button)(w).PerformClick()
+    End Sub
+
     ''' <summary>Ends every program started in the run folder (003 and the phase it handed over to).</summary>
     Private Shared Sub KillRun(ByVal strRoot As String)
         For Each prc As Process In Process.GetProcesses()
@@ -79,9 +85,32 @@ Public Class Part003Tests
         Next
     End Sub
 
+    ''' <summary>True when a program of the run folder runs the exe (the next phase that LinkExe started).</summary>
+    Private Shared Function Running(ByVal strRoot As String, ByVal strExe As String) As Boolean
+        For Each prc As Process In Process.GetProcesses()
+            Try
+                If File.ReadAllText("/proc/" & prc.Id & "/cmdline").Contains(Path.Combine(strRoot, strExe)) Then Return True
+            Catch
+            End Try
+        Next
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' The shown X window named strName (or holding it, blnPart). xdotool's own name match misses non-ASCII names, and
+    ''' Mono's windows carry no pid, so every window of the display is looked at (the in-process pages are closed by then).
+    ''' </summary>
+    Private Shared Function WindowOf(ByVal strName As String, Optional ByVal blnPart As Boolean = False) As String
+        For Each strId As String In Xdotool("search --onlyvisible --name .").Split(ChrW(10))
+            Dim strText As String = Xdotool("getwindowname " & strId.Trim()).TrimEnd(ChrW(10))
+            If strId.Trim() <> "" AndAlso (strText = strName OrElse (blnPart AndAlso strText.Contains(strName))) Then Return strId.Trim()
+        Next
+        Return ""
+    End Function
+
     ''' <summary>Clicks the shown button (an X window named by its text) of the program.</summary>
-    Private Shared Sub ClickButton(ByVal p As Process, ByVal strText As String)
-        Dim strId As String = Xdotool("search --onlyvisible --pid " & p.Id & " --name ^" & strText & "$").Split(ChrW(10))(0).Trim()
+    Private Shared Sub ClickButton(ByVal strText As String)
+        Dim strId As String = WindowOf(strText)
         Assert.NotEqual("", strId)
         Xdotool("mousemove --window " & strId & " 8 8 click 1")
     End Sub
@@ -129,7 +158,7 @@ Public Class Part003Tests
         OnUi(Sub()
                  Dim f As Ph00.frmMain = ShowPage(strRoot)
                  Try
-                     strSeen = Answer(Sub(w) w.Close(), Sub() f.cmdSave.PerformClick())
+                     strSeen = Answer(AddressOf PressButton, Sub() f.cmdSave.PerformClick())
                  Finally
                      ClosePage(f)
                  End Try
@@ -146,11 +175,11 @@ Public Class Part003Tests
         Using p As Process = StartExe(strRoot, "EFanPlanPh00.exe")
             Try
                 Assert.True(WaitWindow(p, "物件情報 - (T003)"))
-                ClickButton(p, "次へ")
+                ClickButton("次へ")
                 Assert.True(p.WaitForExit(30000), "003 did not close after the hand-over")
                 Assert.Contains("PhaseNo=4", File.ReadAllText(Path.Combine(strRoot, "EFanLink_10.ini")))
                 Assert.Equal("1", Sqlite(strDb, "select mcintPhaseBukken from tblPhase"))
-                Assert.NotEqual("", Xdotool("search --sync --onlyvisible --name ""縮尺設定 - \(T003\)""").Trim())
+                Assert.True(Running(strRoot, "EFanPlanPh01.exe"), "phase 4 (EFanPlanPh01) was not started")
             Finally
                 KillRun(strRoot)
             End Try
@@ -278,10 +307,11 @@ Public Class Part003Tests
         Using p As Process = StartExe(strRoot, "EFanPlanPh00.exe")
             Try
                 Assert.True(WaitWindow(p, "物件情報 - (T003)"))
-                Dim strId As String = Xdotool("search --onlyvisible --pid " & p.Id & " --name 物件情報").Split(ChrW(10))(0).Trim()
+                Dim strId As String = WindowOf("物件情報 - (T003)", True)
                 Xdotool("mousemove --window " & strId & " 40 30 click 1")
                 Assert.True(p.WaitForExit(30000), "003 did not close after the jump")
                 Assert.Contains("PhaseNo=1", File.ReadAllText(Path.Combine(strRoot, "EFanLink_10.ini")))
+                Assert.True(Running(strRoot, "EFanPlan.exe"), "the main program was not started")
             Finally
                 KillRun(strRoot)
             End Try
@@ -315,10 +345,10 @@ Public Class Part003Tests
         Using p As Process = StartExe(strRoot, "EFanPlanPh00.exe")
             Try
                 Assert.True(WaitWindow(p, "物件情報 - (T003)"))
-                Dim strId As String = Xdotool("search --onlyvisible --pid " & p.Id & " --name 物件情報").Split(ChrW(10))(0).Trim()
+                Dim strId As String = WindowOf("物件情報 - (T003)", True)
                 Xdotool("windowactivate --sync " & strId & " key alt+F4")
                 Assert.True(WaitWindow(p, "物件ファイル保存の確認"), "the copy dialog did not open")
-                ClickButton(p, "保存して終了")
+                ClickButton("保存して終了")
                 Assert.True(p.WaitForExit(30000), "003 did not end")
                 Assert.True(File.Exists(Path.Combine(strRoot, "Data", mcstrKanriNo, "EFanPlan.mdb")))
                 Assert.DoesNotContain("KanriNo=T003", File.ReadAllText(Path.Combine(strRoot, "EFanLink_10.ini")))
@@ -357,7 +387,7 @@ Public Class Part003Tests
                  Dim f As Ph00.frmMain = ShowPage(strRoot)
                  Try
                      f.cmdSyousai.PerformClick()
-                     strSeen = Answer(Sub(w) w.Close(), Sub() f.cmdAite.PerformClick())
+                     strSeen = Answer(AddressOf PressButton, Sub() f.cmdAite.PerformClick())
                  Finally
                      ClosePage(f)
                  End Try
@@ -366,7 +396,7 @@ Public Class Part003Tests
         Assert.DoesNotContain("First", strSeen)
     End Sub
 
-    ''' <summary>003-15: 品番取得＆ダクト品番設定 writes the ≤10 m duct part-number switch to tblBukken.DuctHinSw.</summary>
+    ''' <summary>003-15: 品番取得＆ダクト品番設定 writes the ≤10 m duct part-number switch to tblBukken.DuctHinSw (its frame is hidden in the designer, so the handler is called).</summary>
     <Fact>
     Public Sub DuctHinSw_IsWritten()
         Dim strRoot As String = MakeRunFolder()
@@ -375,7 +405,8 @@ Public Class Part003Tests
                  Dim f As Ph00.frmMain = ShowPage(strRoot)
                  Try
                      f.chkDuctHinSw.Checked = True
-                     Answer(Sub(w) w.Close(), Sub() f.cmdDuctHin.PerformClick())
+                     Dim click As Reflection.MethodInfo = f.GetType().GetMethod("cmdDuctHin_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                     Answer(AddressOf PressButton, Sub() click.Invoke(f, New Object() {f.cmdDuctHin, EventArgs.Empty}))
                  Finally
                      ClosePage(f)
                  End Try

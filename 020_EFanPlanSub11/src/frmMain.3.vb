@@ -33,22 +33,30 @@ Partial Friend Class frmMain
             cmdNoti_7.Click
 
        Dim Index As Short
-
+        'ノッチ選択 : 押されたボタンのノッチ (1～) を選ぶ
+        If sender Is Nothing Then Exit Sub
+        Index = CShort(Mid(sender.Name, Len("cmdNoti_") + 1))
+        SelectNoti = Index + 1
     End Sub
 #End Region
 #Region "風量計算書 Click"
     Public Sub cmdRA_Click( _
         ByVal sender As System.Object, _
         ByVal e As System.EventArgs) Handles cmdRA.Click
-
+        '排気側に切り替える
+        SelectRASA = 0
+        cmdRA.BackColor = System.Drawing.Color.Gold
+        cmdSA.BackColor = System.Windows.Forms.Control.DefaultBackColor
     End Sub
 #End Region
 #Region "換気量計算書 Click"
     Public Sub cmdSA_Click( _
         ByVal sender As System.Object, _
         ByVal e As System.EventArgs) Handles cmdSA.Click
-
-
+        '給気側に切り替える
+        SelectRASA = 1
+        cmdSA.BackColor = System.Drawing.Color.Gold
+        cmdRA.BackColor = System.Windows.Forms.Control.DefaultBackColor
     End Sub
 #End Region
 

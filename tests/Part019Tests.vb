@@ -1,0 +1,101 @@
+Imports System.IO
+Imports System.IO.Compression
+Imports Xunit
+
+''' <summary>019 EFanPlanSub09, 経路別ダクト組合せ表: a hidden worker that 010 starts with SUB09.DAT.</summary>
+Public Class Part019Tests
+
+    ''' <summary>
+    ''' A run folder with a project T1 handed over, and the KankiMituE.xlsx template in Msta holding the
+    ''' sheets the two duct tables copy ("B..." sheets are dropped after filling; Sheet1 stays).
+    ''' </summary>
+    Friend Shared Function MakeDuctRun() As String
+        Dim strRoot As String = MakeRunFolderWithExes()
+        HandOver(strRoot, "T1", "PlanNo=80")
+        ' tblMath_Method is read from the project database (SetMathMethod); the template lacks it.
+        Sqlite(Path.Combine(strRoot, "Work", "T1", "EFanPlan.mdb"),
+               "ATTACH '" & Path.Combine(strRoot, "Msta", "MethodDB.mdb") & "' AS m; CREATE TABLE IF NOT EXISTS tblMath_Method AS SELECT * FROM m.tblMath_Method;")
+        Dim strNames() As String = {"Sheet1", "B経路別ダクト表", "B空調機ダクト一覧表", "B空調機ダクト一覧表2020"}
+        Using z As New ZipArchive(File.Create(Path.Combine(strRoot, "Msta", "KankiMituE.xlsx")), ZipArchiveMode.Create)
+            Dim strTypes As String = "<Types xmlns=""http://schemas.openxmlformats.org/package/2006/content-types""><Default Extension=""rels"" ContentType=""application/vnd.openxmlformats-package.relationships+xml""/><Default Extension=""xml"" ContentType=""application/xml""/><Override PartName=""/xl/workbook.xml"" ContentType=""application/vnd.openxmlformats-officedocument.spreadsheetml.sheet.main+xml""/>"
+            Dim strBook As String = "<workbook xmlns=""http://schemas.openxmlformats.org/spreadsheetml/2006/main"" xmlns:r=""http://schemas.openxmlformats.org/officeDocument/2006/relationships""><sheets>"
+            Dim strRels As String = "<Relationships xmlns=""http://schemas.openxmlformats.org/package/2006/relationships"">"
+            For i As Integer = 1 To strNames.Length
+                strTypes &= "<Override PartName=""/xl/worksheets/sheet" & i & ".xml"" ContentType=""application/vnd.openxmlformats-officedocument.spreadsheetml.worksheet+xml""/>"
+                strBook &= "<sheet name=""" & strNames(i - 1) & """ sheetId=""" & i & """ r:id=""rId" & i & """/>"
+                strRels &= "<Relationship Id=""rId" & i & """ Type=""http://schemas.openxmlformats.org/officeDocument/2006/relationships/worksheet"" Target=""worksheets/sheet" & i & ".xml""/>"
+                ZipText(z, "xl/worksheets/sheet" & i & ".xml", "<worksheet xmlns=""http://schemas.openxmlformats.org/spreadsheetml/2006/main""><sheetData/></worksheet>")
+            Next
+            ZipText(z, "[Content_Types].xml", strTypes & "</Types>")
+            ZipText(z, "_rels/.rels", "<Relationships xmlns=""http://schemas.openxmlformats.org/package/2006/relationships""><Relationship Id=""rId1"" Type=""http://schemas.openxmlformats.org/officeDocument/2006/relationships/officeDocument"" Target=""xl/workbook.xml""/></Relationships>")
+            ZipText(z, "xl/workbook.xml", strBook & "</sheets></workbook>")
+            ZipText(z, "xl/_rels/workbook.xml.rels", strRels & "</Relationships>")
+        End Using
+        Return strRoot
+    End Function
+
+    Private Shared Sub ZipText(ByVal z As ZipArchive, ByVal strName As String, ByVal strText As String)
+        Using w As New StreamWriter(z.CreateEntry(strName).Open())
+            w.Write("<?xml version=""1.0"" encoding=""UTF-8""?>" & strText)
+        End Using
+    End Sub
+
+    ''' <summary>Writes the hand-over file as 010's PrintDuctSub09/PrintDuctSub11 writes it.</summary>
+    Friend Shared Sub WriteSubDat(ByVal strRoot As String, ByVal strFile As String, ByVal strKanriNo As String, ByVal strMode As String)
+        File.WriteAllLines(Path.Combine(strRoot, "User", strFile), {strKanriNo, strMode, "80", " ", " ", " "})
+    End Sub
+
+    ''' <summary>Answers the program's message box with the given title with its default button, as a user presses Enter.</summary>
+    Friend Shared Function PressEnterOn(ByVal p As Process, ByVal strTitle As String) As Boolean
+        If Not WaitWindow(p, strTitle, 60) Then Return False
+        For Each strId As String In Xdotool("search --onlyvisible --pid " & p.Id & " --name .").Split(ChrW(10))
+            If strId.Trim() <> "" AndAlso Xdotool("getwindowname " & strId.Trim()).Trim() = strTitle Then
+                Xdotool("windowactivate --sync " & strId.Trim())
+                Xdotool("key --clearmodifiers Return")
+                Threading.Thread.Sleep(500)
+                Return True
+            End If
+        Next
+        Return False
+    End Function
+
+    ''' <summary>019-1/019-4: started with SUB09.DAT in mode 0, it writes Doc\T1経路別ダクト組合せ表.XLSX, offers to open it, and replies -9.</summary>
+    <Fact>
+    Public Sub Mode0_WritesTheDuctCombinationBookIntoDoc()
+        Dim strRoot As String = MakeDuctRun()
+        WriteSubDat(strRoot, "SUB09.DAT", "T1", "0")
+        Using p As Process = StartExe(strRoot, "EFanPlanSub09.exe")
+            Try
+                Assert.True(PressEnterOn(p, "経路別ダクト組合せ表"), "no end-of-output message")
+                Assert.True(PressEnterOn(p, "経路別ダクト組合せ表"), "no offer to open the book")
+                Assert.True(p.WaitForExit(30000), "the program did not end")
+            Finally
+                If Not p.HasExited Then p.Kill()
+            End Try
+        End Using
+        Dim strBook As String = Path.Combine(strRoot, "Work", "T1", "Doc", "T1経路別ダクト組合せ表.XLSX")
+        Assert.True(File.Exists(strBook))
+        Using z As ZipArchive = ZipFile.OpenRead(strBook)
+            Dim strXml As String = New StreamReader(z.GetEntry("xl/workbook.xml").Open()).ReadToEnd()
+            Assert.Contains("name=""経路別ダクト組合せ表""", strXml)
+            Assert.DoesNotContain("name=""B", strXml)
+        End Using
+        Assert.Equal("-9", File.ReadAllText(Path.Combine(strRoot, "User", "SUB09.DAT")).Trim())
+    End Sub
+
+    ''' <summary>019-1: a SUB09.DAT naming a project that is not in Work makes no book and replies -9.</summary>
+    <Fact>
+    Public Sub UnknownProject_RepliesMinus9WithoutBook()
+        Dim strRoot As String = MakeDuctRun()
+        WriteSubDat(strRoot, "SUB09.DAT", "NOPE", "0")
+        Using p As Process = StartExe(strRoot, "EFanPlanSub09.exe")
+            Try
+                Assert.True(p.WaitForExit(60000), "the program did not end")
+            Finally
+                If Not p.HasExited Then p.Kill()
+            End Try
+        End Using
+        Assert.Equal("-9", File.ReadAllText(Path.Combine(strRoot, "User", "SUB09.DAT")).Trim())
+        Assert.False(Directory.Exists(Path.Combine(strRoot, "Work", "NOPE")))
+    End Sub
+End Class
