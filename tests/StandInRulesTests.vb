@@ -98,6 +98,36 @@ Public Class StandInRulesTests
         End Using
     End Sub
 
+    ''' <summary>IIf in ORDER BY (013 GetMainPN): the row whose Hinban is the part itself comes first.</summary>
+    <Fact>
+    Public Sub Jet_IIfOrder_013MainPartNumber()
+        Dim strRoot As String = MakeRunFolder()
+        Sqlite(Path.Combine(strRoot, "Msta", "MstHinE.mdb"),
+               "INSERT INTO MstHin0New (Hinban, MainPN) VALUES ('ZZ-9','MM-1'),('AA-0','ZZ-9');")
+        OnUi(Sub()
+                 PointIni(EFanplanSub03.basFanPlanning.gIni, strRoot)
+                 Assert.Equal("MM-1", EFanplanSub03.basSetData.GetMainPN("ZZ-9"))
+                 EFanplanSub03.basFanPlanning.gcnMstDatabase.Close()
+             End Sub)
+    End Sub
+
+    ''' <summary>SELECT TOP n (013's test of whether a project table has rows): an empty table and a filled one.</summary>
+    <Fact>
+    Public Sub Jet_Top_013TableHasRows()
+        Dim strRoot As String = MakeRunFolder()
+        HandOver(strRoot, "T1")
+        Sqlite(Path.Combine(strRoot, "Work", "T1", "EFanPlan.mdb"), "INSERT INTO tblBuzai (RoomID, HinbanB) VALUES (1, 'DU-100');")
+        OnUi(Sub()
+                 PointIni(EFanplanSub03.basFanPlanning.gIni, strRoot)
+                 EFanplanSub03.basCommon.OpenKenDB("T1", Path.Combine(strRoot, "Work"))
+                 Dim mi = GetType(EFanplanSub03.frmMitu).GetMethod("MituDbTableHasRows", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                 Dim f As New EFanplanSub03.frmMitu
+                 Assert.True(CBool(mi.Invoke(f, {"tblBuzai", "HinbanB"})))
+                 Assert.False(CBool(mi.Invoke(f, {"tblHinban", "Hinban"})))
+                 EFanplanSub03.basFanPlanning.gcnDatabase.Close()
+             End Sub)
+    End Sub
+
     ''' <summary>
     ''' Grid: 002's project list (frmBukken) counts its header as fixed row 0 of Rows, fills rows 1.. from the
     ''' projects and sorts them newest first with Cols(EditDate).Sort + Sort(UseColSort).
