@@ -22,13 +22,13 @@ Partial Class frmHinban
 		Me.optGarari_0 = New System.Windows.Forms.RadioButton
 		Me.lblGarari = New System.Windows.Forms.Label
 		Me.cboZaisitu = New System.Windows.Forms.ComboBox
-		Me.chkKikiListCalrolia = New System.Windows.Forms.CheckBox
+		Me.chkKikiListPes = New System.Windows.Forms.CheckBox
 		Me.cboFYVB = New System.Windows.Forms.ComboBox
 		Me.lblFYVB = New System.Windows.Forms.Label
 		Me.fraKiki = New System.Windows.Forms.GroupBox
 		Me.chkSeisanFlg2 = New System.Windows.Forms.CheckBox
 		Me.chkSeisanFlg = New System.Windows.Forms.CheckBox
-		Me.chkKikiListCalroliaHood = New System.Windows.Forms.CheckBox
+		Me.chkKikiListPesHood = New System.Windows.Forms.CheckBox
 		Me.cmdSelect_1 = New System.Windows.Forms.Button
 		Me.flexKiki = New C1.Win.C1FlexGrid.C1FlexGrid
 		Me.flexHinbanDummy = New C1.Win.C1FlexGrid.C1FlexGrid
@@ -206,7 +206,7 @@ Partial Class frmHinban
 		Me.fraStatic.Controls.Add(Me.gboxGarari)
 		Me.fraStatic.Controls.Add(Me.lblGarari)
 		Me.fraStatic.Controls.Add(Me.cboZaisitu)
-		Me.fraStatic.Controls.Add(Me.chkKikiListCalrolia)
+		Me.fraStatic.Controls.Add(Me.chkKikiListPes)
 		Me.fraStatic.Controls.Add(Me.cboFYVB)
 		Me.fraStatic.Controls.Add(Me.lblFYVB)
 		Me.fraStatic.Controls.Add(Me.fraKiki)
@@ -394,20 +394,20 @@ Partial Class frmHinban
 		Me.cboZaisitu.Size = New System.Drawing.Size(140, 20)
 		Me.cboZaisitu.TabIndex = 114
 		'
-		'chkKikiListCalrolia
+		'chkKikiListPes
 		'
-		Me.chkKikiListCalrolia.AutoSize = True
-		Me.chkKikiListCalrolia.BackColor = System.Drawing.Color.Transparent
-		Me.chkKikiListCalrolia.Cursor = System.Windows.Forms.Cursors.Default
-		Me.chkKikiListCalrolia.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.chkKikiListCalrolia.Location = New System.Drawing.Point(545, 38)
-		Me.chkKikiListCalrolia.Name = "chkKikiListCalrolia"
-		Me.chkKikiListCalrolia.RightToLeft = System.Windows.Forms.RightToLeft.No
-		Me.chkKikiListCalrolia.Size = New System.Drawing.Size(124, 16)
-		Me.chkKikiListCalrolia.TabIndex = 113
-		Me.chkKikiListCalrolia.Text = "PES標準リストに戻す"
-		Me.chkKikiListCalrolia.UseVisualStyleBackColor = False
-		Me.chkKikiListCalrolia.Visible = False
+		Me.chkKikiListPes.AutoSize = True
+		Me.chkKikiListPes.BackColor = System.Drawing.Color.Transparent
+		Me.chkKikiListPes.Cursor = System.Windows.Forms.Cursors.Default
+		Me.chkKikiListPes.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.chkKikiListPes.Location = New System.Drawing.Point(545, 38)
+		Me.chkKikiListPes.Name = "chkKikiListPes"
+		Me.chkKikiListPes.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.chkKikiListPes.Size = New System.Drawing.Size(124, 16)
+		Me.chkKikiListPes.TabIndex = 113
+		Me.chkKikiListPes.Text = "PES標準リストに戻す"
+		Me.chkKikiListPes.UseVisualStyleBackColor = False
+		Me.chkKikiListPes.Visible = False
 		'
 		'cboFYVB
 		'
@@ -440,7 +440,7 @@ Partial Class frmHinban
 		Me.fraKiki.BackgroundImage = My.Resources.Resources.BackBaigeLight
 		Me.fraKiki.Controls.Add(Me.chkSeisanFlg2)
 		Me.fraKiki.Controls.Add(Me.chkSeisanFlg)
-		Me.fraKiki.Controls.Add(Me.chkKikiListCalroliaHood)
+		Me.fraKiki.Controls.Add(Me.chkKikiListPesHood)
 		Me.fraKiki.Controls.Add(Me.cmdSelect_1)
 		Me.fraKiki.Controls.Add(Me.flexKiki)
 		Me.fraKiki.Controls.Add(Me.flexHinbanDummy)
@@ -485,20 +485,20 @@ Partial Class frmHinban
 		Me.chkSeisanFlg.Text = "生産終了品を除外する"
 		Me.chkSeisanFlg.UseVisualStyleBackColor = False
 		'
-		'chkKikiListCalroliaHood
+		'chkKikiListPesHood
 		'
-		Me.chkKikiListCalroliaHood.AutoSize = True
-		Me.chkKikiListCalroliaHood.BackColor = System.Drawing.Color.Transparent
-		Me.chkKikiListCalroliaHood.Cursor = System.Windows.Forms.Cursors.Default
-		Me.chkKikiListCalroliaHood.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.chkKikiListCalroliaHood.Location = New System.Drawing.Point(480, 169)
-		Me.chkKikiListCalroliaHood.Name = "chkKikiListCalroliaHood"
-		Me.chkKikiListCalroliaHood.RightToLeft = System.Windows.Forms.RightToLeft.No
-		Me.chkKikiListCalroliaHood.Size = New System.Drawing.Size(124, 16)
-		Me.chkKikiListCalroliaHood.TabIndex = 114
-		Me.chkKikiListCalroliaHood.Text = "PES標準リストに戻す"
-		Me.chkKikiListCalroliaHood.UseVisualStyleBackColor = False
-		Me.chkKikiListCalroliaHood.Visible = False
+		Me.chkKikiListPesHood.AutoSize = True
+		Me.chkKikiListPesHood.BackColor = System.Drawing.Color.Transparent
+		Me.chkKikiListPesHood.Cursor = System.Windows.Forms.Cursors.Default
+		Me.chkKikiListPesHood.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.chkKikiListPesHood.Location = New System.Drawing.Point(480, 169)
+		Me.chkKikiListPesHood.Name = "chkKikiListPesHood"
+		Me.chkKikiListPesHood.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.chkKikiListPesHood.Size = New System.Drawing.Size(124, 16)
+		Me.chkKikiListPesHood.TabIndex = 114
+		Me.chkKikiListPesHood.Text = "PES標準リストに戻す"
+		Me.chkKikiListPesHood.UseVisualStyleBackColor = False
+		Me.chkKikiListPesHood.Visible = False
 		'
 		'cmdSelect_1
 		'

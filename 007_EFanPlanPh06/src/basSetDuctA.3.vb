@@ -4,6 +4,11 @@ Option Explicit On
 Imports C1.Win.C1FlexGrid
 
 Partial Module basSetDuctA
+    ' tblBuzaiK 等の Syu（局所換気の種別）。値はどのファイルにもなく、個別=1、局所=2 と当てたもの
+    Public Enum enumShubetu As Short
+        Kobetu = 1
+        Kyokusyo = 2
+    End Enum
     '**********************************************************************
     '*  機能1:本体リストデータ読込み
     '**********************************************************************

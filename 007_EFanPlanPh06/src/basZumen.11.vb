@@ -2,7 +2,6 @@ Option Strict Off
 Option Explicit On
 Partial Module basZumen
 
-    Public Const LR_LOADFROMFILE As Integer = 16
 
     '''**********************************************************************************
     ''' <summary>

@@ -5,31 +5,7 @@ Imports VB = Microsoft.VisualBasic
 
 Partial Module basZumen
 	
-	''' <summary>
-	''' Two Integer fields match the layout of a Win32 POINT, which GDI calls receive by reference.
-	''' </summary>
-	Structure POINTAPI
-        Dim X As Integer
-        Dim Y As Integer
-	End Structure
 
-    'ベースライン
-    Structure BaseLINE_DATA
-        Dim Base_X As Integer
-        Dim Base_Y As Integer
-        Dim SW As Short
-        Dim ZumenID As Integer
-
-        Dim StartPointX As Single
-        Dim StartPointY As Single
-        Dim mousefl_X As Single
-        Dim mousefl_Y As Single
-
-        Dim Zenmenid As Integer                          '前面風路描画用
-
-        Dim HozyoSW As Integer                           '補助線を描く
-        Dim HozyoPit As Short                            '補助線の間隔
-    End Structure
 
 
     Sub LEAD_Paint()

@@ -33,7 +33,7 @@ Partial Module basZumen
             ' original Count.
             For i = 1 To mcolZukeis.Count
                 objZumen = mcolZukeis(j)
-                If objZumen.intType = zktBackground Then mcolZukeis.Remove(j)
+                If objZumen.intType = Zukei.ZukeiType.zktBackground Then mcolZukeis.Remove(j)
             Next
 
         End If
@@ -49,7 +49,7 @@ Partial Module basZumen
 
                 '背景
                 objZumen = New Zukei
-                objZumen.intType = zktBackground
+                objZumen.intType = Zukei.ZukeiType.zktBackground
                 objZumen.strStrings = gdbRD("Strings").ToString
                 objZumen.lngValue1 = gdbRD("Value1").ToString
                 objZumen.lngValue2 = gdbRD("Value2").ToString
@@ -113,124 +113,124 @@ Partial Module basZumen
                 strZukeiType = gdbRD("ZukeiType").ToString
                 ' A ZukeiType not named here leaves intType as New Zukei set it.
                 If strZukeiType = "zktSymbolFan" Then
-                    objZumen.intType = zktSymbolFan
+                    objZumen.intType = Zukei.ZukeiType.zktSymbolFan
                 ElseIf strZukeiType = "zktSymbolFan2" Then
-                    objZumen.intType = zktSymbolFan2
+                    objZumen.intType = Zukei.ZukeiType.zktSymbolFan2
                 ElseIf strZukeiType = "zktSymbolFan3" Then
-                    objZumen.intType = zktSymbolFan3
+                    objZumen.intType = Zukei.ZukeiType.zktSymbolFan3
                 ElseIf strZukeiType = "zktSymbolFan4" Then
-                    objZumen.intType = zktSymbolFan4
+                    objZumen.intType = Zukei.ZukeiType.zktSymbolFan4
                 ElseIf strZukeiType = "zktSymbolFan5" Then
-                    objZumen.intType = zktSymbolFan5
+                    objZumen.intType = Zukei.ZukeiType.zktSymbolFan5
                 ElseIf strZukeiType = "zktSymbolFan6" Then
-                    objZumen.intType = zktSymbolFan6
+                    objZumen.intType = Zukei.ZukeiType.zktSymbolFan6
                 ElseIf strZukeiType = "zktSymbolFan7" Then
-                    objZumen.intType = zktSymbolFan7
+                    objZumen.intType = Zukei.ZukeiType.zktSymbolFan7
                 ElseIf strZukeiType = "zktSymbolFan8" Then
-                    objZumen.intType = zktSymbolFan8
+                    objZumen.intType = Zukei.ZukeiType.zktSymbolFan8
                 ElseIf strZukeiType = "zktSymbolFan9" Then
-                    objZumen.intType = zktSymbolFan9
+                    objZumen.intType = Zukei.ZukeiType.zktSymbolFan9
                 ElseIf strZukeiType = "zktSymbolVent0" Then
-                    objZumen.intType = zktSymbolVent0
+                    objZumen.intType = Zukei.ZukeiType.zktSymbolVent0
                 ElseIf strZukeiType = "zktSymbolVent1" Then
-                    objZumen.intType = zktSymbolVent1
+                    objZumen.intType = Zukei.ZukeiType.zktSymbolVent1
                 ElseIf strZukeiType = "zktSymbolVent2" Then
-                    objZumen.intType = zktSymbolVent2
+                    objZumen.intType = Zukei.ZukeiType.zktSymbolVent2
                 ElseIf strZukeiType = "zktLabel" Then
-                    objZumen.intType = zktLabel
+                    objZumen.intType = Zukei.ZukeiType.zktLabel
                 ElseIf strZukeiType = "zktBox" Then
-                    objZumen.intType = zktBox
+                    objZumen.intType = Zukei.ZukeiType.zktBox
                 ElseIf strZukeiType = "zktFillBox" Then
-                    objZumen.intType = zktFillBox
+                    objZumen.intType = Zukei.ZukeiType.zktFillBox
                 ElseIf strZukeiType = "zktBoxNonArea" Then
-                    objZumen.intType = zktBoxNonArea
+                    objZumen.intType = Zukei.ZukeiType.zktBoxNonArea
                 ElseIf strZukeiType = "zktFillBoxRange" Then
-                    objZumen.intType = zktFillBoxRange
+                    objZumen.intType = Zukei.ZukeiType.zktFillBoxRange
                 ElseIf strZukeiType = "zktFillBoxGril" Then 'グリル　第１章追加
-                    objZumen.intType = zktFillBoxGril
+                    objZumen.intType = Zukei.ZukeiType.zktFillBoxGril
                 ElseIf strZukeiType = "zktFillBoxNetu" Then
-                    objZumen.intType = zktFillBoxNetu
+                    objZumen.intType = Zukei.ZukeiType.zktFillBoxNetu
                 ElseIf strZukeiType = "zktFillBoxQhi" Then
-                    objZumen.intType = zktFillBoxQhi
+                    objZumen.intType = Zukei.ZukeiType.zktFillBoxQhi
                 ElseIf strZukeiType = "zktLine" Then
-                    objZumen.intType = zktLine
+                    objZumen.intType = Zukei.ZukeiType.zktLine
                 ElseIf strZukeiType = "zktPicture" Then
-                    objZumen.intType = zktPicture
+                    objZumen.intType = Zukei.ZukeiType.zktPicture
 
                     '2014/10/21
                     objZumen.leadLoad = frmMain.leadSub
 
                 ElseIf strZukeiType = "zktText" Then
-                    objZumen.intType = zktText
+                    objZumen.intType = Zukei.ZukeiType.zktText
                 ElseIf strZukeiType = "zktSymbolMainUnit" Then
-                    objZumen.intType = zktSymbolMainUnit
+                    objZumen.intType = Zukei.ZukeiType.zktSymbolMainUnit
                 ElseIf strZukeiType = "zktSymbolMainUnit2" Then
-                    objZumen.intType = zktSymbolMainUnit2
+                    objZumen.intType = Zukei.ZukeiType.zktSymbolMainUnit2
                 ElseIf strZukeiType = "zktSymbolJUnit" Then
-                    objZumen.intType = zktSymbolJUnit
+                    objZumen.intType = Zukei.ZukeiType.zktSymbolJUnit
                 ElseIf strZukeiType = "zktSymbolHoodSp" Then
-                    objZumen.intType = zktSymbolHoodSp
+                    objZumen.intType = Zukei.ZukeiType.zktSymbolHoodSp
                 ElseIf strZukeiType = "zktSymbolHoodEx" Then
-                    objZumen.intType = zktSymbolHoodEx
+                    objZumen.intType = Zukei.ZukeiType.zktSymbolHoodEx
                 ElseIf strZukeiType = "zktSymbolVentBox" Then
-                    objZumen.intType = zktSymbolVentBox
+                    objZumen.intType = Zukei.ZukeiType.zktSymbolVentBox
                 ElseIf strZukeiType = "zktSymbolYKan" Then
-                    objZumen.intType = zktSymbolYKan
+                    objZumen.intType = Zukei.ZukeiType.zktSymbolYKan
                 ElseIf strZukeiType = "zktSymbolTYKan" Then
-                    objZumen.intType = zktSymbolTYKan
+                    objZumen.intType = Zukei.ZukeiType.zktSymbolTYKan
                 ElseIf strZukeiType = "zktSymbolKKan" Then
-                    objZumen.intType = zktSymbolKKan
+                    objZumen.intType = Zukei.ZukeiType.zktSymbolKKan
                 ElseIf strZukeiType = "zktSymbolFloorConnO" Then
                     objZumen.intType = zktSymbolFloorConnO
                 ElseIf strZukeiType = "zktSymbolFloorConnI" Then
                     objZumen.intType = zktSymbolFloorConnI
                 ElseIf strZukeiType = "zktSymbolAirOut" Then
-                    objZumen.intType = zktSymbolAirOut
+                    objZumen.intType = Zukei.ZukeiType.zktSymbolAirOut
                 ElseIf strZukeiType = "zktSymbolAirIn" Then
-                    objZumen.intType = zktSymbolAirIn
+                    objZumen.intType = Zukei.ZukeiType.zktSymbolAirIn
                 ElseIf strZukeiType = "zktSymbolAirOut2" Then
-                    objZumen.intType = zktSymbolAirOut2
+                    objZumen.intType = Zukei.ZukeiType.zktSymbolAirOut2
                 ElseIf strZukeiType = "zktSymbolAirIn2" Then
-                    objZumen.intType = zktSymbolAirIn2
+                    objZumen.intType = Zukei.ZukeiType.zktSymbolAirIn2
                 ElseIf strZukeiType = "zktSymbolAirOut3" Then
-                    objZumen.intType = zktSymbolAirOut3
+                    objZumen.intType = Zukei.ZukeiType.zktSymbolAirOut3
                 ElseIf strZukeiType = "zktSymbolAirIn3" Then
-                    objZumen.intType = zktSymbolAirIn3
+                    objZumen.intType = Zukei.ZukeiType.zktSymbolAirIn3
                 ElseIf strZukeiType = "zktSymbolChanber" Then
-                    objZumen.intType = zktSymbolChanber
+                    objZumen.intType = Zukei.ZukeiType.zktSymbolChanber
                 ElseIf strZukeiType = "zktBezier" Then
-                    objZumen.intType = zktBezier
+                    objZumen.intType = Zukei.ZukeiType.zktBezier
                 ElseIf strZukeiType = "zktRangeArea" Then
-                    objZumen.intType = zktRangeArea
+                    objZumen.intType = Zukei.ZukeiType.zktRangeArea
                 ElseIf strZukeiType = "zktRatio" Then
-                    objZumen.intType = zktRatio
+                    objZumen.intType = Zukei.ZukeiType.zktRatio
                 ElseIf strZukeiType = "zktBezier3" Then
-                    objZumen.intType = zktBezier3
+                    objZumen.intType = Zukei.ZukeiType.zktBezier3
                 ElseIf strZukeiType = "zktSymbolDuctConn" Then
-                    objZumen.intType = zktSymbolDuctConn
+                    objZumen.intType = Zukei.ZukeiType.zktSymbolDuctConn
                 ElseIf strZukeiType = "zktSymbolDamper" Then
-                    objZumen.intType = zktSymbolDamper
+                    objZumen.intType = Zukei.ZukeiType.zktSymbolDamper
                 ElseIf strZukeiType = "zktSymbolNano" Then
-                    objZumen.intType = zktSymbolNano
+                    objZumen.intType = Zukei.ZukeiType.zktSymbolNano
                 ElseIf strZukeiType = "zktSymbolAirOutVHS" Then
-                    objZumen.intType = zktSymbolAirOutVHS
+                    objZumen.intType = Zukei.ZukeiType.zktSymbolAirOutVHS
                 ElseIf strZukeiType = "zktSymbolAirInVHS" Then
-                    objZumen.intType = zktSymbolAirInVHS
+                    objZumen.intType = Zukei.ZukeiType.zktSymbolAirInVHS
                 ElseIf strZukeiType = "zktSymbolAirInKitch" Then
                     objZumen.intType = zktSymbolAirInKitch
                 ElseIf strZukeiType = "zktSymbolSensor" Then
-                    objZumen.intType = zktSymbolSensor
+                    objZumen.intType = Zukei.ZukeiType.zktSymbolSensor
                 ElseIf strZukeiType = "zktSymbolSBox" Then
-                    objZumen.intType = zktSymbolSBox
+                    objZumen.intType = Zukei.ZukeiType.zktSymbolSBox
                 ElseIf strZukeiType = "zktSymbolOutdoorUnit" Then
-                    objZumen.intType = zktSymbolOutdoorUnit
+                    objZumen.intType = Zukei.ZukeiType.zktSymbolOutdoorUnit
                 ElseIf strZukeiType = "zktSymbolRoofUnit" Then
-                    objZumen.intType = zktSymbolRoofUnit
+                    objZumen.intType = Zukei.ZukeiType.zktSymbolRoofUnit
                 ElseIf strZukeiType = "zktSymbolPACUnit" Then
-                    objZumen.intType = zktSymbolPACUnit
+                    objZumen.intType = Zukei.ZukeiType.zktSymbolPACUnit
 
                 ElseIf strZukeiType = "zktSymbolFloorConnV" Then
-                    objZumen.intType = zktSymbolFloorConnV
+                    objZumen.intType = Zukei.ZukeiType.zktSymbolFloorConnV
                 End If
                 If Trim(gdbRD("Strings").ToString) = "" Then
                     objZumen.strStrings = ""
@@ -266,17 +266,17 @@ Partial Module basZumen
                 ' These colours apply only when ColorCodeName is empty. A stored colour always
                 ' wins.
                 Select Case objZumen.intType
-                    Case zktSymbolYKan
+                    Case Zukei.ZukeiType.zktSymbolYKan
                         If objZumen.strColorCodeName = "" Then objZumen.strColorCodeName = "Yellow"
-                    Case zktSymbolTYKan
+                    Case Zukei.ZukeiType.zktSymbolTYKan
                         If objZumen.strColorCodeName = "" Then objZumen.strColorCodeName = "Yellow"
-                    Case zktSymbolChanber
+                    Case Zukei.ZukeiType.zktSymbolChanber
                         If objZumen.strColorCodeName = "" Then objZumen.strColorCodeName = "Cyan"
                     Case zktSymbolFloorConnO
                         If objZumen.strColorCodeName = "" Then objZumen.strColorCodeName = "Purple"
                     Case zktSymbolFloorConnI
                         If objZumen.strColorCodeName = "" Then objZumen.strColorCodeName = "Purple"
-                    Case zktSymbolFloorConnV
+                    Case Zukei.ZukeiType.zktSymbolFloorConnV
                         If objZumen.strColorCodeName = "" Then objZumen.strColorCodeName = "Purple"
                 End Select
                 objZumen.KigouMove = gdbRD("KigouMove").ToString
@@ -286,9 +286,9 @@ Partial Module basZumen
                 If objZumen.Scale_S = 0 Then objZumen.Scale_S = 1.0#
                 ' Range-area and ratio rows are never added to colZukeis. They still go through
                 ' the updates below, and those results are dropped when objZumen is released.
-                If objZumen.intType = zktRangeArea Then
+                If objZumen.intType = Zukei.ZukeiType.zktRangeArea Then
                     '調整区域は書かない
-                ElseIf objZumen.intType = zktRatio Then
+                ElseIf objZumen.intType = Zukei.ZukeiType.zktRatio Then
                     ' A ratio row only sets the ratio box with three decimals, for example 0.5
                     ' shows as 0.500. A stored 0 was already raised to 1.0, so it shows 1.000.
                     frmMain.txtRatio.Text = Format(objZumen.sngValue9, "0.000")
@@ -383,7 +383,7 @@ Partial Module basZumen
                             objZumen.strStrings = objZumen.strStrings & ","
                         End If
                     Next
-                ElseIf objZumen.intType = zktBezier Then
+                ElseIf objZumen.intType = Zukei.ZukeiType.zktBezier Then
                     ' Old curve codes in field 7 are remapped as Y1 to W0, Y0 to X2, Y2 to X3 and
                     ' Y3 to X4. Any other code stays, but Strings is rebuilt anyway.
                     strZukeiType = strArray(7)
@@ -404,7 +404,7 @@ Partial Module basZumen
                             objZumen.strStrings = objZumen.strStrings & ","
                         End If
                     Next
-                ElseIf objZumen.intType = zktSymbolSensor Then
+                ElseIf objZumen.intType = Zukei.ZukeiType.zktSymbolSensor Then
                     ' The old sensor label is replaced by W in both field 1 and strKigou, so the
                     ' two stay in step.
                     If strArray(1) = "ｾﾝｻｰ" Then
@@ -421,7 +421,7 @@ Partial Module basZumen
                     If objZumen.strKigou = "ｾﾝｻｰ" Then
                         objZumen.strKigou = "W"
                     End If
-                ElseIf objZumen.intType = zktSymbolOutdoorUnit Then
+                ElseIf objZumen.intType = Zukei.ZukeiType.zktSymbolOutdoorUnit Then
                     ' The comparison is case-sensitive, so an outdoor unit stored with an
                     ' upper-case W is still rewritten to lower-case w.
                     If strArray(1) <> "w" Then

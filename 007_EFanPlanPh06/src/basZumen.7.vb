@@ -11,7 +11,7 @@ Partial Module basZumen
         Dim ActiveDoc As Short
         Dim intIdx As Short
         ActiveDoc = frmMain.TabControl.SelectedIndex
-        With frmMain.leadMain.Item(ActiveDoc)
+        With frmMain.leadMain(ActiveDoc)
             ' Nothing is pasted while mcintRangeMode is 1.
             If mcintRangeMode <> 1 Then
                 Call ChangeMode(0)

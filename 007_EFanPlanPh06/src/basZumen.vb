@@ -50,27 +50,75 @@ Partial Module basZumen
     ''' Every handle and pointer in these declarations is a 32-bit Integer, so they match the native
     ''' signatures only when the process runs as 32-bit.
     ''' </summary>
-    Public Declare Function SetROP2 Lib "gdi32" (ByVal hdc As Integer, ByVal nDrawMode As Integer) As Integer
 
+    Public Function SelectObject(ByVal hdc As Integer, ByVal hObject As Integer) As Integer
+        Return WinApi.Gdi32.SelectObject(hdc, hObject)
+    End Function
+    Public Function CreatePen(ByVal nPenStyle As Integer, ByVal nWidth As Integer, ByVal crColor As Integer) As Integer
+        Return WinApi.Gdi32.CreatePen(nPenStyle, nWidth, crColor)
+    End Function
+    Public Function CreateSolidBrush(ByVal crColor As Integer) As Integer
+        Return WinApi.Gdi32.CreateSolidBrush(crColor)
+    End Function
+    Public Function DeleteObject(ByVal hObject As Integer) As Integer
+        Return WinApi.Gdi32.DeleteObject(hObject)
+    End Function
+    Public Function GetDeviceCaps(ByVal hdc As Integer, ByVal nIndex As Integer) As Integer
+        Return WinApi.Gdi32.GetDeviceCaps(hdc, nIndex)
+    End Function
+    Public Function SetBkMode(ByVal hdc As Integer, ByVal nBkMode As Integer) As Integer
+        Return WinApi.Gdi32.SetBkMode(hdc, nBkMode)
+    End Function
+    Public Function MoveToEx(ByVal hdc As Integer, ByVal X As Integer, ByVal Y As Integer, ByRef lpPoint As POINTAPI) As Integer
+        Return WinApi.Gdi32.MoveToEx(hdc, X, Y, lpPoint)
+    End Function
+    Public Function LineTo(ByVal hdc As Integer, ByVal X As Integer, ByVal Y As Integer) As Integer
+        Return WinApi.Gdi32.LineTo(hdc, X, Y)
+    End Function
+    Public Function Ellipse(ByVal hdc As Integer, ByVal X1 As Integer, ByVal Y1 As Integer, ByVal X2 As Integer, ByVal Y2 As Integer) As Integer
+        Return WinApi.Gdi32.Ellipse(hdc, X1, Y1, X2, Y2)
+    End Function
+    Public Function Polygon(ByVal hdc As Integer, ByRef lpPoint As POINTAPI, ByVal nCount As Integer) As Integer
+        Return WinApi.Gdi32.Polygon(hdc, lpPoint, nCount)
+    End Function
+    Public Function Pie(ByVal hdc As Integer, ByVal X1 As Integer, ByVal Y1 As Integer, ByVal X2 As Integer, ByVal Y2 As Integer, ByVal X3 As Integer, ByVal Y3 As Integer, ByVal X4 As Integer, ByVal Y4 As Integer) As Integer
+        Return WinApi.Gdi32.Pie(hdc, X1, Y1, X2, Y2, X3, Y3, X4, Y4)
+    End Function
+    Public Function PolyBezier(ByVal hdc As Integer, ByRef lppt As POINTAPI, ByVal cPoints As Integer) As Integer
+        Return WinApi.Gdi32.PolyBezier(hdc, lppt, cPoints)
+    End Function
+    Public Function PolyDraw(ByVal hDC As Integer, ByRef lppt As POINTAPI, ByRef Types As Byte, ByVal cPoints As Integer) As Long
+        Return WinApi.Gdi32.PolyDraw(hDC, lppt, Types, cPoints)
+    End Function
+    Public Function SetBkColor(ByVal hdc As Integer, ByVal crColor As Integer) As Integer
+        Return WinApi.Gdi32.SetBkColor(hdc, crColor)
+    End Function
+    Public Function FillRect(ByVal hdc As Integer, ByRef lpRect As RECT, ByVal hBrush As Integer) As Integer
+        Return WinApi.Gdi32.FillRect(hdc, lpRect, hBrush)
+    End Function
+    Public Function CreateFont(ByVal H As Integer, ByVal W As Integer, ByVal E As Integer, ByVal O As Integer, ByVal p4 As Integer, ByVal i As Integer, ByVal u As Integer, ByVal S As Integer, ByVal c As Integer, ByVal OP As Integer, ByVal CP As Integer, ByVal Q As Integer, ByVal PAF As Integer, ByVal F As String) As Integer
+        Return WinApi.Gdi32.CreateFont(H, W, E, O, p4, i, u, S, c, OP, CP, Q, PAF, F)
+    End Function
+    '論理ペン（GDI の LOGPEN と同じ並び）
+    Public Structure LOGPEN
+        Dim lopnStyle As Integer
+        Dim lopnWidth As POINTAPI
+        Dim lopnColor As Integer
+    End Structure
     Public Declare Function GetROP2 Lib "gdi32" (ByVal hdc As Integer) As Integer
 
     ''' <summary>
     ''' Pens, brushes and fonts created here must be deselected from the DC and then released with
     ''' DeleteObject, or GDI handles accumulate.
     ''' </summary>
-    Public Declare Function CreatePen Lib "gdi32" (ByVal nPenStyle As Integer, ByVal nWidth As Integer, ByVal crColor As Integer) As Integer
 
-    Public Declare Function CreateSolidBrush Lib "gdi32" (ByVal crColor As Integer) As Integer
 
-    Public Declare Function CreateHatchBrush Lib "gdi32" (ByVal nIndex As Integer, ByVal crColor As Integer) As Integer
 
     ''' <summary>
     ''' Returns the previously selected object of the same kind, which should be selected back
     ''' before the created one is deleted.
     ''' </summary>
-    Public Declare Function SelectObject Lib "gdi32" (ByVal hdc As Integer, ByVal hObject As Integer) As Integer
 
-    Public Declare Function DeleteObject Lib "gdi32" (ByVal hObject As Integer) As Integer
 
     '2014/12/09 AP52 追加 start
     'ISSUE-638   2015.01.16  start
@@ -85,32 +133,16 @@ Partial Module basZumen
 
     Public Declare Function StretchBlt Lib "gdi32" (ByVal hdc As Integer, ByVal X As Integer, ByVal Y As Integer, ByVal nWidth As Integer, ByVal nHeight As Integer, ByVal hSrcDC As Integer, ByVal xSrc As Integer, ByVal ySrc As Integer, ByVal nSrcWidth As Integer, ByVal nSrcHeight As Integer, ByVal dwRop As Integer) As Integer
 
-    Public Declare Function BitBlt Lib "gdi32" (ByVal hDestDC As Integer, ByVal X As Integer, ByVal Y As Integer, ByVal nWidth As Integer, ByVal nHeight As Integer, ByVal hSrcDC As Integer, ByVal xSrc As Integer, ByVal ySrc As Integer, ByVal dwRop As Integer) As Integer
     'ISSUE-638   2015.01.16  end
-    Public Declare Function GetDeviceCaps Lib "gdi32" (ByVal hdc As Integer, ByVal nIndex As Integer) As Integer
-    Public Declare Function SetBkMode Lib "gdi32" (ByVal hdc As Integer, ByVal nBkMode As Integer) As Integer
-    Public Declare Function SetBkColor Lib "gdi32" (ByVal hdc As Integer, ByVal crColor As Integer) As Integer
-    Public Declare Function MoveToEx Lib "gdi32" (ByVal hdc As Integer, ByVal X As Integer, ByVal Y As Integer, ByRef lpPoint As POINTAPI) As Integer
-    Public Declare Function LineTo Lib "gdi32" (ByVal hdc As Integer, ByVal X As Integer, ByVal Y As Integer) As Integer
     Public Declare Function Arc Lib "gdi32" (ByVal hdc As Integer, ByVal X1 As Integer, ByVal Y1 As Integer, ByVal X2 As Integer, ByVal Y2 As Integer, ByVal X3 As Integer, ByVal Y3 As Integer, ByVal X4 As Integer, ByVal Y4 As Integer) As Integer
-    Public Declare Function Ellipse Lib "gdi32" (ByVal hdc As Integer, ByVal X1 As Integer, ByVal Y1 As Integer, ByVal X2 As Integer, ByVal Y2 As Integer) As Integer
-    Public Declare Function Polygon Lib "gdi32" (ByVal hdc As Integer, ByRef lpPoint As POINTAPI, ByVal nCount As Integer) As Integer
-    Public Declare Function Rectangle Lib "gdi32" (ByVal hdc As Integer, ByVal X1 As Integer, ByVal Y1 As Integer, ByVal X2 As Integer, ByVal Y2 As Integer) As Integer
-    Public Declare Function FillRect Lib "user32" (ByVal hdc As Integer, ByRef lpRect As RECT, ByVal hBrush As Integer) As Integer
-    Public Declare Function Pie Lib "gdi32" (ByVal hdc As Integer, ByVal X1 As Integer, ByVal Y1 As Integer, ByVal X2 As Integer, ByVal Y2 As Integer, ByVal X3 As Integer, ByVal Y3 As Integer, ByVal X4 As Integer, ByVal Y4 As Integer) As Integer
     ''' <summary>
     ''' cPoints must be 3n + 1: a start point plus three points per curve segment.
     ''' </summary>
-    Public Declare Function PolyBezier Lib "gdi32" (ByVal hdc As Integer, ByRef lppt As POINTAPI, ByVal cPoints As Integer) As Integer
-    Public Declare Function PolyDraw Lib "gdi32" (ByVal hDC As Integer, ByRef lppt As POINTAPI, ByRef Types As Byte, ByVal cPoints As Integer) As Long
 
-    Private Declare Auto Function TextOutW Lib "gdi32" Alias "TextOutW" (ByVal hdc As Integer, ByVal x As Integer, ByVal y As Integer, ByVal lpString As Integer, ByVal nCount As Integer) As Integer
     ''' <summary>
     ''' The fifth argument takes FW_REGULAR or FW_BOLD. F is the face name, passed as an ANSI string
     ''' through CreateFontA.
     ''' </summary>
-    Public Declare Function CreateFont Lib "gdi32" Alias "CreateFontA" (ByVal H As Integer, ByVal W As Integer, ByVal E As Integer, ByVal O As Integer, ByVal p4 As Integer, ByVal i As Integer, ByVal u As Integer, ByVal S As Integer, ByVal c As Integer, ByVal OP As Integer, ByVal CP As Integer, ByVal Q As Integer, ByVal PAF As Integer, ByVal F As String) As Integer
-    Public Declare Function SetTextColor Lib "gdi32" (ByVal hdc As Integer, ByVal crColor As Integer) As Integer
     Private Declare Function RoundRect Lib "gdi32" (ByVal hDC As Integer, ByVal Left As Integer, ByVal Top As Integer, ByVal Right As Integer, ByVal Bottom As Integer, ByVal Width As Integer, ByVal Height As Integer) As Integer
 
     Private Declare Function GetStockObject Lib "gdi32" (ByVal nIndex As Integer) As Integer
@@ -316,8 +348,6 @@ Partial Module basZumen
     '#3104段階修正
 
     Function TextOut(ByVal hdc As Integer, ByVal x As Integer, ByVal y As Integer, ByVal s As String, ByVal cbString As Long) As Long
-        Dim lptrStr As Integer
-        Dim handstr As System.Runtime.InteropServices.GCHandle
         Dim stLen As Integer
         Dim result As Integer
 
@@ -325,10 +355,7 @@ Partial Module basZumen
         ' matches the characters drawn. TextOutW takes that count in UTF-16 characters.
         s = RTrim(s)
         stLen = Len(s)
-        handstr = System.Runtime.InteropServices.GCHandle.Alloc(s, System.Runtime.InteropServices.GCHandleType.Pinned)
-        lptrStr = handstr.AddrOfPinnedObject.ToInt32
-        handstr.Free()
-        result = TextOutW(hdc, x, y, lptrStr, stLen)
+        result = TextOutW(hdc, x, y, s, stLen)
 
     End Function
     ''' <summary>

@@ -6,6 +6,20 @@ Imports System.Math
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
+    ' flexPoint の列（ChkSetuzoku 用）。値はどのファイルにもなく、basSetDuctA.PointIndex の列と、各列に入れる値
+    ' （START/END/P は記号、R/P は SR、相手の ID・SubNo、intCnt はチェック欄）から当てたもの。対応BZ の2列は PointIndex の後ろ。
+    Private Const clngBuzaiNo As Integer = PointIndex.BuzaiID
+    Private Const clngSubNo As Integer = PointIndex.SubNo
+    Private Const clngSyu As Integer = PointIndex.Kigou
+    Private Const clngKaiten As Integer = PointIndex.SR
+    Private Const clngDsize As Integer = PointIndex.Dsize
+    Private Const clngSakima As Integer = PointIndex.AiteID
+    Private Const clngSakimaSubNo As Integer = PointIndex.AiteSubNo
+    Private Const clngSakiZumenID As Integer = PointIndex.AiteKigou
+    Private Const clngBuzaiNo2 As Integer = PointIndex.Chk
+    Private Const clngTaiouBZ_BID As Integer = PointIndex.DsizeH + 1
+    Private Const clngTaiouBZ_CID As Integer = PointIndex.DsizeH + 2
+
     ''' <summary>
     ''' Checks one end of a drawn connection, given as part intBuzaiID and sub number intSubNo,
     ''' against the rows of flexPoint, and writes the outcome into that grid. Returns True when the

@@ -157,8 +157,8 @@ Partial Public Class frmMain
         intZumen = TabControl.SelectedIndex
 
         strPath = gIni.strWorkFolder & "\" & L_W.KanriNo & "\"
-        strFileName = Dir(strPath & Trim(FlexZumen(1, intZumen).Value))
-        gstrFileName = strPath & Trim(strFileName)
+        strFileName = Dir(strPath & Strings.Trim(FlexZumen(1, intZumen).Value))
+        gstrFileName = strPath & Strings.Trim(strFileName)
         ' The file is reloaded before every Intensity call, so each setting starts from the image
         ' as stored and repeated changes do not build on each other.
         leadMain(intZumen).Load(gstrFileName, 24, 1, 1)
@@ -193,8 +193,8 @@ Partial Public Class frmMain
         intZumen = TabControl.SelectedIndex
 
         strPath = gIni.strWorkFolder & "\" & L_W.KanriNo & "\"
-        strFileName = Dir(strPath & Trim(FlexZumen(1, intZumen).Value))
-        gstrFileName = strPath & Trim(strFileName)
+        strFileName = Dir(strPath & Strings.Trim(FlexZumen(1, intZumen).Value))
+        gstrFileName = strPath & Strings.Trim(strFileName)
         leadMain(intZumen).Load(gstrFileName, 24, 1, 1)
         strWkNouka = DispBackgroundUpDown.Value
         ' The up-down value is scaled by ten. For example, 75 gives 750, the same as list entry 1.

@@ -14,6 +14,17 @@ Imports ClsDef_ComPlan
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class frmPropA
     Inherits System.Windows.Forms.Form
+    ' 種類モード：品番の 2 つ目の区切りが H/A/G なら 0、F/E（フード）なら 1（frmPropA.2 のとおり）
+    Public Enum E_SyuruiMode As Short
+        DOWN_FLOR_MODE = 0
+        HOOD_MODE = 1
+        up_flor_MODE = 2
+    End Enum
+    ' 個別/全館：flexBuzai 25 列目が 2（全館）なら 1、ほかは 0（frmPropA.2 のとおり）
+    Public Enum E_KOBETU As Short
+        KOBETU_CHI = 0
+        KOBETU_NAI = 1
+    End Enum
 
     'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。
     <System.Diagnostics.DebuggerNonUserCode()> _

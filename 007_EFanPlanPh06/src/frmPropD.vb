@@ -1,6 +1,25 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class frmPropD
     Inherits System.Windows.Forms.Form
+    ' flexSetuzoku の列（frmPropKKan と同じ並び）
+    Public Enum SetuzokuIndex As Integer
+        RASA = 0
+        SubNo
+        Dsize
+        DsizeW
+        DsizeH
+        AiteDsize
+        AiteDsizeW
+        AiteDsizeH
+        Kaizyo
+        NonUse
+        BuzaiSubNo
+        AiteID
+        AiteSubNo
+        AiteKigou
+        X
+        Y
+    End Enum
 
     'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。
     <System.Diagnostics.DebuggerNonUserCode()> _

@@ -4,6 +4,31 @@ Option Explicit On
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class frmPropD_QC
     Inherits System.Windows.Forms.Form
+    ' frmMain.mintFanType の値。0（なし）だけがコードから分かり、ほかは当てたもの
+    Public Enum FanType As Short
+        [Nothing] = 0
+        [Default] = 1
+        Ran1 = 2
+    End Enum
+    ' flexSetuzoku の列（frmPropKKan と同じ並び）
+    Public Enum SetuzokuIndex As Integer
+        RASA = 0
+        SubNo
+        Dsize
+        DsizeW
+        DsizeH
+        AiteDsize
+        AiteDsizeW
+        AiteDsizeH
+        Kaizyo
+        NonUse
+        BuzaiSubNo
+        AiteID
+        AiteSubNo
+        AiteKigou
+        X
+        Y
+    End Enum
 
     'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。
     <System.Diagnostics.DebuggerNonUserCode()> _

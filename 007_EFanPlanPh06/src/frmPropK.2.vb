@@ -66,7 +66,7 @@ Partial Class frmPropK
             c1 = .Styles.Add("Gainsboro")
             c1.BackColor = Color.Gainsboro
             c1.DataType = Type.GetType("System.String")
-            c1.TextAlign = C1.Win.C1FlexGrid.TextAlignEnum.CenterCenter
+            c1.TextAlign = Global.C1.Win.C1FlexGrid.TextAlignEnum.CenterCenter
 
             ' Only cell (3,1), the 上下 row, gets the grey, string-typed, centred style.
             objCursor = .GetCellRange(3, 1, 3, 1)

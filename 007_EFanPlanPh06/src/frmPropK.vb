@@ -1,6 +1,36 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class frmPropK
     Inherits System.Windows.Forms.Form
+    ' flexSetuzoku の列（frmPropKKan と同じ並び）
+    Public Enum SetuzokuIndex As Integer
+        RASA = 0
+        SubNo
+        Dsize
+        DsizeW
+        DsizeH
+        AiteDsize
+        AiteDsizeW
+        AiteDsizeH
+        Kaizyo
+        NonUse
+        BuzaiSubNo
+        AiteID
+        AiteSubNo
+        AiteKigou
+        X
+        Y
+    End Enum
+    ' flexBoxSize の行と列（frmPropK.3 の書き込み位置のとおり）
+    Public Enum BoxSizeRow As Integer
+        Width = 1
+        Length = 2
+        Distance = 3
+    End Enum
+    Public Enum BoxSizeCol As Integer
+        A = 1
+        B = 2
+        C = 3
+    End Enum
 
     'Windows フォーム デザイナーで必要です。
     Private components As System.ComponentModel.IContainer

@@ -1041,12 +1041,12 @@ Partial Module basExcel
             End With
 
             With xlsSheet.PageSetup
-                .LeftMargin = xlApp.CentimetersToPoints(1.3)
-                .RightMargin = xlApp.CentimetersToPoints(1.3)
-                .TopMargin = xlApp.CentimetersToPoints(2.1)
-                .BottomMargin = xlApp.CentimetersToPoints(2.1)
-                .HeaderMargin = xlApp.CentimetersToPoints(1.3)
-                .FooterMargin = xlApp.CentimetersToPoints(1.3)
+                .LeftMargin = xlsApp.CentimetersToPoints(1.3)
+                .RightMargin = xlsApp.CentimetersToPoints(1.3)
+                .TopMargin = xlsApp.CentimetersToPoints(2.1)
+                .BottomMargin = xlsApp.CentimetersToPoints(2.1)
+                .HeaderMargin = xlsApp.CentimetersToPoints(1.3)
+                .FooterMargin = xlsApp.CentimetersToPoints(1.3)
             End With
 
             '開始セルを選択

@@ -1,0 +1,103 @@
+Option Strict Off
+Option Explicit On
+
+Partial Public Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    ' ダクト長の取り方（ProcessPageInPlanningStart で 0 と 1 に初期化し、ダクト長計算が使う）
+    Private mintDuctPosLen As Short
+    Private msngDuctLenB As Single
+
+    ''' <summary>
+    ''' 判定：接続・IAQ・Sブロックの各チェックを順に行い、最初の不合格で止める（各チェックがメッセージを出す）。
+    ''' 呼び出し側が mintMsgOn = 1 にして呼んだときは、全部合格で 0 に戻す（1 のままなら不合格）。
+    ''' </summary>
+    Private Sub cmdCheck_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCheck.Click
+        If Not chkConectAll() Then Exit Sub
+        If Not chkIAQConect() Then Exit Sub
+        If Not chkSBoxConect() Then Exit Sub
+        If mintMsgOn = 1 Then
+            mintMsgOn = 0
+        Else
+            MsgBox("判定ＯＫです。", MsgBoxStyle.OkOnly, "判定")
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' 詳細設定画面へ（cmdSyousai_0、PhaseNo 10、自動保存停止）／プランニング画面へ（cmdSyousai_1、PhaseNo 9、自動保存再開）。
+    ''' </summary>
+    Private Sub cmdSyousai_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSyousai_0.Click, cmdSyousai_1.Click
+        If sender Is cmdSyousai(0) Then
+            Panel_0.Visible = False
+            TabControl.Visible = False
+            tlbMain.Visible = False
+            Panel_1.Visible = True
+            PanelSyousai.Visible = True
+            PanelSyousai.Dock = DockStyle.Left
+            L_W.PhaseNo = 10
+            AutoSaveTimer.Stop()
+        Else
+            PanelSyousai.Visible = False
+            PanelKanki.Visible = False
+            Panel_1.Visible = False
+            Panel_0.Visible = True
+            TabControl.Visible = True
+            tlbMain.Visible = True
+            L_W.PhaseNo = 9
+            AutoSaveTimer.Start()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' 部材の付属テーブル（tblBuzaiYuatu/Qhi24/PAC、tblKouseiPAC、tblLocalKanki）を、グリッドの 1 行目以降で書き直す。
+    ''' 列は各 Index 列挙の名前と値（テーブルの列名と同じ）のとおり。
+    ''' </summary>
+    Private Function UpdateGridTable(ByVal strTable As String, ByRef objTarget As C1.Win.C1FlexGrid.C1FlexGrid, ByVal typIndex As Type) As Boolean
+        Dim strNames() As String = [Enum].GetNames(typIndex)
+        Dim intRow, i As Integer
+        UpdateGridTable = False
+        gcmd.Parameters.Clear()
+        gcmd.CommandText = "DELETE from " & strTable
+        gcmd.ExecuteNonQuery()
+        gcmd.CommandText = "INSERT INTO " & strTable & " (" & String.Join(",", strNames) & ") values(" & String.Join(",", Enumerable.Repeat("?", strNames.Length)) & ")"
+        For intRow = 1 To objTarget.Rows.Count - 1
+            gcmd.Parameters.Clear()
+            For i = 0 To strNames.Length - 1
+                Dim objValue As Object = objTarget.Item(intRow, CInt([Enum].Parse(typIndex, strNames(i))))
+                gcmd.Parameters.AddWithValue("@" & strNames(i), If(objValue Is Nothing, DBNull.Value, objValue))
+            Next
+            gcmd.ExecuteNonQuery()
+        Next
+        gcmd.Parameters.Clear()
+        UpdateGridTable = True
+    End Function
+
+    Private Function UpdateBuzaiDataYuatu(ByRef objTarget As C1.Win.C1FlexGrid.C1FlexGrid) As Boolean
+        Return UpdateGridTable("tblBuzaiYuatu", objTarget, GetType(BuzaiYuatuIndex))
+    End Function
+    Private Function UpdateBuzaiDataQhi24(ByRef objTarget As C1.Win.C1FlexGrid.C1FlexGrid) As Boolean
+        Return UpdateGridTable("tblBuzaiQhi24", objTarget, GetType(BuzaiQhi24Index))
+    End Function
+    Private Function UpdateBuzaiDataPAC(ByRef objTarget As C1.Win.C1FlexGrid.C1FlexGrid) As Boolean
+        Return UpdateGridTable("tblBuzaiPAC", objTarget, GetType(BuzaiPACIndex))
+    End Function
+    Private Function UpdateKouseiDataPAC(ByRef objTarget As C1.Win.C1FlexGrid.C1FlexGrid) As Boolean
+        Return UpdateGridTable("tblKouseiPAC", objTarget, GetType(KouseiPACIndex))
+    End Function
+    Private Function UpdateLocalData(ByRef objTarget As C1.Win.C1FlexGrid.C1FlexGrid) As Boolean
+        Return UpdateGridTable("tblLocalKanki", objTarget, GetType(LocalIndex))
+    End Function
+
+    ''' <summary>
+    ''' 接続チェック（ChkSetuzoku）で、flexPoint の行 lngRow の部材（flexBuzai の同じ BuzaiID の行）に本体ID を入れる。
+    ''' </summary>
+    Private Sub Set_HontaiID(ByVal intHontaiID As Short, ByVal lngRow As Integer)
+        Dim i As Integer
+        For i = 1 To flexBuzai.Rows.Count - 1
+            If CIntSafty(flexBuzai.Item(i, BuzaiIndex.BuzaiID)) = CIntSafty(flexPoint.Item(lngRow, clngBuzaiNo)) Then
+                flexBuzai.Item(i, BuzaiIndex.HontID) = intHontaiID
+            End If
+        Next
+    End Sub
+
+End Class

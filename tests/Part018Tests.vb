@@ -1,0 +1,85 @@
+Imports System.IO
+Imports Xunit
+
+''' <summary>018 EFanPlanSub08, 一次エネルギー消費量入力値一覧表, started as 010's PrintDuctSub08 starts it (SUB08.DAT).</summary>
+Public Class Part018Tests
+
+    Private Const mcstrKanriNo As String = "K0018"
+
+    ''' <summary>A run folder with a project of two rooms and the Msta template KankiMituE.xls(x) holding the B sheets.</summary>
+    Private Shared Function MakeRun(ByVal strSub08 As String) As String
+        Dim strRoot As String = MakeRunFolderWithExes()
+        Dim strDb As String = StandInRulesTests.MakeProject(strRoot, "Work", mcstrKanriNo, "省エネテスト邸")
+        ' Two rooms with one fan each (the project as 003/006 leave it: tblMath_Method copied in from MethodDB).
+        Sqlite(strDb, "ATTACH '" & Path.Combine(strRoot, "Msta", "MethodDB.mdb") & "' AS m; CREATE TABLE tblMath_Method AS SELECT * FROM m.tblMath_Method;" &
+               "INSERT INTO tblRoom (ZumenID,SeqNumber,FloorNew,RoomName,RoomType,CalcType,RoomArea,RoomHeight,RoomCapacity,RoomID,Ventilation,KikiType_0,ApplyKbn) VALUES (1,1,'1F','居間','居室','0',20,2.4,48,1,0.5,1,3),(1,2,'2F','寝室','居室','0',12,2.4,28.8,2,0.5,1,3);" &
+               "INSERT INTO tblHinban (ZumenID,RoomID,RoomIDSub,KikiType,Hinban,Daisu,NeedQ,EffectQ0,EffectQ1,EffectQ,KikiFlg) VALUES (1,1,1,0,'VF-100A',1,24,50,0,50,1),(1,2,1,0,'VF-150B',1,14.4,80,0,80,1);")
+        If Sqlite(Path.Combine(strRoot, "Msta", "MstHinE.mdb"), "SELECT name FROM sqlite_master WHERE name='tbl_NotchJoji'") = "" Then
+            Sqlite(Path.Combine(strRoot, "Msta", "MstHinE.mdb"), "CREATE TABLE tbl_NotchJoji (PN TEXT(255), Joji_1 TEXT(50));")
+        End If
+        ' The user company table as 002 leaves it (tblKaisyaNew, read for the PQ company name).
+        Sqlite(Path.Combine(strRoot, "User", "KaisyaDB.mdb"), "ATTACH '" & Path.Combine(strRoot, "Msta", "KaisyaDB.mdb") & "' AS m; CREATE TABLE tblKaisyaNew AS SELECT * FROM m.tblKaisyaNew;")
+        File.WriteAllText(Path.Combine(strRoot, "EFanLink_10.ini"), "[Link]" & vbCrLf & "KanriNo=" & mcstrKanriNo & vbCrLf)
+        For Each strExt As String In {".xls", ".xlsx"}
+            Dim app As New ExcelStandIn.XlApplication()
+            Dim book As ExcelStandIn.XlWorkbook = app.Workbooks.Add()
+            book.WorkSheets(1).Name = "B省エネ表紙"
+            For Each strName As String In {"BB省エネ表紙", "B省エネ内訳", "BB省エネ内訳", "B省エネ（仕様基準）", "BB省エネ（仕様基準）"}
+                book.WorkSheets(1).Copy(After:=book.WorkSheets(book.WorkSheets.Count))
+                book.WorkSheets(book.WorkSheets.Count).Name = strName
+            Next
+            book.SaveAs(Path.Combine(strRoot, "Msta", "KankiMituE" & strExt))
+            book.Close()
+        Next
+        File.WriteAllText(Path.Combine(strRoot, "User", "SUB08.DAT"), strSub08, System.Text.Encoding.GetEncoding(932))
+        Return strRoot
+    End Function
+
+    ''' <summary>018-1 error path: a SUB08.DAT without mode and plan lines gets the single reply -9 and the program ends.</summary>
+    <Fact>
+    Public Sub Start_BadHandOver_RepliesMinus9()
+        Dim strRoot As String = MakeRun(mcstrKanriNo & vbCrLf)
+        Using p As Process = StartExe(strRoot, "EFanPlanSub08.exe")
+            Try
+                Assert.True(p.WaitForExit(60000), "the program did not end")
+            Finally
+                If Not p.HasExited Then p.Kill()
+            End Try
+        End Using
+        Assert.Equal("-9", File.ReadAllText(Path.Combine(strRoot, "User", "SUB08.DAT")).Trim())
+    End Sub
+
+    ''' <summary>
+    ''' 018-1..018-3: mode 0 builds the energy list into Work\KanriNo\Doc\KanriNo一次エネルギー消費量入力値一覧表,
+    ''' sheets 省エネ表紙 (KanriNo in K2, project name in C6) and 省エネ内訳 (one row per fan with its airflow, 018-2),
+    ''' the B template sheets deleted.
+    ''' </summary>
+    <Fact>
+    Public Sub Mode0_WritesEnergyWorkbook()
+        Dim strRoot As String = MakeRun(String.Join(vbCrLf, {mcstrKanriNo, "0", "1", " ", " ", " ", "1", "1"}) & vbCrLf)
+        Using p As Process = StartExe(strRoot, "EFanPlanSub08.exe")
+            Try
+                Assert.True(WaitWindow(p, "一次エネルギー"), "the end message did not come")
+                Xdotool("key Return")
+                Threading.Thread.Sleep(1500)
+                If WaitWindow(p, "一次エネルギー", 5) Then Xdotool("key Return")
+                p.WaitForExit(30000)
+            Finally
+                If Not p.HasExited Then p.Kill()
+            End Try
+        End Using
+        Dim strDoc As String = Path.Combine(strRoot, "Work", mcstrKanriNo, "Doc")
+        Dim strBooks() As String = Directory.GetFiles(strDoc, mcstrKanriNo & "一次エネルギー消費量入力値一覧表.*")
+        Assert.Single(strBooks)
+        Dim app As New ExcelStandIn.XlApplication()
+        Dim book As ExcelStandIn.XlWorkbook = app.Workbooks.Open(strBooks(0))
+        Dim strNames As New List(Of String)
+        For i As Integer = 1 To book.WorkSheets.Count
+            strNames.Add(CStr(book.WorkSheets(i).Name))
+        Next
+        Dim strRead As String = String.Join(",", strNames) & "|" & CStr(book.WorkSheets("省エネ表紙").Cells(2, 11).Value) & "|" & CStr(book.WorkSheets("省エネ表紙").Cells(6, 3).Value) &
+            "|" & CStr(book.WorkSheets("省エネ内訳").Cells(12, 5).Value) & "," & CStr(book.WorkSheets("省エネ内訳").Cells(13, 5).Value)
+        book.Close()
+        Assert.Equal("省エネ表紙,省エネ内訳,省エネ（仕様基準）|" & mcstrKanriNo & "|省エネテスト邸|50.00,80.00", strRead)
+    End Sub
+End Class
