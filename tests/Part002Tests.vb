@@ -12,8 +12,8 @@ Public Class Part002Tests
         Using p As Process = StartExe(strRoot, "EFanPlan.exe")
             Try
                 Assert.True(WaitWindow(p, "初期設定"), "the 初期設定 page did not open")
-                Assert.True(File.Exists(Path.Combine(strRoot, "User", "MethodDB.mdb")))
-                Assert.True(File.Exists(Path.Combine(strRoot, "User", "RunCostDB.mdb")))
+                Assert.True(PumpUntil(Function() File.Exists(Path.Combine(strRoot, "User", "MethodDB.mdb")) AndAlso
+                                                 File.Exists(Path.Combine(strRoot, "User", "RunCostDB.mdb"))), "the user folder was not seeded")
             Finally
                 If Not p.HasExited Then p.Kill()
             End Try

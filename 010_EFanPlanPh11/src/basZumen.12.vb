@@ -7,7 +7,6 @@ Module basZumen
 	'Undo関係
 	Public MintUndoCnt As Short
 	'測定点データ 背景データ、図形、図面テキスト、汚れ図面対応 いずれもZukei
-	Public mcolZukeis As Collection 	  '表示中の図形
 	
     Public Function GetRunCost(ByVal intRoomID As Integer, ByVal intRoomIDSub As Integer, ByVal sngRunCost As Single, ByVal strHinban As String, ByVal strHinbanB1 As String) As Single
 

@@ -19,23 +19,6 @@ Partial Module basZumen
     Public Const LeadMouse_Left As Short = 1
     Public Const LeadMouse_Right As Short = 2
 
-    Public Structure BaseLINE_DATA
-        Dim kind As Short '種類
-        Dim Sx As Integer '開始座標
-        Dim Sy As Integer
-        Dim Ex As Integer  '終了座標
-        Dim Ey As Integer
-        Dim Pw As Integer  '線幅
-        Dim Clr As Integer '色
-        Dim Sty As Integer 'ライン種類
-    End Structure
-    Public Structure PAC_Set_DATA
-        Dim Aite As Short '種類
-        Dim Sx As Integer '開始座標
-        Dim Sy As Integer
-        Dim Ex As Integer  '終了座標
-        Dim Ey As Integer
-    End Structure
     Public BaseLine As BaseLINE_DATA
     Public PAC_Kousei As PAC_Set_DATA
 
@@ -59,10 +42,6 @@ Partial Module basZumen
     Public gintPointDrawSw As Integer = 0  '０：通常描画　１：ポイント先描画
 
 #Region "追加部分 S----------------------------------------------------"
-    Public Structure ZumenAreaRatio
-        Dim Area As Integer '種類
-        Dim Ratio As Single '用紙比率
-    End Structure
     Public ZumenArea As ZumenAreaRatio
 
     Public gintDuctPenSize100 As Integer
@@ -84,17 +63,26 @@ Partial Module basZumen
 
     Public gintPlanTitle As Short = 0
     ' ユニコードを扱うためのAPI
-    Public Declare Function SetROP2 Lib "gdi32" (ByVal hdc As Integer, ByVal nDrawMode As Integer) As Integer
     Public Declare Function GetROP2 Lib "gdi32" (ByVal hdc As Integer) As Integer
     ''' <summary>
     ''' Pens, brushes and fonts made here are GDI handles. Each one must be selected out of its DC
     ''' and then passed to DeleteObject, or the process leaks GDI objects.
     ''' </summary>
-    Public Declare Function CreatePen Lib "gdi32" (ByVal nPenStyle As Integer, ByVal nWidth As Integer, ByVal crColor As Integer) As Integer
-    Public Declare Function CreateSolidBrush Lib "gdi32" (ByVal crColor As Integer) As Integer
-    Public Declare Function CreateHatchBrush Lib "gdi32" (ByVal nIndex As Integer, ByVal crColor As Integer) As Integer
-    Public Declare Function SelectObject Lib "gdi32" (ByVal hdc As Integer, ByVal hObject As Integer) As Integer
-    Public Declare Function DeleteObject Lib "gdi32" (ByVal hObject As Integer) As Integer
+    Public Function CreatePen(ByVal nPenStyle As Integer, ByVal nWidth As Integer, ByVal crColor As Integer) As Integer
+        Return Gdi32.CreatePen(nPenStyle, nWidth, crColor)
+    End Function
+    Public Function CreateSolidBrush(ByVal crColor As Integer) As Integer
+        Return Gdi32.CreateSolidBrush(crColor)
+    End Function
+    Public Function CreateHatchBrush(ByVal nIndex As Integer, ByVal crColor As Integer) As Integer
+        Return Gdi32.CreateHatchBrush(nIndex, crColor)
+    End Function
+    Public Function SelectObject(ByVal hdc As Integer, ByVal hObject As Integer) As Integer
+        Return Gdi32.SelectObject(hdc, hObject)
+    End Function
+    Public Function DeleteObject(ByVal hObject As Integer) As Integer
+        Return Gdi32.DeleteObject(hObject)
+    End Function
     ''' <summary>
     ''' The file path is passed as an ANSI string.
     ''' </summary>
@@ -105,27 +93,44 @@ Partial Module basZumen
     Public Declare Function CreateCompatibleDC Lib "gdi32" (ByVal hdc As Integer) As Integer
     Public Declare Function DeleteDC Lib "gdi32" (ByVal hdc As Integer) As Integer
     Public Declare Function StretchBlt Lib "gdi32" (ByVal hdc As Integer, ByVal X As Integer, ByVal Y As Integer, ByVal nWidth As Integer, ByVal nHeight As Integer, ByVal hSrcDC As Integer, ByVal xSrc As Integer, ByVal ySrc As Integer, ByVal nSrcWidth As Integer, ByVal nSrcHeight As Integer, ByVal dwRop As Integer) As Integer
-    Public Declare Function BitBlt Lib "gdi32" (ByVal hDestDC As Integer, ByVal X As Integer, ByVal Y As Integer, ByVal nWidth As Integer, ByVal nHeight As Integer, ByVal hSrcDC As Integer, ByVal xSrc As Integer, ByVal ySrc As Integer, ByVal dwRop As Integer) As Integer
-    Public Declare Function GetDeviceCaps Lib "gdi32" (ByVal hdc As Integer, ByVal nIndex As Integer) As Integer
-    Public Declare Function SetBkMode Lib "gdi32" (ByVal hdc As Integer, ByVal nBkMode As Integer) As Integer
-    Public Declare Function SetBkColor Lib "gdi32" (ByVal hdc As Integer, ByVal crColor As Integer) As Integer
-    Public Declare Function MoveToEx Lib "gdi32" (ByVal hdc As Integer, ByVal X As Integer, ByVal Y As Integer, ByRef lpPoint As POINTAPI) As Integer
-    Public Declare Function LineTo Lib "gdi32" (ByVal hdc As Integer, ByVal X As Integer, ByVal Y As Integer) As Integer
+    Public Function GetDeviceCaps(ByVal hdc As Integer, ByVal nIndex As Integer) As Integer
+        Return Gdi32.GetDeviceCaps(hdc, nIndex)
+    End Function
+    Public Function SetBkMode(ByVal hdc As Integer, ByVal nBkMode As Integer) As Integer
+        Return Gdi32.SetBkMode(hdc, nBkMode)
+    End Function
+    Public Function SetBkColor(ByVal hdc As Integer, ByVal crColor As Integer) As Integer
+        Return Gdi32.SetBkColor(hdc, crColor)
+    End Function
+    Public Function MoveToEx(Of T As Structure)(ByVal hdc As Integer, ByVal X As Integer, ByVal Y As Integer, ByRef lpPoint As T) As Integer
+        Return Gdi32.MoveToEx(hdc, X, Y, lpPoint)
+    End Function
+    Public Function LineTo(ByVal hdc As Integer, ByVal X As Integer, ByVal Y As Integer) As Integer
+        Return Gdi32.LineTo(hdc, X, Y)
+    End Function
     Public Declare Function Arc Lib "gdi32" (ByVal hdc As Integer, ByVal X1 As Integer, ByVal Y1 As Integer, ByVal X2 As Integer, ByVal Y2 As Integer, ByVal X3 As Integer, ByVal Y3 As Integer, ByVal X4 As Integer, ByVal Y4 As Integer) As Integer
-    Public Declare Function Ellipse Lib "gdi32" (ByVal hdc As Integer, ByVal X1 As Integer, ByVal Y1 As Integer, ByVal X2 As Integer, ByVal Y2 As Integer) As Integer
-    Public Declare Function Polygon Lib "gdi32" (ByVal hdc As Integer, ByRef lpPoint As POINTAPI, ByVal nCount As Integer) As Integer
-    Public Declare Function Rectangle Lib "gdi32" (ByVal hdc As Integer, ByVal X1 As Integer, ByVal Y1 As Integer, ByVal X2 As Integer, ByVal Y2 As Integer) As Integer
-    Public Declare Function FillRect Lib "user32" (ByVal hdc As Integer, ByRef lpRect As RECT, ByVal hBrush As Integer) As Integer
-    Public Declare Function Pie Lib "gdi32" (ByVal hdc As Integer, ByVal X1 As Integer, ByVal Y1 As Integer, ByVal X2 As Integer, ByVal Y2 As Integer, ByVal X3 As Integer, ByVal Y3 As Integer, ByVal X4 As Integer, ByVal Y4 As Integer) As Integer
-    Public Declare Function PolyBezier Lib "gdi32" (ByVal hdc As Integer, ByRef lppt As POINTAPI, ByVal cPoints As Integer) As Integer
-    Public Declare Function PolyDraw Lib "gdi32" (ByVal hDC As Integer, ByRef lppt As POINTAPI, ByRef Types As Byte, ByVal cPoints As Integer) As Long
+    Public Function Ellipse(ByVal hdc As Integer, ByVal X1 As Integer, ByVal Y1 As Integer, ByVal X2 As Integer, ByVal Y2 As Integer) As Integer
+        Return Gdi32.Ellipse(hdc, X1, Y1, X2, Y2)
+    End Function
+    Public Function Polygon(Of T As Structure)(ByVal hdc As Integer, ByRef lpPoint As T, ByVal nCount As Integer) As Integer
+        Return Gdi32.Polygon(hdc, lpPoint, nCount)
+    End Function
+    Public Function Rectangle(ByVal hdc As Integer, ByVal X1 As Integer, ByVal Y1 As Integer, ByVal X2 As Integer, ByVal Y2 As Integer) As Integer
+        Return Gdi32.Rectangle(hdc, X1, Y1, X2, Y2)
+    End Function
+    Public Function PolyBezier(Of T As Structure)(ByVal hdc As Integer, ByRef lppt As T, ByVal cPoints As Integer) As Integer
+        Return Gdi32.PolyBezier(hdc, lppt, cPoints)
+    End Function
+    Public Function PolyDraw(Of T As Structure)(ByVal hDC As Integer, ByRef lppt As T, ByRef Types As Byte, ByVal cPoints As Integer) As Long
+        Return Gdi32.PolyDraw(hDC, lppt, Types, cPoints)
+    End Function
 
-    Private Declare Auto Function TextOutW Lib "gdi32" (ByVal hdc As Integer, ByVal x As Integer, ByVal y As Integer, ByVal lpString As Integer, ByVal nCount As Integer) As Integer
     ''' <summary>
     ''' The face name goes through the ANSI entry point.
     ''' </summary>
-    Public Declare Function CreateFont Lib "gdi32" Alias "CreateFontA" (ByVal H As Integer, ByVal W As Integer, ByVal E As Integer, ByVal O As Integer, ByVal p4 As Integer, ByVal i As Integer, ByVal u As Integer, ByVal S As Integer, ByVal c As Integer, ByVal OP As Integer, ByVal CP As Integer, ByVal Q As Integer, ByVal PAF As Integer, ByVal F As String) As Integer
-    Public Declare Function SetTextColor Lib "gdi32" (ByVal hdc As Integer, ByVal crColor As Integer) As Integer
+    Public Function CreateFont(ByVal H As Integer, ByVal W As Integer, ByVal E As Integer, ByVal O As Integer, ByVal p4 As Integer, ByVal i As Integer, ByVal u As Integer, ByVal S As Integer, ByVal c As Integer, ByVal OP As Integer, ByVal CP As Integer, ByVal Q As Integer, ByVal PAF As Integer, ByVal F As String) As Integer
+        Return Gdi32.CreateFont(H, W, E, O, p4, i, u, S, c, OP, CP, Q, PAF, F)
+    End Function
 
     Private Declare Function RoundRect Lib "gdi32" (ByVal hDC As Integer, ByVal Left As Integer, ByVal Top As Integer, ByVal Right As Integer, ByVal Bottom As Integer, ByVal Width As Integer, ByVal Height As Integer) As Integer
     Private Declare Function GetStockObject Lib "gdi32" (ByVal nIndex As Integer) As Integer
@@ -281,14 +286,12 @@ Partial Module basZumen
 #End Region
 
     ''' <summary>
-    ''' Callers go through this wrapper because TextOutW takes a raw pointer. The text is drawn as
+    ''' Callers go through this wrapper, which trims the string for TextOutW. The text is drawn as
     ''' UTF-16 and the count is the trimmed string's length, so an empty or all-space string draws
     ''' nothing.
     ''' </summary>
     Public Function TextOut(ByVal hdc As Integer, ByVal x As Integer, ByVal y As Integer, ByVal s As String, ByVal cbString As Long) As Long
-        Dim lpString As Integer
         Dim nLen As Integer
-        Dim hArea As System.Runtime.InteropServices.GCHandle
 
         'sの後ろの空白を除く
         s = RTrim(s)
@@ -296,13 +299,8 @@ Partial Module basZumen
         '文字数
         nLen = Len(s)
 
-        'sのアドレスを取得
-        hArea = System.Runtime.InteropServices.GCHandle.Alloc(s, System.Runtime.InteropServices.GCHandleType.Pinned)
-        lpString = hArea.AddrOfPinnedObject.ToInt32
 
-        TextOutW(hdc, x, y, lpString, nLen)
-        ' The handle must always be freed, or the string stays pinned for the life of the process.
-        hArea.Free()
+        Gdi32.TextOutW(hdc, x, y, s, nLen)
     End Function
 
     '1ポイントを１毎時に変換

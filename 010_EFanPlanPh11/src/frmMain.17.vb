@@ -249,6 +249,12 @@ Exit_Label:
         EffectQ1
         Power
         Ventec
+        VIKbn
+        Honsuu
+        MaxSyo
+        KikiSymbol
+        KikiName
+        Tani
     End Enum
 #End Region
 

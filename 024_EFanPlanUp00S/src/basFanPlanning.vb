@@ -113,6 +113,7 @@ Module basFanPlanning
 		gcintSelectIdx_CRName = 46
 		gcintSelectIdx_LVMainPN = 47
 		gcintSelectIdx_KikiFlg_N = 48
+		gcintSelectIdx_AreaNo = 49 ' the area (共用n) column read by 006/010's judgement: the next free column
 	End Enum
 	
 	'*³ÀÝÃÞ¸IÀÊžÈÄ¹ÝÃÞ¸
@@ -171,6 +172,7 @@ Module basFanPlanning
         X2 = 27 ' ¿ÇÍŞ½X1À°À²Ä
         Y2 = 28 ' ¿ÇÍŞ½Y1À°À²Ä
         Hinban = 29 ' µÀ²µÀ°ÑID
+        Syousai = 30 ' the detail-row flag column read by 010/011's room loaders: the next free column
 	End Enum
 	
 	'*Å¶Ý¾²ÃÞ¸Ì§²ÊÞ­¯¸À²Ò“ñ°ÑÀÝÃÞØ¸ÓÝ×ÜÝ
