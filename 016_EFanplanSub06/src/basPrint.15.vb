@@ -18,6 +18,8 @@ Partial Module basPrint
         Dim KyokusyoPrn As String
         Dim BetuSwID As String
         Dim KeitouNo As String
+        Dim RoomID As Short
+        Dim RoomIDSub As Short
     End Structure
     Structure KI_Print_DATA2
         Dim bu_hin As String
@@ -29,6 +31,9 @@ Partial Module basPrint
         Dim Bu_suuBak As Short
         Dim Out_Flg As Short
         Dim Syu_Hand As Short
+        Dim Bu_RoomID As Short
+        Dim Bu_RoomIDSub As Short
+        Dim Bu_Syu As Short
     End Structure
 
 

@@ -18,8 +18,8 @@ Module basPrinter
     Public gintP_End As Short
 
     ''' <summary>
-    ''' Builds row positions in Pz.Y, in millimetres, starting at 10 with one step per line. Font
-    ''' sizes other than 12, 11 and 9 leave the step at 0 and give a single line.
+    ''' Builds row positions in Pz.Y, in millimetres, starting at 10 with one step per line. The
+    ''' cover (10 pt, Init_Print) takes the 11 pt lines and the details (8 pt) the 9 pt lines.
     ''' </summary>
     Public Sub PrintScreenInit(ByVal FontSize As Short, Optional ByRef picPreview As System.Windows.Forms.PictureBox = Nothing)
 
@@ -39,10 +39,10 @@ Module basPrinter
             Case 12
                 sngWork = 4.2
                 intEndLine = 63
-            Case 11
+            Case 11, 10
                 sngWork = 3.89
                 intEndLine = 63
-            Case 9
+            Case 9, 8
                 sngWork = 3.2
                 intEndLine = 2000
         End Select

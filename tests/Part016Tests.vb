@@ -1,0 +1,158 @@
+Imports System.IO
+Imports Xunit
+
+''' <summary>016 EFanPlanSub06, 見積書発行, started as 010's PrintMituSub06 starts it (SUB06.DAT).</summary>
+Public Class Part016Tests
+
+    Private Const mcstrKanriNo As String = "K0016"
+
+    ''' <summary>
+    ''' A run folder with a project of two rooms (a fan and a part each), the work folder's ESTCalc.mdb, the
+    ''' Msta template KankiMituE.xlsx holding the B sheets, and SUB06.DAT as given.
+    ''' </summary>
+    Private Shared Function MakeRun(ByVal strSub06 As String) As String
+        Dim strRoot As String = MakeRunFolderWithExes()
+        Dim strDb As String = StandInRulesTests.MakeProject(strRoot, "Work", mcstrKanriNo, "見積テスト邸")
+        Sqlite(strDb, "INSERT INTO tblPlan (PlanNo,PlanGroupNo,PlanName) VALUES (1,1,'プラン1'); " &
+               "INSERT INTO tblRoom (RoomID,FloorID,ZumenID,SeqNumber,FloorNew,RoomName,KikiType_0,KikiType_1) VALUES (1,1,1,1,'1F','居間',1,0),(2,2,1,2,'2F','寝室',1,0); " &
+               "INSERT INTO tblHinban (RoomID,RoomIDSub,KikiType,Hinban,HinName,Daisu,Tanka) VALUES (1,1,0,'VF-100A','天井換気扇 100φ',1,18000),(2,1,0,'VF-150B','天井換気扇 150φ',2,26000); " &
+               "INSERT INTO tblBuzai (RoomID,RoomIDSub,KikiType,Syu,HinbanB,HinName,Daisu,Tanka) VALUES (1,1,0,2,'GR-100W','丸形グリル 100φ',1,1500),(2,1,0,2,'DU-100','塩ビダクト 100φ',3,2400);")
+        File.Copy(Path.Combine(strRoot, "Msta", "ESTCalc.mdb"), Path.Combine(strRoot, "Work", "ESTCalc.mdb"))
+        File.WriteAllText(Path.Combine(strRoot, "EFanLink_10.ini"), "[Link]" & vbCrLf & "KanriNo=" & mcstrKanriNo & vbCrLf & "PlanNo=1" & vbCrLf &
+                          "Floor_1=1F" & vbCrLf & "Floor_2=2F" & vbCrLf)
+        Dim app As New ExcelStandIn.XlApplication()
+        Dim book As ExcelStandIn.XlWorkbook = app.Workbooks.Add()
+        book.WorkSheets(1).Name = "B表紙"
+        For Each strName As String In {"B明細1", "B空調明細1"}
+            book.WorkSheets(1).Copy(After:=book.WorkSheets(book.WorkSheets.Count))
+            book.WorkSheets(book.WorkSheets.Count).Name = strName
+        Next
+        book.SaveAs(Path.Combine(strRoot, "Msta", "KankiMituE.xlsx"))
+        book.Close()
+        File.WriteAllText(Path.Combine(strRoot, "User", "SUB06.DAT"), strSub06, System.Text.Encoding.GetEncoding(932))
+        Return strRoot
+    End Function
+
+    ''' <summary>Starts the program as ExeStart does and waits for it to end by itself.</summary>
+    Private Shared Sub RunToEnd(ByVal strRoot As String)
+        Using p As Process = StartExe(strRoot, "EFanPlanSub06.exe")
+            Try
+                Assert.True(p.WaitForExit(90000), "the program did not end")
+            Finally
+                If Not p.HasExited Then p.Kill()
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 016-1 error paths: a SUB06.DAT without mode and plan lines, and a well-formed one naming a project
+    ''' that has no work database, each get the single reply -9 and the program ends.
+    ''' </summary>
+    <Fact>
+    Public Sub Start_BadHandOver_RepliesMinus9()
+        Dim strRoot As String = MakeRun(mcstrKanriNo & vbCrLf)
+        RunToEnd(strRoot)
+        Assert.Equal("-9", File.ReadAllText(Path.Combine(strRoot, "User", "SUB06.DAT")).Trim())
+
+        strRoot = MakeRun(String.Join(vbCrLf, {"K9999", "2", "1", " ", " ", " "}) & vbCrLf)
+        RunToEnd(strRoot)
+        Assert.Equal("-9", File.ReadAllText(Path.Combine(strRoot, "User", "SUB06.DAT")).Trim())
+    End Sub
+
+    ''' <summary>
+    ''' 016-1..016-3: mode 2 (Excel) writes Work\KanriNo\Doc\KanriNo見積書.XLSX with the cover 表紙 (KanriNo,
+    ''' project name, the total with tax) and the detail sheet (each fan with its part, the grand total); the
+    ''' B template sheets are gone and SUB06.DAT gets no -9.
+    ''' </summary>
+    <Fact>
+    Public Sub Mode2_WritesEstimateWorkbook()
+        Dim strRoot As String = MakeRun(String.Join(vbCrLf, {mcstrKanriNo, "2", "1", " ", " ", " "}) & vbCrLf)
+        RunToEnd(strRoot)
+        Assert.NotEqual("-9", File.ReadAllLines(Path.Combine(strRoot, "User", "SUB06.DAT"))(0).Trim())
+        Dim app As New ExcelStandIn.XlApplication()
+        Dim book As ExcelStandIn.XlWorkbook = app.Workbooks.Open(Path.Combine(strRoot, "Work", mcstrKanriNo, "Doc", mcstrKanriNo & "見積書.XLSX"))
+        Dim strNames As New List(Of String)
+        For i As Integer = 1 To book.WorkSheets.Count
+            strNames.Add(CStr(book.WorkSheets(i).Name))
+        Next
+        Dim cover As ExcelStandIn.XlWorksheet = book.WorkSheets("表紙")
+        Dim detail As ExcelStandIn.XlWorksheet = book.WorkSheets("換気送風設備機器明細")
+        Dim strRead As String = String.Join(",", strNames) & "|" & CStr(cover.Cells(2, 1).Value) & "|" & CStr(cover.Cells(14, 1).Value) &
+            "|" & CStr(cover.Cells(11, 1).Value) & "|" & CStr(detail.Cells(5, 2).Value) & "," & CStr(detail.Cells(7, 2).Value) &
+            "," & CStr(detail.Cells(9, 2).Value) & "," & CStr(detail.Cells(11, 2).Value) & "|" & Trim(CStr(detail.Cells(13, 9).Value))
+        book.Close()
+        Assert.Equal("表紙,換気送風設備機器明細|管理No. " & mcstrKanriNo & "|件　　　　名 ： 見積テスト邸|　金　￥78,700.-（税込）|" &
+                     "VF-100A,GR-100W,VF-150B,DU-100|78,700", strRead)
+    End Sub
+
+    ''' <summary>
+    ''' 016-5: the cover totals come from ESTCalc.mdb tblHyousiCalc, rewritten per floor from the detail lines
+    ''' (1F: fan 18,000 + grille 1,500; 2F: two fans 52,000 + duct 7,200; an old row goes), and the cover's
+    ''' table sums them.
+    ''' </summary>
+    <Fact>
+    Public Sub Mode2_RewritesCoverTotals()
+        Dim strRoot As String = MakeRun(String.Join(vbCrLf, {mcstrKanriNo, "2", "1", " ", " ", " "}) & vbCrLf)
+        Dim strEst As String = Path.Combine(strRoot, "Work", "ESTCalc.mdb")
+        Sqlite(strEst, "INSERT INTO tblHyousiCalc (FloorID,EstimateFlg,Kingaku) VALUES (9,0,12345);")
+        RunToEnd(strRoot)
+        Assert.Equal("1|19500" & vbLf & "2|59200", Sqlite(strEst, "SELECT FloorID, Kingaku FROM tblHyousiCalc ORDER BY FloorID").Replace(vbCr, ""))
+        Dim app As New ExcelStandIn.XlApplication()
+        Dim book As ExcelStandIn.XlWorkbook = app.Workbooks.Open(Path.Combine(strRoot, "Work", mcstrKanriNo, "Doc", mcstrKanriNo & "見積書.XLSX"))
+        Dim strTotal As String = Trim(CStr(book.WorkSheets("表紙").Cells(51, 4).Value))
+        book.Close()
+        Assert.Equal("78,700", strTotal)
+    End Sub
+
+    ''' <summary>
+    ''' 016-6: in the batch Excel run (AllPrintSw 2, 010's all-print with the caller's book in BookName) the
+    ''' estimate goes into that book and a fresh Work\VAData_E.mdb gets one tblVAData row per item with its count.
+    ''' </summary>
+    <Fact>
+    Public Sub Batch_WritesVAData()
+        Dim strRoot As String = MakeRun(String.Join(vbCrLf, {mcstrKanriNo, "2", "1", " ", " ", " "}) & vbCrLf)
+        Dim strBook As String = Path.Combine(strRoot, "Work", mcstrKanriNo, mcstrKanriNo & "WorkAll.XLSX")
+        File.Copy(Path.Combine(strRoot, "Msta", "KankiMituE.xlsx"), strBook)
+        File.AppendAllText(Path.Combine(strRoot, "EFanLink_10.ini"), "AllPrintSw=2" & vbCrLf & "BookName=" & strBook & vbCrLf)
+        RunToEnd(strRoot)
+        Assert.Equal("DU-100|3" & vbLf & "GR-100W|1" & vbLf & "VF-100A|1" & vbLf & "VF-150B|2",
+                     Sqlite(Path.Combine(strRoot, "Work", "VAData_E.mdb"), "SELECT TRIM(Hinban), Daisu FROM tblVAData ORDER BY TRIM(Hinban)").Replace(vbCr, ""))
+        Dim app As New ExcelStandIn.XlApplication()
+        Dim book As ExcelStandIn.XlWorkbook = app.Workbooks.Open(strBook)
+        Dim strCover As String = CStr(book.WorkSheets("表紙").Cells(2, 1).Value)
+        book.Close()
+        Assert.Equal("管理No. " & mcstrKanriNo, strCover)
+    End Sub
+
+    ''' <summary>
+    ''' 016-7 (in-process, eco mode as the special-mode file would set it): the eco batch writes
+    ''' EcoOut\K001\kiki_K0016.csv in Shift_JIS: a header, one line per item (net price, count,
+    ''' amount), padded with empty lines to 201.
+    ''' </summary>
+    <Fact>
+    Public Sub EcoBatch_WritesKikiCsv()
+        Dim strRoot As String = MakeRun(String.Join(vbCrLf, {mcstrKanriNo, "2", "1", " ", " ", " "}) & vbCrLf)
+        Dim strBook As String = Path.Combine(strRoot, "Work", mcstrKanriNo, mcstrKanriNo & "WorkAll.XLSX")
+        File.Copy(Path.Combine(strRoot, "Msta", "KankiMituE.xlsx"), strBook)
+        Dim strEcoOut As String = Path.Combine(strRoot, "EcoOut")
+        Directory.CreateDirectory(Path.Combine(strEcoOut, "K001"))
+        OnUi(Sub()
+                 PointIni(Global.EFanplanSub06.basFanPlanning.gIni, strRoot)
+                 Global.EFanplanSub06.basFanPlanning.gIni.intEcoMode = 1
+                 Global.EFanplanSub06.basFanPlanning.gMesc.strEcoOut = strEcoOut
+                 With Global.EFanplanSub06.basFanPlanning.L_W
+                     .Floor_1 = "1F"
+                     .Floor_2 = "2F"
+                     .AllPrintSw = 2
+                     .BookName = strBook
+                 End With
+                 Dim f As Form = Global.EFanplanSub06.My.MyProject.Forms.frmMain
+                 f.Show()
+                 PumpUntil(Function() f.IsDisposed, 60)
+             End Sub)
+        Dim strLines() As String = File.ReadAllLines(Path.Combine(strEcoOut, "K001", "kiki_" & mcstrKanriNo & ".csv"), System.Text.Encoding.GetEncoding(932))
+        Assert.Equal("品番,単価(税抜),数量,小計金額(税抜)|VF-100A,18000,1,18000|GR-100W,1500,1,1500|VF-150B,26000,2,52000|DU-100,2400,3,7200|,0,,0",
+                     String.Join("|", strLines.Take(6)))
+        Assert.Equal(201, strLines.Length)
+    End Sub
+End Class
