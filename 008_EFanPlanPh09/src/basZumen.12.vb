@@ -6,19 +6,6 @@ Imports AxTalsaZa
 Partial Module basZumen
 
 
-    'ﾍﾟﾝ作成要求API関数
-    Public Declare Function CreatePen Lib "gdi32" (ByVal nPenStyle As Integer, ByVal nWidth As Integer, ByVal crColor As Integer) As Integer
-    'ﾏｽｸブラシを作成
-    Public Declare Function CreateHatchBrush Lib "gdi32" (ByVal nIndex As Integer, ByVal crColor As Integer) As Integer
-    'ブラシを選択
-    Public Declare Function SelectObject Lib "gdi32" (ByVal hdc As Integer, ByVal hObject As Integer) As Integer
-    'ﾌﾞﾗｼを削除
-    Public Declare Function DeleteObject Lib "gdi32" (ByVal hObject As Integer) As Integer
-    '背景の色をペンに統一
-    Public Declare Function SetBkMode Lib "gdi32" (ByVal hdc As Integer, ByVal nBkMode As Integer) As Integer
-
-    '多角形を描画
-    Public Declare Function Polygon Lib "gdi32" (ByVal hdc As Integer, ByRef lpPoint As POINTAPI, ByVal nCount As Integer) As Integer
 
     'ﾀﾞｸﾄ配管長計算
 

@@ -90,9 +90,9 @@ Partial Module basZumen
                     strType = ("zktSymbolTYKan")
                 Case ZukeiType.zktSymbolKKan
                     strType = ("zktSymbolKKan")
-                Case ZukeiType.zktSymbolFloorConnO
+                Case zktSymbolFloorConnO
                     strType = ("zktSymbolFloorConnO")
-                Case ZukeiType.zktSymbolFloorConnI
+                Case zktSymbolFloorConnI
                     strType = ("zktSymbolFloorConnI")
                 Case ZukeiType.zktSymbolAirOut
                     strType = ("zktSymbolAirOut")
@@ -192,7 +192,7 @@ Partial Module basZumen
             strWork = strWork & objZukei.Scale_S & vbCrLf
 
 
-            If objZukei.intType = ZukeiType.zktSheetIn Then
+            If objZukei.intType = ZukeiType.zktRangeArea Then
                 'ファイル出力をしない
             ElseIf objZukei.intType = ZukeiType.zktBox And objZukei.lngGroopNo = 8888 Then
                 '出力しない

@@ -4,7 +4,6 @@ Imports VB = Microsoft.VisualBasic
 Partial Module basZumen
 	'本体。
 	
-	Public Const LR_LOADFROMFILE As Integer = &H10
 	
 	''' <summary>
 	''' Replaces the shape list with the shapes of the previous undo snapshot, read from the work

@@ -7,7 +7,6 @@ Imports C1.C1Excel
 Imports System.Environment
 Partial Module basZumen
 
-	Public Const LR_LOADFROMFILE As Integer = &H10
 
 	'20150726 機器図
 

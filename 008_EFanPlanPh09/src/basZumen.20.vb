@@ -5,7 +5,6 @@ Imports VB = Microsoft.VisualBasic
 Module basZumen
 
 
-    Public mcolZukeis As Collection
 
 
     ''' <summary>

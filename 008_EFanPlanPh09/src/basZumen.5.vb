@@ -8,7 +8,6 @@ Imports System.Drawing
 Imports System.Math
 
 Partial Module basZumen
-    Public Const LR_LOADFROMFILE As Integer = &H10 '  指定パスのビットマップイメージで読込み
 
     '*******************************************************
     ' 機能：図紙より選択された機器を機器配図面上に貼り付ける

@@ -8,7 +8,6 @@ Partial Module basZumen
     ''' <summary>
     ''' Win32 LoadImage flag that loads the image from a file path.
     ''' </summary>
-    Public Const LR_LOADFROMFILE As Integer = &H10
 
     Public Sub ZukeiMenuSelect(ByVal Button As System.Windows.Forms.ToolStripButton)
 

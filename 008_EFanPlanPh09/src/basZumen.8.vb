@@ -6,7 +6,6 @@ Imports C1.Win.C1FlexGrid
 Imports AxTalsaZa
 Partial Module basZumen
     '2.07追加
-    Public Const LR_LOADFROMFILE As Integer = &H10
 
     ''' <summary>
     ''' Applies a new editor mode. mintCurrentMode still holds the previous mode until the last
@@ -25,7 +24,7 @@ Partial Module basZumen
         ' stored mode.
         If i = -1 Then Exit Sub
 
-        leadMain = frmMain.leadMain.Item(i)
+        leadMain = frmMain.leadMain(i)
 
         ' Resets the label paste button whenever mode 6 is left. When 6 is entered it is turned
         ' Lime again further down, so re-entering 6 keeps it lit.

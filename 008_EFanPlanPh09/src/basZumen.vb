@@ -95,51 +95,79 @@ Partial Module basZumen
     ''' </summary>
     Public PS_DOT As Short = 2
 
-    Public Declare Function SetROP2 Lib "gdi32" (ByVal hdc As Integer, ByVal nDrawMode As Integer) As Integer
     Public Declare Function GetROP2 Lib "gdi32" (ByVal hdc As Integer) As Integer
     ''' <summary>
     ''' Pens and brushes created here are GDI handles that stay allocated until DeleteObject is
     ''' called. Select the previous object back into the DC before deleting one.
     ''' </summary>
-    Public Declare Function CreatePen Lib "gdi32" (ByVal nPenStyle As Integer, ByVal nWidth As Integer, ByVal crColor As Integer) As Integer
-    Public Declare Function CreateSolidBrush Lib "gdi32" (ByVal crColor As Integer) As Integer
-    Public Declare Function CreateHatchBrush Lib "gdi32" (ByVal nIndex As Integer, ByVal crColor As Integer) As Integer
+    Public Function CreatePen(ByVal nPenStyle As Integer, ByVal nWidth As Integer, ByVal crColor As Integer) As Integer
+        Return WinApi.Gdi32.CreatePen(nPenStyle, nWidth, crColor)
+    End Function
+    Public Function CreateSolidBrush(ByVal crColor As Integer) As Integer
+        Return WinApi.Gdi32.CreateSolidBrush(crColor)
+    End Function
+    Public Function CreateHatchBrush(ByVal nIndex As Integer, ByVal crColor As Integer) As Integer
+        Return WinApi.Gdi32.CreateHatchBrush(nIndex, crColor)
+    End Function
 
-    Public Declare Function SelectObject Lib "gdi32" (ByVal hdc As Integer, ByVal hObject As Integer) As Integer
-    Public Declare Function DeleteObject Lib "gdi32" (ByVal hObject As Integer) As Integer
+    Public Function SelectObject(ByVal hdc As Integer, ByVal hObject As Integer) As Integer
+        Return WinApi.Gdi32.SelectObject(hdc, hObject)
+    End Function
+    Public Function DeleteObject(ByVal hObject As Integer) As Integer
+        Return WinApi.Gdi32.DeleteObject(hObject)
+    End Function
     Public Declare Function LoadImage Lib "user32" Alias "LoadImageA" (ByVal hInst As Integer, ByVal lpsz As String, ByVal un1 As Integer, ByVal n1 As Integer, ByVal n2 As Integer, ByVal un2 As Integer) As Integer
-    ''' <summary>
-    ''' Private so that drawing code goes through TextOut, which turns the string into a character
-    ''' address and count.
-    ''' </summary>
-    Private Declare Auto Function TextOutW Lib "gdi32" (ByVal hdc As Integer, ByVal x As Integer, ByVal y As Integer, ByVal lpString As Integer, ByVal nCount As Integer) As Integer 'Unicode 対応
     Public Declare Function CreateCompatibleDC Lib "gdi32" (ByVal hdc As Integer) As Integer
     Public Declare Function DeleteDC Lib "gdi32" (ByVal hdc As Integer) As Integer
 
     Public Declare Function StretchBlt Lib "gdi32" (ByVal hdc As Integer, ByVal X As Integer, ByVal Y As Integer, ByVal nWidth As Integer, ByVal nHeight As Integer, ByVal hSrcDC As Integer, ByVal xSrc As Integer, ByVal ySrc As Integer, ByVal nSrcWidth As Integer, ByVal nSrcHeight As Integer, ByVal dwRop As Integer) As Integer
-    Public Declare Function BitBlt Lib "gdi32" (ByVal hDestDC As Integer, ByVal X As Integer, ByVal Y As Integer, ByVal nWidth As Integer, ByVal nHeight As Integer, ByVal hSrcDC As Integer, ByVal xSrc As Integer, ByVal ySrc As Integer, ByVal dwRop As Integer) As Integer
 
-    Public Declare Function GetDeviceCaps Lib "gdi32" (ByVal hdc As Integer, ByVal nIndex As Integer) As Integer
+    Public Function GetDeviceCaps(ByVal hdc As Integer, ByVal nIndex As Integer) As Integer
+        Return WinApi.Gdi32.GetDeviceCaps(hdc, nIndex)
+    End Function
 
-    Public Declare Function SetBkMode Lib "gdi32" (ByVal hdc As Integer, ByVal nBkMode As Integer) As Integer
+    Public Function SetBkMode(ByVal hdc As Integer, ByVal nBkMode As Integer) As Integer
+        Return WinApi.Gdi32.SetBkMode(hdc, nBkMode)
+    End Function
 
-    Public Declare Function SetBkColor Lib "gdi32" (ByVal hdc As Integer, ByVal crColor As Integer) As Integer
-    Public Declare Function MoveToEx Lib "gdi32" (ByVal hdc As Integer, ByVal X As Integer, ByVal Y As Integer, ByRef lpPoint As POINTAPI) As Integer
-    Public Declare Function LineTo Lib "gdi32" (ByVal hdc As Integer, ByVal X As Integer, ByVal Y As Integer) As Integer
+    Public Function SetBkColor(ByVal hdc As Integer, ByVal crColor As Integer) As Integer
+        Return WinApi.Gdi32.SetBkColor(hdc, crColor)
+    End Function
+    Public Function MoveToEx(ByVal hdc As Integer, ByVal X As Integer, ByVal Y As Integer, ByRef lpPoint As POINTAPI) As Integer
+        Return WinApi.Gdi32.MoveToEx(hdc, X, Y, lpPoint)
+    End Function
+    Public Function LineTo(ByVal hdc As Integer, ByVal X As Integer, ByVal Y As Integer) As Integer
+        Return WinApi.Gdi32.LineTo(hdc, X, Y)
+    End Function
 
     Public Declare Function Arc Lib "gdi32" (ByVal hdc As Integer, ByVal X1 As Integer, ByVal Y1 As Integer, ByVal X2 As Integer, ByVal Y2 As Integer, ByVal X3 As Integer, ByVal Y3 As Integer, ByVal X4 As Integer, ByVal Y4 As Integer) As Integer
-    Public Declare Function Ellipse Lib "gdi32" (ByVal hdc As Integer, ByVal X1 As Integer, ByVal Y1 As Integer, ByVal X2 As Integer, ByVal Y2 As Integer) As Integer
-    Public Declare Function Polygon Lib "gdi32" (ByVal hdc As Integer, ByRef lpPoint As POINTAPI, ByVal nCount As Integer) As Integer
-    Public Declare Function Rectangle Lib "gdi32" (ByVal hdc As Integer, ByVal X1 As Integer, ByVal Y1 As Integer, ByVal X2 As Integer, ByVal Y2 As Integer) As Integer
-    Public Declare Function FillRect Lib "user32" (ByVal hdc As Integer, ByRef lpRect As RECT, ByVal hBrush As Integer) As Integer
+    Public Function Ellipse(ByVal hdc As Integer, ByVal X1 As Integer, ByVal Y1 As Integer, ByVal X2 As Integer, ByVal Y2 As Integer) As Integer
+        Return WinApi.Gdi32.Ellipse(hdc, X1, Y1, X2, Y2)
+    End Function
+    Public Function Polygon(ByVal hdc As Integer, ByRef lpPoint As POINTAPI, ByVal nCount As Integer) As Integer
+        Return WinApi.Gdi32.Polygon(hdc, lpPoint, nCount)
+    End Function
+    ' 010 の basZumen.10（009 が取り込む）が Rectangle(hdc, ...) と呼ぶ
+    Public Function Rectangle(ByVal hdc As Integer, ByVal X1 As Integer, ByVal Y1 As Integer, ByVal X2 As Integer, ByVal Y2 As Integer) As Integer
+        Return WinApi.Gdi32.Rectangle(hdc, X1, Y1, X2, Y2)
+    End Function
+    Public Function FillRect(ByVal hdc As Integer, ByRef lpRect As RECT, ByVal hBrush As Integer) As Integer
+        Return WinApi.Gdi32.FillRect(hdc, lpRect, hBrush)
+    End Function
 
     '//2013/06/28 INSERT START -----------------------
-    Public Declare Function Pie Lib "gdi32" (ByVal hdc As Integer, ByVal X1 As Integer, ByVal Y1 As Integer, ByVal X2 As Integer, ByVal Y2 As Integer, ByVal X3 As Integer, ByVal Y3 As Integer, ByVal X4 As Integer, ByVal Y4 As Integer) As Integer
+    Public Function Pie(ByVal hdc As Integer, ByVal X1 As Integer, ByVal Y1 As Integer, ByVal X2 As Integer, ByVal Y2 As Integer, ByVal X3 As Integer, ByVal Y3 As Integer, ByVal X4 As Integer, ByVal Y4 As Integer) As Integer
+        Return WinApi.Gdi32.Pie(hdc, X1, Y1, X2, Y2, X3, Y3, X4, Y4)
+    End Function
 
 
     '//2013/06/28 INSERT END -------------------------
-    Public Declare Function PolyBezier Lib "gdi32" (ByVal hdc As Integer, ByRef lppt As POINTAPI, ByVal cPoints As Integer) As Integer
-    Public Declare Function PolyDraw Lib "gdi32" (ByVal hDC As Integer, ByRef lppt As POINTAPI, ByRef Types As Byte, ByVal cPoints As Integer) As Long
+    Public Function PolyBezier(ByVal hdc As Integer, ByRef lppt As POINTAPI, ByVal cPoints As Integer) As Integer
+        Return WinApi.Gdi32.PolyBezier(hdc, lppt, cPoints)
+    End Function
+    Public Function PolyDraw(ByVal hDC As Integer, ByRef lppt As POINTAPI, ByRef Types As Byte, ByVal cPoints As Integer) As Long
+        Return WinApi.Gdi32.PolyDraw(hDC, lppt, Types, cPoints)
+    End Function
 
     ''' <summary>
     ''' Draws the string through the Unicode TextOutW, so Japanese text needs no conversion to ANSI
@@ -147,27 +175,22 @@ Partial Module basZumen
     ''' </summary>
     Public Function TextOut(ByVal hdc As Integer, ByVal x As Integer, ByVal y As Integer, ByVal s As String, ByVal cbString As Long) As Long 'Unicode 対応
 
-        Dim hdl As GCHandle
-        Dim adr As Integer
         Dim l As Integer
 
         ' Trailing blanks are dropped so they are not drawn. The length is then taken in
         ' characters, which is the unit TextOutW counts.
         s = RTrim(s)
         l = Len(s)
-        hdl = GCHandle.Alloc(s, GCHandleType.Pinned)
-        adr = hdl.AddrOfPinnedObject.ToInt32
-        hdl.Free()
-        Call TextOutW(hdc, x, y, adr, l)
+        Call TextOutW(hdc, x, y, s, l)
     End Function
 
     ''' <summary>
     ''' The face name goes through the ANSI CreateFontA entry point.
     ''' </summary>
-    Public Declare Function CreateFont Lib "gdi32" Alias _
-        "CreateFontA" (ByVal H As Integer, ByVal W As Integer, ByVal E As Integer, ByVal O As Integer, ByVal p4 As Integer, ByVal i As Integer, ByVal u As Integer, ByVal S As Integer, ByVal c As Integer, ByVal OP As Integer, ByVal CP As Integer, ByVal Q As Integer, ByVal PAF As Integer, ByVal F As String) As Integer
+    Public Function CreateFont(ByVal H As Integer, ByVal W As Integer, ByVal E As Integer, ByVal O As Integer, ByVal p4 As Integer, ByVal i As Integer, ByVal u As Integer, ByVal S As Integer, ByVal c As Integer, ByVal OP As Integer, ByVal CP As Integer, ByVal Q As Integer, ByVal PAF As Integer, ByVal F As String) As Integer
+        Return WinApi.Gdi32.CreateFont(H, W, E, O, p4, i, u, S, c, OP, CP, Q, PAF, F)
+    End Function
 
-    Public Declare Function SetTextColor Lib "gdi32" (ByVal hdc As Integer, ByVal crColor As Integer) As Integer
 
     Private Declare Function RoundRect Lib "gdi32" (ByVal hDC As Integer, ByVal Left As Integer, ByVal Top As Integer, ByVal Right As Integer, ByVal Bottom As Integer, ByVal Width As Integer, ByVal Height As Integer) As Integer
     Private Declare Function GetStockObject Lib "gdi32" (ByVal nIndex As Integer) As Integer

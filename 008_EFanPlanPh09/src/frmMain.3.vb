@@ -206,13 +206,13 @@ Partial Public Class frmMain
 
 
         '効率的設計：非表示設定
-        tlbMain.Items("symbolFan").Visible = False
-        tlbMain.Items("symbolFan2").Visible = False
-        tlbMain.Items("symbolFan4").Visible = False
-        tlbMain.Items("symbolFan5").Visible = False
-        tlbMain.Items("symbolFan6").Visible = False
-        tlbMain.Items("symbolFan7").Visible = False
-        tlbMain.Items("symbolFan8").Visible = False
+        tlbMain.Items("SymbolFan").Visible = False
+        tlbMain.Items("SymbolFan2").Visible = False
+        tlbMain.Items("SymbolFan4").Visible = False
+        tlbMain.Items("SymbolFan5").Visible = False
+        tlbMain.Items("SymbolFan6").Visible = False
+        tlbMain.Items("SymbolFan7").Visible = False
+        tlbMain.Items("SymbolFan8").Visible = False
         tlbMain.Items("Box").Visible = False
         tlbMain.Items("Box2").Visible = False
         lblStatic7_1.Visible = False

@@ -714,7 +714,7 @@ Partial Public Class frmMain
 		
 	End Sub
 	
-	Private Sub AutoSaveTimer_Tick(ByVal sender As Object, ByVal e As System.EventArgs)
+	Private Sub AutoSaveTimer_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles AutoSaveTimer.Tick
 		
 		Dim lngAfterMin As Double
 		Dim lngNextSec As Integer

@@ -216,13 +216,13 @@ Partial Public Class frmMain
             cmdLabelPaste_2.Enabled = True
             cmdSymbolPaste.Enabled = False
         End If
-        tlbMain.Items("symbolFan").Visible = False       '排風機 
-        tlbMain.Items("symbolFan2").Visible = False       '排風機 
-        tlbMain.Items("symbolFan4").Visible = False       '排風機 
-        tlbMain.Items("symbolFan5").Visible = False
-        tlbMain.Items("symbolFan6").Visible = False
-        tlbMain.Items("symbolFan7").Visible = False
-        tlbMain.Items("symbolFan8").Visible = False
+        tlbMain.Items("SymbolFan").Visible = False       '排風機 
+        tlbMain.Items("SymbolFan2").Visible = False       '排風機 
+        tlbMain.Items("SymbolFan4").Visible = False       '排風機 
+        tlbMain.Items("SymbolFan5").Visible = False
+        tlbMain.Items("SymbolFan6").Visible = False
+        tlbMain.Items("SymbolFan7").Visible = False
+        tlbMain.Items("SymbolFan8").Visible = False
         tlbMain.Items("Box").Visible = False
         tlbMain.Items("Box2").Visible = False
 

@@ -1,9 +1,13 @@
 Option Strict Off
 Option Explicit On
 
-' SetNotch10 as 020_EFanPlanSub11/src/basFigure.vb holds it (that module repeats 004's basFigure,
-' which this program links, so it can't be linked whole). 020's basSetDuctA.7 (linked) calls it.
+' SetNotch10, kept apart from the rest of 020's basFigure (which repeats 004's) so that programs that build
+' 004's basFigure can build it too (018, 011, 010). Cut unchanged from basFigure.vb.
 Partial Module basFigure
+    ''' <summary>
+    ''' Gyoumu12 equipment uses Gyoumu12 (intSyu 0) or Gyoumu12K (intSyu 1); any other intSyu fills
+    ''' nothing. Other equipment uses Gyoumu10.
+    ''' </summary>
     Sub SetNotch10(ByVal cboNotch As System.Windows.Forms.ComboBox, _
                ByVal cboNotchAll As System.Windows.Forms.ComboBox, _
                 ByVal lstNotch10 As System.Windows.Forms.ListBox, _
