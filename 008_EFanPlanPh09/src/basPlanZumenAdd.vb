@@ -175,13 +175,6 @@ Module basPlanZumenAdd
         flex.Sort(C1.Win.C1FlexGrid.SortFlags.UseColSort, 0, strKoumoku.Length)
     End Sub
 
-    '*******************************************************
-    ' 機能：客先用プラン図のコスト説明ラベルの文字(0～15)を作る
-    '       どの部分にも無く、価格・ランニングコストの出所が分からないので、文字は入れない（呼び元は空欄で描く）
-    '*******************************************************
-    Public Sub SetLabelText(ByRef strLabel() As String)
-    End Sub
-
     '図面一覧（tblZumen）を flexZumen に読む（010 basSetData の SetFlexZumen と同じ読み方）
     Public Function SetFlexZumen() As Boolean
         Dim j, i As Short

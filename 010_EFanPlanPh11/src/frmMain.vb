@@ -92,6 +92,14 @@ Partial Public Class frmMain
     ''' </summary>
     Dim mOutENEONE_Tbl(1) As Short
     Public mlngRoomID As Integer
+    ''' <summary>
+    ''' 005's 換気回数 choice, read by PrintRoomList; here it follows the VentChk handed over in the link file.
+    ''' </summary>
+    Friend ReadOnly Property optVentChk_1 As System.Windows.Forms.RadioButton
+        Get
+            Return New System.Windows.Forms.RadioButton With {.Checked = (L_W.VentChk = 1)}
+        End Get
+    End Property
 
     ''' <summary>
     ''' InitializeComponent must run before any control is touched, because it creates every
