@@ -51,7 +51,7 @@ Partial Public Class frmKankiSub04
 
                 ' A count of 1 means only the header row remains, so adding a fixture here also
                 ' starts a new hood.
-                If frmKankiSub04.flexHood.Rows.Count = 1 Then
+                If Me.flexHood.Rows.Count = 1 Then
                     mintTargetRow = 0
                     '20160208
                     mintHoodCalcMode = 1
@@ -61,10 +61,10 @@ Partial Public Class frmKankiSub04
 
 
                 Else
-                    mintTargetRow = frmKankiSub04.flexHood.Row
+                    mintTargetRow = Me.flexHood.Row
                     mintHoodCalcMode = 2
 
-                    mlngNowHoodID = frmKankiSub04.flexHood.Item(frmKankiSub04.flexHood.Row, 1)
+                    mlngNowHoodID = Me.flexHood.Item(Me.flexHood.Row, 1)
 
                     Dim intLastRow As Short
 
@@ -73,9 +73,9 @@ Partial Public Class frmKankiSub04
                     ' The scan starts at the current row and keeps the last row with the same hood
                     ' ID. The new fixture gets that row's sub number plus one and goes after that
                     ' row.
-                    For intCnt = frmKankiSub04.flexHood.Row To frmKankiSub04.flexHood.Rows.Count - 1
-                        If mlngNowHoodID = frmKankiSub04.flexHood.Item(intCnt, 1) Then
-                            mlngNowHoodIDSub = CInt(frmKankiSub04.flexHood.Item(intCnt, 2))
+                    For intCnt = Me.flexHood.Row To Me.flexHood.Rows.Count - 1
+                        If mlngNowHoodID = Me.flexHood.Item(intCnt, 1) Then
+                            mlngNowHoodIDSub = CInt(Me.flexHood.Item(intCnt, 2))
                             intCnt2 = 1
                             intLastRow = intCnt
                         End If
@@ -88,10 +88,10 @@ Partial Public Class frmKankiSub04
 
                     ' A row with no fixture yet (ToolID 0) takes the fixture itself, so its own
                     ' hood ID, sub number and position are reused instead of adding a sub row.
-                    If CIntSafty(frmKankiSub04.flexHood.Item(frmKankiSub04.flexHood.Row, flexHoodIndex.ToolID)) = 0 Then
-                        mlngNowHoodID = frmKankiSub04.flexHood.Item(frmKankiSub04.flexHood.Row, 1)
-                        mlngNowHoodIDSub = frmKankiSub04.flexHood.Item(frmKankiSub04.flexHood.Row, 2)
-                        mintTargetRow = frmKankiSub04.flexHood.Row
+                    If CIntSafty(Me.flexHood.Item(Me.flexHood.Row, flexHoodIndex.ToolID)) = 0 Then
+                        mlngNowHoodID = Me.flexHood.Item(Me.flexHood.Row, 1)
+                        mlngNowHoodIDSub = Me.flexHood.Item(Me.flexHood.Row, 2)
+                        mintTargetRow = Me.flexHood.Row
                     End If
                 End If
 
@@ -106,22 +106,22 @@ Partial Public Class frmKankiSub04
 
             Case Is = "cmdEdit"
                 '計算根拠
-                mintTargetRow = frmKankiSub04.flexHood.Row
+                mintTargetRow = Me.flexHood.Row
                 ' Columns below 8, 15 and 17 hold hood data, so a click there edits the hood
                 ' through its parent row (sub number 0). Other columns edit the fixture on the
                 ' clicked row.
-                If frmKankiSub04.flexHood.Col < 8 Or frmKankiSub04.flexHood.Col = 15 Or frmKankiSub04.flexHood.Col = 17 Then
+                If Me.flexHood.Col < 8 Or Me.flexHood.Col = 15 Or Me.flexHood.Col = 17 Then
 
-                    If CIntSafty(frmKankiSub04.flexHood.Item(mintTargetRow, flexHoodIndex.HoodIDSub)) > 0 Then
+                    If CIntSafty(Me.flexHood.Item(mintTargetRow, flexHoodIndex.HoodIDSub)) > 0 Then
                         '20160208
                         intCnt = mintTargetRow - 1
                         ' Stops before row 0, the header row.
                         While intCnt >= 1
-                            If CIntSafty(frmKankiSub04.flexHood.Item(intCnt, flexHoodIndex.HoodIDSub)) = 0 Then
+                            If CIntSafty(Me.flexHood.Item(intCnt, flexHoodIndex.HoodIDSub)) = 0 Then
                                 mintTargetRow = intCnt
                                 ' The grid cursor moves too, because the IDs below are read from
                                 ' flexHood.Row, not mintTargetRow.
-                                frmKankiSub04.flexHood.Row = intCnt
+                                Me.flexHood.Row = intCnt
                                 Exit While
                             End If
                             intCnt = intCnt - 1
@@ -133,17 +133,17 @@ Partial Public Class frmKankiSub04
                 mintHoodCalcMode = 2
 
 
-                mlngNowHoodID = frmKankiSub04.flexHood.Item(frmKankiSub04.flexHood.Row, 1)
-                mlngNowHoodIDSub = CLngSafty(frmKankiSub04.flexHood.Item(frmKankiSub04.flexHood.Row, flexHoodIndex.HoodIDSub))
+                mlngNowHoodID = Me.flexHood.Item(Me.flexHood.Row, 1)
+                mlngNowHoodIDSub = CLngSafty(Me.flexHood.Item(Me.flexHood.Row, flexHoodIndex.HoodIDSub))
 
                 ' ToolID 0 means the dialog adds a new fixture with the next ID. Otherwise it
                 ' edits the fixture whose ID is in column 9.
-                If CLngSafty(frmKankiSub04.flexHood.Item(frmKankiSub04.flexHood.Row, flexHoodIndex.ToolID)) = 0 Then
+                If CLngSafty(Me.flexHood.Item(Me.flexHood.Row, flexHoodIndex.ToolID)) = 0 Then
                     mintToolCalcMode = 1
                     mlngNowToolID = mlngToolID + 1
                 Else
                     mintToolCalcMode = 2
-                    mlngNowToolID = CInt(frmKankiSub04.flexHood.Item(frmKankiSub04.flexHood.Row, 9))
+                    mlngNowToolID = CInt(Me.flexHood.Item(Me.flexHood.Row, 9))
                 End If
 
 
@@ -156,7 +156,7 @@ Partial Public Class frmKankiSub04
                         Dim strModel As String
                         Dim intCC As Short
                         Dim intCnt3 As Short
-                        strModel = CStr(frmKankiSub04.flexHood.Item(mintTargetRow, 5))
+                        strModel = CStr(Me.flexHood.Item(mintTargetRow, 5))
                         intCC = 0
                         intCnt3 = 0
                         Dim decW As Decimal
@@ -167,43 +167,43 @@ Partial Public Class frmKankiSub04
                         decH = 0
                         decD = 0
                         decHikiq = 0
-                        For intCnt = mintTargetRow + 1 To frmKankiSub04.flexHood.Rows.Count - 1
-                            If frmKankiSub04.flexHood.Item(intCnt, 1) = mlngNowHoodID Then
-                                frmKankiSub04.flexHood.Item(intCnt, 3) = frmKankiSub04.flexHood.Item(mintTargetRow, 3)
-                                frmKankiSub04.flexHood.Item(intCnt, 4) = frmKankiSub04.flexHood.Item(mintTargetRow, 4)
-                                frmKankiSub04.flexHood.Item(intCnt, 5) = frmKankiSub04.flexHood.Item(mintTargetRow, 5)
-                                frmKankiSub04.flexHood.Item(intCnt, 6) = frmKankiSub04.flexHood.Item(mintTargetRow, 6)
-                                frmKankiSub04.flexHood.Item(intCnt, 7) = frmKankiSub04.flexHood.Item(mintTargetRow, 7)
-                                frmKankiSub04.flexHood.Item(intCnt, 15) = frmKankiSub04.flexHood.Item(mintTargetRow, 15)
-                                intCnt3 = CIntSafty(frmKankiSub04.flexHood.Item(intCnt, flexHoodIndex.ToolID))
+                        For intCnt = mintTargetRow + 1 To Me.flexHood.Rows.Count - 1
+                            If Me.flexHood.Item(intCnt, 1) = mlngNowHoodID Then
+                                Me.flexHood.Item(intCnt, 3) = Me.flexHood.Item(mintTargetRow, 3)
+                                Me.flexHood.Item(intCnt, 4) = Me.flexHood.Item(mintTargetRow, 4)
+                                Me.flexHood.Item(intCnt, 5) = Me.flexHood.Item(mintTargetRow, 5)
+                                Me.flexHood.Item(intCnt, 6) = Me.flexHood.Item(mintTargetRow, 6)
+                                Me.flexHood.Item(intCnt, 7) = Me.flexHood.Item(mintTargetRow, 7)
+                                Me.flexHood.Item(intCnt, 15) = Me.flexHood.Item(mintTargetRow, 15)
+                                intCnt3 = CIntSafty(Me.flexHood.Item(intCnt, flexHoodIndex.ToolID))
                                 If intCnt3 > 0 Then
                                     '実験台の場合の計算機能
-                                    intCC = CIntSafty(frmKankiSub04.flexHood.Item(intCnt, flexHoodIndex.CalcSelect))
+                                    intCC = CIntSafty(Me.flexHood.Item(intCnt, flexHoodIndex.CalcSelect))
 
                                     ' CalcSelect 0 reads In_4..In_6 and writes columns 23 and 26,
                                     ' and 1 reads In_8..In_10 and writes 27 and 30. Both also
                                     ' write column 16. With 2 the row's values stay as they are.
                                     Select Case intCC
                                         Case 0
-                                            frmKankiSub04.flexHood.Item(intCnt, 23) = CIntSafty(SetCodeFiguretoName("KankiHood_D", strModel))
-                                            decW = CDecSafty(frmKankiSub04.flexHood.Item(intCnt, flexHoodIndex.In_4))
-                                            decH = CDecSafty(frmKankiSub04.flexHood.Item(intCnt, flexHoodIndex.In_5))
-                                            decD = CDecSafty(frmKankiSub04.flexHood.Item(intCnt, flexHoodIndex.In_6))
+                                            Me.flexHood.Item(intCnt, 23) = CIntSafty(SetCodeFiguretoName("KankiHood_D", strModel))
+                                            decW = CDecSafty(Me.flexHood.Item(intCnt, flexHoodIndex.In_4))
+                                            decH = CDecSafty(Me.flexHood.Item(intCnt, flexHoodIndex.In_5))
+                                            decD = CDecSafty(Me.flexHood.Item(intCnt, flexHoodIndex.In_6))
                                             ' For example, 1.5 x 0.85 x 0.6 = 0.765 before fRound
                                             ' rounds it to two places.
                                             decHikiq = decW * decH * decD
                                             decHikiq = fRound(decHikiq, 2, 1, 0)
-                                            frmKankiSub04.flexHood.Item(intCnt, 26) = decHikiq
-                                            frmKankiSub04.flexHood.Item(intCnt, 16) = decHikiq
+                                            Me.flexHood.Item(intCnt, 26) = decHikiq
+                                            Me.flexHood.Item(intCnt, 16) = decHikiq
                                         Case 1
-                                            frmKankiSub04.flexHood.Item(intCnt, 27) = CIntSafty(SetCodeFiguretoName("KankiHood_D", strModel))
-                                            decW = CDecSafty(frmKankiSub04.flexHood.Item(intCnt, flexHoodIndex.In_8))
-                                            decH = CDecSafty(frmKankiSub04.flexHood.Item(intCnt, flexHoodIndex.In_9))
-                                            decD = CDecSafty(frmKankiSub04.flexHood.Item(intCnt, flexHoodIndex.In_10))
+                                            Me.flexHood.Item(intCnt, 27) = CIntSafty(SetCodeFiguretoName("KankiHood_D", strModel))
+                                            decW = CDecSafty(Me.flexHood.Item(intCnt, flexHoodIndex.In_8))
+                                            decH = CDecSafty(Me.flexHood.Item(intCnt, flexHoodIndex.In_9))
+                                            decD = CDecSafty(Me.flexHood.Item(intCnt, flexHoodIndex.In_10))
                                             decHikiq = decW * decH * decD
                                             decHikiq = fRound(decHikiq, 2, 1, 0)
-                                            frmKankiSub04.flexHood.Item(intCnt, 30) = decHikiq
-                                            frmKankiSub04.flexHood.Item(intCnt, 16) = decHikiq
+                                            Me.flexHood.Item(intCnt, 30) = decHikiq
+                                            Me.flexHood.Item(intCnt, 16) = decHikiq
                                         Case 2
 
                                     End Select
@@ -232,15 +232,15 @@ Partial Public Class frmKankiSub04
                 intStartRow = 0
                 intHoodID = 0
 
-                intSelectedRow = frmKankiSub04.flexHood.Row
+                intSelectedRow = Me.flexHood.Row
 
                 intStartRow = intSelectedRow
 
-                If CIntSafty(frmKankiSub04.flexHood.Item(intSelectedRow, flexHoodIndex.HoodIDSub)) > 0 Then
+                If CIntSafty(Me.flexHood.Item(intSelectedRow, flexHoodIndex.HoodIDSub)) > 0 Then
                     ' If no parent row is found above, the selected row is treated as the hood
                     ' row.
                     For intCnt = intSelectedRow - 1 To 1 Step -1
-                        If CIntSafty(frmKankiSub04.flexHood.Item(intCnt, flexHoodIndex.HoodIDSub)) = 0 Then
+                        If CIntSafty(Me.flexHood.Item(intCnt, flexHoodIndex.HoodIDSub)) = 0 Then
                             intSelectedRow = intCnt
                             intStartRow = intSelectedRow
                             Exit For
@@ -248,10 +248,10 @@ Partial Public Class frmKankiSub04
                     Next intCnt
                 End If
 
-                intHoodID = CIntSafty(frmKankiSub04.flexHood.Item(intSelectedRow, flexHoodIndex.HoodID))
+                intHoodID = CIntSafty(Me.flexHood.Item(intSelectedRow, flexHoodIndex.HoodID))
 
-                For intCnt = intSelectedRow + 1 To frmKankiSub04.flexHood.Rows.Count - 1
-                    If CIntSafty(frmKankiSub04.flexHood.Item(intCnt, flexHoodIndex.HoodID)) = intHoodID Then
+                For intCnt = intSelectedRow + 1 To Me.flexHood.Rows.Count - 1
+                    If CIntSafty(Me.flexHood.Item(intCnt, flexHoodIndex.HoodID)) = intHoodID Then
                         intStartRow = intCnt
                     Else
                         Exit For
@@ -261,8 +261,8 @@ Partial Public Class frmKankiSub04
                 strWork = ""
                 strWork = "H" & intHoodID
 
-                If Not Trim(CStr(frmKankiSub04.flexHood.Item(intSelectedRow, 3))) = "" Then
-                    strWork = strWork & "(" & Trim(CStr(frmKankiSub04.flexHood.Item(intSelectedRow, 3))) & ")"
+                If Not Trim(CStr(Me.flexHood.Item(intSelectedRow, 3))) = "" Then
+                    strWork = strWork & "(" & Trim(CStr(Me.flexHood.Item(intSelectedRow, 3))) & ")"
                 End If
 
                 strWork = strWork & " に関連する行を削除します。" & Chr(13) & Chr(10) & "よろしいですか？"
@@ -275,7 +275,7 @@ Partial Public Class frmKankiSub04
                 ' Removing from the bottom up keeps the indices of the rows not yet removed
                 ' unchanged.
                 For intCnt = intStartRow To intSelectedRow Step -1
-                    frmKankiSub04.flexHood.Rows.Remove(intCnt)
+                    Me.flexHood.Rows.Remove(intCnt)
                 Next intCnt
 
             Case Is = "cmdKiguDelete"
@@ -286,15 +286,15 @@ Partial Public Class frmKankiSub04
                 intSelectedRow = 0
                 intCalcSelect = 0
 
-                intSelectedRow = frmKankiSub04.flexHood.Row
+                intSelectedRow = Me.flexHood.Row
 
                 ' The same column rule as for editing applies, so a click on a hood column targets
                 ' the fixture on the parent row.
-                If frmKankiSub04.flexHood.Col < 8 Or frmKankiSub04.flexHood.Col = 15 Or frmKankiSub04.flexHood.Col = 17 Then
-                    If CIntSafty(frmKankiSub04.flexHood.Item(intSelectedRow, flexHoodIndex.HoodIDSub)) > 0 Then
+                If Me.flexHood.Col < 8 Or Me.flexHood.Col = 15 Or Me.flexHood.Col = 17 Then
+                    If CIntSafty(Me.flexHood.Item(intSelectedRow, flexHoodIndex.HoodIDSub)) > 0 Then
 
                         For intCnt = intSelectedRow - 1 To 1 Step -1
-                            If CIntSafty(frmKankiSub04.flexHood.Item(intCnt, flexHoodIndex.HoodIDSub)) = 0 Then
+                            If CIntSafty(Me.flexHood.Item(intCnt, flexHoodIndex.HoodIDSub)) = 0 Then
                                 intSelectedRow = intCnt
                                 Exit For
                             End If
@@ -303,12 +303,12 @@ Partial Public Class frmKankiSub04
                     End If
                 End If
 
-                frmKankiSub04.flexHood.Row = intSelectedRow
+                Me.flexHood.Row = intSelectedRow
                 ' The cursor moves to column 8 so that a repeat click acts on the row's fixture
                 ' and no longer walks up to the parent.
-                frmKankiSub04.flexHood.Col = 8
+                Me.flexHood.Col = 8
 
-                intCalcSelect = CIntSafty(frmKankiSub04.flexHood.Item(intSelectedRow, flexHoodIndex.ToolID))
+                intCalcSelect = CIntSafty(Me.flexHood.Item(intSelectedRow, flexHoodIndex.ToolID))
 
                 ' With no fixture on the row, the handler exits before Calc_Q and the button
                 ' refresh.
@@ -323,8 +323,8 @@ Partial Public Class frmKankiSub04
 
                 strWork2 = "M" & intCalcSelect
 
-                If Not Trim(CStr(frmKankiSub04.flexHood.Item(intSelectedRow, 10))) = "" Then
-                    strWork2 = strWork2 & "(" & Trim(CStr(frmKankiSub04.flexHood.Item(intSelectedRow, 10))) & ")"
+                If Not Trim(CStr(Me.flexHood.Item(intSelectedRow, 10))) = "" Then
+                    strWork2 = strWork2 & "(" & Trim(CStr(Me.flexHood.Item(intSelectedRow, 10))) & ")"
                 End If
 
                 strWork2 = strWork2 & " の器具を削除します。" & Chr(13) & Chr(10) & "よろしいですか？"
@@ -334,13 +334,13 @@ Partial Public Class frmKankiSub04
                     Exit Sub
                 End If
 
-                If CIntSafty(frmKankiSub04.flexHood.Item(intSelectedRow, flexHoodIndex.HoodIDSub)) = 0 Then
+                If CIntSafty(Me.flexHood.Item(intSelectedRow, flexHoodIndex.HoodIDSub)) = 0 Then
 
                     intCnt = intSelectedRow
-                    frmKankiSub04.flexHood.Rows.Remove(intCnt)
+                    Me.flexHood.Rows.Remove(intCnt)
                 Else
                     intCnt = intSelectedRow
-                    frmKankiSub04.flexHood.Rows.Remove(intCnt)
+                    Me.flexHood.Rows.Remove(intCnt)
 
                 End If
 
@@ -350,7 +350,7 @@ Partial Public Class frmKankiSub04
         ' dialog.
         Calc_Q()
         '最後の行を削除して、全行を削除した場合の対処　タイミングとして、別枠で追加
-        If frmKankiSub04.flexHood.Rows.Count = 1 Then
+        If Me.flexHood.Rows.Count = 1 Then
             '編集ボタン使用不可
             cmdEdit.Enabled = False
 
