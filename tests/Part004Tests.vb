@@ -50,4 +50,275 @@ Public Class Part004Tests
              End Sub)
         Assert.Equal("100.00|100.00|0.00", strResult)
     End Sub
+    Private Const mcstrKanriNo As String = "K0004"
+    Private Const mcFlags As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public
+
+    ''' <summary>A run folder holding project K0004 from phase 3, handed over as LinkExe does (PhaseNo 4); returns its work database.</summary>
+    Private Shared Function MakeK0004(ByVal strRoot As String) As String
+        Dim strDb As String = StandInRulesTests.MakeProject(strRoot, "Work", mcstrKanriNo, "図面テスト邸")
+        StandInRulesTests.Sql(strDb, "UPDATE tblPhase SET mcintPhaseBukken=1;")
+        File.WriteAllText(Path.Combine(strRoot, "EFanLink_10.ini"),
+                          "[Link]" & vbCrLf & "JobNo=1" & vbCrLf & "PhaseNo=4" & vbCrLf & "KanriNo=" & mcstrKanriNo & vbCrLf)
+        Return strDb
+    End Function
+
+    ''' <summary>In-process: the setup page shown on K0004 as the program starts it (Load, then Activated).</summary>
+    Private Shared Function ShowPage(ByVal strRoot As String) As Global.EFanPlanPh01.frmMain
+        PointIni(Global.EFanPlanPh01.basFanPlanning.gIni, strRoot)
+        With Global.EFanPlanPh01.basFanPlanning.L_W
+            .KanriNo = mcstrKanriNo : .PhaseNo = 4 : .JobNo = 1 : .PlanNo = 0
+        End With
+        Dim f As Global.EFanPlanPh01.frmMain = Global.EFanPlanPh01.My.MyProject.Forms.frmMain
+        f.Show()
+        Assert.True(PumpUntil(Function() CStr(f.Tag) = "" AndAlso f.Text.Contains(mcstrKanriNo)), "the page did not open")
+        Return f
+    End Function
+
+    ''' <summary>Closes the page as after a hand-over (no copy dialog).</summary>
+    Private Shared Sub ClosePage(ByVal f As Form)
+        Global.EFanPlanPh01.basFanPlanning.mintUploadStart = 1
+        f.Close()
+        Global.EFanPlanPh01.basFanPlanning.mintUploadStart = 0
+        PumpUntil(Function() f.IsDisposed, 5)
+    End Sub
+
+    ''' <summary>Runs body while a timer hands the first modal window it opens to answer; returns that window's title and label texts.</summary>
+    Private Shared Function Answer(ByVal fMain As Form, ByVal answerWith As Action(Of Form), ByVal body As Action) As String
+        Dim strSeen As String = Nothing
+        Dim tmr As New Timer With {.Interval = 200}
+        AddHandler tmr.Tick, Sub()
+                                 For Each w As Form In Application.OpenForms
+                                     If w IsNot fMain AndAlso w.Visible AndAlso w.Modal Then
+                                         tmr.Stop()
+                                         strSeen = w.Text
+                                         For Each fi As Reflection.FieldInfo In w.GetType().GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                                             If fi.FieldType Is GetType(String) Then strSeen &= "|" & CStr(fi.GetValue(w))
+                                         Next
+                                         answerWith(w)
+                                         Exit For
+                                     End If
+                                 Next
+                             End Sub
+        tmr.Start()
+        body()
+        tmr.Stop()
+        Return strSeen
+    End Function
+
+    Private Shared Sub PressFirstButton(ByVal w As Form)
+        For Each c As Control In w.Controls
+            If TypeOf c Is Button Then DirectCast(c, Button).PerformClick() : Exit Sub
+        Next
+    End Sub
+
+    ''' <summary>Ends every program started in the run folder (004 and the phase it handed over to).</summary>
+    Private Shared Sub KillRun(ByVal strRoot As String)
+        For Each prc As Process In Process.GetProcesses()
+            Try
+                If File.ReadAllText("/proc/" & prc.Id & "/cmdline").Contains(strRoot) Then prc.Kill()
+            Catch
+            End Try
+        Next
+    End Sub
+
+    ''' <summary>The shown X window named exactly strName (Mono names each control's window by its text).</summary>
+    Private Shared Function WindowOf(ByVal strName As String) As String
+        For Each strId As String In Xdotool("search --onlyvisible --name .").Split(ChrW(10))
+            If strId.Trim() <> "" AndAlso Xdotool("getwindowname " & strId.Trim()).TrimEnd(ChrW(10)) = strName Then Return strId.Trim()
+        Next
+        Return ""
+    End Function
+
+    Private Shared Sub ClickButton(ByVal strText As String)
+        Dim strId As String = WindowOf(strText)
+        Assert.NotEqual("", strId)
+        Xdotool("mousemove --window " & strId & " 8 8 click 1")
+    End Sub
+
+    ''' <summary>004-2: with no drawing set, choosing the 図面3 tab is refused with 「図面1」を先に設定 and tab 1 comes back.</summary>
+    <Fact>
+    Public Sub Tab_UnsetDrawing_IsRefused()
+        Dim strRoot As String = MakeRunFolder()
+        MakeK0004(strRoot)
+        Dim strSeen As String = Nothing
+        Dim intTab As Integer = -1
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh01.frmMain = ShowPage(strRoot)
+                 Try
+                     f.TabControl.SelectedIndex = 2
+                     strSeen = Answer(f, AddressOf PressFirstButton,
+                                      Sub() f.GetType().GetMethod("TabControl_Click", mcFlags).Invoke(f, New Object() {f.TabControl, EventArgs.Empty}))
+                     intTab = f.TabControl.SelectedIndex
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.NotNull(strSeen)
+        Assert.Contains("「図面1」を先に設定して下さい。", strSeen)
+        Assert.Equal(0, intTab)
+    End Sub
+
+    ''' <summary>004-11: 保存 (current number) copies the loaded drawing to Work\K0004\図面1.png and writes its tblZumen row.</summary>
+    <Fact>
+    Public Sub Save_CopiesDrawingAndWritesTblZumen()
+        Dim strRoot As String = MakeRunFolder()
+        Dim strDb As String = MakeK0004(strRoot)
+        Dim strDir As String = Path.Combine(strRoot, "Work", mcstrKanriNo)
+        Using bmp As New Bitmap(200, 100)
+            bmp.Save(Path.Combine(strDir, "floor_VRD1.png"), Imaging.ImageFormat.Png)
+        End Using
+        ' Drawing 1 with its scale set (004-9), its image not yet saved under the project's name.
+        Sqlite(strDb, "INSERT INTO tblZumen (SeqNumber, ZumenName, Scale_S, ScaleFactor, FileName, SelectWidth, SelectHeight, RealWidth, RealHeight) VALUES (1, '1F', 100, 100, '', 100, 80, 10000, 8000);")
+        Dim strSeen As String = Nothing
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh01.frmMain = ShowPage(strRoot)
+                 Try
+                     ' As the 図面読込 reply leaves it (004-3): the returned name in the box.
+                     f.txtFileName_0.Text = "floor_VRD1.png"
+                     f.txtRealWidth_0.Text = "10000" : f.txtRealHeight_0.Text = "8000"
+                     Global.EFanPlanPh01.basFanPlanning.L_W.ZumenCnt = 1
+                     strSeen = Answer(f, Sub(w)
+                                             Dim dlg As Global.EFanPlanPh01.frmSave = TryCast(w, Global.EFanPlanPh01.frmSave)
+                                             If dlg Is Nothing Then PressFirstButton(w) : Exit Sub
+                                             dlg.optSyori_0.Checked = True
+                                             dlg.OK_Button.PerformClick()
+                                         End Sub, Sub() f.cmdSave.PerformClick())
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.StartsWith("物件ファイル保存の確認", strSeen)
+        Assert.True(File.Exists(Path.Combine(strDir, "図面1.png")), "図面1.png not written")
+        Assert.Contains("図面1.png", Sqlite(strDb, "select * from tblZumen"))
+    End Sub
+
+    ''' <summary>004-13: 次へ saves and hands over to room setup: PhaseNo 6 in EFanLink_10.ini, 004 closes.</summary>
+    <Fact>
+    Public Sub Next_HandsOverToPhase6()
+        Dim strRoot As String = MakeRunFolderWithExes()
+        MakeK0004(strRoot)
+        Using p As Process = StartExe(strRoot, "EFanPlanPh01.exe")
+            Try
+                Assert.True(WaitWindow(p, "縮尺設定 - (K0004)"))
+                ClickButton("次へ")
+                Assert.True(p.WaitForExit(30000), "004 did not close after the hand-over")
+                Assert.Contains("PhaseNo=6", File.ReadAllText(Path.Combine(strRoot, "EFanLink_10.ini")))
+            Finally
+                KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>004-15: closing the window asks (frmCopy); 保存して終了 copies Work\K0004 to Data\K0004, clears the hand-over and ends.</summary>
+    <Fact>
+    Public Sub Close_CopiesTheProjectAndEnds()
+        Dim strRoot As String = MakeRunFolderWithExes()
+        MakeK0004(strRoot)
+        Using p As Process = StartExe(strRoot, "EFanPlanPh01.exe")
+            Try
+                Assert.True(WaitWindow(p, "縮尺設定 - (K0004)"))
+                CloseWindow(p)
+                Assert.True(WaitWindow(p, "物件ファイル保存の確認"), "the copy dialog did not open")
+                ClickButton("保存して終了")
+                Assert.True(p.WaitForExit(30000), "004 did not end")
+                Assert.True(File.Exists(Path.Combine(strRoot, "Data", mcstrKanriNo, "EFanPlan.mdb")))
+                Assert.DoesNotContain("KanriNo=K0004", File.ReadAllText(Path.Combine(strRoot, "EFanLink_10.ini")))
+            Finally
+                KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+    ''' <summary>004-6: 図面削除 (rooms kept) then 保存: the drawing's image is deleted, its tblZumen row goes and its rooms move to ZumenID 8.</summary>
+    <Fact>
+    Public Sub Delete_RemovesDrawingKeepsRooms()
+        Dim strRoot As String = MakeRunFolder()
+        Dim strDb As String = MakeK0004(strRoot)
+        Dim strImage As String = Path.Combine(strRoot, "Work", mcstrKanriNo, "図面1.png")
+        Using bmp As New Bitmap(200, 100)
+            bmp.Save(strImage, Imaging.ImageFormat.Png)
+        End Using
+        Sqlite(strDb, "INSERT INTO tblZumen (SeqNumber, ZumenName, Scale_S, ScaleFactor, FileName, SelectWidth, SelectHeight, RealWidth, RealHeight) VALUES (1, '1F', 100, 100, '図面1.png', 100, 80, 10000, 8000);" &
+                      " INSERT INTO tblRoom (RoomID, ZumenID, RoomName) VALUES (5, 1, 'LDK');")
+        Dim strSeen As String = Nothing
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh01.frmMain = ShowPage(strRoot)
+                 Try
+                     Assert.Equal("図面1.png", f.txtFileName_0.Text.Trim())
+                     strSeen = Answer(f, Sub(w)
+                                             Dim dlg As Global.EFanPlanPh01.frmZumenDelete = TryCast(w, Global.EFanPlanPh01.frmZumenDelete)
+                                             If dlg Is Nothing Then PressFirstButton(w) : Exit Sub
+                                             dlg.optMethod_2.Checked = True
+                                             dlg.OK_Button.PerformClick()
+                                         End Sub, Sub() f.GetType().GetMethod("cmdDelete_0_Click", mcFlags).Invoke(f, New Object() {f.cmdDelete_0, EventArgs.Empty}))
+                     Answer(f, Sub(w)
+                                   Dim dlg As Global.EFanPlanPh01.frmSave = TryCast(w, Global.EFanPlanPh01.frmSave)
+                                   If dlg Is Nothing Then PressFirstButton(w) : Exit Sub
+                                   dlg.optSyori_0.Checked = True
+                                   dlg.OK_Button.PerformClick()
+                               End Sub, Sub() f.cmdSave.PerformClick())
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.StartsWith("図面削除", strSeen)
+        Assert.False(File.Exists(strImage), "the drawing's image was left")
+        Assert.Equal("0", Sqlite(strDb, "select count(*) from tblZumen where FileName='図面1.png'"))
+        Assert.Equal("8", Sqlite(strDb, "select ZumenID from tblRoom where RoomID=5"))
+    End Sub
+    ''' <summary>Waits for a shown window whose name holds the text (any program of the display) and returns it.</summary>
+    Private Shared Function WaitAnyWindow(ByVal strText As String) As String
+        Dim dtEnd As Date = Now.AddSeconds(60)
+        Do
+            For Each strId As String In Xdotool("search --onlyvisible --name .").Split(ChrW(10))
+                If strId.Trim() <> "" AndAlso Xdotool("getwindowname " & strId.Trim()).Contains(strText) Then Return strId.Trim()
+            Next
+            Threading.Thread.Sleep(500)
+        Loop While Now < dtEnd
+        Return ""
+    End Function
+
+    ''' <summary>
+    ''' 004-3: 図面読込 starts CaltaLia (012) with the job in SUB02.DAT and waits; after an image-file import and 決定
+    ''' the reply is taken: the drawing is in Work\K0004 and SUB02.DAT is deleted, 004 still open on the project.
+    ''' </summary>
+    <Fact>
+    Public Sub Browse_LoadsDrawingThroughCaltaLia()
+        Dim strRoot As String = MakeRunFolderWithExes()
+        MakeK0004(strRoot)
+        Dim strImage As String = Path.Combine(strRoot, "floor.png")
+        Using bmp As New Bitmap(400, 300)
+            Using g As Graphics = Graphics.FromImage(bmp)
+                g.Clear(Color.White)
+                g.DrawRectangle(Pens.Black, 20, 20, 300, 200)
+            End Using
+            bmp.Save(strImage, Imaging.ImageFormat.Png)
+        End Using
+        Using p As Process = StartExe(strRoot, "EFanPlanPh01.exe")
+            Try
+                Assert.True(WaitWindow(p, "縮尺設定 - (K0004)"))
+                ClickButton("図面読込")
+                Dim strMode As String = WaitAnyWindow("画像ﾌｧｲﾙ読込み（JPG")
+                Assert.NotEqual("", strMode)
+                Xdotool("mousemove --window " & strMode & " 5 8 click 1")
+                ClickButton("OK")
+                Dim strOpen As String = WaitAnyWindow("File name:")
+                Assert.NotEqual("", strOpen)
+                Threading.Thread.Sleep(1000)
+                Xdotool("type --delay 20 " & strImage)
+                Xdotool("key Return")
+                Threading.Thread.Sleep(3000)
+                Xdotool("mousemove --window " & WaitAnyWindow("V-upⅢ に戻る") & " 8 8 click 1")
+                Dim dtEnd As Date = Now.AddSeconds(30)
+                Do While File.Exists(Path.Combine(strRoot, "User", "SUB02.DAT")) AndAlso Now < dtEnd
+                    Threading.Thread.Sleep(500)
+                Loop
+                Assert.True(File.Exists(Path.Combine(strRoot, "Work", mcstrKanriNo, "floor_VRD1.JPG")), "no drawing in the project folder")
+                Assert.False(File.Exists(Path.Combine(strRoot, "User", "SUB02.DAT")), "the reply was not taken")
+                Assert.False(p.HasExited)
+            Finally
+                KillRun(strRoot)
+                If Not p.HasExited Then p.Kill()
+            End Try
+        End Using
+    End Sub
 End Class

@@ -68,4 +68,177 @@ Public Class Part012Tests
         Assert.Equal({"K0012", "0", "図面1.jpg", strDir, "floor_VRD1.JPG", "New"},
                      File.ReadAllLines(Path.Combine(strRoot, "User", "SUB02.DAT")).Select(Function(s) s.Trim()).ToArray())
     End Sub
+    Private Const mcFlags As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public
+
+    ''' <summary>A 400×300 white drawing with a black frame from (20,20), as a user's file.</summary>
+    Private Shared Function MakeImage(ByVal strRoot As String) As String
+        Dim strImage As String = Path.Combine(strRoot, "floor.png")
+        Using bmp As New Bitmap(400, 300)
+            Using g As Graphics = Graphics.FromImage(bmp)
+                g.Clear(Color.White)
+                g.DrawRectangle(Pens.Black, 20, 20, 300, 200)
+            End Using
+            bmp.Save(strImage, Imaging.ImageFormat.Png)
+        End Using
+        Return strImage
+    End Function
+
+    ''' <summary>In-process: the tool with a mode-1 file loaded by FileDisp (start copy Work\VupTmp0.jpg), as 012-3 leaves it.</summary>
+    Private Shared Function LoadForm(ByVal strRoot As String) As Global.CaltaLia.frmImage2JPG
+        PointIni(Global.CaltaLia.basFanPlanning.gIni, strRoot)
+        Dim f As New Global.CaltaLia.frmImage2JPG()
+        Dim h As IntPtr = f.Handle
+        f.mstrStartName = Path.Combine(strRoot, "Work", "VupTmp0.jpg")
+        Global.CaltaLia.basImageTool.gintMode = 1
+        f.txtFileName.Text = MakeImage(strRoot)
+        f.GetType().GetMethod("FileDisp", mcFlags).Invoke(f, Nothing)
+        Return f
+    End Function
+
+    Private Shared Sub Click(ByVal f As Form, ByVal strHandler As String, ByVal btn As Object)
+        f.GetType().GetMethod(strHandler, mcFlags).Invoke(f, New Object() {btn, EventArgs.Empty})
+    End Sub
+
+    ''' <summary>The red value of pixel (x, y) of the tool's current bitmap, saved as the tool saves it (JPEG).</summary>
+    Private Shared Function PixelOf(ByVal f As Global.CaltaLia.frmImage2JPG, ByVal strRoot As String, ByVal x As Integer, ByVal y As Integer) As Integer
+        Dim strFile As String = Path.Combine(strRoot, "Tmp", Guid.NewGuid().ToString("N") & ".jpg")
+        f.leadMain.Save(strFile, 10, 24, 2, 0)
+        Using bmp As New Bitmap(New MemoryStream(File.ReadAllBytes(strFile)))
+            Return bmp.GetPixel(x, y).R
+        End Using
+    End Function
+
+    Private Shared Function FindAll(ByVal c As Control) As List(Of Control)
+        Dim lst As New List(Of Control)
+        For Each child As Control In c.Controls
+            lst.Add(child)
+            lst.AddRange(FindAll(child))
+        Next
+        Return lst
+    End Function
+
+    ''' <summary>012-12: 白黒反転 inverts the bitmap: the white ground becomes black.</summary>
+    <Fact>
+    Public Sub Invert_InvertsTheImage()
+        Dim strRoot As String = MakeRunFolder()
+        Dim intBefore, intAfter As Integer
+        OnUi(Sub()
+                 Using f As Global.CaltaLia.frmImage2JPG = LoadForm(strRoot)
+                     intBefore = PixelOf(f, strRoot, 5, 5)
+                     Click(f, "cmdInvert_Click", f.cmdInvert)
+                     intAfter = PixelOf(f, strRoot, 5, 5)
+                 End Using
+             End Sub)
+        Assert.True(intBefore > 240, "ground not white before: " & intBefore)
+        Assert.True(intAfter < 15, "ground not black after 白黒反転: " & intAfter)
+    End Sub
+
+    ''' <summary>012-14: 最初の状態に戻す reloads the start copy VupTmp0.jpg over a corrected (inverted) image.</summary>
+    <Fact>
+    Public Sub Pre_RestoresTheStartImage()
+        Dim strRoot As String = MakeRunFolder()
+        Dim intAfter As Integer
+        OnUi(Sub()
+                 Using f As Global.CaltaLia.frmImage2JPG = LoadForm(strRoot)
+                     Click(f, "cmdInvert_Click", f.cmdInvert)
+                     Click(f, "cmdPre_Click", f.cmdPre)
+                     intAfter = PixelOf(f, strRoot, 5, 5)
+                 End Using
+             End Sub)
+        Assert.True(intAfter > 240, "the start image was not restored: " & intAfter)
+    End Sub
+
+    ''' <summary>012-18: 名前を付けて保存 writes the image as the JPEG named in the save dialog and remembers its folder in gIni.strImageFolder.</summary>
+    <Fact>
+    Public Sub SaveAs_WritesTheFileAndRemembersTheFolder()
+        Dim strRoot As String = MakeRunFolder()
+        Dim strOut As String = Path.Combine(strRoot, "Pict", "saved.jpg")
+        Dim strFolder As String = ""
+        OnUi(Sub()
+                 Using f As Global.CaltaLia.frmImage2JPG = LoadForm(strRoot)
+                     Dim tmr As New Timer With {.Interval = 300}
+                     AddHandler tmr.Tick, Sub()
+                                              For Each w As Form In Application.OpenForms
+                                                  If w IsNot f AndAlso w.Visible Then
+                                                      tmr.Stop()
+                                                      FindAll(w).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = strOut
+                                                      FindAll(w).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Save").PerformClick()
+                                                      Exit For
+                                                  End If
+                                              Next
+                                          End Sub
+                     tmr.Start()
+                     Click(f, "cmdSave_Click", f.cmdSave)
+                     tmr.Stop()
+                     strFolder = Global.CaltaLia.basFanPlanning.gIni.strImageFolder
+                 End Using
+             End Sub)
+        Assert.True(File.Exists(strOut), "no file written")
+        Using img As Image = Image.FromStream(New MemoryStream(File.ReadAllBytes(strOut)))
+            Assert.Equal(Imaging.ImageFormat.Jpeg.Guid, img.RawFormat.Guid)
+        End Using
+        Assert.Equal(Path.Combine(strRoot, "Pict"), strFolder.Replace("\", "/").TrimEnd("/"c))
+    End Sub
+
+    ''' <summary>012-20: キャンセル answers -9 in SUB02.DAT; the close writes SUB02A.DAT END and deletes the start copy.</summary>
+    <Fact>
+    Public Sub Cancel_RepliesMinus9AndEnd()
+        Dim strRoot As String = MakeRunFolder()
+        Dim strDir As String = Path.Combine(strRoot, "Work", "K0012")
+        Directory.CreateDirectory(strDir)
+        File.Copy(MakeImage(strRoot), Path.Combine(strDir, "図面1.png"))
+        ' The re-edit job (012-11) as 004 writes it: it opens on the plan image with no dialog.
+        File.WriteAllLines(Path.Combine(strRoot, "User", "SUB02.DAT"), {"K0012", "0", "図面1.png", strDir, "", "Edit"})
+        Dim blnShown As Boolean
+        OnUi(Sub()
+                 PointIni(Global.CaltaLia.basFanPlanning.gIni, strRoot)
+                 Dim f As New Global.CaltaLia.frmImage2JPG()
+                 Try
+                     f.Show()
+                     blnShown = PumpUntil(Function() CStr(f.Tag) = "" AndAlso f.leadMain.Bitmap <> 0)
+                     f.cmdCancel.PerformClick()
+                     PumpUntil(Function() f.IsDisposed OrElse Not f.Visible, 5)
+                 Finally
+                     f.Dispose()
+                 End Try
+             End Sub)
+        Assert.True(blnShown, "the re-edit job did not open")
+        Assert.Equal("-9", File.ReadAllText(Path.Combine(strRoot, "User", "SUB02.DAT")).Trim())
+        Assert.Equal("END", File.ReadAllText(Path.Combine(strRoot, "User", "SUB02A.DAT")).Trim())
+        Assert.False(File.Exists(Path.Combine(strRoot, "Work", "VupTmp0.jpg")), "the start copy was left")
+    End Sub
+    ''' <summary>012-16: 領域選択, a drag on the image and はい make the marked region (100×80 of 400×300) the whole image.</summary>
+    <Fact>
+    Public Sub Trim_RegionBecomesTheImage()
+        Dim strRoot As String = MakeRunFolder()
+        Dim strSize As String = ""
+        Dim strSeen As String = Nothing
+        OnUi(Sub()
+                 Using f As Global.CaltaLia.frmImage2JPG = LoadForm(strRoot)
+                     Click(f, "cmdSelRgn_Click", f.cmdSelRgn)
+                     Dim mouse As Action(Of String, Integer, Integer) =
+                         Sub(strEvent, x, y) f.leadMain.GetType().GetMethod(strEvent, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic, Nothing, {GetType(MouseEventArgs)}, Nothing).Invoke(f.leadMain, New Object() {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
+                     mouse("OnMouseDown", 50, 40)
+                     mouse("OnMouseMove", 100, 80)
+                     mouse("OnMouseMove", 150, 120)
+                     Dim tmr As New Timer With {.Interval = 200}
+                     AddHandler tmr.Tick, Sub()
+                                              For Each w As Form In Application.OpenForms
+                                                  If w IsNot f AndAlso w.Visible AndAlso w.Modal Then
+                                                      tmr.Stop()
+                                                      strSeen = w.Text
+                                                      FindAll(w).OfType(Of Button)().First(Function(b) b.DialogResult = DialogResult.Yes OrElse b.Text.Replace("&", "") = "Yes").PerformClick()
+                                                      Exit For
+                                                  End If
+                                              Next
+                                          End Sub
+                     tmr.Start()
+                     mouse("OnMouseUp", 150, 120)
+                     tmr.Stop()
+                     strSize = f.leadMain.BitmapWidth & "x" & f.leadMain.BitmapHeight
+                 End Using
+             End Sub)
+        Assert.NotNull(strSeen)
+        Assert.Equal("100x80", strSize)
+    End Sub
 End Class
