@@ -769,3 +769,6 @@ INSERT INTO tbl_Hontai (MainPN, KikiFlg_N, grille, notch, SizeW, SizeD, Hinmei1,
   VALUES ('VF-150B', 1, 1, 2, 300, 300, '天井換気扇', '150φ', 1, 1);
 INSERT INTO tbl_Price_Revision_Date (Revision_id, Revision_Date, Display_Period, display_flg, Comment_1, Comment_2)
   VALUES (1, '2024/04/01', '2030-12-31 00:00:00', 1, '', '');
+INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (1, 'RoomType3', 0, '1', '居室');
+INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (2, 'RoomType3', 0, '2', 'トイレ');
+INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (3, 'RoomType3', 0, '3', '浴室');
