@@ -13,7 +13,7 @@ Public Class Part014Tests
         Using p As Process = StartExe(strRoot, "EFanPlanSub04.exe", "T014")
             Try
                 Assert.True(WaitWindow(p, "送信"), "the FAX cover window did not open")
-                Assert.Equal("1", Sqlite(strDb, "select count(*) from tblNots03 where RecNo=1"))
+                Assert.True(PumpUntil(Function() Sqlite(strDb, "select count(*) from tblNots03 where RecNo=1") = "1"), "no first recipient row")
             Finally
                 If Not p.HasExited Then p.Kill()
             End Try
