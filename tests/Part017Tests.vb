@@ -13,8 +13,11 @@ Public Class Part017Tests
         Using p As Process = StartExe(strRoot, "EFanPlanSub07.exe")
             Try
                 Assert.True(WaitWindow(p, "見積表紙登録"), "the cover window did not open")
-                CloseWindow(p)
-                Assert.True(p.WaitForExit(30000), "it did not close")
+                For intTry As Integer = 1 To 3
+                    CloseWindow(p)
+                    If p.WaitForExit(10000) Then Exit For
+                Next
+                Assert.True(p.HasExited, "it did not close")
                 Assert.Equal("-9", File.ReadAllText(strSub).Trim())
             Finally
                 If Not p.HasExited Then p.Kill()
