@@ -14,6 +14,8 @@ cp -u "$top"/bin/*.exe "$top"/bin/*.EXE "$top"/bin/*.dll "$run"/ 2>/dev/null || 
 # The databases: each data/<Folder>/<Name>.sql becomes <run>/<Folder>/<Name>.mdb (an SQLite file),
 # where that file is not there yet (a run folder keeps its data between starts).
 dbs=$(mktemp -d); bash "$top/data/build-dbs.sh" "$dbs"; cp -rn "$dbs"/. "$run"/; rm -rf "$dbs"
+# The workbook templates (Msta\KankiMituE.xlsx...): sheets named as the code looks them up, no content.
+cp -n "$top"/data/Msta/*.xlsx "$top"/data/Msta/*.XLS Msta/
 # Doc\EULA.VDE3: a plain zip holding EULA.rtf.
 [ -f Doc/EULA.VDE3 ] || (cd "$top/data/Doc" && python3 -c "import zipfile,sys; z=zipfile.ZipFile(sys.argv[1],'w'); z.write('EULA.rtf'); z.close()" "$run/Doc/EULA.VDE3")
 # The settings file points every folder variable inside the run folder.

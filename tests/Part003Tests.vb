@@ -435,4 +435,56 @@ Public Class Part003Tests
         Next
         Assert.Equal("1F", Ph00.basFanPlanning.L_W.Floor_1)
     End Sub
+
+    ''' <summary>
+    ''' 003-12: CSVデータ再読込 (Yes) imports the project's CSV (kenki_T003.csv in the Notes folder) again: tblNots01 holds the
+    ''' line, tblBukken takes its project name and frequency, and the page shows them; with no CSV for the number, or no
+    ''' Notes folder set, it only says so and changes nothing.
+    ''' </summary>
+    <Fact>
+    Public Sub CsvReread_ImportsTheProjectCsvAgain()
+        Dim strRoot As String = MakeRunFolder()
+        ' The CSV tables as GetNots fills them, by field position (line 1 → tblNots01, 2 → tblNots02, 3/5 → tblNots022, 8 → tblNots08).
+        Dim cols = Function(n As Integer) String.Join(", ", Enumerable.Range(1, n).Select(Function(i) "F" & i & " TEXT"))
+        Dim strDb As String = MakeProject(strRoot, mcstrBukken & " DROP TABLE tblNots01; CREATE TABLE tblNots01 (RecNo INTEGER, " & cols(80) & ");" &
+                                          " DROP TABLE tblNots02; CREATE TABLE tblNots02 (RecNo INTEGER, " & cols(125) & ");" &
+                                          " DROP TABLE tblNots022; CREATE TABLE tblNots022 (RecNo INTEGER, " & cols(60) & ");" &
+                                          " DROP TABLE tblNots08; CREATE TABLE tblNots08 (RecNo INTEGER, " & cols(10) & ");")
+        Dim strNotes As String = Path.Combine(strRoot, "Notes")
+        Directory.CreateDirectory(strNotes)
+        Dim strField(124) As String
+        For i As Integer = 0 To 124
+            strField(i) = ""
+        Next
+        strField(0) = "N1" : strField(28) = "CSV House" : strField(30) = "60Hz"
+        Dim strEmpty As String = New String(","c, 124)
+        Dim strCsv As String = String.Join(",", strField) & vbCrLf & String.Join("", Enumerable.Repeat(strEmpty & vbCrLf, 7))
+        Dim strSeen(2) As String
+        Dim strKenmei As String = Nothing
+        OnUi(Sub()
+                 Dim f As Ph00.frmMain = ShowPage(strRoot)
+                 ' The button's handler (the button shows in eco mode only).
+                 Dim reread As Action = Sub() f.GetType().GetMethod("cmdNots_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, New Object() {f.cmdNots, EventArgs.Empty})
+                 Try
+                     Ph00.basFanPlanning.gMesc.strEcoIn = ""
+                     strSeen(0) = Answer(AddressOf PressButton, reread)
+                     Ph00.basFanPlanning.gMesc.strEcoIn = strNotes
+                     File.WriteAllText(Path.Combine(strNotes, "kenki_T999.csv"), strCsv)
+                     strSeen(1) = Answer(AddressOf PressButton, reread)
+                     File.WriteAllText(Path.Combine(strNotes, "kenki_" & mcstrKanriNo & ".csv"), strCsv)
+                     strSeen(2) = Answer(AddressOf PressButton, reread)
+                     strKenmei = f.txtInput_1.Text
+                 Finally
+                     Ph00.basFanPlanning.gMesc.strEcoIn = ""
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Contains("Notes物件情報読込先が設定されていません。", strSeen(0))
+        Assert.Contains("のCSVデータが見つかりません。", strSeen(1))
+        Assert.StartsWith("CSVデータ再読込", strSeen(2))
+        Assert.Contains("kenki_" & mcstrKanriNo & ".csv", strSeen(2))
+        Assert.Equal("CSV House|1", Sqlite(strDb, "select Kenmei||'|'||PowerSourceCode from tblBukken"))
+        Assert.Equal("CSV House", Sqlite(strDb, "select F29 from tblNots01"))
+        Assert.Equal("CSV House", strKenmei)
+    End Sub
 End Class

@@ -321,4 +321,308 @@ Public Class Part004Tests
             End Try
         End Using
     End Sub
+
+    ''' <summary>K0004 with drawing 1 loaded (Work\K0004\図面1.png, scale set); returns its work database.</summary>
+    Private Shared Function MakeK0004WithDrawing(ByVal strRoot As String) As String
+        Dim strDb As String = MakeK0004(strRoot)
+        For Each strName As String In {"図面1.png", "図面1b.png"}
+            Using bmp As New Bitmap(400, 300)
+                Using g As Graphics = Graphics.FromImage(bmp)
+                    g.Clear(Color.White)
+                End Using
+                bmp.Save(Path.Combine(strRoot, "Work", mcstrKanriNo, strName), Imaging.ImageFormat.Png)
+            End Using
+        Next
+        Sqlite(strDb, "INSERT INTO tblZumen (SeqNumber, ZumenName, Scale_S, ScaleFactor, FileName, SelectLeft, SelectTop, SelectWidth, SelectHeight, RealWidth, RealHeight) VALUES (1, '1F', 100, 100, '図面1.png', 10, 10, 100, 80, 10000, 8000);")
+        Return strDb
+    End Function
+
+    ''' <summary>
+    ''' Runs body while each modal window that opens is handed, in turn, to the next answer (queued on the window,
+    ''' so a message opened by an answer gets the next one; any further window gets its first button); returns the
+    ''' titles and texts seen, joined by "|".
+    ''' </summary>
+    Private Shared Function AnswerEach(ByVal fMain As Form, ByVal answers As Action(Of Form)(), ByVal body As Action) As String
+        Dim strSeen As String = ""
+        Dim intNext As Integer = 0
+        Dim lstDone As New List(Of Form)
+        Dim tmr As New Timer With {.Interval = 200}
+        AddHandler tmr.Tick, Sub()
+                                 For Each w As Form In Application.OpenForms
+                                     If w IsNot fMain AndAlso w.Visible AndAlso w.Modal AndAlso Not lstDone.Contains(w) Then
+                                         lstDone.Add(w)
+                                         strSeen &= w.Text & "|"
+                                         For Each fi As Reflection.FieldInfo In w.GetType().GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                                             If fi.FieldType Is GetType(String) Then strSeen &= CStr(fi.GetValue(w)) & "|"
+                                         Next
+                                         Dim answer As Action(Of Form) = AddressOf PressFirstButton
+                                         If intNext < answers.Length Then answer = answers(intNext)
+                                         intNext += 1
+                                         Dim wAnswer As Form = w
+                                         w.BeginInvoke(Sub() answer(wAnswer))
+                                         Exit For
+                                     End If
+                                 Next
+                             End Sub
+        tmr.Start()
+        body()
+        tmr.Stop()
+        Return strSeen
+    End Function
+
+    ''' <summary>
+    ''' Answers the "CaltaLia.exe が見つかりません" message (the helper is not beside the test runner) as CaltaLia would:
+    ''' keeps the request SUB02.DAT in sbRequest and leaves the reply lines in its place.
+    ''' </summary>
+    Private Shared Function ReplyAsCaltaLia(ByVal strRoot As String, ByVal strReply() As String, ByVal sbRequest As Text.StringBuilder) As Action(Of Form)
+        Return Sub(w)
+                   Dim strFile As String = Path.Combine(strRoot, "User", "SUB02.DAT")
+                   sbRequest.Append(File.ReadAllText(strFile))
+                   File.WriteAllLines(strFile, strReply)
+                   PressFirstButton(w)
+               End Sub
+    End Function
+
+    ''' <summary>
+    ''' 004-5: 図面再編集 hands the loaded drawing to CaltaLia (SUB02.DAT: KanriNo, index, file, folder, "", "Edit") and takes
+    ''' the edited file name from line 5 of the reply; the reply file is then deleted.
+    ''' </summary>
+    <Fact>
+    Public Sub Edit_HandsDrawingToCaltaLiaAndTakesEditedFile()
+        Dim strRoot As String = MakeRunFolder()
+        MakeK0004WithDrawing(strRoot)
+        Dim sbRequest As New Text.StringBuilder
+        Dim strName As String = Nothing
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh01.frmMain = ShowPage(strRoot)
+                 Try
+                     AnswerEach(f, {ReplyAsCaltaLia(strRoot, {"0", mcstrKanriNo, "0", "図面1.png", "図面1b.png"}, sbRequest)},
+                                Sub() f.cmdEdit_0.PerformClick())
+                     strName = f.txtFileName_0.Text
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Dim strLines() As String = sbRequest.ToString().Replace(vbCr, "").Split(ChrW(10))
+        Assert.Equal({mcstrKanriNo, "0", "図面1.png"}, strLines.Take(3).ToArray())
+        Assert.Equal("Edit", strLines(5))
+        Assert.Equal("図面1b.png", strName)
+        Assert.False(File.Exists(Path.Combine(strRoot, "User", "SUB02.DAT")), "the reply was not deleted")
+    End Sub
+
+    ''' <summary>
+    ''' 004-4: 図面差替 sends "Rev" with the scale and selection (SUB02.DAT) and takes the 23-line reply: new file, selection
+    ''' rescaled by DstWidth/SrcWidth (here 2) into the boxes and flexZumen, real size as given.
+    ''' </summary>
+    <Fact>
+    Public Sub Replace_TakesNewDrawingAndRescalesSelection()
+        Dim strRoot As String = MakeRunFolder()
+        MakeK0004WithDrawing(strRoot)
+        Dim sbRequest As New Text.StringBuilder
+        Dim strResult As String = Nothing
+        ' 0 code, 1 KanriNo, 2 ID, 3 original, 4 copy, 5 Lead, 6 SrcWidth, 7 zoom, 8-9 base, 10-11 old size, 12 distance,
+        ' 13 old factor, 14 DstWidth, 15-16 image size, 17-18 selection, 19-20 real size, 21-22 move.
+        Dim strReply() As String = {"0", mcstrKanriNo, "0", "図面1.png", "図面1b.png", "", "1", "0", "0", "0", "0", "0", "0", "1", "2", "400", "300", "60", "50", "12000", "9000", "0", "0"}
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh01.frmMain = ShowPage(strRoot)
+                 Try
+                     AnswerEach(f, {ReplyAsCaltaLia(strRoot, strReply, sbRequest)}, Sub() f.cmdRev_0.PerformClick())
+                     strResult = String.Join(",", f.txtFileName_0.Text, f.txtSelectWidth_0.Text, f.txtSelectHeight_0.Text, CStr(f.flexZumen(5, 0).Value),
+                                             CStr(f.flexZumen(6, 0).Value), f.txtRealWidth_0.Text, f.txtRealHeight_0.Text)
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Equal("Rev", sbRequest.ToString().Replace(vbCr, "").Split(ChrW(10))(5))
+        Assert.Equal("図面1b.png,120,100,120,100,12000,9000", strResult)
+    End Sub
+
+    ''' <summary>
+    ''' 004-4/004-5 mistakes: 図面差替 with no drawing set is refused (no request written); a "-9" reply (cancel in CaltaLia)
+    ''' to 図面再編集 keeps the drawing and leaves the reply.
+    ''' </summary>
+    <Fact>
+    Public Sub ReplaceAndEdit_NoDrawingOrCancel_KeepDrawing()
+        Dim strRoot As String = MakeRunFolder()
+        MakeK0004WithDrawing(strRoot)
+        Dim strSeen As String = Nothing
+        Dim blnRequest As Boolean = True
+        Dim strName As String = Nothing
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh01.frmMain = ShowPage(strRoot)
+                 Try
+                     Dim strFile As String = f.txtFileName_0.Text
+                     f.txtFileName_0.Text = ""
+                     strSeen = AnswerEach(f, {AddressOf PressFirstButton}, Sub() f.cmdRev_0.PerformClick())
+                     blnRequest = File.Exists(Path.Combine(strRoot, "User", "SUB02.DAT"))
+                     f.txtFileName_0.Text = strFile
+                     AnswerEach(f, {ReplyAsCaltaLia(strRoot, {"-9"}, New Text.StringBuilder)}, Sub() f.cmdEdit_0.PerformClick())
+                     strName = f.txtFileName_0.Text
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Contains("図面が設定されていません。", strSeen)
+        Assert.False(blnRequest, "a request was written with no drawing")
+        Assert.Equal("図面1.png", strName)
+        Assert.True(File.Exists(Path.Combine(strRoot, "User", "SUB02.DAT")))
+    End Sub
+
+    ''' <summary>
+    ''' 004-7: in 選択 mode a rubber band on the drawing (as the control reports it) sets the selection boxes and flexZumen
+    ''' columns 3-6; a band dragged up-left gives the same selection as the same band dragged down-right.
+    ''' </summary>
+    <Fact>
+    Public Sub RubberBand_SetsSelection()
+        Dim strRoot As String = MakeRunFolder()
+        MakeK0004WithDrawing(strRoot)
+        Dim strDown As String = Nothing, strUp As String = Nothing
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh01.frmMain = ShowPage(strRoot)
+                 Try
+                     f.tlbMain.Items("SelectNow").PerformClick()
+                     Dim band = Function(l As Single, t As Single, w As Single, h As Single) As String
+                                    f.leadMain_0.RubberBandLeft = l : f.leadMain_0.RubberBandTop = t
+                                    f.leadMain_0.RubberBandWidth = w : f.leadMain_0.RubberBandHeight = h
+                                    f.GetType().GetMethod("leadMain_RubberBand", mcFlags).Invoke(f, New Object() {f.leadMain_0, EventArgs.Empty})
+                                    Return String.Join(",", f.txtSelectWidth_0.Text, f.txtSelectHeight_0.Text, CStr(f.flexZumen(3, 0).Value), CStr(f.flexZumen(4, 0).Value),
+                                                       CStr(f.flexZumen(5, 0).Value), CStr(f.flexZumen(6, 0).Value))
+                                End Function
+                     strDown = band(40, 30, 120, 90)
+                     f.txtSelectWidth_0.Text = "1"
+                     strUp = band(160, 120, -120, -90)
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Dim strPart() As String = strDown.Split(","c)
+        Assert.True(CInt(strPart(0)) > 0 AndAlso CInt(strPart(1)) > 0, strDown)
+        Assert.Equal(strPart(0) & "," & strPart(1), strPart(4) & "," & strPart(5))
+        Assert.NotEqual("100,80", strPart(0) & "," & strPart(1))
+        Assert.Equal(strDown, strUp)
+    End Sub
+
+    ''' <summary>004-8: a wheel notch on the focused drawing zooms in ×1.2, one back zooms out again; without focus the wheel does nothing.</summary>
+    <Fact>
+    Public Sub Wheel_ZoomsFocusedDrawing()
+        Dim strRoot As String = MakeRunFolder()
+        MakeK0004WithDrawing(strRoot)
+        Dim sngW(3) As Single
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh01.frmMain = ShowPage(strRoot)
+                 Try
+                     Dim wheel As Reflection.MethodInfo = f.GetType().GetMethod("frmMain_MouseWheel", mcFlags)
+                     f.cmdSave.Focus()
+                     PumpUntil(Function() f.cmdSave.Focused, 5)
+                     sngW(0) = f.leadMain_0.DstWidth
+                     wheel.Invoke(f, New Object() {f, New MouseEventArgs(MouseButtons.None, 0, 10, 10, 120)})
+                     sngW(1) = f.leadMain_0.DstWidth
+                     f.leadMain_0.Focus()
+                     PumpUntil(Function() f.leadMain_0.Focused, 5)
+                     wheel.Invoke(f, New Object() {f, New MouseEventArgs(MouseButtons.None, 0, 10, 10, 120)})
+                     sngW(2) = f.leadMain_0.DstWidth
+                     wheel.Invoke(f, New Object() {f, New MouseEventArgs(MouseButtons.None, 0, 10, 10, -120)})
+                     sngW(3) = f.leadMain_0.DstWidth
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.True(sngW(0) > 0)
+        Assert.Equal(sngW(0), sngW(1))
+        Assert.Equal(CInt(sngW(0) * 1.2), CInt(sngW(2)))
+        Assert.Equal(CInt(sngW(2) / 1.2), CInt(sngW(3)))
+    End Sub
+
+    ''' <summary>
+    ''' 004-12: 保存 under a new number copies the project to Data\K0104 with KanriNo K0104 in its tblBukken and a tblKenmei
+    ''' row; a number that exists already is refused (既に存在します) and nothing is copied there.
+    ''' </summary>
+    <Fact>
+    Public Sub SaveAs_NewNumberCopiesProject_ExistingRefused()
+        Dim strRoot As String = MakeRunFolder()
+        MakeK0004WithDrawing(strRoot)
+        Directory.CreateDirectory(Path.Combine(strRoot, "Data", "K0999"))
+        Dim strSeen As String = Nothing
+        Dim strSeen2 As String = Nothing
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh01.frmMain = ShowPage(strRoot)
+                 Try
+                     Dim saveAs = Function(strNo As String) As Action(Of Form)
+                                      Return Sub(w)
+                                                 Dim dlg As Global.EFanPlanPh01.frmSave = TryCast(w, Global.EFanPlanPh01.frmSave)
+                                                 If dlg Is Nothing Then PressFirstButton(w) : Exit Sub
+                                                 dlg.optSyori_1.Checked = True
+                                                 dlg.TxtKanriNo.Text = strNo
+                                                 dlg.OK_Button.PerformClick()
+                                             End Sub
+                                  End Function
+                     ' The refusal leaves the dialog open: after the message, the dialog is cancelled.
+                     Dim refused As Action(Of Form) = Sub(w)
+                                                          PressFirstButton(w)
+                                                          For Each d As Form In Application.OpenForms
+                                                              If TypeOf d Is Global.EFanPlanPh01.frmSave Then
+                                                                  Dim dlg As Global.EFanPlanPh01.frmSave = DirectCast(d, Global.EFanPlanPh01.frmSave)
+                                                                  dlg.BeginInvoke(Sub() dlg.Cancel_Button.PerformClick())
+                                                              End If
+                                                          Next
+                                                      End Sub
+                     strSeen = AnswerEach(f, {saveAs("K0999"), refused}, Sub() f.cmdSave.PerformClick())
+                     strSeen2 = AnswerEach(f, {saveAs("K0104"), AddressOf PressFirstButton, AddressOf PressFirstButton}, Sub() f.cmdSave.PerformClick())
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Contains("既に存在します", strSeen)
+        Assert.False(File.Exists(Path.Combine(strRoot, "Data", "K0999", "EFanPlan.mdb")))
+        Dim strNewDb As String = Path.Combine(strRoot, "Data", "K0104", "EFanPlan.mdb")
+        Assert.True(File.Exists(strNewDb), "the project was not copied under the new number: " & strSeen2)
+        Assert.Equal("K0104", Sqlite(strNewDb, "SELECT KanriNo FROM tblBukken;"))
+        Assert.Equal("1", Sqlite(Path.Combine(strRoot, "Data", "EKenmeiDB.mdb"), "SELECT COUNT(*) FROM tblKenmei WHERE KanriNo='K0104';"))
+    End Sub
+
+    ''' <summary>
+    ''' 004-14: the step toolbar's 物件情報 saves and hands over phase 3 (EFanLink_10.ini) and 004 closes; 図面設定, the
+    ''' screen itself, is refused with 同一画面です.
+    ''' </summary>
+    <Fact>
+    Public Sub Toolbar_JumpsToProjectInfo_SameScreenRefused()
+        Dim strRoot As String = MakeRunFolder()
+        MakeK0004WithDrawing(strRoot)
+        Dim strSeen As String = Nothing
+        Dim ptButton As Point
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh01.frmMain = ShowPage(strRoot)
+                 Try
+                     strSeen = AnswerEach(f, {AddressOf PressFirstButton}, Sub() f.tlsMenuBtn3.PerformClick())
+                     Dim rc As Rectangle = f.tlsMenuBtn2.Bounds
+                     ptButton = f.PointToClient(f.tlsMenu.PointToScreen(New Point(rc.X + rc.Width \ 2, rc.Y + rc.Height \ 2)))
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.StartsWith("画面JUMP|同一画面です。", strSeen)
+
+        Dim strRoot2 As String = MakeRunFolderWithExes()
+        MakeK0004WithDrawing(strRoot2)
+        Using p As Process = StartExe(strRoot2, "EFanPlanPh01.exe")
+            Try
+                Assert.True(WaitWindow(p, "縮尺設定 - (K0004)"))
+                Threading.Thread.Sleep(2000)
+                Dim strId As String = ""
+                For Each strW As String In Xdotool("search --onlyvisible --pid " & p.Id & " --name .").Split(ChrW(10))
+                    If strW.Trim() <> "" AndAlso Xdotool("getwindowname " & strW.Trim()).Contains("縮尺設定 - (K0004)") Then strId = strW.Trim()
+                Next
+                Dim dtEnd As Date = Now.AddSeconds(60)
+                Do Until p.HasExited OrElse Now > dtEnd
+                    Xdotool("windowactivate --sync " & strId)
+                    Xdotool("mousemove --window " & strId & " " & ptButton.X & " " & ptButton.Y & " click 1")
+                    p.WaitForExit(5000)
+                Loop
+                Assert.True(p.HasExited, "004 did not close after the jump")
+                Assert.Contains("PhaseNo=3", File.ReadAllText(Path.Combine(strRoot2, "EFanLink_10.ini")))
+            Finally
+                KillRun(strRoot2)
+            End Try
+        End Using
+    End Sub
 End Class

@@ -104,4 +104,291 @@ Public Class Part008Tests
             End Try
         End Using
     End Sub
+
+    Private Const mcFlags As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public
+
+    ''' <summary>In-process: the editor shown on K0008 as the program starts it (Load, then Activated) from the hand-over values.</summary>
+    Private Shared Function ShowEditor(ByVal strRoot As String, Optional ByVal intPlanNo As Short = 1) As Global.EFanPlanPh09.frmMain
+        PointIni(Global.EFanPlanPh09.basFanPlanning.gIni, strRoot)
+        With Global.EFanPlanPh09.basFanPlanning.L_W
+            .KanriNo = "K0008" : .PhaseNo = 12 : .JobNo = 1 : .PlanNo = intPlanNo : .PlanGroupNo = 1 : .ZumenID = 1 : .Kenmei = "プラン邸" : .Hz = 50
+        End With
+        Dim f As Global.EFanPlanPh09.frmMain = Global.EFanPlanPh09.My.MyProject.Forms.frmMain
+        f.Show()
+        f.Activate()
+        Assert.True(PumpUntil(Function() CStr(f.Tag) = "" AndAlso f.Text.Contains("(K0008)"), 60), "the editor did not open")
+        Return f
+    End Function
+
+    ''' <summary>Closes the editor as after a hand-over.</summary>
+    Private Shared Sub CloseEditor(ByVal f As Form)
+        Global.EFanPlanPh09.basFanPlanning.mintUploadStart = 1
+        f.Close()
+        f.Dispose()
+        Global.EFanPlanPh09.basFanPlanning.mintUploadStart = 0
+        Global.EFanPlanPh09.basFanPlanning.gcnDatabase.Close()
+        PumpUntil(Function() f.IsDisposed, 5)
+    End Sub
+
+    ''' <summary>Runs body while each modal window that opens gets the next answer (queued on it; further ones get their first button); returns the titles and texts seen.</summary>
+    Friend Shared Function AnswerEach(ByVal fMain As Form, ByVal answers As Action(Of Form)(), ByVal body As Action) As String
+        Dim strSeen As String = ""
+        Dim intNext As Integer = 0
+        Dim lstDone As New List(Of Form)
+        Dim tmr As New Timer With {.Interval = 200}
+        AddHandler tmr.Tick, Sub()
+                                 For Each w As Form In Application.OpenForms
+                                     If w IsNot fMain AndAlso w.Visible AndAlso w.Modal AndAlso Not lstDone.Contains(w) Then
+                                         lstDone.Add(w)
+                                         strSeen &= w.Text & "|"
+                                         For Each fi As Reflection.FieldInfo In w.GetType().GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                                             If fi.FieldType Is GetType(String) Then strSeen &= CStr(fi.GetValue(w)) & "|"
+                                         Next
+                                         Dim answer As Action(Of Form) = AddressOf PressButton
+                                         If intNext < answers.Length Then answer = answers(intNext)
+                                         intNext += 1
+                                         Dim wAnswer As Form = w
+                                         w.BeginInvoke(Sub() answer(wAnswer))
+                                         Exit For
+                                     End If
+                                 Next
+                             End Sub
+        tmr.Start()
+        body()
+        tmr.Stop()
+        Return strSeen
+    End Function
+
+    ''' <summary>Presses the window's button with the text (Mono's message boxes say Yes/No; the first button when strText is "").</summary>
+    Friend Shared Sub PressButton(ByVal w As Form, Optional ByVal strText As String = "")
+        Dim stack As New Stack(Of Control)
+        stack.Push(w)
+        Do While stack.Count > 0
+            For Each c As Control In stack.Pop().Controls
+                If TypeOf c Is Button AndAlso (strText = "" OrElse c.Text.Replace("&", "").StartsWith(strText)) Then DirectCast(c, Button).PerformClick() : Exit Sub
+                stack.Push(c)
+            Next
+        Loop
+    End Sub
+
+    ''' <summary>The editor's shapes (the drawing in memory) of the given drawing type (Zukei.intType).</summary>
+    Private Shared Function Shapes(ByVal intType As Integer) As List(Of Global.EFanPlanPh09.Zukei)
+        Dim lst As New List(Of Global.EFanPlanPh09.Zukei)
+        For Each z As Global.EFanPlanPh09.Zukei In Global.EFanPlanPh09.basZumen.mcolZukeis
+            If z.intType = intType Then lst.Add(z)
+        Next
+        Return lst
+    End Function
+
+    ''' <summary>
+    ''' 008-16: シンボル全削除, answered No, keeps the drawing; answered Yes, deletes the shapes (here the text) and keeps the
+    ''' background.
+    ''' </summary>
+    <Fact>
+    Public Sub DeleteAll_YesDeletesShapesKeepsBackground_NoKeeps()
+        Dim strRoot As String = MakePlannedProject()
+        Dim intText(1) As Integer, intBack As Integer = -1
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh09.frmMain = ShowEditor(strRoot)
+                 Try
+                     Dim intTextType As Integer = Global.EFanPlanPh09.Zukei.ZukeiType.zktText
+                     AnswerEach(f, {Sub(w) PressButton(w, "No")}, Sub() f.cmdDeleteZukeiAll.PerformClick())
+                     intText(0) = Shapes(intTextType).Count
+                     AnswerEach(f, {Sub(w) PressButton(w, "Yes")}, Sub() f.cmdDeleteZukeiAll.PerformClick())
+                     intText(1) = Shapes(intTextType).Count
+                     intBack = Shapes(Global.EFanPlanPh09.Zukei.ZukeiType.zktBackground).Count
+                 Finally
+                     CloseEditor(f)
+                 End Try
+             End Sub)
+        Assert.Equal({1, 0}, intText)
+        Assert.Equal(1, intBack)
+    End Sub
+
+    ''' <summary>008-20: コメント整列 moves the selected comments to the leftmost one's left edge; with none selected it says so.</summary>
+    <Fact>
+    Public Sub AlignComments_LinesUpSelectedComments()
+        Dim strRoot As String = MakePlannedProject()
+        Dim strSeen As String = Nothing
+        Dim lngLeft(2) As Integer
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh09.frmMain = ShowEditor(strRoot)
+                 Try
+                     strSeen = AnswerEach(f, {}, Sub() f.cmdAdjust.PerformClick())
+                     Dim z(2) As Global.EFanPlanPh09.Zukei
+                     For i As Integer = 0 To 2
+                         z(i) = New Global.EFanPlanPh09.Zukei
+                         z(i).intType = 26 : z(i).lngValue1 = 3000 + i * 500 : z(i).lngValue2 = 1000 + i * 400 : z(i).strStrings = "コメント" & i
+                         z(i).blnSelect = (i < 2)
+                         Global.EFanPlanPh09.basZumen.mcolZukeis.Add(z(i))
+                     Next
+                     f.cmdAdjust.PerformClick()
+                     For i As Integer = 0 To 2
+                         lngLeft(i) = z(i).lngValue1
+                     Next
+                 Finally
+                     CloseEditor(f)
+                 End Try
+             End Sub)
+        Assert.Contains("整列するコメントを選択して下さい。", strSeen)
+        Assert.Equal({3000, 3000, 4000}, lngLeft)
+    End Sub
+
+    ''' <summary>008-25: 保存 (current number) writes the page's shapes, a new text among them, to tblZukei (application plan, ZumenType 1).</summary>
+    <Fact>
+    Public Sub Save_WritesShapesToTblZukei()
+        Dim strRoot As String = MakePlannedProject()
+        Dim strDb As String = Path.Combine(strRoot, "Work", "K0008", "EFanPlan.mdb")
+        Dim strSeen As String = Nothing
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh09.frmMain = ShowEditor(strRoot)
+                 Try
+                     Dim z As New Global.EFanPlanPh09.Zukei
+                     z.intType = Global.EFanPlanPh09.Zukei.ZukeiType.zktText : z.lngValue1 = 4000 : z.lngValue2 = 3000 : z.lngValue5 = 2000 : z.lngValue6 = 500
+                     z.lngValue7 = 5 : z.sngValue9 = 1 : z.strStrings = "追加文字" : z.strColorCodeName = "Black"
+                     Global.EFanPlanPh09.basZumen.mcolZukeis.Add(z)
+                     strSeen = AnswerEach(f, {Sub(w)
+                                                  Dim dlg As Global.EFanPlanPh09.frmSave = DirectCast(w, Global.EFanPlanPh09.frmSave)
+                                                  dlg.optSyori_0.Checked = True
+                                                  dlg.OK_Button.PerformClick()
+                                              End Sub}, Sub() f.cmdSave.PerformClick())
+                 Finally
+                     CloseEditor(f)
+                 End Try
+             End Sub)
+        Assert.StartsWith("物件ファイル保存の確認", strSeen)
+        Assert.Equal("テスト文字" & vbLf & "追加文字", Sqlite(strDb, "SELECT Strings FROM tblZukei WHERE ZumenID=1 AND ZumenType=1 AND ZukeiType='zktText' ORDER BY Value1;").Replace(vbCr, ""))
+    End Sub
+
+    ''' <summary>
+    ''' 008-2: choosing the 図面２ tab saves page 1 (its shapes to tblZukei, the edit flag) and loads drawing 2 (L_W.ZumenID 2,
+    ''' its own text shape); a tab past the last drawing falls back to the last one.
+    ''' </summary>
+    <Fact>
+    Public Sub Tab_SavesPageAndLoadsNextDrawing()
+        Dim strRoot As String = MakePlannedProject()
+        Dim strDb As String = Path.Combine(strRoot, "Work", "K0008", "EFanPlan.mdb")
+        Sqlite(strDb, "INSERT INTO tblZumen (SeqNumber,FileName,ScaleFactor,ZumenName,Scale_S) VALUES (2,'plan1.bmp',1,'2階',100);" &
+                      "INSERT INTO tblZukei (ZumenID,ZumenType,ZukeiType,Strings,Value1,Value2,Value5,Value6,Value7,Value8,Value9,ColorCodeName) VALUES (2,1,'zktText','二階の文字',2000,2000,3000,500,5,0,1,'Black');")
+        Dim strText As String = Nothing
+        Dim intZumen(1) As Integer
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh09.frmMain = ShowEditor(strRoot)
+                 Try
+                     f.TabControl.SelectedIndex = 1
+                     PumpUntil(Function() Global.EFanPlanPh09.basFanPlanning.L_W.ZumenID = 2, 20)
+                     intZumen(0) = Global.EFanPlanPh09.basFanPlanning.L_W.ZumenID
+                     For Each z In Shapes(Global.EFanPlanPh09.Zukei.ZukeiType.zktText)
+                         strText &= z.strStrings
+                     Next
+                     f.TabControl.SelectedIndex = 3
+                     PumpUntil(Function() False, 1)
+                     intZumen(1) = f.TabControl.SelectedIndex
+                 Finally
+                     CloseEditor(f)
+                 End Try
+             End Sub)
+        Assert.Equal({2, 1}, intZumen)
+        Assert.Equal("二階の文字", strText)
+        Assert.Equal("1", Sqlite(strDb, "SELECT mcintPhaseEdit1 FROM tblPhase;"))
+        Assert.Equal("1", Sqlite(strDb, "SELECT COUNT(*) FROM tblZukei WHERE ZumenID=1 AND ZumenType=1 AND ZukeiType='zktBackground';"))
+    End Sub
+
+    ''' <summary>
+    ''' 008-10/008-11 on a free-design (duct) plan: the legend dialog opened at start lists the unit, its ducts per kind and
+    ''' size (two φ100 ducts in one row, counted 2; the φ150 one apart), and the floor-crossing grille with the destination its
+    ''' duct-plan symbol carries (kind 330 + 2).
+    ''' </summary>
+    <Fact>
+    Public Sub DuctLegend_ListsUnitDuctsAndGrilleDestination()
+        Dim strRoot As String = MakePlannedProject()
+        Dim strDb As String = Path.Combine(strRoot, "Work", "K0008", "EFanPlan.mdb")
+        Sqlite(strDb, "UPDATE tblPlan SET PlanNo=80;" &
+                      "INSERT INTO tblBuzaiD (Kigou,BuzaiID,HontID,Hinban,ZumenID,Dp1,Syu) VALUES ('D',1,1,'FAN-A',1,0,0),('G',2,1,'GRILLE-A',1,3,0);" &
+                      "INSERT INTO tblConnD (BuzaiID_1,BuzaiID_2,Dlen,Dsize,Dsyu) VALUES (1,2,2,100,'B1'),(1,0,1,100,'B1'),(2,0,3,150,'B1');" &
+                      "INSERT INTO tblZukeiD (ZumenID,ZumenType,ZukeiType,Strings,Value1,Value2,Value5,Value6,Value9) VALUES (1,0,'zktSymbolAirOut','0,0,0,0,0,0,2,0,0,2',3000,3000,500,500,1);")
+        Dim lstRows As New List(Of String)
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh09.frmMain = Nothing
+                 AnswerEach(Global.EFanPlanPh09.My.MyProject.Forms.frmMain,
+                            {Sub(w)
+                                 Dim dlg As Global.EFanPlanPh09.frmSymbolLabelDuct = DirectCast(w, Global.EFanPlanPh09.frmSymbolLabelDuct)
+                                 PumpUntil(Function() CStr(dlg.Tag) = "", 30)
+                                 For r As Integer = 1 To dlg.flexKikiList.Rows.Count - 1
+                                     lstRows.Add(CStr(dlg.flexKikiList.Item(r, 11)) & "|" & CStr(dlg.flexKikiList.Item(r, 13)) & "|" & CStr(dlg.flexKikiList.Item(r, 18)) & "|" & CStr(dlg.flexKikiList.Item(r, 24)))
+                                 Next
+                                 dlg.cmdCansel.PerformClick()
+                             End Sub},
+                            Sub() f = ShowEditor(strRoot, 80))
+                 CloseEditor(f)
+             End Sub)
+        Assert.Contains("ダクト(φ100)|2|12|ﾀﾞｸﾄ", lstRows)
+        Assert.Contains("ダクト(φ150)|1|12|ﾀﾞｸﾄ", lstRows)
+        ' Part numbers that the master does not know are shown blank; the grille's label carries its duct's length.
+        Assert.Contains("|1|332|排気ｸﾞﾘﾙ(:3m)", lstRows)
+        Assert.Contains("|1|1|常時機器", lstRows)
+    End Sub
+
+    ''' <summary>
+    ''' 008-4: with the text selected, ｺﾋﾟｰ then 貼り付け adds a second text; 元に戻す takes the paste back (Undo&lt;n&gt;.dat); 削除
+    ''' deletes the selected text and 元に戻す brings it back.
+    ''' </summary>
+    <Fact>
+    Public Sub EditTools_CopyPasteDeleteUndo()
+        Dim strRoot As String = MakePlannedProject()
+        Dim intCount(3) As Integer
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh09.frmMain = ShowEditor(strRoot)
+                 Try
+                     Dim intText As Integer = Global.EFanPlanPh09.Zukei.ZukeiType.zktText
+                     Dim click As Action(Of String) = Sub(strItem) f.tlbMain.Items(strItem).PerformClick()
+                     click("SelectNow")
+                     Shapes(intText)(0).blnSelect = True
+                     click("Copy") : click("Paste")
+                     intCount(0) = Shapes(intText).Count
+                     click("Undo")
+                     intCount(1) = Shapes(intText).Count
+                     For Each z In Shapes(intText)
+                         z.blnSelect = True
+                     Next
+                     click("Delete")
+                     intCount(2) = Shapes(intText).Count
+                     click("Undo")
+                     intCount(3) = Shapes(intText).Count
+                 Finally
+                     CloseEditor(f)
+                 End Try
+             End Sub)
+        Assert.Equal({2, 1, 0, 1}, intCount)
+    End Sub
+
+    ''' <summary>008-26 (back): 戻る on a simple-design plan saves the page's shapes (background written back) and hands over phase 7, equipment setup (EFanLink_10.ini).</summary>
+    <Fact>
+    Public Sub Back_SavesPageAndHandsOverToEquipment()
+        Dim strRoot As String = MakePlannedProject()
+        Dim strDb As String = Path.Combine(strRoot, "Work", "K0008", "EFanPlan.mdb")
+        ' Phase 7's exe is left out, so the hand-over ends in LinkExe's "not found" message in this process.
+        File.Delete(Path.Combine(strRoot, "EFanPlanPh04.exe"))
+        Using p As Process = StartExe(strRoot, "EFanPlanPh09.exe")
+            Try
+                Assert.True(WaitWindow(p, "申請用プラン図編集 - (K0008)"))
+                Threading.Thread.Sleep(3000)
+                Dim dtEnd As Date = Now.AddSeconds(60)
+                Do Until File.ReadAllText(Path.Combine(strRoot, "EFanLink_10.ini")).Contains("PhaseNo=7") OrElse Now > dtEnd
+                    For Each strId As String In Xdotool("search --onlyvisible --name .").Split(ChrW(10))
+                        If strId.Trim() <> "" AndAlso Xdotool("getwindowname " & strId.Trim()).TrimEnd(ChrW(10)) = "戻る" Then
+                            Xdotool("mousemove --window " & strId.Trim() & " 8 8 click 1")
+                            Exit For
+                        End If
+                    Next
+                    Threading.Thread.Sleep(3000)
+                Loop
+                Assert.Contains("PhaseNo=7", File.ReadAllText(Path.Combine(strRoot, "EFanLink_10.ini")))
+                Assert.Equal("1", Sqlite(strDb, "SELECT COUNT(*) FROM tblZukei WHERE ZumenType=1 AND ZukeiType='zktBackground';"))
+                Assert.Equal("テスト文字", Sqlite(strDb, "SELECT Strings FROM tblZukei WHERE ZumenID=1 AND ZumenType=1 AND ZukeiType='zktText';"))
+            Finally
+                If Not p.HasExited Then p.Kill()
+            End Try
+        End Using
+    End Sub
 End Class

@@ -241,4 +241,143 @@ Public Class Part012Tests
         Assert.NotNull(strSeen)
         Assert.Equal("100x80", strSize)
     End Sub
+    Private Shared Sub Mouse(ByVal f As Global.CaltaLia.frmImage2JPG, ByVal strEvent As String, ByVal x As Integer, ByVal y As Integer, Optional ByVal btn As MouseButtons = MouseButtons.Left)
+        f.leadMain.GetType().GetMethod(strEvent, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic, Nothing, {GetType(MouseEventArgs)}, Nothing).Invoke(f.leadMain, New Object() {New MouseEventArgs(btn, 1, x, y, 0)})
+    End Sub
+
+    ''' <summary>012-15: 消しゴム, a drag over part of the frame line paints it white; 元に戻す brings the line back.</summary>
+    <Fact>
+    Public Sub Erase_WhiteBoxAndUndo()
+        Dim strRoot As String = MakeRunFolder()
+        Dim intBefore, intErased, intUndone As Integer
+        OnUi(Sub()
+                 Using f As Global.CaltaLia.frmImage2JPG = LoadForm(strRoot)
+                     intBefore = PixelOf(f, strRoot, 20, 50)
+                     Click(f, "cmdErase_Click", f.cmdErase)
+                     Mouse(f, "OnMouseDown", 10, 30)
+                     Mouse(f, "OnMouseMove", 40, 60)
+                     Mouse(f, "OnMouseMove", 60, 80)
+                     Mouse(f, "OnMouseUp", 60, 80)
+                     intErased = PixelOf(f, strRoot, 20, 50)
+                     Click(f, "cmdUndo_Click", f.cmdUndo)
+                     intUndone = PixelOf(f, strRoot, 20, 50)
+                 End Using
+             End Sub)
+        Assert.True(intBefore < 128, "the frame line is not there: " & intBefore)
+        Assert.True(intErased > 200, "the line was not erased: " & intErased)
+        Assert.True(intUndone < 128, "undo did not bring the line back: " & intUndone)
+    End Sub
+
+    ''' <summary>
+    ''' 012-17: on the re-edit job's image (started as 004 starts it), 実寸 shows the 400-pixel image at 400, ぴったり fits
+    ''' it to the view, and the toolbar's zoom mode enlarges it by 20 % on a click.
+    ''' </summary>
+    <Fact>
+    Public Sub Zoom_ActualFitAndClick()
+        Dim strRoot As String = MakeRunFolder()
+        Dim strDir As String = Path.Combine(strRoot, "Work", "K0012")
+        Directory.CreateDirectory(strDir)
+        File.Copy(MakeImage(strRoot), Path.Combine(strDir, "図面1.png"))
+        File.WriteAllLines(Path.Combine(strRoot, "User", "SUB02.DAT"), {"K0012", "0", "図面1.png", strDir, "", "Edit"})
+        Dim strSeen As String = ""
+        OnUi(Sub()
+                 PointIni(Global.CaltaLia.basFanPlanning.gIni, strRoot)
+                 Dim f As Global.CaltaLia.frmImage2JPG = Global.CaltaLia.My.MyProject.Forms.frmImage2JPG
+                 Try
+                     f.Show()
+                     Assert.True(PumpUntil(Function() CStr(f.Tag) = "" AndAlso f.leadMain.Bitmap <> 0), "the re-edit job did not open")
+                     Click(f, "ZoomAlign_Click", f.ZoomAlign_0)
+                     Dim intActual As Integer = CInt(f.leadMain.DstWidth)
+                     Click(f, "ZoomAlign_Click", f.ZoomAlign_1)
+                     Dim blnFits As Boolean = CInt(f.leadMain.DstWidth) = f.leadMain.Width OrElse CInt(f.leadMain.DstHeight) = f.leadMain.Height
+                     Click(f, "ZoomAlign_Click", f.ZoomAlign_0)
+                     CType(f.tlbMain.Items(4), ToolStripButton).PerformClick()
+                     Mouse(f, "OnMouseDown", 100, 100)
+                     Mouse(f, "OnMouseUp", 100, 100)
+                     strSeen = intActual & "|" & blnFits & "|" & CInt(f.leadMain.DstWidth)
+                 Finally
+                     f.Dispose()
+                 End Try
+             End Sub)
+        Assert.Equal("400|True|480", strSeen)
+    End Sub
+    ''' <summary>
+    ''' 012-13: 傾き補正, 2.0° to the right in frmTilt: frmTiltWork turns the image (the canvas grows to hold the turned
+    ''' corners), it is reloaded and the running angle reads 右 2°.
+    ''' </summary>
+    <Fact>
+    Public Sub Tilt_TurnsTheImageAndShowsTheAngle()
+        Dim strRoot As String = MakeRunFolder()
+        Dim strSeen As String = ""
+        OnUi(Sub()
+                 Using f As Global.CaltaLia.frmImage2JPG = LoadForm(strRoot)
+                     Dim tmr As New Timer With {.Interval = 300}
+                     AddHandler tmr.Tick, Sub()
+                                              Dim dlg As Global.CaltaLia.frmTilt = Global.CaltaLia.My.MyProject.Forms.frmTilt
+                                              If Not dlg.Visible Then Exit Sub
+                                              tmr.Stop()
+                                              dlg.optRotate_1.Checked = True
+                                              dlg.TiltUpDown.Value = 2
+                                              dlg.OK_Button.PerformClick()
+                                          End Sub
+                     tmr.Start()
+                     Click(f, "cmdTilt_Click", f.cmdTilt)
+                     tmr.Dispose()
+                     strSeen = f.lblTilt.Text & "|" & (f.leadMain.BitmapWidth > 400 AndAlso f.leadMain.BitmapHeight > 300)
+                 End Using
+             End Sub)
+        Assert.Equal("右 2°補正済み|True", strSeen)
+    End Sub
+    ''' <summary>
+    ''' 012-2: 読込ﾌｧｲﾙの種類変更, cancelled, keeps the mode and the image; with 画像ファイル chosen it asks for the file
+    ''' again and loads the one picked in the file dialog (a 200×100 drawing).
+    ''' </summary>
+    <Fact>
+    Public Sub ModeChange_CancelKeepsAndChoiceReloads()
+        Dim strRoot As String = MakeRunFolder()
+        Dim strOther As String = Path.Combine(strRoot, "other.png")
+        Using bmp As New Bitmap(200, 100)
+            Using g As Graphics = Graphics.FromImage(bmp)
+                g.Clear(Color.White)
+            End Using
+            bmp.Save(strOther, Imaging.ImageFormat.Png)
+        End Using
+        Dim strSeen As String = ""
+        OnUi(Sub()
+                 Using f As Global.CaltaLia.frmImage2JPG = LoadForm(strRoot)
+                     Dim intRound As Integer = 0
+                     Dim tmr As New Timer With {.Interval = 300}
+                     AddHandler tmr.Tick, Sub()
+                                              For Each w As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                                                  If w Is f OrElse Not w.Visible Then Continue For
+                                                  If TypeOf w Is Global.CaltaLia.frmModeDialog Then
+                                                      Dim dlg As Global.CaltaLia.frmModeDialog = DirectCast(w, Global.CaltaLia.frmModeDialog)
+                                                      intRound += 1
+                                                      If intRound = 1 Then
+                                                          dlg.CancelButton_Renamed.PerformClick()
+                                                      Else
+                                                          dlg.optMode_0.Checked = True
+                                                          dlg.OKButton.PerformClick()
+                                                      End If
+                                                  Else
+                                                      Dim cbo As ComboBox = FindAll(w).OfType(Of ComboBox)().FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+                                                      If cbo IsNot Nothing Then
+                                                          cbo.Text = strOther
+                                                          FindAll(w).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
+                                                      End If
+                                                  End If
+                                                  Exit For
+                                              Next
+                                          End Sub
+                     tmr.Start()
+                     Click(f, "cmdMode_Click", f.cmdMode)
+                     strSeen = Global.CaltaLia.basImageTool.gintMode & "|" & f.leadMain.BitmapWidth & "|"
+                     Click(f, "cmdMode_Click", f.cmdMode)
+                     tmr.Dispose()
+                     strSeen &= Global.CaltaLia.basImageTool.gintMode & "|" & f.leadMain.BitmapWidth & "x" & f.leadMain.BitmapHeight
+                 End Using
+             End Sub)
+        Assert.Equal("1|400|1|200x100", strSeen)
+    End Sub
+
 End Class

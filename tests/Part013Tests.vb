@@ -167,4 +167,278 @@ Public Class Part013Tests
              End Sub)
         Assert.Equal("3,0,7,200|2,1,7,800", strResult)
     End Sub
+    ''' <summary>Opens frmMitu in-process as 010's 見積 start opens it (settings pointed at the run folder, KanriNo handed over) and waits for the lines.</summary>
+    Private Shared Function OpenMitu(ByVal strRoot As String, Optional ByVal intRows As Integer = 5) As Global.EFanplanSub03.frmMitu
+        PointIni(Global.EFanplanSub03.basFanPlanning.gIni, strRoot)
+        Global.EFanplanSub03.basFanPlanning.L_W.KanriNo = mcstrKanriNo
+        Global.EFanplanSub03.basFanPlanning.L_W.PlanNo = 10
+        Global.EFanplanSub03.basFanPlanning.L_W.PlanGroupNo = 1
+        Dim f As Global.EFanplanSub03.frmMitu = Global.EFanplanSub03.My.MyProject.Forms.frmMitu
+        f.Show()
+        f.Activate()
+        Assert.True(PumpUntil(Function() f.flexMitu.Rows.Count = intRows, 30), "the estimate lines did not load")
+        Return f
+    End Function
+
+    Private Shared Sub CloseMitu(ByVal f As Global.EFanplanSub03.frmMitu)
+        If Not f.IsDisposed Then f.Close()
+        Global.EFanplanSub03.My.MyProject.Forms.frmMitu = Nothing
+    End Sub
+
+    ''' <summary>The grid's lines as "No,表紙明細,品番,数量,単価" joined by "|" (from the given row on).</summary>
+    Private Shared Function Lines(ByVal flex As Object, Optional ByVal intFrom As Integer = 1) As String
+        Dim strLines As New List(Of String)
+        For r As Integer = intFrom To flex.Rows.Count - 1
+            strLines.Add(Trim(CStr(flex.Item(r, 0))) & "," & Trim(CStr(flex.Item(r, 1))) & "," & Trim(CStr(flex.Item(r, 3))) & "," & Trim(CStr(flex.Item(r, 6))) & "," & Trim(CStr(flex.Item(r, 7))))
+        Next
+        Return String.Join("|", strLines)
+    End Function
+
+    ''' <summary>Runs the body on the modal dialog of that title once its first Activated has run, then presses the button later (inside the dialog's loop).</summary>
+    Private Shared Sub OnEditDialog(ByVal dlg As DialogAnswers, ByVal body As Action(Of Form), ByVal strButton As String)
+        dlg.OnDialog = Sub(frm)
+                           If frm.Text <> "明細データ編集" Then Return
+                           PumpUntil(Function() CStr(frm.Tag) = "", 20)
+                           body(frm)
+                           Dim btn As Button = CType(frm.GetType().GetField("_" & strButton, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm), Button)
+                           frm.BeginInvoke(New Action(Sub() btn.PerformClick()))
+                       End Sub
+    End Sub
+
+    ''' <summary>
+    ''' 013-3..013-5, 013-9: 明細データ 追加 under the last line opens frmEditAdd; 品番検索 "VF-1" lists the two master
+    ''' fans, 品番決定 takes the second one's name and price, 適用 adds a block numbered A2 (the next added-block number), the cover item
+    ''' name and the added flag; 登録 (Yes) stores it in tblEstimateNew.
+    ''' </summary>
+    <Fact>
+    Public Sub AddBlock_SearchAndChooseUnit_SavedWithNextNumber()
+        Dim strRoot As String = MakeRun(True)
+        Dim strFound As String = ""
+        Dim strLines As String = ""
+        OnUi(Sub()
+                 Dim f As Global.EFanplanSub03.frmMitu = OpenMitu(strRoot)
+                 f.flexMitu.Row = 4
+                 Using dlg As New DialogAnswers("明細データ編集", "-", "EFanPlanSub03", "Yes")
+                     OnEditDialog(dlg, Sub(frm)
+                                           Dim e As Global.EFanplanSub03.frmEditAdd = CType(frm, Global.EFanplanSub03.frmEditAdd)
+                                           e.cboFloor.Text = "2F"
+                                           e.cboRoom.Text = "2F 寝室"
+                                           e.txtBaseName.Text = "2F 追加換気"
+                                           e.txtHinban.Text = "VF-1"
+                                           Part014Tests.Press(e, "cmdKensaku_Click", e.cmdKensaku)
+                                           For r As Integer = 1 To e.flexHinban.Rows.Count - 1
+                                               strFound &= e.flexHinban.Item(r, 0) & "," & e.flexHinban.Item(r, 1) & "," & e.flexHinban.Item(r, 2) & "|"
+                                           Next
+                                           e.flexHinban.Row = 2
+                                           Part014Tests.Press(e, "cmdHontai_Click", e.cmdHontai)
+                                       End Sub, "cmdApply")
+                     Part014Tests.Press(f, "cmdSyori_Click", f.cmdSyori_1)
+                     strLines = Lines(f.flexMitu, 5) & "|" & CStr(f.flexMitu.Item(5, 14))
+                     Part014Tests.Press(f, "cmdRegist_Click", f.cmdRegist)
+                     PumpUntil(Function() f.IsDisposed, 20)
+                 End Using
+                 CloseMitu(f)
+             End Sub)
+        Assert.Equal("VF-100A,天井換気扇 100φ,18000|VF-150B,天井換気扇 150φ,26000|", strFound)
+        Assert.Equal("A2,2F 追加換気,VF-150B,1,26000|1", strLines.Replace("26,000", "26000"))
+        Assert.Equal("2F 追加換気|VF-150B|1|26000", Sqlite(Path.Combine(strRoot, "Work", mcstrKanriNo, "EFanPlan.mdb"), "SELECT BaseName,Hinban,Daisu,Tanka FROM tblEstimateNew WHERE Hinban LIKE 'VF-150B%' AND BaseName LIKE '%追加%'"))
+    End Sub
+    ''' <summary>
+    ''' 013-7: on a project whose earlier save added a block (tblEstimateNew, loaded last), 行挿入 puts a blank line
+    ''' under it, 1行上に移動 moves it above the duct line, 行削除 deletes it; 行削除 on a planned line is refused.
+    ''' </summary>
+    <Fact>
+    Public Sub RowOps_MoveInsertDelete_OnlyAddedLinesDeleted()
+        Dim strRoot As String = MakeRun(True)
+        Sqlite(Path.Combine(strRoot, "Work", mcstrKanriNo, "EFanPlan.mdb"), "INSERT INTO tblEstimateNew (Groop,BaseName,Floor,RoomName,SeqNumber,Hinban,HinName,Daisu,Tanka,Kingaku,Bikou,Syu,PAC_Flg) VALUES (2,'2F 追加換気','2F','2F 寝室',1,'VF-150B','天井換気扇 150φ',1,26000,26000,' ',100,0);")
+        Dim strSteps As New List(Of String)
+        Dim strSeen As String = ""
+        OnUi(Sub()
+                 Dim f As Global.EFanplanSub03.frmMitu = OpenMitu(strRoot, 6)
+                 strSteps.Add(Lines(f.flexMitu, 3))
+                 f.flexMitu.Row = 5
+                 Part014Tests.Press(f, "cmdSyori_Click", f.cmdSyori_3)
+                 strSteps.Add(Lines(f.flexMitu, 3))
+                 f.flexMitu.Row = 5
+                 Part014Tests.Press(f, "cmdSyori_Click", f.cmdSyori_4)
+                 strSteps.Add(Lines(f.flexMitu, 3))
+                 Using dlg As New DialogAnswers()
+                     f.flexMitu.Row = 4
+                     Part014Tests.Press(f, "cmdSyori_Click", f.cmdSyori_2)
+                     strSteps.Add(Lines(f.flexMitu, 3))
+                     f.flexMitu.Row = 1
+                     Part014Tests.Press(f, "cmdSyori_Click", f.cmdSyori_2)
+                     strSteps.Add(Lines(f.flexMitu, 1).Split("|"c).Length.ToString())
+                     strSeen = String.Join("|", dlg.Seen)
+                 End Using
+                 CloseMitu(f)
+             End Sub)
+        Dim s1 As String = "4,2F 換気設備機器,VF-150B,2,26,000|", s2 As String = "4,2F 換気設備機器,DU-100,3,2,400", sA As String = "A2,2F 追加換気,VF-150B,1,26,000"
+        Assert.Equal({s1 & s2 & "|" & sA, s1 & s2 & "|" & sA & "|,,,,", s1 & sA & "|" & s2 & "|,,,,", s1 & s2 & "|,,,,", "5"}, strSteps.ToArray())
+        Assert.Equal("EFanPlanSub03: 削除できません。" & vbCrLf & " 追加部材を削除する場合は明細データ編集で操作して下さい！！", strSeen)
+    End Sub
+
+    ''' <summary>
+    ''' 013-2, 013-6: 明細データ 編集 on the 1F block opens frmEdit with the fan and its grille; the grille's quantity
+    ''' raised to 2 and a duct part added, 適用 writes the block back (the added part as an 追加部材 line).
+    ''' </summary>
+    <Fact>
+    Public Sub EditBlock_PartsChanged_WrittenBack()
+        Dim strRoot As String = MakeRun(True)
+        Dim strInDialog As String = ""
+        Dim strLines As String = ""
+        OnUi(Sub()
+                 Dim f As Global.EFanplanSub03.frmMitu = OpenMitu(strRoot)
+                 f.flexMitu.Row = 1
+                 Using dlg As New DialogAnswers("明細データ編集", "-")
+                     OnEditDialog(dlg, Sub(frm)
+                                           Dim e As Global.EFanplanSub03.frmEdit = CType(frm, Global.EFanplanSub03.frmEdit)
+                                           strInDialog = Lines(e.flexMitu).Replace("|,,,,", "") & "/" & Lines(e.flexBuzai).Replace(",,,,", "").Trim("|"c)
+                                           e.flexMitu.Item(2, 6) = 2
+                                           e.flexBuzai.Item(1, 3) = "DU-150" : e.flexBuzai.Item(1, 4) = "塩ビダクト 150φ"
+                                           e.flexBuzai.Item(1, 6) = 4 : e.flexBuzai.Item(1, 7) = 3000 : e.flexBuzai.Item(1, 18) = 1
+                                       End Sub, "cmdApply")
+                     Part014Tests.Press(f, "cmdSyori_Click", f.cmdSyori_0)
+                 End Using
+                 strLines = Lines(f.flexMitu, 1)
+                 CloseMitu(f)
+             End Sub)
+        Assert.Equal("2,1F 換気設備機器,VF-100A,1,18,000|2,1F 換気設備機器,GR-100W,1,1,500/", strInDialog)
+        Assert.Equal("2,1F 換気設備機器,VF-100A,1,18,000|2,1F 換気設備機器,GR-100W,2,1,500|2,1F 換気設備機器,DU-150,4,3000|" &
+                     "4,2F 換気設備機器,VF-150B,2,26,000|4,2F 換気設備機器,DU-100,3,2,400", strLines)
+    End Sub
+
+    ''' <summary>
+    ''' 013-2, 013-3 mistakes: in 明細データ編集 an added part with a name but no number, and then the same number twice, are
+    ''' refused by 適用 with a message (the dialog stays); in 明細データ 追加 a block without 表紙明細項目名 is refused.
+    ''' ｷｬﾝｾﾙ leaves the lines as they were.
+    ''' </summary>
+    <Fact>
+    Public Sub EditAndAdd_Mistakes_RefusedWithMessage()
+        Dim strRoot As String = MakeRun(True)
+        Dim strSeen As String = ""
+        Dim strLines As String = ""
+        OnUi(Sub()
+                 Dim f As Global.EFanplanSub03.frmMitu = OpenMitu(strRoot)
+                 Dim strBefore As String = Lines(f.flexMitu, 1)
+                 Using dlg As New DialogAnswers("明細データ編集", "-"), msg As New DialogAnswers("EFanPlanSub03", "OK", "明細データ編集", "-")
+                     dlg.OnDialog = Sub(frm)
+                                        If frm.Text <> "明細データ編集" Then Return
+                                        PumpUntil(Function() CStr(frm.Tag) = "", 20)
+                                        Dim btnApply As Button = CType(frm.Controls.Find("cmdApply", True)(0), Button)
+                                        If TypeOf frm Is Global.EFanplanSub03.frmEdit Then
+                                            Dim e As Global.EFanplanSub03.frmEdit = CType(frm, Global.EFanplanSub03.frmEdit)
+                                            e.flexBuzai.Item(1, 4) = "丸形グリル 150φ" : e.flexBuzai.Item(1, 6) = 1
+                                            btnApply.PerformClick()
+                                            e.flexBuzai.Item(1, 3) = "GR-150W"
+                                            e.flexBuzai.Item(2, 3) = "GR-150W" : e.flexBuzai.Item(2, 4) = "丸形グリル 150φ" : e.flexBuzai.Item(2, 6) = 1
+                                            btnApply.PerformClick()
+                                        Else
+                                            CType(frm, Global.EFanplanSub03.frmEditAdd).txtBaseName.Text = ""
+                                            btnApply.PerformClick()
+                                        End If
+                                        CType(frm.Controls.Find("cmdExit", True)(0), Button).PerformClick()
+                                    End Sub
+                     f.flexMitu.Row = 1
+                     Part014Tests.Press(f, "cmdSyori_Click", f.cmdSyori_0)
+                     f.flexMitu.Row = 4
+                     Part014Tests.Press(f, "cmdSyori_Click", f.cmdSyori_1)
+                     strSeen = String.Join("|", msg.Seen.Where(Function(s) s <> "明細データ編集").Select(Function(s) s.Split(ChrW(13))(0)))
+                 End Using
+                 strLines = If(Lines(f.flexMitu, 1) = strBefore, "unchanged", Lines(f.flexMitu, 1))
+                 CloseMitu(f)
+             End Sub)
+        Assert.Equal("EFanPlanSub03: 品番は必ず入力して下さい。|EFanPlanSub03: 同一品番があります。|EFanPlanSub03: 表紙明細項目名が設定されていません。", strSeen)
+        Assert.Equal("unchanged", strLines)
+    End Sub
+
+    ''' <summary>
+    ''' 013-12: OK of the duct dialog replaces the stored duct rows (RoomID 310) by the lines with a 修正入力値 (a duct and
+    ''' a joint; a line with 0 is left out), with price, length and needed length, and stores the chosen joint options
+    ''' in tblMituSitei; the dialog answers OK.
+    ''' </summary>
+    <Fact>
+    Public Sub DuctDialog_OK_WritesDuctRowsAndOptions()
+        Dim strRoot As String = MakeRun(True)
+        Dim strDb As String = Path.Combine(strRoot, "Work", mcstrKanriNo, "EFanPlan.mdb")
+        Sqlite(strDb, "INSERT INTO tblBuzaiK (RoomID,Syu,HinbanB,HinName,Daisu) VALUES (310,1,'OLD-1','古いダクト',9);")
+        Dim strResult As String = ""
+        OnUi(Sub()
+                 PointIni(Global.EFanplanSub03.basFanPlanning.gIni, strRoot)
+                 Global.EFanplanSub03.basFanPlanning.L_W.PlanNo = 10
+                 Global.EFanplanSub03.basCommon.OpenKenDB(mcstrKanriNo, Path.Combine(strRoot, "Work"))
+                 Global.EFanplanSub03.basCommon.OpenMstDB()
+                 Dim f As Global.EFanplanSub03.frmDuctMitu = Global.EFanplanSub03.My.MyProject.Forms.frmDuctMitu
+                 With f.flexDuctList
+                     .Cols.Count = 13
+                     .Rows.Count = 5
+                     .Item(2, 0) = "D0" : .Item(2, 1) = "DU-100" : .Item(2, 2) = "塩ビダクト 100φ" : .Item(2, 3) = 2400 : .Item(2, 4) = 4 : .Item(2, 10) = 3
+                     .Item(3, 0) = "T0" : .Item(3, 1) = "JT-100" : .Item(3, 2) = "継手 100φ" : .Item(3, 3) = 300 : .Item(3, 4) = 0 : .Item(3, 10) = 2
+                     .Item(4, 0) = "D1" : .Item(4, 1) = "DU-150" : .Item(4, 2) = "塩ビダクト 150φ" : .Item(4, 3) = 3000 : .Item(4, 4) = 4 : .Item(4, 10) = 0
+                 End With
+                 f.optFYVB_1.Checked = True
+                 f.optZai_2.Checked = True
+                 f.optetcFYVB_2.Checked = True
+                 f.cmdOK_Click(f.cmdOK, EventArgs.Empty)
+                 strResult = f.DialogResult.ToString()
+                 Global.EFanplanSub03.My.MyProject.Forms.frmDuctMitu = Nothing
+                 Global.EFanplanSub03.basFanPlanning.gcnDatabase.Close()
+                 Global.EFanplanSub03.basFanPlanning.gcnMstDatabase.Close()
+             End Sub)
+        Assert.Equal("OK", strResult)
+        Assert.Equal("1|DU-100|3|2400|4.0|12.0" & vbLf & "8|JT-100|2|300|0.0|0.0",
+                     Sqlite(strDb, "SELECT Syu,HinbanB,Daisu,Tanka,Dlen,DlenNeed FROM tblBuzaiK WHERE RoomID=310 ORDER BY Syu").Replace(vbCr, ""))
+        Assert.Equal("1|2|0|2", Sqlite(strDb, "SELECT Tugite_FYVB,Tugite_Zai,Tugite_HoodSw,etcFYVB FROM tblMituSitei"))
+    End Sub
+End Class
+
+''' <summary>
+''' Answers the dialogs an in-process run reaches (MsgBox, the Excel stand-in's preview window): a timer on the
+''' UI thread looks at the open forms, writes down each modal one's title (and a message box's text), and
+''' presses the button whose text is given for that title, or closes the window.
+''' </summary>
+Friend Class DialogAnswers
+    Implements IDisposable
+
+    Private ReadOnly mtmr As New Timer With {.Interval = 150}
+    Private ReadOnly mdicAnswer As New Dictionary(Of String, String)
+    Private ReadOnly mhsDone As New HashSet(Of Form)
+    ''' <summary>What was seen, in order: "title" or "title: message".</summary>
+    Friend ReadOnly Seen As New List(Of String)
+    ''' <summary>Runs when a dialog with that title comes, before it is answered (to look at the program's state then).</summary>
+    Friend OnDialog As Action(Of Form)
+
+    ''' <summary>strPairs: title, button text ("" closes the window, "-" leaves it to OnDialog), title, button text...</summary>
+    Friend Sub New(ParamArray strPairs() As String)
+        For i As Integer = 0 To strPairs.Length - 2 Step 2
+            mdicAnswer(strPairs(i)) = strPairs(i + 1)
+        Next
+        AddHandler mtmr.Tick, AddressOf Tick
+        mtmr.Start()
+    End Sub
+
+    Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs)
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            If Not f.Modal OrElse Not f.Visible OrElse Not mhsDone.Add(f) Then Continue For
+            Dim fld As Reflection.FieldInfo = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            Seen.Add(f.Text & If(fld Is Nothing, "", ": " & CStr(fld.GetValue(f))))
+            Try
+                If OnDialog IsNot Nothing Then OnDialog(f)
+            Catch ex As Exception
+                Seen.Add("error: " & ex.Message)
+                f.Close()
+                Continue For
+            End Try
+            Dim strButton As String = ""
+            mdicAnswer.TryGetValue(f.Text, strButton)
+            If strButton = "-" Then Continue For
+            Dim btn As Button = f.Controls.OfType(Of Button)().FirstOrDefault(Function(b) strButton <> "" AndAlso b.Text.Replace("&", "") = strButton)
+            If btn IsNot Nothing Then btn.PerformClick() Else f.Close()
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        mtmr.Stop()
+        mtmr.Dispose()
+    End Sub
 End Class

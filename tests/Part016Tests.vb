@@ -155,4 +155,58 @@ Public Class Part016Tests
                      String.Join("|", strLines.Take(6)))
         Assert.Equal(201, strLines.Length)
     End Sub
+    ''' <summary>
+    ''' 016-2, 016-3: with company 101 chosen for the cover (tbl_FORM, as 017 registers it) its name block from the user's
+    ''' KaisyaDB goes into E8.. of 表紙; the notice lines of PES09.DAT picked by L_W.PriceSw (1: lines 3 and 4, not 1
+    ''' and 2) go under the cover's table (A48, A49) and nowhere else.
+    ''' </summary>
+    <Fact>
+    Public Sub Mode2_CoverCompanyBlockAndNoticeLines()
+        Dim strRoot As String = MakeRun(String.Join(vbCrLf, {mcstrKanriNo, "2", "1", " ", " ", " "}) & vbCrLf)
+        Sqlite(Path.Combine(strRoot, "Msta", "MstHeadDB.mdb"), "INSERT INTO tbl_FORM (Form_Ptn,Kaisya_Code,Nouki_Sw,Select_Pat_No) VALUES (0,'101',0,1);")
+        Sqlite(Path.Combine(strRoot, "User", "KaisyaDB.mdb"), "CREATE TABLE tblKaisyaNew AS SELECT Code,Name_0 AS NAME_0,Name_1 AS NAME_1,Name_2 AS NAME_2,Name_3 AS NAME_3,Name_4 AS NAME_4,Name_5 AS NAME_5,Name_6 AS NAME_6,Name_7 AS NAME_7,Name_8 AS NAME_8 FROM tblKaisya;")
+        File.WriteAllLines(Path.Combine(strRoot, "Msta", "PES09.DAT"), {"NOTICE-A1", "NOTICE-A2", "NOTICE-B1", "NOTICE-B2"})
+        File.AppendAllText(Path.Combine(strRoot, "EFanLink_10.ini"), "PriceSw=1" & vbCrLf)
+        RunToEnd(strRoot)
+        Dim app As New ExcelStandIn.XlApplication()
+        Dim book As ExcelStandIn.XlWorkbook = app.Workbooks.Open(Path.Combine(strRoot, "Work", mcstrKanriNo, "Doc", mcstrKanriNo & "見積書.XLSX"))
+        Dim cover As ExcelStandIn.XlWorksheet = book.WorkSheets("表紙")
+        Dim strCompany As String = CStr(cover.Cells(8, 5).Value) & "," & CStr(cover.Cells(9, 5).Value) & "," & CStr(cover.Cells(10, 5).Value)
+        Dim strNotices As New List(Of String)
+        For i As Integer = 1 To book.WorkSheets.Count
+            Dim sheet As ExcelStandIn.XlWorksheet = book.WorkSheets(i)
+            For r As Integer = 1 To 80
+                For c As Integer = 1 To 10
+                    Dim strCell As String = Trim(CStr(sheet.Cells(r, c).Value))
+                    If strCell.StartsWith("NOTICE") Then strNotices.Add(sheet.Name & "!" & r & "," & c & ":" & strCell)
+                Next
+            Next
+        Next
+        book.Close()
+        Assert.Equal("見本商事株式会社,本社,〒100-0001", strCompany)
+        Assert.Equal("表紙!48,1:NOTICE-B1|表紙!49,1:NOTICE-B2", String.Join("|", strNotices))
+    End Sub
+    ''' <summary>
+    ''' 016-1, 016-8 (mode 1, 010's preview button): the estimate is built into Work\KanriNo\KanriNoWork.XLSX and shown in
+    ''' the print preview; once it is closed the work book is deleted and no Doc book is written.
+    ''' </summary>
+    <Fact>
+    Public Sub Mode1_PreviewsEstimateThenDeletesWorkBook()
+        Dim strRoot As String = MakeRun(String.Join(vbCrLf, {mcstrKanriNo, "1", "1", " ", " ", " "}) & vbCrLf)
+        Dim strWork As String = Path.Combine(strRoot, "Work", mcstrKanriNo, mcstrKanriNo & "Work.XLSX")
+        Dim blnDuring As Boolean
+        Using p As Process = StartExe(strRoot, "EFanPlanSub06.exe")
+            Try
+                Assert.True(WaitWindow(p, "印刷プレビュー"), "no print preview")
+                blnDuring = File.Exists(strWork)
+                Assert.True(Part018Tests.CloseTitled(p, "印刷プレビュー"), "the preview did not close")
+                Assert.True(p.WaitForExit(30000), "the program did not end")
+            Finally
+                If Not p.HasExited Then p.Kill()
+            End Try
+        End Using
+        Assert.True(blnDuring, "no work book while previewing")
+        Assert.False(File.Exists(strWork), "the work book was not deleted")
+        Assert.False(File.Exists(Path.Combine(strRoot, "Work", mcstrKanriNo, "Doc", mcstrKanriNo & "見積書.XLSX")))
+    End Sub
 End Class

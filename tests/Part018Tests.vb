@@ -82,4 +82,43 @@ Public Class Part018Tests
         book.Close()
         Assert.Equal("省エネ表紙,省エネ内訳,省エネ（仕様基準）|" & mcstrKanriNo & "|省エネテスト邸|50.00,80.00", strRead)
     End Sub
+    ''' <summary>Closes the program's window of that exact title with Alt+F4 through the window manager, retrying until it is gone.</summary>
+    Friend Shared Function CloseTitled(ByVal p As Process, ByVal strTitle As String) As Boolean
+        For intTry As Integer = 1 To 10
+            Dim strWin As String = ""
+            For Each strId As String In Xdotool("search --onlyvisible --pid " & p.Id & " --name .").Split(ChrW(10))
+                If strId.Trim() <> "" AndAlso Xdotool("getwindowname " & strId.Trim()).Trim() = strTitle Then strWin = strId.Trim()
+            Next
+            If strWin = "" Then Return True
+            Xdotool("windowactivate --sync " & strWin)
+            Xdotool("key --clearmodifiers alt+F4")
+            Threading.Thread.Sleep(1000)
+        Next
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' 018-4 (mode 1, 010's preview button): the list is built into Work\KanriNo\KanriNoWork.XLSX and shown in the print
+    ''' preview; once the preview is closed the work book is deleted, nothing goes to Doc, and the reply is -9.
+    ''' </summary>
+    <Fact>
+    Public Sub Mode1_PreviewsWorkBookThenDeletesIt()
+        Dim strRoot As String = MakeRun(String.Join(vbCrLf, {mcstrKanriNo, "1", "1", " ", " ", " ", "1", "1"}) & vbCrLf)
+        Dim strWork As String = Path.Combine(strRoot, "Work", mcstrKanriNo, mcstrKanriNo & "Work.XLSX")
+        Dim blnDuring As Boolean
+        Using p As Process = StartExe(strRoot, "EFanPlanSub08.exe")
+            Try
+                Assert.True(WaitWindow(p, "印刷プレビュー"), "no print preview")
+                blnDuring = File.Exists(strWork)
+                Assert.True(CloseTitled(p, "印刷プレビュー"), "the preview did not close")
+                Assert.True(p.WaitForExit(30000), "the program did not end")
+            Finally
+                If Not p.HasExited Then p.Kill()
+            End Try
+        End Using
+        Assert.True(blnDuring, "no work book while previewing")
+        Assert.False(File.Exists(strWork), "the work book was not deleted")
+        Assert.False(Directory.Exists(Path.Combine(strRoot, "Work", mcstrKanriNo, "Doc")) AndAlso Directory.GetFiles(Path.Combine(strRoot, "Work", mcstrKanriNo, "Doc")).Length > 0)
+        Assert.Equal("-9", File.ReadAllText(Path.Combine(strRoot, "User", "SUB08.DAT")).Trim())
+    End Sub
 End Class

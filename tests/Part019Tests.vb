@@ -98,4 +98,53 @@ Public Class Part019Tests
         Assert.Equal("-9", File.ReadAllText(Path.Combine(strRoot, "User", "SUB09.DAT")).Trim())
         Assert.False(Directory.Exists(Path.Combine(strRoot, "Work", "NOPE")))
     End Sub
+    ''' <summary>
+    ''' 019-5 (mode 1, 010's preview button): the table is built into Work\T1\T1Work.XLSX and shown in the print preview;
+    ''' once the preview is closed the work book is deleted, nothing goes to Doc, and the reply is -9.
+    ''' </summary>
+    <Fact>
+    Public Sub Mode1_PreviewsWorkBookThenDeletesIt()
+        Dim strRoot As String = MakeDuctRun()
+        WriteSubDat(strRoot, "SUB09.DAT", "T1", "1")
+        Dim strWork As String = Path.Combine(strRoot, "Work", "T1", "T1Work.XLSX")
+        Dim blnDuring As Boolean
+        Using p As Process = StartExe(strRoot, "EFanPlanSub09.exe")
+            Try
+                Assert.True(WaitWindow(p, "印刷プレビュー"), "no print preview")
+                blnDuring = File.Exists(strWork)
+                Assert.True(Part018Tests.CloseTitled(p, "印刷プレビュー"), "the preview did not close")
+                Assert.True(p.WaitForExit(30000), "the program did not end")
+            Finally
+                If Not p.HasExited Then p.Kill()
+            End Try
+        End Using
+        Assert.True(blnDuring, "no work book while previewing")
+        Assert.False(File.Exists(strWork), "the work book was not deleted")
+        Assert.False(File.Exists(Path.Combine(strRoot, "Work", "T1", "Doc", "T1経路別ダクト組合せ表.XLSX")))
+        Assert.Equal("-9", File.ReadAllText(Path.Combine(strRoot, "User", "SUB09.DAT")).Trim())
+    End Sub
+
+    ''' <summary>
+    ''' 019-5 (batch, 010's all-print with AllPrintSw 1 and the caller's book in BookName): the sheet 経路別ダクト組合せ表 is
+    ''' written into that book and saved, with no question and no Doc file.
+    ''' </summary>
+    <Fact>
+    Public Sub Batch_WritesSheetIntoCallersBook()
+        Dim strRoot As String = MakeDuctRun()
+        WriteSubDat(strRoot, "SUB09.DAT", "T1", "0")
+        Dim strBook As String = Path.Combine(strRoot, "Work", "T1", "T1WorkAll.XLSX")
+        File.Copy(Path.Combine(strRoot, "Msta", "KankiMituE.xlsx"), strBook)
+        File.AppendAllLines(Path.Combine(strRoot, "EFanLink_10.ini"), {"AllPrintSw=1", "BookName=" & strBook})
+        Using p As Process = StartExe(strRoot, "EFanPlanSub09.exe")
+            Try
+                Assert.True(p.WaitForExit(60000), "the program did not end")
+            Finally
+                If Not p.HasExited Then p.Kill()
+            End Try
+        End Using
+        Using z As ZipArchive = ZipFile.OpenRead(strBook)
+            Assert.Contains("name=""経路別ダクト組合せ表""", New StreamReader(z.GetEntry("xl/workbook.xml").Open()).ReadToEnd())
+        End Using
+        Assert.False(File.Exists(Path.Combine(strRoot, "Work", "T1", "Doc", "T1経路別ダクト組合せ表.XLSX")))
+    End Sub
 End Class

@@ -72,4 +72,31 @@ Public Class Part022Tests
         End Using
         Assert.False(File.Exists(Path.Combine(strRoot, "Work", mcstrKanriNo, mcstrKanriNo & "注記.XLS")))
     End Sub
+    ''' <summary>
+    ''' 022-1 mistake: without the template AttentionList.XLS in Msta the build stops with the code's message naming the
+    ''' folder and file, writes no workbook, and the program closes (in-process, as its start runs it).
+    ''' </summary>
+    <Fact>
+    Public Sub Build_WithoutTemplate_MessageAndNoWorkbook()
+        Dim strRoot As String = MakeRun(True)
+        File.Delete(Path.Combine(strRoot, "Msta", "AttentionList.XLS"))
+        Dim strSeen As String = ""
+        Dim blnClosed As Boolean
+        OnUi(Sub()
+                 PointIni(Global.EFanplanSub10.basFanPlanning.gIni, strRoot)
+                 Global.EFanplanSub10.basFanPlanning.L_W.KanriNo = mcstrKanriNo
+                 Dim f As Form = Global.EFanplanSub10.My.MyProject.Forms.frmMain
+                 Using dlg As New DialogAnswers("注記ｼｰﾄ", "OK")
+                     f.Show()
+                     f.Activate()
+                     blnClosed = PumpUntil(Function() f.IsDisposed, 30)
+                     strSeen = String.Join("|", dlg.Seen)
+                 End Using
+                 Global.EFanplanSub10.My.MyProject.Forms.frmMain = Nothing
+                 Global.EFanplanSub10.basFanPlanning.gcnDatabase.Close()
+             End Sub)
+        Assert.True(blnClosed, "the program did not close")
+        Assert.Equal("注記ｼｰﾄ: ファイルが見つかりません。" & vbCrLf & "  フォルダ：" & Path.Combine(strRoot, "Msta") & vbCrLf & "  ファイル：AttentionList.XLS", strSeen)
+        Assert.False(File.Exists(Path.Combine(strRoot, "Work", mcstrKanriNo, mcstrKanriNo & "注記.XLS")))
+    End Sub
 End Class

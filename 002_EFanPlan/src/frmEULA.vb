@@ -6,9 +6,6 @@ Public Class frmEULA
     Public mintMode As Short '0:情報 1:使用許諾
 
 #Region "  API定数/ 宣言  "
-    Private Declare Function SendMessage Lib "user32.dll" Alias "SendMessageA" _
-  (ByVal hwnd As Integer, ByVal msg As Integer, _
-  ByVal wParam As Integer, ByVal lParam As Integer) As Integer
 
     Private Const EM_GETLINECOUNT As Integer = &HBA
     Private Const EM_GETFIRSTVISIBLELINE As Integer = &HCE

@@ -35,6 +35,11 @@ Partial Public Class frmMain
         ' flexOther: 1 header row and 36 columns.
         flexSelect.Rows.Count = 3 : flexSelect.Rows.Fixed = 3 : flexSelect.Cols.Count = 58
         flexOther.Rows.Count = 1 : flexOther.Rows.Fixed = 1 : flexOther.Cols.Count = 36
+        ' flexRoom: the room list CalcFloor reads (columns 0-30); the area sheets: 12 rows x 11 columns.
+        flexRoom.Cols.Count = 31
+        For Each flexArea As C1.Win.C1FlexGrid.C1FlexGrid In flexAreaCalcArea
+            flexArea.Rows.Count = 12 : flexArea.Cols.Count = 11 : flexArea.Rows.Fixed = 1 : flexArea.Cols.Fixed = 1
+        Next
         Me.Tag = "Initialize"
     End Sub
 
@@ -85,6 +90,8 @@ Partial Public Class frmMain
         cboSWC.Items.AddRange(New Object() {"なし", "あり"})
         If KikiBaseFlgNew(0).SWFlg >= 0 And KikiBaseFlgNew(0).SWFlg < cboSW.Items.Count Then cboSW.SelectedIndex = KikiBaseFlgNew(0).SWFlg
         If KikiBaseFlgNew(0).SwType >= 0 And KikiBaseFlgNew(0).SwType < 2 Then cboSWC.SelectedIndex = KikiBaseFlgNew(0).SwType
+        ReadRoomData(flexRoom, 0)
+        CalcFloor()
         ReadRoomDataSen(flexSelect)
 
         ' Nothing chosen yet (every part number blank): run the automatic selection once.

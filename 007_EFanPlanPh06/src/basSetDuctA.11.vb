@@ -215,6 +215,35 @@ Partial Module basSetDuctA
         zetaSA = 31
         DsizeW = 32
         DsizeH = 33
+        ' Appended because the code uses them (frmMain.6, frmPropM, frmPropX, frmUnitSetKabe, 011's linked sheet);
+        ' a name that is an existing column under another name points at that column.
+        ID = BuzaiID
+        KikiID = HontID
+        FloorID2 = FloorID
+        KikiFlg = Kigou
+        計算書部材ID = BuzaiID
+        FanCnt = 34
+        Pos = 35
+        画面KBN = 36
+        画面系統ID = 37
+        KikiFlg_N = 38
+        Gouki = 39
+        AirCnt = 40
+        SetAirCnt = 41
+        ShisakuID = 42
+        Tani = 43
+        Yuryo = 44
+        ZKBN = 45
+        ZSFKBN1 = 46
+        ZumenBc = 47
+        ZumenBuzai1 = 48
+        ZumenBuzai1Kbn = 49
+        ZumenBuzai1YoyakuNo = 50
+        ZumenBuzai2 = 51
+        ZumenBuzai3 = 52
+        ZumenStartX = 53
+        ZumenStartY = 54
+        AppHight = 55
     End Enum
 
     Public Enum BuzaiKitchenIndex
@@ -293,17 +322,7 @@ Partial Module basSetDuctA
         Buzai_GF = 10
     End Enum
 
-    Public Enum ConnIndex
-        BuzaiID_1 = 0
-        BuzaiID_2 = 1
-        Dsize = 2
-        Dlen = 3
-        Dpos = 4
-        FloorName = 5
-        RoomName = 6
-        RoomID = 7
-        Dsyu = 8
-    End Enum
+    ' ConnIndex: one copy, in 013 basMituTotal.10.vb (linked).
 
     Public Enum DuctAIndex
         mcintDuctA_Floor = 0
@@ -418,6 +437,11 @@ Partial Module basSetDuctA
         DC_chkSA_L = 45
         SP_chkRA_L = 46
         SP_chkSA_L = 47
+        ' Appended because the code uses them (basSetDuctA.3): the columns the loader fills under these names.
+        ZumenID = Floor
+        Hinban = ProductNo
+        Roration = Rotation
+        Keitou = KeitouNo
     End Enum
 
     Public Enum KouseiPACIndex
@@ -528,6 +552,9 @@ Partial Module basSetDuctA
         Chk = 10
         DsizeW = 11
         DsizeH = 12
+        ' Appended because the code uses them (frmPropM, frmUnitSetKabe).
+        Syu = 13
+        KikiID = BuzaiID
     End Enum
 
 End Module

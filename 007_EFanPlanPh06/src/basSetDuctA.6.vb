@@ -131,67 +131,6 @@ Partial Module basSetDuctA
         On Error GoTo 0
     End Function
 
-    '機能:管路データの読み込み
-    '   objTarget:取込先
-
-    '戻り値:成功⇒True
-    '機能説明:
-    '備考:ConnDファイルの内容をC1Flexにアップする
-    Public Function ReadConnData(ByRef objTarget As C1.Win.C1FlexGrid.C1FlexGrid) As Boolean
-
-        Dim i As Short
-
-        ReadConnData = False
-
-        '個別データベースの読込
-        With gcmd
-            ' This keeps only the header row. i starts at 1 and advances only when a row is added,
-            ' so the grid has no gaps.
-            objTarget.Rows.Count = 1
-            i = 1
-            .CommandText = "select * from tblConnD order by BuzaiID_1,BuzaiID_2"
-            gdbRD = .ExecuteReader
-            Do While gdbRD.Read
-
-
-                If CLngSafty(gdbRD("BuzaiID_2").ToString) = 0 Then
-                    'ルームIDがnullの場合（以下一緒にしてないと空行を拾わない）
-                    If IsDBNull(gdbRD("RoomID")) Then
-                        If CSngSafty(gdbRD("Dsize").ToString) = 0 And CSngSafty(gdbRD("Dlen").ToString) = 0 And CLngSafty(gdbRD("Dpos").ToString) = 0 Then
-                            Continue Do
-                        End If
-
-                    End If
-                End If
-
-                objTarget.Rows.Add()
-
-                objTarget(i, 0) = CLngSafty(gdbRD("BuzaiID_1").ToString)
-                objTarget(i, 1) = CLngSafty(gdbRD("BuzaiID_2").ToString)
-                objTarget(i, 2) = CSngSafty(gdbRD("Dsize").ToString)
-                objTarget(i, 3) = CSngSafty(gdbRD("Dlen").ToString)
-                objTarget(i, 4) = CLngSafty(gdbRD("Dpos").ToString)
-
-                objTarget(i, 5) = gdbRD("FloorName").ToString
-                objTarget(i, 6) = gdbRD("RoomName").ToString
-
-
-                objTarget(i, 7) = CLngSafty(gdbRD("RoomID").ToString)
-
-                objTarget(i, 8) = gdbRD("Dsyu").ToString
-                ' mintConnID is not reset here, so it keeps the highest RoomID seen across all
-                ' calls.
-                If mintConnID < CIntSafty(gdbRD("RoomID").ToString) Then
-                    mintConnID = CIntSafty(gdbRD("RoomID").ToString)
-                End If
-                i = i + 1
-            Loop
-            gdbRD.Close()
-        End With
-
-        ReadConnData = True
-
-        On Error GoTo 0
-    End Function
+    ' ReadConnData: one copy, in 013 basMituTotal.vb (linked).
 
 End Module

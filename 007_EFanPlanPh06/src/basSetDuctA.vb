@@ -13,7 +13,7 @@ Partial Module basSetDuctA
 	''' </summary>
 	Public mintHontaiID As Short '本体IＤ
 	Public mintBuzaiID As Short '部材ID 2003/12/17
-	Public mintConnID As Short 'Ｌコネクタ_ＩＤ 2003/12/11
+	' mintConnID: one copy, in 013 basMituTotal.vb (linked).
 	
 	'共通変数
 	Public gintSecondCalc As Short = 0 '温度補正計算が２度目であることを示すフラグ

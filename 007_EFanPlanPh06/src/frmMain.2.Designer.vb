@@ -673,6 +673,8 @@ Partial Class frmMain
         'imlForPlanning
         '
         Me.imlForPlanning.ImageStream = CType(resources.GetObject("imlForPlanning.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        ' The .resx holds no pictures: without the stream, 51 blank 16x16 placeholders take the keys below.
+        If Me.imlForPlanning.Images.Count = 0 Then Me.imlForPlanning.Images.AddStrip(New System.Drawing.Bitmap(16 * 51, 16))
         Me.imlForPlanning.TransparentColor = System.Drawing.Color.Transparent
         Me.imlForPlanning.Images.SetKeyName(0, "MainUnit2")
         Me.imlForPlanning.Images.SetKeyName(1, "HoodSp")

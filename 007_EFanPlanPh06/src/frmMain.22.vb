@@ -139,11 +139,11 @@ Partial Public Class frmMain
                                     ' BuzaiID_1.
                                     intRow = flexConn.FindRow(CStr(intConnectTargetID_H), 1, 0, False, True, False)
                                     If intRow <> -1 Then
-                                        intID_SystemI_D = CIntSafty(flexConn.Item(intRow, basSetDuctA.ConnIndex.BuzaiID_2))
+                                        intID_SystemI_D = CIntSafty(flexConn.Item(intRow, ConnIndex.BuzaiID_2))
                                     Else
                                         intRow = flexConn.FindRow(CStr(intConnectTargetID_H), 1, 1, False, True, False)
                                         If intRow <> -1 Then
-                                            intID_SystemI_D = CIntSafty(flexConn.Item(intRow, basSetDuctA.ConnIndex.BuzaiID_1))
+                                            intID_SystemI_D = CIntSafty(flexConn.Item(intRow, ConnIndex.BuzaiID_1))
                                         End If
                                     End If
 
@@ -210,11 +210,11 @@ Partial Public Class frmMain
 
                                     intRow = flexConn.FindRow(CStr(intConnectTargetID_H), 1, 0, False, True, False)
                                     If intRow <> -1 Then
-                                        intID_SystemI_D = CIntSafty(flexConn.Item(intRow, basSetDuctA.ConnIndex.BuzaiID_2))
+                                        intID_SystemI_D = CIntSafty(flexConn.Item(intRow, ConnIndex.BuzaiID_2))
                                     Else
                                         intRow = flexConn.FindRow(CStr(intConnectTargetID_H), 1, 1, False, True, False)
                                         If intRow <> -1 Then
-                                            intID_SystemI_D = CIntSafty(flexConn.Item(intRow, basSetDuctA.ConnIndex.BuzaiID_2))
+                                            intID_SystemI_D = CIntSafty(flexConn.Item(intRow, ConnIndex.BuzaiID_2))
                                         End If
                                     End If
 

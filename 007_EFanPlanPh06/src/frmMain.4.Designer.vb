@@ -10,6 +10,8 @@ Partial Class frmMain
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponentPart4()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmMain))
         Me.imlForToolbar.ImageStream = CType(resources.GetObject("imlForToolbar.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        ' The .resx holds no pictures: without the stream, 12 blank 16x16 placeholders take the keys below.
+        If Me.imlForToolbar.Images.Count = 0 Then Me.imlForToolbar.Images.AddStrip(New System.Drawing.Bitmap(16 * 12, 16))
         Me.imlForToolbar.TransparentColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer))
         Me.imlForToolbar.Images.SetKeyName(0, "AlignSource")
         Me.imlForToolbar.Images.SetKeyName(1, "AlignAll")

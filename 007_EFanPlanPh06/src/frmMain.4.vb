@@ -97,7 +97,7 @@ Partial Public Class frmMain
             .Rows.Count = 1
             ' Of the 48 columns only 0 to 3 are shown. Every column from 4 on is width 0 and holds
             ' data out of view; this includes 5 to 7, which get no header text.
-            .Cols.Count = 48
+            .Cols.Count = 64  ' HontaiIndex, then the columns SystemIndex and 計算書.KairoIndex append
 
             .Rows.Fixed = 1
             ' With no fixed columns, column 0 is a data column, and the SetData column numbers are
@@ -228,7 +228,7 @@ Partial Public Class frmMain
             .Rows.Count = 1
             ' This grid has the same 48-column shape as flexSystem, but only columns 0 to 4 get
             ' header text.
-            .Cols.Count = 48
+            .Cols.Count = 64  ' as flexSystem
 
             .Rows.Fixed = 1
             .Cols.Fixed = 0
@@ -310,7 +310,7 @@ Partial Public Class frmMain
 
         With flexBuzai
             .Rows.Count = 1
-            .Cols.Count = 34
+            .Cols.Count = 57  ' BuzaiIndex with its appended members and 011's SyukeiID
 
             .Rows.Fixed = 1
             .Cols.Fixed = 0
@@ -406,7 +406,7 @@ Partial Public Class frmMain
 
         With flexPoint
             .Rows.Count = 1
-            .Cols.Count = 13
+            .Cols.Count = 16  ' PointIndex.Syu and 計算書.PointIndex appended
 
             .Rows.Fixed = 1
             .Cols.Fixed = 0
@@ -831,7 +831,7 @@ Partial Public Class frmMain
             ' Three rows with two fixed leave row 0 for headers, row 1 for the totals row labelled
             ' at column 5, and one data row.
             .Rows.Count = 3
-            .Cols.Count = 31
+            .Cols.Count = 33  ' 計算書.RoomIndex.SysKbn/SysType appended
 
             .Rows.Fixed = 2
             .Cols.Fixed = 0

@@ -4,7 +4,7 @@ Option Explicit On
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
-    ' 004 の frmMain と同じ書き込み（UpdateData が使う）。
+    ' 004 の frmMain と同じ書き込み（UpdateData が使う）。UpdateHontaiData は 007 の列（HontaiIndex）で読む。
 
     ''' <summary>
     ''' Empties tblHinbanD and rebuilds it from every grid row after row 0. It returns True only if
@@ -35,7 +35,7 @@ Partial Public Class frmMain
         For xRow = 1 To objTarget.Rows.Count - 1
 
             'Rowの格納
-            xHontID = objTarget.Item(xRow, 4)
+            xHontID = objTarget.Item(xRow, HontaiIndex.HontID)
 
             'レコードがあるかチェック
             gcmd.CommandText = "select * from " & TableName & " WHERE HontID=" & xHontID _
@@ -62,12 +62,12 @@ Partial Public Class frmMain
             ' follow the order of the ? marks, so HontID comes last because WHERE is appended
             ' last.
             gcmd.CommandText = "UPDATE " & TableName & " SET ZumenID=?"
-            gcmd.Parameters.AddWithValue("@ZumenID", objTarget.Item(xRow, 0))
+            gcmd.Parameters.AddWithValue("@ZumenID", objTarget.Item(xRow, HontaiIndex.Floor))
             gcmd.CommandText += " ,Hinban=?"
-            gcmd.Parameters.AddWithValue("@Hinban", CStr(objTarget.Item(xRow, 1) & ""))
+            gcmd.Parameters.AddWithValue("@Hinban", CStr(objTarget.Item(xRow, HontaiIndex.ProductNo) & ""))
 
             '機種
-            Select Case objTarget.Item(xRow, 2)
+            Select Case objTarget.Item(xRow, HontaiIndex.Syu)
                 ' Only "個別" maps to 1. The five listed types map to 2, and any other text maps to
                 ' 0.
                 Case "個別"
@@ -87,43 +87,43 @@ Partial Public Class frmMain
             End Select
 
             ' The grid size is divided by 1000, e.g. 150 becomes 0.15.
-            gcmd.CommandText += " ,Dsize=" & objTarget.Item(xRow, 3) / 1000
+            gcmd.CommandText += " ,Dsize=" & objTarget.Item(xRow, HontaiIndex.Dsize) / 1000
 
             '<<<<2019/10/16 "修正の依頼">>>>----------------------------------------------------
             '74行目 "in numeric operation, Overflow" の対応
             '--------------------------------------------------------------------------------------
             gcmd.CommandText += " ,BuzaiID=?"
-            gcmd.Parameters.AddWithValue("@BuzaiID", objTarget.Item(xRow, 5))
+            gcmd.Parameters.AddWithValue("@BuzaiID", objTarget.Item(xRow, HontaiIndex.BuzaiID))
             gcmd.CommandText += " ,Kobetu=?"
-            gcmd.Parameters.AddWithValue("@Kobetu", objTarget.Item(xRow, 6))
+            gcmd.Parameters.AddWithValue("@Kobetu", objTarget.Item(xRow, HontaiIndex.Kobetu))
             gcmd.CommandText += " ,KikiType=?"
-            gcmd.Parameters.AddWithValue("@KikiType", objTarget.Item(xRow, 7))
+            gcmd.Parameters.AddWithValue("@KikiType", objTarget.Item(xRow, HontaiIndex.KikiType))
             gcmd.CommandText += " ,TypeName=?"
-            gcmd.Parameters.AddWithValue("@TypeName", CStr(objTarget.Item(xRow, 8) & ""))
-            gcmd.CommandText += " ,RAQ1=" & CSngSafty(objTarget.Item(xRow, 9))
-            gcmd.CommandText += " ,RAP1=" & CSngSafty(objTarget.Item(xRow, 10))
-            gcmd.CommandText += " ,RASelectNotch=" & CIntSafty(objTarget.Item(xRow, 11))
-            gcmd.CommandText += " ,SAQ1=" & CSngSafty(objTarget.Item(xRow, 12))
-            gcmd.CommandText += " ,SAP1=" & CSngSafty(objTarget.Item(xRow, 13))
-            gcmd.CommandText += " ,SASelectNotch=" & CIntSafty(objTarget.Item(xRow, 14))
-            gcmd.CommandText += " ,NotchCnt=" & CIntSafty(objTarget.Item(xRow, 15))
-            gcmd.CommandText += " ,NotchType=" & CIntSafty(objTarget.Item(xRow, 16))
-            gcmd.CommandText += " ,SelectNotch=" & CIntSafty(objTarget.Item(xRow, 17))
-            If Trim(objTarget.Item(xRow, 18)) = "" Then
+            gcmd.Parameters.AddWithValue("@TypeName", CStr(objTarget.Item(xRow, HontaiIndex.TypeName) & ""))
+            gcmd.CommandText += " ,RAQ1=" & CSngSafty(objTarget.Item(xRow, HontaiIndex.RAQ1))
+            gcmd.CommandText += " ,RAP1=" & CSngSafty(objTarget.Item(xRow, HontaiIndex.RAP1))
+            gcmd.CommandText += " ,RASelectNotch=" & CIntSafty(objTarget.Item(xRow, HontaiIndex.RASelectNotch))
+            gcmd.CommandText += " ,SAQ1=" & CSngSafty(objTarget.Item(xRow, HontaiIndex.SAQ1))
+            gcmd.CommandText += " ,SAP1=" & CSngSafty(objTarget.Item(xRow, HontaiIndex.SAP1))
+            gcmd.CommandText += " ,SASelectNotch=" & CIntSafty(objTarget.Item(xRow, HontaiIndex.SASelectNotch))
+            gcmd.CommandText += " ,NotchCnt=" & CIntSafty(objTarget.Item(xRow, HontaiIndex.NotchCnt))
+            gcmd.CommandText += " ,NotchType=" & CIntSafty(objTarget.Item(xRow, HontaiIndex.NotchType))
+            gcmd.CommandText += " ,SelectNotch=" & CIntSafty(objTarget.Item(xRow, HontaiIndex.SelectNotch))
+            If Trim(objTarget.Item(xRow, HontaiIndex.Opt)) = "" Then
                 ' A blank option is written as a literal with no parameter, so the ? count still
                 ' matches the parameters.
                 gcmd.CommandText += " ,Opt=''"
             Else
                 gcmd.CommandText += " ,Opt=?"
-                gcmd.Parameters.AddWithValue("@Opt", Trim(objTarget.Item(xRow, 18)))
+                gcmd.Parameters.AddWithValue("@Opt", Trim(objTarget.Item(xRow, HontaiIndex.Opt)))
             End If
-            gcmd.CommandText += " ,RAQdev=" & CIntSafty(objTarget.Item(xRow, 19))
-            gcmd.CommandText += " ,SAQdev=" & CIntSafty(objTarget.Item(xRow, 20))
+            gcmd.CommandText += " ,RAQdev=" & CIntSafty(objTarget.Item(xRow, HontaiIndex.RAQdev))
+            gcmd.CommandText += " ,SAQdev=" & CIntSafty(objTarget.Item(xRow, HontaiIndex.SAQdev))
 
             gcmdMst.Parameters.Clear()
             gcmdMst.CommandText = "select * from tbl_Hontai WHERE MainPN=?" _
                                   & " Order by MainPN"
-            gcmdMst.Parameters.AddWithValue("@MainPN", CStr(objTarget.Item(xRow, 1) & ""))
+            gcmdMst.Parameters.AddWithValue("@MainPN", CStr(objTarget.Item(xRow, HontaiIndex.ProductNo) & ""))
 
             ' Only the first matching master row is used. With no match, both filter codes stay 0.
             gdbRDMst = gcmdMst.ExecuteReader()
@@ -143,40 +143,40 @@ Partial Public Class frmMain
             ' A default is filled in only when the cell is blank. Code 3 gives "F4", and codes
             ' other than 1 to 3 leave the cell blank.
             If Fil1 > 0 Then
-                If Trim(objTarget.Item(xRow, 21)) = "" Then
+                If Trim(objTarget.Item(xRow, HontaiIndex.Filter1)) = "" Then
                     Select Case Fil1
                         Case 1
-                            objTarget.Item(xRow, 21) = "F1"
+                            objTarget.Item(xRow, HontaiIndex.Filter1) = "F1"
                         Case 2
-                            objTarget.Item(xRow, 21) = "F2"
+                            objTarget.Item(xRow, HontaiIndex.Filter1) = "F2"
                         Case 3
-                            objTarget.Item(xRow, 21) = "F4"
+                            objTarget.Item(xRow, HontaiIndex.Filter1) = "F4"
                         Case Else
                             ' Nothing
                     End Select
                 End If
             Else
-                objTarget.Item(xRow, 21) = ""
+                objTarget.Item(xRow, HontaiIndex.Filter1) = ""
             End If
 
             ' Filter2 gets no default. A nonzero code only keeps what the user entered.
             If Fil2 = 0 Then
-                objTarget.Item(xRow, 22) = ""
+                objTarget.Item(xRow, HontaiIndex.Filter2) = ""
             End If
 
             gcmd.CommandText += " ,Filter1=?"
-            gcmd.Parameters.AddWithValue("@Filter1", Trim(objTarget.Item(xRow, 21)))
+            gcmd.Parameters.AddWithValue("@Filter1", Trim(objTarget.Item(xRow, HontaiIndex.Filter1)))
             gcmd.CommandText += " ,Filter2=?"
-            gcmd.Parameters.AddWithValue("@Filter2", Trim(objTarget.Item(xRow, 22)))
+            gcmd.Parameters.AddWithValue("@Filter2", Trim(objTarget.Item(xRow, HontaiIndex.Filter2)))
             gcmd.CommandText += " ,BR1=?"
-            gcmd.Parameters.AddWithValue("@BR1", Trim(objTarget.Item(xRow, 23)))
+            gcmd.Parameters.AddWithValue("@BR1", Trim(objTarget.Item(xRow, HontaiIndex.BR1)))
             gcmd.CommandText += " ,BR2=?"
-            gcmd.Parameters.AddWithValue("@BR2", Trim(objTarget.Item(xRow, 24)))
-            gcmd.CommandText += " ,TypeFlg=" & CIntSafty(objTarget.Item(xRow, 25))
-            gcmd.CommandText += " ,KikiFlg_N=" & CLngSafty(objTarget.Item(xRow, 26))
-            gcmd.CommandText += " ,Rotation=" & CLngSafty(objTarget.Item(xRow, 27))
+            gcmd.Parameters.AddWithValue("@BR2", Trim(objTarget.Item(xRow, HontaiIndex.BR2)))
+            gcmd.CommandText += " ,TypeFlg=" & CIntSafty(objTarget.Item(xRow, HontaiIndex.TypeFlg))
+            gcmd.CommandText += " ,KikiFlg_N=" & CLngSafty(objTarget.Item(xRow, HontaiIndex.KikiFlg_N))
+            gcmd.CommandText += " ,Rotation=" & CLngSafty(objTarget.Item(xRow, HontaiIndex.Rotation))
             gcmd.CommandText += " WHERE HontID=?"
-            gcmd.Parameters.AddWithValue("@HontID", objTarget.Item(xRow, 4))
+            gcmd.Parameters.AddWithValue("@HontID", objTarget.Item(xRow, HontaiIndex.HontID))
 
             Try
                 ' A failed UPDATE is ignored and the loop moves on to the next row.

@@ -152,7 +152,6 @@ Partial Public Class frmPropD_PAC
 	''' values from this dialog, and values of 20 or more also apply the checked colour option.
 	''' </summary>
 	Private Sub DispImage(ByVal intSW As Short, ByVal intRACnt As Short, ByVal intSACnt As Short, ByVal intEACnt As Short, ByVal intOACnt As Short, ByVal intWCCnt As Short)
-		Dim acol As basZumen.Zukeis
         Dim aZuke As Zukei
         Dim Zuke As New Zukei
 		Dim a As System.Drawing.Graphics
@@ -162,7 +161,6 @@ Partial Public Class frmPropD_PAC
 		Dim intWork As Integer
 		Dim buf As Integer
 		Dim intAiteIndex As Short
-		Dim typSHIHAI As basFind.SHIHAI_KOMA
 		Dim strWork As String
 		Dim intArr() As Short
 		Dim strWork1 As String

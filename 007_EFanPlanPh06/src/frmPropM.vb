@@ -1,6 +1,20 @@
 Imports C1.Win.C1FlexGrid
 
 Public Class frmPropM
+
+	' Fields of a symbol's strStrings (comma-separated) as the other property dialogs read them
+	' (1 記号, 2 機器種類, 3 品名, 5 本体ID, 6 部材ID, 7 品番, 10 形状, 11 S/L, 12 回転); declared because the code uses them.
+	Private Enum DuctzumenIndex
+		Kigou = 1
+		KikiType = 2
+		HinmeiType = 3
+		HontaiID = 5
+		BuzaiID = 6
+		Hinban = 7
+		strStrings10 = 10
+		SLI = 11
+		Rotation = 12
+	End Enum
     Private mAiteID(1) As Short
     Private mAiteSubNo(1) As Short
 

@@ -171,7 +171,7 @@ Partial Class frmUnitSet
         'flexHood
         '
         Me.flexHood.AllowDragging = C1.Win.C1FlexGrid.AllowDraggingEnum.None
-        Me.flexHood.ColumnInfo = "6,1,0,0,0,80,Columns:0{Width:35;Caption:""番号"";}" & Global.Microsoft.VisualBasic.ChrW(9) & "1{Width:55;Caption:""名称"";}" & Global.Microsoft.VisualBasic.ChrW(9) & "2{Width:51;Caption" & _
+        Me.flexHood.ColumnInfo = "9,1,0,0,0,80,Columns:0{Width:35;Caption:""番号"";}" & Global.Microsoft.VisualBasic.ChrW(9) & "1{Width:55;Caption:""名称"";}" & Global.Microsoft.VisualBasic.ChrW(9) & "2{Width:51;Caption" & _
             ":""ダクト径"";}" & Global.Microsoft.VisualBasic.ChrW(9) & "3{Width:104;Caption:""品番"";}" & Global.Microsoft.VisualBasic.ChrW(9) & "4{Width:56;Caption:""対応区分"";}" & Global.Microsoft.VisualBasic.ChrW(9) & "5{Width:56;Caption:""図" & _
             "面番号"";}" & Global.Microsoft.VisualBasic.ChrW(9) & ""
         Me.flexHood.Location = New System.Drawing.Point(53, 170)
@@ -195,7 +195,7 @@ Partial Class frmUnitSet
         'flexDuct
         '
         Me.flexDuct.AllowDragging = C1.Win.C1FlexGrid.AllowDraggingEnum.None
-        Me.flexDuct.ColumnInfo = "4,1,0,0,0,80,Columns:0{Width:35;Caption:""番号"";}" & Global.Microsoft.VisualBasic.ChrW(9) & "1{Width:55;Caption:""ダクト径"";}" & Global.Microsoft.VisualBasic.ChrW(9) & "2{Width:96;Caption:""ダクト種類"";}" & Global.Microsoft.VisualBasic.ChrW(9) & "3{Width" & _
+        Me.flexDuct.ColumnInfo = "10,1,0,0,0,80,Columns:0{Width:35;Caption:""番号"";}" & Global.Microsoft.VisualBasic.ChrW(9) & "1{Width:55;Caption:""ダクト径"";}" & Global.Microsoft.VisualBasic.ChrW(9) & "2{Width:96;Caption:""ダクト種類"";}" & Global.Microsoft.VisualBasic.ChrW(9) & "3{Width" & _
             ":56;Caption:""図面番号"";}" & Global.Microsoft.VisualBasic.ChrW(9) & ""
         Me.flexDuct.Location = New System.Drawing.Point(673, 179)
         Me.flexDuct.Name = "flexDuct"

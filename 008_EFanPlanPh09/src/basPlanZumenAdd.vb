@@ -132,24 +132,95 @@ Module basPlanZumenAdd
 
     '*******************************************************
     ' 機能：グリル・フードの行き先コード（Grille_Destination / Hood_Destination の CodeFigure）
-    '       部材(tblBuzaiD)には行き先が無いので、行き先の既定 0 を返す
+    '       ダクトプラン図(tblZukeiD)の部材シンボルの文字列（カンマ区切り）の 7 番目が BuzaiID、
+    '       10 番目が向き（010 basZumen.2 と同じ読み方）。シンボルが無ければ 0
     '*******************************************************
     Public Function getGrilleDestination(ByVal intBuzaiID As Integer) As Short
-        getGrilleDestination = 0
+        getGrilleDestination = GetZukeiDDirection(intBuzaiID)
     End Function
 
     Public Function getGrilleDestination_4(ByVal intBuzaiID As Integer) As Short
-        getGrilleDestination_4 = 0
+        getGrilleDestination_4 = GetZukeiDDirection(intBuzaiID)
     End Function
 
     Public Function getHoodDestination(ByVal intBuzaiID As Integer) As Short
-        getHoodDestination = 0
+        getHoodDestination = GetZukeiDDirection(intBuzaiID)
+    End Function
+
+    Private Function GetZukeiDDirection(ByVal intBuzaiID As Integer) As Short
+        Dim cmd As New OleDb.OleDbCommand
+        Dim rd As OleDb.OleDbDataReader
+        Dim strArray() As String
+
+        GetZukeiDDirection = 0
+        cmd.Connection = gcnDatabase
+        cmd.CommandText = "select Strings from tblZukeiD"
+        rd = cmd.ExecuteReader
+        Do While rd.Read
+            strArray = rd("Strings").ToString.Split(","c)
+            If UBound(strArray) >= 9 Then
+                If CIntSafty(strArray(6)) = intBuzaiID Then
+                    GetZukeiDDirection = CIntSafty(strArray(9))
+                    Exit Do
+                End If
+            End If
+        Loop
+        rd.Close()
     End Function
 
     '*******************************************************
-    ' 機能：機器リスト⑫（ダクト）の追加　ダクト行は KikiList_Set が部材から既に作っているので、足すものなし
+    ' 機能：機器リスト⑫（ダクト）の追加　各ユニット(HontID)の部材につながるダクト(tblConnD)を
+    '       「管種-サイズ」（例 B1-100）で 1 行ずつ足す（同じ管種・サイズは KikiList_Set がまとめる）
+    '       区分：C0 排気ﾀﾞｸﾄ、C1 給気ﾀﾞｸﾄ、C2・A0 ﾀﾞｸﾄ(その他)、ほかは ﾀﾞｸﾄ。種類(列18)は 12
     '*******************************************************
     Public Sub KikiList_Duct(ByVal RoomCount As Short, ByRef RoomFirstID() As Integer)
+        Dim cmd As New OleDb.OleDbCommand
+        Dim rd As OleDb.OleDbDataReader
+        Dim colDone As New Collection
+        Dim i As Short
+        Dim intRow As Integer
+        Dim strDuct As String
+
+        cmd.Connection = gcnDatabase
+        With frmSymbolLabelDuct.flexKikiList
+            For i = 0 To RoomCount - 1
+                If colDone.Contains(CStr(RoomFirstID(i))) Then Continue For
+                colDone.Add(RoomFirstID(i), CStr(RoomFirstID(i)))
+                cmd.CommandText = "select tblConnD.Dsyu, tblConnD.Dsize, tblBuzaiD.BuzaiID from tblConnD, tblBuzaiD WHERE tblConnD.BuzaiID_1=tblBuzaiD.BuzaiID AND tblBuzaiD.ZumenID=? AND tblBuzaiD.HontID=? ORDER BY tblBuzaiD.BuzaiID"
+                cmd.Parameters.Clear()
+                cmd.Parameters.AddWithValue("?", L_W.ZumenID)
+                cmd.Parameters.AddWithValue("?", RoomFirstID(i))
+                rd = cmd.ExecuteReader
+                Do While rd.Read
+                    If Trim(rd("Dsyu").ToString) = "" Or CSngSafty(rd("Dsize").ToString) = 0 Then Continue Do
+                    strDuct = Trim(rd("Dsyu").ToString) & "-" & CStr(CSngSafty(rd("Dsize").ToString))
+                    .Rows.Count += 1
+                    intRow = .Rows.Count - 1
+                    .Item(intRow, 11) = strDuct
+                    .Item(intRow, 13) = 1
+                    .Item(intRow, 18) = 12
+                    .Item(intRow, 21) = RoomFirstID(i)
+                    .Item(intRow, 22) = rd("BuzaiID").ToString
+                    .Item(intRow, 23) = strDuct
+                    Select Case Trim(rd("Dsyu").ToString)
+                        Case "C0"
+                            .Item(intRow, 24) = "排気ﾀﾞｸﾄ"
+                        Case "C1"
+                            .Item(intRow, 24) = "給気ﾀﾞｸﾄ"
+                        Case "C2", "A0"
+                            .Item(intRow, 24) = "ﾀﾞｸﾄ(その他)"
+                        Case Else
+                            .Item(intRow, 24) = "ﾀﾞｸﾄ"
+                    End Select
+                    If gintLegend_duct = 1 Then
+                        .SetCellCheck(intRow, 7, CheckEnum.Checked)
+                    Else
+                        .SetCellCheck(intRow, 7, CheckEnum.Unchecked)
+                    End If
+                Loop
+                rd.Close()
+            Next i
+        End With
     End Sub
 
     '*******************************************************

@@ -461,6 +461,8 @@ Partial Module basExcel
 
             '数量、計
             .Cols.Count = .Cols.Count + 6
+            ' flexRoomKIndex の列 (追加分を含む) が入る幅にする
+            If .Cols.Count < [Enum].GetNames(GetType(flexRoomKIndex)).Length Then .Cols.Count = [Enum].GetNames(GetType(flexRoomKIndex)).Length
         End With
 
         '機器表 局所リスト

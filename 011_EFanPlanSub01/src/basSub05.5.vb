@@ -223,6 +223,20 @@ Partial Module basSub05
         SelectNotch = 54
         Daisu = 55
         Comment = 56
+        ' Appended: the local-ventilation sheets (basExcel.15/18/19, basSub05.4) use these columns.
+        ItemName = 57
+        FanNo = 58
+        EIName = 59
+        SheetNo = 60
+        Name = 61
+        KText = 62
+        Mat = 63
+        KanriMessage = 64
+        Qoa_Siyou = 65
+        Qoa_System = 66
+        KikiName = 67
+        RowNo = 68
+        ProperCapaStr = 69
     End Enum
 
 End Module

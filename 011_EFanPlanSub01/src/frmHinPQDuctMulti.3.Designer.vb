@@ -22,6 +22,7 @@ Partial Class frmHinPQDuctMulti
     Public WithEvents txtRoom_0 As System.Windows.Forms.TextBox
     Public WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents chkNonUse As System.Windows.Forms.CheckBox
+    Friend WithEvents chkKikiListPes As System.Windows.Forms.CheckBox
 	Friend WithEvents txtDeb As System.Windows.Forms.TextBox
 	Friend WithEvents txtZeta As System.Windows.Forms.TextBox
 	Friend WithEvents lbl4 As System.Windows.Forms.Label

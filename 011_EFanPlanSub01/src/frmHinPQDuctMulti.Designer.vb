@@ -81,6 +81,7 @@ Partial Class frmHinPQDuctMulti
         Me.lblDummy = New System.Windows.Forms.Label()
         Me.lstSyurui = New System.Windows.Forms.ListBox()
         Me.chkNonUse = New System.Windows.Forms.CheckBox()
+        Me.chkKikiListPes = New System.Windows.Forms.CheckBox()
         Me.txtDeb = New System.Windows.Forms.TextBox()
         Me.txtZeta = New System.Windows.Forms.TextBox()
         Me.lbl4 = New System.Windows.Forms.Label()
@@ -1208,6 +1209,11 @@ Partial Class frmHinPQDuctMulti
         Me.Controls.Add(Me.lblP)
         Me.Controls.Add(Me.txtDeb)
         Me.Controls.Add(Me.chkNonUse)
+        ' chkKikiListPes (ダクト種類を標準リストに戻す): hidden, its handler is in the linked frmHinPQDuctMulti.7
+        Me.chkKikiListPes.Name = "chkKikiListPes"
+        Me.chkKikiListPes.Text = "ダクト種類を標準リストに戻す"
+        Me.chkKikiListPes.Visible = False
+        Me.Controls.Add(Me.chkKikiListPes)
         Me.Controls.Add(Me.lstSyurui)
         Me.Controls.Add(Me.lblDummy)
         Me.Controls.Add(Me.TableLayoutPanel1)

@@ -975,6 +975,10 @@ Friend Class frmImage2JPG
         Dim strZoomDown As String
 
 
+        ' The zoom and drag modes (basZumenComp.ChangeMode) draw on the control named here; frmComp
+        ' sets its own while it is open.
+        gstrLeadCary = "frmImage2JPG"
+
         ' Activated fires again whenever a dialog shown from here closes, so each branch below
         ' clears Tag before showing a dialog. Otherwise the set-up, including the folder prefix on
         ' mstrStartName and mstrUndoName, would run again.

@@ -58,6 +58,8 @@ Friend Class frmMain
             Exit Sub
         End If
         Call OpenKenDB(mstrKanriNo, gIni.strWorkFolder)
+        ' The guide (frmKankiHelp) reads the master through gcmdMst.
+        Call OpenMstDB()
         If Open_Check() = False Then
             Me.Close()
             Exit Sub
@@ -99,6 +101,11 @@ Friend Class frmMain
     End Sub
 
     Private Sub cmdHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdHelp.Click
+        ' The guide of the chosen row's kind (tblKankiHelp.KankiCode); with none chosen, the rooms that use fire.
+        mKankiCalcCode = "C03"
+        If flexRoomK.Row >= 1 Then
+            If Trim(CStr(flexRoomK(flexRoomK.Row, flexRoomKIndex.CalcCode))) = "C04" Then mKankiCalcCode = "C04"
+        End If
         frmKankiHelp.ShowDialog()
         frmKankiHelp.Dispose()
     End Sub

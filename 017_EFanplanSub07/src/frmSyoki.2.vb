@@ -530,9 +530,10 @@ ERR_EXIT:
 
     End Sub
 
-    Private Sub D_In_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub D_In_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles D_In_0.Enter, D_In_1.Enter, D_In_2.Enter, D_In_3.Enter, D_In_4.Enter, D_In_5.Enter, D_In_6.Enter, D_In_7.Enter, D_In_8.Enter, D_In_9.Enter, D_In_10.Enter, D_In_11.Enter, D_In_12.Enter, D_In_13.Enter, D_In_14.Enter, D_In_15.Enter
 
-        Dim Index As Short = 0
+        Dim Index As Short = Array.IndexOf(D_In, eventSender)
+        If Index < 0 Then Exit Sub '配列の設定（初回 Activated）前
         Dim CursorPos As Short
         Dim strMsg As String
         On Error GoTo D_In_GotFocus_Error

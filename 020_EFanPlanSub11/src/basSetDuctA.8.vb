@@ -556,6 +556,11 @@ Partial Module basSetDuctA
         RoomID
         LineNo
         HontID
+        ' Appended: 011 (換気計算書) uses these columns.
+        FanID
+        HontName
+        Tkiki
+        mauntID
     End Enum
 
     Enum HontaiIndex
@@ -591,6 +596,18 @@ Partial Module basSetDuctA
         KikiFlg_N
         Rotation
         BCFD
+        ' Appended: 011 (換気計算書) uses these columns.
+        PQ_DanDo
+        Hz
+        SiyouBuzai
+        AddHinban
+        GyomuHinban
+        SiyouBuzaiID
+        D_KikiMaxFrom
+        N_INVoltage
+        N_INAPD
+        OutVoltage
+        OutAPD
     End Enum
 
     Enum BuzaiIndex
@@ -629,6 +646,10 @@ Partial Module basSetDuctA
         DsizeW
         DsizeH
         PaipeNonUse_Flg
+        ' Appended: 011 (換気計算書) uses these columns.
+        D_BuzaiID
+        L_W
+        AppHight
     End Enum
 
     Enum BuzaiKitchenIndex

@@ -41,6 +41,14 @@ Module basSetDuctA
         ID5
         IDSub5
         HoodID5
+        ' Appended: 011 (換気計算書) uses these columns.
+        Kubun
+        室系統
+        備考
+        HontID2
+        DID2
+        Name2
+        Bikou
     End Enum
     ''' <summary>
     ''' Kbn is column 0 and LocalSW column 12, using the same implicit numbering.

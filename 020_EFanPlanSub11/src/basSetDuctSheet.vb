@@ -18,8 +18,6 @@ Partial Module basSetDuctSheet
 	
 	Public gintKitchenFlg As Short
 	
-	Public gintGFFlg As Short
-	
 	' 6/13 給気排気を分ける
 	Public gintInOutFlg As Short
 	

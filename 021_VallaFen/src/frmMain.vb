@@ -18,7 +18,8 @@ Friend Class frmMain
 
 		' The command line is the exe, JobNo, PhaseNo and KanriNo, separated by spaces, e.g.
 		' "EFanPlan.exe 3 1 A01"; a KanriNo with inner spaces arrives as several arguments.
-		strBuff = "EFanPlan.exe"
+		' The exe folder is named: Shell does not look in the current folder on every platform.
+		strBuff = """" & System.IO.Path.Combine(My.Application.Info.DirectoryPath, "EFanPlan.exe") & """"
 		strBuff = strBuff & " " & CStr(L_W.JobNo)
 		strBuff = strBuff & " " & CStr(L_W.PhaseNo)
 		strBuff = strBuff & " " & Trim(L_W.KanriNo)

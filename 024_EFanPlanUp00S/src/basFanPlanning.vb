@@ -354,7 +354,6 @@ Module basFanPlanning
 
 
 
-    Public Declare Function SetWindowPos Lib "user32" (ByVal hwnd As Integer, ByVal hWndInsertAfter As Integer, ByVal X As Integer, ByVal Y As Integer, ByVal cx As Integer, ByVal cy As Integer, ByVal wFlags As Integer) As Integer
 
 	''' <summary>
 	''' nSize goes in and comes back. Pass the buffer length in characters and get back the name
@@ -488,10 +487,6 @@ Module basFanPlanning
     ''' </summary>
     Private Declare Function CloseHandle Lib "KERNEL32.DLL" (ByVal hObject As Integer) As Integer
     Private Declare Function WaitForSingleObject Lib "KERNEL32.DLL" (ByVal hHandle As Integer, ByVal dwMilliseconds As Integer) As Integer
-    ''' <summary>
-    ''' lpResult needs room for a full path of 260 characters. A return above 32 means success.
-    ''' </summary>
-    Declare Function FindExecutable Lib "shell32.dll" Alias "FindExecutableA" (ByVal lpFile As String, ByVal lpDirectory As String, ByVal lpResult As System.Text.StringBuilder) As Integer
 
     ''' <summary>
     ''' One shared instance each, created when the module is first used.

@@ -341,9 +341,9 @@ CREATE TABLE tblEneShitei (
 -- tblEstimateNew: column order as 013 writes it (13 values, PAC_Flg last).
 CREATE TABLE tblEstimateNew (
   Groop INTEGER DEFAULT 0,
+  BaseName TEXT(255),
   Floor TEXT(255),
   RoomName TEXT(255),
-  BaseName TEXT(255),
   SeqNumber INTEGER DEFAULT 0,
   Hinban TEXT(50),
   HinName TEXT(255),

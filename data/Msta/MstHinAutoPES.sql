@@ -35,7 +35,23 @@ CREATE TABLE tblHinAddEstimate (
 CREATE TABLE tblHinAuto (
   GroupNo INTEGER DEFAULT 0,
   ButtonNo INTEGER DEFAULT 0,
-  RecNo INTEGER DEFAULT 0
+  RecNo INTEGER DEFAULT 0,
+  -- The rule columns 3-17 that AutoHinbanNew (006) reads by position (3 and 4 are not read).
+  KikiName TEXT(255),
+  Bikou TEXT(255),
+  PaQty INTEGER DEFAULT 0,
+  AirIn_Out INTEGER DEFAULT 0,
+  AirSend INTEGER DEFAULT 0,
+  AirInNo INTEGER DEFAULT 0,
+  AirInQty INTEGER DEFAULT 0,
+  AirPaNo INTEGER DEFAULT 0,
+  FuriAreaNo INTEGER DEFAULT 0,
+  FuriAreaQ INTEGER DEFAULT 0,
+  FuriPaNo INTEGER DEFAULT 0,
+  MainPN TEXT(255),
+  SubPN TEXT(255),
+  AirInPN TEXT(255),
+  mesc INTEGER DEFAULT 0
 );
 
 CREATE TABLE tblHinAutoControl (
@@ -74,7 +90,8 @@ CREATE TABLE tblHinDisplayList_ND (
   NodeName TEXT(255),
   HoodCtrl INTEGER DEFAULT 0,
   SW_ONOFF INTEGER DEFAULT 0,
-  MainPN TEXT(255)
+  MainPN TEXT(255),
+  mesc INTEGER DEFAULT 0
 );
 
 CREATE TABLE tblHinDuctList (
@@ -327,3 +344,17 @@ INSERT INTO tblDuct_Method VALUES (1, 1, 'PES標準', 'A0', '塩ビ管', 100, 1,
 INSERT INTO tblDuct_Method VALUES (2, 1, 'PES標準', 'A0', '塩ビ管', 150, 1, 0.5);
 INSERT INTO tblDuct_Method VALUES (3, 1, 'PES標準', 'W0', 'フレキダクト', 100, 2, 1);
 INSERT INTO tblDuct_Method VALUES (4, 1, 'PES標準', 'X2', 'スパイラルダクト', 100, 2, 1);
+-- 006: plan パイプファン24 (GroupNo 1, ButtonNo 22) selects VF-100A for every living room (RoomTypeID 1) of the area;
+-- the 品番情報 type list (Node 1, constant ventilation).
+INSERT INTO tblHinAuto (GroupNo, ButtonNo, RecNo, KikiName, Bikou, PaQty, AirIn_Out, AirSend, AirInNo, AirInQty, AirPaNo, FuriAreaNo, FuriAreaQ, FuriPaNo, MainPN, SubPN, AirInPN, mesc)
+  VALUES (1, 22, 1, '居室排気', '', 1, 0, 0, 0, 0, 0, 0, 0, 0, 'VF-100A', '', '', 0);
+INSERT INTO tblHinDisplayList_ND (Node, GroupNo, KikiFlg_N, RecNo, NodeName, HoodCtrl, SW_ONOFF, MainPN, mesc) VALUES (1, 1, 10201, 1, '天井換気扇', 0, 1, 'VF-100A', 0);
+-- 007: the duct kinds group 1 may use (設定ダクト種類).
+INSERT INTO tblHinDuctList (GroupNo, Code2, mesc_ND, mesc) VALUES (1, 'A0', 0, 0);
+INSERT INTO tblHinDuctList (GroupNo, Code2, mesc_ND, mesc) VALUES (1, 'W0', 0, 0);
+-- 007: the symbol palette of group 1 (a ceiling fan and a grille), and the IAQ switch texts it reads.
+INSERT INTO tblHinDisplayList (GroupNo, Node, MainPN, KikiFlg_N, KubunKigou, RecNo, TypeFlg, MESC, NodeName, TypeName, SymbolName)
+  VALUES (1, 1, 'VF-100J', 10201, 'D', 1, 1, 0, '換気扇', '天井換気扇', 'MainUnit');
+INSERT INTO tblHinDisplayList (GroupNo, Node, MainPN, KikiFlg_N, KubunKigou, RecNo, TypeFlg, MESC, NodeName, TypeName, SymbolName)
+  VALUES (1, 2, 'GR-100W', 0, 'A', 1, 2, 0, 'グリル', '丸形グリル', 'AirIn');
+UPDATE tblHinGroupName_ACHRate SET IAQ_SW10 = '', IAQ_SW20 = '' WHERE IAQ_SW10 IS NULL;

@@ -74,7 +74,8 @@ CREATE TABLE tblHinDisplayList_ND (
   NodeName TEXT(255),
   HoodCtrl INTEGER DEFAULT 0,
   SW_ONOFF INTEGER DEFAULT 0,
-  MainPN TEXT(255)
+  MainPN TEXT(255),
+  mesc INTEGER DEFAULT 0
 );
 
 CREATE TABLE tblHinDuctList (

@@ -772,3 +772,45 @@ INSERT INTO tbl_Price_Revision_Date (Revision_id, Revision_Date, Display_Period,
 INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (1, 'RoomType3', 0, '1', '居室');
 INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (2, 'RoomType3', 0, '2', 'トイレ');
 INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (3, 'RoomType3', 0, '3', '浴室');
+-- 007: the duct kinds of the planning screen (設定ダクト種類; Code2 is the kind code the ducts carry).
+INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (1, 'DuctSyu', 0, 'A0', '塩ビ管');
+INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (2, 'DuctSyu', 0, 'W0', 'フレキダクト');
+-- 007: the most units a shared area takes before leaving the judgement asks (supply / exhaust side).
+INSERT INTO MstHinS20 (MAX_a_SA, MAX_a_RA) VALUES (10, 10);
+-- 007: a ceiling fan for constant ventilation (Flg_Jouji 1: the ones 描画 offers for symbol D), one RA port of 100φ.
+INSERT INTO tbl_Hontai (MainPN, KikiFlg_N, grille, notch, SizeW, SizeD, Hinmei1, Hinmei2, EffectK50, EffectK60, Flg_Jouji, RA_Max, RA1_SizeP, DispQ_Jouji50, DispQ_Jouji60)
+  VALUES ('VF-100J', 10201, 1, 2, 250, 250, '天井換気扇', '100φ 常時換気', 1, 1, 1, 1, 100, 90, 100);
+-- 015: the local-ventilation kinds (tblKanki.CalcCode), the hood shapes (Name) and their factor N (KankiHood_D, V = N·K·Q).
+INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (1, 'KankiMethod_S', 0, 'C03', '火を使用する部屋');
+INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (2, 'KankiMethod_S', 0, 'C04', '駐車場');
+INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (1, 'KankiHood_S', 0, '1', 'Ⅰ型');
+INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (2, 'KankiHood_S', 0, '2', 'Ⅱ型');
+INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (3, 'KankiHood_S', 0, '3', 'なし');
+INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (1, 'KankiHood_D', 0, '1', '30');
+INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (2, 'KankiHood_D', 0, '2', '20');
+INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (3, 'KankiHood_D', 0, '3', '40');
+-- 015: the air-change guide of frmKankiHelp (title, 3 columns, 2 titles, data rows: name, shown rate, value; notes).
+INSERT INTO tblKankiHelp (KankiCode, RecSyu, RecNo, Syu_Name, Val_Inp, DispKoumoku) VALUES
+  ('C03', 'Title', 1, '換気回数のめやす（火を使用する部屋）', 0, ''), ('C03', 'Cols_Cnt', 2, '', 3, ''), ('C03', 'Cols_Fixed', 3, '', 0, ''),
+  ('C03', 'Cols_Title', 4, '室名', 0, ''), ('C03', 'Cols_Title', 5, '換気回数', 0, ''),
+  ('C03', 'Data', 6, '台所（住宅）', 15, '10～15 回/h'), ('C03', 'Data', 7, '厨房（営業用）', 40, '30～60 回/h'),
+  ('C03', 'Data', 8, '湯沸室', 10, '6～10 回/h'), ('C03', 'Data', 9, 'ボイラー室', 15, '10～15 回/h'), ('C03', 'Data', 10, 'ガス器具のある部屋', 10, '10 回/h'),
+  ('C03', 'Bikou', 11, '※ めやすです。実際の換気量は器具とフードから求めて下さい。', 0, ''),
+  ('C04', 'Title', 1, '換気回数のめやす（駐車場）', 0, ''), ('C04', 'Cols_Cnt', 2, '', 3, ''), ('C04', 'Cols_Fixed', 3, '', 0, ''),
+  ('C04', 'Cols_Title', 4, '室名', 0, ''), ('C04', 'Cols_Title', 5, '換気回数', 0, ''),
+  ('C04', 'Data', 6, '駐車場', 10, '10 回/h'), ('C04', 'Data', 7, '車路', 10, '10 回/h'), ('C04', 'Data', 8, '機械式駐車場', 6, '6 回/h'),
+  ('C04', 'Data', 9, '荷さばき場', 10, '10 回/h'), ('C04', 'Data', 10, '自転車置場', 3, '3 回/h'),
+  ('C04', 'Bikou', 11, '※ 床面積の合計が 500㎡以上の駐車場が対象です。', 0, '');
+-- 006: the fan's selection data (exhaust, ceiling: KikiFlg_N 10201; fit for every region T1-T3) and their switches.
+INSERT INTO MstHinS0New (MainPN, KikiFlg_N, Kokei, HDType, CRType, LVType, CRName, LVMainPN, HDNum, SWType, SWNum, SWHinban, SWCHinban, Flg_Jouji, grille, T1, T2, T3, PName1)
+  VALUES ('VF-100A', 10201, 100, '', 0, '', '', '', 0, 'S1', 1, 'SW-1', 'SW-1C', 1, 1, 1, 1, 1, '天井換気扇 100φ');
+INSERT INTO MstHinS3L (SWHinban, SWType, cover_flg) VALUES ('SW-1', 'S1', 0);
+INSERT INTO MstHinS3L (SWHinban, SWType, cover_flg) VALUES ('SW-1C', 'S1', 1);
+-- 006: the notch names per model that 品番情報 lists (SetNotchOnOff reads Joji_1.. until a null or '0').
+CREATE TABLE tbl_NotchJoji (
+  PN TEXT(255),
+  Joji_1 TEXT(50),
+  Joji_2 TEXT(50),
+  Joji_3 TEXT(50)
+);
+INSERT INTO tbl_NotchJoji (PN, Joji_1, Joji_2, Joji_3) VALUES ('VF-100A', '強', '弱', '0');

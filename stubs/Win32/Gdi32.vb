@@ -3,6 +3,7 @@
 ' handle from the LEAD stand-in (GetClientDC: the control's window, GetBitmapDC: its bitmap); the
 ' functions draw on the bitmap behind it with System.Drawing. Pens, brushes and fonts are handles
 ' too, and SetROP2's mix modes go through LeadStandIn.Raster (XOR drawn twice takes itself off).
+' A handle that Graphics.GetHdc gave (a print page, a picture) draws on that Graphics (see GraphicsDC).
 ' Same names and parameters as the parts' Declare lines; a structure passed ByRef (POINTAPI, RECT)
 ' is the part's own, read as the Integers that follow it, as the DLL did.
 Imports System.Drawing.Drawing2D
@@ -39,6 +40,7 @@ Namespace WinApi
             Public BkMode As Integer = 2       ' OPAQUE
             Public Rop2 As Integer = 13        ' R2_COPYPEN
             Public Pos As Point
+            Public Hdc As IntPtr               ' a Graphics.GetHdc DC: Mono's handle of the Graphics drawn on
         End Class
 
         Private ReadOnly mStock As New Dictionary(Of Integer, Integer)
@@ -59,7 +61,53 @@ Namespace WinApi
         End Function
 
         Friend Function GetDC(ByVal hdc As Integer) As DeviceContext
-            Return TryCast(GdiHandles.Get(hdc), DeviceContext)
+            Dim o As Object = GdiHandles.Get(hdc)
+            Return If(o Is Nothing, GraphicsDC(hdc), TryCast(o, DeviceContext))
+        End Function
+
+        Private ReadOnly mGraphicsDCs As New Dictionary(Of Integer, DeviceContext)
+        <ThreadStatic> Private mProbe As Long
+        Private ReadOnly mLast As Reflection.FieldInfo = GetType(GdiHandles).GetField("last", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
+        Private ReadOnly mNative As Reflection.FieldInfo = GetType(Graphics).GetField("nativeObject", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+
+        ''' <summary>
+        ''' The DC of a Graphics.GetHdc handle. Under Mono that handle is the address of the Graphics'
+        ''' native object, which the callers cut to its low 32 bits (CInt, ToInt32). The address is made
+        ''' whole from one of the same heap (a Graphics made here on the same thread): the two lie within
+        ''' 2 GB. Handles of ours that were released (up to GdiHandles' last) are no Graphics.
+        ''' </summary>
+        Private Function GraphicsDC(ByVal hdc As Integer) As DeviceContext
+            If hdc = 0 OrElse (hdc > &H1000 AndAlso hdc <= CInt(mLast.GetValue(Nothing))) Then Return Nothing
+            If mProbe = 0 Then
+                Using b As New Bitmap(1, 1), g As Graphics = Graphics.FromImage(b)
+                    mProbe = g.GetHdc().ToInt64() : g.ReleaseHdc()
+                End Using
+            End If
+            SyncLock mGraphicsDCs
+                Dim dc As DeviceContext = Nothing
+                If Not mGraphicsDCs.TryGetValue(hdc, dc) Then
+                    Dim lngDiff As Long = (CLng(hdc) - mProbe) And &HFFFFFFFFL
+                    If lngDiff >= &H80000000L Then lngDiff -= &H100000000L
+                    dc = New DeviceContext(Nothing, Nothing)
+                    State(dc).Hdc = New IntPtr(mProbe + lngDiff)
+                    mGraphicsDCs(hdc) = dc
+                End If
+                Return dc
+            End SyncLock
+        End Function
+
+        ''' <summary>Runs body on a Graphics over the same picture as the DC's (Graphics.FromHdc).</summary>
+        Private Function OnGraphics(ByVal st As DcState, ByVal body As Action(Of Graphics)) As Integer
+            If st.Hdc = IntPtr.Zero Then Return 0
+            Dim g As Graphics = Graphics.FromHdc(st.Hdc)
+            Try
+                g.SmoothingMode = SmoothingMode.None
+                body(g)
+            Finally
+                ' A printer's Graphics comes back as itself (the same native object): not ours to free.
+                If mNative IsNot Nothing AndAlso CType(mNative.GetValue(g), IntPtr) = st.Hdc Then GC.SuppressFinalize(g) Else g.Dispose()
+            End Try
+            Return 1
         End Function
 
         Friend Function State(ByVal dc As DeviceContext) As DcState
@@ -93,11 +141,17 @@ Namespace WinApi
             Return New HatchBrush(styles(Math.Max(0, Math.Min(5, b.Hatch))), b.Color, back)
         End Function
 
-        ''' <summary>Draws on the DC's bitmap with its ROP2 mode, then shows the change (client DC).</summary>
+        ''' <summary>Draws on the DC's bitmap with its ROP2 mode, then shows the change (client DC); on a Graphics' DC as R2_COPYPEN (R2_NOP draws nothing).</summary>
         Private Function Draw(ByVal hdc As Integer, ByVal bounds As Drawing.Rectangle, ByVal body As Action(Of Graphics, Pen, Brush)) As Integer
             Dim dc As DeviceContext = GetDC(hdc)
-            If dc Is Nothing OrElse dc.Target Is Nothing Then Return 0
+            If dc Is Nothing Then Return 0
             Dim st As DcState = State(dc)
+            If dc.Target Is Nothing Then
+                If st.Rop2 = 11 Then Return 0
+                Using pen As Pen = MakePen(st), brush As Brush = MakeBrush(st, st.Brush)
+                    Return OnGraphics(st, Sub(g) body(g, pen, brush))
+                End Using
+            End If
             bounds.Inflate(PenWidth(st) + 2, PenWidth(st) + 2)
             Using pen As Pen = MakePen(st), brush As Brush = MakeBrush(st, st.Brush)
                 Raster.Draw(dc.Target, st.Rop2, bounds, Sub(g) body(g, pen, brush))
@@ -330,8 +384,13 @@ Namespace WinApi
         ''' <summary>user32 FillRect: fills the RECT (left, top, right, bottom) with the brush, whatever the ROP2 mode.</summary>
         Public Function FillRect(Of T As Structure)(ByVal hdc As Integer, ByRef lpRect As T, ByVal hBrush As Integer) As Integer
             Dim dc As DeviceContext = GetDC(hdc)
-            If dc Is Nothing OrElse dc.Target Is Nothing Then Return 0
+            If dc Is Nothing Then Return 0
             Dim r As Drawing.Rectangle = Drawing.Rectangle.FromLTRB(Structs.ReadInt(lpRect, 0), Structs.ReadInt(lpRect, 1), Structs.ReadInt(lpRect, 2), Structs.ReadInt(lpRect, 3))
+            If dc.Target Is Nothing Then
+                Using brush As Brush = MakeBrush(State(dc), hBrush)
+                    Return OnGraphics(State(dc), Sub(g) If brush IsNot Nothing Then g.FillRectangle(brush, r))
+                End Using
+            End If
             Using brush As Brush = MakeBrush(State(dc), hBrush), g As Graphics = Graphics.FromImage(dc.Target)
                 If brush IsNot Nothing Then g.FillRectangle(brush, r)
             End Using
@@ -349,7 +408,7 @@ Namespace WinApi
             Dim f As GdiFont = TryCast(GdiHandles.Get(st.Font), GdiFont)
             Dim s As String = lpString.Substring(0, Math.Max(0, Math.Min(nCount, lpString.Length)))
             Dim size As SizeF
-            Using g0 As Graphics = Graphics.FromImage(dc.Target)
+            Using g0 As Graphics = Graphics.FromImage(If(dc.Target, New Bitmap(1, 1)))
                 size = g0.MeasureString(s, f.Font, PointF.Empty, StringFormat.GenericTypographic)
             End Using
             Dim reach As Integer = CInt(size.Width + size.Height) + 2
@@ -381,10 +440,11 @@ Namespace WinApi
 
         ' ---- bitmaps
 
-        ''' <summary>Copies a block between DCs; dwRop is a raster operation of source, pattern (the brush) and destination.</summary>
+        ''' <summary>Copies a block between DCs; dwRop is a raster operation of source, pattern (the brush) and destination (onto a Graphics' DC: a copy).</summary>
         Public Function BitBlt(ByVal hDestDC As Integer, ByVal X As Integer, ByVal Y As Integer, ByVal nWidth As Integer, ByVal nHeight As Integer, ByVal hSrcDC As Integer, ByVal xSrc As Integer, ByVal ySrc As Integer, ByVal dwRop As Integer) As Integer
             Dim d As DeviceContext = GetDC(hDestDC), s As DeviceContext = GetDC(hSrcDC)
-            If d Is Nothing OrElse d.Target Is Nothing OrElse s Is Nothing OrElse s.Target Is Nothing Then Return 0
+            If d Is Nothing OrElse s Is Nothing OrElse s.Target Is Nothing Then Return 0
+            If d.Target Is Nothing Then Return OnGraphics(State(d), Sub(g) g.DrawImage(s.Target, New Drawing.Rectangle(X, Y, nWidth, nHeight), New Drawing.Rectangle(xSrc, ySrc, nWidth, nHeight), GraphicsUnit.Pixel))
             Dim b As GdiBrush = TryCast(GdiHandles.Get(State(d).Brush), GdiBrush)
             Raster.Blt(d.Target, New Drawing.Rectangle(X, Y, nWidth, nHeight), s.Target, New Point(xSrc, ySrc), dwRop, If(b Is Nothing, Color.Black, b.Color))
             If d.Changed IsNot Nothing Then d.Changed.Invoke()

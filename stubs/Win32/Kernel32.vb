@@ -31,12 +31,12 @@ Namespace WinApi
         End Function
 
         ''' <summary>
-        ''' The program that opens lpFile: the desktop's opener (xdg-open) for an existing file. As in
+        ''' The program that opens lpFile (a name in quotes without them): the desktop's opener (xdg-open) for an existing file. As in
         ''' Windows, above 32 is success; 2 means no such file, 31 no opener.
         ''' </summary>
         Public Function FindExecutable(ByVal lpFile As String, ByVal lpDirectory As String, ByVal lpResult As System.Text.StringBuilder) As Integer
-            Dim path As String = lpFile
-            If Not String.IsNullOrEmpty(lpDirectory) Then path = IO.Path.Combine(lpDirectory, lpFile)
+            Dim path As String = lpFile.Trim(""""c)
+            If Not String.IsNullOrEmpty(lpDirectory) Then path = IO.Path.Combine(lpDirectory, path)
             If Not IO.File.Exists(path) Then Return 2
             For Each dir As String In Environment.GetEnvironmentVariable("PATH").Split(IO.Path.PathSeparator)
                 Dim opener As String = IO.Path.Combine(dir, "xdg-open")

@@ -2,8 +2,10 @@ Option Strict Off
 Option Explicit On
 Imports VB = Microsoft.VisualBasic
 
+' 010 の basZumen.16 / basZumen.13 から移した凡例ラベル処理（008・009 もこのファイルを取り込む）
 Partial Module basZumen
-    ' 凡例「記載なし」ラベル（010 basZumen.16 の DrawLabelHanrei と同じ処理。010 のファイルは 008 と重なる処理を持つので取り込めない）
+
+    '20起動名追加 2015/08/10 依頼No.49
     Public Sub DrawLabelHanrei(ByVal intZumenID As Short, ByVal intType As Short, ByRef colZukeis As Collection)
         Dim mudtZukei As Zukei
         Dim lngHanreiX As Short
@@ -133,7 +135,8 @@ Partial Module basZumen
 
     End Sub
 
-    ' 比消費電力 簡易表示用ラベル（010 basZumen.13 の DrawLabelCostPow と同じ処理。009 が使う）
+
+    '比消費電力 簡易表示用ラベル作成
     Public Sub DrawLabelCostPow(lngStartX As Integer, lngStartY As Integer, strLabel() As String)
         ' Rebuilds the specific power box as group 950. The box has one outline, three rules, four
         ' captions on the left and three values on the right. Offsets go through m2b, so the box

@@ -1,0 +1,68 @@
+Option Strict Off
+Option Explicit On
+
+''' <summary>
+''' Shared by the property dialogs: the room choice of their Room_Set (the rooms frmMain.RoomNameSet
+''' listed, IDs in step in lstRoomIDNew) and the box preview of their DispImage.
+''' </summary>
+Module basRoomCombo
+
+    ''' <summary>
+    ''' 個別 (intKobetu 1): the individual rooms; otherwise the rooms of shared area intAreaNo (all
+    ''' areas when it is 0) after a direct-entry item. Rooms of another floor than strFloor are left
+    ''' out when strFloor is given.
+    ''' </summary>
+    Public Sub SetRoomCombo(ByVal cboRoom As System.Windows.Forms.ComboBox, ByVal lstRoomIDNew As System.Windows.Forms.ListBox, _
+                            ByVal intKobetu As Short, ByVal intAreaNo As Short, ByVal strFloor As String)
+        Dim i As Short
+        Dim intArea As Short
+
+        cboRoom.Items.Clear()
+        lstRoomIDNew.Items.Clear()
+        If intKobetu = 1 Then
+            For i = 0 To frmMain.lstRoom1.Items.Count - 1
+                If strFloor = "" OrElse CStr(frmMain.lstFloor1.Items.Item(i)) = strFloor Then
+                    cboRoom.Items.Add(frmMain.lstRoom1.Items.Item(i).ToString)
+                    lstRoomIDNew.Items.Add(frmMain.lstRoomID1.Items.Item(i).ToString)
+                End If
+            Next i
+        Else
+            For intArea = 1 To 6
+                If intAreaNo <> 0 And intArea <> intAreaNo Then Continue For
+                For i = 0 To frmMain.lstRoom0(intArea - 1).Items.Count - 1
+                    If CStr(frmMain.lstRoomID0(intArea - 1).Items.Item(i)) = "0" Then
+                        If cboRoom.Items.Count = 0 Then
+                            cboRoom.Items.Add(frmMain.lstRoom0(intArea - 1).Items.Item(i).ToString)
+                            lstRoomIDNew.Items.Add(0)
+                        End If
+                    ElseIf strFloor = "" OrElse CStr(frmMain.lstFloor0(intArea - 1).Items.Item(i)) = strFloor Then
+                        cboRoom.Items.Add(frmMain.lstRoom0(intArea - 1).Items.Item(i).ToString)
+                        lstRoomIDNew.Items.Add(frmMain.lstRoomID0(intArea - 1).Items.Item(i).ToString)
+                    End If
+                Next i
+            Next intArea
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Preview of a box-shaped part: its outline scaled into the picture box, with the size written in.
+    ''' </summary>
+    Public Sub DrawBoxPreview(ByVal picTarget As System.Windows.Forms.PictureBox, ByVal intLength As Integer, ByVal intWidth As Integer)
+        Dim bmp As New System.Drawing.Bitmap(Math.Max(picTarget.Width, 1), Math.Max(picTarget.Height, 1))
+        Dim g As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(bmp)
+        Dim sngScale As Single
+        Dim w As Single
+        Dim h As Single
+        g.Clear(System.Drawing.Color.White)
+        If intLength > 0 And intWidth > 0 Then
+            sngScale = Math.Min((bmp.Width - 20) / intLength, (bmp.Height - 20) / intWidth)
+            w = intLength * sngScale
+            h = intWidth * sngScale
+            g.DrawRectangle(System.Drawing.Pens.Black, (bmp.Width - w) / 2, (bmp.Height - h) / 2, w, h)
+            g.DrawString(intLength & " × " & intWidth, System.Windows.Forms.Control.DefaultFont, System.Drawing.Brushes.Black, 2, 2)
+        End If
+        g.Dispose()
+        picTarget.Image = bmp
+    End Sub
+
+End Module

@@ -1,0 +1,28 @@
+Option Strict Off
+Option Explicit On
+
+Partial Module basSetDuctA
+
+	' flexSystem columns as frmPropM and frmUnitSetKabe name them; declared because the code uses them
+	' and no part declares them. A name flexSystem already has (HontaiIndex) points at that column;
+	' the others are appended after HontaiIndex's last column, in first-use order.
+	Public Enum SystemIndex
+		BuzaiID = HontaiIndex.BuzaiID
+		KikiID = HontaiIndex.HontID
+		MainHinban = HontaiIndex.ProductNo
+		Floor = HontaiIndex.Floor
+		KikiFlg_N = HontaiIndex.KikiFlg_N
+		HooPN = 48
+		MainHinmei1 = 49
+		Tani = 50
+		ID = 51
+		SystemHin = 52
+		HoodMD = 53
+		HoodPN = 54
+		Hint1 = 55
+		Hint2 = 56
+		Hint4 = 57
+		Hint5 = 58
+	End Enum
+
+End Module

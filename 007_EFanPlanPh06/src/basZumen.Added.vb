@@ -1,0 +1,25 @@
+Option Strict Off
+Option Explicit On
+
+Partial Module basZumen
+
+    ' Per connection point of a symbol: 1 = the point is closed (no duct; flexPoint gets 9999/"Z").
+    Public gintCon_OnOff(20) As Short
+
+    ''' <summary>
+    ''' Selects the shapes of one part (field 6 of strStrings is its part ID) on the plan, clears the
+    ''' other selections and repaints the active drawing.
+    ''' </summary>
+    Public Sub ZukeiSelectMode(ByVal lngBuzaiID As Integer)
+        Dim objZukei As Zukei
+        Dim strPart() As String = {}
+        For Each objZukei In mcolZukeis
+            objZukei.blnSelect = False
+            If SplitStringByDelimiter(objZukei.strStrings, strPart, ",") > 6 Then
+                If CLngSafty(strPart(6)) = lngBuzaiID And lngBuzaiID <> 0 Then objZukei.blnSelect = True
+            End If
+        Next
+        frmMain.leadMain(frmMain.TabControl.SelectedIndex).ForceRepaint()
+    End Sub
+
+End Module

@@ -1,0 +1,240 @@
+Option Strict Off
+Option Explicit On
+
+Partial Public Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>
+    ''' 保存: the grids and shapes of the plan are written to the project database.
+    ''' </summary>
+    Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave_0.Click, cmdSave_1.Click
+        If Me.Tag <> "Start" Then Exit Sub
+        Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
+        Call UpdateData()
+        mLastRunTime = Now
+        Me.Cursor = System.Windows.Forms.Cursors.Default
+        MsgBox("保存しました。", MsgBoxStyle.Information, "保存")
+    End Sub
+
+    ''' <summary>
+    ''' 戻る: the plan is saved and the previous screen is started (ChangePhase 1); this one closes.
+    ''' </summary>
+    Private Sub cmdExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdExit_0.Click, cmdExit_1.Click
+        Dim blnUnload As Boolean = False
+        If Me.Tag <> "Start" Then Exit Sub
+        AutoSaveTimer.Stop()
+        Call ChangePhase(1, blnUnload)
+        If blnUnload Then
+            MyBase.Close()
+        Else
+            AutoSaveTimer.Start()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' 次へ: the plan is paged out (checks, save) and the application plan (phase 12) is started
+    ''' (ChangePhase 2); this one closes. A failed check keeps the screen.
+    ''' </summary>
+    Private Sub cmdNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdNext_0.Click, cmdNext_1.Click
+        Dim blnUnload As Boolean = False
+        If Me.Tag <> "Start" Then Exit Sub
+        AutoSaveTimer.Stop()
+        Call ChangePhase(2, blnUnload)
+        If blnUnload Then
+            MyBase.Close()
+        ElseIf L_W.PhaseNo = 9 Then
+            AutoSaveTimer.Start()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Auto-save for recovery: the status bar counts down to the next save; every
+    ''' gIni.intAutoSaveInterval minutes the plan is written to the project database.
+    ''' </summary>
+    Private Sub AutoSaveTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AutoSaveTimer.Tick
+        Dim lngLeft As Long
+        If mintIntervalMinute <= 0 Then Exit Sub
+        lngLeft = CLng(mintIntervalMinute) * 60 - DateDiff(DateInterval.Second, mLastRunTime, Now)
+        If lngLeft <= 0 Then
+            AutoSaveTimer.Stop()
+            stbMain.Items.Item(1).Text = "（回復用データ保存中）"
+            Call UpdateData()
+            mLastRunTime = Now
+            lngLeft = CLng(mintIntervalMinute) * 60
+            If L_W.PhaseNo = 9 Then AutoSaveTimer.Start()
+        End If
+        stbMain.Items.Item(1).Text = "（回復用データ保存まで 残り " & CStr(lngLeft) & " 秒）"
+    End Sub
+
+    ''' <summary>
+    ''' 仕様: another spec group chosen; its ring/DC/SP flags, duct kinds, palette and legend apply.
+    ''' </summary>
+    Private Sub cboSiyou_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboSiyou.SelectedIndexChanged
+        Dim ii As Short
+        If Me.Tag <> "Start" Then Exit Sub
+        ii = cboSiyou.SelectedIndex
+        If ii < 0 Or ii > lstSiyou.Items.Count - 1 Then Exit Sub
+        mintSelectPlanGroupNo = CIntSafty(lstSiyou.Items(ii))
+        mintSelectPlanGroupNoSelectIndex = ii
+        L_W.PlanGroupNo = mintSelectPlanGroupNo
+        chkRing.Checked = (CIntSafty(lstRingFlg.Items(ii)) = 1)
+        mintRing_Chk(0) = CIntSafty(lstRingFlg.Items(ii))
+        mintRing_Chk(1) = CIntSafty(lstRingFlg_1.Items(ii))
+        mintRing_Chk(2) = CIntSafty(lstRingFlg_2.Items(ii))
+        mintRing_Chk(3) = CIntSafty(lstRingFlg_3.Items(ii))
+        mintRing_Chk(4) = CIntSafty(lstRingFlg_4.Items(ii))
+        mintRing_Chk(5) = CIntSafty(lstRingFlg_5.Items(ii))
+        mintRing_Chk(6) = CIntSafty(lstRingFlg_6.Items(ii))
+        mintRing_Chk(7) = CIntSafty(lstRingFlg_7.Items(ii))
+        mintRing_Chk(8) = CIntSafty(lstRingFlg_8.Items(ii))
+        mintRing_Chk(9) = CIntSafty(lstRingFlg_9.Items(ii))
+        mintDC_Chk = CIntSafty(lstDC_chk.Items(ii))
+        mintSP_Chk = CIntSafty(lstSP_chk.Items(ii))
+        Call setDuctSyurui(CShort(mintSelectPlanGroupNo), cboSyurui, lstSyurui)
+        Call SetSymbolList()
+        Call SetLegendInit(CShort(mintSelectPlanGroupNo))
+    End Sub
+
+    ''' <summary>
+    ''' 設定ダクト種類: the kind code new ducts get (gIni.strDuctSyurui) follows the chosen name.
+    ''' </summary>
+    Private Sub cboSyurui_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboSyurui.SelectedValueChanged
+        If cboSyurui.SelectedIndex < 0 Or cboSyurui.SelectedIndex > lstSyurui.Items.Count - 1 Then Exit Sub
+        gIni.strDuctSyurui = CStr(lstSyurui.Items(cboSyurui.SelectedIndex))
+    End Sub
+
+    ' The plan name (換気システム) chosen in the hidden list.
+    Private Sub cboPlanName_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboPlanName.SelectedIndexChanged
+        If cboPlanName.Text <> "" Then mstrPlanName = cboPlanName.Text
+    End Sub
+
+    ''' <summary>
+    ''' 一時的に標準ﾘｽﾄに戻す: while checked the palette shows plan group 1, else the spec group's.
+    ''' </summary>
+    Private Sub chkKikiListPes_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkKikiListPes.CheckedChanged
+        If Me.Tag <> "Start" Then Exit Sub
+        If chkKikiListPes.Checked Then
+            mintSelectPlanGroupNo = 1
+        Else
+            mintSelectPlanGroupNo = L_W.PlanGroupNo
+        End If
+        Call SetSymbolList()
+    End Sub
+
+    ' 仕様確認: the spec group and its ring-plate, DC and SP settings.
+    Private Sub cmdPesesInfo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPesesInfo.Click
+        MsgBox("仕様：" & cboSiyou.Text & vbCrLf & _
+               "リングプレート：" & IIf(mintRing_Chk(0) = 1, "あり", "なし") & vbCrLf & _
+               "DC：" & IIf(mintDC_Chk = 1, "あり", "なし") & "　SP：" & IIf(mintSP_Chk = 1, "あり", "なし"), MsgBoxStyle.Information, "仕様確認")
+    End Sub
+
+    ''' <summary>
+    ''' リングプレート初期設定: every grille and hood row gets the spec's ring plate (chkRing) set or removed.
+    ''' </summary>
+    Private Sub cmdRing_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRing.Click
+        Dim i As Short
+        For i = 1 To flexBuzai.Rows.Count - 1
+            Select Case Trim(CStr(flexBuzai.Item(i, BuzaiIndex.Kigou) & ""))
+                Case "A", "G", "a", "H", "F", "E"
+                    flexBuzai.Item(i, BuzaiIndex.Ring_Sw) = IIf(chkRing.Checked, 1, 0)
+            End Select
+        Next i
+    End Sub
+
+    ' 一括設定・天井 / 一括設定・壁.
+    Private Sub cmdUnitSet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdUnitSet.Click
+        frmUnitSet.ShowDialog(Me)
+        frmUnitSet.Dispose()
+        leadMain(TabControl.SelectedIndex).ForceRepaint()
+    End Sub
+
+    Private Sub cmdUnitSetKabe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdUnitSetKabe.Click
+        frmUnitSetKabe.ShowDialog(Me)
+        frmUnitSetKabe.Dispose()
+        leadMain(TabControl.SelectedIndex).ForceRepaint()
+    End Sub
+
+    ''' <summary>
+    ''' 最終風量分配率入力: the ratios are entered in frmDevQ; after OK the unit is recalculated.
+    ''' </summary>
+    Private Sub cmdDevQ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDevQ.Click
+        If frmDevQ.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
+            Call DisplayDuctCalc(Trim(CStr(flexSystem2.Item(flexSystem2.Row, 1) & "")))
+        End If
+        frmDevQ.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' 風量分配率指定解除: the chosen unit's ratio rows (tblDevQ, this side) are deleted and it is recalculated.
+    ''' </summary>
+    Private Sub cmdReset_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdReset.Click
+        gcmd.CommandText = "DELETE from tblDevQ WHERE HontaiID=? AND RASA=?"
+        gcmd.Parameters.Clear()
+        gcmd.Parameters.AddWithValue("@HontaiID", CIntSafty(CStr(flexSystem2.Item(flexSystem2.Row, HontaiIndex.HontID) & "")))
+        gcmd.Parameters.AddWithValue("@RASA", SelectRASA)
+        gcmd.ExecuteNonQuery()
+        gcmd.Parameters.Clear()
+        Call DisplayDuctCalc(Trim(CStr(flexSystem2.Item(flexSystem2.Row, 1) & "")))
+    End Sub
+
+    ''' <summary>
+    ''' ダクト長・曲り 再取得: the length and bends of every duct row become those taken from the drawing.
+    ''' </summary>
+    Private Sub cmdDuctLen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDuctLen.Click
+        Dim i As Short
+        For i = 1 To flexBuzai.Rows.Count - 1
+            If Trim(CStr(flexBuzai.Item(i, BuzaiIndex.Kigou) & "")) = "R" Then
+                flexBuzai.Item(i, BuzaiIndex.Dlen) = flexBuzai.Item(i, BuzaiIndex.DlenZ)
+                flexBuzai.Item(i, BuzaiIndex.Dpos) = flexBuzai.Item(i, BuzaiIndex.DposZ)
+            End If
+        Next i
+    End Sub
+
+    ''' <summary>
+    ''' 詳細情報確認、設定: back from the judgement to the detail panel (phase 10).
+    ''' </summary>
+    Private Sub cmdSyori_0_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSyori_0.Click
+        L_W.PhaseNo = 10
+        PanelKanki.Visible = False
+        PanelSyousai.Visible = True
+        PanelSyousai.Dock = DockStyle.Left
+        PanelSyousai.BringToFront()
+    End Sub
+
+    Private Sub cmdSyori_2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSyori_2.Click
+        cmdSyori_1_Click(cmdSyori_1, New System.EventArgs())
+    End Sub
+
+    ' 一覧表示 / 詳細表示.
+    Private Sub optHanteiMode_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optHanteiMode_0.CheckedChanged, optHanteiMode_1.CheckedChanged
+        panHantei_0.Visible = optHanteiMode_0.Checked
+        panHantei_1.Visible = optHanteiMode_1.Checked
+    End Sub
+
+    ''' <summary>
+    ''' 給気側/排気側: the side judged is kept in tblBukken.DuctRASA (0 supply, 1 exhaust).
+    ''' </summary>
+    Private Sub optRASA_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optRASA_0.CheckedChanged, optRASA_1.CheckedChanged
+        If Me.Tag <> "Start" Then Exit Sub
+        If Not CType(sender, RadioButton).Checked Then Exit Sub
+        gcmd.CommandText = "UPDATE tblBukken set DuctRASA=?"
+        gcmd.Parameters.Clear()
+        gcmd.Parameters.AddWithValue("@DuctRASA", IIf(optRASA_0.Checked, 0, 1))
+        gcmd.ExecuteNonQuery()
+        gcmd.Parameters.Clear()
+    End Sub
+
+    ''' <summary>
+    ''' A unit of the system list double-clicked: its properties (the selected symbol's dialog).
+    ''' </summary>
+    Private Sub flexSystem_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles flexSystem.DoubleClick
+        If flexSystem.Row < 1 Then Exit Sub
+        flexSystem_RowColChange(flexSystem, New System.EventArgs())
+        MenuProperty_Click(MenuProperty, New System.EventArgs())
+    End Sub
+
+    Private Sub flexSystem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles flexSystem.Click
+        flexSystem_RowColChange(flexSystem, New System.EventArgs())
+    End Sub
+
+End Class

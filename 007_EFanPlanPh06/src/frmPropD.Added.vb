@@ -1,0 +1,120 @@
+Option Strict Off
+Option Explicit On
+
+Partial Public Class frmPropD
+
+    ' Control arrays over the designer's numbered controls.
+    Private Sub InitiailizeControl()
+        Me.KeyPreview = True
+        cmdBuzai(1) = cmdBuzai1
+        cmdBuzai(2) = cmdBuzai2
+        cmdBuzai(3) = cmdBuzai3
+        cmdBuzai(4) = cmdBuzai4
+        lblBuzai(1) = lblBuzai1
+        lblBuzai(2) = lblBuzai2
+        lblBuzai(3) = lblBuzai3
+        lblBuzai(4) = lblBuzai4
+    End Sub
+
+    ' The rooms the unit may be set to: 個別 rooms or those of its shared area, on its floor.
+    Private Sub Room_Set()
+        SetRoomCombo(cboRoom, lstRoomIDNew, MintKobetu, mintAreaNo, cboFloor.Text)
+    End Sub
+
+    ' The louvre button is offered only for a part whose grille row names a louvre (tbl_grille_V).
+    Private Sub SetLouverDisp()
+        Dim strLVMainPN As String = ""
+        gcmdMst.CommandText = "select * from tbl_grille_V WHERE MainPN_GR=? Order by MainPN_GR"
+        gcmdMst.Parameters.Clear()
+        gcmdMst.Parameters.AddWithValue("@MainPN_GR", GetMainPN(mstrHinban))
+        gdbRDMst = gcmdMst.ExecuteReader
+        If gdbRDMst.Read() Then strLVMainPN = Trim(gdbRDMst.Item("LVMainPN").ToString)
+        gdbRDMst.Close()
+        gcmdMst.Parameters.Clear()
+        cmdLouver.Visible = (strLVMainPN <> "")
+        lblHinbanL.Visible = (strLVMainPN <> "")
+        If strLVMainPN = "" Then lblHinbanL.Text = ""
+    End Sub
+
+    ' Connection limits of the unit (frmMain.mintRA/SA/... and mintFanType).
+    Private Sub SetSetuzokuIni(ByVal strHinban As String)
+        Call frmMain.SetConectMinMax(strHinban)
+    End Sub
+
+    ' Parts whose pressure loss is typed in (the same codes as the grille dialog).
+    Private Sub chkZetaHand(ByVal strHinban As String)
+        Select Case GetKikiFlg_N(strHinban)
+            Case 130900, 140390 To 140399, 143400, 151000
+                mintZetaHand = 1
+                lblP.Visible = False
+                txtZeta.Visible = True
+            Case Else
+                mintZetaHand = 0
+                lblP.Visible = True
+                txtZeta.Visible = False
+        End Select
+    End Sub
+
+    ' ζ of the part: the typed value kept in flexBuzai (zetaRA/zetaSA) when it is typed in, else 99.
+    Private Function GetZeta(ByVal strHinban As String, ByVal intSA As Short, ByVal intBuzaiID As Short) As Single
+        Dim intRow As Integer
+        GetZeta = 99
+        If mintZetaHand <> 1 Then Exit Function
+        intRow = frmMain.flexBuzai.FindRow(CStr(intBuzaiID), 1, BuzaiIndex.BuzaiID, False, True, False)
+        If intRow = -1 Then Exit Function
+        If intSA = 0 Then
+            GetZeta = CSngSafty(CStr(frmMain.flexBuzai.Item(intRow, BuzaiIndex.zetaRA) & ""))
+        Else
+            GetZeta = CSngSafty(CStr(frmMain.flexBuzai.Item(intRow, BuzaiIndex.zetaSA) & ""))
+        End If
+        If GetZeta = 0 Then GetZeta = 99
+    End Function
+
+    ' OK check of the connection grid: each port kind within the unit's limits (frmMain.mintRA...).
+    Private Function chkConect() As Boolean
+        Dim i As Short
+        Dim intRA As Short = 0
+        Dim intSA As Short = 0
+        For i = 1 To flexSetuzoku.Rows.Count - 1
+            Select Case Trim(CStr(flexSetuzoku.Item(i, SetuzokuIndex.RASA) & ""))
+                Case "RA"
+                    intRA = intRA + 1
+                Case "SA"
+                    intSA = intSA + 1
+            End Select
+        Next i
+        If frmMain.mintRA.MaxCnt > 0 And intRA > frmMain.mintRA.MaxCnt Or frmMain.mintSA.MaxCnt > 0 And intSA > frmMain.mintSA.MaxCnt Then
+            MsgBox("接続数が上限を超えています。", MsgBoxStyle.Exclamation, "接続チェック")
+            Return False
+        End If
+        Return True
+    End Function
+
+    ' The notch combo of the second side (L) with the same notches as the first, keyed by strNotch.
+    Private Sub setCombo_L12(ByVal cboTarget As System.Windows.Forms.ComboBox, ByVal lstSource As System.Windows.Forms.ListBox, ByVal strNotch As String)
+        Dim i As Short
+        cboTarget.Items.Clear()
+        For i = 0 To lstSource.Items.Count - 1
+            cboTarget.Items.Add(lstSource.Items.Item(i))
+        Next i
+        If cboTarget.Items.Count > 0 Then
+            i = cboTarget.FindStringExact(strNotch)
+            cboTarget.SelectedIndex = IIf(i < 0, 0, i)
+        End If
+    End Sub
+
+    ' Whether the part is a ceiling unit (tbl_Hontai.ceiling).
+    Private Function getPaipe9_ceiling(ByVal strHinban As String) As Boolean
+        getPaipe9_ceiling = False
+        gcmdMst.CommandText = "select ceiling from tbl_Hontai WHERE MainPN=?"
+        gcmdMst.Parameters.Clear()
+        gcmdMst.Parameters.AddWithValue("@MainPN", GetMainPN(Trim(strHinban)))
+        gdbRDMst = gcmdMst.ExecuteReader()
+        If gdbRDMst.Read() Then
+            If Not IsDBNull(gdbRDMst(0)) Then getPaipe9_ceiling = CBool(gdbRDMst(0))
+        End If
+        gdbRDMst.Close()
+        gcmdMst.Parameters.Clear()
+    End Function
+
+End Class

@@ -1,0 +1,125 @@
+Option Strict Off
+Option Explicit On
+
+Partial Public Class frmUnitSet
+
+    Private Sub InitiailizeControl()
+        Me.KeyPreview = True
+    End Sub
+
+    ' All rooms of the shared areas (the unit's own are chosen after it is picked).
+    Private Sub RoomNameSet()
+        SetRoomCombo(cboRoom, lstRoomIDNew, MintKobetu, mintAreaNo, "")
+    End Sub
+
+    Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click
+        Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.Close()
+    End Sub
+
+    ' Part numbers offered in the hood grid (column 3): the hoods of the master.
+    Private Sub setHoodList()
+        flexHood.Cols(3).ComboList = MasterList("select Hinban_H from tbl_hood order by Hinban_H")
+    End Sub
+
+    ' Part numbers offered in the grille grid (column 3): the grilles of the master.
+    Private Sub setGrilList()
+        flexGril.Cols(3).ComboList = MasterList("select Hinban_GR from tbl_grille_V order by Hinban_GR")
+    End Sub
+
+    Private Function MasterList(ByVal strSQL As String) As String
+        Dim strList As String = ""
+        gcmdMst.CommandText = strSQL
+        gdbRDMst = gcmdMst.ExecuteReader()
+        Do While gdbRDMst.Read()
+            If Trim(gdbRDMst(0).ToString) <> "" Then strList = strList & IIf(strList = "", "", "|") & Trim(gdbRDMst(0).ToString)
+        Loop
+        gdbRDMst.Close()
+        Return strList
+    End Function
+
+    ''' <summary>
+    ''' The parts of the chosen unit (mintNowBuzaiID, its system row's HontID) in the three grids:
+    ''' hoods (H, F, E), grilles (A, G, a) and ducts (R), one row each with the columns the OK writes
+    ''' back from (part ID, part number, size, drawing, room).
+    ''' </summary>
+    Private Sub SetBuzaiDisp()
+        Dim intSysRow As Integer
+        Dim intHontID As Short
+        Dim i As Integer
+        Dim r As Integer
+        Dim strKigou As String
+
+        flexHood.Rows.Count = flexHood.Rows.Fixed
+        flexGril.Rows.Count = flexGril.Rows.Fixed
+        flexDuct.Rows.Count = flexDuct.Rows.Fixed
+        intSysRow = frmMain.flexSystem.FindRow(CStr(mintNowBuzaiID), 1, HontaiIndex.BuzaiID, False, True, False)
+        If intSysRow = -1 Then Exit Sub
+        intHontID = CIntSafty(CStr(frmMain.flexSystem.Item(intSysRow, HontaiIndex.HontID) & ""))
+
+        With frmMain.flexBuzai
+            For i = 1 To .Rows.Count - 1
+                If CIntSafty(CStr(.Item(i, BuzaiIndex.HontID) & "")) <> intHontID Then Continue For
+                If CIntSafty(CStr(.Item(i, BuzaiIndex.BuzaiID) & "")) = mintNowBuzaiID Then Continue For
+                strKigou = Trim(CStr(.Item(i, BuzaiIndex.Kigou) & ""))
+                Select Case strKigou
+                    Case "H", "F", "E"
+                        flexHood.Rows.Add()
+                        r = flexHood.Rows.Count - 1
+                        flexHood.Item(r, 0) = r
+                        flexHood.Item(r, 1) = .Item(i, BuzaiIndex.Name)
+                        flexHood.Item(r, HoodIndex.Dsize) = .Item(i, BuzaiIndex.Dsize)
+                        flexHood.Item(r, 3) = .Item(i, BuzaiIndex.Hinban)
+                        flexHood.Item(r, 5) = .Item(i, BuzaiIndex.Floor)
+                        flexHood.Item(r, 6) = .Item(i, BuzaiIndex.BuzaiID)
+                        flexHood.Item(r, 7) = 0
+                    Case "A", "G", "a"
+                        flexGril.Rows.Add()
+                        r = flexGril.Rows.Count - 1
+                        flexGril.Item(r, 0) = r
+                        flexGril.Item(r, 1) = IIf(Trim(CStr(.Item(i, BuzaiIndex.Syu) & "")) = "SA", "給気用", "排気用")
+                        flexGril.Item(r, GrilIndex.Dsize) = .Item(i, BuzaiIndex.Dsize)
+                        flexGril.Item(r, 3) = .Item(i, BuzaiIndex.Hinban)
+                        flexGril.Item(r, 7) = .Item(i, BuzaiIndex.RoomName)
+                        flexGril.Item(r, GrilIndex.BuzaiID) = .Item(i, BuzaiIndex.BuzaiID)
+                        flexGril.Item(r, 11) = 0
+                        flexGril.Item(r, GrilIndex.ZumenID) = .Item(i, BuzaiIndex.Floor)
+                        flexGril.Item(r, 13) = .Item(i, BuzaiIndex.AreaNo)
+                    Case "R"
+                        flexDuct.Rows.Add()
+                        r = flexDuct.Rows.Count - 1
+                        flexDuct.Item(r, 0) = r
+                        flexDuct.Item(r, DuctIndex.Dsize) = .Item(i, BuzaiIndex.Dsize)
+                        flexDuct.Item(r, 2) = .Item(i, BuzaiIndex.Hinban)
+                        flexDuct.Item(r, DuctIndex.ZumenID) = .Item(i, BuzaiIndex.Floor)
+                        flexDuct.Item(r, DuctIndex.BuzaiID) = .Item(i, BuzaiIndex.BuzaiID)
+                        flexDuct.Item(r, 5) = 0
+                End Select
+            Next i
+        End With
+    End Sub
+
+    ' Leaving a grid: a pending cell edit is already in the grid (the grid commits an edit when its
+    ' editor loses focus), so the callers read the grid right after.
+    Private Sub flexHood_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles flexHood.LostFocus
+    End Sub
+
+    Private Sub flexGril_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles flexGril.LostFocus
+    End Sub
+
+    Private Sub flexDuct_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles flexDuct.LostFocus
+    End Sub
+
+    ' The louvre part of a grille (tbl_grille_V LVMainPN of its main part number), "" when it has none.
+    Private Function SetLouverHinban(ByVal strHinban As String, ByVal strSW As String) As String
+        SetLouverHinban = ""
+        gcmdMst.CommandText = "select LVMainPN from tbl_grille_V WHERE MainPN_GR=?"
+        gcmdMst.Parameters.Clear()
+        gcmdMst.Parameters.AddWithValue("@MainPN_GR", GetMainPN(strHinban))
+        gdbRDMst = gcmdMst.ExecuteReader()
+        If gdbRDMst.Read() Then SetLouverHinban = Trim(gdbRDMst(0).ToString)
+        gdbRDMst.Close()
+        gcmdMst.Parameters.Clear()
+    End Function
+
+End Class

@@ -1,0 +1,22 @@
+Option Strict Off
+Option Explicit On
+
+Partial Public Class frmUnitSetKabe
+
+    ''' <summary>
+    ''' The rooms a wall unit of row intRow (grid intGrid: 0 flexKabe, 1 flexKabeY) may be set to:
+    ''' 個別 rooms when strKobetu is 個別, else those of its area (mintAreaNo), names in lstRoomNew and
+    ''' IDs in step in lstRoomIDNew.
+    ''' </summary>
+    Private Sub Room_Set(ByVal strKobetu As String, ByVal intRow As Short, ByVal intGrid As Short)
+        Dim cboWork As New System.Windows.Forms.ComboBox
+        Dim i As Short
+        SetRoomCombo(cboWork, lstRoomIDNew, IIf(strKobetu = "個別", 1, 0), mintAreaNo, "")
+        lstRoomNew.Items.Clear()
+        For i = 0 To cboWork.Items.Count - 1
+            lstRoomNew.Items.Add(cboWork.Items.Item(i))
+        Next i
+        cboWork.Dispose()
+    End Sub
+
+End Class

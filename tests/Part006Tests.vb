@@ -1,0 +1,368 @@
+Imports System.IO
+Imports Xunit
+Imports Ph04 = EFanPlanPh04
+
+''' <summary>006 EFanPlanPh04, equipment setup 機器設定 (phase 7).</summary>
+Public Class Part006Tests
+    Private Const mcstrKanriNo As String = "T006"
+    ''' <summary>The project after room setup: plan パイプファン24 (PlanNo 22, group 1), two living rooms on 1F in area 共用1, no parts chosen yet.</summary>
+    Private Const mcstrRooms As String =
+        "INSERT INTO tblBukken (RecNo, KanriNo, Kenmei, PowerSourceCode, Floor, VentilationCountCode, VentChk) VALUES (1, 'T006', 'Kiki House', 0, 2, 1, 0);" &
+        " INSERT INTO tblPlan (PlanNo, PlanGroupNo, PlanName, PlanNameEdit) VALUES (22, 1, 'パイプファン24', 'パイプファン24');" &
+        " INSERT INTO tblRoom (ZumenID, SeqNumber, FloorID, FloorNew, Floor, RoomName, RoomHeight, RoomType, RoomTypeID, RoomArea, RoomCapacity, RoomID, Ventilation, KikiType_0, ApplyKbn) VALUES (1, 1, 1, '1F', '1F', 'Living', 2.5, '居室', 1, 12.5, 31.25, 1, 0.5, 1, 51);" &
+        " INSERT INTO tblRoom (ZumenID, SeqNumber, FloorID, FloorNew, Floor, RoomName, RoomHeight, RoomType, RoomTypeID, RoomArea, RoomCapacity, RoomID, Ventilation, KikiType_0, ApplyKbn) VALUES (1, 2, 1, '1F', '1F', 'Bed', 2.4, '居室', 1, 10, 24, 2, 0.5, 1, 51);"
+
+    ''' <summary>A run folder holding project T006 handed over with PhaseNo 7 as LinkExe does; returns the work database path.</summary>
+    Private Shared Function MakeProject(ByVal strRoot As String) As String
+        HandOver(strRoot, mcstrKanriNo, "JobNo=1", "PhaseNo=7", "PlanNo=22", "PlanGroupNo=1", "Hz=50", "Floor_1=1F", "Floor_2=2F")
+        Dim strDb As String = Path.Combine(strRoot, "Work", mcstrKanriNo, "EFanPlan.mdb")
+        Sqlite(strDb, mcstrRooms)
+        Return strDb
+    End Function
+
+    ''' <summary>In-process: the page shown on the project as the program starts it (Load, then Activated).</summary>
+    Private Shared Function ShowPage(ByVal strRoot As String) As Ph04.frmMain
+        PointIni(Ph04.basFanPlanning.gIni, strRoot)
+        With Ph04.basFanPlanning.L_W
+            .KanriNo = mcstrKanriNo : .PhaseNo = 7 : .JobNo = 1 : .PlanNo = 22 : .PlanGroupNo = 1 : .Hz = 50
+            .Floor_1 = "1F" : .Floor_2 = "2F"
+        End With
+        Dim f As Ph04.frmMain = Ph04.My.MyProject.Forms.frmMain
+        f.Show()
+        f.Activate()
+        Assert.True(PumpUntil(Function() CStr(f.Tag) = "" AndAlso f.Cursor Is Cursors.Default, 60), "the page did not open")
+        Return f
+    End Function
+
+    Private Shared Sub ClosePage(ByVal f As Form)
+        f.Close()
+        PumpUntil(Function() f.IsDisposed, 5)
+    End Sub
+
+    ''' <summary>Runs body while a timer hands each modal window it opens to answer (until answer returns True); returns the titles and texts seen.</summary>
+    Private Shared Function Answer(ByVal answerWith As Func(Of Form, Boolean), ByVal body As Action) As String
+        Dim strSeen As String = ""
+        Dim fMain As Form = Ph04.My.MyProject.Forms.frmMain
+        Dim blnBusy As Boolean = False
+        Dim tmr As New Timer With {.Interval = 300}
+        AddHandler tmr.Tick, Sub()
+                                 If blnBusy Then Exit Sub
+                                 For Each w As Form In Application.OpenForms.Cast(Of Form)().Reverse()
+                                     If w IsNot fMain AndAlso w.Visible AndAlso w.Modal Then
+                                         blnBusy = True
+                                         strSeen &= w.Text
+                                         For Each fi As Reflection.FieldInfo In w.GetType().GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                                             If fi.FieldType Is GetType(String) Then strSeen &= "|" & CStr(fi.GetValue(w))
+                                         Next
+                                         strSeen &= ";"
+                                         If answerWith(w) Then tmr.Stop()
+                                         blnBusy = False
+                                         Exit For
+                                     End If
+                                 Next
+                             End Sub
+        tmr.Start()
+        body()
+        tmr.Stop()
+        Return strSeen
+    End Function
+
+    ''' <summary>The button of a window with one of the texts.</summary>
+    Private Shared Function FindButton(ByVal c As Control, ByVal ParamArray strTexts() As String) As Button
+        For Each child As Control In c.Controls
+            If TypeOf child Is Button AndAlso strTexts.Contains(child.Text.Replace("&", "")) Then Return DirectCast(child, Button)
+            Dim found As Button = FindButton(child, strTexts)
+            If found IsNot Nothing Then Return found
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>An answer that presses the first of the buttons the window has, and goes on answering.</summary>
+    Private Shared Function Press(ByVal ParamArray strTexts() As String) As Func(Of Form, Boolean)
+        Return Function(w)
+                   Dim b As Button = FindButton(w, strTexts)
+                   If b IsNot Nothing Then b.PerformClick()
+                   Return False
+               End Function
+    End Function
+
+    ''' <summary>The part numbers (column 23) of the grid's rooms, "|" between.</summary>
+    Private Shared Function Parts(ByVal f As Ph04.frmMain) As String
+        Dim strParts As String = ""
+        For r As Integer = 3 To f.flexSelect.Rows.Count - 1
+            If CStr(f.flexSelect(r, 2)) <> "" Then strParts &= If(strParts = "", "", "|") & CStr(f.flexSelect(r, 2)) & ":" & CStr(f.flexSelect(r, 23))
+        Next
+        Return strParts
+    End Function
+
+    ''' <summary>Ends every program started in the run folder.</summary>
+    Private Shared Sub KillRun(ByVal strRoot As String)
+        For Each prc As Process In Process.GetProcesses()
+            Try
+                If File.ReadAllText("/proc/" & prc.Id & "/cmdline").Contains(strRoot) Then prc.Kill()
+            Catch
+            End Try
+        Next
+    End Sub
+
+    ''' <summary>True when a program of the run folder runs the exe.</summary>
+    Private Shared Function Running(ByVal strRoot As String, ByVal strExe As String) As Boolean
+        For Each prc As Process In Process.GetProcesses()
+            Try
+                If File.ReadAllText("/proc/" & prc.Id & "/cmdline").Contains(Path.Combine(strRoot, strExe)) Then Return True
+            Catch
+            End Try
+        Next
+        Return False
+    End Function
+
+    ''' <summary>Clicks the shown button (an X window named by its text); Mono's windows carry no pid, so all windows are looked at.</summary>
+    Private Shared Sub ClickButton(ByVal strText As String)
+        Dim strFound As String = ""
+        For Each strId As String In Xdotool("search --onlyvisible --name .").Split(ChrW(10))
+            If strId.Trim() <> "" AndAlso Xdotool("getwindowname " & strId.Trim()).TrimEnd(ChrW(10)) = strText Then strFound = strId.Trim()
+        Next
+        Assert.NotEqual("", strFound)
+        Xdotool("mousemove --window " & strFound & " 8 8 click 1")
+    End Sub
+
+    ''' <summary>006-1 from the program's start: started as LinkExe starts it (PhaseNo 7, KanriNo in EFanLink_10.ini), the page opens.</summary>
+    <Fact>
+    Public Sub Start_AsLinkExe_ShowsThePage()
+        Dim strRoot As String = MakeRunFolderWithExes()
+        MakeProject(strRoot)
+        Using p As Process = StartExe(strRoot, "EFanPlanPh04.exe")
+            Try
+                Assert.True(WaitWindow(p, "機器設定"), "the equipment page did not open")
+            Finally
+                KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>006-29 戻る: the page saves and hands back to room setup (PhaseNo 6, EFanPlanPh03), closing itself.</summary>
+    <Fact>
+    Public Sub Back_HandsOverToRoomSetup()
+        Dim strRoot As String = MakeRunFolderWithExes()
+        Dim strDb As String = MakeProject(strRoot)
+        Using p As Process = StartExe(strRoot, "EFanPlanPh04.exe")
+            Try
+                Assert.True(WaitWindow(p, "機器設定"), "the equipment page did not open")
+                Threading.Thread.Sleep(2000)
+                ClickButton("戻る")
+                Assert.True(PumpUntil(Function() File.ReadAllText(Path.Combine(strRoot, "EFanLink_10.ini")).Contains("PhaseNo=6"), 60), "PhaseNo 6 was not handed over")
+                Assert.True(p.WaitForExit(30000), "006 did not close after the hand-over")
+                Assert.True(Running(strRoot, "EFanPlanPh03.exe"), "phase 6 (EFanPlanPh03) was not started")
+                Assert.Equal("VF-100A|VF-100A", Sqlite(strDb, "select group_concat(Hinban,'|') from tblHinban"))
+            Finally
+                KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>006-29 次へ: the page hands over to planning (PhaseNo 9, EFanPlanPh06), closing itself once that program is there.</summary>
+    <Fact>
+    Public Sub Next_HandsOverToPlanning()
+        Dim strRoot As String = MakeRunFolderWithExes()
+        MakeProject(strRoot)
+        Using p As Process = StartExe(strRoot, "EFanPlanPh04.exe")
+            Try
+                Assert.True(WaitWindow(p, "機器設定"), "the equipment page did not open")
+                Threading.Thread.Sleep(2000)
+                ClickButton("次へ")
+                Assert.True(PumpUntil(Function() File.ReadAllText(Path.Combine(strRoot, "EFanLink_10.ini")).Contains("PhaseNo=9"), 60), "PhaseNo 9 was not handed over")
+                If File.Exists(Path.Combine(strRoot, "EFanPlanPh06.exe")) Then   ' 007 joins the build later; without it LinkExe says the exe is missing
+                    Assert.True(p.WaitForExit(30000), "006 did not close after the hand-over")
+                    Assert.True(Running(strRoot, "EFanPlanPh06.exe"), "phase 9 (EFanPlanPh06) was not started")
+                End If
+            Finally
+                KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>006-18 with 006-2: 機器クリア (Yes) empties the row's part; 再自動選定 (はい) chooses it again by the rule.</summary>
+    <Fact>
+    Public Sub ClearThenReAuto_SelectsAgain()
+        Dim strRoot As String = MakeRunFolder()
+        MakeProject(strRoot)
+        Dim strShown As String = ""
+        OnUi(Sub()
+                 Dim f As Ph04.frmMain = ShowPage(strRoot)
+                 Try
+                     f.flexSelect.Row = 3
+                     Answer(Press("Yes", "はい", "はい(Y)"), Sub() f.cmdKikiCls.PerformClick())
+                     strShown = Parts(f) & ";"
+                     Dim strSeen As String = Answer(Press("はい(Y)"), Sub() f.cmdAuto.PerformClick())
+                     strShown &= Parts(f) & ";" & strSeen.StartsWith("再自動選定")
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Equal("Living:|Bed:VF-100A;Living:VF-100A|Bed:VF-100A;True", strShown)
+    End Sub
+
+    ''' <summary>
+    ''' 006-19: 機器追加 adds a row under Living (same RoomID, RoomIDSub 1); 削除 on the room's own row is refused with a
+    ''' message (the mistake the page checks); 削除 on the added row removes it.
+    ''' </summary>
+    <Fact>
+    Public Sub AddDelete_AddsAndRemovesOnlyTheAddedRow()
+        Dim strRoot As String = MakeRunFolder()
+        MakeProject(strRoot)
+        Dim strShown As String = ""
+        OnUi(Sub()
+                 Dim f As Ph04.frmMain = ShowPage(strRoot)
+                 Try
+                     f.flexSelect.Row = 3
+                     f.cmdAddKiki.PerformClick()
+                     strShown = f.flexSelect.Row & ":" & CStr(f.flexSelect(4, 2)) & "," & CStr(f.flexSelect(4, 10)) & "," & CStr(f.flexSelect(4, 41)) & ";"
+                     f.flexSelect.Row = 3
+                     Dim strSeen As String = Answer(Press("OK"), Sub() f.cmdDelKiki.PerformClick())
+                     strShown &= Parts(f) & ";" & strSeen.Contains("追加した機器の行を選択してください") & ";"
+                     f.flexSelect.Row = 4
+                     f.cmdDelKiki.PerformClick()
+                     strShown &= Parts(f)
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Equal("4:Living,1,1;Living:VF-100A|Living:|Bed:VF-100A;True;Living:VF-100A|Bed:VF-100A", strShown)
+    End Sub
+
+    ''' <summary>006-8 with 006-9: 品番変更 on Living opens 品番情報 on its part (VF-100A, type 天井換気扇); 台数 2 and 適用 write the count and the switch count back to the row.</summary>
+    <Fact>
+    Public Sub ChangePart_WritesTheCountBack()
+        Dim strRoot As String = MakeRunFolder()
+        MakeProject(strRoot)
+        Dim strShown As String = ""
+        OnUi(Sub()
+                 Dim f As Ph04.frmMain = ShowPage(strRoot)
+                 Try
+                     f.flexSelect.Row = 3
+                     Answer(Function(w)
+                                Dim h As Ph04.frmHinban = TryCast(w, Ph04.frmHinban)
+                                If h Is Nothing OrElse h.lblHinban_0.Text = "" Then Return False
+                                strShown = h.lblHinban_0.Text & "," & h.cboKikiSyu.Text & ";"
+                                h.NumDai.Value = 2
+                                h.cmdApply.PerformClick()
+                                Return True
+                            End Function, Sub() f.cmdHinban_0.PerformClick())
+                     strShown &= Parts(f) & ";" & CStr(f.flexSelect(3, 24)) & "," & CStr(f.flexSelect(3, 31)) & "," & CStr(f.flexSelect(4, 24))
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Equal("VF-100A,天井換気扇;Living:VF-100A|Bed:VF-100A;2,2,1", strShown)
+    End Sub
+
+    ''' <summary>006-21: 反映 (Yes) with スイッチカバー あり puts the cover switch SW-1C on every fan; with ｽｲｯﾁ有無 両方なし it clears the switches.</summary>
+    <Fact>
+    Public Sub SwitchApply_SetsOrClearsTheSwitches()
+        Dim strRoot As String = MakeRunFolder()
+        MakeProject(strRoot)
+        Dim strShown As String = ""
+        OnUi(Sub()
+                 Dim f As Ph04.frmMain = ShowPage(strRoot)
+                 Try
+                     f.cboSWC.SelectedIndex = 1
+                     Answer(Press("Yes", "はい", "はい(Y)"), Sub() f.cmdSWFlg.PerformClick())
+                     strShown = CStr(f.flexSelect(3, 30)) & "," & CStr(f.flexSelect(4, 30)) & ";"
+                     f.cboSW.SelectedIndex = 1
+                     Answer(Press("Yes", "はい", "はい(Y)"), Sub() f.cmdSWFlg.PerformClick())
+                     strShown &= CStr(f.flexSelect(3, 30)) & "," & CStr(f.flexSelect(4, 30))
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Equal("SW-1C,SW-1C;,", strShown)
+    End Sub
+
+    ''' <summary>006-22 with 006-25: 局所換気 shows the local grid in place of the constant one; 給気側 is kept as tblBukken.DuctRASA 0 when the page is left.</summary>
+    <Fact>
+    Public Sub LocalViewAndSupplyBasis_ShownAndKept()
+        Dim strRoot As String = MakeRunFolder()
+        Dim strDb As String = MakeProject(strRoot)
+        Dim strShown As String = ""
+        OnUi(Sub()
+                 Dim f As Ph04.frmMain = ShowPage(strRoot)
+                 Try
+                     f.optZyouji_1.Checked = True
+                     strShown = f.flexOther.Visible & "," & f.flexSelect.Visible & ";"
+                     f.optRASA_0.Checked = True
+                     Dim blnLeft As Boolean
+                     Answer(Press("OK", "はい", "Yes"), Sub() blnLeft = f.ProcessPageOutSelect())
+                     strShown &= blnLeft
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Equal("True,False;True", strShown)
+        Assert.Equal("0", Sqlite(strDb, "select DuctRASA from tblBukken"))
+    End Sub
+
+    ''' <summary>006-3 with 006-4: プラン変更, plan 21 (Ｑ－ｈｉシステム) chosen in frmPlanSet, the change confirmed: tblPlan is rewritten and the parts re-selected by the new plan's rules (none here).</summary>
+    <Fact>
+    Public Sub PlanChange_WritesTheNewPlan()
+        Dim strRoot As String = MakeRunFolder()
+        Dim strDb As String = MakeProject(strRoot)
+        Dim strShown As String = ""
+        Dim strSeen As String = ""
+        OnUi(Sub()
+                 Dim f As Ph04.frmMain = ShowPage(strRoot)
+                 Try
+                     strSeen = Answer(Function(w)
+                                          Dim p As Ph04.frmPlanSet = TryCast(w, Ph04.frmPlanSet)
+                                          If p IsNot Nothing Then
+                                              p.cmdPlan_21.PerformClick()
+                                              p.OK_Button.PerformClick()
+                                          Else
+                                              Dim b As Button = FindButton(w, "OK", "はい(Y)", "はい", "Yes")
+                                              If b IsNot Nothing Then b.PerformClick()
+                                          End If
+                                          Return False
+                                      End Function, Sub() f.cmdPlan.PerformClick())
+                     strShown = Ph04.basFanPlanning.L_W.PlanNo & ";" & Parts(f)
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Contains("修正後 換気プラン：Ｑ－ｈｉシステム", strSeen)
+        Assert.Equal("21;Living:|Bed:", strShown)
+        Assert.Equal("21,Ｑ－ｈｉシステム,1", Sqlite(strDb, "select PlanNo||','||PlanName||','||PlanGroupNo from tblPlan"))
+    End Sub
+
+    ''' <summary>006-1 with 006-2: in-process, the page opens on the rooms and, nothing being chosen yet, selects VF-100A for both by the plan's rule, with its switch (反映).</summary>
+    <Fact>
+    Public Sub Start_SelectsThePartsByThePlanRule()
+        Dim strRoot As String = MakeRunFolder()
+        MakeProject(strRoot)
+        Dim strShown As String = ""
+        OnUi(Sub()
+                 Dim f As Ph04.frmMain = ShowPage(strRoot)
+                 Try
+                     strShown = Parts(f) & ";" & CStr(f.flexSelect(3, 30)) & ";" & f.lblStatic6_21.Text
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Equal("Living:VF-100A|Bed:VF-100A;SW-1;パイプファン24", strShown)
+    End Sub
+
+    ''' <summary>006-28: 保存 writes the chosen parts into tblHinban (one row per room, automatic flag).</summary>
+    <Fact>
+    Public Sub Save_WritesTheParts()
+        Dim strRoot As String = MakeRunFolder()
+        Dim strDb As String = MakeProject(strRoot)
+        Dim strSeen As String = ""
+        OnUi(Sub()
+                 Dim f As Ph04.frmMain = ShowPage(strRoot)
+                 Try
+                     strSeen = Answer(Press("OK", "はい", "Yes"), Sub() f.cmdSave.PerformClick())
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Equal("1:VF-100A:1|2:VF-100A:1", Sqlite(strDb, "select group_concat(RoomID||':'||Hinban||':'||HinAutoFlg,'|') from (select * from tblHinban order by RoomID)"))
+    End Sub
+End Class

@@ -1,0 +1,282 @@
+Imports System.IO
+Imports Xunit
+
+''' <summary>007 EFanPlanPh06, プランニング (phases 9/10/11), started as LinkExe starts it.</summary>
+Public Class Part007Tests
+
+    Private Const mcstrKanriNo As String = "K0007"
+
+    ''' <summary>
+    ''' A run folder with project K0007 handed over with PhaseNo 9: one drawing (plan1.bmp) in tblZumen, two
+    ''' rooms on it, the project and plan rows; User\KaisyaDB and User\RunCostDB as 002 leaves them.
+    ''' </summary>
+    Private Shared Function MakeProject(Optional ByVal strPhase As String = "PhaseNo=9") As String
+        Dim strRoot As String = MakeRunFolderWithExes()
+        File.Copy(Path.Combine(strRoot, "Msta", "KaisyaDB.mdb"), Path.Combine(strRoot, "User", "KaisyaDB.mdb"), True)
+        File.Copy(Path.Combine(strRoot, "Msta", "RunCostDB.mdb"), Path.Combine(strRoot, "User", "RunCostDB.mdb"), True)
+        HandOver(strRoot, mcstrKanriNo, "JobNo=1", strPhase, "Kenmei=プラン邸", "PlanNo=1", "PlanGroupNo=1", "ZumenID=1", "ZumenCnt=1", "Hz=50")
+        Using b As New Drawing.Bitmap(800, 560, Drawing.Imaging.PixelFormat.Format24bppRgb)
+            Using g As Drawing.Graphics = Drawing.Graphics.FromImage(b)
+                g.Clear(Drawing.Color.White)
+                g.DrawRectangle(Drawing.Pens.Black, 50, 50, 700, 460)
+            End Using
+            b.Save(Path.Combine(strRoot, "Work", mcstrKanriNo, "plan1.bmp"), Drawing.Imaging.ImageFormat.Bmp)
+        End Using
+        Sqlite(ProjectDb(strRoot),
+               "INSERT INTO tblBukken (Kenmei, EditDate) VALUES ('プラン邸','2025/01/01'); INSERT INTO tblPlan (PlanNo,PlanGroupNo,PlanName) VALUES (1,1,'第3種');" &
+               "INSERT INTO tblZumen (SeqNumber,FileName,ScaleFactor,ZumenName,Scale_S) VALUES (1,'plan1.bmp',1,'1階',100);" &
+               "INSERT INTO tblRoom (ZumenID,SeqNumber,Floor,RoomName,RoomHeight,RoomType,RoomArea,RoomCapacity,RoomID,Ventilation,X1,Y1,X2,Y2,AreaNo,ApplyKbn,FloorID,FloorNew) VALUES " &
+               "(1,1,'1F','Living',2.4,'居室',20,48,1,0.5,100,100,400,300,1,0,1,'1F'),(1,2,'1F','Bed',2.4,'居室',10,24,2,0.5,400,100,700,300,1,0,1,'1F');")
+        Return strRoot
+    End Function
+
+    Private Shared Function ProjectDb(ByVal strRoot As String) As String
+        Return Path.Combine(strRoot, "Work", mcstrKanriNo, "EFanPlan.mdb")
+    End Function
+
+    Private Shared Function StartPlanning(ByVal strRoot As String) As Process
+        Dim p As Process = StartExe(strRoot, "EFanPlanPh06.exe")
+        Assert.True(WaitWindow(p, "プランニング - (K0007) - プラン邸"), "the planning screen did not open on K0007")
+        Threading.Thread.Sleep(3000)   ' Activated loads the plan after the window shows
+        Return p
+    End Function
+
+    ''' <summary>Ends every program started in the run folder (007 and the phase it handed over to).</summary>
+    Private Shared Sub KillRun(ByVal strRoot As String)
+        For Each prc As Process In Process.GetProcesses()
+            Try
+                If File.ReadAllText("/proc/" & prc.Id & "/cmdline").Contains(strRoot) Then prc.Kill()
+            Catch
+            End Try
+        Next
+    End Sub
+
+    ''' <summary>True when a program of the run folder runs the exe (the next phase that LinkExe started).</summary>
+    Private Shared Function Running(ByVal strRoot As String, ByVal strExe As String) As Boolean
+        For Each prc As Process In Process.GetProcesses()
+            Try
+                If File.ReadAllText("/proc/" & prc.Id & "/cmdline").Contains(Path.Combine(strRoot, strExe)) Then Return True
+            Catch
+            End Try
+        Next
+        Return False
+    End Function
+
+    ''' <summary>Clicks the shown button (an X window named by its text), retrying until it is there.</summary>
+    Private Shared Sub ClickButton(ByVal strText As String, Optional ByVal intSeconds As Integer = 30)
+        Dim strFound As String = ""
+        Dim dtEnd As Date = Now.AddSeconds(intSeconds)
+        Do
+            For Each strId As String In Xdotool("search --onlyvisible --name .").Split(ChrW(10))
+                If strId.Trim() <> "" AndAlso Xdotool("getwindowname " & strId.Trim()).TrimEnd(ChrW(10)) = strText Then strFound = strId.Trim()
+            Next
+            If strFound <> "" Then Exit Do
+            Threading.Thread.Sleep(500)
+        Loop While Now < dtEnd
+        Assert.NotEqual("", strFound)
+        Xdotool("mousemove --window " & strFound & " 8 8 click 1")
+    End Sub
+
+    ''' <summary>True while a shown window (a form or a control: Mono makes each an X window) carries exactly the text.</summary>
+    Private Shared Function Shown(ByVal strText As String, Optional ByVal intSeconds As Integer = 30) As Boolean
+        Dim dtEnd As Date = Now.AddSeconds(intSeconds)
+        Do
+            For Each strId As String In Xdotool("search --onlyvisible --name .").Split(ChrW(10))
+                If strId.Trim() <> "" AndAlso Xdotool("getwindowname " & strId.Trim()).TrimEnd(ChrW(10)) = strText Then Return True
+            Next
+            Threading.Thread.Sleep(500)
+        Loop While Now < dtEnd
+        Return False
+    End Function
+
+    Private Shared Function HandedOver(ByVal strRoot As String, ByVal strPhase As String) As Boolean
+        Return PumpUntil(Function() File.ReadAllText(Path.Combine(strRoot, "EFanLink_10.ini")).Contains(strPhase), 60)
+    End Function
+
+    ''' <summary>007-1: started as LinkExe starts it (PhaseNo 9, KanriNo in EFanLink_10.ini), the planning screen opens and stays.</summary>
+    <Fact>
+    Public Sub Start_AsLinkExe_ShowsThePlanningScreen()
+        Dim strRoot As String = MakeProject()
+        Using p As Process = StartPlanning(strRoot)
+            Try
+                Assert.False(p.HasExited, "007 ended after opening")
+            Finally
+                KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>007-1, the mistake it checks: without a KanriNo in the hand-over it says to start from EFanPlan.exe and ends.</summary>
+    <Fact>
+    Public Sub Start_WithoutKanriNo_Refuses()
+        Dim strRoot As String = MakeProject()
+        File.WriteAllLines(Path.Combine(strRoot, "EFanLink_10.ini"), {"[Link]", "PhaseNo=9"})
+        Using p As Process = StartExe(strRoot, "EFanPlanPh06.exe")
+            Try
+                Assert.True(WaitWindow(p, "EFanPlanPh06", 60), "no refusal message")
+                ClickButton("OK")
+                Assert.True(p.WaitForExit(30000), "007 did not end after refusing")
+            Finally
+                KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>007-26: 保存 writes the plan to the project database (the drawings' symbol-size rows in tblZukei) and says so.</summary>
+    <Fact>
+    Public Sub Save_WritesThePlan()
+        Dim strRoot As String = MakeProject()
+        Using p As Process = StartPlanning(strRoot)
+            Try
+                Assert.Equal("0", Sqlite(ProjectDb(strRoot), "select count(*) from tblZukei"))
+                ClickButton("保存")
+                Assert.True(PumpUntil(Function() Sqlite(ProjectDb(strRoot), "select count(*) from tblZukei where ZukeiType='zktKigouRatio' and ZumenID=1") = "2", 60), "the plan was not saved")
+                Assert.True(WaitWindow(p, "保存", 30), "no message after saving")
+            Finally
+                KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>007-27: 次へ pages the plan out (the duct part check of 013's frmDuctMitu, OK) and hands over to the application plan (PhaseNo 12, EFanPlanPh09), closing 007.</summary>
+    <Fact>
+    Public Sub Next_HandsOverToTheApplicationPlan()
+        Dim strRoot As String = MakeProject()
+        Using p As Process = StartPlanning(strRoot)
+            Try
+                ClickButton("次へ")
+                Assert.True(WaitWindow(p, "ダクト品番組合せの確認・設定", 60), "the duct part check did not open")
+                ClickButton("OK")
+                Assert.True(HandedOver(strRoot, "PhaseNo=12"), "PhaseNo 12 was not handed over")
+                Assert.True(p.WaitForExit(30000), "007 did not close after the hand-over")
+                Assert.True(Running(strRoot, "EFanPlanPh09.exe"), "phase 12 (EFanPlanPh09) was not started")
+                Assert.Equal("1", Sqlite(ProjectDb(strRoot), "select mcintPhasePlanning from tblPhase"))
+            Finally
+                KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>007-27: 戻る saves and hands over to equipment setup (PhaseNo 7, EFanPlanPh04) for a plan under 80, closing 007.</summary>
+    <Fact>
+    Public Sub Back_HandsOverToEquipmentSetup()
+        Dim strRoot As String = MakeProject()
+        Using p As Process = StartPlanning(strRoot)
+            Try
+                ClickButton("戻る")
+                Assert.True(HandedOver(strRoot, "PhaseNo=7"), "PhaseNo 7 was not handed over")
+                Assert.True(p.WaitForExit(30000), "007 did not close after the hand-over")
+                Assert.True(Running(strRoot, "EFanPlanPh04.exe"), "phase 7 (EFanPlanPh04) was not started")
+            Finally
+                KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>007-1/007-30: handed over with PhaseNo 10 it opens on the detail panel (RA/SA sheets, ratios), not the drawing.</summary>
+    <Fact>
+    Public Sub Start_Phase10_ShowsTheDetailPanel()
+        Dim strRoot As String = MakeProject("PhaseNo=10")
+        Using p As Process = StartPlanning(strRoot)
+            Try
+                Assert.True(Shown("RA系統詳細"), "the detail panel is not shown")
+                Assert.True(Shown("最終風量分配率入力", 5), "the detail panel is not shown")
+                Assert.False(Shown("描画(D)", 3), "the planning panel is shown in phase 10")
+            Finally
+                KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>007-1/007-37: handed over with PhaseNo 11 it opens on the judgement panel (individual and shared tables, the side switch).</summary>
+    <Fact>
+    Public Sub Start_Phase11_ShowsTheJudgement()
+        Dim strRoot As String = MakeProject("PhaseNo=11")
+        Using p As Process = StartPlanning(strRoot)
+            Try
+                Assert.True(Shown("排気側"), "the judgement panel is not shown")
+                Assert.False(Shown("描画(D)", 3), "the planning panel is shown in phase 11")
+            Finally
+                KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>007-41: 給気側/排気側 switches the side judged and keeps it in tblBukken.DuctRASA (1 exhaust, 0 supply).</summary>
+    <Fact>
+    Public Sub RASA_SideIsKeptInTheProject()
+        Dim strRoot As String = MakeProject("PhaseNo=11")
+        Using p As Process = StartPlanning(strRoot)
+            Try
+                ClickButton("排気側")
+                Assert.True(PumpUntil(Function() Sqlite(ProjectDb(strRoot), "select DuctRASA from tblBukken") = "1", 30), "排気側 was not kept")
+                ClickButton("給気側")
+                Assert.True(PumpUntil(Function() Sqlite(ProjectDb(strRoot), "select DuctRASA from tblBukken") = "0", 30), "給気側 was not kept")
+            Finally
+                KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>007-25: with a 1-minute auto-save interval the plan is written for recovery (tblZukei's symbol-size rows) without 保存.</summary>
+    <Fact>
+    Public Sub AutoSave_WritesThePlanAfterTheInterval()
+        Dim strRoot As String = MakeProject()
+        File.AppendAllText(Path.Combine(strRoot, "EFanPlan_10.ini"), vbLf & "intAutoSaveInterval=1" & vbLf)
+        Using p As Process = StartPlanning(strRoot)
+            Try
+                Assert.Equal("0", Sqlite(ProjectDb(strRoot), "select count(*) from tblZukei"))
+                Assert.True(PumpUntil(Function() Sqlite(ProjectDb(strRoot), "select count(*) from tblZukei where ZukeiType='zktKigouRatio'") = "2", 120), "no auto-save within two minutes")
+                Assert.False(p.HasExited)
+            Finally
+                KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 007-12/007-26: the palette's 天井換気扇 chosen, 描画(D), its part VF-100J taken in 品番決定 (OK): the unit is placed
+    ''' (system list), and 保存 writes it to tblHinbanD/tblBuzaiD, its symbol to tblZukeiD and its RA port to tblPointD.
+    ''' </summary>
+    <Fact>
+    Public Sub Draw_PlacesTheUnit_SaveWritesIt()
+        Dim strRoot As String = MakeProject()
+        Using p As Process = StartPlanning(strRoot)
+            Try
+                Xdotool("mousemove 987 344 click 1")   ' the palette row 天井換気扇 (the screen is laid out from the ini's defaults)
+                Threading.Thread.Sleep(1000)
+                ClickButton("描画(D)")
+                Assert.True(WaitWindow(p, "品番決定", 60), "the part choice did not open")
+                ClickButton("OK")
+                Threading.Thread.Sleep(2000)
+                ClickButton("保存")
+                Assert.True(PumpUntil(Function() Sqlite(ProjectDb(strRoot), "select count(*) from tblZukei") = "2", 60), "the plan was not saved")
+                Assert.Equal("VF-100J|1", Sqlite(ProjectDb(strRoot), "select Hinban||'|'||HontID from tblHinbanD"))
+                Assert.Equal("D|VF-100J", Sqlite(ProjectDb(strRoot), "select Kigou||'|'||Hinban from tblBuzaiD"))
+                Assert.Equal("zktSymbolMainUnit", Sqlite(ProjectDb(strRoot), "select ZukeiType from tblZukeiD"))
+                Assert.Equal("RA", Sqlite(ProjectDb(strRoot), "select group_concat(SR) from tblPointD"))
+            Finally
+                KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>007-1, the mistake it checks: a project with no drawing says so and hands over to drawing setup (PhaseNo 4, EFanPlanPh01), closing 007.</summary>
+    <Fact>
+    Public Sub Start_WithoutDrawing_SendsToDrawingSetup()
+        Dim strRoot As String = MakeProject()
+        Sqlite(ProjectDb(strRoot), "DELETE FROM tblZumen;")
+        Using p As Process = StartExe(strRoot, "EFanPlanPh06.exe")
+            Try
+                Assert.True(WaitWindow(p, "プランニング", 60), "007 did not open")
+                ClickButton("OK", 60)
+                Assert.True(HandedOver(strRoot, "PhaseNo=4"), "PhaseNo 4 was not handed over")
+                Assert.True(p.WaitForExit(30000), "007 did not close after the hand-over")
+                Assert.True(Running(strRoot, "EFanPlanPh01.exe"), "phase 4 (EFanPlanPh01) was not started")
+            Finally
+                KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+End Class
