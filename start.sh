@@ -15,7 +15,7 @@ cp -u "$top"/bin/*.exe "$top"/bin/*.EXE "$top"/bin/*.dll "$run"/ 2>/dev/null || 
 # where that file is not there yet (a run folder keeps its data between starts).
 dbs=$(mktemp -d); bash "$top/data/build-dbs.sh" "$dbs"; cp -rn "$dbs"/. "$run"/; rm -rf "$dbs"
 # The workbook templates (Msta\KankiMituE.xlsx...): sheets named as the code looks them up, no content.
-cp -n "$top"/data/Msta/*.xlsx "$top"/data/Msta/*.XLS Msta/
+cp -n "$top"/data/Msta/*.xls "$top"/data/Msta/*.xlsx "$top"/data/Msta/*.XLS Msta/
 # Doc\EULA.VDE3: a plain zip holding EULA.rtf.
 [ -f Doc/EULA.VDE3 ] || (cd "$top/data/Doc" && python3 -c "import zipfile,sys; z=zipfile.ZipFile(sys.argv[1],'w'); z.write('EULA.rtf'); z.close()" "$run/Doc/EULA.VDE3")
 # The settings file points every folder variable inside the run folder.
@@ -24,6 +24,7 @@ if [ ! -f EFanPlan_10.ini ]; then
 fi
 # MONO_WINFORMS_XIM_STYLE: typed keys go straight to the controls (the X input method crashes Mono under Xvfb).
 export MONO_IOMAP=all MONO_WINFORMS_XIM_STYLE=disabled
+export FONTCONFIG_FILE="$top/data/fonts.conf"
 if [ -z "${DISPLAY:-}" ]; then
   Xvfb :7 -screen 0 1280x1024x24 >/dev/null 2>&1 & export DISPLAY=:7; sleep 1
   # A window manager: the programs start their work in Form.Activated, which Mono raises only when

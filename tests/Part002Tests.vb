@@ -591,15 +591,32 @@ Public Class Part002Tests
                  PointIni(EFanPlan.basFanPlanning.gIni, strRoot)
                  EFanPlan.basFanPlanning.gIni.intEcoMode = 0
                  EFanPlan.basFanPlanning.gIni.intCustomer = 0
+                 ' A fresh program has no database open (an earlier test in this process may have left one).
+                 If EFanPlan.basFanPlanning.gcnDatabase.State = ConnectionState.Open Then EFanPlan.basFanPlanning.gcnDatabase.Close()
                  EFanPlan.basFanPlanning.L_W.PhaseNo = 1
                  EFanPlan.basFanPlanning.L_W.JobNo = intJobNo
-                 Dim tmr As Timer = If(strKanriNo = "", Nothing, DriveBukken(strKanriNo))
+                 ' The project is picked in frmBukken as DriveBukken does; every message (a confirm too) goes to AnswerAll,
+                 ' which keeps its text.
+                 Dim tmr As New Timer With {.Interval = 100}
+                 AddHandler tmr.Tick, Sub()
+                                          Dim dlg As EFanPlan.frmBukken = EFanPlan.My.MyProject.Forms.frmBukken
+                                          If Not dlg.Visible OrElse CStr(dlg.Tag) <> "" Then Exit Sub
+                                          For r As Integer = 1 To dlg.flexBukken.Rows.Count - 1
+                                              If Trim(CStr(dlg.flexBukken.Item(r, 0))) = strKanriNo Then
+                                                  tmr.Stop()
+                                                  dlg.flexBukken.Row = r
+                                                  dlg.cmdOK.PerformClick()
+                                                  Exit Sub
+                                              End If
+                                          Next
+                                      End Sub
+                 If strKanriNo <> "" Then tmr.Start()
                  Dim tmrMsg As Timer = AnswerAll(lstSeen)
                  Using f As New EFanPlan.frmMain()
                      Invoke(f, "ChangePhase", CShort(1), False)
                  End Using
                  tmrMsg.Dispose()
-                 If tmr IsNot Nothing Then tmr.Dispose()
+                 tmr.Dispose()
                  lstSeen.Add("PhaseNo=" & EFanPlan.basFanPlanning.L_W.PhaseNo)
              End Sub)
         Return lstSeen

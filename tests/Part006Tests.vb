@@ -80,6 +80,7 @@ Public Class Part006Tests
     ''' <summary>An answer that presses the first of the buttons the window has, and goes on answering.</summary>
     Private Shared Function Press(ByVal ParamArray strTexts() As String) As Func(Of Form, Boolean)
         Return Function(w)
+                   If CStr(w.Tag) = "Initialize" Then Return False   ' its Activated has not run yet
                    Dim b As Button = FindButton(w, strTexts)
                    If b IsNot Nothing Then b.PerformClick()
                    Return False
@@ -160,7 +161,7 @@ Public Class Part006Tests
         End Using
     End Sub
 
-    ''' <summary>006-29 次へ: the page hands over to planning (PhaseNo 9, EFanPlanPh06), closing itself once that program is there.</summary>
+    ''' <summary>006-29 次へ: the page hands over to planning (PhaseNo 9, EFanPlanPh06), closing itself.</summary>
     <Fact>
     Public Sub Next_HandsOverToPlanning()
         Dim strRoot As String = MakeRunFolderWithExes()
@@ -171,10 +172,8 @@ Public Class Part006Tests
                 Threading.Thread.Sleep(2000)
                 ClickButton("次へ")
                 Assert.True(PumpUntil(Function() File.ReadAllText(Path.Combine(strRoot, "EFanLink_10.ini")).Contains("PhaseNo=9"), 60), "PhaseNo 9 was not handed over")
-                If File.Exists(Path.Combine(strRoot, "EFanPlanPh06.exe")) Then   ' 007 joins the build later; without it LinkExe says the exe is missing
-                    Assert.True(p.WaitForExit(30000), "006 did not close after the hand-over")
-                    Assert.True(Running(strRoot, "EFanPlanPh06.exe"), "phase 9 (EFanPlanPh06) was not started")
-                End If
+                Assert.True(p.WaitForExit(30000), "006 did not close after the hand-over")
+                Assert.True(Running(strRoot, "EFanPlanPh06.exe"), "phase 9 (EFanPlanPh06) was not started")
             Finally
                 KillRun(strRoot)
             End Try
@@ -312,6 +311,7 @@ Public Class Part006Tests
                  Dim f As Ph04.frmMain = ShowPage(strRoot)
                  Try
                      strSeen = Answer(Function(w)
+                                          If CStr(w.Tag) = "Initialize" Then Return False
                                           Dim p As Ph04.frmPlanSet = TryCast(w, Ph04.frmPlanSet)
                                           If p IsNot Nothing Then
                                               p.cmdPlan_21.PerformClick()
@@ -330,6 +330,32 @@ Public Class Part006Tests
         Assert.Contains("修正後 換気プラン：Ｑ－ｈｉシステム", strSeen)
         Assert.Equal("21;Living:|Bed:", strShown)
         Assert.Equal("21,Ｑ－ｈｉシステム,1", Sqlite(strDb, "select PlanNo||','||PlanName||','||PlanGroupNo from tblPlan"))
+    End Sub
+
+    ''' <summary>006-5: 機器情報設定 with スイッチカバー あり and OK re-selects the parts with the cover switch SW-1C; 保存 keeps the condition (tblKikiBaseFlgNew_0.SwType 1).</summary>
+    <Fact>
+    Public Sub Conditions_CoverSwitchReselectsAndIsSaved()
+        Dim strRoot As String = MakeRunFolder()
+        Dim strDb As String = MakeProject(strRoot)
+        Dim strShown As String = ""
+        OnUi(Sub()
+                 Dim f As Ph04.frmMain = ShowPage(strRoot)
+                 Try
+                     Answer(Function(w)
+                                Dim d As Ph04.diaKiki = TryCast(w, Ph04.diaKiki)
+                                If d Is Nothing OrElse CStr(d.Tag) = "Initialize" Then Return False
+                                d.cboSWC.SelectedIndex = 1
+                                d.OK_Button.PerformClick()
+                                Return True
+                            End Function, Sub() f.cmdKikiInit.PerformClick())
+                     strShown = Parts(f) & ";" & CStr(f.flexSelect(3, 30)) & "," & CStr(f.flexSelect(4, 30))
+                     Answer(Press("OK", "はい", "Yes"), Sub() f.cmdSave.PerformClick())
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Equal("Living:VF-100A|Bed:VF-100A;SW-1C,SW-1C", strShown)
+        Assert.Equal("1", Sqlite(strDb, "select SwType from tblKikiBaseFlgNew_0"))
     End Sub
 
     ''' <summary>006-1 with 006-2: in-process, the page opens on the rooms and, nothing being chosen yet, selects VF-100A for both by the plan's rule, with its switch (反映).</summary>
@@ -354,11 +380,10 @@ Public Class Part006Tests
     Public Sub Save_WritesTheParts()
         Dim strRoot As String = MakeRunFolder()
         Dim strDb As String = MakeProject(strRoot)
-        Dim strSeen As String = ""
         OnUi(Sub()
                  Dim f As Ph04.frmMain = ShowPage(strRoot)
                  Try
-                     strSeen = Answer(Press("OK", "はい", "Yes"), Sub() f.cmdSave.PerformClick())
+                     Answer(Press("OK", "はい", "Yes"), Sub() f.cmdSave.PerformClick())
                  Finally
                      ClosePage(f)
                  End Try

@@ -24,7 +24,7 @@ Public Class Part007Tests
         End Using
         Sqlite(ProjectDb(strRoot),
                "INSERT INTO tblBukken (Kenmei, EditDate) VALUES ('プラン邸','2025/01/01'); INSERT INTO tblPlan (PlanNo,PlanGroupNo,PlanName) VALUES (1,1,'第3種');" &
-               "INSERT INTO tblZumen (SeqNumber,FileName,ScaleFactor,ZumenName,Scale_S) VALUES (1,'plan1.bmp',1,'1階',100);" &
+               "INSERT INTO tblZumen (SeqNumber,FileName,ScaleFactor,ZumenName,Scale_S) VALUES (1,'plan1.bmp',1,'1階',1);" &
                "INSERT INTO tblRoom (ZumenID,SeqNumber,Floor,RoomName,RoomHeight,RoomType,RoomArea,RoomCapacity,RoomID,Ventilation,X1,Y1,X2,Y2,AreaNo,ApplyKbn,FloorID,FloorNew) VALUES " &
                "(1,1,'1F','Living',2.4,'居室',20,48,1,0.5,100,100,400,300,1,0,1,'1F'),(1,2,'1F','Bed',2.4,'居室',10,24,2,0.5,400,100,700,300,1,0,1,'1F');")
         Return strRoot
@@ -68,7 +68,7 @@ Public Class Part007Tests
         Dim dtEnd As Date = Now.AddSeconds(intSeconds)
         Do
             For Each strId As String In Xdotool("search --onlyvisible --name .").Split(ChrW(10))
-                If strId.Trim() <> "" AndAlso Xdotool("getwindowname " & strId.Trim()).TrimEnd(ChrW(10)) = strText Then strFound = strId.Trim()
+                If strId.Trim() <> "" AndAlso Xdotool("getwindowname " & strId.Trim()).TrimEnd(ChrW(10), ChrW(13)) = strText Then strFound = strId.Trim()
             Next
             If strFound <> "" Then Exit Do
             Threading.Thread.Sleep(500)
@@ -82,7 +82,7 @@ Public Class Part007Tests
         Dim dtEnd As Date = Now.AddSeconds(intSeconds)
         Do
             For Each strId As String In Xdotool("search --onlyvisible --name .").Split(ChrW(10))
-                If strId.Trim() <> "" AndAlso Xdotool("getwindowname " & strId.Trim()).TrimEnd(ChrW(10)) = strText Then Return True
+                If strId.Trim() <> "" AndAlso Xdotool("getwindowname " & strId.Trim()).TrimEnd(ChrW(10), ChrW(13)) = strText Then Return True
             Next
             Threading.Thread.Sleep(500)
         Loop While Now < dtEnd
@@ -157,16 +157,16 @@ Public Class Part007Tests
         End Using
     End Sub
 
-    ''' <summary>007-27: 戻る saves and hands over to equipment setup (PhaseNo 7, EFanPlanPh04) for a plan under 80, closing 007.</summary>
+    ''' <summary>007-27: 戻る saves and hands over to room setup (PhaseNo 6, EFanPlanPh03), closing 007.</summary>
     <Fact>
-    Public Sub Back_HandsOverToEquipmentSetup()
+    Public Sub Back_HandsOverToRoomSetup()
         Dim strRoot As String = MakeProject()
         Using p As Process = StartPlanning(strRoot)
             Try
                 ClickButton("戻る")
-                Assert.True(HandedOver(strRoot, "PhaseNo=7"), "PhaseNo 7 was not handed over")
+                Assert.True(HandedOver(strRoot, "PhaseNo=6"), "PhaseNo 6 was not handed over")
                 Assert.True(p.WaitForExit(30000), "007 did not close after the hand-over")
-                Assert.True(Running(strRoot, "EFanPlanPh04.exe"), "phase 7 (EFanPlanPh04) was not started")
+                Assert.True(Running(strRoot, "EFanPlanPh03.exe"), "phase 6 (EFanPlanPh03) was not started")
             Finally
                 KillRun(strRoot)
             End Try
@@ -273,6 +273,69 @@ Public Class Part007Tests
                 Assert.True(HandedOver(strRoot, "PhaseNo=4"), "PhaseNo 4 was not handed over")
                 Assert.True(p.WaitForExit(30000), "007 did not close after the hand-over")
                 Assert.True(Running(strRoot, "EFanPlanPh01.exe"), "phase 4 (EFanPlanPh01) was not started")
+            Finally
+                KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>Places the palette's 天井換気扇 with 描画(D) and its part VF-100J (品番決定 OK).</summary>
+    Private Shared Sub PlaceUnit(ByVal p As Process)
+        Xdotool("mousemove 987 344 click 1")   ' the palette row 天井換気扇 (the screen is laid out from the ini's defaults)
+        Threading.Thread.Sleep(1000)
+        ClickButton("描画(D)")
+        Assert.True(WaitWindow(p, "品番決定", 60), "the part choice did not open")
+        ClickButton("OK")
+        Threading.Thread.Sleep(2000)
+    End Sub
+
+    ''' <summary>007-19, the mistake it checks: 一括設定・天井 with no ceiling unit on the plan says so (天井設置用機器がありません) and closes the dialog.</summary>
+    <Fact>
+    Public Sub UnitSet_WithoutUnits_SaysSoAndCloses()
+        Dim strRoot As String = MakeProject()
+        Using p As Process = StartPlanning(strRoot)
+            Try
+                ClickButton("一括設定・天井")
+                Assert.True(WaitWindow(p, "ユニット毎での一括設定", 60), "no message about the missing units")
+                ClickButton("OK")
+                Assert.True(PumpUntil(Function() Not Shown("天井設置機器の一括設定", 1), 30), "the dialog stayed open")
+            Finally
+                KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>007-19: with a placed unit, 一括設定・天井 opens 天井設置機器の一括設定 on it (no missing-unit message); キャンセル closes it.</summary>
+    <Fact>
+    Public Sub UnitSet_WithAUnit_OpensOnIt()
+        Dim strRoot As String = MakeProject()
+        Using p As Process = StartPlanning(strRoot)
+            Try
+                PlaceUnit(p)
+                ClickButton("一括設定・天井")
+                Assert.True(WaitWindow(p, "天井設置機器の一括設定", 60), "the ceiling-unit dialog did not open")
+                Assert.False(WaitWindow(p, "ユニット毎での一括設定", 5), "the placed unit was not offered")
+                ClickButton("キャンセル")
+                Assert.True(PumpUntil(Function() Not Shown("天井設置機器の一括設定", 1), 30), "キャンセル did not close the dialog")
+            Finally
+                KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>007-20: 一括設定・壁 opens 壁設置機器の一括設定 set up by its Load (the switch buttons 全てはずす/全てつける hidden, パイプファン等 chosen); 適用 closes it.</summary>
+    <Fact>
+    Public Sub UnitSetKabe_OpensSetUp_ApplyCloses()
+        Dim strRoot As String = MakeProject()
+        Using p As Process = StartPlanning(strRoot)
+            Try
+                ClickButton("一括設定・壁")
+                Assert.True(WaitWindow(p, "壁設置機器の一括設定", 60), "the wall-unit dialog did not open")
+                Assert.True(Shown("パイプファン等", 10))
+                Assert.False(Shown("全てはずす", 3), "Load did not set the dialog up")
+                ClickButton("適用")
+                Assert.True(PumpUntil(Function() Not Shown("壁設置機器の一括設定", 1), 30), "適用 did not close the dialog")
+                Assert.False(p.HasExited)
             Finally
                 KillRun(strRoot)
             End Try

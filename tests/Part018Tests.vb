@@ -52,25 +52,33 @@ Public Class Part018Tests
     ''' <summary>
     ''' 018-1..018-3: mode 0 builds the energy list into Work\KanriNo\Doc\KanriNo一次エネルギー消費量入力値一覧表,
     ''' sheets 省エネ表紙 (KanriNo in K2, project name in C6) and 省エネ内訳 (one row per fan with its airflow, 018-2),
-    ''' the B template sheets deleted.
+    ''' the B template sheets deleted; on Yes to the offer to open it the book goes to the desktop's opener (a fake xdg-open
+    ''' first on PATH records it).
     ''' </summary>
     <Fact>
-    Public Sub Mode0_WritesEnergyWorkbook()
+    Public Sub Mode0_WritesEnergyWorkbookAndOpensIt()
         Dim strRoot As String = MakeRun(String.Join(vbCrLf, {mcstrKanriNo, "0", "1", " ", " ", " ", "1", "1"}) & vbCrLf)
-        Using p As Process = StartExe(strRoot, "EFanPlanSub08.exe")
-            Try
-                Assert.True(WaitWindow(p, "一次エネルギー"), "the end message did not come")
-                Xdotool("key Return")
-                Threading.Thread.Sleep(1500)
-                If WaitWindow(p, "一次エネルギー", 5) Then Xdotool("key Return")
-                p.WaitForExit(30000)
-            Finally
-                If Not p.HasExited Then p.Kill()
-            End Try
-        End Using
+        Dim strPath As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", Part022Tests.FakeOpener(strRoot) & ":" & strPath)
+        Try
+            Using p As Process = StartExe(strRoot, "EFanPlanSub08.exe")
+                Try
+                    Dim strEnd As String = Part019Tests.KeysOn(p, "一次エネルギー消費量入力値一覧表", "Return")
+                    Assert.True(strEnd <> "", "the end message did not come")
+                    Assert.True(Part019Tests.KeysOn(p, "一次エネルギー消費量入力値一覧表", "Tab space", strEnd) <> "", "no offer to open the book")
+                    Assert.True(p.WaitForExit(30000), "the program did not end")
+                Finally
+                    If Not p.HasExited Then p.Kill()
+                End Try
+            End Using
+        Finally
+            Environment.SetEnvironmentVariable("PATH", strPath)
+        End Try
         Dim strDoc As String = Path.Combine(strRoot, "Work", mcstrKanriNo, "Doc")
         Dim strBooks() As String = Directory.GetFiles(strDoc, mcstrKanriNo & "一次エネルギー消費量入力値一覧表.*")
         Assert.Single(strBooks)
+        Assert.True(PumpUntil(Function() File.Exists(Path.Combine(strRoot, "opened.txt")), 30), "the book was not handed to the opener")
+        Assert.Equal(strBooks(0), File.ReadAllText(Path.Combine(strRoot, "opened.txt")).Trim().Replace("\", "/"))
         Dim app As New ExcelStandIn.XlApplication()
         Dim book As ExcelStandIn.XlWorkbook = app.Workbooks.Open(strBooks(0))
         Dim strNames As New List(Of String)
@@ -82,6 +90,43 @@ Public Class Part018Tests
         book.Close()
         Assert.Equal("省エネ表紙,省エネ内訳,省エネ（仕様基準）|" & mcstrKanriNo & "|省エネテスト邸|50.00,80.00", strRead)
     End Sub
+    ''' <summary>018-3 mistake: without the template KankiMituE in Msta the build stops at the code's "Excel変換" message, writes no book and replies -9.</summary>
+    <Fact>
+    Public Sub Mode0_WithoutTemplate_MessageAndNoBook()
+        Dim strRoot As String = MakeRun(String.Join(vbCrLf, {mcstrKanriNo, "0", "1", " ", " ", " ", "1", "1"}) & vbCrLf)
+        File.Delete(Path.Combine(strRoot, "Msta", "KankiMituE.xls"))
+        File.Delete(Path.Combine(strRoot, "Msta", "KankiMituE.xlsx"))
+        Using p As Process = StartExe(strRoot, "EFanPlanSub08.exe")
+            Try
+                Assert.True(Part019Tests.PressEnterOn(p, "Excel変換"), "no message")
+                Assert.True(p.WaitForExit(30000), "the program did not end")
+            Finally
+                If Not p.HasExited Then p.Kill()
+            End Try
+        End Using
+        Assert.Empty(Directory.GetFiles(Path.Combine(strRoot, "Work", mcstrKanriNo, "Doc")))
+        Assert.Equal("-9", File.ReadAllText(Path.Combine(strRoot, "User", "SUB08.DAT")).Trim())
+    End Sub
+
+    ''' <summary>018-3: a book left in Doc from a previous run is overwritten only on Yes: answering No to "前回作成したファイルが残っています" keeps it as it was.</summary>
+    <Fact>
+    Public Sub Mode0_OldBookLeft_NoKeepsIt()
+        Dim strRoot As String = MakeRun(String.Join(vbCrLf, {mcstrKanriNo, "0", "1", " ", " ", " ", "1", "1"}) & vbCrLf)
+        Dim strBook As String = Path.Combine(strRoot, "Work", mcstrKanriNo, "Doc", mcstrKanriNo & "一次エネルギー消費量入力値一覧表.XLSX")
+        Directory.CreateDirectory(Path.GetDirectoryName(strBook))
+        File.WriteAllText(strBook, "old")
+        Using p As Process = StartExe(strRoot, "EFanPlanSub08.exe")
+            Try
+                Assert.True(Part019Tests.KeysOn(p, "Excel変換", "Tab space") <> "", "no question")
+                Assert.True(p.WaitForExit(30000), "the program did not end")
+            Finally
+                If Not p.HasExited Then p.Kill()
+            End Try
+        End Using
+        Assert.Equal("old", File.ReadAllText(strBook))
+        Assert.Equal("-9", File.ReadAllText(Path.Combine(strRoot, "User", "SUB08.DAT")).Trim())
+    End Sub
+
     ''' <summary>Closes the program's window of that exact title with Alt+F4 through the window manager, retrying until it is gone.</summary>
     Friend Shared Function CloseTitled(ByVal p As Process, ByVal strTitle As String) As Boolean
         For intTry As Integer = 1 To 10

@@ -47,16 +47,27 @@ Public Class Part019Tests
 
     ''' <summary>Answers the program's message box with the given title with its default button, as a user presses Enter.</summary>
     Friend Shared Function PressEnterOn(ByVal p As Process, ByVal strTitle As String) As Boolean
-        If Not WaitWindow(p, strTitle, 60) Then Return False
-        For Each strId As String In Xdotool("search --onlyvisible --pid " & p.Id & " --name .").Split(ChrW(10))
-            If strId.Trim() <> "" AndAlso Xdotool("getwindowname " & strId.Trim()).Trim() = strTitle Then
-                Xdotool("windowactivate --sync " & strId.Trim())
-                Xdotool("key --clearmodifiers Return")
-                Threading.Thread.Sleep(500)
-                Return True
-            End If
-        Next
-        Return False
+        Return KeysOn(p, strTitle, "Return") <> ""
+    End Function
+
+    ''' <summary>
+    ''' Waits (60 s) for a shown window of the program with exactly that title, other than strNotId (a box of the same title
+    ''' answered before), activates it and presses the keys there; returns its id ("" when none came).
+    ''' </summary>
+    Friend Shared Function KeysOn(ByVal p As Process, ByVal strTitle As String, ByVal strKeys As String, Optional ByVal strNotId As String = "") As String
+        Dim dtEnd As Date = Now.AddSeconds(60)
+        Do
+            For Each strId As String In Xdotool("search --onlyvisible --pid " & p.Id & " --name .").Split(ChrW(10))
+                If strId.Trim() <> "" AndAlso strId.Trim() <> strNotId AndAlso Xdotool("getwindowname " & strId.Trim()).Trim() = strTitle Then
+                    Xdotool("windowactivate --sync " & strId.Trim())
+                    Xdotool("key --clearmodifiers " & strKeys)
+                    Threading.Thread.Sleep(500)
+                    Return strId.Trim()
+                End If
+            Next
+            Threading.Thread.Sleep(500)
+        Loop While Now < dtEnd
+        Return ""
     End Function
 
     ''' <summary>019-1/019-4: started with SUB09.DAT in mode 0, it writes Doc\T1経路別ダクト組合せ表.XLSX, offers to open it, and replies -9.</summary>

@@ -451,20 +451,18 @@ Public Class Part021Tests
     ''' <summary>
     ''' 021-28: 閉じる goes back to the main program: EFanPlan.exe is started with JobNo and PhaseNo 1 and the menu closes.
     ''' The fixed 960×720 menu holds 閉じる only with the Japanese UI font of its design (IPAGothic for Mono's default
-    ''' family, as in /work/notes_tmp/needs_021.md item 5); the wider default font puts it outside the window.
+    ''' family, data/fonts.conf as start.sh sets it); the wider default font puts it outside the window.
     ''' </summary>
     <Fact>
     Public Sub Back_StartsTheMainProgramAtPhase1()
         Dim strRoot As String = MakeRunFolderWithExes()
         File.WriteAllLines(Path.Combine(strRoot, "EFanLink_10.ini"), {"[Link]", "JobNo=1", "PhaseNo=15", "KanriNo="})
-        File.WriteAllText(Path.Combine(strRoot, "fonts.conf"), "<?xml version=""1.0""?><fontconfig><include>/etc/fonts/fonts.conf</include>" &
-                          "<alias binding=""strong""><family>Microsoft Sans Serif</family><prefer><family>IPAGothic</family></prefer></alias></fontconfig>")
         Dim psi As New ProcessStartInfo("mono", """" & Path.Combine(strRoot, "VallaFen.exe") & """")
         psi.UseShellExecute = False
         psi.WorkingDirectory = strRoot
         psi.EnvironmentVariables("MONO_IOMAP") = "all"
         psi.EnvironmentVariables("MONO_WINFORMS_XIM_STYLE") = "disabled"
-        psi.EnvironmentVariables("FONTCONFIG_FILE") = Path.Combine(strRoot, "fonts.conf")
+        psi.EnvironmentVariables("FONTCONFIG_FILE") = Path.Combine(RepoRoot, "data", "fonts.conf")
         Dim lstBefore As List(Of Long) = WindowIds()
         Using p As Process = Process.Start(psi)
             Try
@@ -734,5 +732,39 @@ Public Class Part021Tests
         Assert.Contains("P0002", strLines(1))
         Assert.Contains("P0001", strLines(2))
         Assert.True(File.Exists(Path.Combine(strRoot, "User", "KanriOutSetting.DAT")), "the chosen columns were not kept")
+    End Sub
+    ''' <summary>
+    ''' 021-20: 付属部材のソート設定, on the user's SpecDB with three accessory kinds (A0, B0, C0 in that order), C0 moved up
+    ''' once and OK (confirmed): tbl_PAC_Order_BuzaiCode_30 numbers them A0 1, C0 2, B0 3.
+    ''' </summary>
+    <Fact>
+    Public Sub AccessoryOrder_StoresTheNewOrder()
+        Dim strRoot As String = MakeRunFolder()
+        Dim strDb As String = Path.Combine(strRoot, "User", "SpecDB.mdb")
+        File.Copy(Path.Combine(strRoot, "Msta", "SpecDB.mdb"), strDb, True)
+        Sqlite(strDb, "INSERT INTO tbl_PAC_Order_BuzaiCode_30 (SyuCode, Order_No) VALUES ('A0', 1), ('B0', 2), ('C0', 3);")
+        RunDialog(strRoot, False, 12, Sub(f)
+                                          Dim dlg As VallaFen.frmBuzaiOrderSet = DirectCast(f, VallaFen.frmBuzaiOrderSet)
+                                          dlg.lstOrder.SelectedIndex = 2
+                                          dlg.cmdUp.PerformClick()
+                                          dlg.OK_Button.PerformClick()
+                                      End Sub)
+        Assert.Equal("A0,C0,B0", Sqlite(strDb, "SELECT group_concat(SyuCode) FROM (SELECT SyuCode FROM tbl_PAC_Order_BuzaiCode_30 ORDER BY Order_No)"))
+    End Sub
+    ''' <summary>
+    ''' 021-19: 出力スペックの設定, on a master with one PAC item (GroupNo 20) and one air-conditioner item (30), 見積明細出力
+    ''' turned on for the PAC item and OK (confirmed): the user's SpecDB tbl_SpecSet carries it, the other stays off.
+    ''' </summary>
+    <Fact>
+    Public Sub OutputSpec_StoresTheSwitch()
+        Dim strRoot As String = MakeRunFolder()
+        Sqlite(Path.Combine(strRoot, "Msta", "SpecDB.mdb"), "INSERT INTO tbl_SpecSet (GroupNo, RecNo, Field_Name, KoumokuName, Tan_Name, DispNo) VALUES (20, 1, 'Weight', '重量', 'kg', 1), (30, 1, 'Size_W', '幅', 'mm', 1);")
+        RunDialog(strRoot, False, 11, Sub(f)
+                                          Dim dlg As VallaFen.frmSpecSet = DirectCast(f, VallaFen.frmSpecSet)
+                                          dlg.flexSpec_20(1, 6) = True
+                                          dlg.OK_Button.PerformClick()
+                                      End Sub)
+        Assert.Equal("20|1|0", Sqlite(Path.Combine(strRoot, "User", "SpecDB.mdb"), "SELECT group_concat(GroupNo || '|' || (Mitu_Sw <> 0)) FROM tbl_SpecSet WHERE Field_Name='Weight'") & "|" &
+                               Sqlite(Path.Combine(strRoot, "User", "SpecDB.mdb"), "SELECT (Mitu_Sw <> 0) FROM tbl_SpecSet WHERE Field_Name='Size_W'"))
     End Sub
 End Class

@@ -99,4 +99,48 @@ Public Class Part022Tests
         Assert.Equal("注記ｼｰﾄ: ファイルが見つかりません。" & vbCrLf & "  フォルダ：" & Path.Combine(strRoot, "Msta") & vbCrLf & "  ファイル：AttentionList.XLS", strSeen)
         Assert.False(File.Exists(Path.Combine(strRoot, "Work", mcstrKanriNo, mcstrKanriNo & "注記.XLS")))
     End Sub
+
+    ''' <summary>A fake desktop opener: strRoot/bin/xdg-open writes the name it is given into strRoot/opened.txt; returns the folder to put first on PATH.</summary>
+    Friend Shared Function FakeOpener(ByVal strRoot As String) As String
+        Dim strOpener As String = Path.Combine(strRoot, "bin")
+        Directory.CreateDirectory(strOpener)
+        File.WriteAllText(Path.Combine(strOpener, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$1"" > """ & Path.Combine(strRoot, "opened.txt") & """" & vbLf)
+        Process.Start("chmod", "+x """ & Path.Combine(strOpener, "xdg-open") & """").WaitForExit()
+        Return strOpener
+    End Function
+
+    ''' <summary>
+    ''' 022-2: answering Yes to "Excelを起動して、出力ﾌｧｲﾙを開きますか？" hands the written workbook (in quotes, as
+    ''' FindExecutable is asked) to the desktop's opener: a fake xdg-open first on PATH records what it got (the
+    ''' program's path, with its backslashes).
+    ''' </summary>
+    <Fact>
+    Public Sub Build_AnsweredYes_OpensTheWorkbook()
+        Dim strRoot As String = MakeRun(True)
+        Dim strOpened As String = Path.Combine(strRoot, "opened.txt")
+        Dim strOpener As String = FakeOpener(strRoot)
+        Dim strPath As String = Environment.GetEnvironmentVariable("PATH")
+        Dim strSeen As String = ""
+        Try
+            Environment.SetEnvironmentVariable("PATH", strOpener & ":" & strPath)
+            OnUi(Sub()
+                     PointIni(Global.EFanplanSub10.basFanPlanning.gIni, strRoot)
+                     Global.EFanplanSub10.basFanPlanning.L_W.KanriNo = mcstrKanriNo
+                     Dim f As Form = Global.EFanplanSub10.My.MyProject.Forms.frmMain
+                     Using dlg As New DialogAnswers("注記ｼｰﾄ", "Yes")
+                         f.Show()
+                         f.Activate()
+                         PumpUntil(Function() f.IsDisposed, 30)
+                         strSeen = String.Join("|", dlg.Seen)
+                     End Using
+                     Global.EFanplanSub10.My.MyProject.Forms.frmMain = Nothing
+                     Global.EFanplanSub10.basFanPlanning.gcnDatabase.Close()
+                 End Sub)
+        Finally
+            Environment.SetEnvironmentVariable("PATH", strPath)
+        End Try
+        Assert.Contains("出力ﾌｧｲﾙを開きますか", strSeen)
+        Assert.True(PumpUntil(Function() File.Exists(strOpened), 30), "the workbook was not handed to the opener")
+        Assert.Equal(Path.Combine(strRoot, "Work", mcstrKanriNo, mcstrKanriNo & "注記.XLS"), File.ReadAllText(strOpened).Trim().Replace("\", "/"))
+    End Sub
 End Class

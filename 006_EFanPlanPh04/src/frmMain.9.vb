@@ -88,8 +88,7 @@ Partial Public Class frmMain
         ReadKikiBaseFlg()
         cboSWC.Items.Clear()
         cboSWC.Items.AddRange(New Object() {"なし", "あり"})
-        If KikiBaseFlgNew(0).SWFlg >= 0 And KikiBaseFlgNew(0).SWFlg < cboSW.Items.Count Then cboSW.SelectedIndex = KikiBaseFlgNew(0).SWFlg
-        If KikiBaseFlgNew(0).SwType >= 0 And KikiBaseFlgNew(0).SwType < 2 Then cboSWC.SelectedIndex = KikiBaseFlgNew(0).SwType
+        ShowSwitchFlg()
         ReadRoomData(flexRoom, 0)
         CalcFloor()
         ReadRoomDataSen(flexSelect)
@@ -365,6 +364,8 @@ Partial Public Class frmMain
     ' 0 両方あり, 1 両方なし, 2 常時のみあり, 3 局所のみあり.
     Private Sub cmdSWFlg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSWFlg.Click
         Dim i As Short
+        ' After an automatic selection (start, 再自動選定, 機器情報設定) the conditions decide.
+        If mintAutoSwFlg = 1 Then ShowSwitchFlg()
         If mintAutoSwFlg = 0 Then
             If MsgBox("スイッチの設定を全ての機器に反映します。よろしいですか？", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "スイッチ反映") <> MsgBoxResult.Yes Then Exit Sub
         End If
@@ -375,6 +376,12 @@ Partial Public Class frmMain
             SetSwitch(flexOther, i, 6, 12, 13, cboSW.SelectedIndex = 0 Or cboSW.SelectedIndex = 3)
         Next i
         If mintAutoSwFlg = 0 Then CalcEffect()
+    End Sub
+
+    ''' <summary>ｽｲｯﾁ有無 / スイッチカバー show the switch conditions of KikiBaseFlgNew(0).</summary>
+    Private Sub ShowSwitchFlg()
+        If KikiBaseFlgNew(0).SWFlg >= 0 And KikiBaseFlgNew(0).SWFlg < cboSW.Items.Count Then cboSW.SelectedIndex = KikiBaseFlgNew(0).SWFlg
+        If KikiBaseFlgNew(0).SwType >= 0 And KikiBaseFlgNew(0).SwType < 2 Then cboSWC.SelectedIndex = KikiBaseFlgNew(0).SwType
     End Sub
 
     Private Sub SetSwitch(ByVal flex As C1.Win.C1FlexGrid.C1FlexGrid, ByVal intRow As Short, ByVal intColHin As Short, ByVal intColName As Short, ByVal intColSw As Short, ByVal blnSw As Boolean)

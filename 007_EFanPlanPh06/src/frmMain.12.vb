@@ -79,8 +79,7 @@ Partial Public Class frmMain
 
 				Call OpenKenDB(L_W.KanriNo, gIni.strWorkFolder)
 				L_W.PhaseNo = 6
-				If L_W.PlanNo < 80 Then L_W.PhaseNo = 7 ' these plans reach planning through 機器設定 (005 次へ → 006), so back goes there
-				' With a linked program, PhaseNo keeps that target and the caller unloads the form;
+				' With a linked program, PhaseNo stays 6 and the caller unloads the form;
 				' otherwise the phase becomes 9.
 				If LinkExe = True Then
 					blnUnload = True

@@ -907,6 +907,7 @@ Partial Public Class frmMain
         Me.leadMain_0.Dock = System.Windows.Forms.DockStyle.Fill
         Me.leadMain_0.Location = New System.Drawing.Point(3, 3)
         Me.leadMain_0.Name = "leadMain_0"
+        Me.leadMain_0.ClientSize = New System.Drawing.Size(741, 551) 'OcxState の大きさ（Load の 741:551）
         Me.leadMain_0.OcxState = CType(resources.GetObject("leadMain_0.OcxState"), System.Windows.Forms.AxHost.State)
         Me.leadMain_0.TabIndex = 1
         '
@@ -927,6 +928,7 @@ Partial Public Class frmMain
         Me.leadMain_1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.leadMain_1.Location = New System.Drawing.Point(3, 3)
         Me.leadMain_1.Name = "leadMain_1"
+        Me.leadMain_1.ClientSize = New System.Drawing.Size(741, 551) 'OcxState の大きさ（Load の 741:551）
         Me.leadMain_1.OcxState = CType(resources.GetObject("leadMain_1.OcxState"), System.Windows.Forms.AxHost.State)
         Me.leadMain_1.TabIndex = 1
         '
@@ -947,6 +949,7 @@ Partial Public Class frmMain
         Me.leadMain_2.Dock = System.Windows.Forms.DockStyle.Fill
         Me.leadMain_2.Location = New System.Drawing.Point(3, 3)
         Me.leadMain_2.Name = "leadMain_2"
+        Me.leadMain_2.ClientSize = New System.Drawing.Size(741, 551) 'OcxState の大きさ（Load の 741:551）
         Me.leadMain_2.OcxState = CType(resources.GetObject("leadMain_2.OcxState"), System.Windows.Forms.AxHost.State)
         Me.leadMain_2.TabIndex = 1
         '
@@ -967,6 +970,7 @@ Partial Public Class frmMain
         Me.leadMain_3.Dock = System.Windows.Forms.DockStyle.Fill
         Me.leadMain_3.Location = New System.Drawing.Point(3, 3)
         Me.leadMain_3.Name = "leadMain_3"
+        Me.leadMain_3.ClientSize = New System.Drawing.Size(741, 551) 'OcxState の大きさ（Load の 741:551）
         Me.leadMain_3.OcxState = CType(resources.GetObject("leadMain_3.OcxState"), System.Windows.Forms.AxHost.State)
         Me.leadMain_3.TabIndex = 1
         '

@@ -19,4 +19,24 @@ Partial Public Class frmUnitSetKabe
         cboWork.Dispose()
     End Sub
 
+    Private Sub frmUnitSetKabe_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        MintStartFlg = 0
+        Call InitiailizeControl()
+    End Sub
+
+    ''' <summary>The room names are set once, on the first activation.</summary>
+    Private Sub frmUnitSetKabe_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Activated
+        If MintStartFlg = 1 Then Exit Sub
+        MintStartFlg = 1
+        Call RoomNameSet()
+    End Sub
+
+    ''' <summary>Clears the read modes that the part choice used while the dialog was open.</summary>
+    Private Sub frmUnitSetKabe_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        frmMain.mintHoodReadMode = 0
+        frmMain.mintHoodReadModeAll = 0
+        frmMain.mintHoodReadDuct = 0
+        frmMain.mintHoodReadInOut = 0
+    End Sub
+
 End Class
