@@ -438,7 +438,7 @@ Public Class Part003Tests
 
     ''' <summary>
     ''' 003-12: CSVデータ再読込 (Yes) imports the project's CSV (kenki_T003.csv in the Notes folder) again: tblNots01 holds the
-    ''' line, tblBukken takes its project name and frequency, and the page shows them; with no CSV for the number, or no
+    ''' line, tblBukken takes its project name and frequency, and the page shows them; a kenki2_ CSV is read as UTF-8; with no CSV for the number, or no
     ''' Notes folder set, it only says so and changes nothing.
     ''' </summary>
     <Fact>
@@ -474,6 +474,10 @@ Public Class Part003Tests
                      File.WriteAllText(Path.Combine(strNotes, "kenki_" & mcstrKanriNo & ".csv"), strCsv)
                      strSeen(2) = Answer(AddressOf PressButton, reread)
                      strKenmei = f.txtInput_1.Text
+                     ' kenki2_ is read as UTF-8 through ADODB.Stream.
+                     File.Delete(Path.Combine(strNotes, "kenki_" & mcstrKanriNo & ".csv"))
+                     File.WriteAllText(Path.Combine(strNotes, "kenki2_" & mcstrKanriNo & ".csv"), strCsv.Replace("CSV House", "換気邸"), New System.Text.UTF8Encoding(False))
+                     Answer(AddressOf PressButton, reread)
                  Finally
                      Ph00.basFanPlanning.gMesc.strEcoIn = ""
                      ClosePage(f)
@@ -483,8 +487,8 @@ Public Class Part003Tests
         Assert.Contains("のCSVデータが見つかりません。", strSeen(1))
         Assert.StartsWith("CSVデータ再読込", strSeen(2))
         Assert.Contains("kenki_" & mcstrKanriNo & ".csv", strSeen(2))
-        Assert.Equal("CSV House|1", Sqlite(strDb, "select Kenmei||'|'||PowerSourceCode from tblBukken"))
-        Assert.Equal("CSV House", Sqlite(strDb, "select F29 from tblNots01"))
         Assert.Equal("CSV House", strKenmei)
+        Assert.Equal("換気邸|1", Sqlite(strDb, "select Kenmei||'|'||PowerSourceCode from tblBukken"))
+        Assert.Equal("換気邸", Sqlite(strDb, "select F29 from tblNots01"))
     End Sub
 End Class

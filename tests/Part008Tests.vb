@@ -391,4 +391,187 @@ Public Class Part008Tests
             End Try
         End Using
     End Sub
+
+    ''' <summary>
+    ''' 008-3: 実際の大きさ shows the drawing 1:1 (destination = bitmap size), 全体表示 fits it into the canvas; ズーム and 選択
+    ''' switch the canvas mode; 次を選択 selects one shape after the other, passing over the background and pipe texts (group
+    ''' 900), and from the last one wraps round to the first.
+    ''' </summary>
+    <Fact>
+    Public Sub ViewAndSelectTools_ZoomModesAndSelectNext()
+        Dim strRoot As String = MakePlannedProject()
+        Dim lngDst(1) As Integer, intMode(1) As Integer, strSel As String = ""
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh09.frmMain = ShowEditor(strRoot)
+                 Try
+                     Dim lead = f.leadMain(0)
+                     Dim click As Action(Of String) = Sub(strItem) f.tlbMain.Items(strItem).PerformClick()
+                     click("AlignSource")
+                     lngDst(0) = lead.DstWidth - lead.BitmapWidth
+                     click("AlignAll")
+                     lngDst(1) = If(lead.DstWidth <= lead.Width AndAlso lead.DstHeight <= lead.Height AndAlso (lead.DstWidth = lead.Width OrElse lead.DstHeight = lead.Height), 1, 0)
+                     click("Zoom")
+                     intMode(0) = Global.EFanPlanPh09.basZumen.mintCurrentMode
+                     click("SelectNow")
+                     intMode(1) = Global.EFanPlanPh09.basZumen.mintCurrentMode
+                     Dim colZ = Global.EFanPlanPh09.basZumen.mcolZukeis
+                     ' The drawing holds: the text, the background, a second text and a pipe text (group 900, not selectable).
+                     For Each intGroop As Integer In {0, 900}
+                         Dim z As New Global.EFanPlanPh09.Zukei
+                         z.intType = Global.EFanPlanPh09.Zukei.ZukeiType.zktText : z.lngValue1 = 300 : z.lngValue2 = 200 : z.lngValue5 = 100 : z.lngValue6 = 30
+                         z.lngValue7 = 5 : z.sngValue9 = 1 : z.strStrings = "文字" & intGroop : z.lngGroopNo = intGroop : z.strColorCodeName = "Black"
+                         colZ.Add(z)
+                     Next
+                     For i As Integer = 1 To 3
+                         click("SelectNext")
+                         For j As Integer = 1 To colZ.Count
+                             If CType(colZ(j), Global.EFanPlanPh09.Zukei).blnSelect Then strSel &= j & ","
+                         Next
+                     Next
+                     strSel &= Global.EFanPlanPh09.basZumen.mintCurrentMode & "/" & colZ.Count
+                 Finally
+                     CloseEditor(f)
+                 End Try
+             End Sub)
+        Assert.Equal(0, lngDst(0))
+        Assert.Equal(1, lngDst(1))
+        Assert.Equal({1, 0}, intMode)
+        Assert.Equal("1,3,1,2/4", strSel)
+    End Sub
+
+    ''' <summary>
+    ''' 008-6: keys on the form in select mode: S moves the selected text 0.5 mm right, Shift+S 10 mm; A at the left edge is
+    ''' taken back (no move off the drawing); Del deletes it; outside select mode Del does nothing.
+    ''' </summary>
+    <Fact>
+    Public Sub Keys_MoveAndDeleteSelectedText()
+        Dim strRoot As String = MakePlannedProject()
+        Dim lngX(3) As Integer, intCount(1) As Integer
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh09.frmMain = ShowEditor(strRoot)
+                 Try
+                     Dim keyDown As Action(Of Keys) = Sub(k) f.GetType().GetMethod("frmMain_KeyDown", mcFlags).Invoke(f, {f, New KeyEventArgs(k)})
+                     Dim intText As Integer = Global.EFanPlanPh09.Zukei.ZukeiType.zktText
+                     Dim z As Global.EFanPlanPh09.Zukei = Shapes(intText)(0)
+                     z.blnSelect = True
+                     z.lngValue1 = 400 : z.lngValue2 = 300
+                     Global.EFanPlanPh09.basZumen.ChangeMode(0)
+                     keyDown(Keys.Delete)
+                     intCount(0) = Shapes(intText).Count
+                     Global.EFanPlanPh09.basZumen.ChangeMode(2)
+                     lngX(0) = z.lngValue1
+                     keyDown(Keys.S)
+                     lngX(1) = z.lngValue1
+                     keyDown(Keys.S Or Keys.Shift)
+                     lngX(2) = z.lngValue1
+                     z.lngValue1 = 1
+                     keyDown(Keys.A)
+                     lngX(3) = z.lngValue1
+                     keyDown(Keys.Delete)
+                     intCount(1) = Shapes(intText).Count
+                 Finally
+                     CloseEditor(f)
+                 End Try
+             End Sub)
+        Assert.Equal({400, 402, 442, 1}, lngX)
+        Assert.Equal({1, 0}, intCount)
+    End Sub
+
+    ''' <summary>
+    ''' 008-21: the vent-arrow size 40% sets code 2 and 40 on every vent symbol (types 14–16), not on the text; 200% sets code
+    ''' 0 and 200; the symbol text ratio 150% gives 1.5.
+    ''' </summary>
+    <Fact>
+    Public Sub VentSizeAndSymbolRatio_SetOnVentSymbols()
+        Dim strRoot As String = MakePlannedProject()
+        Dim strVals As String = "", sngRatio As Single
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh09.frmMain = ShowEditor(strRoot)
+                 Try
+                     For Each intType As Integer In {14, 16}
+                         Dim z As New Global.EFanPlanPh09.Zukei
+                         z.intType = intType : z.lngValue1 = 3000 : z.lngValue2 = 3000 : z.lngValue5 = 300 : z.lngValue6 = 300 : z.lngValue8 = 100 : z.sngValue9 = 1
+                         Global.EFanPlanPh09.basZumen.mcolZukeis.Add(z)
+                     Next
+                     For Each intIndex As Integer In {0, 3}
+                         f.cboVentSize.SelectedIndex = intIndex
+                         For Each z As Global.EFanPlanPh09.Zukei In Global.EFanPlanPh09.basZumen.mcolZukeis
+                             If z.intType <> Global.EFanPlanPh09.Zukei.ZukeiType.zktBackground Then strVals &= z.intType & ":" & z.lngValue7 & "/" & z.lngValue8 & ","
+                         Next
+                     Next
+                     f.KigouRatioUpDown.Value = 150
+                     sngRatio = Global.EFanPlanPh09.basZumen.gsngKigouRatio
+                 Finally
+                     CloseEditor(f)
+                 End Try
+             End Sub)
+        Assert.Equal("26:5/0,14:2/40,16:2/40,26:5/0,14:0/200,16:0/200,", strVals)
+        Assert.Equal(1.5F, sngRatio)
+    End Sub
+
+    ''' <summary>
+    ''' 008-24: 通気矢印コピー of the selected vent arrow (pointing up) says what it copied; 貼付け puts a copy where the right
+    ''' click was; コピー解除 in the status bar ends the copy, after which 貼付け adds nothing; 通気矢印コピー with nothing
+    ''' selected copies nothing.
+    ''' </summary>
+    <Fact>
+    Public Sub VentArrows_CopyPasteAtClickAndRelease()
+        Dim strRoot As String = MakePlannedProject()
+        Dim strSeen As String = Nothing, intCount(2) As Integer, lngPasteX As Integer, lngNewX As Integer = -1, strStatus As String = Nothing
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh09.frmMain = ShowEditor(strRoot)
+                 Try
+                     Dim z As New Global.EFanPlanPh09.Zukei
+                     z.intType = 14 : z.lngValue1 = 300 : z.lngValue2 = 300 : z.lngValue5 = 100 : z.lngValue6 = -90 : z.lngValue8 = 100 : z.sngValue9 = 1 : z.strColorCodeName = "Black"
+                     Global.EFanPlanPh09.basZumen.mcolZukeis.Add(z)
+                     AnswerEach(f, {}, Sub() f.MenuVentCopy.PerformClick())
+                     Global.EFanPlanPh09.basZumen.gintPaste_X = 100 : Global.EFanPlanPh09.basZumen.gintPaste_Y = 100
+                     f.MenuPaste.PerformClick()
+                     intCount(0) = Shapes(14).Count
+                     z.blnSelect = True
+                     strSeen = AnswerEach(f, {}, Sub() f.MenuVentCopy.PerformClick())
+                     Global.EFanPlanPh09.basZumen.gintPaste_X = 120 : Global.EFanPlanPh09.basZumen.gintPaste_Y = 80
+                     lngPasteX = Global.EFanPlanPh09.basZumen.c2bX(120)
+                     f.MenuPaste.PerformClick()
+                     intCount(1) = Shapes(14).Count
+                     If intCount(1) = 2 Then lngNewX = Shapes(14)(1).lngValue1
+                     f.stbMainCmdKaizyo.PerformClick()
+                     strStatus = f.stbMain.Items(Global.EFanPlanPh09.basVentCopy.stbMainIndex.Label_Copy).Text
+                     f.MenuPaste.PerformClick()
+                     intCount(2) = Shapes(14).Count
+                 Finally
+                     CloseEditor(f)
+                 End Try
+             End Sub)
+        Assert.Contains("選択した「通気シンボル(上方向)」をコピーしました。", strSeen)
+        Assert.Equal({1, 2, 2}, intCount)
+        Assert.Equal(lngPasteX, lngNewX)
+        Assert.Equal("通気矢印シンボルコピー：(なし)", strStatus)
+    End Sub
+
+    ''' <summary>
+    ''' 008-22: the legend on a separate sheet (optHanreiDisp_1) turns the drawing tools and comment buttons off, names the tab
+    ''' 凡例表 and drops a range frame (type 44); back on the drawing (optHanreiDisp_0) the tools are on again.
+    ''' </summary>
+    <Fact>
+    Public Sub LegendPlace_SeparateSheetTurnsDrawingToolsOff()
+        Dim strRoot As String = MakePlannedProject()
+        Dim strState As String = ""
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh09.frmMain = ShowEditor(strRoot)
+                 Try
+                     Dim z As New Global.EFanPlanPh09.Zukei
+                     z.intType = 44 : z.lngValue1 = 100 : z.lngValue2 = 100 : z.lngValue3 = 300 : z.lngValue4 = 300
+                     Global.EFanPlanPh09.basZumen.mcolZukeis.Add(z)
+                     For Each opt As RadioButton In {f.optHanreiDisp_1, f.optHanreiDisp_0}
+                         opt.Checked = True
+                         strState &= f.tlbMain.Items("Line").Enabled & "," & f.tlbMain.Items("EditText").Enabled & "," & f.cmdComment.Enabled & "," &
+                                     f.TabControl.TabPages(0).Text.Contains("凡例表") & "," & Shapes(44).Count & "|"
+                     Next
+                 Finally
+                     CloseEditor(f)
+                 End Try
+             End Sub)
+        Assert.Equal("False,False,False,True,0|True,True,True,False,0|", strState)
+    End Sub
 End Class

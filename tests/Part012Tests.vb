@@ -380,4 +380,300 @@ Public Class Part012Tests
         Assert.Equal("1|400|1|200x100", strSeen)
     End Sub
 
+    ''' <summary>
+    ''' Answers the dialogs the tool opens while the test runs: every 300 ms the newest shown form other than the tool goes
+    ''' to the answer, which acts through BeginInvoke (so a message box the click opens is answered in turn) and says True.
+    ''' </summary>
+    Private Shared Function Answer(ByVal f As Form, ByVal answerOf As Func(Of Form, Boolean)) As Timer
+        Dim objLast As Form = Nothing
+        Dim tmr As New Timer With {.Interval = 300}
+        AddHandler tmr.Tick, Sub()
+                                 Dim w As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(x) x IsNot f AndAlso x.Visible AndAlso Not x.IsDisposed)
+                                 If w Is Nothing OrElse w Is objLast Then Exit Sub
+                                 If answerOf(w) Then objLast = w
+                             End Sub
+        tmr.Start()
+        Return tmr
+    End Function
+
+    ''' <summary>The text of a message box (Mono's MessageBoxForm), or Nothing for another form.</summary>
+    Private Shared Function MsgText(ByVal w As Form) As String
+        Dim fld As Reflection.FieldInfo = w.GetType().GetField("msgbox_text", mcFlags)
+        If fld Is Nothing Then Return Nothing
+        Return CStr(fld.GetValue(w))
+    End Function
+
+    ''' <summary>Presses the button later, on the form's own message loop.</summary>
+    Private Shared Sub Press(ByVal w As Form, ByVal btn As Button)
+        w.BeginInvoke(New Action(Sub() btn.PerformClick()))
+    End Sub
+
+    ''' <summary>Presses the button whose text (without &amp;) is one of the names.</summary>
+    Private Shared Sub Press(ByVal w As Form, ByVal ParamArray strNames() As String)
+        Press(w, FindAll(w).OfType(Of Button)().First(Function(b) strNames.Contains(b.Text.Replace("&", ""))))
+    End Sub
+
+    ''' <summary>Picks the file in Mono's file dialog (the form with the editable name box); False for another form.</summary>
+    Private Shared Function PickFile(ByVal w As Form, ByVal strFile As String) As Boolean
+        Dim cbo As ComboBox = FindAll(w).OfType(Of ComboBox)().FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+        If cbo Is Nothing Then Return False
+        cbo.Text = strFile
+        Press(w, "Open")
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Starts the tool as 004 starts it, on the job lines in SUB02.DAT (KanriNo, drawing 0, plan file, folder, "", mode):
+    ''' Activated takes the job and the answer meets its dialogs; then, with blnOK, 決定 (cmdOK) as the user ends.
+    ''' Returns SUB02.DAT's lines afterwards.
+    ''' </summary>
+    Private Shared Function RunJob(ByVal strRoot As String, ByVal strJob() As String, ByVal answerOf As Func(Of Form, Boolean), ByVal blnOK As Boolean) As String()
+        Dim strSub02 As String = Path.Combine(strRoot, "User", "SUB02.DAT")
+        File.WriteAllLines(strSub02, strJob)
+        OnUi(Sub()
+                 PointIni(Global.CaltaLia.basFanPlanning.gIni, strRoot)
+                 Dim f As Global.CaltaLia.frmImage2JPG = Global.CaltaLia.My.MyProject.Forms.frmImage2JPG
+                 Dim tmr As Timer = Answer(f, answerOf)
+                 Try
+                     f.Show()
+                     Assert.True(PumpUntil(Function() CStr(f.Tag) = "", 90), "the job was not taken")
+                     If blnOK Then Click(f, "cmdOK_Click", f.cmdOK)
+                 Finally
+                     tmr.Dispose()
+                     f.Dispose()
+                 End Try
+             End Sub)
+        Return File.ReadAllLines(strSub02).Select(Function(s) s.Trim()).ToArray()
+    End Function
+
+    ''' <summary>A new job as 004 writes it for drawing 0 of K0012 (its folder made).</summary>
+    Private Shared Function NewJob(ByVal strRoot As String) As String()
+        Dim strDir As String = Path.Combine(strRoot, "Work", "K0012")
+        Directory.CreateDirectory(strDir)
+        Return {"K0012", "0", "図面1.jpg", strDir, "", "New"}
+    End Function
+
+    ''' <summary>How many pixels of the JPEG are dark (drawn lines on white).</summary>
+    Private Shared Function DarkPixels(ByVal strFile As String) As Integer
+        Dim intDark As Integer = 0
+        Using bmp As New Bitmap(New MemoryStream(File.ReadAllBytes(strFile)))
+            For y As Integer = 0 To bmp.Height - 1 Step 2
+                For x As Integer = 0 To bmp.Width - 1 Step 2
+                    If bmp.GetPixel(x, y).R < 100 Then intDark += 1
+                Next
+            Next
+        End Using
+        Return intDark
+    End Function
+
+    ''' <summary>
+    ''' 012-7: DXF mode (5th option), a DXF of four LINEs picked, DXF変換モード confirmed: the lines are drawn black on a white
+    ''' page and 決定 writes &lt;body&gt;_DXF1.JPG and the reply naming it.
+    ''' </summary>
+    <Fact>
+    Public Sub DxfImport_DrawsTheLinesAndReplies()
+        Dim strRoot As String = MakeRunFolder()
+        Dim strDxf As String = Path.Combine(strRoot, "plan.dxf")
+        Dim lst As New List(Of String) From {"0", "SECTION", "2", "ENTITIES"}
+        For Each a As Integer() In New Integer()() {New Integer() {0, 0, 1000, 0}, New Integer() {1000, 0, 1000, 600}, New Integer() {1000, 600, 0, 600}, New Integer() {0, 600, 0, 0}}
+            lst.AddRange({"0", "LINE", "8", "0", "10", CStr(a(0)), "20", CStr(a(1)), "11", CStr(a(2)), "21", CStr(a(3))})
+        Next
+        lst.AddRange({"0", "ENDSEC", "0", "EOF"})
+        File.WriteAllLines(strDxf, lst)
+        Dim blnDxfDialog As Boolean
+        Dim strReply() As String = RunJob(strRoot, NewJob(strRoot),
+            Function(w)
+                If TypeOf w Is Global.CaltaLia.frmModeDialog Then
+                    DirectCast(w, Global.CaltaLia.frmModeDialog).optMode_4.Checked = True
+                    Press(w, DirectCast(w, Global.CaltaLia.frmModeDialog).OKButton)
+                    Return True
+                ElseIf TypeOf w Is Global.CaltaLia.frmDXF Then
+                    blnDxfDialog = True
+                    Press(w, DirectCast(w, Global.CaltaLia.frmDXF).OKButton)
+                    Return True
+                End If
+                Return PickFile(w, strDxf)
+            End Function, True)
+        Assert.True(blnDxfDialog, "DXF変換モード was not asked")
+        Assert.Equal("plan_DXF1.JPG", strReply(4))
+        Dim strOut As String = Path.Combine(strRoot, "Work", "K0012", "plan_DXF1.JPG")
+        Assert.True(File.Exists(strOut), "no JPG written")
+        Assert.True(DarkPixels(strOut) > 100, "the DXF lines were not drawn")
+    End Sub
+
+    ''' <summary>
+    ''' 012-6: TWAIN mode (4th option) with no scanner: the tool says no TWAIN device is ready and keeps no image, so 決定
+    ''' refuses (画像が読みこまれていません) and writes no reply.
+    ''' </summary>
+    <Fact>
+    Public Sub Twain_NoDeviceSaysSoAndKeepsNoImage()
+        Dim strRoot As String = MakeRunFolder()
+        Dim lstSeen As New List(Of String)
+        Dim strReply() As String = RunJob(strRoot, NewJob(strRoot),
+            Function(w)
+                If TypeOf w Is Global.CaltaLia.frmModeDialog Then
+                    DirectCast(w, Global.CaltaLia.frmModeDialog).optMode_3.Checked = True
+                    Press(w, DirectCast(w, Global.CaltaLia.frmModeDialog).OKButton)
+                    Return True
+                ElseIf MsgText(w) IsNot Nothing Then
+                    lstSeen.Add(MsgText(w))
+                    Press(w, "OK")
+                    Return True
+                End If
+                Return False
+            End Function, True)
+        Assert.Equal({"TWAIN ﾃﾞﾊﾞｲｽが準備されていません。", "画像が読みこまれていません。"}, lstSeen.ToArray())
+        Assert.Equal("", strReply(4))
+    End Sub
+
+    ''' <summary>012-5: 画面指定 (3rd option) opens the window list; cancelling it goes back to the choice of the import method.</summary>
+    <Fact>
+    Public Sub WindowList_CancelGoesBackToTheModeChoice()
+        Dim strRoot As String = MakeRunFolder()
+        Dim lstSeen As New List(Of String)
+        RunJob(strRoot, NewJob(strRoot),
+            Function(w)
+                If TypeOf w Is Global.CaltaLia.frmModeDialog Then
+                    Dim dlg As Global.CaltaLia.frmModeDialog = DirectCast(w, Global.CaltaLia.frmModeDialog)
+                    lstSeen.Add(w.GetType().Name)
+                    If lstSeen.Count = 1 Then
+                        dlg.optMode_2.Checked = True
+                        Press(w, dlg.OKButton)
+                    Else
+                        Press(w, dlg.CancelButton_Renamed)
+                    End If
+                    Return True
+                ElseIf TypeOf w Is Global.CaltaLia.frmScrrenList Then
+                    lstSeen.Add(w.GetType().Name)
+                    Press(w, DirectCast(w, Global.CaltaLia.frmScrrenList).cmdCancel)
+                    Return True
+                End If
+                Return False
+            End Function, False)
+        Assert.Equal({"frmModeDialog", "frmScrrenList", "frmModeDialog"}, lstSeen.ToArray())
+    End Sub
+
+    ''' <summary>
+    ''' 012-8/012-9: 図面の合成 (6th option): in 合成図面読込 OK with drawing 2 missing is refused (合成用図面２…); with both
+    ''' drawings (400×300 and 200×100), equal scales and side by side, 合成完了 merges them into one CMP*.jpg that is loaded
+    ''' (and deleted) and 決定 hands it back as &lt;CMP…&gt;1.JPG.
+    ''' </summary>
+    <Fact>
+    Public Sub Compose_MissingDrawingRefusedThenBothMerged()
+        Dim strRoot As String = MakeRunFolder()
+        Dim strImage1 As String = MakeImage(strRoot)
+        Dim strImage2 As String = Path.Combine(strRoot, "other.png")
+        Using bmp As New Bitmap(200, 100)
+            Using g As Graphics = Graphics.FromImage(bmp)
+                g.Clear(Color.Black)
+            End Using
+            bmp.Save(strImage2, Imaging.ImageFormat.Png)
+        End Using
+        Dim intStep As Integer = 0
+        Dim lstSeen As New List(Of String)
+        Dim strReply() As String = RunJob(strRoot, NewJob(strRoot),
+            Function(w)
+                If TypeOf w Is Global.CaltaLia.frmModeDialog Then
+                    DirectCast(w, Global.CaltaLia.frmModeDialog).optMode_5.Checked = True
+                    Press(w, DirectCast(w, Global.CaltaLia.frmModeDialog).OKButton)
+                ElseIf TypeOf w Is Global.CaltaLia.DiaSelect Then
+                    Dim dlg As Global.CaltaLia.DiaSelect = DirectCast(w, Global.CaltaLia.DiaSelect)
+                    intStep += 1
+                    Select Case intStep
+                        Case 1 : Press(w, dlg.cmdFileOpen_0)
+                        Case 2 : Press(w, dlg.OK_Button)
+                        Case 3 : Press(w, dlg.cmdFileOpen_1)
+                        Case Else
+                            dlg.optRatio_0.Checked = True
+                            dlg.optLocate_0.Checked = True
+                            Press(w, dlg.OK_Button)
+                    End Select
+                ElseIf TypeOf w Is Global.CaltaLia.frmComp Then
+                    If intStep < 4 Then Return False
+                    Press(w, DirectCast(w, Global.CaltaLia.frmComp).cmdFinish)
+                ElseIf MsgText(w) IsNot Nothing Then
+                    lstSeen.Add(MsgText(w).Split(ChrW(10))(0).Trim())
+                    Press(w, "OK", "Yes")
+                Else
+                    Return PickFile(w, If(intStep = 1, strImage1, strImage2))
+                End If
+                Return True
+            End Function, True)
+        Assert.Equal({"合成用図面２が正常に読み込まれていません｡", "以下の条件で 図面を合成します｡"}, lstSeen.ToArray())
+        Assert.Matches("^CMP\d{12}1\.JPG$", strReply(4))
+        Assert.Empty(Directory.GetFiles(Path.Combine(strRoot, "Work"), "CMP*.jpg"))
+        Using img As Image = Image.FromStream(New MemoryStream(File.ReadAllBytes(Path.Combine(strRoot, "Work", "K0012", strReply(4)))))
+            Assert.True(img.Width >= 600 AndAlso img.Height >= 300, "not both drawings side by side: " & img.Width & "x" & img.Height)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 012-10: the revision job ("Rev" with the plan's 8 scale values, as 004 writes it): 画像ファイル in the Rev mode dialog,
+    ''' the new drawing picked and kept in 差替え図面の編集 (saved as other_REV.JPG), its scale refused while blank and then
+    ''' given, 位置決定: 決定 writes other_REV1.JPG and the 23-line reply (the 8 values echoed, then the new drawing's).
+    ''' </summary>
+    <Fact>
+    Public Sub Revision_ReplacesTheDrawingAndReplies23Lines()
+        Dim strRoot As String = MakeRunFolder()
+        Dim strDir As String = Path.Combine(strRoot, "Work", "K0012")
+        Directory.CreateDirectory(strDir)
+        File.Copy(MakeImage(strRoot), Path.Combine(strDir, "図面1.png"))
+        Dim strImage2 As String = Path.Combine(strRoot, "other.png")
+        Using bmp As New Bitmap(200, 100)
+            Using g As Graphics = Graphics.FromImage(bmp)
+                g.Clear(Color.White)
+            End Using
+            bmp.Save(strImage2, Imaging.ImageFormat.Png)
+        End Using
+        Dim strValues() As String = {"0.5", "10", "20", "400", "300", "200", "150", "1"}
+        Dim intBeem As Integer = 0
+        Dim lstSeen As New List(Of String)
+        Dim strReply() As String = RunJob(strRoot, {"K0012", "0", "図面1.png", strDir, "", "Rev"}.Concat(strValues).ToArray(),
+            Function(w)
+                If TypeOf w Is Global.CaltaLia.frmModeDialogRev Then
+                    DirectCast(w, Global.CaltaLia.frmModeDialogRev).optMode_0.Checked = True
+                    Press(w, DirectCast(w, Global.CaltaLia.frmModeDialogRev).OKButton)
+                ElseIf TypeOf w Is Global.CaltaLia.frmImage2Rev Then
+                    Dim dlg As Global.CaltaLia.frmImage2Rev = DirectCast(w, Global.CaltaLia.frmImage2Rev)
+                    If dlg.leadMain.Bitmap = 0 Then Return False
+                    Press(w, dlg.cmdOK)
+                ElseIf TypeOf w Is Global.CaltaLia.DiaBeemRev Then
+                    Dim dlg As Global.CaltaLia.DiaBeemRev = DirectCast(w, Global.CaltaLia.DiaBeemRev)
+                    intBeem += 1
+                    If intBeem = 1 Then
+                        dlg.txtScaleFactor_1.Text = ""
+                        Press(w, dlg.OK_Button)
+                    Else
+                        ' The new drawing's area: a rubber band on its tab, then its real width and scale.
+                        dlg.TabControl.SelectedIndex = 1
+                        w.BeginInvoke(New Action(Sub()
+                                                     For Each a As Object() In {New Object() {"OnMouseDown", 10}, New Object() {"OnMouseMove", 60}, New Object() {"OnMouseMove", 110}, New Object() {"OnMouseUp", 110}}
+                                                         dlg.leadMain_1.GetType().GetMethod(CStr(a(0)), Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic, Nothing, {GetType(MouseEventArgs)}, Nothing).Invoke(dlg.leadMain_1, New Object() {New MouseEventArgs(MouseButtons.Left, 1, CInt(a(1)), CInt(a(1)) \ 2, 0)})
+                                                     Next
+                                                     dlg.txtRealWidth_1.Text = "1000"
+                                                     dlg.txtScaleFactor_1.Text = "0.5"
+                                                     dlg.OK_Button.PerformClick()
+                                                 End Sub))
+                    End If
+                ElseIf TypeOf w Is Global.CaltaLia.frmCompRev Then
+                    If intBeem < 2 Then Return False
+                    Press(w, DirectCast(w, Global.CaltaLia.frmCompRev).cmdFinish)
+                ElseIf MsgText(w) IsNot Nothing Then
+                    lstSeen.Add(MsgText(w))
+                    Press(w, "OK")
+                Else
+                    Return PickFile(w, strImage2)
+                End If
+                Return True
+            End Function, True)
+        Assert.Equal({"差替え図面の縮尺が設定されていません。"}, lstSeen.ToArray())
+        Assert.Equal(23, strReply.Length)
+        Assert.Equal({"other_REV1.JPG", "Rev"}, strReply.Skip(4).Take(2).ToArray())
+        Assert.Equal(strValues, strReply.Skip(6).Take(8).ToArray())
+        Assert.Equal("0.5", strReply(14))
+        Assert.True(CInt(strReply(17)) > 0, "the new drawing's area was not handed back: " & strReply(17))
+        Assert.Equal("1000", strReply(19))
+        Assert.True(File.Exists(Path.Combine(strDir, "other_REV1.JPG")), "no JPG written")
+    End Sub
+
 End Class

@@ -767,4 +767,67 @@ Public Class Part021Tests
         Assert.Equal("20|1|0", Sqlite(Path.Combine(strRoot, "User", "SpecDB.mdb"), "SELECT group_concat(GroupNo || '|' || (Mitu_Sw <> 0)) FROM tbl_SpecSet WHERE Field_Name='Weight'") & "|" &
                                Sqlite(Path.Combine(strRoot, "User", "SpecDB.mdb"), "SELECT (Mitu_Sw <> 0) FROM tbl_SpecSet WHERE Field_Name='Size_W'"))
     End Sub
+    ''' <summary>
+    ''' 021-24/25: P0001 exported with the password abc123: no entry of the archive reads without it; imported as
+    ''' P0009 with a wrong password it is refused (パスワードが違います) and nothing unpacked, with abc123 it is unpacked.
+    ''' </summary>
+    <Fact>
+    Public Sub DataExport_PasswordGuardsTheArchive()
+        Dim strRoot As String = MakeRunFolder()
+        StandInRulesTests.MakeProject(strRoot, "Data", "P0001", "出力件名")
+        Sqlite(Path.Combine(strRoot, "Data", "EKenmeiDB.mdb"), "INSERT INTO tblKenmei (KanriNo, Kenmei, EditDate) VALUES ('P0001','出力件名','2025/01/01');")
+        Directory.CreateDirectory(Path.Combine(strRoot, "Out"))
+        RunDialog(strRoot, True, 8, Sub(f)
+                                        Dim dlg As VallaFen.frmDataCopy = DirectCast(f, VallaFen.frmDataCopy)
+                                        PumpUntil(Function() dlg.flexBukken.Rows.Count > 1, 10)
+                                        Dim r As Integer = Enumerable.Range(1, dlg.flexBukken.Rows.Count - 1).First(Function(i) Enumerable.Range(0, dlg.flexBukken.Cols.Count).Any(Function(c) Trim(CStr(dlg.flexBukken.Item(i, c) & "")) = "P0001"))
+                                        dlg.flexBukken.Item(r, 1) = True
+                                        dlg.txtPWD.Text = "abc123"
+                                        Dim tmr As Timer = PickFolder(Path.Combine(strRoot, "Out"))
+                                        dlg.cmdStart.PerformClick()
+                                        tmr.Dispose()
+                                        dlg.Close()
+                                    End Sub)
+        Dim strFile As String = Path.Combine(strRoot, "Out", "P0009.VDS3")
+        File.Copy(Path.Combine(strRoot, "Out", "P0001.VDS3"), strFile)
+        Using z As New IO.Compression.ZipArchive(File.OpenRead(strFile))
+            Assert.NotEmpty(z.Entries)
+            For Each en As IO.Compression.ZipArchiveEntry In z.Entries
+                Assert.ThrowsAny(Of Exception)(Sub()
+                                                   Using s As Stream = en.Open()
+                                                       s.CopyTo(Stream.Null)
+                                                   End Using
+                                               End Sub)
+            Next
+        End Using
+        Dim quePwd As New Queue(Of String)({"zzz999", "abc123"})
+        Dim blnUnpackedEarly As Boolean
+        Dim lstSeen As List(Of String) = RunDialog(strRoot, True, 8, Sub(f)
+                                                                         Dim dlg As VallaFen.frmDataCopy = DirectCast(f, VallaFen.frmDataCopy)
+                                                                         Dim tmr As New Timer With {.Interval = 300}
+                                                                         AddHandler tmr.Tick, Sub()
+                                                                                                  For Each w As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                                                                                                      If w Is dlg OrElse Not w.Visible Then Continue For
+                                                                                                      Dim cbo As ComboBox = FindAllIn(w).OfType(Of ComboBox)().FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+                                                                                                      Dim btns As List(Of Button) = FindAllIn(w).OfType(Of Button)().ToList()
+                                                                                                      If cbo IsNot Nothing AndAlso btns.Any(Function(b) b.Text.Replace("&", "") = "Open") Then
+                                                                                                          cbo.Text = strFile
+                                                                                                          btns.First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
+                                                                                                      ElseIf w.Text = "パスワード入力" AndAlso quePwd.Count > 0 Then
+                                                                                                          FindAllIn(w).OfType(Of TextBox)().First().Text = quePwd.Dequeue()
+                                                                                                          btns.First(Function(b) b.Text.Replace("&", "") = "OK").PerformClick()
+                                                                                                      End If
+                                                                                                  Next
+                                                                                              End Sub
+                                                                         tmr.Start()
+                                                                         dlg.optSyori_1.Checked = True
+                                                                         blnUnpackedEarly = File.Exists(Path.Combine(strRoot, "Data", "P0009", "EFanPlan.mdb"))
+                                                                         dlg.optSyori_1.Checked = True
+                                                                         tmr.Dispose()
+                                                                         dlg.Close()
+                                                                     End Sub)
+        Assert.Contains(lstSeen, Function(s) s.Contains("パスワードが違います。"))
+        Assert.False(blnUnpackedEarly, "unpacked with a wrong password")
+        Assert.True(File.Exists(Path.Combine(strRoot, "Data", "P0009", "EFanPlan.mdb")), "not unpacked with the right password: " & String.Join(";", lstSeen))
+    End Sub
 End Class

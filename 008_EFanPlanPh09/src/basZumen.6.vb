@@ -309,6 +309,7 @@ Partial Module basZumen
             '階段の場合、線を選択しないように
             If objA.intType = 4 Then
                 intSWNo = intSWNo + 1
+                If intSWNo > .Count Then intSWNo = 1
                 objA = CType(.Item(intSWNo), Zukei)
             End If
             Do While True
@@ -316,6 +317,7 @@ Partial Module basZumen
                 If objA.lngGroopNo = 800 Or _
                    objA.lngGroopNo = 900 Or objA.lngGroopNo = 950 Then
                     intSWNo = intSWNo + 1
+                    If intSWNo > .Count Then intSWNo = 1
                     objA = CType(.Item(intSWNo), Zukei)
                 Else
                     Exit Do

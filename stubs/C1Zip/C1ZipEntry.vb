@@ -4,17 +4,17 @@ Namespace C1.C1Zip
 
     Public Class C1ZipEntry
         Friend ReadOnly Owner As C1ZipFile
-        ' Position in the central directory (the order System.IO.Compression lists the entries in too).
-        Friend ReadOnly Index As Integer
+        ' Position in the zip's central directory.
+        Friend ReadOnly Index As Long
         Friend ReadOnly Encrypted As Boolean
-        Friend ReadOnly Crc As UInteger
+        Friend ReadOnly Crc As Long
         Private ReadOnly mstrFileName As String
         Private ReadOnly mDate As DateTime
         Private ReadOnly mlngCompressed As Long
         Private ReadOnly mlngUncompressed As Long
 
-        Friend Sub New(ByVal owner As C1ZipFile, ByVal index As Integer, ByVal fileName As String, ByVal entryDate As DateTime,
-                       ByVal compressed As Long, ByVal uncompressed As Long, ByVal crc As UInteger, ByVal encrypted As Boolean)
+        Friend Sub New(ByVal owner As C1ZipFile, ByVal index As Long, ByVal fileName As String, ByVal entryDate As DateTime,
+                       ByVal compressed As Long, ByVal uncompressed As Long, ByVal crc As Long, ByVal encrypted As Boolean)
             Me.Owner = owner
             Me.Index = index
             mstrFileName = fileName
@@ -50,19 +50,18 @@ Namespace C1.C1Zip
             End Get
         End Property
 
-        ' True when the entry can be read as it is: it is not encrypted. (Encrypted entries are not read
-        ' by this stand-in; System.IO.Compression has no decryption.)
+        ' True when the entry can be read with the zip's Password as it is now: it is not encrypted, or it
+        ' decrypts to data with the right CRC-32.
         Public Function CheckPassword() As Boolean
-            Return Not Encrypted
+            Return Not Encrypted OrElse CheckCRC32()
         End Function
 
-        ' Reads the entry and compares its CRC-32 with the one stored in the zip. False when they differ,
-        ' when the data cannot be read, and for encrypted entries.
+        ' Reads the entry and compares its CRC-32 with the one stored in the zip. False when they differ
+        ' and when the data cannot be read (for an encrypted entry: with the zip's Password).
         Public Function CheckCRC32() As Boolean
-            If Encrypted Then Return False
             Try
                 Return Owner.ReadEntry(Me, Stream.Null) = Crc
-            Catch ex As Exception When TypeOf ex Is IOException OrElse TypeOf ex Is InvalidDataException
+            Catch ex As Exception When TypeOf ex Is IOException OrElse TypeOf ex Is InvalidDataException OrElse TypeOf ex Is ICSharpCode.SharpZipLib.SharpZipBaseException
                 Return False
             End Try
         End Function
