@@ -149,4 +149,40 @@ Public Class Part009Tests
              End Sub)
         Assert.Equal({1, 0, 1}, intCount)
     End Sub
+
+    ''' <summary>
+    ''' 009-2: choosing the 図面２ tab saves page 1 of the customer plan (its shapes as ZumenType 2, the edit flag) and loads
+    ''' drawing 2 (L_W.ZumenID 2, its own text shape); a tab past the last drawing falls back to the last one.
+    ''' </summary>
+    <Fact>
+    Public Sub Tab_SavesPageAndLoadsNextDrawing()
+        Dim strRoot As String = MakeCustomerProject()
+        Dim strDb As String = Path.Combine(strRoot, "Work", "K0008", "EFanPlan.mdb")
+        Sqlite(strDb, "INSERT INTO tblZumen (SeqNumber,FileName,ScaleFactor,ZumenName,Scale_S) VALUES (2,'plan1.bmp',1,'2階',100);" &
+                      "INSERT INTO tblZukei (ZumenID,ZumenType,ZukeiType,Strings,Value1,Value2,Value5,Value6,Value7,Value8,Value9,ColorCodeName) VALUES (2,2,'zktText','二階の文字',2000,2000,3000,500,5,0,1,'Black');")
+        Dim strText As String = Nothing
+        Dim intZumen(1) As Integer
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh10.frmMain = ShowEditor(strRoot)
+                 Try
+                     Part008Tests.AnswerEach(f, {Sub(w) Part008Tests.PressButton(w, "キャンセル")}, Sub()
+                                                                                                       f.TabControl.SelectedIndex = 1
+                                                                                                       PumpUntil(Function() Global.EFanPlanPh10.basFanPlanning.L_W.ZumenID = 2 AndAlso CountShapes(Global.EFanPlanPh10.Zukei.ZukeiType.zktText) > 0, 30)
+                                                                                                   End Sub)
+                     intZumen(0) = Global.EFanPlanPh10.basFanPlanning.L_W.ZumenID
+                     For Each z As Global.EFanPlanPh10.Zukei In Global.EFanPlanPh10.basZumen.mcolZukeis
+                         If z.intType = Global.EFanPlanPh10.Zukei.ZukeiType.zktText Then strText &= z.strStrings
+                     Next
+                     f.TabControl.SelectedIndex = 3
+                     PumpUntil(Function() False, 1)
+                     intZumen(1) = f.TabControl.SelectedIndex
+                 Finally
+                     CloseEditor(f)
+                 End Try
+             End Sub)
+        Assert.Equal({2, 1}, intZumen)
+        Assert.Contains("二階の文字", strText)
+        Assert.Equal("1", Sqlite(strDb, "SELECT mcintPhaseEdit2 FROM tblPhase;"))
+        Assert.Equal("1", Sqlite(strDb, "SELECT COUNT(*) FROM tblZukei WHERE ZumenID=1 AND ZumenType=2 AND ZukeiType='zktBackground';"))
+    End Sub
 End Class

@@ -1919,7 +1919,7 @@ Partial Class frmMain
 		'
 		'flexRoom
 		'
-		Me.flexRoom.ColumnInfo = "10,1,0,0,0,80,Columns:"
+		Me.flexRoom.ColumnInfo = "31,1,0,0,0,80,Columns:"
 		Me.flexRoom.Font = New System.Drawing.Font("MS UI Gothic", 9!, System.Drawing.FontStyle.Bold)
 		Me.flexRoom.Location = New System.Drawing.Point(198, 178)
 		Me.flexRoom.Name = "flexRoom"
