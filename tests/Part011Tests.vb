@@ -10,7 +10,7 @@ Public Class Part011Tests
     ''' A run folder with a project of two rooms with one fan each (plan 1), the master remarks file, the Msta
     ''' template KankiMituE.xls(x) holding the cover, route, local judgement and plan sheets, and SUB01.DAT as given.
     ''' </summary>
-    Private Shared Function MakeRun(ByVal strSub01 As String) As String
+    Private Shared Function MakeRun(ByVal strSub01 As String, ByVal ParamArray strMoreSheets() As String) As String
         Dim strRoot As String = MakeRunFolderWithExes()
         Dim strDb As String = StandInRulesTests.MakeProject(strRoot, "Work", mcstrKanriNo, "換気テスト邸")
         Sqlite(strDb, "ATTACH '" & Path.Combine(strRoot, "Msta", "MethodDB.mdb") & "' AS m; CREATE TABLE tblMath_Method AS SELECT * FROM m.tblMath_Method;" &
@@ -28,7 +28,7 @@ Public Class Part011Tests
             Dim app As New ExcelStandIn.XlApplication()
             Dim book As ExcelStandIn.XlWorkbook = app.Workbooks.Add()
             book.WorkSheets(1).Name = "B換気計算書"
-            For Each strName As String In {"B排気1", "B（局所）計算判定一覧", "Bプラン図"}
+            For Each strName As String In {"B排気1", "B（局所）計算判定一覧", "Bプラン図"}.Concat(strMoreSheets)
                 book.WorkSheets(1).Copy(After:=book.WorkSheets(book.WorkSheets.Count))
                 book.WorkSheets(book.WorkSheets.Count).Name = strName
             Next
@@ -118,7 +118,8 @@ Public Class Part011Tests
         Dim strRoot As String = MakeRun(Sub01("0", "80"))
         Sqlite(Path.Combine(strRoot, "Work", mcstrKanriNo, "EFanPlan.mdb"),
                "UPDATE tblPlan SET PlanNo=80; INSERT INTO tblHinbanK (GroopNo,Hinban,KikiType,PlanNo) VALUES (1,'ZZ-999',2,80);" &
-               "INSERT INTO tblHinbanD (BuzaiID,HontID,Hinban,KikiType,ZumenID,RAQ1,SAQ1) VALUES (1,1,'ZZ-999',2,1,100,0);")
+               "INSERT INTO tblHinbanD (BuzaiID,HontID,Hinban,KikiType,ZumenID,RAQ1,SAQ1) VALUES (1,1,'ZZ-999',2,1,100,0);" &
+               "INSERT INTO tblKankiSitei (Prt_2_1st,Prt_2_2nd,Prt_2_3rd,Prt_2_PQ24h) VALUES (1,1,1,1);")
         Using p As Process = StartExe(strRoot, "EFanPlanSub01.exe")
             Try
                 Assert.True(EnterUntilExit(p), "the program did not end")
@@ -160,16 +161,20 @@ Public Class Part011Tests
     End Sub
 
     ''' <summary>
-    ''' 011-4: plan 80 with a duct fan that has an exhaust P-Q curve in the master: the route pass computes its exhaust side
-    ''' (cmdRA) and writes one route sheet "PF100排気1" from B排気1 headed ■排気用計算シート; the airflows agree, so the book
-    ''' is kept in Doc and the reply is -9.
+    ''' 011-4: plan 80 with a shared (共用) duct fan that has an exhaust P-Q curve in the master and the 24h P-Q print chosen
+    ''' (tblKankiSitei Prt_2_PQ24h 1): the route pass computes its exhaust side (cmdRA) and writes one route sheet "PF100排気1"
+    ''' from B排気1 headed ■排気用計算シート; the airflows agree, so the book is kept in Doc and the reply is -9. With the 24h
+    ''' P-Q print off, the fan's 区分 column (PQ_DanDo, filled by ReadHontaiData) skips it: no route sheet.
     ''' </summary>
-    <Fact>
-    Public Sub Plan80_WritesRouteSheetPerFan()
+    <Theory>
+    <InlineData(1, "換気計算書,PF100排気1|■排気用計算シート  PF100")>
+    <InlineData(0, "換気計算書|")>
+    Public Sub Plan80_WritesRouteSheetPerFan(ByVal intPQ24h As Integer, ByVal strExpected As String)
         Dim strRoot As String = MakeRun(Sub01("0", "80"))
         Sqlite(Path.Combine(strRoot, "Work", mcstrKanriNo, "EFanPlan.mdb"),
                "UPDATE tblPlan SET PlanNo=80; INSERT INTO tblHinbanK (GroopNo,Hinban,KikiType,PlanNo) VALUES (1,'PF100',2,80);" &
-               "INSERT INTO tblHinbanD (BuzaiID,HontID,Hinban,KikiType,ZumenID,RAQ1,SAQ1,RASelectNotch) VALUES (1,1,'PF100',2,1,100,0,1);")
+               "INSERT INTO tblHinbanD (BuzaiID,HontID,Hinban,KikiType,ZumenID,RAQ1,SAQ1,RASelectNotch) VALUES (1,1,'PF100',2,1,100,0,1);" &
+               "INSERT INTO tblKankiSitei (Prt_2_1st,Prt_2_2nd,Prt_2_3rd,Prt_2_PQ24h) VALUES (1,1,1," & intPQ24h & ");")
         Sqlite(Path.Combine(strRoot, "Msta", "MstHinE.mdb"),
                "INSERT INTO MstHin0New (Hinban,MainPN,MainPN_D,KikiFlg_N,Hinmei) VALUES ('PF100','PF100','PF100',5,'パイプファン');" &
                "INSERT INTO tbl_fan_pq (PN,SAEA,Hz,notch,grille,QPa,data) VALUES ('PF100','EA',0,1,0,'0,150',1),('PF100','EA',0,1,0,'200,0',2);")
@@ -189,9 +194,73 @@ Public Class Part011Tests
         For i As Integer = 1 To book.WorkSheets.Count
             strNames.Add(CStr(book.WorkSheets(i).Name))
         Next
-        Dim strRead As String = String.Join(",", strNames) & "|" & CStr(book.WorkSheets("PF100排気1").Cells(2, 2).Value)
+        Dim strRead As String = String.Join(",", strNames) & "|" & If(strNames.Contains("PF100排気1"), CStr(book.WorkSheets("PF100排気1").Cells(2, 2).Value), "")
         book.Close()
-        Assert.Equal("換気計算書,PF100排気1|■排気用計算シート  PF100", strRead)
+        Assert.Equal(strExpected, strRead)
+    End Sub
+
+    ''' <summary>
+    ''' 011-5: plan 1 with the 24h P-Q print chosen and a room fan without duct whose kind has an equivalent length in
+    ''' MstHinS18 (10 m) and an exhaust P-Q curve (tbl_fan_pq): PrintPQPipe writes the sheet "(1)1F-居間(相当長)" from
+    ''' BP排気S: title with the length, the fan's airflow 50, velocity 1.88 m/s in the 100φ pipe, 10 m and its loss 3.75 Pa;
+    ''' the curve is saved as PQImage.jpg, placed and deleted.
+    ''' </summary>
+    <Fact>
+    Public Sub Plan1_EquivalentLengthPqSheet()
+        Dim strRoot As String = MakeRun(Sub01("0", "1"), "BP排気", "BP排気S")
+        Sqlite(Path.Combine(strRoot, "Work", mcstrKanriNo, "EFanPlan.mdb"),
+               "UPDATE tblHinban SET KikiFlg=0, SelectNotch=1; INSERT INTO tblKankiSitei (Prt_2_1st,Prt_2_2nd,Prt_2_3rd,Prt_2_PQ24h) VALUES (1,1,1,1);")
+        Sqlite(Path.Combine(strRoot, "Msta", "MstHinE.mdb"),
+               "UPDATE tbl_Hontai SET notchtype='1' WHERE MainPN IN ('VF-100A','VF-150B'); INSERT INTO tbl_notch (id,a1) VALUES (1,'強');" &
+               "INSERT INTO MstHinS18 (KikiFlg_N,EquivalentLength) VALUES (1,10);" &
+               "INSERT INTO tbl_fan_pq (PN,SAEA,Hz,notch,grille,QPa,data) VALUES ('VF-100A','EA',0,1,0,'0,150',1),('VF-100A','EA',0,1,0,'200,0',2),('VF-150B','EA',0,1,0,'0,180',1),('VF-150B','EA',0,1,0,'250,0',2);")
+        Using p As Process = StartExe(strRoot, "EFanPlanSub01.exe")
+            Try
+                Assert.True(EnterUntilExit(p), "the program did not end")
+            Finally
+                If Not p.HasExited Then p.Kill()
+            End Try
+        End Using
+        Assert.Equal("-9", File.ReadAllText(Path.Combine(strRoot, "User", "SUB01.DAT")).Trim())
+        Assert.False(File.Exists(Path.Combine(strRoot, "Work", "PQImage.jpg")), "the curve picture was left")
+        Dim app As New ExcelStandIn.XlApplication()
+        Dim book As ExcelStandIn.XlWorkbook = app.Workbooks.Open(Directory.GetFiles(Path.Combine(strRoot, "Work", mcstrKanriNo, "Doc"), mcstrKanriNo & "換気計算.*")(0))
+        Dim sh As Object = book.WorkSheets("(1)1F-居間(相当長)")
+        Dim strRead As String = CStr(sh.Cells(2, 2).Value) & "|" & CStr(sh.Cells(14, 7).Value) & "," & CStr(sh.Cells(16, 7).Value) & "," & CStr(sh.Cells(17, 7).Value) & "," & CStr(sh.Cells(19, 7).Value)
+        book.Close()
+        Assert.Equal("■排気用計算シート　  VF-100A　　10m相当長|50.00,1.88,10.0,3.75", strRead)
+    End Sub
+
+    ''' <summary>
+    ''' 011-5/011-6 branch ducts: plan 1 with the 24h P-Q print chosen and the living-room fan on ducts (DuctSw2 1) with its
+    ''' branch-duct row in tblDuctPipeMulti (one grille, A0 3 m to 居間): PrintPQPipeMulti fills the hidden
+    ''' frmHinPQDuctMulti from that row and writes the sheet "(1)1F-居間" headed with the fan: one room terminal, the room
+    ''' 居間 and the 100φ duct.
+    ''' </summary>
+    <Fact>
+    Public Sub Plan1_BranchDuctPqSheet()
+        Dim strRoot As String = MakeRun(Sub01("0", "1"), "BP排気", "BP排気S")
+        Sqlite(Path.Combine(strRoot, "Work", mcstrKanriNo, "EFanPlan.mdb"),
+               "UPDATE tblHinban SET KikiFlg=0, SelectNotch=1, DuctSw2=1 WHERE RoomID=1; DELETE FROM tblHinban WHERE RoomID=2;" &
+               "INSERT INTO tblKankiSitei (Prt_2_1st,Prt_2_2nd,Prt_2_3rd,Prt_2_PQ24h) VALUES (1,1,1,1);" &
+               "INSERT INTO tblDuctPipeMulti (RoomID,RoomIDSub,KikiType,LH,Hinban,EffectQ,GrilleCnt,Syu_0,Dlen_0,Mas_0,P1_0,Dpos_0,RoomName_0,HinbanA1,DuctCode_0,Effect,Q0) VALUES (1,1,0,'1','VF-100A',50,1,'A0',3,0.02,0.22,2,'居間','GR-100W','A0',50,50);")
+        Sqlite(Path.Combine(strRoot, "Msta", "MstHinE.mdb"),
+               "UPDATE tbl_Hontai SET notchtype='1', RA_Max=1, RA1_SizeP=100 WHERE MainPN='VF-100A'; INSERT INTO tbl_notch (id,a1) VALUES (1,'強');" &
+               "INSERT INTO tbl_fan_pq (PN,SAEA,Hz,notch,grille,QPa,data) VALUES ('VF-100A','EA',0,1,0,'0,150',1),('VF-100A','EA',0,1,0,'200,0',2);")
+        Using p As Process = StartExe(strRoot, "EFanPlanSub01.exe")
+            Try
+                Assert.True(EnterUntilExit(p), "the program did not end")
+            Finally
+                If Not p.HasExited Then p.Kill()
+            End Try
+        End Using
+        Assert.Equal("-9", File.ReadAllText(Path.Combine(strRoot, "User", "SUB01.DAT")).Trim())
+        Dim app As New ExcelStandIn.XlApplication()
+        Dim book As ExcelStandIn.XlWorkbook = app.Workbooks.Open(Directory.GetFiles(Path.Combine(strRoot, "Work", mcstrKanriNo, "Doc"), mcstrKanriNo & "換気計算.*")(0))
+        Dim sh As Object = book.WorkSheets("(1)1F-居間")
+        Dim strRead As String = CStr(sh.Cells(1, 2).Value) & "|" & CStr(sh.Cells(5, 5).Value) & "," & CStr(sh.Cells(10, 6).Value) & "," & CStr(sh.Cells(12, 6).Value)
+        book.Close()
+        Assert.Equal("■給気用計算シート  VF-100A + |1,居間,0.10", strRead)
     End Sub
 
     ''' <summary>

@@ -35,7 +35,7 @@ Public Class Part016Tests
 
     ''' <summary>Starts the program as ExeStart does and waits for it to end by itself.</summary>
     Private Shared Sub RunToEnd(ByVal strRoot As String)
-        Using p As Process = StartExe(strRoot, "EFanPlanSub06.exe")
+        Using p As Process = If(Directory.Exists(Path.Combine(strRoot, "cups")), StartPrinting(strRoot, "EFanPlanSub06.exe"), StartExe(strRoot, "EFanPlanSub06.exe"))
             Try
                 Assert.True(p.WaitForExit(90000), "the program did not end")
             Finally
@@ -207,6 +207,106 @@ Public Class Part016Tests
         End Using
         Assert.True(blnDuring, "no work book while previewing")
         Assert.False(File.Exists(strWork), "the work book was not deleted")
+        Assert.False(File.Exists(Path.Combine(strRoot, "Work", mcstrKanriNo, "Doc", mcstrKanriNo & "見積書.XLSX")))
+    End Sub
+    ''' <summary>
+    ''' 016-4: a packaged air conditioner of the master (PA-56R, KikiFlg_N in the PAC range) in a third room goes onto its
+    ''' own sheet 空調機器明細 (floor, part, name, count, amount, total), not among the ventilation items; for it the
+    ''' output-spec switches are read from the user's SpecDB.mdb, copied from the master on first use.
+    ''' </summary>
+    <Fact>
+    Public Sub Mode2_AirConditionerOnItsOwnSheet()
+        Dim strRoot As String = MakeRun(String.Join(vbCrLf, {mcstrKanriNo, "2", "1", " ", " ", " "}) & vbCrLf)
+        Sqlite(Path.Combine(strRoot, "Work", mcstrKanriNo, "EFanPlan.mdb"), "INSERT INTO tblRoom (RoomID,FloorID,ZumenID,SeqNumber,FloorNew,RoomName,KikiType_0,KikiType_1) VALUES (3,1,1,3,'1F','食堂',1,0); " &
+               "INSERT INTO tblHinban (RoomID,RoomIDSub,KikiType,Hinban,HinName,Daisu,Tanka) VALUES (3,1,0,'PA-56R','パッケージエアコン 5.6kW',1,380000);")
+        RunToEnd(strRoot)
+        Dim app As New ExcelStandIn.XlApplication()
+        Dim book As ExcelStandIn.XlWorkbook = app.Workbooks.Open(Path.Combine(strRoot, "Work", mcstrKanriNo, "Doc", mcstrKanriNo & "見積書.XLSX"))
+        Dim pac As ExcelStandIn.XlWorksheet = book.WorkSheets("空調機器明細")
+        Dim strRead As String = String.Join(",", {pac.Cells(5, 1).Value, pac.Cells(5, 2).Value, pac.Cells(5, 3).Value, pac.Cells(5, 7).Value, pac.Cells(5, 9).Value, pac.Cells(7, 9).Value}.Select(Function(v) Trim(CStr(v))))
+        Dim strVent As String = String.Join(",", Enumerable.Range(5, 10).Select(Function(r) Trim(CStr(book.WorkSheets("換気送風設備機器明細").Cells(r, 2).Value))).Where(Function(x) x <> ""))
+        book.Close()
+        Assert.Equal("1F,PA-56R,パッケージエアコン 5.6kW,1,380,000,380,000", strRead)
+        Assert.Equal("VF-100A,GR-100W,VF-150B,DU-100", strVent)
+        Assert.True(File.Exists(Path.Combine(strRoot, "User", "SpecDB.mdb")), "the spec switches were not read from the user's SpecDB")
+    End Sub
+
+    ''' <summary>
+    ''' A print queue of the run folder's own cupsd (Debian cups-daemon) as the default printer: each job's PostScript is
+    ''' written unfiltered to cups\out\job.ps. Programs reach it through CUPS_SERVER (StartPrinting).
+    ''' </summary>
+    Friend Shared Function StartPrintQueue(ByVal strRoot As String) As Process
+        Dim strDir As String = Path.Combine(strRoot, "cups")
+        Assert.True(File.Exists("/usr/sbin/cupsd"), "cupsd (Debian cups-daemon) is not installed")
+        For Each strSub As String In {"ppd", "spool", "cache", "state", "log", "out", "bin/filter"}
+            Directory.CreateDirectory(Path.Combine(strDir, strSub))
+        Next
+        File.WriteAllText(Path.Combine(strDir, "bin/filter/passthru"), "#!/bin/sh" & vbLf & "exec cat ""${6:--}""" & vbLf)
+        Process.Start("chmod", "755 """ & Path.Combine(strDir, "bin/filter/passthru") & """").WaitForExit()
+        Process.Start("ln", "-s /usr/lib/cups/daemon """ & Path.Combine(strDir, "bin/daemon") & """").WaitForExit()
+        Process.Start("chmod", "777 """ & Path.Combine(strDir, "out") & """").WaitForExit()
+        File.WriteAllText(Path.Combine(strDir, "cups-files.conf"), String.Format("ServerRoot {0}{1}ServerBin {0}/bin{1}RequestRoot {0}/spool{1}CacheDir {0}/cache{1}StateDir {0}/state{1}TempDir {0}/spool{1}ErrorLog {0}/log/error_log{1}AccessLog {0}/log/access_log{1}PageLog {0}/log/page_log{1}FileDevice Yes{1}User lp{1}Group lp{1}", strDir, vbLf))
+        File.WriteAllText(Path.Combine(strDir, "cupsd.conf"), "Listen " & strDir & "/sock" & vbLf & "WebInterface No" & vbLf & "Browsing No" & vbLf & "<Location />" & vbLf & "Order allow,deny" & vbLf & "Allow all" & vbLf & "</Location>" & vbLf)
+        File.WriteAllText(Path.Combine(strDir, "printers.conf"), "<DefaultPrinter Test>" & vbLf & "DeviceURI file://" & strDir & "/out/job.ps" & vbLf & "State Idle" & vbLf & "Accepting Yes" & vbLf & "</DefaultPrinter>" & vbLf)
+        File.WriteAllText(Path.Combine(strDir, "ppd", "Test.ppd"), String.Join(vbLf, {"*PPD-Adobe: ""4.3""", "*FormatVersion: ""4.3""", "*FileVersion: ""1.0""", "*LanguageVersion: English",
+            "*LanguageEncoding: ISOLatin1", "*PCFileName: ""TEST.PPD""", "*Manufacturer: ""Test""", "*Product: ""(Test)""", "*ModelName: ""Test""", "*ShortNickName: ""Test""", "*NickName: ""Test""",
+            "*PSVersion: ""(3010.000) 0""", "*LanguageLevel: ""3""", "*ColorDevice: True", "*DefaultColorSpace: RGB", "*FileSystem: False", "*Throughput: ""1""", "*LandscapeOrientation: Plus90",
+            "*TTRasterizer: Type42", "*cupsFilter: ""application/postscript 0 passthru""", "*OpenUI *PageSize: PickOne", "*OrderDependency: 10 AnySetup *PageSize", "*DefaultPageSize: A4",
+            "*PageSize A4/A4: ""<</PageSize[595.44 841.68]>>setpagedevice""", "*PageSize A3/A3: ""<</PageSize[841.68 1190.88]>>setpagedevice""", "*CloseUI: *PageSize",
+            "*DefaultImageableArea: A4", "*ImageableArea A4/A4: ""0 0 595.44 841.68""", "*ImageableArea A3/A3: ""0 0 841.68 1190.88""",
+            "*DefaultPaperDimension: A4", "*PaperDimension A4/A4: ""595.44 841.68""", "*PaperDimension A3/A3: ""841.68 1190.88""", "*DefaultResolution: 300dpi", ""}))
+        Dim psi As New ProcessStartInfo("/usr/sbin/cupsd", "-f -c """ & strDir & "/cupsd.conf"" -s """ & strDir & "/cups-files.conf""")
+        psi.UseShellExecute = False
+        Dim p As Process = Process.Start(psi)
+        Assert.True(PumpUntil(Function() File.Exists(Path.Combine(strDir, "sock")), 20), "cupsd did not start")
+        Return p
+    End Function
+
+    ''' <summary>Starts a program of the run folder as StartExe does, printing to the run folder's queue.</summary>
+    Friend Shared Function StartPrinting(ByVal strRoot As String, ByVal strExe As String) As Process
+        Dim psi As New ProcessStartInfo("mono", """" & Path.Combine(strRoot, strExe) & """")
+        psi.UseShellExecute = False
+        psi.WorkingDirectory = strRoot
+        psi.EnvironmentVariables("MONO_IOMAP") = "all"
+        psi.EnvironmentVariables("MONO_WINFORMS_XIM_STYLE") = "disabled"
+        psi.EnvironmentVariables("CUPS_SERVER") = Path.Combine(strRoot, "cups", "sock")
+        Return Process.Start(psi)
+    End Function
+
+    ''' <summary>The printed job once the queue has written all of it: its page count and its text (ghostscript's txtwrite).</summary>
+    Friend Shared Function PrintedJob(ByVal strRoot As String) As String
+        Dim strJob As String = Path.Combine(strRoot, "cups", "out", "job.ps")
+        Assert.True(PumpUntil(Function() File.Exists(strJob) AndAlso File.ReadAllText(strJob).Contains("%%EOF"), 30), "no print job reached the queue")
+        Dim psi As New ProcessStartInfo("gs", "-q -dNOPAUSE -dBATCH -sDEVICE=txtwrite -sOutputFile=- """ & strJob & """")
+        psi.UseShellExecute = False
+        psi.RedirectStandardOutput = True
+        psi.StandardOutputEncoding = System.Text.Encoding.UTF8
+        Using p As Process = Process.Start(psi)
+            Dim strText As String = p.StandardOutput.ReadToEnd()
+            p.WaitForExit()
+            Return System.Text.RegularExpressions.Regex.Match(File.ReadAllText(strJob), "%%Pages: \d+").Value & vbLf & strText
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' 016-1, 016-8 (mode 0, 010's print button): the estimate goes to the default printer: one job of two pages (cover and
+    ''' detail) reading the KanriNo, the project and the first item; the work book is deleted and no Doc book is written.
+    ''' </summary>
+    <Fact>
+    Public Sub Mode0_PrintsEstimateOnDefaultPrinter()
+        Dim strRoot As String = MakeRun(String.Join(vbCrLf, {mcstrKanriNo, "0", "1", " ", " ", " "}) & vbCrLf)
+        Dim pCups As Process = StartPrintQueue(strRoot)
+        Try
+            RunToEnd(strRoot)
+            Dim strJob As String = PrintedJob(strRoot)
+            Assert.StartsWith("%%Pages: 2" & vbLf, strJob)
+            Assert.Contains("管理No. " & mcstrKanriNo, strJob)
+            Assert.Contains("見積テスト邸", strJob)
+            Assert.Contains("VF-100A", strJob)
+        Finally
+            pCups.Kill()
+        End Try
+        Assert.False(File.Exists(Path.Combine(strRoot, "Work", mcstrKanriNo, mcstrKanriNo & "Work.XLSX")), "the work book was not deleted")
         Assert.False(File.Exists(Path.Combine(strRoot, "Work", mcstrKanriNo, "Doc", mcstrKanriNo & "見積書.XLSX")))
     End Sub
 End Class

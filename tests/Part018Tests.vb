@@ -78,7 +78,7 @@ Public Class Part018Tests
         Dim strBooks() As String = Directory.GetFiles(strDoc, mcstrKanriNo & "一次エネルギー消費量入力値一覧表.*")
         Assert.Single(strBooks)
         Assert.True(PumpUntil(Function() File.Exists(Path.Combine(strRoot, "opened.txt")), 30), "the book was not handed to the opener")
-        Assert.Equal(strBooks(0), File.ReadAllText(Path.Combine(strRoot, "opened.txt")).Trim().Replace("\", "/"))
+        Assert.Equal(strBooks(0), File.ReadAllText(Path.Combine(strRoot, "opened.txt")).Trim())
         Dim app As New ExcelStandIn.XlApplication()
         Dim book As ExcelStandIn.XlWorkbook = app.Workbooks.Open(strBooks(0))
         Dim strNames As New List(Of String)
@@ -163,6 +163,34 @@ Public Class Part018Tests
         End Using
         Assert.True(blnDuring, "no work book while previewing")
         Assert.False(File.Exists(strWork), "the work book was not deleted")
+        Assert.False(Directory.Exists(Path.Combine(strRoot, "Work", mcstrKanriNo, "Doc")) AndAlso Directory.GetFiles(Path.Combine(strRoot, "Work", mcstrKanriNo, "Doc")).Length > 0)
+        Assert.Equal("-9", File.ReadAllText(Path.Combine(strRoot, "User", "SUB08.DAT")).Trim())
+    End Sub
+
+    ''' <summary>
+    ''' 018-4 (mode 2, 010's print button): the list goes to the default printer: one job of three pages (the three sheets)
+    ''' reading the project; the work book is deleted, nothing goes to Doc, and the reply is -9.
+    ''' </summary>
+    <Fact>
+    Public Sub Mode2_PrintsListOnDefaultPrinter()
+        Dim strRoot As String = MakeRun(String.Join(vbCrLf, {mcstrKanriNo, "2", "1", " ", " ", " ", "1", "1"}) & vbCrLf)
+        Dim pCups As Process = Part016Tests.StartPrintQueue(strRoot)
+        Try
+            Using p As Process = Part016Tests.StartPrinting(strRoot, "EFanPlanSub08.exe")
+                Try
+                    Assert.True(p.WaitForExit(60000), "the program did not end")
+                Finally
+                    If Not p.HasExited Then p.Kill()
+                End Try
+            End Using
+            Dim strJob As String = Part016Tests.PrintedJob(strRoot)
+            Assert.StartsWith("%%Pages: 3" & vbLf, strJob)
+            Assert.Contains("省エネテスト邸", strJob)
+            Assert.Contains(mcstrKanriNo, strJob)
+        Finally
+            pCups.Kill()
+        End Try
+        Assert.False(File.Exists(Path.Combine(strRoot, "Work", mcstrKanriNo, mcstrKanriNo & "Work.XLSX")), "the work book was not deleted")
         Assert.False(Directory.Exists(Path.Combine(strRoot, "Work", mcstrKanriNo, "Doc")) AndAlso Directory.GetFiles(Path.Combine(strRoot, "Work", mcstrKanriNo, "Doc")).Length > 0)
         Assert.Equal("-9", File.ReadAllText(Path.Combine(strRoot, "User", "SUB08.DAT")).Trim())
     End Sub

@@ -31,10 +31,92 @@ Public Class Part020Tests
         Dim strBook As String = Path.Combine(strRoot, "Work", "T1", "Doc", "T1空調機ダクト一覧表.XLSX")
         Assert.True(File.Exists(strBook))
         Assert.True(PumpUntil(Function() File.Exists(Path.Combine(strRoot, "opened.txt")), 30), "the book was not handed to the opener")
-        Assert.Equal(strBook, File.ReadAllText(Path.Combine(strRoot, "opened.txt")).Trim().Replace("\", "/"))
+        Assert.Equal(strBook, File.ReadAllText(Path.Combine(strRoot, "opened.txt")).Trim())
         Using z As ZipArchive = ZipFile.OpenRead(strBook)
             Assert.DoesNotContain("name=""B", New StreamReader(z.GetEntry("xl/workbook.xml").Open()).ReadToEnd())
         End Using
+        Assert.Equal("-9", File.ReadAllText(Path.Combine(strRoot, "User", "SUB11.DAT")).Trim())
+    End Sub
+
+    ''' <summary>
+    ''' A planned project as 007 saves it: the air-conditioning supply unit AC-250 (master 250001, MstHinS15 sheet 1 position 2)
+    ''' with two SA ports, each through a duct (A0 3.5 m / 4.2 m real, W0 2.0 / 2.5 m) to a supply grille with its drawing
+    ''' row; the grille's coefficient in tbl_grille_V.
+    ''' </summary>
+    Private Shared Sub SeedRoutes(ByVal strRoot As String)
+        Sqlite(Path.Combine(strRoot, "Msta", "MstHinE.mdb"), "INSERT INTO tbl_grille_V (Hinban_GR,zetaRA,zetaSA,duct) VALUES ('GR-100W',1.2,1.5,100);")
+        Sqlite(Path.Combine(strRoot, "Work", "T1", "EFanPlan.mdb"),
+               "INSERT INTO tblHinbanD (BuzaiID,HontID,Hinban,Syu,KikiType,ZumenID,SAQ1) VALUES (1,1,'AC-250',2,2,1,200);" &
+               "INSERT INTO tblBuzaiD (Kigou,BuzaiID,HontID,Hinban,ZumenID,FloorID,FloorName,RoomName,RoomID,Dsyu,Dsize,Dlen,DlenZ) VALUES ('v',1,1,'AC-250',1,1,'1F','居間',1,'',0.1,0,0)," &
+               "('R',2,1,'',1,1,'1F','居間',1,'A0',0.1,3.5,4.2),('A',3,1,'GR-100W',1,1,'1F','居間',1,'',0.1,0,0),('R',4,1,'',1,1,'1F','寝室',2,'W0',0.1,2,2.5),('A',5,1,'GR-100W',1,1,'1F','寝室',2,'',0.1,0,0);" &
+               "INSERT INTO tblPointD (BuzaiID,SubNo,SR,Kigou,AiteBuzaiID,AiteSubNo,AiteKigou,Dsize) VALUES (1,1,'SA','v',2,1,'R',0.1),(1,2,'SA','v',4,1,'R',0.1)," &
+               "(2,1,'','R',1,1,'v',0.1),(2,2,'','R',3,1,'A',0.1),(3,1,'','A',2,2,'R',0.1),(4,1,'','R',1,2,'v',0.1),(4,2,'','R',5,1,'A',0.1),(5,1,'','A',4,2,'R',0.1);" &
+               "INSERT INTO tblZukeiD (ZumenID,ZumenType,Strings,Kigou,Hinban) VALUES (1,0,'1,A,,給気ｸﾞﾘﾙ 丸,AirOut,,3,GR-100W,,,000,0','A','GR-100W'),(1,0,'1,A,,給気ｸﾞﾘﾙ 丸,AirOut,,5,GR-100W,,,000,0','A','GR-100W');")
+    End Sub
+
+    ''' <summary>
+    ''' 020-1/020-2/020-4 on the planned project of SeedRoutes: chkAirSetuzoku traces one route per SA port
+    ''' (UndoDuctConnect.xls written) and the list gets one row per route from row 14: room, duct kind, real length,
+    ''' length, grille, grille coefficient.
+    ''' </summary>
+    <Fact>
+    Public Sub Routes_OneListRowPerSupplyPort()
+        Dim strRoot As String = Part019Tests.MakeDuctRun()
+        SeedRoutes(strRoot)
+        Part019Tests.WriteSubDat(strRoot, "SUB11.DAT", "T1", "0")
+        Dim strPath As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", Part022Tests.FakeOpener(strRoot) & ":" & strPath)
+        Try
+            Using p As Process = StartExe(strRoot, "EFanPlanSub11.exe")
+                Try
+                    Assert.True(Part019Tests.PressEnterOn(p, "空調機ダクト一覧表"), "no end-of-output message")
+                    Assert.True(Part019Tests.KeysOn(p, "経路別ダクト組合せ表", "Tab space") <> "", "no offer to open the book")
+                    Assert.True(p.WaitForExit(30000), "the program did not end")
+                Finally
+                    If Not p.HasExited Then p.Kill()
+                End Try
+            End Using
+        Finally
+            Environment.SetEnvironmentVariable("PATH", strPath)
+        End Try
+        Assert.True(File.Exists(Path.Combine(strRoot, "Work", "UndoDuctConnect.xls")), "no undo file of the routes")
+        Dim app As New ExcelStandIn.XlApplication()
+        Dim book As ExcelStandIn.XlWorkbook = app.Workbooks.Open(Path.Combine(strRoot, "Work", "T1", "Doc", "T1空調機ダクト一覧表.XLSX"))
+        Dim sh As Object = book.WorkSheets("空調機ダクト一覧表")
+        Dim strRead As String = ""
+        For r As Integer = 14 To 16
+            For Each c As Integer In {3, 5, 6, 7, 12, 13}
+                strRead &= CStr(sh.Cells(r, c).Value) & ","
+            Next
+            strRead &= "|"
+        Next
+        book.Close()
+        Assert.Equal("居間,塩ビ管,4.20,3.50,GR-100W,1.50,|寝室,フレキダクト,2.50,2.00,GR-100W,1.50,|,,,,,,|", strRead)
+    End Sub
+
+    ''' <summary>
+    ''' 020-5 batch (010's all-Excel: AllPrintSw 2, the caller's book in BookName), project of SeedRoutes: the sheet 空調機ダクト一覧表 goes into that
+    ''' book, which is saved, with no message and no Doc file; reply -9.
+    ''' </summary>
+    <Fact>
+    Public Sub Batch_WritesSheetIntoCallersBook()
+        Dim strRoot As String = Part019Tests.MakeDuctRun()
+        SeedRoutes(strRoot)
+        Part019Tests.WriteSubDat(strRoot, "SUB11.DAT", "T1", "0")
+        Dim strBook As String = Path.Combine(strRoot, "Work", "T1", "T1WorkAll.XLSX")
+        File.Copy(Path.Combine(strRoot, "Msta", "KankiMituE.xlsx"), strBook)
+        File.AppendAllLines(Path.Combine(strRoot, "EFanLink_10.ini"), {"AllPrintSw=2", "BookName=" & strBook})
+        Using p As Process = StartExe(strRoot, "EFanPlanSub11.exe")
+            Try
+                Assert.True(p.WaitForExit(60000), "the program did not end")
+            Finally
+                If Not p.HasExited Then p.Kill()
+            End Try
+        End Using
+        Using z As ZipArchive = ZipFile.OpenRead(strBook)
+            Assert.Contains("name=""空調機ダクト一覧表""", New StreamReader(z.GetEntry("xl/workbook.xml").Open()).ReadToEnd())
+        End Using
+        Assert.False(File.Exists(Path.Combine(strRoot, "Work", "T1", "Doc", "T1空調機ダクト一覧表.XLSX")))
         Assert.Equal("-9", File.ReadAllText(Path.Combine(strRoot, "User", "SUB11.DAT")).Trim())
     End Sub
 

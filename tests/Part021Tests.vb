@@ -734,38 +734,41 @@ Public Class Part021Tests
         Assert.True(File.Exists(Path.Combine(strRoot, "User", "KanriOutSetting.DAT")), "the chosen columns were not kept")
     End Sub
     ''' <summary>
-    ''' 021-20: 付属部材のソート設定, on the user's SpecDB with three accessory kinds (A0, B0, C0 in that order), C0 moved up
-    ''' once and OK (confirmed): tbl_PAC_Order_BuzaiCode_30 numbers them A0 1, C0 2, B0 3.
+    ''' 021-20: 付属部材のソート設定, first use: the user's SpecDB is copied from the master and its three accessory kinds are
+    ''' listed in their order (PN, RC, DP); DP moved up once and OK (confirmed): tbl_PAC_Order_BuzaiCode_30 numbers them
+    ''' PN 1, DP 2, RC 3.
     ''' </summary>
     <Fact>
     Public Sub AccessoryOrder_StoresTheNewOrder()
         Dim strRoot As String = MakeRunFolder()
-        Dim strDb As String = Path.Combine(strRoot, "User", "SpecDB.mdb")
-        File.Copy(Path.Combine(strRoot, "Msta", "SpecDB.mdb"), strDb, True)
-        Sqlite(strDb, "INSERT INTO tbl_PAC_Order_BuzaiCode_30 (SyuCode, Order_No) VALUES ('A0', 1), ('B0', 2), ('C0', 3);")
+        Dim strListed As String = ""
         RunDialog(strRoot, False, 12, Sub(f)
                                           Dim dlg As VallaFen.frmBuzaiOrderSet = DirectCast(f, VallaFen.frmBuzaiOrderSet)
+                                          strListed = String.Join(",", dlg.lstOrder.Items.Cast(Of Object))
                                           dlg.lstOrder.SelectedIndex = 2
                                           dlg.cmdUp.PerformClick()
                                           dlg.OK_Button.PerformClick()
                                       End Sub)
-        Assert.Equal("A0,C0,B0", Sqlite(strDb, "SELECT group_concat(SyuCode) FROM (SELECT SyuCode FROM tbl_PAC_Order_BuzaiCode_30 ORDER BY Order_No)"))
+        Assert.Equal("PN,RC,DP", strListed)
+        Assert.Equal("PN,DP,RC", Sqlite(Path.Combine(strRoot, "User", "SpecDB.mdb"), "SELECT group_concat(SyuCode) FROM (SELECT SyuCode FROM tbl_PAC_Order_BuzaiCode_30 ORDER BY Order_No)"))
     End Sub
     ''' <summary>
-    ''' 021-19: 出力スペックの設定, on a master with one PAC item (GroupNo 20) and one air-conditioner item (30), 見積明細出力
-    ''' turned on for the PAC item and OK (confirmed): the user's SpecDB tbl_SpecSet carries it, the other stays off.
+    ''' 021-19: 出力スペックの設定 lists the master's items (PAC: 高さ, 質量; air conditioner: 幅, 暖房消費電力); 見積明細出力
+    ''' turned on for 質量 and OK (confirmed): the user's SpecDB tbl_SpecSet carries it, the other switches as the master has them.
     ''' </summary>
     <Fact>
     Public Sub OutputSpec_StoresTheSwitch()
         Dim strRoot As String = MakeRunFolder()
-        Sqlite(Path.Combine(strRoot, "Msta", "SpecDB.mdb"), "INSERT INTO tbl_SpecSet (GroupNo, RecNo, Field_Name, KoumokuName, Tan_Name, DispNo) VALUES (20, 1, 'Weight', '重量', 'kg', 1), (30, 1, 'Size_W', '幅', 'mm', 1);")
+        Dim strListed As String = ""
         RunDialog(strRoot, False, 11, Sub(f)
                                           Dim dlg As VallaFen.frmSpecSet = DirectCast(f, VallaFen.frmSpecSet)
-                                          dlg.flexSpec_20(1, 6) = True
+                                          strListed = String.Join(",", Enumerable.Range(1, dlg.flexSpec_20.Rows.Count - 1).Select(Function(r) CStr(dlg.flexSpec_20(r, 3)))) & "|" &
+                                                      String.Join(",", Enumerable.Range(1, dlg.flexSpec_30.Rows.Count - 1).Select(Function(r) CStr(dlg.flexSpec_30(r, 3))))
+                                          dlg.flexSpec_20(2, 6) = True
                                           dlg.OK_Button.PerformClick()
                                       End Sub)
-        Assert.Equal("20|1|0", Sqlite(Path.Combine(strRoot, "User", "SpecDB.mdb"), "SELECT group_concat(GroupNo || '|' || (Mitu_Sw <> 0)) FROM tbl_SpecSet WHERE Field_Name='Weight'") & "|" &
-                               Sqlite(Path.Combine(strRoot, "User", "SpecDB.mdb"), "SELECT (Mitu_Sw <> 0) FROM tbl_SpecSet WHERE Field_Name='Size_W'"))
+        Assert.Equal("高さ,質量|幅,暖房消費電力", strListed)
+        Assert.Equal("20Size_H1,20Zyuryo1,30Size_W1,30Powe_h_L0", Sqlite(Path.Combine(strRoot, "User", "SpecDB.mdb"), "SELECT group_concat(GroupNo || Field_Name || (Mitu_Sw <> 0)) FROM (SELECT * FROM tbl_SpecSet ORDER BY GroupNo, RecNo)"))
     End Sub
     ''' <summary>
     ''' 021-24/25: P0001 exported with the password abc123: no entry of the archive reads without it; imported as

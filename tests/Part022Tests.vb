@@ -112,7 +112,7 @@ Public Class Part022Tests
     ''' <summary>
     ''' 022-2: answering Yes to "Excelを起動して、出力ﾌｧｲﾙを開きますか？" hands the written workbook (in quotes, as
     ''' FindExecutable is asked) to the desktop's opener: a fake xdg-open first on PATH records what it got (the
-    ''' program's path, with its backslashes).
+    ''' program's path, its separators turned for this system).
     ''' </summary>
     <Fact>
     Public Sub Build_AnsweredYes_OpensTheWorkbook()
@@ -141,6 +141,6 @@ Public Class Part022Tests
         End Try
         Assert.Contains("出力ﾌｧｲﾙを開きますか", strSeen)
         Assert.True(PumpUntil(Function() File.Exists(strOpened), 30), "the workbook was not handed to the opener")
-        Assert.Equal(Path.Combine(strRoot, "Work", mcstrKanriNo, mcstrKanriNo & "注記.XLS"), File.ReadAllText(strOpened).Trim().Replace("\", "/"))
+        Assert.Equal(Path.Combine(strRoot, "Work", mcstrKanriNo, mcstrKanriNo & "注記.XLS"), File.ReadAllText(strOpened).Trim())
     End Sub
 End Class

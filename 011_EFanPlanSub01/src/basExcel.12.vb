@@ -451,7 +451,7 @@ Partial Module basExcel
         strBuff = gIni.strWorkFolder & "\" & "PQImage.jpg"
         ' The curve image goes to a fixed file name in the work folder, so each call overwrites
         ' the previous one.
-        frmMain.picPQ_1.Image.Save(strBuff, System.Drawing.Imaging.ImageFormat.Jpeg)
+        frmMain.picPQ_1.Image.Save(strBuff.Replace("\", "/"), System.Drawing.Imaging.ImageFormat.Jpeg)
 
         macName = "B30"
         ' The picture is embedded rather than linked, so the temporary file can be deleted

@@ -496,7 +496,7 @@ Partial Module basExcel
 
             strJpgFile = gIni.strWorkFolder & "\PQImage.jpg"
             'メイン(FY-GLP04)PQ図取得
-            frmMain.picPQ_1.Image.Save(strJpgFile, System.Drawing.Imaging.ImageFormat.Jpeg)
+            frmMain.picPQ_1.Image.Save(strJpgFile.Replace("\", "/"), System.Drawing.Imaging.ImageFormat.Jpeg)
 
             rng = "B" & intHeightMax + 6
 

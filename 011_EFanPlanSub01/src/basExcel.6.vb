@@ -688,7 +688,7 @@ Get12345HakidasiSimple8_9_Recalc:
                     ' Each picture must be inserted before the next save overwrites the file.
                     strExPath1 = gIni.strWorkFolder & "\PQImage.jpg"
 
-                    My.Forms.frmMain.picPQ_1.Image.Save(strExPath1, System.Drawing.Imaging.ImageFormat.Jpeg)
+                    My.Forms.frmMain.picPQ_1.Image.Save(strExPath1.Replace("\", "/"), System.Drawing.Imaging.ImageFormat.Jpeg)
 
                     ' Same condition as the layout choice above: a full sheet puts the graph at
                     ' B32, otherwise it goes at G34.
@@ -948,7 +948,7 @@ SheetNameOK_SPECIAL:
 
                     strExPath1 = gIni.strWorkFolder & "\PQImage.jpg"
 
-                    My.Forms.frmMain.picPQ_1.Image.Save(strExPath1, System.Drawing.Imaging.ImageFormat.Jpeg)
+                    My.Forms.frmMain.picPQ_1.Image.Save(strExPath1.Replace("\", "/"), System.Drawing.Imaging.ImageFormat.Jpeg)
 
                     strImagePath = "B32"
                     With xlsSheet.Shapes.AddPicture(FileName:=strExPath1, LinkToFile:=False, SaveWithDocument:=True, Left:=CSng(xlsSheet.Range(strImagePath).Left), Top:=CSng(xlsSheet.Range(strImagePath).top), Width:=0, Height:=0)
@@ -1204,7 +1204,7 @@ SheetNameOK1:
 
                                 strPQImagePath = gIni.strWorkFolder & "\PQImage.jpg"
 
-                                My.Forms.frmMain.picPQ_1.Image.Save(strPQImagePath, System.Drawing.Imaging.ImageFormat.Jpeg)
+                                My.Forms.frmMain.picPQ_1.Image.Save(strPQImagePath.Replace("\", "/"), System.Drawing.Imaging.ImageFormat.Jpeg)
 
                                 strImagePath = "B30"
                                 With xlsSheet.Shapes.AddPicture(FileName:=strPQImagePath, LinkToFile:=False, SaveWithDocument:=True, Left:=CSng(xlsSheet.Range(strImagePath).Left), Top:=CSng(xlsSheet.Range(strImagePath).top), Width:=0, Height:=0)

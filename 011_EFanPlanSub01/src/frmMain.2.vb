@@ -57,11 +57,6 @@ Partial Class frmMain
     '//   フォームアクティベート : SUB01.DAT を読み、換気計算書を作って終了
     '/////////////////////////////////////////////////////////////////////////
     Private Sub frmMain_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated
-        Dim fnum As Short
-        Dim i As Short
-        Dim strFilePass As String
-        Dim strBUFFER As String
-
         If Me.Tag <> "Initialize" Then Exit Sub
         Me.Tag = ""
         Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
@@ -69,50 +64,10 @@ Partial Class frmMain
         Me.Width = 0
         Opacity = 0
 
-        ' ***** 引数ファイル・オープン *****
-        strFilePass = gIni.strUserFolder & "\SUB01.DAT"
-        If My.Computer.FileSystem.FileExists(strFilePass) = False Then
+        If ReadSubDat("SUB01.DAT", mstrKanriNo, mintMode, mintPlanNo) = False Then
             Call Cancel()
             Exit Sub
         End If
-        mstrKanriNo = ""
-        mintMode = -1
-        mintPlanNo = 0
-        fnum = FreeFile()
-        FileOpen(fnum, strFilePass, OpenMode.Input, OpenAccess.Read, OpenShare.LockReadWrite, 256)
-        For i = 0 To 2
-            If EOF(fnum) Then Exit For
-            strBUFFER = LineInput(fnum)
-            Select Case i
-                Case 0
-                    mstrKanriNo = Trim(strBUFFER)
-                Case 1
-                    If Trim(strBUFFER) <> "" Then mintMode = CIntSafty(strBUFFER)
-                Case 2
-                    mintPlanNo = CIntSafty(strBUFFER)
-            End Select
-        Next
-        FileClose(fnum)
-
-        ' ***** パラメータチェック・管理ファイルの確認 *****
-        If mstrKanriNo = "" Or mstrKanriNo = "-9" Or mintMode < 0 Or mintMode > 3 Or mintPlanNo = 0 _
-            Or My.Computer.FileSystem.FileExists(gIni.strWorkFolder & "\" & mstrKanriNo & "\EFanPlan.mdb") = False Then
-            Call Cancel()
-            Exit Sub
-        End If
-
-        ' Open DB
-        If gcnDatabase.State = ConnectionState.Open Then gcnDatabase.Close()
-        OpenKenDB(mstrKanriNo, gIni.strWorkFolder)
-        If (Open_Check() = False) Then
-            Call Cancel()
-            Exit Sub
-        End If
-        OpenMstDB()
-        OpenAutoPESDB()
-        OpenAutoSPDB()
-        L_W.KanriNo = mstrKanriNo
-        L_W.PlanNo = mintPlanNo
 
         ' モード出力
         Call cmdMode_Click(cmdMode(mintMode Mod 3), New System.EventArgs())

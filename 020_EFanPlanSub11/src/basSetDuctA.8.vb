@@ -596,14 +596,15 @@ Partial Module basSetDuctA
         KikiFlg_N
         Rotation
         BCFD
-        ' Appended: 011 (換気計算書) uses these columns.
-        PQ_DanDo
-        Hz
-        SiyouBuzai
-        AddHinban
-        GyomuHinban
-        SiyouBuzaiID
-        D_KikiMaxFrom
+        ' Appended: 011's names for columns ReadHontaiData fills (019's twins of its readers read them as Syu, Kobetu, ProductNo, Opt, BuzaiID; GetInOut takes a KikiFlg_N).
+        PQ_DanDo = Syu
+        Hz = Kobetu
+        SiyouBuzai = ProductNo
+        AddHinban = Opt
+        SiyouBuzaiID = BuzaiID
+        D_KikiMaxFrom = KikiFlg_N
+        ' Appended: 011 reads these; no table holds them (no loader).
+        GyomuHinban = BCFD + 1
         N_INVoltage
         N_INAPD
         OutVoltage
@@ -646,10 +647,10 @@ Partial Module basSetDuctA
         DsizeW
         DsizeH
         PaipeNonUse_Flg
-        ' Appended: 011 (換気計算書) uses these columns.
-        D_BuzaiID
-        L_W
-        AppHight
+        ' Appended: 011's names for columns ReadBuzaiData fills (019's twin of its reader reads them as BuzaiID, FloorName, RoomName).
+        D_BuzaiID = BuzaiID
+        L_W = FloorName
+        AppHight = RoomName
     End Enum
 
     Enum BuzaiKitchenIndex

@@ -763,6 +763,15 @@ INSERT INTO MstHin0New (Hinban, Hinban_P, MainPN, Hinmei, Hinmei_L, Tanka1, TDat
   VALUES ('GR-100W', 'GR-100W', 'GR-100W', '丸形グリル 100φ', '丸形グリル 100φ ホワイト', 1500, '2024/04/01', 0, NULL, 0, NULL, 3, '2024/04/01');
 INSERT INTO MstHin0New (Hinban, Hinban_P, MainPN, Hinmei, Hinmei_L, Tanka1, TDate1, Tanka2, TDate2, Tanka3, TDate3, KikiFlg_N, ReleaseDate)
   VALUES ('DU-100', 'DU-100', 'DU-100', '塩ビダクト 100φ', '塩ビダクト 100φ 4m', 2400, '2024/04/01', 0, NULL, 0, NULL, 9, '2024/04/01');
+-- A packaged air conditioner (KikiFlg_N in the PAC range 260000-: 016 prints it on the 空調機器 sheet).
+INSERT INTO MstHin0New (Hinban, Hinban_P, MainPN, Hinmei, Hinmei_L, Tanka1, TDate1, Tanka2, TDate2, Tanka3, TDate3, KikiFlg_N, ReleaseDate)
+  VALUES ('PA-56R', 'PA-56R', 'PA-56R', 'パッケージエアコン 5.6kW', 'パッケージエアコン 5.6kW 天井カセット', 380000, '2024/04/01', 0, NULL, 0, NULL, 260001, '2024/04/01');
+-- 020: an air-conditioning supply unit (KikiFlg_N in the 給排気 range 250000-250099) and its place on the AC duct list (MstHinS15: sheet 1, position 2).
+INSERT INTO MstHin0New (Hinban, Hinban_P, MainPN, Hinmei, Hinmei_L, Tanka1, TDate1, Tanka2, TDate2, Tanka3, TDate3, KikiFlg_N, ReleaseDate)
+  VALUES ('AC-250', 'AC-250', 'AC-250', '空調給気ユニット', '空調給気ユニット 100φ', 120000, '2024/04/01', 0, NULL, 0, NULL, 250001, '2024/04/01');
+INSERT INTO tbl_Hontai (MainPN, KikiFlg_N, grille, notch, SizeW, SizeD, Hinmei1, Hinmei2, EffectK50, EffectK60)
+  VALUES ('AC-250', 250001, 1, 1, 400, 400, '空調給気ユニット', '100φ', 1, 1);
+INSERT INTO MstHinS15 (UP_KikiFlg_N, DOWN_KikiFlg_N, Comment, FLG_Output_Sheet, UP_TablePosition, DOWN_TablePosition) VALUES (250001, 0, '空調給気', 1, 2, 0);
 INSERT INTO tbl_Hontai (MainPN, KikiFlg_N, grille, notch, SizeW, SizeD, Hinmei1, Hinmei2, EffectK50, EffectK60)
   VALUES ('VF-100A', 1, 1, 2, 250, 250, '天井換気扇', '100φ', 1, 1);
 INSERT INTO tbl_Hontai (MainPN, KikiFlg_N, grille, notch, SizeW, SizeD, Hinmei1, Hinmei2, EffectK50, EffectK60)
@@ -775,6 +784,10 @@ INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (3, 'RoomType3',
 -- 007: the duct kinds of the planning screen (設定ダクト種類; Code2 is the kind code the ducts carry).
 INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (1, 'DuctSyu', 0, 'A0', '塩ビ管');
 INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (2, 'DuctSyu', 0, 'W0', 'フレキダクト');
+-- 008: the duct colour modes of the plan drawing (cboDuctColor; item n is mode n, as 021's ini modes 0-2 plus 1).
+INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (1, 'DuctColorMode', 0, '1', 'ダクト材質別に色分け');
+INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (2, 'DuctColorMode', 0, '2', '系統（給気・排気）別に２色');
+INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (3, 'DuctColorMode', 0, '3', 'ダクト径別に色分け');
 -- 007: the most units a shared area takes before leaving the judgement asks (supply / exhaust side).
 INSERT INTO MstHinS20 (MAX_a_SA, MAX_a_RA) VALUES (10, 10);
 -- 007: a ceiling fan for constant ventilation (Flg_Jouji 1: the ones 描画 offers for symbol D), one RA port of 100φ.
@@ -803,7 +816,23 @@ INSERT INTO tblKankiHelp (KankiCode, RecSyu, RecNo, Syu_Name, Val_Inp, DispKoumo
   ('C04', 'Bikou', 11, '※ 床面積の合計が 500㎡以上の駐車場が対象です。', 0, '');
 -- 006: the fan's selection data (exhaust, ceiling: KikiFlg_N 10201; fit for every region T1-T3) and their switches.
 INSERT INTO MstHinS0New (MainPN, KikiFlg_N, Kokei, HDType, CRType, LVType, CRName, LVMainPN, HDNum, SWType, SWNum, SWHinban, SWCHinban, Flg_Jouji, grille, T1, T2, T3, PName1)
-  VALUES ('VF-100A', 10201, 100, '', 0, '', '', '', 0, 'S1', 1, 'SW-1', 'SW-1C', 1, 1, 1, 1, 1, '天井換気扇 100φ');
+  VALUES ('VF-100A', 10201, 100, '', 1, 'L1', '', '', 0, 'S1', 1, 'SW-1', 'SW-1C', 1, 1, 1, 1, 1, '天井換気扇 100φ');
+-- 006: the fan's colours (本体色変更: CRType 1, code suffix CRMainPN) and louvers (ﾙｰﾊﾞｰ品番変更: LVType L1; MstHinS4 gives the
+-- suffix), with the part numbers they make.
+INSERT INTO MstHinS7 (CRType, CRMainPN, CRName) VALUES ('1', '-W', 'ホワイト');
+INSERT INTO MstHinS7 (CRType, CRMainPN, CRName) VALUES ('1', '-C', 'クリーム');
+INSERT INTO MstHin0New (Hinban, Hinban_P, MainPN, Hinmei, Hinmei_L, Tanka1, TDate1, Tanka2, TDate2, Tanka3, TDate3, KikiFlg_N, ReleaseDate)
+  VALUES ('VF-100A-W', 'VF-100A-W', 'VF-100A', '天井換気扇 100φ', '天井換気扇 100φ 24時間換気 ホワイト', 18000, '2024/04/01', 0, NULL, 0, NULL, 1, '2024/04/01');
+INSERT INTO MstHin0New (Hinban, Hinban_P, MainPN, Hinmei, Hinmei_L, Tanka1, TDate1, Tanka2, TDate2, Tanka3, TDate3, KikiFlg_N, ReleaseDate)
+  VALUES ('VF-100A-C', 'VF-100A-C', 'VF-100A', '天井換気扇 100φ', '天井換気扇 100φ 24時間換気 クリーム', 18000, '2024/04/01', 0, NULL, 0, NULL, 1, '2024/04/01');
+INSERT INTO MstHin0New (Hinban, Hinban_P, MainPN, Hinmei, Hinmei_L, Tanka1, TDate1, Tanka2, TDate2, Tanka3, TDate3, KikiFlg_N, ReleaseDate)
+  VALUES ('VF-100AS', 'VF-100AS', 'VF-100A', '天井換気扇 100φ', '天井換気扇 100φ 24時間換気 ルーバー LV-100S', 18000, '2024/04/01', 0, NULL, 0, NULL, 1, '2024/04/01');
+INSERT INTO MstHin0New (Hinban, Hinban_P, MainPN, Hinmei, Hinmei_L, Tanka1, TDate1, Tanka2, TDate2, Tanka3, TDate3, KikiFlg_N, ReleaseDate)
+  VALUES ('VF-100ALW', 'VF-100ALW', 'VF-100A', '天井換気扇 100φ', '天井換気扇 100φ 24時間換気 ルーバー LV-100W', 18000, '2024/04/01', 0, NULL, 0, NULL, 1, '2024/04/01');
+INSERT INTO MstHinS4LNew (LVType, Hinban) VALUES ('L1', 'LV-100S');
+INSERT INTO MstHinS4LNew (LVType, Hinban) VALUES ('L1', 'LV-100W');
+INSERT INTO MstHinS4 (LVHinban, LVMainPN) VALUES ('LV-100S', 'S');
+INSERT INTO MstHinS4 (LVHinban, LVMainPN) VALUES ('LV-100W', 'LW');
 INSERT INTO MstHinS3L (SWHinban, SWType, cover_flg) VALUES ('SW-1', 'S1', 0);
 INSERT INTO MstHinS3L (SWHinban, SWType, cover_flg) VALUES ('SW-1C', 'S1', 1);
 -- 006: the notch names per model that 品番情報 lists (SetNotchOnOff reads Joji_1.. until a null or '0').

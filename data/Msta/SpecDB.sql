@@ -30,3 +30,12 @@ CREATE TABLE tbl_SpecSet (
   Spec_Field TEXT(255),
   DispForm TEXT(255)
 );
+
+-- Output-spec items (021 出力スペックの設定, 016 reads the 見積明細出力 switch): PAC (GroupNo 20) and room air
+-- conditioners (30); Mitu_Sw -1 is Jet's True. Accessory kinds of an air conditioner in their estimate order.
+INSERT INTO tbl_SpecSet (GroupNo, RecNo, Field_Name, Mitu_Sw, DispNo, Disp_Sw, Kiki_Sw, Hz_Flg, KoumokuName, Tan_Name, Spec_No, Spec_Field, DispForm)
+  VALUES (20, 1, 'Size_H', -1, 1, -1, -1, 0, '高さ', 'mm', 1, 'Size_H', '0'),
+         (20, 2, 'Zyuryo', 0, 2, -1, 0, 0, '質量', 'kg', 2, 'Zyuryo', '0.0'),
+         (30, 1, 'Size_W', -1, 1, -1, -1, 0, '幅', 'mm', 1, 'Size_W', '0'),
+         (30, 2, 'Powe_h_L', 0, 2, -1, 0, 1, '暖房消費電力', 'W', 2, 'Powe_h_L', '0');
+INSERT INTO tbl_PAC_Order_BuzaiCode_30 (SyuCode, Order_No) VALUES ('PN', 1), ('RC', 2), ('DP', 3);

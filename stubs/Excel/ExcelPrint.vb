@@ -33,7 +33,7 @@ Namespace ExcelStandIn
                     End Sub
                 AddHandler doc.PrintPage,
                     Sub(s, e)
-                        DrawPage(e.Graphics, pages(intPage))
+                        DrawPage(e.Graphics, pages(intPage), True)
                         intPage += 1
                         e.HasMorePages = intPage < pages.Count
                     End Sub
@@ -122,13 +122,18 @@ Namespace ExcelStandIn
             Return pages
         End Function
 
-        Private Sub DrawPage(ByVal g As Graphics, ByVal page As PageJob)
+        Private Sub DrawPage(ByVal g As Graphics, ByVal page As PageJob, Optional ByVal bPrinter As Boolean = False)
             Dim sheet As XlWorksheet = page.Sheet
             Dim setup As XlPageSetup = sheet.Setup
-            ' Everything below is in points, through the world transform (libgdiplus lays text out
-            ' in device pixels when the page unit is Point).
-            g.PageUnit = GraphicsUnit.Pixel
-            g.ScaleTransform(g.DpiX / 72, g.DpiY / 72)
+            ' Everything below is in points: on a printer by the page unit; on a picture through the world
+            ' transform (libgdiplus lays a bitmap's text out in pixels when the page unit is Point, and a
+            ' printer's text 300/72 too large under a pixel transform).
+            If bPrinter Then
+                g.PageUnit = GraphicsUnit.Point
+            Else
+                g.PageUnit = GraphicsUnit.Pixel
+                g.ScaleTransform(g.DpiX / 72, g.DpiY / 72)
+            End If
             If CStr(setup.LeftHeader).Contains("&G") AndAlso File.Exists(setup.LeftHeaderPicture.Filename) Then
                 Using img As Image = Image.FromFile(setup.LeftHeaderPicture.Filename)
                     Dim size As SizeF = XlShape.PointSize(img)
