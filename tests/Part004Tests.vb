@@ -438,6 +438,95 @@ Public Class Part004Tests
     End Sub
 
     ''' <summary>
+    ''' 004-11 on a free-design plan (PlanNo 80) whose drawing 1 already carries planning shapes: 保存 with a changed scale
+    ''' warns 図面の縮尺が変更されました (duct lengths and the ventilation check to be redone) and marks the done edit step 8.
+    ''' </summary>
+    <Fact>
+    Public Sub Save_Plan80_ChangedScaleWarnsAndMarksTheEditStep()
+        Dim strRoot As String = MakeRunFolder()
+        Dim strDb As String = MakeK0004WithDrawing(strRoot)
+        Sqlite(strDb, "INSERT INTO tblZukeiD (ZumenID, ZumenType, ZukeiType) VALUES (1, 0, 'Line'); UPDATE tblPhase SET mcintPhaseImport=1, mcintPhaseScale=1, mcintPhaseEdit1=1;")
+        Dim strSeen As String = Nothing
+        Dim answer As Action(Of Form) = Sub(w)
+                                            Dim dlg As Global.EFanPlanPh01.frmSave = TryCast(w, Global.EFanPlanPh01.frmSave)
+                                            If dlg Is Nothing Then PressFirstButton(w) : Exit Sub
+                                            dlg.optSyori_0.Checked = True
+                                            dlg.OK_Button.PerformClick()
+                                        End Sub
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh01.frmMain = ShowPage(strRoot)
+                 Try
+                     Global.EFanPlanPh01.basFanPlanning.L_W.PlanNo = 80
+                     f.txtRealWidth_0.Text = "5000" : f.txtRealHeight_0.Text = "4000"
+                     f.cmdCalculate_0.PerformClick()
+                     strSeen = AnswerEach(f, {answer, answer}, Sub() f.cmdSave.PerformClick())
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Contains("図面の縮尺が変更されました。", strSeen)
+        Assert.Contains("物件ファイル保存の確認", strSeen)
+        Assert.Equal("8", Sqlite(strDb, "select mcintPhaseEdit1 from tblPhase;").Trim())
+    End Sub
+
+    ''' <summary>
+    ''' 004-4 on a free-design plan (PlanNo 80): after 図面差替 the planning symbols already placed on the drawing are moved
+    ''' by the reply's shift (30, 20 at the old factor 1), so they keep their place on the new drawing.
+    ''' </summary>
+    <Fact>
+    Public Sub Replace_Plan80_MovesThePlacedSymbols()
+        Dim strRoot As String = MakeRunFolder()
+        Dim strDb As String = MakeK0004WithDrawing(strRoot)
+        Sqlite(strDb, "INSERT INTO tblZukeiD (ZumenID, ZumenType, ZukeiType, Value1, Value2, Value5, Value6) VALUES (1, 0, 'zktBox', 500, 400, 40, 30);")
+        Dim strReply() As String = {"0", mcstrKanriNo, "0", "図面1.png", "図面1b.png", "", "1", "0", "0", "0", "0", "0", "0", "1", "2", "400", "300", "60", "50", "12000", "9000", "30", "20"}
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh01.frmMain = ShowPage(strRoot)
+                 Try
+                     Global.EFanPlanPh01.basFanPlanning.L_W.PlanNo = 80
+                     AnswerEach(f, {ReplyAsCaltaLia(strRoot, strReply, New Text.StringBuilder)}, Sub() f.cmdRev_0.PerformClick())
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Equal("470|380", Sqlite(strDb, "select Value1, Value2 from tblZukeiD where ZumenType=0;").Trim())
+    End Sub
+
+    ''' <summary>
+    ''' 004-6 on a free-design plan (PlanNo 80): deleting drawing 1 also deletes the duct part placed on it (tblBuzaiD
+    ''' BuzaiID 7, named in field 6 of its planning shape) at 保存; a part of drawing 2 stays.
+    ''' </summary>
+    <Fact>
+    Public Sub Delete_Plan80_DeletesThePartsOnTheDrawing()
+        Dim strRoot As String = MakeRunFolder()
+        Dim strDb As String = MakeK0004WithDrawing(strRoot)
+        Dim strPart As String = "INSERT INTO tblBuzaiD (Kigou, BuzaiID, HontID, Hinban, ZumenID, Name, FloorName, RoomName, Dsyu, SWHinban, LVHinban) VALUES ('', {0}, 1, '', {1}, '', '', '', '', '', '');"
+        Sqlite(strDb, String.Format(strPart, 7, 1) & String.Format(strPart, 8, 2) &
+                      "INSERT INTO tblZukeiD (ZumenID, ZumenType, ZukeiType, Strings, Value1, Value2, Value5, Value6) VALUES (1, 0, 'zktBox', ',,,,,,7', 500, 400, 40, 30);")
+        Dim answer As Action(Of Form) = Sub(w)
+                                            If TypeOf w Is Global.EFanPlanPh01.frmZumenDelete Then
+                                                DirectCast(w, Global.EFanPlanPh01.frmZumenDelete).optMethod_2.Checked = True
+                                                DirectCast(w, Global.EFanPlanPh01.frmZumenDelete).OK_Button.PerformClick()
+                                            ElseIf TypeOf w Is Global.EFanPlanPh01.frmSave Then
+                                                DirectCast(w, Global.EFanPlanPh01.frmSave).optSyori_0.Checked = True
+                                                DirectCast(w, Global.EFanPlanPh01.frmSave).OK_Button.PerformClick()
+                                            Else
+                                                PressFirstButton(w)
+                                            End If
+                                        End Sub
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh01.frmMain = ShowPage(strRoot)
+                 Try
+                     Global.EFanPlanPh01.basFanPlanning.L_W.PlanNo = 80
+                     AnswerEach(f, {answer}, Sub() f.GetType().GetMethod("cmdDelete_0_Click", mcFlags).Invoke(f, New Object() {f.cmdDelete_0, EventArgs.Empty}))
+                     AnswerEach(f, {answer, answer}, Sub() f.cmdSave.PerformClick())
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Equal("8", Sqlite(strDb, "select BuzaiID from tblBuzaiD;").Trim())
+    End Sub
+
+    ''' <summary>
     ''' 004-4/004-5 mistakes: 図面差替 with no drawing set is refused (no request written); a "-9" reply (cancel in CaltaLia)
     ''' to 図面再編集 keeps the drawing and leaves the reply.
     ''' </summary>

@@ -86,6 +86,7 @@ Public Class Part012Tests
     ''' <summary>In-process: the tool with a mode-1 file loaded by FileDisp (start copy Work\VupTmp0.jpg), as 012-3 leaves it.</summary>
     Private Shared Function LoadForm(ByVal strRoot As String) As Global.CaltaLia.frmImage2JPG
         PointIni(Global.CaltaLia.basFanPlanning.gIni, strRoot)
+        Global.CaltaLia.basFanPlanning.gIni.strImageFolder = strRoot
         Dim f As New Global.CaltaLia.frmImage2JPG()
         Dim h As IntPtr = f.Handle
         f.mstrStartName = Path.Combine(strRoot, "Work", "VupTmp0.jpg")
@@ -432,6 +433,8 @@ Public Class Part012Tests
         File.WriteAllLines(strSub02, strJob)
         OnUi(Sub()
                  PointIni(Global.CaltaLia.basFanPlanning.gIni, strRoot)
+                 ' The file dialogs open in the user's image folder (else Mono falls back to a remembered, maybe missing, folder).
+                 Global.CaltaLia.basFanPlanning.gIni.strImageFolder = strRoot
                  Dim f As Global.CaltaLia.frmImage2JPG = Global.CaltaLia.My.MyProject.Forms.frmImage2JPG
                  Dim tmr As Timer = Answer(f, answerOf)
                  Try
@@ -605,6 +608,111 @@ Public Class Part012Tests
         Using img As Image = Image.FromStream(New MemoryStream(File.ReadAllBytes(Path.Combine(strRoot, "Work", "K0012", strReply(4)))))
             Assert.True(img.Width >= 600 AndAlso img.Height >= 300, "not both drawings side by side: " & img.Width & "x" & img.Height)
         End Using
+    End Sub
+
+    ''' <summary>
+    ''' 012-8/012-9 with 縮尺調整する: in 縮尺設定 each drawing's area is marked with a rubber band and given its real size (drawing 1
+    ''' at scale 1.00, drawing 2 at 2.00); 合成完了 enlarges drawing 2 twice before merging, so its black 200×100 block lands
+    ''' 400 pixels wide in the composed drawing.
+    ''' </summary>
+    <Fact>
+    Public Sub Compose_DifferentScalesEnlargeTheSmallerDrawing()
+        Dim strRoot As String = MakeRunFolder()
+        Dim strImage1 As String = MakeImage(strRoot)
+        Dim strImage2 As String = Path.Combine(strRoot, "other.png")
+        Using bmp As New Bitmap(200, 100)
+            Using g As Graphics = Graphics.FromImage(bmp)
+                g.Clear(Color.Black)
+            End Using
+            bmp.Save(strImage2, Imaging.ImageFormat.Png)
+        End Using
+        Dim intStep As Integer = 0
+        Dim strScales As String = ""
+        Dim strReply() As String = RunJob(strRoot, NewJob(strRoot),
+            Function(w)
+                If TypeOf w Is Global.CaltaLia.frmModeDialog Then
+                    DirectCast(w, Global.CaltaLia.frmModeDialog).optMode_5.Checked = True
+                    Press(w, DirectCast(w, Global.CaltaLia.frmModeDialog).OKButton)
+                ElseIf TypeOf w Is Global.CaltaLia.DiaSelect Then
+                    Dim dlg As Global.CaltaLia.DiaSelect = DirectCast(w, Global.CaltaLia.DiaSelect)
+                    intStep += 1
+                    Select Case intStep
+                        Case 1 : Press(w, dlg.cmdFileOpen_0)
+                        Case 2 : Press(w, dlg.cmdFileOpen_1)
+                        Case Else : Press(w, dlg.OK_Button)
+                    End Select
+                ElseIf TypeOf w Is Global.CaltaLia.diaBeem Then
+                    Dim dlg As Global.CaltaLia.diaBeem = DirectCast(w, Global.CaltaLia.diaBeem)
+                    If CStr(dlg.Tag) <> "" OrElse dlg.leadMain_0.Bitmap = 0 Then Return False
+                    w.BeginInvoke(New Action(Sub()
+                                                 For i As Integer = 0 To 1
+                                                     dlg.TabControl.SelectedIndex = i
+                                                     Dim n As Integer = i
+                                                     Dim c As Func(Of String, Control) = Function(strName) dlg.Controls.Find(strName & n, True)(0)
+                                                     For Each a As Object() In {New Object() {"OnMouseDown", 10}, New Object() {"OnMouseMove", 60}, New Object() {"OnMouseMove", 110}, New Object() {"OnMouseUp", 110}}
+                                                         c("leadMain_").GetType().GetMethod(CStr(a(0)), Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic, Nothing, {GetType(MouseEventArgs)}, Nothing).Invoke(c("leadMain_"), New Object() {New MouseEventArgs(MouseButtons.Left, 1, CInt(a(1)), CInt(a(1)) \ 2, 0)})
+                                                     Next
+                                                     ' Real size = marked size × (i + 1), so the scale comes out as i + 1.
+                                                     c("txtRealWidth_").Text = CStr(CInt(c("txtSelectWidth_").Text) * (i + 1))
+                                                     c("txtRealHeight_").Text = CStr(CInt(c("txtSelectHeight_").Text) * (i + 1))
+                                                     DirectCast(c("cmdCalculate_"), Button).PerformClick()
+                                                     strScales &= c("txtScaleFactor_").Text & "|"
+                                                 Next
+                                                 dlg.OK_Button.PerformClick()
+                                             End Sub))
+                ElseIf TypeOf w Is Global.CaltaLia.frmComp Then
+                    If strScales.Length = 0 Then Return False
+                    Press(w, DirectCast(w, Global.CaltaLia.frmComp).cmdFinish)
+                ElseIf MsgText(w) IsNot Nothing Then
+                    Press(w, "OK", "Yes")
+                Else
+                    Return PickFile(w, If(intStep = 1, strImage1, strImage2))
+                End If
+                Return True
+            End Function, True)
+        Assert.Equal("1.00|2.00|", strScales)
+        Assert.Matches("^CMP\d{12}1\.JPG$", strReply(4))
+        Assert.False(File.Exists(Path.Combine(strRoot, "Work", "aaa.jpg")), "the resampled drawing 2 was left in Work")
+        ' The longest dark run across row 100 is drawing 2's block: 400 pixels wide after the enlargement (200 at equal scales).
+        Dim intRun, intLongest As Integer
+        Using bmp As New Bitmap(New MemoryStream(File.ReadAllBytes(Path.Combine(strRoot, "Work", "K0012", strReply(4)))))
+            For x As Integer = 0 To bmp.Width - 1
+                intRun = If(bmp.GetPixel(x, 100).R < 100, intRun + 1, 0)
+                intLongest = Math.Max(intLongest, intRun)
+            Next
+        End Using
+        Assert.InRange(intLongest, 392, 408)
+    End Sub
+
+    ''' <summary>
+    ''' 012-4 with no picture on the clipboard (text only; Mono's clipboard hands over no picture at all): after the copy
+    ''' instructions the tool says クリップボードに画像データがありません。 and asks for the import method again.
+    ''' </summary>
+    <Fact>
+    Public Sub Clipboard_NoPictureSaysSoAndAsksAgain()
+        Dim strRoot As String = MakeRunFolder()
+        Dim lstSeen As New List(Of String)
+        RunJob(strRoot, NewJob(strRoot),
+            Function(w)
+                If TypeOf w Is Global.CaltaLia.frmModeDialog Then
+                    Dim dlg As Global.CaltaLia.frmModeDialog = DirectCast(w, Global.CaltaLia.frmModeDialog)
+                    lstSeen.Add(w.GetType().Name)
+                    If lstSeen.Count = 1 Then
+                        Clipboard.SetText("no picture")
+                        dlg.optMode_1.Checked = True
+                        Press(w, dlg.OKButton)
+                    Else
+                        Press(w, dlg.CancelButton_Renamed)
+                    End If
+                ElseIf MsgText(w) IsNot Nothing Then
+                    lstSeen.Add(MsgText(w).Split(ChrW(10))(0).Trim())
+                    Press(w, "OK")
+                Else
+                    Return False
+                End If
+                Return True
+            End Function, False)
+        Assert.Equal({"frmModeDialog", "他のｱﾌﾟﾘｹｰｼｮﾝの画像をｸﾘｯﾌﾟﾎﾞｰﾄﾞにｺﾋﾟｰして下さい。", "クリップボードに画像データがありません。", "frmModeDialog"}, lstSeen.ToArray())
     End Sub
 
     ''' <summary>
