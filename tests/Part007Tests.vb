@@ -342,4 +342,89 @@ Public Class Part007Tests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' 007-7 (frmPropD): the placed unit's properties open from its row of the system list (double-click). 個別 without a
+    ''' room is refused (「個別」部屋設定ﾁｪｯｸ); back on 共用1 with the room Living, OK writes it to the plan and 保存 to tblBuzaiD.
+    ''' </summary>
+    <Fact>
+    Public Sub Property_RoomIsWrittenBack()
+        Dim strRoot As String = MakeProject()
+        Using p As Process = StartPlanning(strRoot)
+            Try
+                PlaceUnit(p)
+                Xdotool("mousemove 933 133 click --repeat 2 --delay 80 1")   ' the unit's row of the system list
+                Assert.True(PumpUntil(Function()
+                                          ' the dialog fills itself when it is activated (the list may keep the focus)
+                                          For Each strId As String In Xdotool("search --onlyvisible --name frmPropD").Split(ChrW(10))
+                                              If strId.Trim() <> "" Then Xdotool("windowactivate " & strId.Trim())
+                                          Next
+                                          Return WaitWindow(p, "VF-100J の情報", 2)
+                                      End Function, 60), "the property dialog did not open on the unit")
+                Xdotool("mousemove 274 611 click 1 sleep 1 key Up sleep 0.5 key Return sleep 1")   ' 換気対応区分: 個別
+                Xdotool("mousemove 950 674 click 1")                                             ' OK
+                Assert.True(WaitWindow(p, "部屋設定", 30), "個別 without a room was not refused")
+                Xdotool("key Return sleep 1 mousemove 274 611 click 1 sleep 1 key Down sleep 0.5 key Return sleep 1")   ' 共用1
+                Xdotool("mousemove 428 620 click 1 sleep 1 mousemove 950 674 click 1")         ' the room Living, OK
+                Assert.True(PumpUntil(Function() Not WaitWindow(p, "VF-100J の情報", 1), 30), "OK did not close the dialog")
+                ClickButton("保存")
+                Assert.True(PumpUntil(Function() Sqlite(ProjectDb(strRoot), "select RoomName||'|'||RoomID from tblBuzaiD") = "Living|1", 60), "the room was not written back")
+            Finally
+                KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 007-3/007-12 (issue 6, "007 draws a duct line"): the palette's ダクト100φ with 描画(D), then clicks from the unit's RA
+    ''' port draw the duct on the plan segment by segment (the rubber band and the segments through the Windows drawing
+    ''' calls); 保存 writes its two segments to tblZukeiD (zktBezier), its part to tblBuzaiD and its start, snapped onto the unit's RA port, to tblPointD.
+    ''' </summary>
+    <Fact>
+    Public Sub Duct_DrawnFromTheUnit_SaveWritesIt()
+        Dim strRoot As String = MakeProject()
+        Using p As Process = StartPlanning(strRoot)
+            Try
+                PlaceUnit(p)
+                Xdotool("mousemove 946 403 click 1")   ' the palette row ダクト100φ
+                Threading.Thread.Sleep(1000)
+                ClickButton("描画(D)")
+                Threading.Thread.Sleep(1000)
+                Xdotool("mousemove 203 456 click 1 sleep 1 mousemove 150 458 sleep 0.5 mousemove 110 460 click 1 sleep 1 mousemove 110 380 sleep 0.5 mousemove 110 300 click 1 sleep 1")
+                ClickButton("保存")
+                Assert.True(PumpUntil(Function() Sqlite(ProjectDb(strRoot), "select count(*) from tblZukeiD where ZukeiType='zktBezier'") = "2", 60), "the duct was not drawn and saved")
+                Assert.Equal("R|A0", Sqlite(ProjectDb(strRoot), "select Kigou||'|'||Hinban from tblBuzaiD where Kigou='R'"))
+                Assert.Equal("1", Sqlite(ProjectDb(strRoot), "select count(*) from tblPointD a join tblPointD b on a.X=b.X and a.Y=b.Y where a.SR='RA' and b.Kigou='START'"))   ' the duct starts on the unit's port
+            Finally
+                KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 007-31 (the duct line of the P-Q curve: 020's CalcDuctPipe, linked into 007 in place of an empty body): the pipe
+    ''' fan's duct loss from the part's bore (MstHinS0New.Kokei), λ, L, ζB and bends follows λ·L/D + ζB·n, so 10 m of duct
+    ''' loses 2.6/1.6 times what 5 m does.
+    ''' </summary>
+    <Fact>
+    Public Sub PQ_DuctLossFollowsTheDuctLength()
+        Dim strRoot As String = MakeRunFolder()
+        Dim sngP5 As Single
+        Dim sngP10 As Single
+        OnUi(Sub()
+                 PointIni(Global.EFanPlanPh06.basFanPlanning.gIni, strRoot)
+                 Global.EFanPlanPh06.basCommon.OpenMstDB()
+                 Global.EFanPlanPh06.basFigure.OpenAutoPESDB()
+                 Global.EFanPlanPh06.basPqPrintSpline.gintDuctPQ_S2030 = 1   ' the duct-only loss (no hood term)
+                 Dim f As Global.EFanPlanPh06.frmHinPQDuct = Global.EFanPlanPh06.My.MyProject.Forms.frmHinPQDuct
+                 f.InitilizeControls()
+                 f.lblHinban.Text = "VF-100A"
+                 f.txtInput(0).Text = "0.02" : f.txtInput(1).Text = "0.3" : f.txtInput(2).Text = "5" : f.txtInput(3).Text = "2"
+                 Global.EFanPlanPh06.basPqPrint.CalcDuctPipe(-1, 0, 90, sngP5)
+                 f.txtInput(2).Text = "10"
+                 Global.EFanPlanPh06.basPqPrint.CalcDuctPipe(-1, 0, 90, sngP10)
+             End Sub)
+        Assert.True(sngP5 > 0, "no duct loss was calculated")
+        Assert.Equal(2.6 / 1.6, sngP10 / sngP5, 3)
+    End Sub
+
 End Class

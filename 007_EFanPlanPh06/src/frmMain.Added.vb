@@ -255,6 +255,13 @@ Partial Public Class frmMain
         If flexSymbol.Row < 1 Then Exit Sub
         If CStr(flexSymbol.Item(flexSymbol.Row, SymbolIdx.Code) & "") = "" Then Exit Sub
         strSymbolName = Trim(CStr(flexSymbol.Item(flexSymbol.Row, SymbolIdx.SymbolName) & ""))
+        ' A duct row (記号 R): the duct is drawn on the plan point by point (mode 22, each click a segment);
+        ' its sequence restarts at 1, so its first segment takes a new part ID (as Bezier3's do).
+        If CStr(flexSymbol.Item(flexSymbol.Row, SymbolIdx.Code) & "") = "R" Then
+            mlngBezierSeqNumber = 1
+            Call ChangeMode(CShort(22))
+            Exit Sub
+        End If
         strName = Trim(CStr(flexSymbol.Item(flexSymbol.Row, SymbolIdx.HinName) & ""))
         If frmHinSelect.ShowDialog(Me) <> System.Windows.Forms.DialogResult.OK Then
             frmHinSelect.Dispose()
@@ -290,7 +297,7 @@ Partial Public Class frmMain
         objZukei.lngDsize = frmHinSelect.MintDsize
         objZukei.Scale_S = gintScale_S(intTab)
         objZukei.strColorCodeName = ""
-        objZukei.strStrings = L_W.ZumenID & "," & objZukei.strKigou & "," & objZukei.lngKikiType & "," & strName & ",," & intHontID & "," & intBuzaiID & "," & objZukei.strHinban & ",,,0," & objZukei.lngKikiType & "," & GetKikiFlg_N(objZukei.strHinban)
+        objZukei.strStrings = L_W.ZumenID & "," & objZukei.strKigou & "," & objZukei.lngKikiType & "," & strName & ",," & intHontID & "," & intBuzaiID & "," & objZukei.strHinban & ",,0,0," & objZukei.lngKikiType & "," & GetKikiFlg_N(objZukei.strHinban)
         frmHinSelect.Dispose()
 
         ' Sizes and connection points of the part (mm), then in drawing units by the plan's scale.

@@ -1593,6 +1593,7 @@ Public Class frmPropB
 
         tWork.Draw(intHDC)
 
+        objMyGraphics.ReleaseHdc()
         objMyGraphics.Dispose()
         picZukei.Invalidate()
 

@@ -376,6 +376,7 @@ Partial Public Class frmPropD
             NewZukei.lngValue1 = NewZukei.lngValue1 + 10
         End If
         NewZukei.Draw(hDC)
+        g.ReleaseHdc()
         g.Dispose()
         picZukei.Invalidate()
 

@@ -14,6 +14,37 @@ Partial Public Class frmPropD
         lblBuzai(2) = lblBuzai2
         lblBuzai(3) = lblBuzai3
         lblBuzai(4) = lblBuzai4
+        ' フィルタ種類 / NOxフィルタ: the kinds of the code table (as frmPropJ lists them); none listed, none offered.
+        SetCodeFigureforCombo("filter", "Name", cboFilter)
+        SetCodeFigureforCombo("NoxFilter", "Name", cboNOxFilter)
+        SetCodeFigureforList("filter", "Code2", lstFilter)
+        SetCodeFigureforList("NoxFilter", "Code2", lstNOxFilter)
+        cboFilter.Visible = (cboFilter.Items.Count > 0)
+        lblFilter1.Visible = cboFilter.Visible
+        cboNOxFilter.Visible = (cboNOxFilter.Items.Count > 0)
+        lblFilter2.Visible = cboNOxFilter.Visible
+        If cboNOxFilter.Visible Then cboNOxFilter.SelectedIndex = 0
+        ' 系統区分: index 0 個別, index n 共用n (as the other property dialogs list it).
+        Dim iLoop As Short
+        With cboKobetu
+            .Items.Add("個別")
+            .Items.Add("共用1")
+            For iLoop = 2 To gintMaxAreaNo
+                .Items.Add("共用" & iLoop)
+            Next iLoop
+        End With
+        ' 階数: index 0 is Floor_1.
+        With cboFloor
+            .Items.Add(L_W.Floor_1)
+            .Items.Add(L_W.Floor_2)
+            .Items.Add(L_W.Floor_3)
+            .Items.Add(L_W.Floor_4)
+            .Items.Add(L_W.Floor_5)
+            .Items.Add(L_W.Floor_6)
+            .Items.Add(L_W.Floor_7)
+            .Items.Add(L_W.Floor_8)
+            .Items.Add(L_W.Floor_9)
+        End With
     End Sub
 
     ' The rooms the unit may be set to: 個別 rooms or those of its shared area, on its floor.
@@ -117,4 +148,38 @@ Partial Public Class frmPropD
         gcmdMst.Parameters.Clear()
     End Function
 
+    ' 換気対応区分: index 0 個別 (area 0, apply 2), index n 共用n (area n, apply n + 50); the room list follows it.
+    Private Sub cboKobetu_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboKobetu.SelectedIndexChanged
+        If Me.Tag <> "" Then Exit Sub
+        If cboKobetu.SelectedIndex = 0 Then
+            MintKobetu = 1
+            mintAreaNo = 0
+            mintApplyKbn = 2
+        Else
+            MintKobetu = 0
+            mintAreaNo = cboKobetu.SelectedIndex
+            mintApplyKbn = cboKobetu.SelectedIndex + 50
+        End If
+        If mintKobetu_Cancel = 0 Then
+            mintFloorChg = 1
+            Room_Set()
+            mintFloorChg = 0
+            cboRoom.SelectedIndex = -1
+            cboRoom.Text = ""
+            txtRoom.Text = ""
+            lbl6.Tag = 0
+        End If
+        mintKobetu_Cancel = 0
+    End Sub
+
+    ' 部屋名: the room chosen and its ID (lstRoomIDNew in step with the list).
+    Private Sub cboRoom_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboRoom.SelectedIndexChanged
+        If Me.Tag <> "" Or cboRoom.SelectedIndex < 0 Then Exit Sub
+        txtRoom.Text = cboRoom.Text
+        lbl6.Tag = lstRoomIDNew.Items(cboRoom.SelectedIndex)
+    End Sub
+
+    Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click
+        Me.Close()
+    End Sub
 End Class

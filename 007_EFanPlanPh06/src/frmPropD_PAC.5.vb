@@ -578,6 +578,7 @@ Partial Public Class frmPropD_PAC
             gintPAC_ImageSW = 0
         End If
         Zuke.Draw(hDC)
+        a.ReleaseHdc()
         a.Dispose()
         picZukei.Invalidate()
 

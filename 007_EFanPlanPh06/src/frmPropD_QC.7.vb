@@ -458,6 +458,7 @@ Partial Public Class frmPropD_QC
 
         mColDraw.Draw(hDC)
         ' Invalidate repaints the box with the bitmap that was just drawn.
+        Graph.ReleaseHdc()
         Graph.Dispose()
         Me.picZukei.Invalidate()
 

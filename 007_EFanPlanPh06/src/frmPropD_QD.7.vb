@@ -413,6 +413,7 @@ Partial Public Class frmPropD_QD
         objWork.lngValue1 = picZukei.Width / 2
         objWork.lngValue2 = picZukei.Width / 2
         objWork.Draw(OBJECT_HANDLE)                                                                      '描画
+        g1.ReleaseHdc()
         g1.Dispose()
         picZukei.Invalidate()
 

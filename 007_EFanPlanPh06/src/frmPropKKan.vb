@@ -1277,6 +1277,7 @@ Public Class frmPropKKan
         tmpZukeiWork.lngValue2 = picZukei.Width / 2
         tmpZukeiWork.Draw(hDC)
 
+        g.ReleaseHdc()
         g.Dispose()
         picZukei.Invalidate()
 

@@ -918,6 +918,7 @@ Public Class frmPropM
         pobjZukeiWork.lngValue2 = picZukei.Width / 2
         pobjZukeiWork.Draw(cobjCDC)
         '
+        cobjGrap.ReleaseHdc()
         cobjGrap.Dispose()
         picZukei.Invalidate()
 

@@ -1225,6 +1225,7 @@ Public Class frmPropT
         CPWK.Draw(DC)
 
 
+        g.ReleaseHdc()
         g.Dispose()
         picZukei.Invalidate()
 

@@ -1263,6 +1263,7 @@ Public Class frmPropTG
         objZukei2.lngValue2 = picZukei.Width / 2
 
         objZukei2.Draw(DirectGrf)
+        grfDraw.ReleaseHdc()
         grfDraw.Dispose()
         picZukei.Invalidate()
 

@@ -352,9 +352,11 @@ INSERT INTO tblHinDisplayList_ND (Node, GroupNo, KikiFlg_N, RecNo, NodeName, Hoo
 -- 007: the duct kinds group 1 may use (設定ダクト種類).
 INSERT INTO tblHinDuctList (GroupNo, Code2, mesc_ND, mesc) VALUES (1, 'A0', 0, 0);
 INSERT INTO tblHinDuctList (GroupNo, Code2, mesc_ND, mesc) VALUES (1, 'W0', 0, 0);
--- 007: the symbol palette of group 1 (a ceiling fan and a grille), and the IAQ switch texts it reads.
+-- 007: the symbol palette of group 1 (a ceiling fan, a grille and a 100φ duct), and the IAQ switch texts it reads.
 INSERT INTO tblHinDisplayList (GroupNo, Node, MainPN, KikiFlg_N, KubunKigou, RecNo, TypeFlg, MESC, NodeName, TypeName, SymbolName)
   VALUES (1, 1, 'VF-100J', 10201, 'D', 1, 1, 0, '換気扇', '天井換気扇', 'MainUnit');
 INSERT INTO tblHinDisplayList (GroupNo, Node, MainPN, KikiFlg_N, KubunKigou, RecNo, TypeFlg, MESC, NodeName, TypeName, SymbolName)
   VALUES (1, 2, 'GR-100W', 0, 'A', 1, 2, 0, 'グリル', '丸形グリル', 'AirIn');
+INSERT INTO tblHinDisplayList (GroupNo, Node, MainPN, KikiFlg_N, KubunKigou, RecNo, TypeFlg, MESC, NodeName, TypeName, SymbolName)
+  VALUES (1, 3, '', 0, 'R', 1, 100, 0, 'ダクト', 'ダクト100φ', 'Duct100');
 UPDATE tblHinGroupName_ACHRate SET IAQ_SW10 = '', IAQ_SW20 = '' WHERE IAQ_SW10 IS NULL;
