@@ -37,13 +37,13 @@ Public Class Part009Tests
     End Function
 
     ''' <summary>In-process: the customer-plan editor shown on K0008 as the program starts it; the start's offers are declined.</summary>
-    Private Shared Function ShowEditor(ByVal strRoot As String) As Global.EFanPlanPh10.frmMain
+    Private Shared Function ShowEditor(ByVal strRoot As String, Optional ByVal answers As Action(Of Form)() = Nothing, Optional ByVal intPlanNo As Short = 1) As Global.EFanPlanPh10.frmMain
         PointIni(Global.EFanPlanPh10.basFanPlanning.gIni, strRoot)
         With Global.EFanPlanPh10.basFanPlanning.L_W
-            .KanriNo = "K0008" : .PhaseNo = 13 : .JobNo = 1 : .PlanNo = 1 : .PlanGroupNo = 1 : .ZumenID = 1 : .Kenmei = "プラン邸" : .Hz = 50
+            .KanriNo = "K0008" : .PhaseNo = 13 : .JobNo = 1 : .PlanNo = intPlanNo : .PlanGroupNo = 1 : .ZumenID = 1 : .Kenmei = "プラン邸" : .Hz = 50
         End With
         Dim f As Global.EFanPlanPh10.frmMain = Global.EFanPlanPh10.My.MyProject.Forms.frmMain
-        Part008Tests.AnswerEach(f, {Sub(w) Part008Tests.PressButton(w, "キャンセル")},
+        Part008Tests.AnswerEach(f, If(answers, {Sub(w) Part008Tests.PressButton(w, "キャンセル")}),
                                 Sub()
                                     f.Show()
                                     f.Activate()
@@ -58,6 +58,8 @@ Public Class Part009Tests
         f.Dispose()
         Global.EFanPlanPh10.basFanPlanning.mintUploadStart = 0
         Global.EFanPlanPh10.basFanPlanning.gcnDatabase.Close()
+        ' The master stays open across forms; the next test's run folder has its own.
+        Global.EFanPlanPh10.basFanPlanning.gcnMstDatabase.Close()
         PumpUntil(Function() f.IsDisposed, 5)
     End Sub
 
@@ -184,5 +186,358 @@ Public Class Part009Tests
         Assert.Contains("二階の文字", strText)
         Assert.Equal("1", Sqlite(strDb, "SELECT mcintPhaseEdit2 FROM tblPhase;"))
         Assert.Equal("1", Sqlite(strDb, "SELECT COUNT(*) FROM tblZukei WHERE ZumenID=1 AND ZumenType=2 AND ZukeiType='zktBackground';"))
+    End Sub
+
+    ''' <summary>Two rooms on drawing 1, each with a 24h fan of the master (VF-100A, VF-150B): the start then opens the room legend dialog.</summary>
+    Private Shared Function MakeProjectWithRooms() As String
+        Dim strRoot As String = MakeCustomerProject()
+        Sqlite(Path.Combine(strRoot, "Work", "K0008", "EFanPlan.mdb"),
+               "INSERT INTO tblRoom (ZumenID,SeqNumber,FloorID,FloorNew,Floor,RoomName,RoomHeight,RoomType,RoomTypeID,RoomArea,RoomCapacity,RoomID,Ventilation,KikiType_0,ApplyKbn) VALUES (1,1,1,'1F','1F','Living',2.5,'居室',1,12.5,31.25,1,0.5,1,51),(1,2,1,'1F','1F','Bed',2.4,'居室',1,10,24,2,0.5,1,51);" &
+               "INSERT INTO tblHinban (ZumenID,RoomID,RoomIDSub,KikiType,Hinban,HinName,Daisu,KikiFlg,Tanka) VALUES (1,1,0,0,'VF-100A','天井換気扇',1,1,18000),(1,2,0,0,'VF-150B','天井換気扇',1,1,26000);")
+        Return strRoot
+    End Function
+
+    ''' <summary>The legend dialog's rows as 記号|品番.</summary>
+    Private Shared Function LegendRows(ByVal dlg As Global.EFanPlanPh10.frmSymbolLabel) As String
+        Dim strRows As String = ""
+        For r As Integer = 1 To dlg.flexKikiList.Rows.Count - 1
+            strRows &= CStr(dlg.flexKikiList.Item(r, 8)) & "|" & CStr(dlg.flexKikiList.Item(r, 11)) & ";"
+        Next
+        Return strRows
+    End Function
+
+    ''' <summary>
+    ''' 009-10/009-12: with rooms, the start opens the room legend dialog (写真付凡例ラベル作成): the list holds the rooms' fans,
+    ''' 風量設定 is checked from the drawing's legend setting; a row change previews the row's label; unchecking 風量設定
+    ''' clears the setting, and ｷｬﾝｾﾙ puts it back.
+    ''' </summary>
+    <Fact>
+    Public Sub LegendDialog_AtStart_ListsFans_PreviewsRow_CancelRestoresSetting()
+        Dim strRoot As String = MakeProjectWithRooms()
+        Sqlite(Path.Combine(strRoot, "Work", "K0008", "EFanPlan.mdb"), "INSERT INTO tblZukeiKigou (Kigou,Hinban,ZumenID,ZumenType) VALUES ('1','legend_notch',1,2);")
+        Dim strSeen As String = ""
+        Dim intNotch(1) As Integer
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh10.frmMain = ShowEditor(strRoot,
+                     {Sub(w)
+                          Dim dlg As Global.EFanPlanPh10.frmSymbolLabel = DirectCast(w, Global.EFanPlanPh10.frmSymbolLabel)
+                          PumpUntil(Function() CStr(dlg.Tag) = "", 30)
+                          strSeen = dlg.chkNotch.Checked & "|" & LegendRows(dlg)
+                          dlg.flexKikiList.Row = 2
+                          strSeen &= "|" & dlg.lblLabel.Text.Replace(vbCrLf, "/")
+                          dlg.chkNotch.Checked = False
+                          intNotch(0) = Global.EFanPlanPh10.basZumen.gintLegend_Notch_D
+                          dlg.cmdCansel.PerformClick()
+                      End Sub,
+                      Sub(w) Part008Tests.PressButton(w, "いいえ")})
+                 Try
+                     intNotch(1) = Global.EFanPlanPh10.basZumen.gintLegend_Notch_D
+                 Finally
+                     CloseEditor(f)
+                 End Try
+             End Sub)
+        Assert.Equal("True|A|VF-100A;B|VF-150B;|B/VF-150B/天井換気扇 150φ 局所換気", strSeen)
+        Assert.Equal({0, 1}, intNotch)
+    End Sub
+
+    ''' <summary>
+    ''' 009-11: in the room legend dialog, ↑ on the first row is refused with a message; ↓ moves the row down; 記号再付与
+    ''' (confirmed) gives the letters anew in the new order; a click on the 品番 header sorts the rows by it.
+    ''' </summary>
+    <Fact>
+    Public Sub LegendDialog_MovesRows_ReassignsLetters_SortsByHeader()
+        Dim strRoot As String = MakeProjectWithRooms()
+        Dim strRows(3) As String
+        Dim strSeen As String = ""
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh10.frmMain = ShowEditor(strRoot,
+                     {Sub(w)
+                          Dim dlg As Global.EFanPlanPh10.frmSymbolLabel = DirectCast(w, Global.EFanPlanPh10.frmSymbolLabel)
+                          PumpUntil(Function() CStr(dlg.Tag) = "", 30)
+                          dlg.flexKikiList.Row = 1
+                          dlg.cmdUp.PerformClick()
+                          strRows(0) = LegendRows(dlg)
+                          dlg.cmdDown.PerformClick()
+                          strRows(1) = LegendRows(dlg)
+                          dlg.cmdKigou.PerformClick()
+                          strRows(2) = LegendRows(dlg)
+                          dlg.flexKikiList.GetType().GetMethod("HeaderSort", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(dlg.flexKikiList, New Object() {11})
+                          strRows(3) = LegendRows(dlg)
+                          dlg.cmdCansel.PerformClick()
+                      End Sub,
+                      Sub(m)
+                          strSeen = m.Text
+                          Part008Tests.PressButton(m)
+                      End Sub,
+                      Sub(m) Part008Tests.PressButton(m, "Yes"),
+                      Sub(w) Part008Tests.PressButton(w, "いいえ")})
+                 CloseEditor(f)
+             End Sub)
+        Assert.Equal("データ入れ替え", strSeen)
+        Assert.Equal({"A|VF-100A;B|VF-150B;", "B|VF-150B;A|VF-100A;", "A|VF-150B;B|VF-100A;", "B|VF-100A;A|VF-150B;"}, strRows)
+    End Sub
+
+    ''' <summary>
+    ''' 009-17: choosing a room in the room list (部屋・部材) shows its fan as the balloon-label text and turns シンボル and
+    ''' 吹出しラベル on.
+    ''' </summary>
+    <Fact>
+    Public Sub RoomChoice_ShowsFanLabelText_TurnsButtonsOn()
+        Dim strRoot As String = MakeProjectWithRooms()
+        Dim strCaption(1) As String
+        Dim blnOn As Boolean
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh10.frmMain = ShowEditor(strRoot, {Sub(w) DirectCast(w, Global.EFanPlanPh10.frmSymbolLabel).cmdCansel.PerformClick(), Sub(w) Part008Tests.PressButton(w, "いいえ")})
+                 Try
+                     f.flexRoomEdit2.Row = 2
+                     strCaption(0) = f.txtLabelBoxCaption.Text
+                     blnOn = f.cmdSymbolPaste.Enabled AndAlso f.cmdLabelPaste_1.Enabled
+                     f.flexRoomEdit2.Row = 1
+                     strCaption(1) = f.txtLabelBoxCaption.Text
+                 Finally
+                     CloseEditor(f)
+                 End Try
+             End Sub)
+        Assert.StartsWith("VF-150B" & vbCrLf & "天井換気扇 150φ 局所換気", strCaption(0))
+        Assert.StartsWith("VF-100A" & vbCrLf, strCaption(1))
+        Assert.True(blnOn)
+    End Sub
+
+    ''' <summary>
+    ''' 009-9: on a free-design (duct) plan the start opens the duct legend dialog (unit, grille, two duct sizes); with the unit
+    ''' moved below the grille, 記号再付与 (confirmed) gives the letters anew in row order; 並び順設定 by its third key (機器ID) puts the unit first.
+    ''' </summary>
+    <Fact>
+    Public Sub DuctLegend_ReassignsLetters_SortsByChosenKey()
+        Dim strRoot As String = MakeCustomerProject()
+        Dim strDb As String = Path.Combine(strRoot, "Work", "K0008", "EFanPlan.mdb")
+        Sqlite(strDb, "UPDATE tblPlan SET PlanNo=80;" &
+                      "INSERT INTO tblBuzaiD (Kigou,BuzaiID,HontID,Hinban,ZumenID,Dp1,Syu) VALUES ('D',1,1,'VF-100A',1,0,0),('G',2,1,'GR-100W',1,3,0);" &
+                      "INSERT INTO tblConnD (BuzaiID_1,BuzaiID_2,Dlen,Dsize,Dsyu) VALUES (1,2,2,100,'B1'),(1,0,1,100,'B1'),(2,0,3,150,'B1');" &
+                      "INSERT INTO tblZukeiD (ZumenID,ZumenType,ZukeiType,Strings,Value1,Value2,Value5,Value6,Value9) VALUES (1,0,'zktSymbolAirOut','0,0,0,0,0,0,2,0,0,2',3000,3000,500,500,1),(1,0,'zktSymbolFan','0,0,0,0,0,0,1,VF-100A,0,0',1000,1000,500,500,1);")
+        Dim strRows(1) As String
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh10.frmMain = Nothing
+                 Dim rows = Function(dlg As Global.EFanPlanPh10.frmSymbolLabelDuct) As String
+                                Dim s As String = ""
+                                For r As Integer = 1 To dlg.flexKikiList.Rows.Count - 1
+                                    s &= CStr(dlg.flexKikiList.Item(r, 8)) & "|" & CStr(dlg.flexKikiList.Item(r, 11)) & ";"
+                                Next
+                                Return s
+                            End Function
+                 f = ShowEditor(strRoot,
+                     {Sub(w)
+                          Dim dlg As Global.EFanPlanPh10.frmSymbolLabelDuct = DirectCast(w, Global.EFanPlanPh10.frmSymbolLabelDuct)
+                          PumpUntil(Function() CStr(dlg.Tag) = "", 30)
+                          dlg.flexKikiList.Row = 1
+                          dlg.cmdDown.PerformClick()
+                          dlg.cmdKigou.PerformClick()
+                          strRows(0) = rows(dlg)
+                          dlg.cmdSort.PerformClick()
+                          strRows(1) = rows(dlg)
+                          dlg.cmdCansel.PerformClick()
+                      End Sub,
+                      Sub(m) Part008Tests.PressButton(m, "Yes"),
+                      Sub(m)
+                          DirectCast(m, Global.EFanPlanPh10.frmSortSet).lstKoumoku.SetItemChecked(2, True)
+                          DirectCast(m, Global.EFanPlanPh10.frmSortSet).cmdOK.PerformClick()
+                      End Sub,
+                      Sub(w) Part008Tests.PressButton(w, "いいえ")}, 80)
+                 CloseEditor(f)
+             End Sub)
+        Assert.Equal({"A|GR-100W;B|VF-100A;|ダクト(φ100);|ダクト(φ150);", "B|VF-100A;A|GR-100W;|ダクト(φ100);|ダクト(φ150);"}, strRows)
+    End Sub
+
+    ''' <summary>
+    ''' 009-13: with the room Bed chosen, 吹出しラベル turns the balloon mode on, and a click on the drawing places a balloon
+    ''' label with its fan (VF-150B).
+    ''' </summary>
+    <Fact>
+    Public Sub BalloonLabel_ClickPlacesLabelOfChosenRoom()
+        Dim strRoot As String = MakeProjectWithRooms()
+        Dim intCount(1) As Integer
+        Dim strLabel As String = ""
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh10.frmMain = ShowEditor(strRoot, {Sub(w) DirectCast(w, Global.EFanPlanPh10.frmSymbolLabel).cmdCansel.PerformClick(), Sub(w) Part008Tests.PressButton(w, "いいえ")})
+                 Try
+                     f.flexRoomEdit2.Row = 2
+                     intCount(0) = Global.EFanPlanPh10.basZumen.mcolZukeis.Count
+                     f.cmdLabelPaste_1.PerformClick()
+                     Global.EFanPlanPh10.basZumen.LEAD_MouseDown(1, 0, 300, 200)
+                     Global.EFanPlanPh10.basZumen.LEAD_MouseUp(1, 0, 300, 200)
+                     intCount(1) = Global.EFanPlanPh10.basZumen.mcolZukeis.Count
+                     For Each z As Global.EFanPlanPh10.Zukei In Global.EFanPlanPh10.basZumen.mcolZukeis
+                         If z.strStrings IsNot Nothing AndAlso z.strStrings.Contains("VF-150B") Then strLabel = z.strStrings
+                     Next
+                 Finally
+                     CloseEditor(f)
+                 End Try
+             End Sub)
+        Assert.Equal(intCount(0) + 1, intCount(1))
+        Assert.StartsWith("VF-150B", strLabel)
+    End Sub
+
+    ''' <summary>
+    ''' 009-18: コメント追加（一覧選択） pastes the comment chosen from PlanComment.mdb as a comment shape; コメント整列 moves the
+    ''' selected comments to the leftmost one's left edge and leaves the unselected one.
+    ''' </summary>
+    <Fact>
+    Public Sub Comments_PasteChosenAndAlignSelected()
+        Dim strRoot As String = MakeCustomerProject()
+        Sqlite(Path.Combine(strRoot, "Msta", "PlanComment.mdb"), "INSERT INTO tblPlanComment (RecNo,ID,PlanComment) VALUES (1,1,'換気扇は常時運転'),(2,2,'給気口を開ける');")
+        Dim strPasted As String = ""
+        Dim lngLeft(2) As Integer
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh10.frmMain = ShowEditor(strRoot)
+                 Try
+                     Part008Tests.AnswerEach(f, {Sub(w)
+                                                     Dim dlg As Global.EFanPlanPh10.frmComment = DirectCast(w, Global.EFanPlanPh10.frmComment)
+                                                     dlg.lstComment.SelectedIndex = 1
+                                                     dlg.cmdOK.PerformClick()
+                                                 End Sub}, Sub() f.cmdComment.PerformClick())
+                     For Each z As Global.EFanPlanPh10.Zukei In Global.EFanPlanPh10.basZumen.mcolZukeis
+                         If z.intType = 26 Then strPasted &= z.strStrings & ";"
+                         z.blnSelect = False
+                     Next
+                     Dim c(2) As Global.EFanPlanPh10.Zukei
+                     For i As Integer = 0 To 2
+                         c(i) = New Global.EFanPlanPh10.Zukei
+                         c(i).intType = 26 : c(i).lngValue1 = 3000 + i * 500 : c(i).lngValue2 = 1000 + i * 400 : c(i).strStrings = "コメント" & i
+                         c(i).blnSelect = (i < 2)
+                         Global.EFanPlanPh10.basZumen.mcolZukeis.Add(c(i))
+                     Next
+                     f.cmdAdjust.PerformClick()
+                     For i As Integer = 0 To 2
+                         lngLeft(i) = c(i).lngValue1
+                     Next
+                 Finally
+                     CloseEditor(f)
+                 End Try
+             End Sub)
+        Assert.EndsWith(";給気口を開ける;", strPasted)
+        Assert.Equal({3000, 3000, 4000}, lngLeft)
+    End Sub
+
+    ''' <summary>
+    ''' 009-7: 画像を読込（写真、ｲﾒｰｼﾞ） with a photo chosen in the file dialog copies it to the project's Pic folder, pastes it
+    ''' as a picture shape and remembers its folder.
+    ''' </summary>
+    <Fact>
+    Public Sub PhotoFile_CopiedToPicAndPasted()
+        Dim strRoot As String = MakeCustomerProject()
+        Dim strPhoto As String = Path.Combine(strRoot, "Tmp", "photo.bmp")
+        Using b As New Drawing.Bitmap(60, 40)
+            b.Save(strPhoto, Drawing.Imaging.ImageFormat.Bmp)
+        End Using
+        Dim intPic(1) As Integer
+        Dim strFolder As String = ""
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh10.frmMain = ShowEditor(strRoot)
+                 Try
+                     intPic(0) = CountShapes(18)
+                     Part008Tests.AnswerEach(f, {Sub(w)
+                                                     Dim stack As New Stack(Of Control)
+                                                     stack.Push(w)
+                                                     Do While stack.Count > 0
+                                                         For Each c As Control In stack.Pop().Controls
+                                                             If TypeOf c Is ComboBox AndAlso c.Visible Then c.Text = strPhoto
+                                                             stack.Push(c)
+                                                         Next
+                                                     Loop
+                                                     Part008Tests.PressButton(w, "Open")
+                                                 End Sub}, Sub() f.cmdFileOpen_0.PerformClick())
+                     intPic(1) = CountShapes(18)
+                     strFolder = Global.EFanPlanPh10.basFanPlanning.gIni.strImageFolder
+                 Finally
+                     CloseEditor(f)
+                 End Try
+             End Sub)
+        Assert.True(File.Exists(Path.Combine(strRoot, "Work", "K0008", "Pic", "photo.bmp")), "the photo was not copied to Pic")
+        Assert.Equal({0, 1}, intPic)
+        Assert.Contains("Tmp", strFolder)
+    End Sub
+
+    ''' <summary>009-14: with the room Living chosen, シンボル pastes its fan's symbol (shape T1: type 19) with its numeral mark (type 11).</summary>
+    <Fact>
+    Public Sub SymbolPaste_AddsSymbolOfChosenRoom()
+        Dim strRoot As String = MakeProjectWithRooms()
+        ' The code reads ShapeNo as a shape code (T1...), so the master's column is made TEXT here (as 008's test does).
+        Sqlite(Path.Combine(strRoot, "Msta", "MstHinE.mdb"), "DROP TABLE tblKikiFlg; CREATE TABLE tblKikiFlg (KikiFlg_N INTEGER DEFAULT 0, ShapeNo TEXT(255), DuctCode TEXT(255), TypeFlg REAL DEFAULT 0, flg_Estimate INTEGER DEFAULT 0);" &
+               "INSERT INTO tblKikiFlg (KikiFlg_N,ShapeNo) VALUES (1,'T1');")
+        Dim intCount(3) As Integer
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh10.frmMain = ShowEditor(strRoot, {Sub(w) DirectCast(w, Global.EFanPlanPh10.frmSymbolLabel).cmdCansel.PerformClick(), Sub(w) Part008Tests.PressButton(w, "いいえ")})
+                 Try
+                     f.flexRoomEdit2.Row = 1
+                     intCount(0) = CountShapes(19) : intCount(1) = CountShapes(11)
+                     f.cmdSymbolPaste.PerformClick()
+                     intCount(2) = CountShapes(19) : intCount(3) = CountShapes(11)
+                 Finally
+                     CloseEditor(f)
+                 End Try
+             End Sub)
+        Assert.Equal({0, 0, 1, 1}, intCount)
+    End Sub
+
+    ''' <summary>009-3: with the drawing's text selected, ｺﾋﾟｰ then 貼り付け adds a second one (moved off); 削除 deletes the selected original.</summary>
+    <Fact>
+    Public Sub EditTools_CopyPasteDelete()
+        Dim strRoot As String = MakeCustomerProject()
+        Sqlite(Path.Combine(strRoot, "Work", "K0008", "EFanPlan.mdb"),
+               "INSERT INTO tblZukei (ZumenID,ZumenType,ZukeiType,Strings,Value1,Value2,Value5,Value6,Value7,Value8,Value9,ColorCodeName) VALUES (1,2,'zktText','客先文字',2000,2000,3000,500,5,0,1,'Black');")
+        Dim intCount(2) As Integer
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh10.frmMain = ShowEditor(strRoot)
+                 Try
+                     Dim click As Action(Of String) = Sub(strItem) f.tlbMain.Items(strItem).PerformClick()
+                     Dim mine As Func(Of Boolean, Integer) = Function(blnSelect)
+                                                                  Dim n As Integer = 0
+                                                                  For Each z As Global.EFanPlanPh10.Zukei In Global.EFanPlanPh10.basZumen.mcolZukeis
+                                                                      If z.strStrings = "客先文字" Then
+                                                                          n += 1
+                                                                          If blnSelect Then z.blnSelect = True
+                                                                      End If
+                                                                  Next
+                                                                  Return n
+                                                              End Function
+                     click("SelectNow")
+                     intCount(0) = mine(True)
+                     click("Copy") : click("Paste")
+                     intCount(1) = mine(False)
+                     For Each z As Global.EFanPlanPh10.Zukei In Global.EFanPlanPh10.basZumen.mcolZukeis
+                         z.blnSelect = (z.strStrings = "客先文字" AndAlso z.lngValue1 = 2000)
+                     Next
+                     click("Delete")
+                     intCount(2) = mine(False)
+                 Finally
+                     CloseEditor(f)
+                 End Try
+             End Sub)
+        Assert.Equal({1, 2, 1}, intCount)
+    End Sub
+
+    ''' <summary>009-4: a wheel notch up over the focused canvas zooms the drawing ×1.2, a notch down takes it back.</summary>
+    <Fact>
+    Public Sub WheelZoom_NotchUpAndDown()
+        Dim strRoot As String = MakeCustomerProject()
+        Dim lngW(2) As Integer
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh10.frmMain = ShowEditor(strRoot)
+                 Try
+                     Dim lead = f.leadMain(0)
+                     lead.Focus()
+                     PumpUntil(Function() lead.Focused, 5)
+                     Dim wheel As Action(Of Integer) = Sub(intDelta) f.GetType().GetMethod("frmMain_MouseWheel", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {f, New MouseEventArgs(MouseButtons.None, 0, 100, 100, intDelta)})
+                     lngW(0) = lead.DstWidth
+                     wheel(120)
+                     lngW(1) = lead.DstWidth
+                     wheel(-120)
+                     lngW(2) = lead.DstWidth
+                 Finally
+                     CloseEditor(f)
+                 End Try
+             End Sub)
+        Assert.Equal(CInt(lngW(0) * 1.2), lngW(1))
+        Assert.InRange(lngW(2), lngW(0) - 1, lngW(0) + 1)
     End Sub
 End Class
