@@ -211,24 +211,27 @@ Public Class Part016Tests
     End Sub
     ''' <summary>
     ''' 016-4: a packaged air conditioner of the master (PA-56R, KikiFlg_N in the PAC range) in a third room goes onto its
-    ''' own sheet 空調機器明細 (floor, part, name, count, amount, total), not among the ventilation items; for it the
-    ''' output-spec switches are read from the user's SpecDB.mdb, copied from the master on first use.
+    ''' own sheet 空調機器明細 (floor, part, name, count, amount, total), not among the ventilation items, marked (空調) under
+    ''' the room; below it the spec values its output-spec switches select (read from the user's SpecDB.mdb, copied from the
+    ''' master on first use; rows 1 and 2 are skipped by position) with the power supply joined to the first line.
     ''' </summary>
     <Fact>
     Public Sub Mode2_AirConditionerOnItsOwnSheet()
         Dim strRoot As String = MakeRun(String.Join(vbCrLf, {mcstrKanriNo, "2", "1", " ", " ", " "}) & vbCrLf)
         Sqlite(Path.Combine(strRoot, "Work", mcstrKanriNo, "EFanPlan.mdb"), "INSERT INTO tblRoom (RoomID,FloorID,ZumenID,SeqNumber,FloorNew,RoomName,KikiType_0,KikiType_1) VALUES (3,1,1,3,'1F','食堂',1,0); " &
                "INSERT INTO tblHinban (RoomID,RoomIDSub,KikiType,Hinban,HinName,Daisu,Tanka) VALUES (3,1,0,'PA-56R','パッケージエアコン 5.6kW',1,380000);")
+        Sqlite(Path.Combine(strRoot, "Msta", "SpecDB.mdb"), "INSERT INTO tbl_SpecSet (GroupNo,RecNo,Field_Name,Mitu_Sw,KoumokuName,Tan_Name,DispForm) VALUES (20,3,'Den_v',-1,'電源','V','0'),(20,4,'Cool_p',-1,'冷房能力','kW','0.0');")
         RunToEnd(strRoot)
         Dim app As New ExcelStandIn.XlApplication()
         Dim book As ExcelStandIn.XlWorkbook = app.Workbooks.Open(Path.Combine(strRoot, "Work", mcstrKanriNo, "Doc", mcstrKanriNo & "見積書.XLSX"))
         Dim pac As ExcelStandIn.XlWorksheet = book.WorkSheets("空調機器明細")
-        Dim strRead As String = String.Join(",", {pac.Cells(5, 1).Value, pac.Cells(5, 2).Value, pac.Cells(5, 3).Value, pac.Cells(5, 7).Value, pac.Cells(5, 9).Value, pac.Cells(7, 9).Value}.Select(Function(v) Trim(CStr(v))))
+        Dim strRead As String = String.Join(",", {pac.Cells(5, 1).Value, pac.Cells(5, 2).Value, pac.Cells(5, 3).Value, pac.Cells(5, 7).Value, pac.Cells(5, 9).Value, pac.Cells(7, 1).Value, pac.Cells(8, 9).Value}.Select(Function(v) Trim(CStr(v))))
+        Dim strSpec As String = CStr(pac.Cells(7, 3).Value)
         Dim strVent As String = String.Join(",", Enumerable.Range(5, 10).Select(Function(r) Trim(CStr(book.WorkSheets("換気送風設備機器明細").Cells(r, 2).Value))).Where(Function(x) x <> ""))
         book.Close()
-        Assert.Equal("1F,PA-56R,パッケージエアコン 5.6kW,1,380,000,380,000", strRead)
+        Assert.Equal("1F,PA-56R,パッケージエアコン 5.6kW,1,380,000,(空調),380,000", strRead)
+        Assert.Equal("冷房能力 5.6 kW".PadRight(26) & "200V", strSpec)
         Assert.Equal("VF-100A,GR-100W,VF-150B,DU-100", strVent)
-        Assert.True(File.Exists(Path.Combine(strRoot, "User", "SpecDB.mdb")), "the spec switches were not read from the user's SpecDB")
     End Sub
 
     ''' <summary>

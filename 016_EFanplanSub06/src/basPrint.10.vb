@@ -56,6 +56,7 @@ Partial Module basPrint
         '//作業領域にデータを転送する
         '
         Call Kiki_Wk_Set(intCnt)
+        If mintNowGroup = 20 Then P_D.KyokusyoPrn = "空調" '空調機器の明細
         Call NormalizeP_D_Price(intCnt)
         Call NormalizeP_D2_Prices(gintOPTCnt)
 

@@ -548,6 +548,7 @@ Partial Module basPrint
 
         If P_D.KyokusyoPrn = "空調" Then
             If IsPAC(GetKikiFlg_N(D_C1(intCnt).Hinban)) = 1 Then
+                Call SetSpecData(Trim(D_C1(intCnt).Hinban), frmMain.flexSpecOut, intCnt) '規格値の行 (flexSpecOut)
                 '**** 生産編デフォルト外（追加機器は表示不要）
                 If gIni.intMitu_Set = 1 Then
                     If IsPAC_Set(GetKikiFlg_N(D_C1(intCnt).Hinban)) = 1 Then

@@ -766,16 +766,21 @@ INSERT INTO MstHin0New (Hinban, Hinban_P, MainPN, Hinmei, Hinmei_L, Tanka1, TDat
 -- A packaged air conditioner (KikiFlg_N in the PAC range 260000-: 016 prints it on the 空調機器 sheet).
 INSERT INTO MstHin0New (Hinban, Hinban_P, MainPN, Hinmei, Hinmei_L, Tanka1, TDate1, Tanka2, TDate2, Tanka3, TDate3, KikiFlg_N, ReleaseDate)
   VALUES ('PA-56R', 'PA-56R', 'PA-56R', 'パッケージエアコン 5.6kW', 'パッケージエアコン 5.6kW 天井カセット', 380000, '2024/04/01', 0, NULL, 0, NULL, 260001, '2024/04/01');
+-- The spec values of PAC items (016's SetSpecData reads the fields tbl_SpecSet group 20 names).
+CREATE TABLE tbl_Spec_20 (Hinban TEXT(255), Size_H INTEGER DEFAULT 0, Zyuryo REAL DEFAULT 0, Den_v INTEGER DEFAULT 0, Cool_p REAL DEFAULT 0);
+INSERT INTO tbl_Spec_20 (Hinban, Size_H, Zyuryo, Den_v, Cool_p) VALUES ('PA-56R', 1800, 25, 200, 5.6);
 -- 020: an air-conditioning supply unit (KikiFlg_N in the 給排気 range 250000-250099) and its place on the AC duct list (MstHinS15: sheet 1, position 2).
 INSERT INTO MstHin0New (Hinban, Hinban_P, MainPN, Hinmei, Hinmei_L, Tanka1, TDate1, Tanka2, TDate2, Tanka3, TDate3, KikiFlg_N, ReleaseDate)
   VALUES ('AC-250', 'AC-250', 'AC-250', '空調給気ユニット', '空調給気ユニット 100φ', 120000, '2024/04/01', 0, NULL, 0, NULL, 250001, '2024/04/01');
 INSERT INTO tbl_Hontai (MainPN, KikiFlg_N, grille, notch, SizeW, SizeD, Hinmei1, Hinmei2, EffectK50, EffectK60)
   VALUES ('AC-250', 250001, 1, 1, 400, 400, '空調給気ユニット', '100φ', 1, 1);
 INSERT INTO MstHinS15 (UP_KikiFlg_N, DOWN_KikiFlg_N, Comment, FLG_Output_Sheet, UP_TablePosition, DOWN_TablePosition) VALUES (250001, 0, '空調給気', 1, 2, 0);
-INSERT INTO tbl_Hontai (MainPN, KikiFlg_N, grille, notch, SizeW, SizeD, Hinmei1, Hinmei2, EffectK50, EffectK60)
-  VALUES ('VF-100A', 1, 1, 2, 250, 250, '天井換気扇', '100φ', 1, 1);
-INSERT INTO tbl_Hontai (MainPN, KikiFlg_N, grille, notch, SizeW, SizeD, Hinmei1, Hinmei2, EffectK50, EffectK60)
-  VALUES ('VF-150B', 1, 1, 2, 300, 300, '天井換気扇', '150φ', 1, 1);
+INSERT INTO tbl_Hontai (MainPN, KikiFlg_N, grille, notch, notchtype, SizeW, SizeD, Hinmei1, Hinmei2, EffectK50, EffectK60)
+  VALUES ('VF-100A', 1, 1, 2, '1', 250, 250, '天井換気扇', '100φ', 1, 1);
+INSERT INTO tbl_Hontai (MainPN, KikiFlg_N, grille, notch, notchtype, SizeW, SizeD, Hinmei1, Hinmei2, EffectK50, EffectK60)
+  VALUES ('VF-150B', 1, 1, 2, '1', 300, 300, '天井換気扇', '150φ', 1, 1);
+-- The notch names of notch type 1 (tbl_Hontai.notchtype; the two-notch fans above): the P-Q sheets' notch list.
+INSERT INTO tbl_notch (id, a1, a2) VALUES (1, '強', '弱');
 INSERT INTO tbl_Price_Revision_Date (Revision_id, Revision_Date, Display_Period, display_flg, Comment_1, Comment_2)
   VALUES (1, '2024/04/01', '2030-12-31 00:00:00', 1, '', '');
 INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (1, 'RoomType3', 0, '1', '居室');
@@ -817,18 +822,9 @@ INSERT INTO tblKankiHelp (KankiCode, RecSyu, RecNo, Syu_Name, Val_Inp, DispKoumo
 -- 006: the fan's selection data (exhaust, ceiling: KikiFlg_N 10201; fit for every region T1-T3) and their switches.
 INSERT INTO MstHinS0New (MainPN, KikiFlg_N, Kokei, HDType, CRType, LVType, CRName, LVMainPN, HDNum, SWType, SWNum, SWHinban, SWCHinban, Flg_Jouji, grille, T1, T2, T3, PName1)
   VALUES ('VF-100A', 10201, 100, '', 1, 'L1', '', '', 0, 'S1', 1, 'SW-1', 'SW-1C', 1, 1, 1, 1, 1, '天井換気扇 100φ');
--- 006: the fan's colours (本体色変更: CRType 1, code suffix CRMainPN) and louvers (ﾙｰﾊﾞｰ品番変更: LVType L1; MstHinS4 gives the
--- suffix), with the part numbers they make.
+-- 006: the fan's colours (本体色変更: CRType 1, code suffix CRMainPN) and louvers (ﾙｰﾊﾞｰ品番変更: LVType L1; MstHinS4 gives the suffix).
 INSERT INTO MstHinS7 (CRType, CRMainPN, CRName) VALUES ('1', '-W', 'ホワイト');
 INSERT INTO MstHinS7 (CRType, CRMainPN, CRName) VALUES ('1', '-C', 'クリーム');
-INSERT INTO MstHin0New (Hinban, Hinban_P, MainPN, Hinmei, Hinmei_L, Tanka1, TDate1, Tanka2, TDate2, Tanka3, TDate3, KikiFlg_N, ReleaseDate)
-  VALUES ('VF-100A-W', 'VF-100A-W', 'VF-100A', '天井換気扇 100φ', '天井換気扇 100φ 24時間換気 ホワイト', 18000, '2024/04/01', 0, NULL, 0, NULL, 1, '2024/04/01');
-INSERT INTO MstHin0New (Hinban, Hinban_P, MainPN, Hinmei, Hinmei_L, Tanka1, TDate1, Tanka2, TDate2, Tanka3, TDate3, KikiFlg_N, ReleaseDate)
-  VALUES ('VF-100A-C', 'VF-100A-C', 'VF-100A', '天井換気扇 100φ', '天井換気扇 100φ 24時間換気 クリーム', 18000, '2024/04/01', 0, NULL, 0, NULL, 1, '2024/04/01');
-INSERT INTO MstHin0New (Hinban, Hinban_P, MainPN, Hinmei, Hinmei_L, Tanka1, TDate1, Tanka2, TDate2, Tanka3, TDate3, KikiFlg_N, ReleaseDate)
-  VALUES ('VF-100AS', 'VF-100AS', 'VF-100A', '天井換気扇 100φ', '天井換気扇 100φ 24時間換気 ルーバー LV-100S', 18000, '2024/04/01', 0, NULL, 0, NULL, 1, '2024/04/01');
-INSERT INTO MstHin0New (Hinban, Hinban_P, MainPN, Hinmei, Hinmei_L, Tanka1, TDate1, Tanka2, TDate2, Tanka3, TDate3, KikiFlg_N, ReleaseDate)
-  VALUES ('VF-100ALW', 'VF-100ALW', 'VF-100A', '天井換気扇 100φ', '天井換気扇 100φ 24時間換気 ルーバー LV-100W', 18000, '2024/04/01', 0, NULL, 0, NULL, 1, '2024/04/01');
 INSERT INTO MstHinS4LNew (LVType, Hinban) VALUES ('L1', 'LV-100S');
 INSERT INTO MstHinS4LNew (LVType, Hinban) VALUES ('L1', 'LV-100W');
 INSERT INTO MstHinS4 (LVHinban, LVMainPN) VALUES ('LV-100S', 'S');
