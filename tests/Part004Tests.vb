@@ -316,8 +316,7 @@ Public Class Part004Tests
                 Assert.False(File.Exists(Path.Combine(strRoot, "User", "SUB02.DAT")), "the reply was not taken")
                 Assert.False(p.HasExited)
             Finally
-                KillRun(strRoot)
-                If Not p.HasExited Then p.Kill()
+                KillRun(strRoot)     ' ends the program too
             End Try
         End Using
     End Sub
