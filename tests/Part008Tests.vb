@@ -6,8 +6,7 @@ Public Class Part008Tests
 
     ''' <summary>
     ''' A run folder with a planned project K0008: one drawing (plan1.bmp) and one text shape on the application
-    ''' plan, the hand-over ini as LinkExe writes it (PhaseNo 12). tblZumen/tblZukei/tblLayout get the column
-    ''' order and columns 008 reads by position (needs_008.md); User\KaisyaDB as 002 leaves it.
+    ''' plan, the hand-over ini as LinkExe writes it (PhaseNo 12); User\KaisyaDB as 002 leaves it.
     ''' </summary>
     Friend Shared Function MakePlannedProject(Optional ByVal strKanriNo As String = "K0008") As String
         Dim strRoot As String = MakeRunFolderWithExes()
@@ -21,10 +20,7 @@ Public Class Part008Tests
             End Using
             b.Save(Path.Combine(strRoot, "Work", "K0008", "plan1.bmp"), Drawing.Imaging.ImageFormat.Bmp)
         End Using
-        Sqlite(strDb, "DROP TABLE tblZumen; CREATE TABLE tblZumen (SeqNumber INTEGER, FileName TEXT, ScaleFactor REAL, SelectLeft INTEGER, SelectTop INTEGER, SelectWidth INTEGER, SelectHeight INTEGER, RealWidth INTEGER, RealHeight INTEGER, ZumenName TEXT, Scale_S REAL);" &
-               "DROP TABLE tblZukei; CREATE TABLE tblZukei (ZumenID INT DEFAULT 0, ZumenType INT DEFAULT 0, ZukeiType TEXT, Strings TEXT, Value1 INT DEFAULT 0, Value2 INT DEFAULT 0, Value3 INT DEFAULT 0, Value4 INT DEFAULT 0, Value5 INT DEFAULT 0, Value6 INT DEFAULT 0, Value7 INT DEFAULT 0, Value8 INT DEFAULT 0, Value9 REAL DEFAULT 0, GroopNo INT DEFAULT 0, KikiType INT DEFAULT 0, Dsize REAL DEFAULT 0, DsizePos INT DEFAULT 0, Kigou TEXT, KigouPos INT DEFAULT 0, Hinban TEXT, RoomID INT DEFAULT 0, RoomIDSub INT DEFAULT 0, ColorCodeName TEXT, KigouMove INT DEFAULT 0, KigouX INT DEFAULT 0, KigouY INT DEFAULT 0, Scale_S REAL DEFAULT 0);" &
-               "DROP TABLE tblLayout; CREATE TABLE tblLayout AS SELECT * FROM tblLayoutD WHERE 0;" &
-               "INSERT INTO tblBukken (Kenmei, EditDate) VALUES ('プラン邸','2025/01/01'); INSERT INTO tblPlan (PlanNo,PlanGroupNo,PlanName) VALUES (1,1,'第3種');" &
+        Sqlite(strDb, "INSERT INTO tblBukken (Kenmei, EditDate) VALUES ('プラン邸','2025/01/01'); INSERT INTO tblPlan (PlanNo,PlanGroupNo,PlanName) VALUES (1,1,'第3種');" &
                "INSERT INTO tblZumen (SeqNumber,FileName,ScaleFactor,ZumenName,Scale_S) VALUES (1,'plan1.bmp',1,'1階',100);" &
                "INSERT INTO tblZukei (ZumenID,ZumenType,ZukeiType,Strings,Value1,Value2,Value5,Value6,Value7,Value8,Value9,GroopNo,KikiType,RoomID,RoomIDSub,ColorCodeName) VALUES (1,1,'zktText','テスト文字',2000,2000,3000,500,5,0,1,0,0,0,0,'Black');")
         Return strRoot
@@ -120,13 +116,15 @@ Public Class Part008Tests
         Return f
     End Function
 
-    ''' <summary>Closes the editor as after a hand-over.</summary>
+    ''' <summary>Closes the editor as after a hand-over, and its databases.</summary>
     Private Shared Sub CloseEditor(ByVal f As Form)
         Global.EFanPlanPh09.basFanPlanning.mintUploadStart = 1
         f.Close()
         f.Dispose()
         Global.EFanPlanPh09.basFanPlanning.mintUploadStart = 0
         Global.EFanPlanPh09.basFanPlanning.gcnDatabase.Close()
+        ' The master stays open across starts in one process: the next test's run folder opens its own.
+        Global.EFanPlanPh09.basFanPlanning.gcnMstDatabase.Close()
         PumpUntil(Function() f.IsDisposed, 5)
     End Sub
 
@@ -573,5 +571,533 @@ Public Class Part008Tests
                  End Try
              End Sub)
         Assert.Equal("False,False,False,True,0|True,True,True,False,0|", strState)
+    End Sub
+
+    ''' <summary>
+    ''' K0008 with a room (LDK) whose 24-hour unit VF-100A ×2 the equipment step set (tblHinban), a room label already on the
+    ''' drawing (the text in group 100, so the start runs no legend), and the master's shape T1 (fan) for the unit's kind.
+    ''' </summary>
+    Private Shared Function MakeRoomProject() As String
+        Dim strRoot As String = MakePlannedProject()
+        Sqlite(Path.Combine(strRoot, "Work", "K0008", "EFanPlan.mdb"),
+               "INSERT INTO tblRoom (ZumenID,SeqNumber,FloorID,FloorNew,Floor,RoomName,RoomHeight,RoomType,RoomTypeID,RoomArea,RoomCapacity,RoomID,Ventilation,KikiType_0,ApplyKbn) VALUES (1,1,1,'1F','1F','LDK',2.4,'居室',1,20,48,1,0.5,1,51);" &
+               "INSERT INTO tblHinban (ZumenID,RoomID,RoomIDSub,KikiType,Hinban,HinName,Daisu) VALUES (1,1,0,0,'VF-100A','天井換気扇',2);" &
+               "UPDATE tblZukei SET GroopNo=100;")
+        Return strRoot
+    End Function
+
+    ''' <summary>
+    ''' 008-5: シンボル and 通気 paste a fan symbol (type 5) and a vent arrow (type 14); 塗りつぶし四角 then a click without drag draws
+    ''' nothing, a drag on the canvas draws a filled box (type 24) from the press to the release point; テキスト adds the text typed
+    ''' in frmTextPaste.
+    ''' </summary>
+    <Fact>
+    Public Sub DrawingTools_PasteSymbolsDrawBoxAndText()
+        Dim strRoot As String = MakePlannedProject()
+        Dim strState As String = ""
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh09.frmMain = ShowEditor(strRoot)
+                 Try
+                     Dim click As Action(Of String) = Sub(strItem) f.tlbMain.Items(strItem).PerformClick()
+                     click("SymbolFan") : click("Ventilation0")
+                     strState &= Shapes(5).Count & "," & Shapes(14).Count & "|"
+                     click("Box3")
+                     Global.EFanPlanPh09.basZumen.LEAD_MouseDown(1, 0, 100, 100)
+                     Global.EFanPlanPh09.basZumen.LEAD_MouseUp(1, 0, 100, 100)
+                     strState &= Shapes(24).Count & "|"
+                     click("Box3")
+                     Global.EFanPlanPh09.basZumen.LEAD_MouseDown(1, 0, 100, 100)
+                     Global.EFanPlanPh09.basZumen.LEAD_MouseMove(1, 0, 200, 150)
+                     Global.EFanPlanPh09.basZumen.LEAD_MouseUp(1, 0, 200, 150)
+                     Dim b As Global.EFanPlanPh09.Zukei = Shapes(24)(0)
+                     strState &= (b.lngValue1 = Global.EFanPlanPh09.basZumen.c2bX(100)) & "," & (b.lngValue5 = Global.EFanPlanPh09.basZumen.c2bX(200) - Global.EFanPlanPh09.basZumen.c2bX(100)) & "|"
+                     AnswerEach(f, {Sub(w)
+                                        Dim dlg As Global.EFanPlanPh09.frmTextPaste = DirectCast(w, Global.EFanPlanPh09.frmTextPaste)
+                                        dlg.txtStrings.Text = "追記"
+                                        dlg.cmdPaste.PerformClick()
+                                    End Sub}, Sub() click("EditText"))
+                     For Each z In Shapes(Global.EFanPlanPh09.Zukei.ZukeiType.zktText)
+                         strState &= z.strStrings.TrimEnd() & ","
+                     Next
+                 Finally
+                     CloseEditor(f)
+                 End Try
+             End Sub)
+        Assert.Equal("1,1|0|True,True|テスト文字,追記,", strState)
+    End Sub
+
+    ''' <summary>008-7: a wheel notch up over the focused canvas zooms the drawing ×1.2, a notch down takes it back.</summary>
+    <Fact>
+    Public Sub WheelZoom_NotchUpAndDown()
+        Dim strRoot As String = MakePlannedProject()
+        Dim lngW(2) As Integer
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh09.frmMain = ShowEditor(strRoot)
+                 Try
+                     Dim lead = f.leadMain(0)
+                     lead.Focus()
+                     PumpUntil(Function() lead.Focused, 5)
+                     Dim wheel As Action(Of Integer) = Sub(intDelta) f.GetType().GetMethod("frmMain_MouseWheel", mcFlags).Invoke(f, {f, New MouseEventArgs(MouseButtons.None, 0, 100, 100, intDelta)})
+                     lngW(0) = lead.DstWidth
+                     wheel(120)
+                     lngW(1) = lead.DstWidth
+                     wheel(-120)
+                     lngW(2) = lead.DstWidth
+                 Finally
+                     CloseEditor(f)
+                 End Try
+             End Sub)
+        Assert.Equal(CInt(lngW(0) * 1.2), lngW(1))
+        Assert.InRange(lngW(2), lngW(0) - 1, lngW(0) + 1)
+    End Sub
+
+    ''' <summary>
+    ''' 008-29 with 008-9 and 008-8: the room row chosen gives the balloon caption (its unit) and turns シンボル and 吹出しラベル on;
+    ''' 吹出しラベル then a press and release on the canvas places a label (type 17) with that caption; シンボル pastes, for each of the
+    ''' room's 2 units, the fan symbol of its shape T1 (type 19) and its numeral mark (type 11).
+    ''' </summary>
+    <Fact>
+    Public Sub RoomSelect_BalloonLabelAndSymbolPaste()
+        Dim strRoot As String = MakeRoomProject()
+        Dim strCaption As String = Nothing, strState As String = ""
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh09.frmMain = ShowEditor(strRoot)
+                 Try
+                     f.flexRoomEdit1.Row = 1
+                     f.GetType().GetMethod("flexRoomEdit1_RowColChange", mcFlags).Invoke(f, {f.flexRoomEdit1, EventArgs.Empty})
+                     strCaption = f.txtLabelBoxCaption.Text
+                     strState &= f.cmdSymbolPaste.Enabled & "," & f.cmdLabelPaste_0.Enabled & "|"
+                     f.cmdLabelPaste_0.PerformClick()
+                     Global.EFanPlanPh09.basZumen.LEAD_MouseDown(1, 0, 300, 200)
+                     Global.EFanPlanPh09.basZumen.LEAD_MouseUp(1, 0, 340, 230)
+                     For Each z In Shapes(17)
+                         strState &= (z.strStrings = strCaption) & "|"
+                     Next
+                     f.cmdSymbolPaste.PerformClick()
+                     strState &= Shapes(19).Count & "," & Shapes(11).Count
+                 Finally
+                     CloseEditor(f)
+                 End Try
+             End Sub)
+        Assert.Contains("VF-100A", strCaption)
+        Assert.Equal("True,True|True|2,2", strState)
+    End Sub
+
+    ''' <summary>
+    ''' 008-30: started with a recovery interval of 0 minutes (gIni.intAutoSaveInterval), the page's recovery timer runs after
+    ''' the start and its tick writes the page's shapes, a new text among them, to tblZukei; the status bar counts down.
+    ''' </summary>
+    <Fact>
+    Public Sub AutoSave_TimerWritesPageShapes()
+        Dim strRoot As String = MakePlannedProject()
+        Dim strDb As String = Path.Combine(strRoot, "Work", "K0008", "EFanPlan.mdb")
+        Dim blnRun As Boolean, strStatus As String = Nothing
+        OnUi(Sub()
+                 Global.EFanPlanPh09.basFanPlanning.gIni.intAutoSaveInterval = 0
+                 Dim f As Global.EFanPlanPh09.frmMain = ShowEditor(strRoot)
+                 Try
+                     blnRun = f.AutoSaveTimer.Enabled
+                     Dim z As New Global.EFanPlanPh09.Zukei
+                     z.intType = Global.EFanPlanPh09.Zukei.ZukeiType.zktText : z.lngValue1 = 4000 : z.lngValue2 = 3000 : z.lngValue5 = 2000 : z.lngValue6 = 500
+                     z.lngValue7 = 5 : z.sngValue9 = 1 : z.strStrings = "回復用" : z.strColorCodeName = "Black"
+                     Global.EFanPlanPh09.basZumen.mcolZukeis.Add(z)
+                     PumpUntil(Function() f.stbMain.Items(1).Text.Contains("回復用データ保存まで"), 30)
+                     strStatus = f.stbMain.Items(1).Text
+                 Finally
+                     CloseEditor(f)
+                     Global.EFanPlanPh09.basFanPlanning.gIni.intAutoSaveInterval = 5
+                 End Try
+             End Sub)
+        Assert.True(blnRun, "the recovery timer is not running")
+        Assert.Contains("回復用データ保存まで", strStatus)
+        Assert.Contains("回復用", Sqlite(strDb, "SELECT Strings FROM tblZukei WHERE ZumenID=1 AND ZumenType=1 AND ZukeiType='zktText';"))
+    End Sub
+
+    ''' <summary>008-31: ﾌﾟﾗﾝ図ﾚｲｱｳﾄ設定・変更 and Preview do nothing: the drawing, the mode, the view and the phase stay, no window opens.</summary>
+    <Fact>
+    Public Sub DeadControls_ChangeNothing()
+        Dim strRoot As String = MakePlannedProject()
+        Dim strBefore As String = Nothing, strAfter As String = Nothing
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh09.frmMain = ShowEditor(strRoot)
+                 Try
+                     Dim state As Func(Of String) = Function() Global.EFanPlanPh09.basZumen.mcolZukeis.Count & "," & Global.EFanPlanPh09.basZumen.mintCurrentMode & "," & f.leadMain(0).DstWidth & "," & Global.EFanPlanPh09.basFanPlanning.L_W.PhaseNo & "," & Application.OpenForms.Count
+                     strBefore = state()
+                     f.cmdPlanIni.PerformClick()
+                     f.cmdPreviewEdit_0.PerformClick()
+                     PumpUntil(Function() False, 1)
+                     strAfter = state()
+                 Finally
+                     CloseEditor(f)
+                 End Try
+             End Sub)
+        Assert.Equal(strBefore, strAfter)
+    End Sub
+
+    ''' <summary>
+    ''' 008-23: 共用エリア枠色変更 on the selected shared-area frame (type 53) opens the colour dialog on the frame's colour (Plum); the
+    ''' colour chosen (DarkOrange) is set on the frame, and the frame is deselected.
+    ''' </summary>
+    <Fact>
+    Public Sub AreaColor_SetsChosenColourOnFrame()
+        Dim strRoot As String = MakePlannedProject()
+        Dim strTitle As String = Nothing, strColor As String = Nothing, blnSel As Boolean = True
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh09.frmMain = ShowEditor(strRoot)
+                 Try
+                     Dim z As New Global.EFanPlanPh09.Zukei
+                     z.intType = 53 : z.lngValue1 = 300 : z.lngValue2 = 300 : z.lngValue5 = 200 : z.lngValue6 = 200 : z.lngValue8 = 100 : z.sngValue9 = 1
+                     z.strColorCodeName = "Plum" : z.blnSelect = True
+                     Global.EFanPlanPh09.basZumen.mcolZukeis.Add(z)
+                     AnswerEach(f, {Sub(w)
+                                        Dim dlg As Global.EFanPlanPh09.frmPopAreaColor = DirectCast(w, Global.EFanPlanPh09.frmPopAreaColor)
+                                        PumpUntil(Function() CStr(dlg.Tag) = "", 30)
+                                        strTitle = dlg.Text & "/" & dlg.optColorCode_1.Checked
+                                        dlg.optColorCode_2.Checked = True
+                                        dlg.OK_Button.PerformClick()
+                                    End Sub}, Sub() f.MenuAreaBox.PerformClick())
+                     strColor = z.strColorCodeName
+                     blnSel = z.blnSelect
+                 Finally
+                     CloseEditor(f)
+                 End Try
+             End Sub)
+        Assert.Equal("共用エリア枠の色設定/True", strTitle)
+        Assert.Equal("DarkOrange", strColor)
+        Assert.False(blnSel)
+    End Sub
+
+    ''' <summary>
+    ''' 008-19: コメント追加（一覧選択） lists the comments of PlanComment.mdb (copied to the user folder) and pastes the chosen one as a
+    ''' comment shape (text, type 26, beside the drawing's own text); キャンセル pastes nothing.
+    ''' </summary>
+    <Fact>
+    Public Sub StockComment_PastesChosenComment()
+        Dim strRoot As String = MakePlannedProject()
+        Sqlite(Path.Combine(strRoot, "Msta", "PlanComment.mdb"), "INSERT INTO tblPlanComment (RecNo,ID,PlanComment) VALUES (1,1,'換気扇は常時運転'),(2,2,'給気口を開ける');")
+        Dim lstSeen As New List(Of String), intCount(1) As Integer
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh09.frmMain = ShowEditor(strRoot)
+                 Try
+                     AnswerEach(f, {Sub(w) DirectCast(w, Global.EFanPlanPh09.frmComment).cmdCansel.PerformClick()}, Sub() f.cmdComment.PerformClick())
+                     intCount(0) = Shapes(26).Count
+                     AnswerEach(f, {Sub(w)
+                                        Dim dlg As Global.EFanPlanPh09.frmComment = DirectCast(w, Global.EFanPlanPh09.frmComment)
+                                        For Each o In dlg.lstComment.Items
+                                            lstSeen.Add(CStr(o))
+                                        Next
+                                        dlg.lstComment.SelectedIndex = 1
+                                        dlg.cmdOK.PerformClick()
+                                    End Sub}, Sub() f.cmdComment.PerformClick())
+                     For Each z In Shapes(26)
+                         lstSeen.Add(z.strStrings)
+                     Next
+                     intCount(1) = Shapes(26).Count
+                 Finally
+                     CloseEditor(f)
+                 End Try
+             End Sub)
+        Assert.Equal({1, 2}, intCount)
+        Assert.Equal({"換気扇は常時運転", "給気口を開ける", "テスト文字", "給気口を開ける"}, lstSeen)
+        Assert.True(File.Exists(Path.Combine(strRoot, "User", "PlanComment.mdb")))
+    End Sub
+
+    ''' <summary>
+    ''' 008-28: leaving the page with fewer fan symbols than the room's units (none for VF-100A ×2) shows the check; OK keeps the
+    ''' page (its shapes stay), OK with 無視して次へ lets the page go.
+    ''' </summary>
+    <Fact>
+    Public Sub SymbolCheck_MismatchKeepsPageUnlessIgnored()
+        Dim strRoot As String = MakeRoomProject()
+        Dim blnOut(1) As Boolean, strSeen As String = Nothing, intLeft As Integer
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh09.frmMain = ShowEditor(strRoot)
+                 Try
+                     strSeen = AnswerEach(f, {Sub(w) DirectCast(w, Global.EFanPlanPh09.diaSymbolChk).OK_Button.PerformClick()}, Sub() blnOut(0) = f.ProcessPageOutEdit1())
+                     intLeft = Global.EFanPlanPh09.basZumen.mcolZukeis.Count
+                     AnswerEach(f, {Sub(w)
+                                        Dim dlg As Global.EFanPlanPh09.diaSymbolChk = DirectCast(w, Global.EFanPlanPh09.diaSymbolChk)
+                                        dlg.chkOK.Checked = True
+                                        dlg.OK_Button.PerformClick()
+                                    End Sub}, Sub() blnOut(1) = f.ProcessPageOutEdit1())
+                 Finally
+                     CloseEditor(f)
+                 End Try
+             End Sub)
+        Assert.StartsWith("設定機器と配置シンボルチェック", strSeen)
+        Assert.Equal({False, True}, blnOut)
+        Assert.True(intLeft > 0)
+    End Sub
+
+    ''' <summary>
+    ''' The room project with a second room (Bath, VF-150B ×1) and no room label yet (so the start runs the legend dialog).
+    ''' </summary>
+    Private Shared Function MakeLegendProject() As String
+        Dim strRoot As String = MakeRoomProject()
+        Sqlite(Path.Combine(strRoot, "Work", "K0008", "EFanPlan.mdb"),
+               "INSERT INTO tblRoom (ZumenID,SeqNumber,FloorID,FloorNew,Floor,RoomName,RoomHeight,RoomType,RoomTypeID,RoomArea,RoomCapacity,RoomID,Ventilation,KikiType_0,ApplyKbn) VALUES (1,2,1,'1F','1F','Bath',2.4,'居室',1,4,10,2,0.5,1,51);" &
+               "INSERT INTO tblHinban (ZumenID,RoomID,RoomIDSub,KikiType,Hinban,HinName,Daisu) VALUES (1,2,0,0,'VF-150B','天井換気扇',1);" &
+               "UPDATE tblZukei SET GroopNo=0;")
+        Return strRoot
+    End Function
+
+    ''' <summary>Clicks the main window at the point (client coordinates, as ClickNextAndAnswerYes does).</summary>
+    Private Shared Sub ClickMain(ByVal p As Process, ByVal x As Integer, ByVal y As Integer)
+        For Each strW As String In Xdotool("search --onlyvisible --pid " & p.Id & " --name .").Split(ChrW(10))
+            If strW.Trim() <> "" AndAlso Xdotool("getwindowname " & strW.Trim()).Contains("申請用プラン図編集") Then
+                Xdotool("windowactivate --sync " & strW.Trim())
+                Xdotool("mousemove --window " & strW.Trim() & " " & x & " " & y & " click 1")
+                Exit Sub
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' 008-17: 画像を読込（写真、ｲﾒｰｼﾞ）, a picture file chosen in the file dialog: the file is copied to Work\K0008\Pic and the
+    ''' picture (red) is placed on the drawing.
+    ''' </summary>
+    <Fact>
+    Public Sub Photo_CopiedToProjectAndPlaced()
+        Dim strRoot As String = MakePlannedProject()
+        Using b As New Drawing.Bitmap(200, 100, Drawing.Imaging.PixelFormat.Format24bppRgb)
+            Using g As Drawing.Graphics = Drawing.Graphics.FromImage(b)
+                g.Clear(Drawing.Color.Red)
+            End Using
+            b.Save(Path.Combine(strRoot, "photo1.bmp"), Drawing.Imaging.ImageFormat.Bmp)
+        End Using
+        Dim strShot As String = Path.Combine(strRoot, "shot.png")
+        Using p As Process = StartExe(strRoot, "EFanPlanPh09.exe")
+            Try
+                Assert.True(WaitWindow(p, "申請用プラン図編集 - (K0008)"))
+                Threading.Thread.Sleep(3000)
+                Dim dtEnd As Date = Now.AddSeconds(60)
+                Do Until WaitWindow(p, "Open", 3) OrElse Now > dtEnd
+                    ClickMain(p, 998, 516)
+                Loop
+                Threading.Thread.Sleep(1000)
+                Xdotool("type --delay 20 """ & Path.Combine(strRoot, "photo1.bmp") & """")
+                Xdotool("key Return")
+                dtEnd = Now.AddSeconds(30)
+                Do Until File.Exists(Path.Combine(strRoot, "Work", "K0008", "Pic", "photo1.bmp")) OrElse Now > dtEnd
+                    Threading.Thread.Sleep(500)
+                Loop
+                Threading.Thread.Sleep(2000)
+                Using pShot As Process = Process.Start("import", "-window root """ & strShot & """")
+                    pShot.WaitForExit()
+                End Using
+            Finally
+                If Not p.HasExited Then p.Kill()
+            End Try
+        End Using
+        Assert.True(File.Exists(Path.Combine(strRoot, "Work", "K0008", "Pic", "photo1.bmp")), "the picture was not copied to the project")
+        Dim intRed As Integer = 0
+        Using bShot As New Drawing.Bitmap(strShot)
+            For x As Integer = 0 To 880 Step 4
+                For y As Integer = 130 To 760 Step 4
+                    If bShot.GetPixel(x, y).ToArgb() = Drawing.Color.Red.ToArgb() Then intRed += 1
+                Next
+            Next
+        End Using
+        Assert.True(intRed > 100, "the picture is not on the drawing")
+    End Sub
+
+    ''' <summary>
+    ''' 008-27: the 物件情報 step button of the step bar saves the page (its shapes to tblZukei, the edit flag) and hands over
+    ''' phase 3 (EFanLink_10.ini).
+    ''' </summary>
+    <Fact>
+    Public Sub Jump_StepButtonSavesAndHandsOver()
+        Dim strRoot As String = MakePlannedProject()
+        Dim strDb As String = Path.Combine(strRoot, "Work", "K0008", "EFanPlan.mdb")
+        ' Phase 3's exe is left out, so the hand-over ends in LinkExe's "not found" message in this process.
+        File.Delete(Path.Combine(strRoot, "EFanPlanPh00.exe"))
+        Using p As Process = StartExe(strRoot, "EFanPlanPh09.exe")
+            Try
+                Assert.True(WaitWindow(p, "申請用プラン図編集 - (K0008)"))
+                Threading.Thread.Sleep(3000)
+                Dim dtEnd As Date = Now.AddSeconds(60)
+                Do Until File.ReadAllText(Path.Combine(strRoot, "EFanLink_10.ini")).Contains("PhaseNo=3") OrElse Now > dtEnd
+                    ClickMain(p, 131, 28)
+                    Threading.Thread.Sleep(3000)
+                Loop
+                Assert.Contains("PhaseNo=3", File.ReadAllText(Path.Combine(strRoot, "EFanLink_10.ini")))
+                Assert.Equal("1", Sqlite(strDb, "SELECT mcintPhaseEdit1 FROM tblPhase;"))
+                Assert.Equal("テスト文字", Sqlite(strDb, "SELECT Strings FROM tblZukei WHERE ZumenID=1 AND ZumenType=1 AND ZukeiType='zktText';"))
+            Finally
+                If Not p.HasExited Then p.Kill()
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 008-15 with 008-13 (room form): started on rooms without labels, the editor opens 凡例ラベル作成; 凡例に風量設定を表示する
+    ''' checked, then OK and Yes to carry the settings over to the customer plan, writes the legend settings to tblZukeiKigou
+    ''' for both plan types: air-flow notch on (1), hood colour off (0).
+    ''' </summary>
+    <Fact>
+    Public Sub LegendRoom_OkWritesLegendSettings()
+        Dim strRoot As String = MakeLegendProject()
+        Dim strDb As String = Path.Combine(strRoot, "Work", "K0008", "EFanPlan.mdb")
+        Using p As Process = StartExe(strRoot, "EFanPlanPh09.exe")
+            Try
+                Assert.True(WaitWindow(p, "凡例ラベル作成"), "the legend dialog did not open")
+                Threading.Thread.Sleep(3000)
+                ClickMain(p, 322, 186)
+                Threading.Thread.Sleep(2000)
+                Dim dtEnd As Date = Now.AddSeconds(60)
+                Do Until WaitWindow(p, "シンボル記号設定の流用", 3) OrElse Now > dtEnd
+                    ClickMain(p, 889, 560)
+                Loop
+                Threading.Thread.Sleep(1000)
+                Xdotool("key --clearmodifiers Return")
+                dtEnd = Now.AddSeconds(30)
+                Do Until Sqlite(strDb, "SELECT COUNT(*) FROM tblZukeiKigou;") = "4" OrElse Now > dtEnd
+                    Threading.Thread.Sleep(500)
+                Loop
+                Threading.Thread.Sleep(2000)
+                Assert.Equal("1|legend_HoodCLR|0" & vbLf & "1|legend_notch|1" & vbLf & "2|legend_HoodCLR|0" & vbLf & "2|legend_notch|1",
+                             Sqlite(strDb, "SELECT ZumenType, Hinban, Kigou FROM tblZukeiKigou ORDER BY ZumenType, Hinban;").Replace(vbCr, ""))
+            Finally
+                If Not p.HasExited Then p.Kill()
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 008-22 (duct colours): on a free-design plan the duct colour list holds the master's modes (CodeIndexD DuctColorMode);
+    ''' the third, by size, sets mode 3, and saving the page writes it to tblZumenSitei.DuctColor_A (application plan).
+    ''' </summary>
+    <Fact>
+    Public Sub DuctColour_ChosenModeSavedWithPage()
+        Dim strRoot As String = MakePlannedProject()
+        Dim strDb As String = Path.Combine(strRoot, "Work", "K0008", "EFanPlan.mdb")
+        Sqlite(strDb, "UPDATE tblPlan SET PlanNo=80;")
+        Dim strItems As String = "", intMode As Integer
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh09.frmMain = Nothing
+                 AnswerEach(Global.EFanPlanPh09.My.MyProject.Forms.frmMain,
+                            {Sub(w)
+                                 Dim dlg As Global.EFanPlanPh09.frmSymbolLabelDuct = DirectCast(w, Global.EFanPlanPh09.frmSymbolLabelDuct)
+                                 PumpUntil(Function() CStr(dlg.Tag) = "", 30)
+                                 dlg.cmdCansel.PerformClick()
+                             End Sub},
+                            Sub() f = ShowEditor(strRoot, 80))
+                 Try
+                     For Each o In f.cboDuctColor.Items
+                         strItems &= CStr(o) & ","
+                     Next
+                     f.cboDuctColor.SelectedIndex = 2
+                     intMode = Global.EFanPlanPh09.basZumen.gintDuctColorMode
+                     Global.EFanPlanPh09.basZumen.UpdateZukeiData(1)
+                 Finally
+                     CloseEditor(f)
+                 End Try
+             End Sub)
+        Assert.Equal("ダクト材質別に色分け,系統（給気・排気）別に２色,ダクト径別に色分け,", strItems)
+        Assert.Equal(3, intMode)
+        Assert.Equal("3", Sqlite(strDb, "SELECT DuctColor_A FROM tblZumenSitei;"))
+    End Sub
+
+    ''' <summary>
+    ''' 008-13 with 008-15 (duct form): the drawing's legend says "air-flow notch shown" (tblZukeiKigou legend_notch 1), so the
+    ''' dialog opens with 凡例に風量設定を表示する checked; unchecking it turns the flag off, and キャンセル puts the drawing's setting
+    ''' back.
+    ''' </summary>
+    <Fact>
+    Public Sub LegendDuct_NotchFlag_CancelRestoresIt()
+        Dim strRoot As String = MakePlannedProject()
+        Sqlite(Path.Combine(strRoot, "Work", "K0008", "EFanPlan.mdb"), "UPDATE tblPlan SET PlanNo=80;" &
+               "INSERT INTO tblZukeiKigou VALUES (1,1,9999,'legend_notch','1',0,'','');")
+        Dim strFlags As String = ""
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh09.frmMain = Nothing
+                 AnswerEach(Global.EFanPlanPh09.My.MyProject.Forms.frmMain,
+                            {Sub(w)
+                                 Dim dlg As Global.EFanPlanPh09.frmSymbolLabelDuct = DirectCast(w, Global.EFanPlanPh09.frmSymbolLabelDuct)
+                                 PumpUntil(Function() CStr(dlg.Tag) = "", 30)
+                                 strFlags &= dlg.chkNotch.Checked & ","
+                                 dlg.chkNotch.Checked = False
+                                 strFlags &= Global.EFanPlanPh09.basZumen.gintLegend_Notch_D & ","
+                                 dlg.cmdCansel.PerformClick()
+                             End Sub},
+                            Sub() f = ShowEditor(strRoot, 80))
+                 strFlags &= Global.EFanPlanPh09.basZumen.gintLegend_Notch_D
+                 CloseEditor(f)
+             End Sub)
+        Assert.Equal("True,0,1", strFlags)
+    End Sub
+
+    ''' <summary>
+    ''' 008-12 (duct form): 記号再付与, answered Yes, gives the listed items their symbols again from A (the letters typed over
+    ''' them are replaced); answered No, it leaves them.
+    ''' </summary>
+    <Fact>
+    Public Sub LegendDuct_ReletterGivesSymbolsFromA()
+        Dim strRoot As String = MakePlannedProject()
+        Sqlite(Path.Combine(strRoot, "Work", "K0008", "EFanPlan.mdb"), "UPDATE tblPlan SET PlanNo=80;" &
+               "INSERT INTO tblBuzaiD (Kigou,BuzaiID,HontID,Hinban,ZumenID,Dp1,Syu) VALUES ('D',1,1,'FAN-A',1,0,0),('G',2,1,'GRILLE-A',1,3,0);" &
+               "INSERT INTO tblConnD (BuzaiID_1,BuzaiID_2,Dlen,Dsize,Dsyu) VALUES (1,2,2,100,'B1'),(2,0,3,150,'B1');")
+        Dim strLetters As String = ""
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh09.frmMain = Nothing
+                 Dim letters As Func(Of Global.EFanPlanPh09.frmSymbolLabelDuct, String) =
+                     Function(dlg)
+                         Dim str As String = ""
+                         For r As Integer = 1 To dlg.flexKikiList.Rows.Count - 1
+                             str &= CStr(dlg.flexKikiList.Item(r, 8))
+                         Next
+                         Return str & "|"
+                     End Function
+                 AnswerEach(Global.EFanPlanPh09.My.MyProject.Forms.frmMain,
+                            {Sub(w)
+                                 Dim dlg As Global.EFanPlanPh09.frmSymbolLabelDuct = DirectCast(w, Global.EFanPlanPh09.frmSymbolLabelDuct)
+                                 PumpUntil(Function() CStr(dlg.Tag) = "", 30)
+                                 For r As Integer = 1 To dlg.flexKikiList.Rows.Count - 1
+                                     dlg.flexKikiList.Item(r, 8) = "Z"
+                                 Next
+                                 dlg.cmdKigou.PerformClick()
+                                 strLetters &= letters(dlg)
+                                 dlg.cmdKigou.PerformClick()
+                                 strLetters &= letters(dlg)
+                                 dlg.cmdCansel.PerformClick()
+                             End Sub,
+                             Sub(w) PressButton(w, "No"),
+                             Sub(w) PressButton(w, "Yes")},
+                            Sub() f = ShowEditor(strRoot, 80))
+                 CloseEditor(f)
+             End Sub)
+        Dim strParts() As String = strLetters.Split("|"c)
+        Assert.Matches("^Z+$", strParts(0))
+        Assert.StartsWith("A", strParts(1))
+        Assert.DoesNotContain("Z", strParts(1))
+    End Sub
+
+    ''' <summary>
+    ''' 008-14 (duct form): ﾗﾍﾞﾙ再表示 on the chosen row previews its label text: the duct row reads "&lt;duct&gt; 一式".
+    ''' </summary>
+    <Fact>
+    Public Sub LegendDuct_PreviewShowsLabelTextOfRow()
+        Dim strRoot As String = MakePlannedProject()
+        Sqlite(Path.Combine(strRoot, "Work", "K0008", "EFanPlan.mdb"), "UPDATE tblPlan SET PlanNo=80;" &
+               "INSERT INTO tblBuzaiD (Kigou,BuzaiID,HontID,Hinban,ZumenID,Dp1,Syu) VALUES ('D',1,1,'VF-100A',1,0,0);" &
+               "INSERT INTO tblConnD (BuzaiID_1,BuzaiID_2,Dlen,Dsize,Dsyu) VALUES (1,0,2,100,'B1');")
+        Dim lstLabels As New List(Of String)
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh09.frmMain = Nothing
+                 AnswerEach(Global.EFanPlanPh09.My.MyProject.Forms.frmMain,
+                            {Sub(w)
+                                 Dim dlg As Global.EFanPlanPh09.frmSymbolLabelDuct = DirectCast(w, Global.EFanPlanPh09.frmSymbolLabelDuct)
+                                 PumpUntil(Function() CStr(dlg.Tag) = "", 30)
+                                 For r As Integer = 1 To dlg.flexKikiList.Rows.Count - 1
+                                     dlg.flexKikiList.Row = r
+                                     dlg.cmdCreate.PerformClick()
+                                     lstLabels.Add(CStr(dlg.flexKikiList.Item(r, 24)) & ":" & dlg.lblLabel.Text.Replace(vbCrLf, "/"))
+                                 Next
+                                 dlg.cmdCansel.PerformClick()
+                             End Sub},
+                            Sub() f = ShowEditor(strRoot, 80))
+                 CloseEditor(f)
+             End Sub)
+        Assert.Contains("ﾀﾞｸﾄ:/ダクト(φ100) 一式//", lstLabels)
     End Sub
 End Class

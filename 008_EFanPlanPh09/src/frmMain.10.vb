@@ -5,7 +5,7 @@ Partial Public Class frmMain
 	Inherits System.Windows.Forms.Form
 
 	'部屋の計算行(tblRoomCalc)の挿入先と新しい部屋ID。ReadRoomData（006 と共通）が frmMain.flexRoom / mlngRoomID を使うが、
-	'この画面は部屋一覧を持たないので空のまま（行が見つからず計算行は挿入しない）
+	'この画面は部屋一覧を持たないので空（見出し行だけ。行が見つからず計算行は挿入しない）
 	Friend flexRoom As New C1.Win.C1FlexGrid.C1FlexGrid
 	Friend mlngRoomID As Integer
 
@@ -55,6 +55,8 @@ Partial Public Class frmMain
 			Call GetLayout_DB()
 
 			L_W.PhaseNo = 12
+			mintIntervalMinute = gIni.intAutoSaveInterval
+			flexRoom.Rows.Count = 1
 			If L_W.ZumenID < 1 Or L_W.ZumenID > L_W.ZumenCnt Then L_W.ZumenID = 1
 			TabControl.SelectedIndex = L_W.ZumenID - 1
 			If ProcessPageInEdit1() = False Then

@@ -432,7 +432,7 @@ Partial Public Class frmMain
 
 
         '# ページOUTでタイマーを止めるとオートセーブによるエラー.
-        AutoSaveTimer.Stop()
+        AutoSaveTimer.Start()
 
         'ページINでデータ変換
         Call Vent_Kaizyo()
@@ -476,6 +476,7 @@ Partial Public Class frmMain
 
         Call UpdateLayoutData()
 
+        AutoSaveTimer.Stop()
         '平面図に読込んだ図面を消す
         For i = 1 To mcolZukeis.Count
             ' Count is read once when the loop starts, and removing item 1 each time empties the

@@ -18,6 +18,10 @@ Partial Friend Class frmSymbolLabel
 		
 		Call OpenMstDB()
 		
+		'風量設定・屋外フード色情報のバックアップ（ｷｬﾝｾﾙで戻す）
+		Legend_Notch_D_Bak = gintLegend_Notch_D
+		Legend_HoodCLR_D_Bak = gintLegend_HoodCLR_D
+		
 		With flexKikiList
 			' One fixed header row plus one data row; with no fixed columns every column scrolls.
 			.Rows.Count = 2

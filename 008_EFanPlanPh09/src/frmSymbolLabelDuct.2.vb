@@ -22,6 +22,11 @@ Partial Friend Class frmSymbolLabelDuct
         Me.KeyPreview = True
         Call OpenMstDB()
 
+        '風量設定・凡例分離・屋外フード色情報のバックアップ（ｷｬﾝｾﾙで戻す）
+        Legend_Notch_D_Bak = gintLegend_Notch_D
+        HanreiBunri_Bak = gintHanreiBunri
+        Legend_HoodCLR_D_Bak = gintLegend_HoodCLR_D
+
         With Me.flexKikiList
             '図面器具のリストを表示
             .Rows.Count = 2

@@ -626,10 +626,30 @@ CREATE TABLE tblKouseiPAC (
   Kubun INTEGER DEFAULT 0
 );
 
+-- The layout of the plan pages (008's GetLayout_DB/UpdateLayoutData read and write these by name).
 CREATE TABLE tblLayout (
-  Mode0 INTEGER DEFAULT 0,
   CostPow INTEGER DEFAULT 0,
+  Mode0 INTEGER DEFAULT 0,
+  Wide0 INTEGER DEFAULT 0,
+  Heihgt0 INTEGER DEFAULT 0,
+  CenterLeft0 INTEGER DEFAULT 0,
+  CenterTop0 INTEGER DEFAULT 0,
+  Hanrei0 INTEGER DEFAULT 0,
+  Moji0 INTEGER DEFAULT 0,
+  Symbol INTEGER DEFAULT 0,
+  Kiki INTEGER DEFAULT 0,
   Direction0 INTEGER DEFAULT 0,
+  Mode1 INTEGER DEFAULT 0,
+  Wide1 INTEGER DEFAULT 0,
+  Heihgt1 INTEGER DEFAULT 0,
+  CenterLeft1 INTEGER DEFAULT 0,
+  CenterTop1 INTEGER DEFAULT 0,
+  Hanrei1 INTEGER DEFAULT 0,
+  Moji1 INTEGER DEFAULT 0,
+  CostIni INTEGER DEFAULT 0,
+  CostRun INTEGER DEFAULT 0,
+  Bukken INTEGER DEFAULT 0,
+  Pict INTEGER DEFAULT 0,
   Direction1 INTEGER DEFAULT 0
 );
 
@@ -969,15 +989,16 @@ CREATE TABLE tblZukeiD (
   Scale_S REAL DEFAULT 0
 );
 
+-- In the order 008's legend dialogs insert without a column list.
 CREATE TABLE tblZukeiKigou (
-  Kigou TEXT(255),
-  KikiType INTEGER DEFAULT 0,
-  Hinban TEXT(50),
   ZumenID INTEGER DEFAULT 0,
   ZumenType INTEGER DEFAULT 0,
-  HoodCLR TEXT(255),
+  KikiType INTEGER DEFAULT 0,
+  Hinban TEXT(50),
+  Kigou TEXT(255),
   SelectNotch INTEGER DEFAULT 0,
-  NotchType TEXT(255)
+  NotchType TEXT(255),
+  HoodCLR TEXT(255)
 );
 
 CREATE TABLE tblZumen (

@@ -737,13 +737,15 @@ CREATE TABLE tblKankiHelp (
   DispKoumoku TEXT(255)
 );
 
+-- ShapeNo is the symbol's shape code ("T1", "Q2"...), as its readers take it.
 CREATE TABLE tblKikiFlg (
   KikiFlg_N INTEGER DEFAULT 0,
-  ShapeNo INTEGER DEFAULT 0,
+  ShapeNo TEXT(255),
   DuctCode TEXT(255),
   TypeFlg REAL DEFAULT 0,
   flg_Estimate INTEGER DEFAULT 0
 );
+INSERT INTO tblKikiFlg (KikiFlg_N, ShapeNo) VALUES (1, 'T1');
 
 CREATE TABLE tblKizyun (
   Dsize REAL DEFAULT 0,
