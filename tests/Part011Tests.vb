@@ -8,9 +8,10 @@ Public Class Part011Tests
 
     ''' <summary>
     ''' A run folder with a project of two rooms with one fan each (plan 1), the master remarks file, the Msta
-    ''' template KankiMituE.xls(x) holding the cover, route, local judgement and plan sheets, and SUB01.DAT as given.
+    ''' template KankiMituE.xls(x) holding the cover, route, local judgement and plan sheets (or the shipped one from
+    ''' data/Msta), and SUB01.DAT as given.
     ''' </summary>
-    Private Shared Function MakeRun(ByVal strSub01 As String, ByVal ParamArray strMoreSheets() As String) As String
+    Private Shared Function MakeRun(ByVal strSub01 As String, Optional ByVal blnShippedTemplate As Boolean = False) As String
         Dim strRoot As String = MakeRunFolderWithExes()
         Dim strDb As String = StandInRulesTests.MakeProject(strRoot, "Work", mcstrKanriNo, "換気テスト邸")
         Sqlite(strDb, "ATTACH '" & Path.Combine(strRoot, "Msta", "MethodDB.mdb") & "' AS m; CREATE TABLE tblMath_Method AS SELECT * FROM m.tblMath_Method;" &
@@ -25,10 +26,14 @@ Public Class Part011Tests
         ' Master remarks: "0000" + the remarks number, then "<no><col><text>" lines.
         File.WriteAllText(Path.Combine(strRoot, "Msta", "MstKanki_E.DAT"), "000001" & vbCrLf & "0101Remark-1" & vbCrLf)
         For Each strExt As String In {".xls", ".xlsx"}
+            If blnShippedTemplate Then
+                File.Copy(Path.Combine(RepoRoot, "data", "Msta", "KankiMituE" & strExt), Path.Combine(strRoot, "Msta", "KankiMituE" & strExt))
+                Continue For
+            End If
             Dim app As New ExcelStandIn.XlApplication()
             Dim book As ExcelStandIn.XlWorkbook = app.Workbooks.Add()
             book.WorkSheets(1).Name = "B換気計算書"
-            For Each strName As String In {"B排気1", "B（局所）計算判定一覧", "Bプラン図"}.Concat(strMoreSheets)
+            For Each strName As String In {"B排気1", "B（局所）計算判定一覧", "Bプラン図"}
                 book.WorkSheets(1).Copy(After:=book.WorkSheets(book.WorkSheets.Count))
                 book.WorkSheets(book.WorkSheets.Count).Name = strName
             Next
@@ -201,17 +206,17 @@ Public Class Part011Tests
 
     ''' <summary>
     ''' 011-5: plan 1 with the 24h P-Q print chosen and a room fan without duct whose kind has an equivalent length in
-    ''' MstHinS18 (10 m) and an exhaust P-Q curve (tbl_fan_pq): PrintPQPipe writes the sheet "(1)1F-居間(相当長)" from
-    ''' BP排気S: title with the length, the fan's airflow 50, velocity 1.88 m/s in the 100φ pipe, 10 m and its loss 3.75 Pa;
-    ''' the curve is saved as PQImage.jpg, placed and deleted.
+    ''' MstHinS18 (10 m) and an exhaust P-Q curve (tbl_fan_pq), its notch names from the seeded master (tbl_notch, notchtype):
+    ''' PrintPQPipe writes the sheet "(1)1F-居間(相当長)" from the shipped template's BP排気S: title with the length, the
+    ''' fan's airflow 50, velocity 1.88 m/s in the 100φ pipe, 10 m and its loss 3.75 Pa; the curve is saved as
+    ''' PQImage.jpg, placed and deleted.
     ''' </summary>
     <Fact>
     Public Sub Plan1_EquivalentLengthPqSheet()
-        Dim strRoot As String = MakeRun(Sub01("0", "1"), "BP排気", "BP排気S")
+        Dim strRoot As String = MakeRun(Sub01("0", "1"), True)
         Sqlite(Path.Combine(strRoot, "Work", mcstrKanriNo, "EFanPlan.mdb"),
                "UPDATE tblHinban SET KikiFlg=0, SelectNotch=1; INSERT INTO tblKankiSitei (Prt_2_1st,Prt_2_2nd,Prt_2_3rd,Prt_2_PQ24h) VALUES (1,1,1,1);")
         Sqlite(Path.Combine(strRoot, "Msta", "MstHinE.mdb"),
-               "UPDATE tbl_Hontai SET notchtype='1' WHERE MainPN IN ('VF-100A','VF-150B'); INSERT INTO tbl_notch (id,a1) VALUES (1,'強');" &
                "INSERT INTO MstHinS18 (KikiFlg_N,EquivalentLength) VALUES (1,10);" &
                "INSERT INTO tbl_fan_pq (PN,SAEA,Hz,notch,grille,QPa,data) VALUES ('VF-100A','EA',0,1,0,'0,150',1),('VF-100A','EA',0,1,0,'200,0',2),('VF-150B','EA',0,1,0,'0,180',1),('VF-150B','EA',0,1,0,'250,0',2);")
         Using p As Process = StartExe(strRoot, "EFanPlanSub01.exe")
@@ -233,19 +238,19 @@ Public Class Part011Tests
 
     ''' <summary>
     ''' 011-5/011-6 branch ducts: plan 1 with the 24h P-Q print chosen and the living-room fan on ducts (DuctSw2 1) with its
-    ''' branch-duct row in tblDuctPipeMulti (one grille, A0 3 m to 居間): PrintPQPipeMulti fills the hidden
-    ''' frmHinPQDuctMulti from that row and writes the sheet "(1)1F-居間" headed with the fan: one room terminal, the room
+    ''' branch-duct row in tblDuctPipeMulti (one grille, A0 3 m to 居間), the shipped template and the seeded notch master:
+    ''' PrintPQPipeMulti fills the hidden frmHinPQDuctMulti from that row and writes the sheet "(1)1F-居間" headed with the fan: one room terminal, the room
     ''' 居間 and the 100φ duct.
     ''' </summary>
     <Fact>
     Public Sub Plan1_BranchDuctPqSheet()
-        Dim strRoot As String = MakeRun(Sub01("0", "1"), "BP排気", "BP排気S")
+        Dim strRoot As String = MakeRun(Sub01("0", "1"), True)
         Sqlite(Path.Combine(strRoot, "Work", mcstrKanriNo, "EFanPlan.mdb"),
                "UPDATE tblHinban SET KikiFlg=0, SelectNotch=1, DuctSw2=1 WHERE RoomID=1; DELETE FROM tblHinban WHERE RoomID=2;" &
                "INSERT INTO tblKankiSitei (Prt_2_1st,Prt_2_2nd,Prt_2_3rd,Prt_2_PQ24h) VALUES (1,1,1,1);" &
                "INSERT INTO tblDuctPipeMulti (RoomID,RoomIDSub,KikiType,LH,Hinban,EffectQ,GrilleCnt,Syu_0,Dlen_0,Mas_0,P1_0,Dpos_0,RoomName_0,HinbanA1,DuctCode_0,Effect,Q0) VALUES (1,1,0,'1','VF-100A',50,1,'A0',3,0.02,0.22,2,'居間','GR-100W','A0',50,50);")
         Sqlite(Path.Combine(strRoot, "Msta", "MstHinE.mdb"),
-               "UPDATE tbl_Hontai SET notchtype='1', RA_Max=1, RA1_SizeP=100 WHERE MainPN='VF-100A'; INSERT INTO tbl_notch (id,a1) VALUES (1,'強');" &
+               "UPDATE tbl_Hontai SET RA_Max=1, RA1_SizeP=100 WHERE MainPN='VF-100A';" &
                "INSERT INTO tbl_fan_pq (PN,SAEA,Hz,notch,grille,QPa,data) VALUES ('VF-100A','EA',0,1,0,'0,150',1),('VF-100A','EA',0,1,0,'200,0',2);")
         Using p As Process = StartExe(strRoot, "EFanPlanSub01.exe")
             Try
