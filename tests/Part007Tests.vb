@@ -401,6 +401,47 @@ Public Class Part007Tests
     End Sub
 
     ''' <summary>
+    ''' 007-31 (the duct sheet phase 10 calculates on, SetDuctSheet): a unit whose RA port is joined to a duct (the plan as
+    ''' drawing and saving leave it: flexBuzai/flexPoint rows) gets the layout its readers read: the duct block R from row 2
+    ''' with its ID (+1), size in m (+5), length (+10), λ (+11), ζ of a bend (+12) and bends (+13); two total rows; the unit
+    ''' block D at row 19 with its ID; the room, ▲ and total rows below (38 rows).
+    ''' </summary>
+    <Fact>
+    Public Sub DuctSheet_HoldsTheDuctAboveTheUnit()
+        Dim strRoot As String = MakeRunFolder()
+        Dim objSheet(,) As Object = Nothing
+        OnUi(Sub()
+                 PointIni(Global.EFanPlanPh06.basFanPlanning.gIni, strRoot)
+                 Global.EFanPlanPh06.basCommon.OpenMstDB()
+                 Dim f As Global.EFanPlanPh06.frmMain = Global.EFanPlanPh06.My.MyProject.Forms.frmMain
+                 f.flexBuzai.Cols.Count = 34
+                 f.flexBuzai.Rows.Count = 3
+                 For Each objRow As Object() In {New Object() {1, 1, "VF-100J", "D", 0, 0, 0, 0, 0}, New Object() {2, 1, "A0", "R", 100, 5, 2, 0.02, 0.3}}
+                     Dim r As Integer = CInt(objRow(0))
+                     f.flexBuzai(r, 2) = objRow(0) : f.flexBuzai(r, 1) = objRow(1) : f.flexBuzai(r, 3) = objRow(2) : f.flexBuzai(r, 4) = objRow(3)
+                     f.flexBuzai(r, 8) = objRow(4) : f.flexBuzai(r, 9) = objRow(5) : f.flexBuzai(r, 10) = objRow(6) : f.flexBuzai(r, 11) = objRow(7) : f.flexBuzai(r, 7) = objRow(8)
+                 Next
+                 f.flexPoint.Cols.Count = 14
+                 f.flexPoint.Rows.Count = 4
+                 For Each objRow As Object() In {New Object() {1, 1, 1, "D", "RA", 2, 2}, New Object() {2, 2, 1, "START", "", 0, 0}, New Object() {3, 2, 2, "END", "", 1, 1}}
+                     Dim r As Integer = CInt(objRow(0))
+                     f.flexPoint(r, 0) = objRow(1) : f.flexPoint(r, 1) = objRow(2) : f.flexPoint(r, 2) = objRow(3) : f.flexPoint(r, 5) = objRow(4) : f.flexPoint(r, 7) = objRow(5) : f.flexPoint(r, 8) = objRow(6)
+                 Next
+                 Global.EFanPlanPh06.basPqPrintSpline.SelectRASA = 0
+                 Global.EFanPlanPh06.basSetDuctSheet.SetDuctSheet(1, "VF-100J")
+                 ReDim objSheet(f.flexRA.Rows.Count - 1, f.flexRA.Cols.Count - 1)
+                 For r As Integer = 0 To f.flexRA.Rows.Count - 1
+                     For c As Integer = 0 To f.flexRA.Cols.Count - 1
+                         objSheet(r, c) = f.flexRA(r, c)
+                     Next
+                 Next
+             End Sub)
+        Assert.Equal(38, objSheet.GetLength(0))
+        Assert.Equal({"R", "A0", "2", "0.1", "5", "0.02", "0.3", "2"}, {objSheet(2, 1), objSheet(2, 3), objSheet(3, 3), objSheet(7, 3), objSheet(12, 3), objSheet(13, 3), objSheet(14, 3), objSheet(15, 3)}.Select(Function(o) CStr(o)).ToArray())
+        Assert.Equal({"D", "VF-100J", "1"}, {objSheet(19, 1), objSheet(19, 3), objSheet(20, 3)}.Select(Function(o) CStr(o)).ToArray())
+    End Sub
+
+    ''' <summary>
     ''' 007-31 (the duct line of the P-Q curve: 020's CalcDuctPipe, linked into 007 in place of an empty body): the pipe
     ''' fan's duct loss from the part's bore (MstHinS0New.Kokei), λ, L, ζB and bends follows λ·L/D + ζB·n, so 10 m of duct
     ''' loses 2.6/1.6 times what 5 m does.

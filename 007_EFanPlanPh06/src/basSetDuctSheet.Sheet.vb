@@ -4,69 +4,246 @@ Option Explicit On
 Partial Module basSetDuctSheet
 
     ''' <summary>
-    ''' The duct sheet (frmMain.flexRA) of one unit and side (SelectRASA 0 exhaust RA, else supply
-    ''' SA): row 1 the unit, then one row per part met going out from the unit's ports of that side
-    ''' along the connections (flexPoint AiteID), first branch first, to the terminal. Columns: 0 part
-    ''' ID, 1 symbol, 2 part number (3 fixed columns).
+    ''' The duct sheet (frmMain.flexRA) of one unit, laid out as its readers (CalcDuct, DisplayPQ,
+    ''' flexRA_AfterEdit, PQSheetHantei, GetBuzaiMasT, 019's route sheet) read it. One data column
+    ''' (3 on) per route; row 0 the ▼ marks, row 1 the room of the route's end; from row 2 the
+    ''' room side (SelectRASA 0: RA and WC ports, else SA) as blocks from the route's end down to
+    ''' the unit, two total rows, the unit block "D", then the outside side (EA, else OA) as blocks
+    ''' from the unit down to the route's end; last the room row, the ▲ marks and three total rows.
+    ''' A block is 15 rows for a duct (R), 13 for any other part; its first row holds the kind in
+    ''' column 1 and the part number per column, then +1 part ID, +5 size (m), and for a duct +4 base
+    ''' flow, +10 length, +11 λ (Mas), +12 ζ of a bend (P1), +13 bends; for other parts +11 ζ (P1).
+    ''' Flows, pressures and losses are written by CalcDuct.
     ''' </summary>
     Public Sub SetDuctSheet(ByVal intBuzaiID As Integer, ByVal strKey As String)
-        Dim strSide As String
-        Dim colDone As New Collection
-        Dim intCur As Integer
-        Dim intPrev As Integer
-        Dim intNext As Integer
+        Dim strUp As String
+        Dim strDown As String
+        Dim strSR As String
+        Dim colUp As New Collection
+        Dim colDown As New Collection
+        Dim colBlocks As New Collection
+        Dim intCols As Integer
+        Dim intRow As Integer
+        Dim intRowD As Integer
         Dim i As Integer
+        Dim j As Integer
+        Dim intMax As Integer
 
-        strSide = IIf(SelectRASA = 0, "RA", "SA")
+        ' The room side goes above the unit and the outside side below it.
+        If SelectRASA = 0 Then
+            strUp = ",RA,WC,"
+            strDown = ",EA,"
+        Else
+            strUp = ",SA,"
+            strDown = ",OA,"
+        End If
+        For i = 0 To gintTanmatuMax
+            gstrWC_BR(i) = ""
+        Next i
+        For i = 1 To frmMain.flexPoint.Rows.Count - 1
+            If CLngSafty(CStr(frmMain.flexPoint.Item(i, PointIndex.BuzaiID) & "")) = intBuzaiID Then
+                strSR = Trim(CStr(frmMain.flexPoint.Item(i, PointIndex.SR) & ""))
+                If strSR <> "" And InStr(strUp, "," & strSR & ",") > 0 Then
+                    j = colUp.Count
+                    AddRoutes(colUp, New List(Of Integer), intBuzaiID, CLngSafty(CStr(frmMain.flexPoint.Item(i, PointIndex.SubNo) & "")))
+                    If strSR = "WC" Then
+                        For j = j + 1 To colUp.Count
+                            gstrWC_BR(j + 2) = "WC"
+                        Next j
+                    End If
+                ElseIf strSR <> "" And InStr(strDown, "," & strSR & ",") > 0 Then
+                    AddRoutes(colDown, New List(Of Integer), intBuzaiID, CLngSafty(CStr(frmMain.flexPoint.Item(i, PointIndex.SubNo) & "")))
+                End If
+            End If
+        Next i
+
+        intCols = colUp.Count
+        If colDown.Count > intCols Then intCols = colDown.Count
+        If intCols = 0 Then intCols = 1
+
         With frmMain.flexRA
             .Rows.Count = 1
-            .Cols.Count = 4
+            .Cols.Count = 3 + intCols
             .Cols.Fixed = 3
-            AddSheetRow(intBuzaiID)
-            colDone.Add(intBuzaiID, CStr(intBuzaiID))
 
-            ' The first port of the unit on this side that leads somewhere.
-            intNext = 0
-            For i = 1 To frmMain.flexPoint.Rows.Count - 1
-                If CLngSafty(CStr(frmMain.flexPoint.Item(i, PointIndex.BuzaiID) & "")) = intBuzaiID _
-                   And Trim(CStr(frmMain.flexPoint.Item(i, PointIndex.SR) & "")) = strSide Then
-                    intNext = CLngSafty(CStr(frmMain.flexPoint.Item(i, PointIndex.AiteID) & ""))
-                    If intNext <> 0 And intNext <> 9999 Then Exit For
-                    intNext = 0
+            ' Room side: the route ends on top, then the parts by their distance from the unit.
+            AddLevel(colBlocks, colUp, -1)
+            intMax = 0
+            For Each lstRoute As List(Of Integer) In colUp
+                If lstRoute.Count > intMax Then intMax = lstRoute.Count
+            Next
+            For j = intMax - 2 To 0 Step -1
+                AddLevel(colBlocks, colUp, j)
+            Next j
+            intRow = 2
+            For Each objBlock As Object() In colBlocks
+                intRow = intRow + BlockRows(CStr(objBlock(0)))
+            Next
+            If colBlocks.Count > 0 Then intRow = intRow + 2
+            intRowD = intRow
+            intRow = intRow + 13
+
+            ' Outside side: the parts by their distance from the unit, the route ends last.
+            Dim colBlocksDown As New Collection
+            intMax = 0
+            For Each lstRoute As List(Of Integer) In colDown
+                If lstRoute.Count > intMax Then intMax = lstRoute.Count
+            Next
+            For j = 0 To intMax - 2
+                AddLevel(colBlocksDown, colDown, j)
+            Next j
+            AddLevel(colBlocksDown, colDown, -1)
+            For Each objBlock As Object() In colBlocksDown
+                intRow = intRow + BlockRows(CStr(objBlock(0)))
+            Next
+            .Rows.Count = intRow + 6
+
+            intRow = 2
+            For Each objBlock As Object() In colBlocks
+                WriteBlock(intRow, objBlock)
+                intRow = intRow + BlockRows(CStr(objBlock(0)))
+            Next
+            WriteBlock(intRowD, New Object() {"D", New Integer() {3}, New Integer() {intBuzaiID}})
+            intRow = intRowD + 13
+            For Each objBlock As Object() In colBlocksDown
+                WriteBlock(intRow, objBlock)
+                intRow = intRow + BlockRows(CStr(objBlock(0)))
+            Next
+
+            ' The rooms of the route ends: row 1 above, the sixth row from the bottom below.
+            i = 3
+            For Each lstRoute As List(Of Integer) In colUp
+                .Item(1, i) = BuzaiItem(lstRoute(lstRoute.Count - 1), BuzaiIndex.RoomName)
+                i = i + 1
+            Next
+            i = 3
+            For Each lstRoute As List(Of Integer) In colDown
+                .Item(.Rows.Count - 6, i) = BuzaiItem(lstRoute(lstRoute.Count - 1), BuzaiIndex.RoomName)
+                i = i + 1
+            Next
+        End With
+    End Sub
+
+    ' Each route from the port (intID, intSubNo) along the connections (flexPoint AiteID), one per
+    ' branch, as the part IDs from the unit outward.
+    Private Sub AddRoutes(ByVal colRoutes As Collection, ByVal lstPath As List(Of Integer), ByVal intID As Integer, ByVal intSubNo As Integer)
+        Dim intAite As Integer
+        Dim intAiteSubNo As Integer
+        Dim intNext As Integer
+        Dim intCnt As Integer
+        Dim lstNew As List(Of Integer)
+        Dim i As Integer
+
+        intAite = 0
+        For i = 1 To frmMain.flexPoint.Rows.Count - 1
+            If CLngSafty(CStr(frmMain.flexPoint.Item(i, PointIndex.BuzaiID) & "")) = intID _
+               And CLngSafty(CStr(frmMain.flexPoint.Item(i, PointIndex.SubNo) & "")) = intSubNo Then
+                intAite = CLngSafty(CStr(frmMain.flexPoint.Item(i, PointIndex.AiteID) & ""))
+                intAiteSubNo = CLngSafty(CStr(frmMain.flexPoint.Item(i, PointIndex.AiteSubNo) & ""))
+                Exit For
+            End If
+        Next i
+        If intAite = 0 Or intAite = 9999 Or lstPath.Contains(intAite) Then
+            If lstPath.Count > 0 Then colRoutes.Add(lstPath)
+            Exit Sub
+        End If
+        lstNew = New List(Of Integer)(lstPath)
+        lstNew.Add(intAite)
+        intCnt = 0
+        For i = 1 To frmMain.flexPoint.Rows.Count - 1
+            If CLngSafty(CStr(frmMain.flexPoint.Item(i, PointIndex.BuzaiID) & "")) = intAite _
+               And CLngSafty(CStr(frmMain.flexPoint.Item(i, PointIndex.SubNo) & "")) <> intAiteSubNo Then
+                intNext = CLngSafty(CStr(frmMain.flexPoint.Item(i, PointIndex.AiteID) & ""))
+                If intNext <> 0 And intNext <> 9999 And intNext <> intID And Not lstNew.Contains(intNext) Then
+                    AddRoutes(colRoutes, lstNew, intAite, CLngSafty(CStr(frmMain.flexPoint.Item(i, PointIndex.SubNo) & "")))
+                    intCnt = intCnt + 1
+                End If
+            End If
+        Next i
+        If intCnt = 0 Then colRoutes.Add(lstNew)
+    End Sub
+
+    ' The blocks of one level: the part at index intLevel of each route (-1: the route's end;
+    ' a level skips the end), one block per kind, the columns in route order.
+    Private Sub AddLevel(ByVal colBlocks As Collection, ByVal colRoutes As Collection, ByVal intLevel As Integer)
+        Dim colKinds As New Collection
+        Dim strKind As String
+        Dim intID As Integer
+        Dim lstCols As List(Of Integer)
+        Dim lstIDs As List(Of Integer)
+        Dim intCol As Integer
+
+        For Each strKind In KindsOfLevel(colRoutes, intLevel)
+            lstCols = New List(Of Integer)
+            lstIDs = New List(Of Integer)
+            intCol = 3
+            For Each lstRoute As List(Of Integer) In colRoutes
+                intID = PartOfLevel(lstRoute, intLevel)
+                If intID <> 0 AndAlso BuzaiItem(intID, BuzaiIndex.Kigou) = strKind Then
+                    lstCols.Add(intCol)
+                    lstIDs.Add(intID)
+                End If
+                intCol = intCol + 1
+            Next
+            colBlocks.Add(New Object() {strKind, lstCols.ToArray(), lstIDs.ToArray()})
+        Next
+    End Sub
+
+    Private Function KindsOfLevel(ByVal colRoutes As Collection, ByVal intLevel As Integer) As List(Of String)
+        Dim lstKinds As New List(Of String)
+        Dim intID As Integer
+        For Each lstRoute As List(Of Integer) In colRoutes
+            intID = PartOfLevel(lstRoute, intLevel)
+            If intID <> 0 AndAlso Not lstKinds.Contains(BuzaiItem(intID, BuzaiIndex.Kigou)) Then lstKinds.Add(BuzaiItem(intID, BuzaiIndex.Kigou))
+        Next
+        Return lstKinds
+    End Function
+
+    Private Function PartOfLevel(ByVal lstRoute As List(Of Integer), ByVal intLevel As Integer) As Integer
+        If intLevel = -1 Then Return lstRoute(lstRoute.Count - 1)
+        If intLevel < lstRoute.Count - 1 Then Return lstRoute(intLevel)
+        Return 0
+    End Function
+
+    Private Function BlockRows(ByVal strKind As String) As Integer
+        If strKind = "R" Or strKind = "RT" Then Return 15
+        Return 13
+    End Function
+
+    ' One block at intRow: objBlock = {kind, columns, part IDs}.
+    Private Sub WriteBlock(ByVal intRow As Integer, ByVal objBlock As Object())
+        Dim strKind As String = CStr(objBlock(0))
+        Dim intCols() As Integer = objBlock(1)
+        Dim intIDs() As Integer = objBlock(2)
+        Dim sngSize As Single
+        Dim i As Integer
+
+        With frmMain.flexRA
+            .Item(intRow, 1) = strKind
+            For i = 0 To intCols.Length - 1
+                sngSize = CSngSafty(BuzaiItem(intIDs(i), BuzaiIndex.Dsize)) / 1000
+                .Item(intRow, intCols(i)) = BuzaiItem(intIDs(i), BuzaiIndex.Hinban)
+                .Item(intRow + 1, intCols(i)) = intIDs(i)
+                .Item(intRow + 5, intCols(i)) = sngSize
+                If BlockRows(strKind) = 15 Then
+                    If sngSize > 0 Then .Item(intRow + 4, intCols(i)) = SetBaseQ(sngSize)
+                    .Item(intRow + 10, intCols(i)) = CSngSafty(BuzaiItem(intIDs(i), BuzaiIndex.Dlen))
+                    .Item(intRow + 11, intCols(i)) = CSngSafty(BuzaiItem(intIDs(i), BuzaiIndex.Mas))
+                    .Item(intRow + 12, intCols(i)) = CSngSafty(BuzaiItem(intIDs(i), BuzaiIndex.P1))
+                    .Item(intRow + 13, intCols(i)) = CIntSafty(BuzaiItem(intIDs(i), BuzaiIndex.Dpos))
+                Else
+                    .Item(intRow + 11, intCols(i)) = CSngSafty(BuzaiItem(intIDs(i), BuzaiIndex.P1))
                 End If
             Next i
-
-            intPrev = intBuzaiID
-            Do While intNext <> 0 And intNext <> 9999
-                If colDone.Contains(CStr(intNext)) Then Exit Do
-                intCur = intNext
-                AddSheetRow(intCur)
-                colDone.Add(intCur, CStr(intCur))
-                intNext = 0
-                For i = 1 To frmMain.flexPoint.Rows.Count - 1
-                    If CLngSafty(CStr(frmMain.flexPoint.Item(i, PointIndex.BuzaiID) & "")) = intCur Then
-                        intNext = CLngSafty(CStr(frmMain.flexPoint.Item(i, PointIndex.AiteID) & ""))
-                        If intNext <> 0 And intNext <> 9999 And intNext <> intPrev And Not colDone.Contains(CStr(intNext)) Then Exit For
-                        intNext = 0
-                    End If
-                Next i
-                intPrev = intCur
-            Loop
         End With
     End Sub
 
-    ' One sheet row for a part: its ID, symbol and part number from flexBuzai.
-    Private Sub AddSheetRow(ByVal intBuzaiID As Integer)
+    ' A cell of the part's flexBuzai row as text ("" when the part is not there).
+    Private Function BuzaiItem(ByVal intBuzaiID As Integer, ByVal intCol As Integer) As String
         Dim intRow As Integer
-        With frmMain.flexRA
-            .Rows.Add()
-            .Item(.Rows.Count - 1, 0) = intBuzaiID
-            intRow = frmMain.flexBuzai.FindRow(CStr(intBuzaiID), 1, BuzaiIndex.BuzaiID, False, True, False)
-            If intRow <> -1 Then
-                .Item(.Rows.Count - 1, 1) = Trim(CStr(frmMain.flexBuzai.Item(intRow, BuzaiIndex.Kigou) & ""))
-                .Item(.Rows.Count - 1, 2) = Trim(CStr(frmMain.flexBuzai.Item(intRow, BuzaiIndex.Hinban) & ""))
-            End If
-        End With
-    End Sub
+        intRow = frmMain.flexBuzai.FindRow(CStr(intBuzaiID), 1, BuzaiIndex.BuzaiID, False, True, False)
+        If intRow = -1 Then Return ""
+        Return Trim(CStr(frmMain.flexBuzai.Item(intRow, intCol) & ""))
+    End Function
 
 End Module

@@ -36,6 +36,22 @@ Partial Public Class frmMain
             PanelSyousai.Dock = DockStyle.Left
             L_W.PhaseNo = 10
             AutoSaveTimer.Stop()
+            ' 詳細の機器一覧 flexSystem2 は flexSystem の写し（フェーズ11の開始と同じ）。選択中の機器のダクトシートと P-Q を表示する。
+            If flexSystem.Rows.Count > 1 Then
+                SetBunpai(flexDev)
+                flexSystem2.Cols.Count = flexSystem.Cols.Count
+                flexSystem2.Rows.Count = flexSystem.Rows.Count
+                For intRow As Integer = 1 To flexSystem.Rows.Count - 1
+                    For intCol As Integer = 0 To flexSystem.Cols.Count - 1
+                        flexSystem2(intRow, intCol) = flexSystem(intRow, intCol)
+                    Next intCol
+                Next intRow
+                If flexSystem2.Row < 1 Then
+                    flexSystem2.Row = 1
+                Else
+                    flexSystem2_RowColChange(flexSystem2, New System.EventArgs())
+                End If
+            End If
         Else
             PanelSyousai.Visible = False
             PanelKanki.Visible = False
