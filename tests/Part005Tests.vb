@@ -479,7 +479,7 @@ Public Class Part005Tests
         Assert.Equal("1,1", Sqlite(strDb, "select group_concat(ZumenID) from tblRoom"))
     End Sub
 
-    ''' <summary>005-23: with Living (12.5 m²) in 共用1 and Bed (10 m²) in 共用2, 共用2 shows 10, 共用1 13 (the area rounding of tblMath_Method rounds to whole m²).</summary>
+    ''' <summary>005-23: with Living (12.5 m²) in 共用1 and Bed (10 m²) in 共用2, 共用2 shows 10, 共用1 12.5 (tblMath_Method ID 3 rounds areas at the 3rd decimal).</summary>
     <Fact>
     Public Sub ApplyKbn_ShowsTheZonesSummary()
         Dim strRoot As String = MakeRunFolder()
@@ -496,7 +496,7 @@ Public Class Part005Tests
                      ClosePage(f)
                  End Try
              End Sub)
-        Assert.Equal("10.0|必要有効換気量(共用2);13.0", strShown)
+        Assert.Equal("10.0|必要有効換気量(共用2);12.5", strShown)
     End Sub
 
     ''' <summary>
@@ -937,10 +937,10 @@ Public Class Part005Tests
     End Sub
 
     ''' <summary>
-    ''' 005-14: 図面から面積取得 on drawing 1 (a 400 × 300 picture at 10 mm a pixel): 部屋領域, a 200 × 100 drag over the drawing,
+    ''' 005-14: 図面から面積取得 on drawing 1 (a 400 × 300 picture at 10 mm a pixel): 部屋領域, a 205 × 100 drag over the drawing,
     ''' 適用 on Living and 適用して戻る put the measured area and drawing 1 into Living's row; its volume follows; the save keeps them.
     ''' </summary>
-    <Fact(Skip:="the xdotool drag is not reliable under Xvfb: partial drags and an overflow in CalcRoomArea seen; to be made reliable")>
+    <Fact>
     Public Sub Zumen_TakesTheAreaFromTheDrawing()
         Dim strRoot As String = MakeRunFolder()
         Dim strDb As String = MakeProject(strRoot, mcstrRooms & " INSERT INTO tblZumen (SeqNumber, FileName, ScaleFactor, SelectLeft, SelectTop, SelectWidth, SelectHeight, RealWidth, RealHeight, ZumenName) VALUES (1, '図面1.jpg', 10, 0, 0, 400, 300, 4000, 3000, '1F');")
@@ -955,21 +955,19 @@ Public Class Part005Tests
         OnUi(Sub()
                  Dim f As Ph03.frmMain = ShowPage(strRoot, 1)
                  Try
-                     Dim intTry As Integer = 0
                      Steps(Sub() f.cmdZumen.PerformClick(),
                            Function(w)
-                               ' 部屋領域, then a drag over the drawing as a user makes it (the view shows the picture at its size);
-                               ' the area box shows the result once the drag's events have run.
+                               ' 実際の大きさ (the view shows the picture at its size), 部屋領域, then a drag over the drawing
+                               ' through the drawing's own mouse events, as the pointer gives them.
                                Dim d As Ph03.frmMain2 = DirectCast(w, Ph03.frmMain2)
-                               If d.txtRoomAreaZumen.Text = "" OrElse CDec(d.txtRoomAreaZumen.Text) = 0 Then
-                                   If intTry Mod 10 = 0 Then
-                                       If Ph03.basZumen.mintCurrentMode <> 4 Then d.cmdRoomArea.PerformClick()
-                                       Xdotool("mousemove --window " & d.leadMain_0.Handle.ToInt64() & " 50 50 mousedown 1 mousemove --window " & d.leadMain_0.Handle.ToInt64() &
-                                               " 150 100 mousemove --window " & d.leadMain_0.Handle.ToInt64() & " 250 150 mouseup 1")
-                                   End If
-                                   intTry += 1
-                                   Return False
-                               End If
+                               Dim mouse As Action(Of String, Integer, Integer) =
+                                   Sub(strEvent, x, y) d.leadMain_0.GetType().GetMethod(strEvent, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic, Nothing, {GetType(MouseEventArgs)}, Nothing).Invoke(d.leadMain_0, New Object() {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
+                               d.tlbMain.Items("AlignSource").PerformClick()
+                               d.cmdRoomArea.PerformClick()
+                               mouse("OnMouseDown", 50, 50)
+                               mouse("OnMouseMove", 150, 100)
+                               mouse("OnMouseMove", 255, 150)
+                               mouse("OnMouseUp", 255, 150)
                                d.flexRoom2.Row = 1
                                d.cmdApply.PerformClick()
                                strShown = d.txtRoomAreaZumen.Text & ";"
@@ -981,8 +979,8 @@ Public Class Part005Tests
                      ClosePage(f)
                  End Try
              End Sub)
-        ' 200 × 100 pixels at 10 mm a pixel: 2 m² (the area rounding of tblMath_Method keeps whole m²), 2 × 2.5 = 5 m³.
-        Assert.Equal("2;Living|2|1|5.0", strShown)
-        Assert.Equal("2.0|1", Sqlite(strDb, "select printf('%.1f',RoomArea)||'|'||ZumenID from tblRoom where RoomName = 'Living'"))
+        ' 205 × 100 pixels at 10 mm a pixel: 2.05 m²; 2.05 × 2.5 = 5.125, rounded at the 2nd decimal (tblMath_Method ID 1): 5.1 m³.
+        Assert.Equal("2.05;Living|2.05|1|5.1", strShown)
+        Assert.Equal("2.05|1", Sqlite(strDb, "select printf('%.2f',RoomArea)||'|'||ZumenID from tblRoom where RoomName = 'Living'"))
     End Sub
 End Class

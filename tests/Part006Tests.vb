@@ -390,4 +390,116 @@ Public Class Part006Tests
              End Sub)
         Assert.Equal("1:VF-100A:1|2:VF-100A:1", Sqlite(strDb, "select group_concat(RoomID||':'||Hinban||':'||HinAutoFlg,'|') from (select * from tblHinban order by RoomID)"))
     End Sub
+
+    ''' <summary>
+    ''' 006-27: 機器設定一覧表 → Excel (はい) copies the shipped KankiMituE.xls to Work\T006\Doc\T006機器設定一覧.XLS and fills
+    ''' sheet 常時換気機器設定一覧 (the "B" template sheets removed): project, both rooms and their part VF-100A. The designer
+    ''' hides the button (Visible False, as the first commit has it), so its Click handler is called.
+    ''' </summary>
+    <Fact>
+    Public Sub Print_WritesTheEquipmentListWorkbook()
+        Dim strRoot As String = MakeRunFolder()
+        MakeProject(strRoot)
+        File.Copy(Path.Combine(RepoRoot, "data", "Msta", "KankiMituE.xls"), Path.Combine(strRoot, "Msta", "KankiMituE.xls"))
+        Dim strSeen As String = ""
+        OnUi(Sub()
+                 Dim f As Ph04.frmMain = ShowPage(strRoot)
+                 Try
+                     strSeen = Part005Tests.Steps(Sub() f.GetType().GetMethod("cmdPrint_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, New Object() {f.cmdPrint, EventArgs.Empty}), Part005Tests.Press("Yes", "はい", "はい(Y)"), Part005Tests.Press("OK"), Part005Tests.Press("No", "いいえ", "いいえ(N)"))
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Contains("Excel出力が終了しました", strSeen)
+        Dim strBook As String = Path.Combine(strRoot, "Work", mcstrKanriNo, "Doc", mcstrKanriNo & "機器設定一覧.XLS")
+        Assert.True(File.Exists(strBook), "no workbook: " & strSeen)
+        Dim strCells As String = ""
+        Dim app As New ExcelStandIn.XlApplication()
+        Dim book As ExcelStandIn.XlWorkbook = app.Workbooks.Open(strBook)
+        Try
+            For i As Integer = 1 To book.WorkSheets.Count
+                strCells &= "[" & book.WorkSheets(i).Name & "]"
+            Next
+            Dim sheet As Object = book.WorkSheets("常時換気機器設定一覧")
+            strCells &= CStr(sheet.Cells(3, 1).Value) & ";"
+            For r As Integer = 6 To 7
+                For c As Integer = 1 To 5
+                    strCells &= CStr(sheet.Cells(r, c).Value) & ","
+                Next
+            Next
+        Finally
+            book.Close()
+        End Try
+        Assert.Equal("[Sheet1][常時換気機器設定一覧]管理No：T006;1F,Living,,VF-100A,1,1F,Bed,,VF-100A,1,", strCells)
+    End Sub
+
+    ''' <summary>
+    ''' Opens 品番情報 on Living's part, runs pick (the dialog shown) and 選択, then 適用; returns what pick gave, the
+    ''' messages the choice showed (each answered OK), the part number shown and Living's part number after.
+    ''' </summary>
+    Private Shared Function OnHinban(ByVal strRoot As String, ByVal pick As Func(Of Ph04.frmHinban, String), Optional ByVal strSql As String = "") As String
+        Sqlite(MakeProject(strRoot), strSql & "SELECT 1;")
+        Dim strShown As String = ""
+        OnUi(Sub()
+                 Dim f As Ph04.frmMain = ShowPage(strRoot)
+                 Try
+                     f.flexSelect.Row = 3
+                     Answer(Function(w)
+                                Dim h As Ph04.frmHinban = TryCast(w, Ph04.frmHinban)
+                                If h Is Nothing OrElse h.lblHinban_0.Text = "" Then Return False
+                                strShown = pick(h) & ":"
+                                ' 選択 may stop on a message (a nested dialog): it is answered and noted.
+                                Dim tmr As New Timer With {.Interval = 300}
+                                AddHandler tmr.Tick, Sub()
+                                                         For Each m As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                                             If m IsNot h AndAlso m IsNot f AndAlso m.Modal AndAlso m.Visible Then
+                                                                 strShown &= m.Text & "|"
+                                                                 m.Close()
+                                                             End If
+                                                         Next
+                                                     End Sub
+                                tmr.Start()
+                                h.cmdSelect_0.PerformClick()
+                                tmr.Stop()
+                                strShown &= ":" & h.lblHinban_0.Text & ";"
+                                h.cmdApply.PerformClick()
+                                Return True
+                            End Function, Sub() f.cmdHinban_0.PerformClick())
+                     strShown &= CStr(f.flexSelect(3, 23))
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Return strShown
+    End Function
+
+    ''' <summary>
+    ''' 006-10: 本体色変更 lists the colours of the fan's colour type (MstHinS7); クリーム and 選択 make the part VF-100A-C, which
+    ''' 適用 writes to the row (the master holds no air-flow rows for the fan: 選択 says so, 風量取得).
+    ''' </summary>
+    <Fact>
+    Public Sub Colour_ChangesThePartNumber()
+        Dim strShown As String = OnHinban(MakeRunFolder(), Function(h)
+                                                                h.cmdColor.PerformClick()
+                                                                h.flexKiki.Row = 1
+                                                                Return CStr(h.flexKiki(1, 2)) & "," & CStr(h.flexKiki(2, 2))
+                                                            End Function)
+        Assert.Equal("クリーム,ホワイト:風量取得|:VF-100A-C;VF-100A-C", strShown)
+    End Sub
+
+    ''' <summary>006-11: on Living's saved VF-100AS (louver S; the part numbers with louvers are the test's own master rows), ﾙｰﾊﾞｰ品番変更 lists the louvers of the fan's louver type (MstHinS4LNew); LV-100W and 選択 make the part VF-100ALW (MstHinS4's suffix).</summary>
+    <Fact>
+    Public Sub Louver_ChangesThePartNumber()
+        Dim strRoot As String = MakeRunFolder()
+        Sqlite(Path.Combine(strRoot, "Msta", "MstHinE.mdb"), "INSERT INTO MstHin0New SELECT * FROM MstHin0New WHERE Hinban = 'VF-100A'; UPDATE MstHin0New SET Hinban = 'VF-100AS', Hinban_P = 'VF-100AS' WHERE rowid = (SELECT max(rowid) FROM MstHin0New);" &
+               " INSERT INTO MstHin0New SELECT * FROM MstHin0New WHERE Hinban = 'VF-100A'; UPDATE MstHin0New SET Hinban = 'VF-100ALW', Hinban_P = 'VF-100ALW' WHERE rowid = (SELECT max(rowid) FROM MstHin0New);")
+        ' In-process the master stays open on an earlier test's folder: closed, the page opens this folder's, as the program does at its start.
+        Ph04.basFanPlanning.gcnMstDatabase.Close()
+        Dim strShown As String = OnHinban(strRoot, Function(h)
+                                                                h.cmdLouver.PerformClick()
+                                                                h.flexKiki.Row = 2
+                                                                Return CStr(h.flexKiki(1, 2)) & "," & CStr(h.flexKiki(2, 2))
+                                                            End Function, "INSERT INTO tblHinban (ZumenID, RoomID, RoomIDSub, KikiType, Hinban, Daisu) VALUES (1, 1, 0, 0, 'VF-100AS', 1), (1, 2, 0, 0, 'VF-100A', 1);")
+        Assert.Equal("LV-100S,LV-100W:風量取得|:VF-100ALW;VF-100ALW", strShown)
+    End Sub
 End Class

@@ -89,8 +89,8 @@ Partial Friend Class frmMain2
 		Dim i2 As Short
 		Dim X1, X2, Y1, Y2 As Integer
 		Dim newZukei As Zukei
-		Dim intAreaCnt As Short
-		Dim intJ, intI As Short
+		Dim intAreaCnt As Integer
+		Dim intJ, intI As Integer
 		Dim Flg1, Flg2 As Boolean
 		' --.1.5 会社追加(提案№2より)△0002
 		Dim colPro As New Collection

@@ -144,10 +144,11 @@ Partial Class frmHinban
         Next I
     End Sub
 
-    '本体色変更: colours of the unit's colour type in flexKiki (column 2), chosen with 選択 (mode 4).
+    '本体色変更: colours of the unit's colour type shown in flexKiki (column 2), chosen with 選択 (mode 4).
     Private Sub cmdColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdColor.Click
         ListKiki("select CRName from MstHinS7 WHERE CRType=? ORDER BY CRMainPN", lblCRType.Text)
         mintSenSw = 4
+        fraKiki.Visible = True
     End Sub
 
     'ﾙｰﾊﾞｰ品番変更: louvers of the unit's louver type in flexKiki (column 2), chosen with 選択 (mode 3).
@@ -162,6 +163,7 @@ Partial Class frmHinban
         gcmdMst.Parameters.Clear()
         ListKiki("select Hinban from MstHinS4LNew WHERE LVType=? ORDER BY Hinban", strLVType)
         mintSenSw = 3
+        fraKiki.Visible = True
     End Sub
 
     Private Sub ListKiki(ByVal strSql As String, ByVal strKey As String)

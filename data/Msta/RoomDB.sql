@@ -75,14 +75,15 @@ CREATE TABLE tblRoomNew3 (
   Flg TEXT(10)
 );
 
--- Room names by group (005's room picker lists GroopID 1, 2, 3...).
-INSERT INTO tblRoomNew3 (RoomName, SeqNumber, GroopID, Flg) VALUES ('居間', 1, 1, '0');
-INSERT INTO tblRoomNew3 (RoomName, SeqNumber, GroopID, Flg) VALUES ('寝室', 2, 1, '0');
-INSERT INTO tblRoomNew3 (RoomName, SeqNumber, GroopID, Flg) VALUES ('子供室', 3, 1, '0');
-INSERT INTO tblRoomNew3 (RoomName, SeqNumber, GroopID, Flg) VALUES ('和室', 4, 1, '0');
-INSERT INTO tblRoomNew3 (RoomName, SeqNumber, GroopID, Flg) VALUES ('台所', 5, 2, '0');
-INSERT INTO tblRoomNew3 (RoomName, SeqNumber, GroopID, Flg) VALUES ('浴室', 6, 2, '0');
-INSERT INTO tblRoomNew3 (RoomName, SeqNumber, GroopID, Flg) VALUES ('洗面所', 7, 2, '0');
-INSERT INTO tblRoomNew3 (RoomName, SeqNumber, GroopID, Flg) VALUES ('トイレ', 8, 2, '0');
-INSERT INTO tblRoomNew3 (RoomName, SeqNumber, GroopID, Flg) VALUES ('廊下', 9, 3, '0');
-INSERT INTO tblRoomNew3 (RoomName, SeqNumber, GroopID, Flg) VALUES ('玄関', 10, 3, '0');
+-- Room names by group: 005's room picker shows list i as GroopID i + 1 (1 トイレ, 2 洗面所, 3 浴室, 4 廊下,
+-- 8 リビング, 9 洋室, 10 和室, 11 寝室, 12 台所) with that list's Flg.
+INSERT INTO tblRoomNew3 (RoomName, SeqNumber, GroopID, Flg) VALUES ('居間', 1, 8, '1');
+INSERT INTO tblRoomNew3 (RoomName, SeqNumber, GroopID, Flg) VALUES ('寝室', 2, 11, '0');
+INSERT INTO tblRoomNew3 (RoomName, SeqNumber, GroopID, Flg) VALUES ('子供室', 3, 9, '0');
+INSERT INTO tblRoomNew3 (RoomName, SeqNumber, GroopID, Flg) VALUES ('和室', 4, 10, '0');
+INSERT INTO tblRoomNew3 (RoomName, SeqNumber, GroopID, Flg) VALUES ('台所', 5, 12, '2');
+INSERT INTO tblRoomNew3 (RoomName, SeqNumber, GroopID, Flg) VALUES ('浴室', 6, 3, '5');
+INSERT INTO tblRoomNew3 (RoomName, SeqNumber, GroopID, Flg) VALUES ('洗面所', 7, 2, '4');
+INSERT INTO tblRoomNew3 (RoomName, SeqNumber, GroopID, Flg) VALUES ('トイレ', 8, 1, '3');
+INSERT INTO tblRoomNew3 (RoomName, SeqNumber, GroopID, Flg) VALUES ('廊下', 9, 4, '6');
+INSERT INTO tblRoomNew3 (RoomName, SeqNumber, GroopID, Flg) VALUES ('玄関', 10, 4, '6');

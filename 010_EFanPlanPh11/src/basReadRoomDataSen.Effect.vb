@@ -1,5 +1,5 @@
-' CalcEffect and mintJudge_flg as 010_EFanPlanPh11/src/basReadRoomDataSen.vb holds them (that module
-' repeats this program's ReadRoomDataSen, so it can't be linked whole).
+' CalcEffect and mintJudge_flg of basReadRoomDataSen.vb, moved unchanged into a file of their own so that
+' 006 links them (basReadRoomDataSen.vb repeats 006's ReadRoomDataSen and can't be linked whole).
 Partial Module basReadRoomDataSen
     Public mintJudge_flg As Int16
     ''' <summary>
