@@ -540,4 +540,259 @@ Public Class Part009Tests
         Assert.Equal(CInt(lngW(0) * 1.2), lngW(1))
         Assert.InRange(lngW(2), lngW(0) - 1, lngW(0) + 1)
     End Sub
+
+    ''' <summary>
+    ''' 009-19: 通気矢印 size 200 % sets size code 0 and 200 % on the vent arrows (types 14, 16); シンボル文字 150 % sets the symbol
+    ''' ratio 1.5; the legend as a separate sheet (optHanreiDisp_1) turns the drawing tools off and back on with optHanreiDisp_0.
+    ''' </summary>
+    <Fact>
+    Public Sub VentSizeRatioAndLegendSheet_SetOnDrawing()
+        Dim strRoot As String = MakeCustomerProject()
+        Dim strVals As String = "", sngRatio As Single, blnTools(1) As Boolean
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh10.frmMain = ShowEditor(strRoot)
+                 Try
+                     For Each intType As Integer In {14, 16}
+                         Dim z As New Global.EFanPlanPh10.Zukei
+                         z.intType = intType : z.lngValue1 = 3000 : z.lngValue2 = 3000 : z.lngValue5 = 300 : z.lngValue6 = 300 : z.lngValue8 = 100 : z.sngValue9 = 1
+                         Global.EFanPlanPh10.basZumen.mcolZukeis.Add(z)
+                     Next
+                     f.cboVentSize.SelectedIndex = 3
+                     For Each z As Global.EFanPlanPh10.Zukei In Global.EFanPlanPh10.basZumen.mcolZukeis
+                         If z.intType = 14 OrElse z.intType = 16 Then strVals &= z.intType & ":" & z.lngValue7 & "/" & z.lngValue8 & ","
+                     Next
+                     f.KigouRatioUpDown.Value = 150
+                     sngRatio = Global.EFanPlanPh10.basZumen.gsngKigouRatio
+                     f.optHanreiDisp_1.Checked = True
+                     blnTools(0) = f.tlbMain.Items("Box3").Enabled OrElse f.cmdComment.Enabled
+                     f.optHanreiDisp_0.Checked = True
+                     blnTools(1) = f.tlbMain.Items("Box3").Enabled AndAlso f.cmdComment.Enabled
+                 Finally
+                     CloseEditor(f)
+                 End Try
+             End Sub)
+        Assert.Equal("14:0/200,16:0/200,", strVals)
+        Assert.Equal(1.5F, sngRatio)
+        Assert.Equal({False, True}, blnTools)
+    End Sub
+
+    ''' <summary>
+    ''' 009-19 (duct colours): on a free-design plan the third duct colour scheme (by size) sets mode 3, and saving the page writes it
+    ''' to tblZumenSitei.DuctColor_B (customer plan), leaving the application plan's DuctColor_A.
+    ''' </summary>
+    <Fact>
+    Public Sub DuctColour_ChosenModeSavedAsCustomerPlan()
+        Dim strRoot As String = MakeCustomerProject()
+        Dim strDb As String = Path.Combine(strRoot, "Work", "K0008", "EFanPlan.mdb")
+        Sqlite(strDb, "UPDATE tblPlan SET PlanNo=80; DELETE FROM tblZumenSitei; INSERT INTO tblZumenSitei (DuctColor_A,DuctColor_B) VALUES (2,0);")
+        Dim intMode As Integer
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh10.frmMain = ShowEditor(strRoot, {Sub(w)
+                                                                                 Dim dlg As Global.EFanPlanPh10.frmSymbolLabelDuct = DirectCast(w, Global.EFanPlanPh10.frmSymbolLabelDuct)
+                                                                                 PumpUntil(Function() CStr(dlg.Tag) = "", 30)
+                                                                                 dlg.cmdCansel.PerformClick()
+                                                                             End Sub, Sub(w) Part008Tests.PressButton(w, "いいえ")}, 80)
+                 Try
+                     f.cboDuctColor.SelectedIndex = 2
+                     intMode = Global.EFanPlanPh10.basZumen.gintDuctColorMode
+                     Global.EFanPlanPh10.basZumen.UpdateZukeiData(2)
+                 Finally
+                     CloseEditor(f)
+                 End Try
+             End Sub)
+        Assert.Equal(3, intMode)
+        Assert.Equal("2|3", Sqlite(strDb, "SELECT DuctColor_A, DuctColor_B FROM tblZumenSitei;"))
+    End Sub
+
+    ''' <summary>
+    ''' 009-20: 共用エリア枠色変更 on the selected shared-area frame (type 53, Plum) opens the colour dialog on Plum; the colour chosen
+    ''' (DarkOrange) is set on the frame, which is then deselected.
+    ''' </summary>
+    <Fact>
+    Public Sub AreaColor_SetsChosenColourOnFrame()
+        Dim strRoot As String = MakeCustomerProject()
+        Dim blnPlum As Boolean, strColor As String = Nothing, blnSel As Boolean = True
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh10.frmMain = ShowEditor(strRoot)
+                 Try
+                     Dim z As New Global.EFanPlanPh10.Zukei
+                     z.intType = 53 : z.lngValue1 = 300 : z.lngValue2 = 300 : z.lngValue5 = 200 : z.lngValue6 = 200 : z.lngValue8 = 100 : z.sngValue9 = 1
+                     z.strColorCodeName = "Plum" : z.blnSelect = True
+                     Global.EFanPlanPh10.basZumen.mcolZukeis.Add(z)
+                     Part008Tests.AnswerEach(f, {Sub(w)
+                                                     Dim dlg As Global.EFanPlanPh10.frmPopAreaColor = DirectCast(w, Global.EFanPlanPh10.frmPopAreaColor)
+                                                     PumpUntil(Function() CStr(dlg.Tag) = "", 30)
+                                                     blnPlum = dlg.optColorCode_1.Checked
+                                                     dlg.optColorCode_2.Checked = True
+                                                     dlg.OK_Button.PerformClick()
+                                                 End Sub}, Sub() f.MenuAreaBox.PerformClick())
+                     strColor = z.strColorCodeName
+                     blnSel = z.blnSelect
+                 Finally
+                     CloseEditor(f)
+                 End Try
+             End Sub)
+        Assert.True(blnPlum)
+        Assert.Equal("DarkOrange", strColor)
+        Assert.False(blnSel)
+    End Sub
+
+    ''' <summary>
+    ''' 009-21: 通気矢印コピー with nothing selected copies nothing (貼付け adds none); of the selected vent arrow it says what it copied
+    ''' and 貼付け puts a copy where the right click was; コピー解除 in the status bar ends the copy, after which 貼付け adds nothing.
+    ''' </summary>
+    <Fact>
+    Public Sub VentArrows_CopyPasteAtClickAndRelease()
+        Dim strRoot As String = MakeCustomerProject()
+        Dim strSeen As String = Nothing, intCount(2) As Integer, lngPasteX As Integer, lngNewX As Integer = -1
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh10.frmMain = ShowEditor(strRoot)
+                 Try
+                     Dim z As New Global.EFanPlanPh10.Zukei
+                     z.intType = 14 : z.lngValue1 = 300 : z.lngValue2 = 300 : z.lngValue5 = 100 : z.lngValue6 = -90 : z.lngValue8 = 100 : z.sngValue9 = 1 : z.strColorCodeName = "Black"
+                     Global.EFanPlanPh10.basZumen.mcolZukeis.Add(z)
+                     Part008Tests.AnswerEach(f, {}, Sub() f.MenuVentCopy.PerformClick())
+                     Global.EFanPlanPh10.basZumen.gintPaste_X = 100 : Global.EFanPlanPh10.basZumen.gintPaste_Y = 100
+                     f.MenuPaste.PerformClick()
+                     intCount(0) = CountShapes(14)
+                     z.blnSelect = True
+                     strSeen = Part008Tests.AnswerEach(f, {}, Sub() f.MenuVentCopy.PerformClick())
+                     Global.EFanPlanPh10.basZumen.gintPaste_X = 120 : Global.EFanPlanPh10.basZumen.gintPaste_Y = 80
+                     lngPasteX = Global.EFanPlanPh10.basZumen.c2bX(120)
+                     f.MenuPaste.PerformClick()
+                     intCount(1) = CountShapes(14)
+                     For Each zNew As Global.EFanPlanPh10.Zukei In Global.EFanPlanPh10.basZumen.mcolZukeis
+                         If zNew.intType = 14 AndAlso zNew IsNot z Then lngNewX = zNew.lngValue1
+                     Next
+                     f.stbMainCmdKaizyo.PerformClick()
+                     f.MenuPaste.PerformClick()
+                     intCount(2) = CountShapes(14)
+                 Finally
+                     CloseEditor(f)
+                 End Try
+             End Sub)
+        Assert.Contains("選択した「通気シンボル(上方向)」をコピーしました。", strSeen)
+        Assert.Equal({1, 2, 2}, intCount)
+        Assert.Equal(lngPasteX, lngNewX)
+    End Sub
+
+    ''' <summary>009-22: 保存 (current number) writes the page's shapes, a new text among them, to tblZukei as the customer plan (ZumenType 2).</summary>
+    <Fact>
+    Public Sub Save_WritesShapesAsCustomerPlan()
+        Dim strRoot As String = MakeCustomerProject()
+        Dim strDb As String = Path.Combine(strRoot, "Work", "K0008", "EFanPlan.mdb")
+        Dim strSeen As String = Nothing
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh10.frmMain = ShowEditor(strRoot)
+                 Try
+                     Dim z As New Global.EFanPlanPh10.Zukei
+                     z.intType = Global.EFanPlanPh10.Zukei.ZukeiType.zktText : z.lngValue1 = 4000 : z.lngValue2 = 3000 : z.lngValue5 = 2000 : z.lngValue6 = 500
+                     z.lngValue7 = 5 : z.sngValue9 = 1 : z.strStrings = "客先追加" : z.strColorCodeName = "Black"
+                     Global.EFanPlanPh10.basZumen.mcolZukeis.Add(z)
+                     strSeen = Part008Tests.AnswerEach(f, {Sub(w)
+                                                               Dim dlg As Global.EFanPlanPh10.frmSave = DirectCast(w, Global.EFanPlanPh10.frmSave)
+                                                               dlg.optSyori_0.Checked = True
+                                                               dlg.OK_Button.PerformClick()
+                                                           End Sub}, Sub() f.cmdSave.PerformClick())
+                 Finally
+                     CloseEditor(f)
+                 End Try
+             End Sub)
+        Assert.StartsWith("物件ファイル保存の確認", strSeen)
+        Assert.Equal("客先追加", Sqlite(strDb, "SELECT Strings FROM tblZukei WHERE ZumenID=1 AND ZumenType=2 AND ZukeiType='zktText';"))
+        Assert.Equal("テスト文字", Sqlite(strDb, "SELECT Strings FROM tblZukei WHERE ZumenID=1 AND ZumenType=1 AND ZukeiType='zktText';"))
+    End Sub
+
+    ''' <summary>Clicks the button of the running program whose window name (Mono: the button text) is strText.</summary>
+    Private Shared Function ClickButton(ByVal p As Process, ByVal strText As String) As Boolean
+        ' Mono's child windows (the buttons) carry no pid: all windows of the display are searched.
+        For Each strId As String In Xdotool("search --onlyvisible --name .").Split(ChrW(10))
+            If strId.Trim() <> "" AndAlso Xdotool("getwindowname " & strId.Trim()).TrimEnd(ChrW(10)) = strText Then
+                Xdotool("mousemove --window " & strId.Trim() & " 8 8 click 1")
+                Return True
+            End If
+        Next
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' 009-23: started as LinkExe starts it, 次へ saves the page (customer plan shapes, ZumenType 2), the edit flag and the output
+    ''' check list (tblMituSitei.OutChkTbl), and hands over phase 14 (EFanLink_10.ini).
+    ''' </summary>
+    <Fact>
+    Public Sub Next_SavesPageAndHandsOverToPrint()
+        Dim strRoot As String = MakeCustomerProject()
+        Dim strDb As String = Path.Combine(strRoot, "Work", "K0008", "EFanPlan.mdb")
+        ' Phase 14's exe is left out, so the hand-over ends in LinkExe's "not found" message in this process.
+        File.Delete(Path.Combine(strRoot, "EFanPlanPh11.exe"))
+        Sqlite(strDb, "DELETE FROM tblMituSitei; INSERT INTO tblMituSitei (OutChkTbl) VALUES ('00000');")
+        Using p As Process = StartExe(strRoot, "EFanPlanPh10.exe")
+            Try
+                Assert.True(WaitWindow(p, "客先用プラン図編集 - (K0008)"))
+                Threading.Thread.Sleep(4000)
+                Dim dtEnd As Date = Now.AddSeconds(60)
+                Do Until File.ReadAllText(Path.Combine(strRoot, "EFanLink_10.ini")).Contains("PhaseNo=14") OrElse Now > dtEnd
+                    ClickButton(p, "キャンセル")
+                    ClickButton(p, "次へ")
+                    Threading.Thread.Sleep(3000)
+                Loop
+                Assert.Contains("PhaseNo=14", File.ReadAllText(Path.Combine(strRoot, "EFanLink_10.ini")))
+                Assert.Equal("1", Sqlite(strDb, "SELECT mcintPhaseEdit2 FROM tblPhase;"))
+                Assert.Equal("1", Sqlite(strDb, "SELECT COUNT(*) FROM tblZukei WHERE ZumenType=2 AND ZukeiType='zktBackground';"))
+                ' The first pass through the customer plan turns on the smoke-equipment check (4th flag).
+                Assert.Equal("00010", Sqlite(strDb, "SELECT OutChkTbl FROM tblMituSitei;"))
+            Finally
+                If Not p.HasExited Then p.Kill()
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>Activates the editor's window and presses Alt+F4 on it.</summary>
+    Private Shared Sub CloseEditorWindow(ByVal p As Process)
+        For Each strId As String In Xdotool("search --onlyvisible --pid " & p.Id & " --name .").Split(ChrW(10))
+            If strId.Trim() <> "" AndAlso Xdotool("getwindowname " & strId.Trim()).Contains("客先用プラン図編集 - (") Then
+                Xdotool("windowactivate --sync " & strId.Trim())
+                Xdotool("key --clearmodifiers alt+F4")
+                Exit Sub
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' 009-24: closing the window asks 物件ファイル保存の確認; キャンセル keeps the window; closed again with 保存せず終了 the
+    ''' program ends, writes EFanPlan_10.ini and clears the hand-over (EFanLink_10.ini KanriNo).
+    ''' </summary>
+    <Fact>
+    Public Sub Close_CancelKeepsWindow_NoCopyEndsAndWritesIni()
+        Dim strRoot As String = MakeCustomerProject()
+        Dim strIni As String = Path.Combine(strRoot, "EFanPlan_10.ini")
+        Dim dtIni As Date = File.GetLastWriteTime(strIni)
+        Using p As Process = StartExe(strRoot, "EFanPlanPh10.exe")
+            Try
+                Assert.True(WaitWindow(p, "客先用プラン図編集 - (K0008)"))
+                Threading.Thread.Sleep(3000)
+                ClickButton(p, "キャンセル")
+                For intRound As Integer = 0 To 1
+                    Dim dtEnd As Date = Now.AddSeconds(60)
+                    Do Until WaitWindow(p, "物件ファイル保存の確認", 3) OrElse Now > dtEnd
+                        CloseEditorWindow(p)
+                    Loop
+                    Threading.Thread.Sleep(1000)
+                    If intRound = 0 Then
+                        Assert.True(ClickButton(p, "キャンセル"), "no question on closing")
+                        Threading.Thread.Sleep(3000)
+                        Assert.False(p.HasExited, "キャンセル did not keep the window")
+                        Assert.True(WaitWindow(p, "客先用プラン図編集 - (K0008)", 5))
+                    Else
+                        Assert.True(ClickButton(p, "保存せず終了"))
+                    End If
+                Next
+                Assert.True(p.WaitForExit(30000), "the program did not end after 保存せず終了")
+                Assert.True(File.GetLastWriteTime(strIni) > dtIni, "EFanPlan_10.ini was not written")
+                Assert.DoesNotContain("K0008", File.ReadAllText(Path.Combine(strRoot, "EFanLink_10.ini")))
+            Finally
+                If Not p.HasExited Then p.Kill()
+            End Try
+        End Using
+    End Sub
 End Class
