@@ -209,7 +209,8 @@ Public Class Part011Tests
     ''' MstHinS18 (10 m) and an exhaust P-Q curve (tbl_fan_pq), its notch names from the seeded master (tbl_notch, notchtype):
     ''' PrintPQPipe writes the sheet "(1)1F-居間(相当長)" from the shipped template's BP排気S: title with the length, the
     ''' fan's airflow 50, velocity 1.88 m/s in the 100φ pipe, 10 m and its loss 3.75 Pa; the curve is saved as
-    ''' PQImage.jpg, placed and deleted.
+    ''' PQImage.jpg, placed and deleted; the second room (its notch read from the column the room reader writes) gets its
+    ''' sheet too.
     ''' </summary>
     <Fact>
     Public Sub Plan1_EquivalentLengthPqSheet()
@@ -231,9 +232,10 @@ Public Class Part011Tests
         Dim app As New ExcelStandIn.XlApplication()
         Dim book As ExcelStandIn.XlWorkbook = app.Workbooks.Open(Directory.GetFiles(Path.Combine(strRoot, "Work", mcstrKanriNo, "Doc"), mcstrKanriNo & "換気計算.*")(0))
         Dim sh As Object = book.WorkSheets("(1)1F-居間(相当長)")
-        Dim strRead As String = CStr(sh.Cells(2, 2).Value) & "|" & CStr(sh.Cells(14, 7).Value) & "," & CStr(sh.Cells(16, 7).Value) & "," & CStr(sh.Cells(17, 7).Value) & "," & CStr(sh.Cells(19, 7).Value)
+        Dim strRead As String = CStr(sh.Cells(2, 2).Value) & "|" & CStr(sh.Cells(14, 7).Value) & "," & CStr(sh.Cells(16, 7).Value) & "," & CStr(sh.Cells(17, 7).Value) & "," & CStr(sh.Cells(19, 7).Value) &
+            "|" & CStr(book.WorkSheets("(2)2F-寝室(相当長)").Cells(14, 7).Value)
         book.Close()
-        Assert.Equal("■排気用計算シート　  VF-100A　　10m相当長|50.00,1.88,10.0,3.75", strRead)
+        Assert.Equal("■排気用計算シート　  VF-100A　　10m相当長|50.00,1.88,10.0,3.75|80.00", strRead)
     End Sub
 
     ''' <summary>

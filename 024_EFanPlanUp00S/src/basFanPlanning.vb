@@ -107,8 +107,8 @@ Module basFanPlanning
 		gcintSelectIdx_DuctSw = 40 ' ÀĞÌŞŒó•âÌ×¸ÞÊÞ
 		gcintSelectIdx_Bikou = 41 ' ”õl(ËÞÛº¯Äµ“¹Æ”²ÜÜ²Ò“ñ)
 		gcintSelectIdx_VentCntAfter = 42 'VentCnt Afterˆ—ŒãŒÂŒ
-		gcintSelectIdx_SelectNotch = 43 ' µÀ²µÀ²Ä
-		gcintSelectIdx_NotchType = 44
+		gcintSelectIdx_SelectNotch = 44 ' µÀ²µÀ²Ä
+		gcintSelectIdx_NotchType = 45
 		gcintSelectIdx_HinbanPN = 45
 		gcintSelectIdx_CRName = 46
 		gcintSelectIdx_LVMainPN = 47
