@@ -128,7 +128,7 @@ Public Class Part024025Tests
                 KeysTo(strMain, "F4")
                 Dim strDlg As String = WaitWin(p, Function(t) t = "ファイル指定", 20)
                 Assert.True(strDlg <> "", "F4 opened no file dialog")
-                Threading.Thread.Sleep(1000)
+                Threading.Thread.Sleep(2000)
                 Xdotool("windowactivate --sync " & strDlg)
                 Xdotool("type --delay 20 """ & strUpdate & """")
                 Xdotool("key Return")

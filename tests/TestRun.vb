@@ -72,6 +72,22 @@ Friend Module TestRun
         Return False
     End Function
 
+    ''' <summary>
+    ''' Types strPath into Mono's file dialog (strWindow: the dialog or one of its controls, shown) and presses Return;
+    ''' while strWindow stays up (keys lost under load) the name box is cleared and the name typed again.
+    ''' </summary>
+    Friend Function EnterFileName(ByVal strWindow As String, ByVal strPath As String) As Boolean
+        For intTry As Integer = 1 To 3
+            Xdotool("windowactivate " & strWindow)
+            Threading.Thread.Sleep(1000)
+            Xdotool("key --clearmodifiers End shift+Home BackSpace")
+            Xdotool("type --delay 20 """ & strPath & """")
+            Xdotool("key Return")
+            If PumpUntil(Function() Not Xdotool("search --onlyvisible --name .").Split(ChrW(10)).Any(Function(s) s.Trim() = strWindow), 10) Then Return True
+        Next
+        Return False
+    End Function
+
     Friend Function Xdotool(ByVal strArgs As String) As String
         Dim psi As New ProcessStartInfo("xdotool", strArgs)
         psi.UseShellExecute = False
