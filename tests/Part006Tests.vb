@@ -437,7 +437,7 @@ Public Class Part006Tests
     ''' Opens 品番情報 on Living's part, runs pick (the dialog shown) and 選択, then 適用; returns what pick gave, the
     ''' messages the choice showed (each answered OK), the part number shown and Living's part number after.
     ''' </summary>
-    Private Shared Function OnHinban(ByVal strRoot As String, ByVal pick As Func(Of Ph04.frmHinban, String), Optional ByVal strSql As String = "") As String
+    Private Shared Function OnHinban(ByVal strRoot As String, ByVal pick As Func(Of Ph04.frmHinban, String), Optional ByVal strSql As String = "", Optional ByVal blnSelect As Boolean = True, Optional ByVal blnSave As Boolean = False) As String
         Sqlite(MakeProject(strRoot), strSql & "SELECT 1;")
         Dim strShown As String = ""
         OnUi(Sub()
@@ -459,13 +459,14 @@ Public Class Part006Tests
                                                          Next
                                                      End Sub
                                 tmr.Start()
-                                h.cmdSelect_0.PerformClick()
+                                If blnSelect Then h.cmdSelect_0.PerformClick()
                                 tmr.Stop()
                                 strShown &= ":" & h.lblHinban_0.Text & ";"
                                 h.cmdApply.PerformClick()
                                 Return True
                             End Function, Sub() f.cmdHinban_0.PerformClick())
                      strShown &= CStr(f.flexSelect(3, 23))
+                     If blnSave Then Answer(Press("OK", "はい", "Yes"), Sub() f.cmdSave.PerformClick())
                  Finally
                      ClosePage(f)
                  End Try
@@ -501,5 +502,108 @@ Public Class Part006Tests
                                                                 Return CStr(h.flexKiki(1, 2)) & "," & CStr(h.flexKiki(2, 2))
                                                             End Function, "INSERT INTO tblHinban (ZumenID, RoomID, RoomIDSub, KikiType, Hinban, Daisu) VALUES (1, 1, 0, 0, 'VF-100AS', 1), (1, 2, 0, 0, 'VF-100A', 1);")
         Assert.Equal("LV-100S,LV-100W:風量取得|:VF-100ALW;VF-100ALW", strShown)
+    End Sub
+
+    ''' <summary>Runs body while a timer types strValue into the input window (InputBox) it opens and presses OK.</summary>
+    Private Shared Sub AnswerInput(ByVal strValue As String, ByVal body As Action)
+        Dim tmr As New Timer With {.Interval = 300}
+        AddHandler tmr.Tick, Sub()
+                                 For Each w As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                     Dim t As TextBox = w.Controls.OfType(Of TextBox)().FirstOrDefault()
+                                     Dim b As Button = FindButton(w, "OK")
+                                     If w.Visible AndAlso w.Modal AndAlso t IsNot Nothing AndAlso b IsNot Nothing Then
+                                         tmr.Stop()
+                                         t.Text = strValue
+                                         b.PerformClick()
+                                     End If
+                                 Next
+                             End Sub
+        tmr.Start()
+        body()
+        tmr.Stop()
+    End Sub
+
+    ''' <summary>
+    ''' 006-17: 品番情報 on Living's saved Q-hi unit FY-QH01 shows 部材選定(ｴﾙﾎﾞ、延長ﾊﾟｲﾌﾟ); code 12001000 (2 elbows,
+    ''' 1 extension pipe) goes to the row with 適用, and 保存 puts the fittings in tblBuzai.
+    ''' </summary>
+    <Fact>
+    Public Sub QhiParts_AreSavedAsFittings()
+        Dim strRoot As String = MakeRunFolder()
+        Dim strShown As String = OnHinban(strRoot, Function(h)
+                                                       Dim blnShown As Boolean = h.cmdQhiBu.Visible
+                                                       AnswerInput("12001000", Sub() h.cmdQhiBu.PerformClick())
+                                                       Return blnShown & "," & CStr(h.cmdQhiBu.Tag)
+                                                   End Function, "INSERT INTO tblHinban (ZumenID, RoomID, RoomIDSub, KikiType, Hinban, Daisu) VALUES (1, 1, 0, 0, 'FY-QH01', 1), (1, 2, 0, 0, 'VF-100A', 1);", False, True)
+        Assert.Equal("True,12001000::FY-QH01;FY-QH01", strShown)
+        Assert.Equal("FY-ETH04:2|FY-PW041:1", Sqlite(Path.Combine(strRoot, "Work", mcstrKanriNo, "EFanPlan.mdb"), "select group_concat(HinbanB||':'||Daisu,'|') from (select * from tblBuzai where RoomID = 1 and HinbanB like 'FY-%' order by HinbanB)"))
+    End Sub
+
+    ''' <summary>
+    ''' 006-15: 品番情報 on Living's saved duct fan FV-S301 (shape S3) shows ダクト延長設定; 延長あり with フレキダクト and OK writes the
+    ''' extension to tblDuctPipe and marks it for 適用 (the button's Tag 1).
+    ''' </summary>
+    <Fact>
+    Public Sub DuctExtension_WritesTheDuctPipe()
+        Dim strRoot As String = MakeRunFolder()
+        Dim strShown As String = OnHinban(strRoot, Function(h)
+                                                       Dim blnShown As Boolean = h.cmdDuctExten.Visible
+                                                       Dim tmr As New Timer With {.Interval = 300}
+                                                       AddHandler tmr.Tick, Sub()
+                                                                                Dim d As Ph04.frmDuctExtension = Application.OpenForms.OfType(Of Ph04.frmDuctExtension)().FirstOrDefault()
+                                                                                If d Is Nothing OrElse Not d.Visible OrElse CStr(d.Tag) = "Initialize" Then Exit Sub
+                                                                                tmr.Stop()
+                                                                                d.optExtension_1.Checked = True
+                                                                                d.cboSyu.SelectedIndex = d.cboSyu.Items.IndexOf("フレキダクト")
+                                                                                d.OK_Button.PerformClick()
+                                                                            End Sub
+                                                       tmr.Start()
+                                                       h.cmdDuctExten.PerformClick()
+                                                       tmr.Stop()
+                                                       Return blnShown & "," & CStr(h.cmdDuctExten.Tag)
+                                                   End Function, "INSERT INTO tblHinban (ZumenID, RoomID, RoomIDSub, KikiType, Hinban, Daisu) VALUES (1, 1, 0, 0, 'FV-S301', 1), (1, 2, 0, 0, 'VF-100A', 1);", False)
+        Assert.Equal("True,1::FV-S301;FV-S301", strShown)
+        Assert.Equal("1|FV-S301|9|W0|フレキダクト", Sqlite(Path.Combine(strRoot, "Work", mcstrKanriNo, "EFanPlan.mdb"), "select RoomID||'|'||Hinban||'|'||cast(KikiFlg as integer)||'|'||DuctCode||'|'||Syu from tblDuctPipe"))
+    End Sub
+
+    ''' <summary>
+    ''' 006-14: on Living's saved central fan FY-CF01, 本体品番変更 and 選択 take it again (the master has no air-flow rows
+    ''' for it: 風量取得 says so); ダクト計算開始 opens the P-Q duct screen, where フレキダクト, 2 m and the notch 強 give the
+    ''' operating point 125.5 m³/h on its P-Q curve, and 適用 writes tblDuctPipe and shows the duct result (lblDuct).
+    ''' </summary>
+    <Fact>
+    Public Sub DuctCalc_WritesTheDuctPipe()
+        Dim strRoot As String = MakeRunFolder()
+        Dim strMsg As String = ""
+        Dim strShown As String = OnHinban(strRoot, Function(h)
+                                                       h.cmdHontai_0.PerformClick()
+                                                       Dim tmr As New Timer With {.Interval = 300}
+                                                       AddHandler tmr.Tick, Sub()
+                                                                                For Each m As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                                                                    If m Is h OrElse Not m.Visible OrElse Not m.Modal OrElse CStr(m.Tag) = "Initialize" Then Continue For
+                                                                                    Dim d As Ph04.frmHinPQDuct = TryCast(m, Ph04.frmHinPQDuct)
+                                                                                    If d Is Nothing Then
+                                                                                        strMsg &= m.Text & "|"
+                                                                                        m.Close()
+                                                                                    ElseIf CStr(d.cboSyu.Text) <> "フレキダクト" Then
+                                                                                        tmr.Stop()
+                                                                                        d.cboSyu.SelectedIndex = d.cboSyu.Items.IndexOf("フレキダクト")
+                                                                                        d.txtInput_2.Text = "2"
+                                                                                        d.cmdCalc_0.Focus()
+                                                                                        d.cmdCalc_0.PerformClick()
+                                                                                        strMsg &= d.lblQ1.Text & "|"
+                                                                                        tmr.Start()
+                                                                                        If CStr(d.lblQ1.Text) = "" Then d.cmdCancel.PerformClick() Else d.cmdApply.PerformClick()
+                                                                                    End If
+                                                                                Next
+                                                                            End Sub
+                                                       tmr.Start()
+                                                       h.cmdSelect_0.PerformClick()
+                                                       h.cmdDuctCalc.PerformClick()
+                                                       tmr.Stop()
+                                                       Return h.lblDuct.Visible & "," & strMsg
+                                                   End Function, "INSERT INTO tblHinban (ZumenID, RoomID, RoomIDSub, KikiType, Hinban, Daisu) VALUES (1, 1, 0, 0, 'FY-CF01', 1), (1, 2, 0, 0, 'VF-100A', 1);", False)
+        Assert.Equal("True,風量取得|125.50|::FY-CF01;FY-CF01", strShown)
+        Assert.Equal("1|FY-CF01|8|W0|2", Sqlite(Path.Combine(strRoot, "Work", mcstrKanriNo, "EFanPlan.mdb"), "select RoomID||'|'||Hinban||'|'||cast(KikiFlg as integer)||'|'||DuctCode||'|'||cast(Dlen as integer) from tblDuctPipe"))
     End Sub
 End Class

@@ -248,7 +248,7 @@ Public Class Part007Tests
                 ClickButton("描画(D)")
                 Assert.True(WaitWindow(p, "品番決定", 60), "the part choice did not open")
                 ClickButton("OK")
-                Threading.Thread.Sleep(2000)
+                AnswerNotch(p)
                 ClickButton("保存")
                 Assert.True(PumpUntil(Function() Sqlite(ProjectDb(strRoot), "select count(*) from tblZukei") = "2", 60), "the plan was not saved")
                 Assert.Equal("VF-100J|1", Sqlite(ProjectDb(strRoot), "select Hinban||'|'||HontID from tblHinbanD"))
@@ -279,13 +279,22 @@ Public Class Part007Tests
         End Using
     End Sub
 
-    ''' <summary>Places the palette's 天井換気扇 with 描画(D) and its part VF-100J (品番決定 OK).</summary>
+    ''' <summary>Places the palette's 天井換気扇 with 描画(D) and its part VF-100J (品番決定 OK, its notch 強).</summary>
     Private Shared Sub PlaceUnit(ByVal p As Process)
         Xdotool("mousemove 987 344 click 1")   ' the palette row 天井換気扇 (the screen is laid out from the ini's defaults)
         Threading.Thread.Sleep(1000)
         ClickButton("描画(D)")
         Assert.True(WaitWindow(p, "品番決定", 60), "the part choice did not open")
         ClickButton("OK")
+        AnswerNotch(p)
+    End Sub
+
+    ''' <summary>VF-100J has two notches (tbl_Hontai.notch 2): ノッチ選択 asks; Return takes the first (強).</summary>
+    Private Shared Sub AnswerNotch(ByVal p As Process)
+        Assert.True(WaitWindow(p, "ノッチ選択", 60), "the notch choice did not open")
+        Threading.Thread.Sleep(1000)
+        Xdotool("key Return")
+        Assert.True(PumpUntil(Function() Not WaitWindow(p, "ノッチ選択", 1), 30), "the notch choice stayed open")
         Threading.Thread.Sleep(2000)
     End Sub
 
@@ -466,6 +475,67 @@ Public Class Part007Tests
              End Sub)
         Assert.True(sngP5 > 0, "no duct loss was calculated")
         Assert.Equal(2.6 / 1.6, sngP10 / sngP5, 3)
+    End Sub
+
+    ''' <summary>
+    ''' K0007 as a duct plan (PlanNo 80, 自由設計) leaves phase 9 for the phase given: VF-100J (notch 強) on drawing 1, its RA
+    ''' port joined to a 100φ duct of two drawn segments (A0, λ 0.02 and a bend's ζ 0.3 as entered, no length yet) that
+    ''' ends on the grille GR-100W of the room Living; the detail and judgement steps open (tblPhase).
+    ''' </summary>
+    Private Shared Function MakePlannedProject(ByVal strPhase As String) As String
+        Dim strRoot As String = MakeProject(strPhase)
+        Dim strLink As String = Path.Combine(strRoot, "EFanLink_10.ini")
+        File.WriteAllText(strLink, File.ReadAllText(strLink).Replace("PlanNo=1", "PlanNo=80"))
+        Sqlite(ProjectDb(strRoot),
+               "UPDATE tblPlan SET PlanNo=80; UPDATE tblPhase SET mcintPhasePlanning=1, mcintPhaseCalcDuctSpec=1, mcintPhaseCalcDuct=1;" &
+               "INSERT INTO tblHinbanD (BuzaiID,HontID,Hinban,ZumenID,KikiType,TypeName,NotchType,SelectNotch,Opt,Filter1,Filter2,BR1,BR2) VALUES (1,1,'VF-100J',1,1,'天井換気扇','0',0,'','','','','');" &
+               "INSERT INTO tblBuzaiD (Kigou,BuzaiID,HontID,Hinban,ZumenID,Dsyu,FloorID,Name,Dsize,Mas,P1,AreaNo,RoomID,RoomName,FloorName,SWHinban,LVHinban) VALUES " &
+               "('D',1,1,'VF-100J',1,'',1,'天井換気扇',0,0,0,1,0,'','','',''),('R',2,0,'A0',1,'A0',0,'',0.1,0.02,0.3,0,0,'','','',''),('A',3,1,'GR-100W',1,'',1,'丸形グリル',0.1,0,0,1,1,'Living','1F','','');" &
+               "INSERT INTO tblPointD (BuzaiID,SubNo,SR,AiteBuzaiID,Kigou,Dsize,AiteKigou,X,Y,AiteSubNo,ChkFlg) VALUES " &
+               "(1,1,'RA',2,'D',0.1,'R',192,321,1,0),(2,1,'',1,'START',0.1,'D',192,321,1,0),(2,2,'',3,'END',0.1,'A',99,165,1,0),(3,1,'',2,'A',0.1,'R',99,165,2,0);" &
+               "INSERT INTO tblZukeiD (ZumenID,ZumenType,ZukeiType,Strings,Value1,Value2,Value3,Value4,Value5,Value6,Value7,Value8,Value9,KikiType,Kigou,Hinban,RoomID,FaceCnt_L,ZukeiID,Scale_S,ColorCodeName) VALUES " &
+               "(1,0,'zktSymbolMainUnit','1,D,1,天井換気扇,,1,1,VF-100J,,0,0,1,0',317,321,0,0,250,0,250,0,1.0,1,'D','VF-100J',0,1,1,1.0,'')," &
+               "(1,0,'zktBezier','1,R,100,ダクト100φ,Duct100,0,2,A0,999,999,999,',192,321,99,325,146,323,5,1,1.0,0,'','',0,0,2,0.0,'')," &
+               "(1,0,'zktBezier','1,R,100,ダクト100φ,Duct100,0,2,A0,999,999,999,',99,325,99,165,99,245,5,2,1.0,0,'','',0,0,3,0.0,'')," &
+               "(1,0,'zktSymbolAirIn','1,A,2,丸形グリル,,0,3,GR-100W,,0,0,2,3',99,165,0,0,40,0,40,0,1.0,2,'A','GR-100W',1,1,4,1.0,'');")
+        Return strRoot
+    End Function
+
+    ''' <summary>
+    ''' 007-31 from the start (PhaseNo 10, as LinkExe hands over): the detail opens on the unit's RA sheet, the duct's length
+    ''' taken from the drawing (DuctLen_2: 1.5 m, one bend), its loss against VF-100J's 強 P-Q curve (tbl_fan_pq); 保存 writes
+    ''' the unit's flow, the duct loss at it and the notch (tblHinbanD), and the duct's length and bends (tblBuzaiD).
+    ''' </summary>
+    <Fact>
+    Public Sub Phase10_PQCurve_SaveWritesTheUnitsFlowAndLoss()
+        Dim strRoot As String = MakePlannedProject("PhaseNo=10")
+        Using p As Process = StartPlanning(strRoot)
+            Try
+                Assert.True(Shown("強"), "the notch buttons of the P-Q curve are not shown")
+                ClickButton("保存")
+                Assert.True(PumpUntil(Function() Sqlite(ProjectDb(strRoot), "select RAQ1||'|'||RAP1||'|'||RASelectNotch from tblHinbanD") = "130.0|7.61|1", 60), "the unit's flow and loss were not saved")
+                Assert.Equal("1.5|1.5|1", Sqlite(ProjectDb(strRoot), "select Dlen||'|'||DlenZ||'|'||Dpos from tblBuzaiD where Kigou='R'"))
+            Finally
+                KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 007-37 from the start (PhaseNo 11): the whole building is calculated (ProcessPageInCalcDuct, then addDuctKisyu's
+    ''' judgement) and the shared area's verdict is shown (適合).
+    ''' </summary>
+    <Fact>
+    Public Sub Phase11_WholeBuilding_ShowsTheVerdict()
+        Dim strRoot As String = MakePlannedProject("PhaseNo=11")
+        Using p As Process = StartPlanning(strRoot)
+            Try
+                Assert.True(Shown("排気側"), "the judgement panel is not shown")
+                Assert.True(Shown("適合"), "no verdict of the shared area")
+            Finally
+                KillRun(strRoot)
+            End Try
+        End Using
     End Sub
 
 End Class

@@ -311,11 +311,12 @@ Public Class Part008Tests
                  AnswerEach(Global.EFanPlanPh09.My.MyProject.Forms.frmMain,
                             {Sub(w)
                                  Dim dlg As Global.EFanPlanPh09.frmSymbolLabelDuct = DirectCast(w, Global.EFanPlanPh09.frmSymbolLabelDuct)
-                                 PumpUntil(Function() CStr(dlg.Tag) = "", 30)
-                                 For r As Integer = 1 To dlg.flexKikiList.Rows.Count - 1
-                                     lstRows.Add(CStr(dlg.flexKikiList.Item(r, 11)) & "|" & CStr(dlg.flexKikiList.Item(r, 13)) & "|" & CStr(dlg.flexKikiList.Item(r, 18)) & "|" & CStr(dlg.flexKikiList.Item(r, 24)))
-                                 Next
-                                 dlg.cmdCansel.PerformClick()
+                                 AfterListBuilt(dlg, Sub()
+                                                         For r As Integer = 1 To dlg.flexKikiList.Rows.Count - 1
+                                                             lstRows.Add(CStr(dlg.flexKikiList.Item(r, 11)) & "|" & CStr(dlg.flexKikiList.Item(r, 13)) & "|" & CStr(dlg.flexKikiList.Item(r, 18)) & "|" & CStr(dlg.flexKikiList.Item(r, 24)))
+                                                         Next
+                                                         dlg.cmdCansel.PerformClick()
+                                                     End Sub)
                              End Sub},
                             Sub() f = ShowEditor(strRoot, 80))
                  CloseEditor(f)
@@ -963,6 +964,107 @@ Public Class Part008Tests
         End Using
     End Sub
 
+    ''' <summary>Runs body once the legend dialog's Activated has built its list (Tag ""), without blocking: the answer may come while Activated is still running.</summary>
+    Private Shared Sub AfterListBuilt(ByVal dlg As Form, ByVal body As Action)
+        Dim tmrWait As New Timer With {.Interval = 200}
+        AddHandler tmrWait.Tick, Sub()
+                                     If CStr(dlg.Tag) <> "" Then Exit Sub
+                                     tmrWait.Stop()
+                                     body()
+                                 End Sub
+        tmrWait.Start()
+    End Sub
+
+    ''' <summary>
+    ''' 008-12 (room form): ↓下へ移動 moves the chosen equipment row below the next one and ↑上へ移動 moves it back; on the first
+    ''' row ↑ says it can't move further and keeps the order.
+    ''' </summary>
+    <Fact>
+    Public Sub LegendRoom_UpDownMovesRows_StopsAtTop()
+        Dim strRoot As String = MakeLegendProject()
+        Dim strOrder As String = "", strSeen As String = ""
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh09.frmMain = Nothing
+                 Dim order As Func(Of Global.EFanPlanPh09.frmSymbolLabel, String) =
+                     Function(dlg)
+                         Dim str As String = ""
+                         For r As Integer = 1 To dlg.flexKikiList.Rows.Count - 1
+                             str &= CStr(dlg.flexKikiList.Item(r, 11)) & ","
+                         Next
+                         Return str & "|"
+                     End Function
+                 strSeen = AnswerEach(Global.EFanPlanPh09.My.MyProject.Forms.frmMain,
+                            {Sub(w)
+                                 Dim dlg As Global.EFanPlanPh09.frmSymbolLabel = DirectCast(w, Global.EFanPlanPh09.frmSymbolLabel)
+                                 AfterListBuilt(dlg, Sub()
+                                                         strOrder &= order(dlg)
+                                                         dlg.flexKikiList.Row = 1 : dlg.flexKikiList.RowSel = 1
+                                                         dlg.cmdDown.PerformClick()
+                                                         strOrder &= order(dlg)
+                                                         dlg.cmdUp.PerformClick()
+                                                         strOrder &= order(dlg)
+                                                         dlg.cmdUp.PerformClick()
+                                                         strOrder &= order(dlg)
+                                                         dlg.cmdCansel.PerformClick()
+                                                     End Sub)
+                             End Sub},
+                            Sub() f = ShowEditor(strRoot))
+                 CloseEditor(f)
+             End Sub)
+        Dim strRows() As String = strOrder.Split("|"c)
+        Assert.Equal("VF-100A,VF-150B,", strRows(0))
+        Assert.Equal("VF-150B,VF-100A,", strRows(1))
+        Assert.Equal(strRows(0), strRows(2))
+        Assert.Equal(strRows(0), strRows(3))
+        Assert.Contains("これ以上 上に移動できません。", strSeen)
+    End Sub
+
+    ''' <summary>
+    ''' 008-15 (duct form): all items picked, OK and Yes to carry the settings over to the customer plan: the legend goes on the
+    ''' drawing (the unit's symbol drawn from its duct-plan shape) and the duct rows and legend settings are written to
+    ''' tblZukeiKigou for both plan types.
+    ''' </summary>
+    <Fact>
+    Public Sub LegendDuct_OkWritesSymbolsAndLegend()
+        Dim strRoot As String = MakePlannedProject()
+        Dim strDb As String = Path.Combine(strRoot, "Work", "K0008", "EFanPlan.mdb")
+        ' The duct plan as 007 saves it: the unit's shape carries its BuzaiID (field 6) and part number.
+        Sqlite(strDb, "UPDATE tblPlan SET PlanNo=80;" &
+               "INSERT INTO tblBuzaiD (Kigou,BuzaiID,HontID,Hinban,ZumenID,Dp1,Syu) VALUES ('D',1,1,'FAN-A',1,0,0),('G',2,1,'GRILLE-A',1,3,0);" &
+               "INSERT INTO tblConnD (BuzaiID_1,BuzaiID_2,Dlen,Dsize,Dsyu) VALUES (1,2,2,100,'B1'),(2,0,3,150,'B1');" &
+               "INSERT INTO tblZukeiD (ZumenID,ZumenType,ZukeiType,Strings,Value1,Value2,Value5,Value6,Value7,Value9) VALUES (1,0,'zktSymbolMainUnit','1,D,1,天井換気扇,,1,1,FAN-A,,0,0,1,0',3000,3000,250,0,250,1);")
+        Dim blnOpen As Boolean = True, strUnit As String = ""
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh09.frmMain = Nothing
+                 AnswerEach(Global.EFanPlanPh09.My.MyProject.Forms.frmMain,
+                            {Sub(w)
+                                 Dim dlg As Global.EFanPlanPh09.frmSymbolLabelDuct = DirectCast(w, Global.EFanPlanPh09.frmSymbolLabelDuct)
+                                 AfterListBuilt(dlg, Sub()
+                                                         For r As Integer = 1 To dlg.flexKikiList.Rows.Count - 1
+                                                             dlg.flexKikiList.SetCellCheck(r, 7, C1.Win.C1FlexGrid.CheckEnum.Checked)
+                                                         Next
+                                                         Try
+                                                             dlg.cmdOK.PerformClick()
+                                                         Finally
+                                                             blnOpen = dlg.Visible
+                                                             If blnOpen Then dlg.cmdCansel.PerformClick()
+                                                         End Try
+                                                     End Sub)
+                             End Sub,
+                             Sub(w) PressButton(w, "Yes")},
+                            Sub() f = ShowEditor(strRoot, 80))
+                 For Each z As Global.EFanPlanPh09.Zukei In Global.EFanPlanPh09.basZumen.mcolZukeis
+                     If z.lngGroopNo > 0 AndAlso z.lngGroopNo < 400 AndAlso z.intType = 27 Then strUnit &= z.strStrings & "|"
+                 Next
+                 CloseEditor(f)
+             End Sub)
+        Assert.False(blnOpen, "OK did not finish the legend")
+        ' The unit's legend symbol is drawn from its duct-plan shape.
+        Assert.Equal("1,D,1,天井換気扇,,1,1,FAN-A,,0,0,1,0|", strUnit)
+        Assert.Equal("1|B1-100,B1-150,HanreiBunri,legend_HoodCLR,legend_notch" & vbLf & "2|B1-100,B1-150,HanreiBunri,legend_HoodCLR,legend_notch",
+                     Sqlite(strDb, "SELECT ZumenType, group_concat(Hinban) FROM (SELECT * FROM tblZukeiKigou ORDER BY Hinban) GROUP BY ZumenType;").Replace(vbCr, ""))
+    End Sub
+
     ''' <summary>
     ''' 008-22 (duct colours): on a free-design plan the duct colour list holds the master's modes (CodeIndexD DuctColorMode);
     ''' the third, by size, sets mode 3, and saving the page writes it to tblZumenSitei.DuctColor_A (application plan).
@@ -978,8 +1080,9 @@ Public Class Part008Tests
                  AnswerEach(Global.EFanPlanPh09.My.MyProject.Forms.frmMain,
                             {Sub(w)
                                  Dim dlg As Global.EFanPlanPh09.frmSymbolLabelDuct = DirectCast(w, Global.EFanPlanPh09.frmSymbolLabelDuct)
-                                 PumpUntil(Function() CStr(dlg.Tag) = "", 30)
-                                 dlg.cmdCansel.PerformClick()
+                                 AfterListBuilt(dlg, Sub()
+                                                         dlg.cmdCansel.PerformClick()
+                                                     End Sub)
                              End Sub},
                             Sub() f = ShowEditor(strRoot, 80))
                  Try
@@ -1014,11 +1117,12 @@ Public Class Part008Tests
                  AnswerEach(Global.EFanPlanPh09.My.MyProject.Forms.frmMain,
                             {Sub(w)
                                  Dim dlg As Global.EFanPlanPh09.frmSymbolLabelDuct = DirectCast(w, Global.EFanPlanPh09.frmSymbolLabelDuct)
-                                 PumpUntil(Function() CStr(dlg.Tag) = "", 30)
-                                 strFlags &= dlg.chkNotch.Checked & ","
-                                 dlg.chkNotch.Checked = False
-                                 strFlags &= Global.EFanPlanPh09.basZumen.gintLegend_Notch_D & ","
-                                 dlg.cmdCansel.PerformClick()
+                                 AfterListBuilt(dlg, Sub()
+                                                         strFlags &= dlg.chkNotch.Checked & ","
+                                                         dlg.chkNotch.Checked = False
+                                                         strFlags &= Global.EFanPlanPh09.basZumen.gintLegend_Notch_D & ","
+                                                         dlg.cmdCansel.PerformClick()
+                                                     End Sub)
                              End Sub},
                             Sub() f = ShowEditor(strRoot, 80))
                  strFlags &= Global.EFanPlanPh09.basZumen.gintLegend_Notch_D
@@ -1051,15 +1155,16 @@ Public Class Part008Tests
                  AnswerEach(Global.EFanPlanPh09.My.MyProject.Forms.frmMain,
                             {Sub(w)
                                  Dim dlg As Global.EFanPlanPh09.frmSymbolLabelDuct = DirectCast(w, Global.EFanPlanPh09.frmSymbolLabelDuct)
-                                 PumpUntil(Function() CStr(dlg.Tag) = "", 30)
-                                 For r As Integer = 1 To dlg.flexKikiList.Rows.Count - 1
-                                     dlg.flexKikiList.Item(r, 8) = "Z"
-                                 Next
-                                 dlg.cmdKigou.PerformClick()
-                                 strLetters &= letters(dlg)
-                                 dlg.cmdKigou.PerformClick()
-                                 strLetters &= letters(dlg)
-                                 dlg.cmdCansel.PerformClick()
+                                 AfterListBuilt(dlg, Sub()
+                                                         For r As Integer = 1 To dlg.flexKikiList.Rows.Count - 1
+                                                             dlg.flexKikiList.Item(r, 8) = "Z"
+                                                         Next
+                                                         dlg.cmdKigou.PerformClick()
+                                                         strLetters &= letters(dlg)
+                                                         dlg.cmdKigou.PerformClick()
+                                                         strLetters &= letters(dlg)
+                                                         dlg.cmdCansel.PerformClick()
+                                                     End Sub)
                              End Sub,
                              Sub(w) PressButton(w, "No"),
                              Sub(w) PressButton(w, "Yes")},
@@ -1087,13 +1192,14 @@ Public Class Part008Tests
                  AnswerEach(Global.EFanPlanPh09.My.MyProject.Forms.frmMain,
                             {Sub(w)
                                  Dim dlg As Global.EFanPlanPh09.frmSymbolLabelDuct = DirectCast(w, Global.EFanPlanPh09.frmSymbolLabelDuct)
-                                 PumpUntil(Function() CStr(dlg.Tag) = "", 30)
-                                 For r As Integer = 1 To dlg.flexKikiList.Rows.Count - 1
-                                     dlg.flexKikiList.Row = r
-                                     dlg.cmdCreate.PerformClick()
-                                     lstLabels.Add(CStr(dlg.flexKikiList.Item(r, 24)) & ":" & dlg.lblLabel.Text.Replace(vbCrLf, "/"))
-                                 Next
-                                 dlg.cmdCansel.PerformClick()
+                                 AfterListBuilt(dlg, Sub()
+                                                         For r As Integer = 1 To dlg.flexKikiList.Rows.Count - 1
+                                                             dlg.flexKikiList.Row = r
+                                                             dlg.cmdCreate.PerformClick()
+                                                             lstLabels.Add(CStr(dlg.flexKikiList.Item(r, 24)) & ":" & dlg.lblLabel.Text.Replace(vbCrLf, "/"))
+                                                         Next
+                                                         dlg.cmdCansel.PerformClick()
+                                                     End Sub)
                              End Sub},
                             Sub() f = ShowEditor(strRoot, 80))
                  CloseEditor(f)

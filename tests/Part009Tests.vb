@@ -479,17 +479,30 @@ Public Class Part009Tests
         Assert.Equal({0, 0, 1, 1}, intCount)
     End Sub
 
-    ''' <summary>009-3: with the drawing's text selected, ｺﾋﾟｰ then 貼り付け adds a second one (moved off); 削除 deletes the selected original.</summary>
+    ''' <summary>
+    ''' 009-3: with the drawing's text selected, ｺﾋﾟｰ then 貼り付け adds a second one (moved off); 削除 deletes the selected original;
+    ''' 元に戻す (Undo&lt;n&gt;.dat) brings the drawing back as it was before 削除: background, the texts (one with blank lines inside), the
+    ''' legend caption with its line break.
+    ''' </summary>
     <Fact>
-    Public Sub EditTools_CopyPasteDelete()
+    Public Sub EditTools_CopyPasteDeleteUndo()
         Dim strRoot As String = MakeCustomerProject()
         Sqlite(Path.Combine(strRoot, "Work", "K0008", "EFanPlan.mdb"),
-               "INSERT INTO tblZukei (ZumenID,ZumenType,ZukeiType,Strings,Value1,Value2,Value5,Value6,Value7,Value8,Value9,ColorCodeName) VALUES (1,2,'zktText','客先文字',2000,2000,3000,500,5,0,1,'Black');")
-        Dim intCount(2) As Integer
+               "INSERT INTO tblZukei (ZumenID,ZumenType,ZukeiType,Strings,Value1,Value2,Value5,Value6,Value7,Value8,Value9,ColorCodeName) VALUES (1,2,'zktText','客先文字',2000,2000,3000,500,5,0,1,'Black')," &
+               "(1,2,'zktText','一行目'||char(13)||char(10)||char(13)||char(10)||char(13)||char(10)||'四行目',4000,2000,3000,900,5,0,1,'Black');")
+        Dim intCount(3) As Integer
+        Dim strShapes(1) As String
         OnUi(Sub()
                  Dim f As Global.EFanPlanPh10.frmMain = ShowEditor(strRoot)
                  Try
                      Dim click As Action(Of String) = Sub(strItem) f.tlbMain.Items(strItem).PerformClick()
+                     Dim drawing As Func(Of String) = Function()
+                                                          Dim strAll As String = ""
+                                                          For Each z As Global.EFanPlanPh10.Zukei In Global.EFanPlanPh10.basZumen.mcolZukeis
+                                                              strAll &= z.intType & "|" & z.strStrings & "|" & z.lngValue1 & "," & z.lngValue2 & ";"
+                                                          Next
+                                                          Return strAll
+                                                      End Function
                      Dim mine As Func(Of Boolean, Integer) = Function(blnSelect)
                                                                   Dim n As Integer = 0
                                                                   For Each z As Global.EFanPlanPh10.Zukei In Global.EFanPlanPh10.basZumen.mcolZukeis
@@ -507,13 +520,20 @@ Public Class Part009Tests
                      For Each z As Global.EFanPlanPh10.Zukei In Global.EFanPlanPh10.basZumen.mcolZukeis
                          z.blnSelect = (z.strStrings = "客先文字" AndAlso z.lngValue1 = 2000)
                      Next
+                     strShapes(0) = drawing()
                      click("Delete")
                      intCount(2) = mine(False)
+                     click("Undo")
+                     intCount(3) = mine(False)
+                     strShapes(1) = drawing()
                  Finally
                      CloseEditor(f)
                  End Try
              End Sub)
-        Assert.Equal({1, 2, 1}, intCount)
+        Assert.Equal({1, 2, 1, 2}, intCount)
+        Assert.Contains("|凡例一覧" & vbCrLf & "|", strShapes(0))
+        Assert.Contains("|一行目" & vbCrLf & vbCrLf & vbCrLf & "四行目|", strShapes(0))
+        Assert.Equal(strShapes(0), strShapes(1))
     End Sub
 
     ''' <summary>009-4: a wheel notch up over the focused canvas zooms the drawing ×1.2, a notch down takes it back.</summary>
@@ -745,6 +765,131 @@ Public Class Part009Tests
                 If Not p.HasExited Then p.Kill()
             End Try
         End Using
+    End Sub
+
+    ''' <summary>The program of the run folder that runs strExe (the next phase LinkExe started), or Nothing.</summary>
+    Private Shared Function Started(ByVal strRoot As String, ByVal strExe As String) As Process
+        For Each prc As Process In Process.GetProcesses()
+            Try
+                If File.ReadAllText("/proc/" & prc.Id & "/cmdline").Contains(Path.Combine(strRoot, strExe)) Then Return prc
+            Catch
+            End Try
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>
+    ''' 009-23 (back): started as LinkExe starts it, 戻る saves the page (customer plan shapes, ZumenType 2), hands over phase 12
+    ''' (EFanLink_10.ini) and starts the application-plan editor (EFanPlanPh09) on the project; this program ends.
+    ''' </summary>
+    <Fact>
+    Public Sub Back_SavesPageAndStartsApplicationPlan()
+        Dim strRoot As String = MakeCustomerProject()
+        Dim strDb As String = Path.Combine(strRoot, "Work", "K0008", "EFanPlan.mdb")
+        Dim p008 As Process = Nothing
+        Using p As Process = StartExe(strRoot, "EFanPlanPh10.exe")
+            Try
+                Assert.True(WaitWindow(p, "客先用プラン図編集 - (K0008)"))
+                Threading.Thread.Sleep(4000)
+                Dim dtEnd As Date = Now.AddSeconds(60)
+                Do Until File.ReadAllText(Path.Combine(strRoot, "EFanLink_10.ini")).Contains("PhaseNo=12") OrElse Now > dtEnd
+                    ClickButton(p, "キャンセル")
+                    ClickButton(p, "戻る")
+                    Threading.Thread.Sleep(3000)
+                Loop
+                Assert.Contains("PhaseNo=12", File.ReadAllText(Path.Combine(strRoot, "EFanLink_10.ini")))
+                Assert.Equal("1", Sqlite(strDb, "SELECT COUNT(*) FROM tblZukei WHERE ZumenType=2 AND ZukeiType='zktBackground';"))
+                p008 = Started(strRoot, "EFanPlanPh09.exe")
+                Assert.NotNull(p008)
+                Assert.True(WaitWindow(p008, "申請用プラン図編集 - (K0008)"), "the application-plan editor did not open")
+                Assert.True(p.WaitForExit(30000), "the customer-plan editor did not end")
+            Finally
+                If Not p.HasExited Then p.Kill()
+                If p008 IsNot Nothing AndAlso Not p008.HasExited Then p008.Kill()
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 009-23 (jump): the menu button of this screen (客先用プラン図) is refused with 同一画面です。 (画面JUMP); 物件情報 saves the
+    ''' page, hands over phase 3 and starts the project-information program (EFanPlanPh00) on the project.
+    ''' </summary>
+    <Fact>
+    Public Sub Jump_RefusesOwnScreen_StartsChosenPhase()
+        Dim strRoot As String = MakeCustomerProject()
+        Dim strDb As String = Path.Combine(strRoot, "Work", "K0008", "EFanPlan.mdb")
+        ' Phases reached before turn their menu buttons on (MenuSet reads tblPhase).
+        Sqlite(strDb, "UPDATE tblPhase SET mcintPhaseBukken=1, mcintPhaseEdit2=1;")
+        Dim p003 As Process = Nothing
+        Using p As Process = StartExe(strRoot, "EFanPlanPh10.exe")
+            Try
+                Assert.True(WaitWindow(p, "客先用プラン図編集 - (K0008)"))
+                Threading.Thread.Sleep(4000)
+                ClickButton(p, "キャンセル")
+                ' The menu strip (tlsMenu, X window "ToolStrip1"): 客先用プラン図 at 817,29 and 物件情報 at 130,29 of it.
+                Dim strMenu As String = ""
+                For Each strId As String In Xdotool("search --onlyvisible --name ToolStrip1").Split(ChrW(10))
+                    If strId.Trim() <> "" Then strMenu = strId.Trim()
+                Next
+                Dim dtEnd As Date = Now.AddSeconds(60)
+                Do Until WaitWindow(p, "画面JUMP", 3) OrElse Now > dtEnd
+                    Xdotool("mousemove --window " & strMenu & " 817 29 click 1")
+                Loop
+                Threading.Thread.Sleep(1000)
+                Assert.True(ClickButton(p, "OK"), "no refusal of the own screen")
+                Assert.Contains("PhaseNo=13", File.ReadAllText(Path.Combine(strRoot, "EFanLink_10.ini")))
+                dtEnd = Now.AddSeconds(60)
+                Do Until File.ReadAllLines(Path.Combine(strRoot, "EFanLink_10.ini")).Contains("PhaseNo=3") OrElse Now > dtEnd
+                    Xdotool("mousemove --window " & strMenu & " 130 29 click 1")
+                    Threading.Thread.Sleep(3000)
+                Loop
+                Assert.Equal("1", Sqlite(strDb, "SELECT COUNT(*) FROM tblZukei WHERE ZumenType=2 AND ZukeiType='zktBackground';"))
+                p003 = Started(strRoot, "EFanPlanPh00.exe")
+                Assert.NotNull(p003)
+                Assert.True(WaitWindow(p003, "物件情報 - (K0008)"), "the project-information program did not open")
+            Finally
+                If Not p.HasExited Then p.Kill()
+                If p003 IsNot Nothing AndAlso Not p003.HasExited Then p003.Kill()
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 009-17 (part): on a free-design plan, choosing a part in the part list (部屋・部材) shows its label text, turns 吹出しラベル on
+    ''' and loads its product photo (MstHin0New.PicFile, found in the Pict folder) into the first photo slot; a part whose
+    ''' product has no photo clears the slot.
+    ''' </summary>
+    <Fact>
+    Public Sub PartChoice_LoadsProductPhotoFromPict()
+        Dim strRoot As String = MakeCustomerProject()
+        Sqlite(Path.Combine(strRoot, "Work", "K0008", "EFanPlan.mdb"), "UPDATE tblPlan SET PlanNo=80; INSERT INTO tblBuzaiK (RoomID,Syu,HinbanB) VALUES (1,0,'VF-100A'),(2,0,'VF-150B');")
+        Sqlite(Path.Combine(strRoot, "Msta", "MstHinE.mdb"), "UPDATE MstHin0New SET PicFile='VF-100A.jpg' WHERE Hinban='VF-100A';")
+        Using b As New Drawing.Bitmap(80, 60)
+            b.Save(Path.Combine(strRoot, "Pict", "VF-100A.jpg"), Drawing.Imaging.ImageFormat.Jpeg)
+        End Using
+        Dim strPhoto(1) As String
+        Dim strCaption As String = Nothing, blnOn As Boolean
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh10.frmMain = ShowEditor(strRoot, {Sub(w)
+                                                                                 Dim dlg As Global.EFanPlanPh10.frmSymbolLabelDuct = DirectCast(w, Global.EFanPlanPh10.frmSymbolLabelDuct)
+                                                                                 PumpUntil(Function() CStr(dlg.Tag) = "", 30)
+                                                                                 dlg.cmdCansel.PerformClick()
+                                                                             End Sub, Sub(w) Part008Tests.PressButton(w, "いいえ")}, 80)
+                 Try
+                     f.flexDuctBuzaiEdit2.Row = 2
+                     f.flexDuctBuzaiEdit2.Row = 1
+                     strCaption = f.txtLabelBoxCaption.Text
+                     blnOn = f.cmdLabelPaste_1.Enabled
+                     strPhoto(0) = CStr(f.leadPicturePaste(0).Tag) & "|" & (f.leadPicturePaste(0).Bitmap <> 0)
+                     f.flexDuctBuzaiEdit2.Row = 2
+                     strPhoto(1) = CStr(f.leadPicturePaste(0).Tag) & "|" & (f.leadPicturePaste(0).Bitmap <> 0)
+                 Finally
+                     CloseEditor(f)
+                 End Try
+             End Sub)
+        Assert.StartsWith("VF-100A", strCaption)
+        Assert.True(blnOn)
+        Assert.Equal({Path.Combine(strRoot, "Pict") & "\VF-100A.jpg|True", "|False"}, strPhoto)
     End Sub
 
     ''' <summary>Activates the editor's window and presses Alt+F4 on it.</summary>

@@ -182,7 +182,7 @@ Public Class Part011Tests
                "INSERT INTO tblKankiSitei (Prt_2_1st,Prt_2_2nd,Prt_2_3rd,Prt_2_PQ24h) VALUES (1,1,1," & intPQ24h & ");")
         Sqlite(Path.Combine(strRoot, "Msta", "MstHinE.mdb"),
                "INSERT INTO MstHin0New (Hinban,MainPN,MainPN_D,KikiFlg_N,Hinmei) VALUES ('PF100','PF100','PF100',5,'パイプファン');" &
-               "INSERT INTO tbl_fan_pq (PN,SAEA,Hz,notch,grille,QPa,data) VALUES ('PF100','EA',0,1,0,'0,150',1),('PF100','EA',0,1,0,'200,0',2);")
+               "INSERT INTO tbl_fan_pq (PN,SAEA,Hz,notch,grille,QPa,data,d1,d2) VALUES ('PF100','EA',0,1,0,'Q',2,0,200),('PF100','EA',0,1,0,'P',2,150,0);")
         Using p As Process = StartExe(strRoot, "EFanPlanSub01.exe")
             Try
                 Assert.True(EnterUntilExit(p), "the program did not end")
@@ -210,16 +210,16 @@ Public Class Part011Tests
     ''' PrintPQPipe writes the sheet "(1)1F-居間(相当長)" from the shipped template's BP排気S: title with the length, the
     ''' fan's airflow 50, velocity 1.88 m/s in the 100φ pipe, 10 m and its loss 3.75 Pa; the curve is saved as
     ''' PQImage.jpg, placed and deleted; the second room (its notch read from the column the room reader writes) gets its
-    ''' sheet too.
+    ''' sheet too. The rooms lie in areas 1 and 2 (tblRoom AreaNo): each sheet is labelled with its own area (I3).
     ''' </summary>
     <Fact>
     Public Sub Plan1_EquivalentLengthPqSheet()
         Dim strRoot As String = MakeRun(Sub01("0", "1"), True)
         Sqlite(Path.Combine(strRoot, "Work", mcstrKanriNo, "EFanPlan.mdb"),
-               "UPDATE tblHinban SET KikiFlg=0, SelectNotch=1; INSERT INTO tblKankiSitei (Prt_2_1st,Prt_2_2nd,Prt_2_3rd,Prt_2_PQ24h) VALUES (1,1,1,1);")
+               "UPDATE tblHinban SET KikiFlg=0, SelectNotch=1; UPDATE tblRoom SET AreaNo=RoomID; INSERT INTO tblKankiSitei (Prt_2_1st,Prt_2_2nd,Prt_2_3rd,Prt_2_PQ24h) VALUES (1,1,1,1);")
         Sqlite(Path.Combine(strRoot, "Msta", "MstHinE.mdb"),
                "INSERT INTO MstHinS18 (KikiFlg_N,EquivalentLength) VALUES (1,10);" &
-               "INSERT INTO tbl_fan_pq (PN,SAEA,Hz,notch,grille,QPa,data) VALUES ('VF-100A','EA',0,1,0,'0,150',1),('VF-100A','EA',0,1,0,'200,0',2),('VF-150B','EA',0,1,0,'0,180',1),('VF-150B','EA',0,1,0,'250,0',2);")
+               "INSERT INTO tbl_fan_pq (PN,SAEA,Hz,notch,grille,QPa,data,d1,d2) VALUES ('VF-100A','EA',0,1,0,'Q',2,0,200),('VF-100A','EA',0,1,0,'P',2,150,0),('VF-150B','EA',0,1,0,'Q',2,0,250),('VF-150B','EA',0,1,0,'P',2,180,0);")
         Using p As Process = StartExe(strRoot, "EFanPlanSub01.exe")
             Try
                 Assert.True(EnterUntilExit(p), "the program did not end")
@@ -233,9 +233,9 @@ Public Class Part011Tests
         Dim book As ExcelStandIn.XlWorkbook = app.Workbooks.Open(Directory.GetFiles(Path.Combine(strRoot, "Work", mcstrKanriNo, "Doc"), mcstrKanriNo & "換気計算.*")(0))
         Dim sh As Object = book.WorkSheets("(1)1F-居間(相当長)")
         Dim strRead As String = CStr(sh.Cells(2, 2).Value) & "|" & CStr(sh.Cells(14, 7).Value) & "," & CStr(sh.Cells(16, 7).Value) & "," & CStr(sh.Cells(17, 7).Value) & "," & CStr(sh.Cells(19, 7).Value) &
-            "|" & CStr(book.WorkSheets("(2)2F-寝室(相当長)").Cells(14, 7).Value)
+            "|" & CStr(book.WorkSheets("(2)2F-寝室(相当長)").Cells(14, 7).Value) & "|" & CStr(sh.Cells(3, 9).Value) & "," & CStr(book.WorkSheets("(2)2F-寝室(相当長)").Cells(3, 9).Value)
         book.Close()
-        Assert.Equal("■排気用計算シート　  VF-100A　　10m相当長|50.00,1.88,10.0,3.75|80.00", strRead)
+        Assert.Equal("■排気用計算シート　  VF-100A　　10m相当長|50.00,1.88,10.0,3.75|80.00|共用１,共用２", strRead)
     End Sub
 
     ''' <summary>
@@ -253,7 +253,7 @@ Public Class Part011Tests
                "INSERT INTO tblDuctPipeMulti (RoomID,RoomIDSub,KikiType,LH,Hinban,EffectQ,GrilleCnt,Syu_0,Dlen_0,Mas_0,P1_0,Dpos_0,RoomName_0,HinbanA1,DuctCode_0,Effect,Q0) VALUES (1,1,0,'1','VF-100A',50,1,'A0',3,0.02,0.22,2,'居間','GR-100W','A0',50,50);")
         Sqlite(Path.Combine(strRoot, "Msta", "MstHinE.mdb"),
                "UPDATE tbl_Hontai SET RA_Max=1, RA1_SizeP=100 WHERE MainPN='VF-100A';" &
-               "INSERT INTO tbl_fan_pq (PN,SAEA,Hz,notch,grille,QPa,data) VALUES ('VF-100A','EA',0,1,0,'0,150',1),('VF-100A','EA',0,1,0,'200,0',2);")
+               "INSERT INTO tbl_fan_pq (PN,SAEA,Hz,notch,grille,QPa,data,d1,d2) VALUES ('VF-100A','EA',0,1,0,'Q',2,0,200),('VF-100A','EA',0,1,0,'P',2,150,0);")
         Using p As Process = StartExe(strRoot, "EFanPlanSub01.exe")
             Try
                 Assert.True(EnterUntilExit(p), "the program did not end")

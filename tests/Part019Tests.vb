@@ -70,10 +70,37 @@ Public Class Part019Tests
         Return ""
     End Function
 
-    ''' <summary>019-1/019-4: started with SUB09.DAT in mode 0, it writes Doc\T1経路別ダクト組合せ表.XLSX, offers to open it, and replies -9.</summary>
+    ''' <summary>
+    ''' Project T1 on plan 80 with a duct fan PF100 (exhaust and supply curves) and N1 ducts (tblBuzaiD/tblPointD as the
+    ''' drawing saves them): exhaust ports to 居間 (3 m) and 寝室 (4 m) and an outside EA duct (2 m); a supply port to 居間
+    ''' (5 m) and an OA duct (1 m). The master sells N1 100φ in 1 m and 2 m lengths.
+    ''' </summary>
+    Private Shared Sub SeedRoutes(ByVal strRoot As String)
+        Sqlite(Path.Combine(strRoot, "Work", "T1", "EFanPlan.mdb"),
+               "UPDATE tblPlan SET PlanNo=80; INSERT INTO tblHinbanD (BuzaiID,HontID,Hinban,KikiType,ZumenID,RAQ1,SAQ1) VALUES (1,1,'PF100',2,1,100,80);" &
+               "INSERT INTO tblBuzaiD (Kigou,BuzaiID,HontID,Hinban,ZumenID,RoomName,FloorName,Dsyu,Dsize,Dlen,Mas,P1,Dpos) VALUES ('D',1,1,'PF100',1,'','1F','',0.1,0,0,0,0)," &
+               "('R',2,1,'N1',1,'居間','1F','N1',0.1,3,0.02,0.3,2),('R',3,1,'N1',1,'寝室','1F','N1',0.1,4,0.02,0.3,1),('G',4,1,'GR-100W',1,'居間','1F','',0.1,0,0,1.5,0)," &
+               "('G',5,1,'GR-100W',1,'寝室','1F','',0.1,0,0,1.5,0),('R',6,1,'N1',1,'','1F','N1',0.1,2,0.02,0.3,1),('H',7,1,'HD-100',1,'外部','1F','',0.1,0,0,1,0)," &
+               "('R',8,1,'N1',1,'居間','1F','N1',0.1,5,0.02,0.3,1),('G',9,1,'GS-100',1,'居間','1F','',0.1,0,0,1.5,0),('R',10,1,'N1',1,'','1F','N1',0.1,1,0.02,0.3,0),('H',11,1,'HD-100',1,'外部','1F','',0.1,0,0,1,0);" &
+               "INSERT INTO tblPointD (BuzaiID,SubNo,Kigou,SR,AiteBuzaiID,AiteSubNo,Dsize) VALUES (1,1,'D','RA',2,1,0.1),(1,2,'D','RA',3,1,0.1),(1,3,'D','EA',6,1,0.1)," &
+               "(1,4,'D','SA',8,1,0.1),(1,5,'D','OA',10,1,0.1),(2,1,'START','',1,1,0.1),(2,2,'END','',4,1,0.1),(3,1,'START','',1,2,0.1),(3,2,'END','',5,1,0.1)," &
+               "(4,1,'G','',2,2,0.1),(5,1,'G','',3,2,0.1),(6,1,'START','',1,3,0.1),(6,2,'END','',7,1,0.1),(7,1,'H','',6,2,0.1),(8,1,'START','',1,4,0.1)," &
+               "(8,2,'END','',9,1,0.1),(9,1,'G','',8,2,0.1),(10,1,'START','',1,5,0.1),(10,2,'END','',11,1,0.1),(11,1,'H','',10,2,0.1);")
+        Sqlite(Path.Combine(strRoot, "Msta", "MstHinE.mdb"),
+               "INSERT INTO MstHin0New (Hinban,MainPN,MainPN_D,KikiFlg_N,Hinmei) VALUES ('PF100','PF100','PF100',5,'パイプファン');" &
+               "INSERT INTO tbl_fan_pq (PN,SAEA,Hz,notch,grille,QPa,data) VALUES ('PF100','EA',0,1,0,'0,150',1),('PF100','EA',0,1,0,'200,0',2),('PF100','SA',0,1,0,'0,120',1),('PF100','SA',0,1,0,'180,0',2);" &
+               "INSERT INTO tblDuctHin (Code,Syu,Hinban,Dlen,ID,Hinmei2) VALUES (100,'N1','NB-100-1',1,1,'不燃1m'),(100,'N1','NB-100-2',2,2,'不燃2m');")
+    End Sub
+
+    ''' <summary>
+    ''' 019-1..019-4, 019-6: started with SUB09.DAT in mode 0 on a project with ducts, it builds each side's duct sheet
+    ''' (exhaust, then supply through cmdSA), lists each N/S route with its length (work file UndoDuW.xls) and the pieces
+    ''' it takes (3 m: 1 m + 2 m), writes Doc\T1経路別ダクト組合せ表.XLSX, offers to open it, and replies -9.
+    ''' </summary>
     <Fact>
     Public Sub Mode0_WritesTheDuctCombinationBookIntoDoc()
         Dim strRoot As String = MakeDuctRun()
+        SeedRoutes(strRoot)
         WriteSubDat(strRoot, "SUB09.DAT", "T1", "0")
         Using p As Process = StartExe(strRoot, "EFanPlanSub09.exe")
             Try
@@ -84,13 +111,18 @@ Public Class Part019Tests
                 If Not p.HasExited Then p.Kill()
             End Try
         End Using
-        Dim strBook As String = Path.Combine(strRoot, "Work", "T1", "Doc", "T1経路別ダクト組合せ表.XLSX")
-        Assert.True(File.Exists(strBook))
-        Using z As ZipArchive = ZipFile.OpenRead(strBook)
-            Dim strXml As String = New StreamReader(z.GetEntry("xl/workbook.xml").Open()).ReadToEnd()
-            Assert.Contains("name=""経路別ダクト組合せ表""", strXml)
-            Assert.DoesNotContain("name=""B", strXml)
-        End Using
+        Assert.True(File.Exists(Path.Combine(strRoot, "Work", "UndoDuW.xls")), "no route work file")
+        Dim book As ExcelStandIn.XlWorkbook = New ExcelStandIn.XlApplication().Workbooks.Open(Path.Combine(strRoot, "Work", "T1", "Doc", "T1経路別ダクト組合せ表.XLSX"))
+        Dim sh As Object = book.WorkSheets("経路別ダクト組合せ表")
+        Dim strRows As New List(Of String)
+        For r As Integer = 6 To 15
+            strRows.Add(CStr(sh.Cells(r, 1).Value) & "," & CStr(sh.Cells(r, 2).Value) & "," & CStr(sh.Cells(r, 3).Value) & "," & CStr(sh.Cells(r, 5).Value))
+        Next
+        Dim strLast As String = CStr(book.WorkSheets.Count) & CStr(book.WorkSheets(book.WorkSheets.Count).Name)
+        book.Close()
+        Assert.Equal("2経路別ダクト組合せ表", strLast)
+        Assert.Equal({"品番：PF100　設置場所：1F　　系統：排気,,,", "1次ダクト（－）,2,NB-100-2,1", "2次ダクト（－）,3,NB-100-1,1", ",,NB-100-2,1", "2次ダクト（－）,4,NB-100-2,2", ",,,",
+                      "品番：PF100　設置場所：1F　　系統：給気,,,", "1次ダクト（－）,1,NB-100-1,1", "2次ダクト（－）,5,NB-100-1,1", ",,NB-100-2,2"}, strRows.ToArray())
         Assert.Equal("-9", File.ReadAllText(Path.Combine(strRoot, "User", "SUB09.DAT")).Trim())
     End Sub
 

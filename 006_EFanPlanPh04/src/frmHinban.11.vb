@@ -104,12 +104,11 @@ Partial Class frmHinban
         cmdLouver.Visible = (strLVType <> "" Or Trim(lblLVMainPN.Text) <> "")
     End Sub
 
-    ''' <summary>Hood condition combos (材質/形状/用途/VB) with their code lists from CodeIndexD.</summary>
+    ''' <summary>Hood condition combos (材質/形状/用途) with their code lists from CodeIndexD; cboFYVB keeps the fixed list the form loads.</summary>
     Private Sub SetHoodComboList(ByVal intHoodCtrl As Short)
         FillCode("HoodZai", cboZaisitu, lstZaiCode)
         FillCode("HoodShape", cboShape, lstShapeCode)
         FillCode("HoodUse", cboUse, lstUseCode)
-        SetCodeFigureforCombo("HoodVB", "Name", cboFYVB)
     End Sub
 
     Private Sub FillCode(ByVal strCode As String, ByVal cbo As ComboBox, ByVal lst As ListBox)

@@ -65,4 +65,29 @@ Module basRoomCombo
         picTarget.Image = bmp
     End Sub
 
+    ''' <summary>
+    ''' A room chosen in cboRoom: a listed room gives txtRoom its name and lbl6.Tag its ID (lstRoomIDNew in
+    ''' step with the list); the direct-entry item of the shared areas (index 0) frees txtRoom for a typed name.
+    ''' </summary>
+    Public Sub RoomComboChosen(ByVal cboRoom As System.Windows.Forms.ComboBox, ByVal lstRoomIDNew As System.Windows.Forms.ListBox, _
+                               ByVal txtRoom As System.Windows.Forms.TextBox, ByVal lbl6 As System.Windows.Forms.Label, ByVal intKobetu As Short)
+        If intKobetu = 0 And cboRoom.SelectedIndex = 0 Then
+            lbl6.Tag = 0
+            txtRoom.Enabled = True
+            Exit Sub
+        End If
+        txtRoom.Text = cboRoom.Text
+        lbl6.Tag = lstRoomIDNew.Items(cboRoom.SelectedIndex)
+        txtRoom.Enabled = False
+    End Sub
+
+    ''' <summary>A room name typed into cboRoom replaces the direct-entry item of the shared areas.</summary>
+    Public Sub RoomComboTyped(ByVal cboRoom As System.Windows.Forms.ComboBox, ByVal txtRoom As System.Windows.Forms.TextBox, ByVal intKobetu As Short)
+        If cboRoom.Items.Count = 0 Then Exit Sub
+        If intKobetu = 0 And cboRoom.SelectedIndex <= 0 Then
+            cboRoom.Items(0) = cboRoom.Text
+            txtRoom.Text = cboRoom.Text
+        End If
+    End Sub
+
 End Module

@@ -12,7 +12,8 @@ Partial Module basSetDuctSheet
     ''' from the unit down to the route's end; last the room row, the ▲ marks and three total rows.
     ''' A block is 15 rows for a duct (R), 13 for any other part; its first row holds the kind in
     ''' column 1 and the part number per column, then +1 part ID, +5 size (m), and for a duct +4 base
-    ''' flow, +10 length, +11 λ (Mas), +12 ζ of a bend (P1), +13 bends; for other parts +11 ζ (P1).
+    ''' flow, +10 length, +11 λ (Mas), +12 ζ of a bend (P1; both from tbl_duct when the part has none), +13 bends;
+    ''' for other parts +11 ζ (P1).
     ''' Flows, pressures and losses are written by CalcDuct.
     ''' </summary>
     Public Sub SetDuctSheet(ByVal intBuzaiID As Integer, ByVal strKey As String)
@@ -216,6 +217,8 @@ Partial Module basSetDuctSheet
         Dim intCols() As Integer = objBlock(1)
         Dim intIDs() As Integer = objBlock(2)
         Dim sngSize As Single
+        Dim sngP As Single
+        Dim sngMas As Single
         Dim i As Integer
 
         With frmMain.flexRA
@@ -230,6 +233,12 @@ Partial Module basSetDuctSheet
                     .Item(intRow + 10, intCols(i)) = CSngSafty(BuzaiItem(intIDs(i), BuzaiIndex.Dlen))
                     .Item(intRow + 11, intCols(i)) = CSngSafty(BuzaiItem(intIDs(i), BuzaiIndex.Mas))
                     .Item(intRow + 12, intCols(i)) = CSngSafty(BuzaiItem(intIDs(i), BuzaiIndex.P1))
+                    ' A drawn duct carries no λ and ζ of its own: they come from the duct master by its kind and size.
+                    If .Item(intRow + 11, intCols(i)) = 0 And .Item(intRow + 12, intCols(i)) = 0 Then
+                        GetDuctMas(BuzaiItem(intIDs(i), BuzaiIndex.Hinban), sngSize, sngP, sngMas)
+                        .Item(intRow + 11, intCols(i)) = sngMas
+                        .Item(intRow + 12, intCols(i)) = sngP
+                    End If
                     .Item(intRow + 13, intCols(i)) = CIntSafty(BuzaiItem(intIDs(i), BuzaiIndex.Dpos))
                 Else
                     .Item(intRow + 11, intCols(i)) = CSngSafty(BuzaiItem(intIDs(i), BuzaiIndex.P1))

@@ -71,4 +71,16 @@ Partial Public Class frmHinSelect
         Next i
     End Sub
 
+    ' 生産終了品を除外する / 生産終了予定を除外する: kept in L_W for the next choice, the list shown again.
+    Private Sub chkSeisanFlg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkSeisanFlg.Click, chkSeisanFlg2.Click
+        L_W.SelectSeisan = IIf(chkSeisanFlg.Checked, 1, 0)
+        L_W.SelectSeisan2 = IIf(chkSeisanFlg2.Checked, 1, 0)
+        DisplaySeisan()
+    End Sub
+
+    ' 絞込み解除: the list built again without the part-number filter of 品番絞込み.
+    Private Sub cmdKaizyo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdKaizyo.Click
+        Call KikiList_Set()
+    End Sub
+
 End Class

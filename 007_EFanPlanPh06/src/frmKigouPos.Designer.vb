@@ -164,6 +164,7 @@ Partial Class frmKigouPos
         '
         Me.LEADMain.Location = New System.Drawing.Point(82, 112)
         Me.LEADMain.Name = "LEADMain"
+        Me.LEADMain.ClientSize = New System.Drawing.Size(300, 300) 'OcxState の大きさ（プレビュー picZukei と同じ）
         Me.LEADMain.OcxState = CType(resources.GetObject("LEADMain.OcxState"), System.Windows.Forms.AxHost.State)
         Me.LEADMain.TabIndex = 0
         '

@@ -252,15 +252,15 @@ Exit5005:
                     If flexBuzai(i, 10) = 0 Then flexBuzai(i, 10) = flexBuzai(i, 18)
                 End If
 
-            Else
+            End If
+            If strZumenID = "R" AndAlso intCode = Val1(6) Then
                 ' These are zeroed first, so a GetDuct call that sets nothing stores 0 instead of
                 ' the previous row's values.
                 mDuctLength = 0 : mDuctCurve = 0
                 ReDim strBuff2(-1)
                 sLenHousinB = CSngSafty(lblScalePlanning.Text)
                 Dim nprc As Short = 0
-                ' outZukei and Val1 are whatever the latest "R" row left behind, so each non-"R"
-                ' row depends on an "R" row coming before it.
+                ' outZukei and Val1 are the duct's own shape, found above.
                 basCommon.SplitStringByDelimiter(outZukei.strStrings, strBuff2, ",")
                 nprc = CShort(strBuff2(0)) : nprc -= 1
 

@@ -38,6 +38,8 @@ Partial Public Class frmMain
             AutoSaveTimer.Stop()
             ' 詳細の機器一覧 flexSystem2 は flexSystem の写し（フェーズ11の開始と同じ）。選択中の機器のダクトシートと P-Q を表示する。
             If flexSystem.Rows.Count > 1 Then
+                ' The ducts' lengths and bends as the drawing gives them (kept where entered by hand).
+                DuctLen_2()
                 SetBunpai(flexDev)
                 flexSystem2.Cols.Count = flexSystem.Cols.Count
                 flexSystem2.Rows.Count = flexSystem.Rows.Count

@@ -220,11 +220,15 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' 物件全体の換気計算/判定表示: phase 11, the judgement panel in place of the detail panel.
+    ''' 物件全体の換気計算/判定表示: phase 11, the whole building calculated (ProcessPageInCalcDuct: tables A/B from the
+    ''' system list, then addDuctKisyu's judgement, as leaving phase 10 does) and the judgement panel in place of the detail panel.
     ''' </summary>
     Private Sub cmdSyori_1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSyori_1.Click
         L_W.PhaseNo = 11
         AutoSaveTimer.Stop()
+        mintNotchTypeB = False
+        mintSystem2ChgSw = 0
+        Call ProcessPageInCalcDuct()
         PanelSyousai.Visible = False
         PanelKanki.Visible = True
         PanelKanki.Dock = DockStyle.Left

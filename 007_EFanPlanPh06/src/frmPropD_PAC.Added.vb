@@ -25,11 +25,30 @@ Partial Public Class frmPropD_PAC
         For i = 0 To 14
             strColorName(i) = "Orange_" & i
         Next i
-        ' Shading faces 1 to 3 have check boxes; face 0 has none on the form (kept hidden).
-        chkSya(0) = New System.Windows.Forms.CheckBox
+        chkSya(0) = chkSya_0
         chkSya(1) = chkSya_1
         chkSya(2) = chkSya_2
         chkSya(3) = chkSya_3
+        ' 未接続 boxes of the ports, at their designer places (no other places are given for the shapes).
+        chkNonUse(0) = chkNonUse_0
+        chkNonUse(1) = chkNonUse_1
+        chkNonUse(2) = chkNonUse_2
+        chkNonUse(3) = chkNonUse_3
+        For i = 0 To 3
+            mintNonUse_L(i) = chkNonUse(i).Left
+            mintNonUse_T(i) = chkNonUse(i).Top
+            mintNonUse_L2(i) = chkNonUse(i).Left
+            mintNonUse_T2(i) = chkNonUse(i).Top
+        Next i
+        ' The connection grid starts header-only (Activated adds a row per port, as frmPropK's starts).
+        flexSetuzoku.Rows.Count = 1
+        ' 換気対応区分: index 0 個別, index n 共用n; 階数: index 0 is Floor_1 (as the other property dialogs list them).
+        cboKobetu.Items.Add("個別")
+        cboKobetu.Items.Add("共用1")
+        For i = 2 To gintMaxAreaNo
+            cboKobetu.Items.Add("共用" & i)
+        Next i
+        cboFloor.Items.AddRange(New Object() {L_W.Floor_1, L_W.Floor_2, L_W.Floor_3, L_W.Floor_4, L_W.Floor_5, L_W.Floor_6, L_W.Floor_7, L_W.Floor_8, L_W.Floor_9})
     End Sub
 
     Private Sub Room_Set()
@@ -58,6 +77,59 @@ Partial Public Class frmPropD_PAC
         For i = 0 To 3
             chkSya(i).Checked = (Mid(strFlg, i + 1, 1) = "1")
         Next i
+    End Sub
+
+    ' The shading faces ticked go back into the composition row chosen (column 13, one "1"/"0" per face).
+    Private Sub chkSya_1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkSya_1.CheckedChanged, chkSya_2.CheckedChanged, chkSya_3.CheckedChanged
+        Dim strFlg As String = ""
+        Dim i As Short
+        If Me.Tag <> "" Or flexKousei.Row < flexKousei.Rows.Fixed Then Exit Sub
+        For i = 0 To 3
+            strFlg = strFlg & IIf(chkSya(i).Checked, "1", "0")
+        Next i
+        flexKousei.Item(flexKousei.Row, 13) = strFlg
+    End Sub
+
+    ' 部材追加・編集: the automatic adds of OK (1 しゃ風材, 2 吹出口丸合フランジ) go into the selected parts;
+    ' otherwise the parts dialog.
+    Private Sub cmdBuzai_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBuzai.Click
+        Dim strHinban As String
+        Dim intNum As Short = 1
+        Dim r As Integer
+        Select Case frmPACBuzai.mintAutoMode
+            Case 1
+                strHinban = mstrHinban_A9
+                intNum = mintDaisu_A9
+            Case 2
+                strHinban = mstrHinban_Oa
+            Case Else
+                frmPACBuzai.ShowDialog(Me)
+                frmPACBuzai.Dispose()
+                Exit Sub
+        End Select
+        frmPACBuzai.mintAutoMode = 0
+        With flexSelectBuzai
+            .Rows.Count = .Rows.Count + 1
+            r = .Rows.Count - 1
+            .Item(r, 0) = r
+            .Item(r, 1) = r
+            .Item(r, 4) = strHinban
+            .Item(r, 5) = SetHinmei(strHinban)
+            .Item(r, 6) = intNum
+        End With
+    End Sub
+
+    Private Sub cboRoom_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboRoom.SelectedIndexChanged
+        If Me.Tag <> "" Or cboRoom.SelectedIndex = -1 Then Exit Sub
+        RoomComboChosen(cboRoom, lstRoomIDNew, txtRoom, lbl6, MintKobetu)
+    End Sub
+
+    Private Sub cboRoom_Validated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboRoom.Validated
+        RoomComboTyped(cboRoom, txtRoom, MintKobetu)
+    End Sub
+
+    Private Sub txtKeitou_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtKeitou.KeyDown
+        If e.KeyCode = Keys.Enter Then cboFloor.Focus()
     End Sub
 
 End Class

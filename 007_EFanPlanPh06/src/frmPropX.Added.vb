@@ -43,4 +43,82 @@ Partial Public Class frmPropX
         gcmdMst.Parameters.Clear()
     End Function
 
+    Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click
+        Me.Close()
+    End Sub
+
+    ' 階: the rooms of the floor are listed again; a room already chosen is cleared.
+    Private Sub cboFloor_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboFloor.SelectedIndexChanged
+        If Me.Tag <> "" Then Exit Sub
+        If CIntSafty(lbl6.Tag) Then
+            txtRoom.Text = ""
+            cboRoom.Text = ""
+            cboRoom.SelectedIndex = -1
+            lbl6.Tag = ""
+        End If
+        mintFloorChg = 1
+        Call Room_Set()
+        mintFloorChg = 0
+    End Sub
+
+    ' 給気/排気: ζ of the box for the side (GetZeta: 0 exhaust, 1 supply).
+    Private Sub cboInOut_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboInOut.SelectedIndexChanged
+        If Me.Tag <> "" Then Exit Sub
+        lblP.Text = CStr(GetZeta(mstrHinban, IIf(cboInOut.Text = "給気", 1, 0)))
+    End Sub
+
+    ' 換気対応区分: index 0 個別 (ApplyKbn 2), index n 共用n (ApplyKbn 50 + n); 個別 needs 個別 rooms.
+    Private Sub cboKobetu_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboKobetu.SelectedIndexChanged
+        If Me.Tag <> "" Then Exit Sub
+        If cboKobetu.SelectedIndex = 0 And frmMain.lstRoom1.Items.Count = 0 Then
+            MsgBox("個別換気の部屋がありません。" & vbCrLf & "部屋設定画面で個別換気の部屋を設定してください。", MsgBoxStyle.OkOnly, "部屋一覧")
+            Exit Sub
+        End If
+        If cboKobetu.SelectedIndex = 0 Then
+            MintKobetu = 1
+            mintAreaNo = 0
+            mintApplyKbn = 2
+        Else
+            MintKobetu = 0
+            mintAreaNo = cboKobetu.SelectedIndex
+            mintApplyKbn = cboKobetu.SelectedIndex + 50
+        End If
+        mintFloorChg = 1
+        Call Room_Set()
+        mintFloorChg = 0
+        cboRoom.SelectedIndex = -1
+        cboRoom.Text = ""
+        txtRoom.Text = ""
+        lbl6.Tag = ""
+        OK_Button.Focus()
+    End Sub
+
+    Private Sub cboRoom_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboRoom.DropDown
+        If MintKobetu = 1 And cboRoom.Items.Count = 0 Then
+            MsgBox("個別換気の部屋がありません。" & vbCrLf & "部屋設定画面で個別換気の部屋を設定してください。", MsgBoxStyle.OkOnly, "部屋一覧")
+            OK_Button.Focus()
+        End If
+    End Sub
+
+    Private Sub cboRoom_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboRoom.SelectedIndexChanged
+        If Me.Tag <> "" Or cboRoom.SelectedIndex = -1 Then Exit Sub
+        RoomComboChosen(cboRoom, lstRoomIDNew, txtRoom, lbl6, MintKobetu)
+    End Sub
+
+    Private Sub cboRoom_Validated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboRoom.Validated
+        RoomComboTyped(cboRoom, txtRoom, MintKobetu)
+    End Sub
+
+    ' 設置: 0 天井(床), 1 壁 (OK keeps it as the symbol position).
+    Private Sub cboSetti_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboSetti.SelectedIndexChanged
+        If Me.Tag <> "" Then Exit Sub
+        mintSetti = cboSetti.SelectedIndex
+    End Sub
+
+    ' 品番: the box preview again.
+    Private Sub cmdHinban_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdHinban.Click
+        DispImage(2)
+        OK_Button.Focus()
+    End Sub
+
 End Class

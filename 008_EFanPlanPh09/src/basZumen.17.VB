@@ -164,6 +164,8 @@ Partial Module basZumen
 
             strWork = strWork & strType & vbCrLf
             strWork = strWork & FileName & vbCrLf
+            ' A label's or text's lines end on a blank line: UndoFileGet reads the lines up to it as the text.
+            If strType = "zktLabel" Or strType = "zktText" Then strWork = strWork & vbCrLf
             strWork = strWork & objZukei.lngValue1 & vbCrLf 'lngValue1
             strWork = strWork & objZukei.lngValue2 & vbCrLf 'lngValue2
             strWork = strWork & objZukei.lngValue3 & vbCrLf 'lngValue3

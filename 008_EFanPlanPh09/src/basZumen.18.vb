@@ -59,12 +59,12 @@ UndoFileGet_1:
 						intStep = 0
 						mc_conf = mc_conf + 1
 					Else
-						' The block becomes the shape text with a line break added, so "A", "B"
-						' and a blank line give "A" & vbCrLf & "B" & vbCrLf & vbCrLf.
+						' The block becomes the shape text without the line break of its last
+						' line, so "A", "B" and a blank line give "A" & vbCrLf & "B".
 						mc_start = 0
 						StrBuf = m
 						If StrBuf <> "" Then
-							StrBuf = StrBuf & vbCrLf
+							StrBuf = VB.Left(StrBuf, Len(StrBuf) - 2)
 						End If
 						intStep = 4
 					End If
@@ -74,10 +74,12 @@ UndoFileGet_1:
 					mc_conf = mc_conf + 1
 				End If
 			End If
-			' At the first value line, a blank line is skipped and the step is held at 4.
+			' At the first value line, a blank line is a line break at the end of the text: it is
+			' added to the text and the step is held at 4.
 			If intStep = 5 Then
 				If StrBuf = "" Then
 					intStep = 4
+					oneZukei.strStrings = oneZukei.strStrings & vbCrLf
 					GoTo UndoFileGet_119
 				End If
 				If IsNumeric(StrBuf) Then
@@ -87,9 +89,9 @@ UndoFileGet_1:
 						
 					Else
 						' After a text block, a line that is not a number goes back to the text,
-						' and the blank line before it stays inside the text.
+						' and the blank lines before it stay inside the text.
 						mc_start = 1
-						m = m & vbCrLf
+						m = oneZukei.strStrings & vbCrLf & vbCrLf
 						GoTo UndoFileGet_1
 					End If
 				End If

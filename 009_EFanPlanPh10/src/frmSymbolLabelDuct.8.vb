@@ -17,16 +17,9 @@ Partial Friend Class frmSymbolLabelDuct
         Dim intHoodStyle As Short
         Dim blnAirVol As Boolean
 
-        If mintNotchKigouSw <> 1 Then
-            If MsgBox("記号を再度設定しなおします。" & vbCrLf & "よろしいですか？", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, "シンボルラベル作成") = MsgBoxResult.No Then
-                Exit Sub
-            End If
-        End If
+        If Not frmSymbolLabel.KigouClear(mintNotchKigouSw, flexKikiList) Then Exit Sub
 
         With flexKikiList
-            For intKCount = 1 To .Rows.Count - 1
-                .SetData(intKCount, 8, "")
-            Next intKCount
             intsDanWidth = 1
             For intKCount = 1 To .Rows.Count - 1
                 strSyu = CStr(.Item(intKCount, 23))

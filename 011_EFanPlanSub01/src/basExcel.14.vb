@@ -88,7 +88,7 @@ Partial Module basExcel
         intGriCnt = 0
 
         'Grille数が０だったら
-        intGriCnt = CIntSafty(flexSelect(intRow, SelectTextMatrixIndex.gcintSelectIdx_AreaNo)) 'フラグ取得
+        intGriCnt = CIntSafty(flexSelect(intRow, 43)) 'フラグ取得
         ' A count of 0 is shown as 1, so the label reads 共用１ and never 共用０. StrConv with Wide
         ' writes the digit full-width.
         If intGriCnt = 0 Then

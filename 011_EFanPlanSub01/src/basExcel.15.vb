@@ -163,8 +163,8 @@ Partial Module basExcel
 
                 '機器表スプレッドにてすり抜け項目に設定されていないか
 
-                If mintAreaNo = CIntSafty(frmMain.flexSelect(w_inc, SelectTextMatrixIndex.gcintSelectIdx_AreaNo)) Or _
-                    (mintAreaNo = 1 And CIntSafty(frmMain.flexSelect(w_inc, SelectTextMatrixIndex.gcintSelectIdx_AreaNo)) = 0) Then
+                If mintAreaNo = CIntSafty(frmMain.flexSelect(w_inc, 43)) Or _
+                    (mintAreaNo = 1 And CIntSafty(frmMain.flexSelect(w_inc, 43)) = 0) Then
 
                     '個別かのチェック
                     w_flag = 0

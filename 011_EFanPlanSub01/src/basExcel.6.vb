@@ -143,7 +143,7 @@ Partial Module basExcel
 
                     KikiFlg_N = GetKikiFlg_N(strHinban)
 
-                    shtAreaNo = CIntSafty(flexSelect.Item(SelRow, SelectTextMatrixIndex.gcintSelectIdx_AreaNo))
+                    shtAreaNo = CIntSafty(flexSelect.Item(SelRow, 43))
 
                     ' An area number of 0 is printed as area 1. The label adds the full-width
                     ' digit, e.g. 2 gives "共用２". A "個別" row overrides it.

@@ -2,14 +2,15 @@ Partial Module basDuctSheet_09
 
     Public intLEnd As Short
     'ট
-    Public intT50(6) As Short
-    Public intT100(6) As Short
-    Public intT125(6) As Short
-    Public intT150(6) As Short
-    Public intT75(6) As Short
-    Public intT200(6) As Short
-    Public intT250(6) As Short
-    Public intT300(6) As Short
+    ' Joint counts per group: 0-6 for SetTugite_09, 0-9 for 013's SetTugite that frmDuctMitu.cmdCopy_Click runs
+    Public intT50(9) As Short
+    Public intT100(9) As Short
+    Public intT125(9) As Short
+    Public intT150(9) As Short
+    Public intT75(9) As Short
+    Public intT200(9) As Short
+    Public intT250(9) As Short
+    Public intT300(9) As Short
     Public tblCon_S(7) As Short
     Public tblCon_N(7) As Short
     Public tblCon_N2(7) As Short

@@ -43,6 +43,7 @@ Partial Friend Class frmMain
 
         ' ***** 経路別ダクトデータ → Excel *****
         flexConn.Rows.Count = 1 : flexConn.Cols.Count = 10 : flexConn.Rows.Fixed = 1 : flexConn.Cols.Fixed = 0
+        flexDuctSN.Cols.Count = 16   '経路別ダクト (DuctSNIndex 0～15)
         Call DuctDataCreate()
         Call GetExcelVer()
         If mintMode = 1 Or mintMode = 3 Then Me.Show()
@@ -73,17 +74,19 @@ Partial Friend Class frmMain
         SelectNoti = CShort(Mid(sender.Name, Len("cmdNoti_") + 1)) + 1
     End Sub
 
-    'RA系統詳細 : 排気側に切り替える
+    'RA系統詳細 : 排気側に切り替え、系統のダクトシートを組む
     Public Sub cmdRA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRA.Click
         SelectRASA = 0
         cmdRA.BackColor = System.Drawing.Color.Gold
         cmdSA.BackColor = System.Windows.Forms.Control.DefaultBackColor
+        Call SetDuctSheet(CIntSafty(flexSystem2.Item(flexSystem2.Row, HontaiIndex.BuzaiID)), flexSystem2.Item(flexSystem2.Row, 1))
     End Sub
 
-    'SA系統詳細 : 給気側に切り替える
+    'SA系統詳細 : 給気側に切り替え、系統のダクトシートを組む
     Public Sub cmdSA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSA.Click
         SelectRASA = 1
         cmdSA.BackColor = System.Drawing.Color.Gold
         cmdRA.BackColor = System.Windows.Forms.Control.DefaultBackColor
+        Call SetDuctSheet(CIntSafty(flexSystem2.Item(flexSystem2.Row, HontaiIndex.BuzaiID)), flexSystem2.Item(flexSystem2.Row, 1))
     End Sub
 End Class

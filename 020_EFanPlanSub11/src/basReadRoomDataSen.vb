@@ -83,6 +83,7 @@ Module basReadRoomDataSen
             & Chr(9) & gdbRD("RoomArea").ToString & Chr(9) & gdbRD("RoomHeight").ToString & Chr(9) & Format(gdbRD("RoomCapacity"), "0.00") & Chr(9) & gdbRD("RoomID").ToString & Chr(9) & gdbRD("Ventilation").ToString & Chr(9) & gdbRD("ColorCode").ToString & Chr(9) & gdbRD("MatArea").ToString, frmMain.flexSelect.Rows.Count - 1)
 
             frmMain.flexSelect.Item(frmMain.flexSelect.Rows.Count - 2, 34) = gdbRD("ZumenID").ToString
+            frmMain.flexSelect.Item(frmMain.flexSelect.Rows.Count - 2, 43) = gdbRD("AreaNo").ToString
 
             txt = ""
             ' ApplyKbn picks the label in column 0, and CalcEffect runs the fit check only for
@@ -183,7 +184,7 @@ Module basReadRoomDataSen
 
                 Do While gdbRD.Read = True
                     ' From the second fan of a room on, a new row is inserted below and columns
-                    ' 0–15 are copied from the row above. Area, height, volume, rate and need are
+                    ' 0–15 and the area number (43) are copied from the row above. Area, height, volume, rate and need are
                     ' then zeroed, so the area sums in CalcEffect count each room once. The need
                     ' and fit check are also carried only by the room's first row.
                     If i0 > 0 Then
@@ -191,6 +192,7 @@ Module basReadRoomDataSen
                         For intCol = 0 To 15
                             flexSelect.SetData(intRow, intCol, flexSelect.GetData(intRow - 1, intCol))
                         Next
+                        flexSelect.SetData(intRow, 43, flexSelect.GetData(intRow - 1, 43))
                         '室名の表示を消す
                         flexSelect.Item(intRow, 0) = flexSelect.Item(intRow - 1, 0)
                         flexSelect.SetData(intRow, 39, i0)

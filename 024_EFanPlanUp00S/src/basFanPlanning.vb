@@ -113,7 +113,7 @@ Module basFanPlanning
 		gcintSelectIdx_CRName = 46
 		gcintSelectIdx_LVMainPN = 47
 		gcintSelectIdx_KikiFlg_N = 48
-		gcintSelectIdx_AreaNo = 49 ' the area (共用n) column read by 006/010's judgement: the next free column
+		gcintSelectIdx_AreaNo = 46 ' the area (共用n) column that 010's room reader fills and its judgement (CalcEffect) reads
 	End Enum
 	
 	'*³ÀÝÃÞ¸IÀÊžÈÄ¹ÝÃÞ¸

@@ -349,6 +349,9 @@ INSERT INTO tblDuct_Method VALUES (4, 1, 'PES標準', 'X2', 'スパイラルダ�
 INSERT INTO tblHinAuto (GroupNo, ButtonNo, RecNo, KikiName, Bikou, PaQty, AirIn_Out, AirSend, AirInNo, AirInQty, AirPaNo, FuriAreaNo, FuriAreaQ, FuriPaNo, MainPN, SubPN, AirInPN, mesc)
   VALUES (1, 22, 1, '居室排気', '', 1, 0, 0, 0, 0, 0, 0, 0, 0, 'VF-100A', '', '', 0);
 INSERT INTO tblHinDisplayList_ND (Node, GroupNo, KikiFlg_N, RecNo, NodeName, HoodCtrl, SW_ONOFF, MainPN, mesc) VALUES (1, 1, 10201, 1, '天井換気扇', 0, 1, 'VF-100A', 0);
+-- 006: the types of 006's duct-button units (MstHinE: Q-hi 30001, natural-supply ceiling inlet 120201, duct fan 10301, central fan 80001).
+INSERT INTO tblHinDisplayList_ND (Node, GroupNo, KikiFlg_N, RecNo, NodeName, HoodCtrl, SW_ONOFF, MainPN, mesc) VALUES
+  (1, 1, 30001, 2, 'Ｑ－ｈｉ', 0, 0, 'FY-QH01', 0), (1, 1, 120201, 3, '自然給気口(天井)', 0, 0, 'FY-GK01', 0), (1, 1, 10301, 4, 'ダクト用換気扇', 0, 0, 'FV-S301', 0), (1, 1, 80001, 5, 'セントラルファン', 0, 0, 'FY-CF01', 0);
 -- 007: the duct kinds group 1 may use (設定ダクト種類).
 INSERT INTO tblHinDuctList (GroupNo, Code2, mesc_ND, mesc) VALUES (1, 'A0', 0, 0);
 INSERT INTO tblHinDuctList (GroupNo, Code2, mesc_ND, mesc) VALUES (1, 'W0', 0, 0);

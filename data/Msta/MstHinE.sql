@@ -386,12 +386,12 @@ CREATE TABLE tbl_Dev53T (
 );
 
 CREATE TABLE tbl_duct (
-  Syu INTEGER DEFAULT 0,
-  zeta3 INTEGER DEFAULT 0,
+  Syu TEXT(255),
+  zeta3 REAL DEFAULT 0,
   duct REAL DEFAULT 0,
-  lambda INTEGER DEFAULT 0,
-  zeta1 INTEGER DEFAULT 0,
-  zeta2 INTEGER DEFAULT 0,
+  lambda REAL DEFAULT 0,
+  zeta1 REAL DEFAULT 0,
+  zeta2 REAL DEFAULT 0,
   PriceCheck INTEGER DEFAULT 0
 );
 
@@ -403,16 +403,70 @@ CREATE TABLE tbl_Elbow (
   duct REAL DEFAULT 0
 );
 
+-- Fields in the order the P-Q readers take them by position (GetPqPointSpline: 2/3 filters, 5 notch, 7 read as a
+-- number, 8 Q or P, 9 point count, 10-59 the points d1..d50 (018 reads them by name), 60 the damper minimum).
 CREATE TABLE tbl_fan_pq (
   PN TEXT(255),
   SAEA TEXT(255),
+  Filter1 TEXT(255) DEFAULT '',
+  Filter2 TEXT(255) DEFAULT '',
   Hz INTEGER DEFAULT 0,
   notch INTEGER DEFAULT 0,
   grille INTEGER DEFAULT 0,
-  Filter2 TEXT(255),
-  Filter1 TEXT(255),
+  notch2 INTEGER DEFAULT 0,
   QPa TEXT(255),
-  data INTEGER DEFAULT 0
+  data INTEGER DEFAULT 0,
+  d1 REAL DEFAULT 0,
+  d2 REAL DEFAULT 0,
+  d3 REAL DEFAULT 0,
+  d4 REAL DEFAULT 0,
+  d5 REAL DEFAULT 0,
+  d6 REAL DEFAULT 0,
+  d7 REAL DEFAULT 0,
+  d8 REAL DEFAULT 0,
+  d9 REAL DEFAULT 0,
+  d10 REAL DEFAULT 0,
+  d11 REAL DEFAULT 0,
+  d12 REAL DEFAULT 0,
+  d13 REAL DEFAULT 0,
+  d14 REAL DEFAULT 0,
+  d15 REAL DEFAULT 0,
+  d16 REAL DEFAULT 0,
+  d17 REAL DEFAULT 0,
+  d18 REAL DEFAULT 0,
+  d19 REAL DEFAULT 0,
+  d20 REAL DEFAULT 0,
+  d21 REAL DEFAULT 0,
+  d22 REAL DEFAULT 0,
+  d23 REAL DEFAULT 0,
+  d24 REAL DEFAULT 0,
+  d25 REAL DEFAULT 0,
+  d26 REAL DEFAULT 0,
+  d27 REAL DEFAULT 0,
+  d28 REAL DEFAULT 0,
+  d29 REAL DEFAULT 0,
+  d30 REAL DEFAULT 0,
+  d31 REAL DEFAULT 0,
+  d32 REAL DEFAULT 0,
+  d33 REAL DEFAULT 0,
+  d34 REAL DEFAULT 0,
+  d35 REAL DEFAULT 0,
+  d36 REAL DEFAULT 0,
+  d37 REAL DEFAULT 0,
+  d38 REAL DEFAULT 0,
+  d39 REAL DEFAULT 0,
+  d40 REAL DEFAULT 0,
+  d41 REAL DEFAULT 0,
+  d42 REAL DEFAULT 0,
+  d43 REAL DEFAULT 0,
+  d44 REAL DEFAULT 0,
+  d45 REAL DEFAULT 0,
+  d46 REAL DEFAULT 0,
+  d47 REAL DEFAULT 0,
+  d48 REAL DEFAULT 0,
+  d49 REAL DEFAULT 0,
+  d50 REAL DEFAULT 0,
+  DC_MIN REAL DEFAULT 0
 );
 
 CREATE TABLE tbl_fan_pq_M (
@@ -751,6 +805,8 @@ CREATE TABLE tblKizyun (
   Dsize REAL DEFAULT 0,
   BaseFu INTEGER DEFAULT 0
 );
+-- The design flow (m3/h) per duct size (m) that the duct sheet takes as a duct's base flow (SetBaseQ).
+INSERT INTO tblKizyun (Dsize, BaseFu) VALUES (0.05, 30), (0.075, 60), (0.1, 100), (0.125, 150), (0.15, 220), (0.2, 400), (0.25, 600), (0.3, 900);
 
 CREATE TABLE tblProtectPASS (
   SheetProtectPASS TEXT(255)
@@ -798,8 +854,31 @@ INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (3, 'DuctColorMo
 -- 007: the most units a shared area takes before leaving the judgement asks (supply / exhaust side).
 INSERT INTO MstHinS20 (MAX_a_SA, MAX_a_RA) VALUES (10, 10);
 -- 007: a ceiling fan for constant ventilation (Flg_Jouji 1: the ones 描画 offers for symbol D), one RA port of 100φ.
-INSERT INTO tbl_Hontai (MainPN, KikiFlg_N, grille, notch, SizeW, SizeD, Hinmei1, Hinmei2, EffectK50, EffectK60, Flg_Jouji, RA_Max, RA1_SizeP, DispQ_Jouji50, DispQ_Jouji60)
-  VALUES ('VF-100J', 10201, 1, 2, 250, 250, '天井換気扇', '100φ 常時換気', 1, 1, 1, 1, 100, 90, 100);
+INSERT INTO tbl_Hontai (MainPN, KikiFlg_N, grille, notch, notchtype, SizeW, SizeD, Hinmei1, Hinmei2, EffectK50, EffectK60, Flg_Jouji, RA_Max, RA1_SizeP, DispQ_Jouji50, DispQ_Jouji60)
+  VALUES ('VF-100J', 10201, 1, 2, '1', 250, 250, '天井換気扇', '100φ 常時換気', 1, 1, 1, 1, 100, 90, 100);
+-- 007: the ceiling fan's part row; MainPN_D names its P-Q curves in tbl_fan_pq (GetMainPN_D).
+INSERT INTO MstHin0New (Hinban, Hinban_P, MainPN, MainPN_D, Hinmei, Hinmei_L, Tanka1, TDate1, KikiFlg_N, ReleaseDate)
+  VALUES ('VF-100J', 'VF-100J', 'VF-100J', 'VF-100J', '天井換気扇 100φ', '天井換気扇 100φ 常時換気', 20000, '2024/04/01', 10201, '2024/04/01');
+-- 007: λ and the bend's ζ (zeta3) of the planning screen's duct kinds (GetDuctMas: A0/A1 are read at duct=900, others at their size in mm).
+INSERT INTO tbl_duct (Syu, duct, lambda, zeta1, zeta2, zeta3) VALUES ('A0', 900, 0.02, 999, 999, 0.3), ('W0', 100, 0.03, 999, 999, 0.5);
+-- 007: the exhaust P-Q curves (5 points, Q m3/h and P Pa) of the seeded ceiling fans, both notches (強/弱), 50 and 60 Hz, one grille.
+INSERT INTO tbl_fan_pq (PN,SAEA,Hz,notch,grille,QPa,data,d1,d2,d3,d4,d5) VALUES
+  ('VF-100J','EA',50,1,1,'Q',5,0,40,80,110,130),
+  ('VF-100J','EA',50,1,1,'P',5,130,110,75,35,0),
+  ('VF-100J','EA',50,2,1,'Q',5,0,30,60,85,100),
+  ('VF-100J','EA',50,2,1,'P',5,90,75,50,25,0),
+  ('VF-100J','EA',60,1,1,'Q',5,0,40,80,110,130),
+  ('VF-100J','EA',60,1,1,'P',5,130,110,75,35,0),
+  ('VF-100J','EA',60,2,1,'Q',5,0,30,60,85,100),
+  ('VF-100J','EA',60,2,1,'P',5,90,75,50,25,0),
+  ('VF-100A','EA',50,1,1,'Q',5,0,40,80,110,130),
+  ('VF-100A','EA',50,1,1,'P',5,130,110,75,35,0),
+  ('VF-100A','EA',50,2,1,'Q',5,0,30,60,85,100),
+  ('VF-100A','EA',50,2,1,'P',5,90,75,50,25,0),
+  ('VF-100A','EA',60,1,1,'Q',5,0,40,80,110,130),
+  ('VF-100A','EA',60,1,1,'P',5,130,110,75,35,0),
+  ('VF-100A','EA',60,2,1,'Q',5,0,30,60,85,100),
+  ('VF-100A','EA',60,2,1,'P',5,90,75,50,25,0);
 -- 015: the local-ventilation kinds (tblKanki.CalcCode), the hood shapes (Name) and their factor N (KankiHood_D, V = N·K·Q).
 INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (1, 'KankiMethod_S', 0, 'C03', '火を使用する部屋');
 INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (2, 'KankiMethod_S', 0, 'C04', '駐車場');
@@ -841,3 +920,26 @@ CREATE TABLE tbl_NotchJoji (
   Joji_3 TEXT(50)
 );
 INSERT INTO tbl_NotchJoji (PN, Joji_1, Joji_2, Joji_3) VALUES ('VF-100A', '強', '弱', '0');
+-- 006: units whose 品番情報 shows the duct buttons: a Q-hi unit (KikiFlg_N 30001, kind 23: 部材選定), a natural-supply
+-- ceiling inlet (120201, kind 4: ダクト種類変更), a duct fan of shape S3 (10301: ダクト延長設定) and a central fan (80001, kind 8: ダクト計算 on its P-Q curve);
+-- the Q-hi fittings (elbow FY-ETH04, extension pipe FY-PW041) that 保存 puts in tblBuzai.
+INSERT INTO tblKikiFlg (KikiFlg_N, ShapeNo, DuctCode, TypeFlg) VALUES (30001, 'Q1', '', 23), (120201, 'T4', '', 4), (10301, 'S3', '', 1), (80001, 'K1', '', 8);
+INSERT INTO MstHin0New (Hinban, Hinban_P, MainPN, Hinmei, Hinmei_L, Tanka1, TDate1, Tanka2, TDate2, Tanka3, TDate3, KikiFlg_N, ReleaseDate) VALUES
+  ('FY-QH01', 'FY-QH01', 'FY-QH01', 'Ｑ－ｈｉ本体', 'Ｑ－ｈｉ本体 100φ', 60000, '2024/04/01', 0, NULL, 0, NULL, 30001, '2024/04/01'),
+  ('FY-GK01', 'FY-GK01', 'FY-GK01', '自然給気口(天井)', '自然給気口(天井) 100φ', 3000, '2024/04/01', 0, NULL, 0, NULL, 120201, '2024/04/01'),
+  ('FV-S301', 'FV-S301', 'FV-S301', 'ダクト用換気扇', 'ダクト用換気扇 100φ', 20000, '2024/04/01', 0, NULL, 0, NULL, 10301, '2024/04/01'),
+  ('FY-ETH04', 'FY-ETH04', 'FY-ETH04', 'エルボ(横)', 'エルボ(横) 100φ', 800, '2024/04/01', 0, NULL, 0, NULL, 0, '2024/04/01'),
+  ('FY-PW041', 'FY-PW041', 'FY-PW041', '延長パイプ', '延長パイプ 100φ 1m', 1200, '2024/04/01', 0, NULL, 0, NULL, 0, '2024/04/01');
+INSERT INTO MstHinS0New (MainPN, KikiFlg_N, Kokei, HDType, CRType, LVType, CRName, LVMainPN, HDNum, SWType, SWNum, SWHinban, SWCHinban, Flg_Jouji, grille, T1, T2, T3, PName1) VALUES
+  ('FY-QH01', 30001, 100, '', '', '', '', '', 0, '', 0, '', '', 1, 0, 1, 1, 1, 'Ｑ－ｈｉ本体'),
+  ('FY-GK01', 120201, 100, '', '', '', '', '', 0, '', 0, '', '', 1, 0, 1, 1, 1, '自然給気口(天井)'),
+  ('FV-S301', 10301, 100, '', '', '', '', '', 0, '', 0, '', '', 1, 0, 1, 1, 1, 'ダクト用換気扇'),
+  ('FY-CF01', 80001, 100, '', '', '', '', '', 0, '', 0, '', '', 1, 0, 1, 1, 1, 'セントラルファン');
+INSERT INTO tbl_Hontai (MainPN, KikiFlg_N, grille, notch, notchtype, SizeW, SizeD, Hinmei1, Hinmei2, EffectK50, EffectK60)
+  VALUES ('FY-CF01', 80001, 0, 2, '1', 300, 300, 'セントラルファン', '100φ', 1, 1);
+-- (MainPN_D names its P-Q curves, as GetMainPN_D reads it: exhaust, one duct (grille 0), notches 強/弱, 50 Hz)
+INSERT INTO MstHin0New (Hinban, Hinban_P, MainPN, MainPN_D, Hinmei, Hinmei_L, Tanka1, TDate1, KikiFlg_N, ReleaseDate)
+  VALUES ('FY-CF01', 'FY-CF01', 'FY-CF01', 'FY-CF01', 'セントラルファン', 'セントラルファン 100φ', 50000, '2024/04/01', 80001, '2024/04/01');
+INSERT INTO tbl_fan_pq (PN,SAEA,Hz,notch,grille,QPa,data,d1,d2,d3,d4,d5) VALUES
+  ('FY-CF01','EA',50,1,0,'Q',5,0,40,80,110,130), ('FY-CF01','EA',50,1,0,'P',5,130,110,75,35,0),
+  ('FY-CF01','EA',50,2,0,'Q',5,0,30,60,85,100), ('FY-CF01','EA',50,2,0,'P',5,90,75,50,25,0);
