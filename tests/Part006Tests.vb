@@ -606,4 +606,204 @@ Public Class Part006Tests
         Assert.Equal("True,風量取得|125.50|::FY-CF01;FY-CF01", strShown)
         Assert.Equal("1|FY-CF01|8|W0|2", Sqlite(Path.Combine(strRoot, "Work", mcstrKanriNo, "EFanPlan.mdb"), "select RoomID||'|'||Hinban||'|'||cast(KikiFlg as integer)||'|'||DuctCode||'|'||cast(Dlen as integer) from tblDuctPipe"))
     End Sub
+
+    ''' <summary>
+    ''' 006-16: 品番情報 on Living's saved natural-supply ceiling inlet FY-GK01 shows ダクト種類変更; フレキダクト and OK keep the
+    ''' duct type in tblDuctPipe (KikiFlg 9, as the duct extension keeps its duct), which 適用 and 保存 leave standing.
+    ''' </summary>
+    <Fact>
+    Public Sub DuctType_IsKeptInTheDuctPipe()
+        Dim strRoot As String = MakeRunFolder()
+        Dim strShown As String = OnHinban(strRoot, Function(h)
+                                                       Dim blnShown As Boolean = h.cmdDuctSyu.Visible
+                                                       Dim tmr As New Timer With {.Interval = 300}
+                                                       AddHandler tmr.Tick, Sub()
+                                                                                Dim d As Ph04.frmDuctSyu = Application.OpenForms.OfType(Of Ph04.frmDuctSyu)().FirstOrDefault()
+                                                                                If d Is Nothing OrElse Not d.Visible Then Exit Sub
+                                                                                tmr.Stop()
+                                                                                d.cboSyu.SelectedIndex = d.cboSyu.Items.IndexOf("フレキダクト")
+                                                                                d.OK_Button.PerformClick()
+                                                                            End Sub
+                                                       tmr.Start()
+                                                       h.cmdDuctSyu.PerformClick()
+                                                       tmr.Stop()
+                                                       Return CStr(blnShown)
+                                                   End Function, "INSERT INTO tblHinban (ZumenID, RoomID, RoomIDSub, KikiType, Hinban, Daisu) VALUES (1, 1, 0, 0, 'FY-GK01', 1), (1, 2, 0, 0, 'VF-100A', 1);", False, True)
+        Assert.Equal("True::FY-GK01;FY-GK01", strShown)
+        Assert.Equal("1|0|FY-GK01|9|W0|フレキダクト", Sqlite(Path.Combine(strRoot, "Work", mcstrKanriNo, "EFanPlan.mdb"), "select RoomID||'|'||KikiType||'|'||Hinban||'|'||cast(KikiFlg as integer)||'|'||DuctCode||'|'||Syu from tblDuctPipe"))
+    End Sub
+
+    ''' <summary>
+    ''' 006-7: Living's saved fan KF-100H (exhaust side) has the hood FY-HD100; 機器情報設定 with the exhaust hood's 材質
+    ''' ｽﾃﾝﾚｽ and 屋外ﾌｰﾄﾞのみ変更: 給気側 only leaves the hood, 排気側 makes it FY-HD100S, the fans kept (no re-selection);
+    ''' 保存 writes the hood to tblBuzai.
+    ''' </summary>
+    <Fact>
+    Public Sub HoodOnly_ChangesTheChosenSidesHoods()
+        Dim strRoot As String = MakeRunFolder()
+        Dim strDb As String = MakeProject(strRoot)
+        Sqlite(strDb, "INSERT INTO tblHinban (ZumenID, RoomID, RoomIDSub, KikiType, Hinban, Daisu) VALUES (1, 1, 0, 0, 'KF-100H', 1), (1, 2, 0, 0, 'VF-100A', 1); INSERT INTO tblBuzai VALUES (1, 1, 'FY-HD100', '屋外フード', 1, 2500, 0, 0, 0);")
+        Dim strShown As String = ""
+        OnUi(Sub()
+                 Dim f As Ph04.frmMain = ShowPage(strRoot)
+                 Try
+                     For Each blnExhaust As Boolean In {False, True}
+                         Answer(Function(w)
+                                    Dim d As Ph04.diaKiki = TryCast(w, Ph04.diaKiki)
+                                    If d Is Nothing OrElse CStr(d.Tag) = "Initialize" Then Return False
+                                    d.cboZai_EA_0.SelectedIndex = 1
+                                    Dim tmr As New Timer With {.Interval = 300}
+                                    AddHandler tmr.Tick, Sub()
+                                                             Dim h As Ph04.diaHoodChg = Application.OpenForms.OfType(Of Ph04.diaHoodChg)().FirstOrDefault()
+                                                             If h Is Nothing OrElse Not h.Visible Then Exit Sub
+                                                             tmr.Stop()
+                                                             If blnExhaust Then h.optHoodChg_2.Checked = True Else h.optHoodChg_1.Checked = True
+                                                             h.OK_Button.PerformClick()
+                                                         End Sub
+                                    tmr.Start()
+                                    d.cmdHoodRev.PerformClick()
+                                    tmr.Stop()
+                                    Return True
+                                End Function, Sub() f.cmdKikiInit.PerformClick())
+                         strShown &= CStr(f.flexSelect(3, 26)) & ","
+                     Next
+                     strShown &= Parts(f)
+                     Answer(Press("OK", "はい", "Yes"), Sub() f.cmdSave.PerformClick())
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Equal("FY-HD100,FY-HD100S,Living:KF-100H|Bed:VF-100A", strShown)
+        Assert.Equal("FY-HD100S|屋外フード ステンレス|4800", Sqlite(strDb, "select HinbanB||'|'||HinName||'|'||Tanka from tblBuzai where RoomID = 1 and Syu = 1"))
+    End Sub
+
+    ''' <summary>
+    ''' 006-12: 本体品番変更 on Living's VF-100A lists the 天井換気扇 parts KF-100H, ended in 2020 (終了品; the test's master
+    ''' row), and VF-100A; 生産終了品を除外する hides KF-100H and keeps the choice for the next list (L_W.SelectSeisan_K 1).
+    ''' </summary>
+    <Fact>
+    Public Sub EndedParts_AreHiddenWhenTicked()
+        Dim strRoot As String = MakeRunFolder()
+        Sqlite(Path.Combine(strRoot, "Msta", "MstHinE.mdb"), "UPDATE MstHin0New SET ProduceEnd = '2020/01/01', flg_stock = 1 WHERE Hinban = 'KF-100H';")
+        Ph04.basFanPlanning.gcnMstDatabase.Close()
+        Dim strShown As String = OnHinban(strRoot, Function(h)
+                                                       h.cmdHontai_0.PerformClick()
+                                                       GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(h.chkSeisanFlg, New Object() {EventArgs.Empty})
+                                                       Dim strRows As String = ""
+                                                       For r As Integer = 1 To h.flexKiki.Rows.Count - 1
+                                                           strRows &= CStr(h.flexKiki(r, 2)) & "," & CStr(h.flexKiki(r, 0)).StartsWith("終了品(2020") & "," & (h.flexKiki.Rows(r).HeightDisplay > 0) & "|"
+                                                       Next
+                                                       h.cmdSelect_1.PerformClick()   ' 戻る: the list closed, the part kept
+                                                       Return strRows & Ph04.basFanPlanning.L_W.SelectSeisan_K
+                                                   End Function, "", False)
+        Ph04.basFanPlanning.L_W.SelectSeisan_K = 0
+        Assert.Equal("KF-100H,True,False|VF-100A,False,True|1", strShown.Split(":"c)(0))
+    End Sub
+
+    ''' <summary>
+    ''' 006-20: 一括変更 from VF-100A to VF-100J (frmAllRev, then OK in 変更品番の確認, which lists both rooms and tells that
+    ''' no hood fits the conditions) rewrites the part of both rooms; 保存 writes them.
+    ''' </summary>
+    <Fact>
+    Public Sub BulkChange_ReplacesThePartInEveryRoom()
+        Dim strRoot As String = MakeRunFolder()
+        Dim strDb As String = MakeProject(strRoot)
+        Sqlite(strDb, "INSERT INTO tblHinban (ZumenID, RoomID, RoomIDSub, KikiType, Hinban, Daisu) VALUES (1, 1, 0, 0, 'VF-100A', 1), (1, 2, 0, 0, 'VF-100A', 1);")
+        Dim strSeen As String = ""
+        Dim strShown As String = ""
+        OnUi(Sub()
+                 Dim f As Ph04.frmMain = ShowPage(strRoot)
+                 Try
+                     Answer(Function(w)
+                                Dim a As Ph04.frmAllRev = TryCast(w, Ph04.frmAllRev)
+                                If a Is Nothing Then Return False
+                                a.cboNewHinban.SelectedIndex = a.cboNewHinban.FindString("VF-100J")
+                                Dim tmr As New Timer With {.Interval = 300}
+                                AddHandler tmr.Tick, Sub()
+                                                         For Each m As Form In Application.OpenForms.Cast(Of Form)().Reverse().ToList()
+                                                             If m Is a OrElse m Is f OrElse Not m.Visible OrElse Not m.Modal Then Continue For
+                                                             Dim b As Button = FindButton(m, "OK")
+                                                             If b Is Nothing OrElse Not b.Enabled Then Continue For
+                                                             strSeen &= m.Text & "|"
+                                                             b.PerformClick()
+                                                             Exit For
+                                                         Next
+                                                     End Sub
+                                tmr.Start()
+                                a.OK_Button.PerformClick()
+                                tmr.Stop()
+                                Return True
+                            End Function, Sub() f.cmdUnitSet.PerformClick())
+                     strShown = Parts(f)
+                     Answer(Press("OK", "はい", "Yes"), Sub() f.cmdSave.PerformClick())
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Equal("フード品番変更|変更品番の確認|", strSeen)
+        Assert.Equal("Living:VF-100J|Bed:VF-100J", strShown)
+        Assert.Equal("VF-100J|VF-100J", Sqlite(strDb, "select group_concat(Hinban,'|') from tblHinban"))
+    End Sub
+
+    ''' <summary>
+    ''' 006-26: Living's area typed as 20 in the grid gives its volume 50 (× 2.5 m) and needed air 25 (× 0.5 times/h);
+    ''' its room name is not editable (BeforeEdit opens no editor).
+    ''' </summary>
+    <Fact>
+    Public Sub RoomFigures_EditRecalculatesTheRow()
+        Dim strRoot As String = MakeRunFolder()
+        MakeProject(strRoot)
+        Dim strShown As String = ""
+        OnUi(Sub()
+                 Dim f As Ph04.frmMain = ShowPage(strRoot)
+                 Try
+                     f.flexSelect.Row = 3 : f.flexSelect.Col = 2
+                     f.flexSelect.StartEditing()
+                     strShown = (f.flexSelect.Editor Is Nothing) & ";"
+                     f.flexSelect.Col = 7
+                     f.flexSelect.StartEditing()
+                     f.flexSelect.Editor.Text = "20"
+                     f.flexSelect.Col = 8   ' leaving the cell ends the edit
+                     strShown &= CStr(f.flexSelect(3, 9)) & "," & CStr(f.flexSelect(3, 14))
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Equal("True;50,25", strShown)
+    End Sub
+
+    ''' <summary>
+    ''' 006-32 (with 006-3): on a project whose drawing is already edited (tblPhase.mcintPhaseEdit1 1), プラン変更 to plan 21
+    ''' asks in diaSymbolKill which symbols to keep; its default (keep comments, non-ventilated areas, arrows) keeps the
+    ''' label and the background, deletes the fan symbol and the chosen parts.
+    ''' </summary>
+    <Fact>
+    Public Sub PlanChange_KeepsTheChosenSymbolKinds()
+        Dim strRoot As String = MakeRunFolder()
+        Dim strDb As String = MakeProject(strRoot)
+        Sqlite(strDb, "INSERT INTO tblPhase (mcintPhaseSelect, mcintPhaseEdit1) VALUES (1, 1);" &
+               " INSERT INTO tblHinban (ZumenID, RoomID, RoomIDSub, KikiType, Hinban, Daisu) VALUES (1, 1, 0, 0, 'VF-100A', 1), (1, 2, 0, 0, 'VF-100A', 1);" &
+               " INSERT INTO tblZukei (ZumenID, ZukeiType, Strings, RoomID, Hinban) VALUES (1, 'zktBackground', 'plan.jpg', 0, ''), (1, 'zktLabel', 'Living', 1, ''), (1, 'zktSymbolD', '', 1, 'VF-100A');")
+        OnUi(Sub()
+                 Dim f As Ph04.frmMain = ShowPage(strRoot)
+                 Try
+                     Answer(Function(w)
+                                If CStr(w.Tag) = "Initialize" Then Return False
+                                Dim p As Ph04.frmPlanSet = TryCast(w, Ph04.frmPlanSet)
+                                If p IsNot Nothing Then
+                                    p.cmdPlan_21.PerformClick()
+                                    p.OK_Button.PerformClick()
+                                Else
+                                    Dim b As Button = FindButton(w, "OK", "はい(Y)", "はい", "Yes")
+                                    If b IsNot Nothing Then b.PerformClick()
+                                End If
+                                Return False
+                            End Function, Sub() f.cmdPlan.PerformClick())
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Equal("zktBackground|zktLabel", Sqlite(strDb, "select group_concat(ZukeiType,'|') from (select ZukeiType from tblZukei order by ZukeiType)"))
+        Assert.Equal("0", Sqlite(strDb, "select count(*) from tblHinban"))
+    End Sub
 End Class

@@ -4,81 +4,35 @@ Imports Xunit
 ''' <summary>007 EFanPlanPh06's planning dialogs, opened from the planning screen as the user opens them (007 started as LinkExe starts it).</summary>
 Public Class Part007DialogTests
 
-    Private Const mcstrKanriNo As String = "K0007"
-
     ''' <summary>
-    ''' A run folder with project K0007 handed over with PhaseNo 9 (as Part007Tests makes it: one drawing, the rooms Living
+    ''' A run folder with project K0007 handed over with PhaseNo 9 (Part007Tests.MakeProject: one drawing, the rooms Living
     ''' and Bed of 共用1), the product pictures the Q-hi dialog shows, and the part VF-100J of the kind given (KikiFlg_N).
     ''' </summary>
     Private Shared Function MakeProject(ByVal lngKikiFlg_N As Integer) As String
-        Dim strRoot As String = MakeRunFolderWithExes()
-        File.Copy(Path.Combine(strRoot, "Msta", "KaisyaDB.mdb"), Path.Combine(strRoot, "User", "KaisyaDB.mdb"), True)
-        File.Copy(Path.Combine(strRoot, "Msta", "RunCostDB.mdb"), Path.Combine(strRoot, "User", "RunCostDB.mdb"), True)
-        HandOver(strRoot, mcstrKanriNo, "JobNo=1", "PhaseNo=9", "Kenmei=プラン邸", "PlanNo=1", "PlanGroupNo=1", "ZumenID=1", "ZumenCnt=1", "Hz=50")
-        Using b As New Drawing.Bitmap(800, 560, Drawing.Imaging.PixelFormat.Format24bppRgb)
-            Using g As Drawing.Graphics = Drawing.Graphics.FromImage(b)
-                g.Clear(Drawing.Color.White)
-                g.DrawRectangle(Drawing.Pens.Black, 50, 50, 700, 460)
-            End Using
-            b.Save(Path.Combine(strRoot, "Work", mcstrKanriNo, "plan1.bmp"), Drawing.Imaging.ImageFormat.Bmp)
+        Dim strRoot As String = Part007Tests.MakeProject()
+        Using b As New Drawing.Bitmap(80, 60)
             For Each strPict As String In {"QhiFood", "FY-ETH04ICO", "FY-ETV04ICO", "FY-PW041ICO", "P_FY-8R-WICO", "Fy-piw04", "Fy-pfw04", "FY-PW042", "Dampar_1", "P_FY-MWP04"}
                 b.Save(Path.Combine(strRoot, "Pict", strPict & ".jpg"), Drawing.Imaging.ImageFormat.Jpeg)
             Next
         End Using
-        Sqlite(ProjectDb(strRoot),
-               "INSERT INTO tblBukken (Kenmei, EditDate) VALUES ('プラン邸','2025/01/01'); INSERT INTO tblPlan (PlanNo,PlanGroupNo,PlanName) VALUES (1,1,'第3種');" &
-               "INSERT INTO tblZumen (SeqNumber,FileName,ScaleFactor,ZumenName,Scale_S) VALUES (1,'plan1.bmp',1,'1階',1);" &
-               "INSERT INTO tblRoom (ZumenID,SeqNumber,Floor,RoomName,RoomHeight,RoomType,RoomArea,RoomCapacity,RoomID,Ventilation,X1,Y1,X2,Y2,AreaNo,ApplyKbn,FloorID,FloorNew) VALUES " &
-               "(1,1,'1F','Living',2.4,'居室',20,48,1,0.5,100,100,400,300,1,0,1,'1F'),(1,2,'1F','Bed',2.4,'居室',10,24,2,0.5,400,100,700,300,1,0,1,'1F');")
         Sqlite(MstDb(strRoot), "UPDATE MstHin0New SET KikiFlg_N=" & lngKikiFlg_N & " WHERE Hinban='VF-100J'")
         Return strRoot
     End Function
 
     Private Shared Function ProjectDb(ByVal strRoot As String) As String
-        Return Path.Combine(strRoot, "Work", mcstrKanriNo, "EFanPlan.mdb")
+        Return Part007Tests.ProjectDb(strRoot)
     End Function
 
     Private Shared Function MstDb(ByVal strRoot As String) As String
         Return Path.Combine(strRoot, "Msta", "MstHinE.mdb")
     End Function
 
-    ''' <summary>True when the process's command line names the path (a program of the run folder).</summary>
-    Private Shared Function HoldsRunFolder(ByVal prc As Process, ByVal strPath As String) As Boolean
-        Try
-            Return File.ReadAllText("/proc/" & prc.Id & "/cmdline").Contains(strPath)
-        Catch
-            Return False
-        End Try
-    End Function
-
-    ''' <summary>Ends every program started in the run folder.</summary>
     Private Shared Sub KillRun(ByVal strRoot As String)
-        For Each prc As Process In Process.GetProcesses()
-            Try
-                If HoldsRunFolder(prc, strRoot) Then prc.Kill()
-            Catch
-            End Try
-        Next
+        Part007Tests.KillRun(strRoot)
     End Sub
 
-    ''' <summary>The X window (a form or a control) that shows exactly the text (the newest of several), or "" when none shows within the time.</summary>
-    Private Shared Function FindShown(ByVal strText As String, Optional ByVal intSeconds As Integer = 30) As String
-        Dim strFound As String = ""
-        Dim dtEnd As Date = Now.AddSeconds(intSeconds)
-        Do
-            For Each strId As String In Xdotool("search --onlyvisible --name .").Split(ChrW(10))
-                If strId.Trim() <> "" AndAlso Xdotool("getwindowname " & strId.Trim()).TrimEnd(ChrW(10), ChrW(13)) = strText Then strFound = strId.Trim()
-            Next
-            If strFound <> "" Then Return strFound
-            Threading.Thread.Sleep(500)
-        Loop While Now < dtEnd
-        Return ""
-    End Function
-
     Private Shared Sub ClickButton(ByVal strText As String)
-        Dim strId As String = FindShown(strText)
-        Assert.NotEqual("", strId)
-        Xdotool("mousemove --window " & strId & " 8 8 click 1")
+        Part007Tests.ClickButton(strText)
     End Sub
 
     ''' <summary>
@@ -86,9 +40,7 @@ Public Class Part007DialogTests
     ''' notch asked for a Q-hi unit taken as offered).
     ''' </summary>
     Private Shared Function StartAndPlaceUnit(ByVal strRoot As String) As Process
-        Dim p As Process = StartExe(strRoot, "EFanPlanPh06.exe")
-        Assert.True(WaitWindow(p, "プランニング - (K0007) - プラン邸"), "the planning screen did not open on K0007")
-        Threading.Thread.Sleep(3000)
+        Dim p As Process = Part007Tests.StartPlanning(strRoot)
         Xdotool("mousemove 987 344 click 1")   ' the palette row 天井換気扇
         Threading.Thread.Sleep(1000)
         ClickButton("描画(D)")
@@ -185,9 +137,7 @@ Public Class Part007DialogTests
         Dim strRoot As String = MakeProject(10201)
         Sqlite(MstDb(strRoot), "UPDATE MstHin0New SET ProduceEnd='2020/01/01' WHERE Hinban='VF-100J'")
         Try
-            Using p As Process = StartExe(strRoot, "EFanPlanPh06.exe")
-                Assert.True(WaitWindow(p, "プランニング - (K0007) - プラン邸"), "the planning screen did not open on K0007")
-                Threading.Thread.Sleep(3000)
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
                 Xdotool("mousemove 987 344 click 1")   ' the palette row 天井換気扇
                 Threading.Thread.Sleep(1000)
                 ClickButton("描画(D)")
@@ -202,7 +152,164 @@ Public Class Part007DialogTests
                 Assert.True(PumpUntil(Function() File.ReadAllText(Path.Combine(strRoot, "EFanLink_10.ini")).Contains("PhaseNo=6"), 60), "007 did not hand over")
                 Assert.Contains("SelectSeisan=1", File.ReadAllText(Path.Combine(strRoot, "EFanLink_10.ini")))
                 Assert.True(p.WaitForExit(30000), "007 did not close after the hand-over")
-                PumpUntil(Function() Process.GetProcesses().Any(Function(prc) HoldsRunFolder(prc, Path.Combine(strRoot, "EFanPlanPh03.exe"))), 30)   ' let phase 6 start, then end it
+                PumpUntil(Function() Part007Tests.Running(strRoot, "EFanPlanPh03.exe"), 30)   ' let phase 6 start, then end it
+            End Using
+        Finally
+            KillRun(strRoot)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Places on K0007's drawing, as saved plans hold them: the VHS box VHS-150 (記号 X, part 1, at 200,200) and the kitchen
+    ''' hood KH-600 (記号 h, part 2, at 500,300), neither connected yet.
+    ''' </summary>
+    Private Shared Sub SeedBoxAndHood(ByVal strRoot As String)
+        Sqlite(ProjectDb(strRoot),
+               "INSERT INTO tblBuzaiD (Kigou,BuzaiID,HontID,Hinban,ZumenID,Dsyu,FloorID,Name,Dsize,Mas,P1,AreaNo,RoomID,RoomName,FloorName,SWHinban,LVHinban,ApplyKbn) VALUES " &
+               "('X',1,0,'VHS-150',1,'',1,'VHSボックス',0.1,0,0,1,0,'','1F','','',51),('h',2,0,'KH-600',1,'',1,'キッチンフード',0.1,0,0,1,0,'','1F','','',51);" &
+               "INSERT INTO tblPointD (BuzaiID,SubNo,SR,AiteBuzaiID,Kigou,Dsize,AiteKigou,X,Y,AiteSubNo,ChkFlg) VALUES (1,1,'',0,'X',0.1,'',140,200,0,0),(1,2,'',0,'X',0.1,'',260,200,0,0),(2,1,'RA',0,'h',0.1,'',500,260,0,0);" &
+               "INSERT INTO tblZukeiD (ZumenID,ZumenType,ZukeiType,Strings,Value1,Value2,Value3,Value4,Value5,Value6,Value7,Value8,Value9,KikiType,Kigou,Hinban,RoomID,FaceCnt_L,FaceCnt_R,FaceCnt_U,ZukeiID,Scale_S,ColorCodeName) VALUES " &
+               "(1,0,'zktSymbolAirInVHS','1,X,0,VHSボックス,AirInVHS,0,1,VHS-150,,0,0,0,0',200,200,0,0,120,0,60,0,1.0,0,'X','VHS-150',0,1,1,0,1,1.0,'')," &
+               "(1,0,'zktSymbolAirInKitch','1,h,0,キッチンフード,,0,2,KH-600,,0,0,0,0',500,300,0,0,120,0,80,0,1.0,0,'h','KH-600',0,0,0,1,2,1.0,'');")
+    End Sub
+
+    ''' <summary>Selects the symbol under the point of the drawing and opens its properties (key I, as 情報表示), waiting for the dialog to fill.</summary>
+    Private Shared Sub OpenSymbol(ByVal p As Process, ByVal strPoint As String, ByVal strForm As String, ByVal strTitle As String)
+        Xdotool("mousemove " & strPoint & " click 1 sleep 1.5 key i")
+        Assert.True(PumpUntil(Function()
+                                  For Each strId As String In Xdotool("search --onlyvisible --name " & strForm).Split(ChrW(10))
+                                      If strId.Trim() <> "" Then Xdotool("windowactivate " & strId.Trim())
+                                  Next
+                                  Return WaitWindow(p, strTitle, 2)
+                              End Function, 60), strForm & " did not open on the symbol")
+        Threading.Thread.Sleep(2000)
+    End Sub
+
+    ''' <summary>
+    ''' 007-56/007-61 (frmPropX, box X): the box's properties open from the drawing; 品番変更 lists the boxes of the kind in
+    ''' 品番決定 (VHS-150, VHS-200) and takes VHS-200 with its sizes; the room Living chosen, OK writes the part, room and
+    ''' the automatic chamber box (part + 50) to the plan and 保存 to tblBuzaiD/tblBuzaiVHS (exhaust: 記号 Y).
+    ''' </summary>
+    <Fact>
+    Public Sub PropX_PartAndRoomWrittenBack()
+        Dim strRoot As String = MakeProject(10201)
+        SeedBoxAndHood(strRoot)
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                OpenSymbol(p, "210 335", "frmPropX", "VHS-150 の情報")
+                ClickButton("品番変更")
+                Assert.True(WaitWindow(p, "品番決定", 60), "品番変更 did not open the part choice")
+                Threading.Thread.Sleep(2000)
+                Xdotool("mousemove 261 294 click 1 sleep 0.5 mousemove 852 570 click 1")   ' VHS-200, OK
+                Assert.True(PumpUntil(Function() Not WaitWindow(p, "品番決定", 1), 30), "the part choice stayed open")
+                Xdotool("mousemove 557 524 click 1 sleep 1 key Down sleep 0.5 key Down sleep 0.5 key Return sleep 1")   ' 部屋名: Living
+                Xdotool("mousemove 892 610 click 1")                                                                 ' OK
+                Assert.True(PumpUntil(Function() Not WaitWindow(p, "VHS-150 の情報", 1), 30), "OK did not close the dialog")
+                SaveAndWait(strRoot, "select Kigou||'|'||Hinban||'|'||RoomName||'|'||RoomID from tblBuzaiD where BuzaiID=1", "Y|VHS-200|Living|1")
+                Assert.Equal("200|400|250|450", Sqlite(ProjectDb(strRoot), "select Width||'|'||Length||'|'||Box_W||'|'||Box_L from tblBuzaiVHS where BuzaiID=1"))
+            End Using
+        Finally
+            KillRun(strRoot)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' 007-50/007-61 (frmPropK, kitchen hood h): block A made 350 wide, block B 200 and A+B chosen: OK refuses B below its
+    ''' minimum (サイズチェック, the dialog stays); with B 300 OK writes the blocks and A+B to the plan and 保存 to tblBuzaiKitchen.
+    ''' </summary>
+    <Fact>
+    Public Sub PropK_BlockSizes_MinimumChecked_ThenWrittenBack()
+        Dim strRoot As String = MakeProject(10201)
+        SeedBoxAndHood(strRoot)
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                OpenSymbol(p, "511 435", "frmPropK", "KH-600 の情報")
+                Xdotool("mousemove 752 369 click 1 sleep 0.5 type 350")                   ' 横 A
+                Xdotool("key Return sleep 0.5 mousemove 791 369 click 1 sleep 0.5 type 200")   ' 横 B
+                Xdotool("key Return sleep 0.5 mousemove 802 294 click 1 sleep 1")         ' A+B
+                Xdotool("mousemove 916 647 click 1")                                     ' OK
+                Assert.True(WaitWindow(p, "サイズチェック", 30), "B below its minimum was not refused")
+                Xdotool("key Return")
+                Assert.True(WaitWindow(p, "KH-600 の情報", 5), "the dialog closed on the refusal")
+                Xdotool("mousemove 791 369 click 1 sleep 0.5 type 300")
+                Xdotool("key Return sleep 0.5 mousemove 916 647 click 1")
+                Assert.True(PumpUntil(Function() Not WaitWindow(p, "KH-600 の情報", 1), 30), "OK did not close the dialog")
+                SaveAndWait(strRoot, "select Width_A||'|'||Length_A||'|'||Width_B||'|'||Length_B||'|'||Box_Flg from tblBuzaiKitchen where BuzaiID=2", "350|400|300|300|1")
+            End Using
+        Finally
+            KillRun(strRoot)
+        End Try
+    End Sub
+
+    ''' <summary>True when the pixel of the screen shows the colour ("r,g,b").</summary>
+    Private Shared Function PixelIs(ByVal intX As Integer, ByVal intY As Integer, ByVal strRgb As String) As Boolean
+        Return ScreenPixel(intX, intY) = strRgb
+    End Function
+
+    ''' <summary>Clicks at the point until the pixel shows the colour (the first click on a dialog may only activate it), at most four times.</summary>
+    Private Shared Function ClickUntil(ByVal strPoint As String, ByVal intX As Integer, ByVal intY As Integer, ByVal blnWhite As Boolean) As Boolean
+        For intTry As Integer = 1 To 4
+            Xdotool("mousemove " & strPoint & " click 1")
+            If PumpUntil(Function() PixelIs(intX, intY, "255,255,255") = blnWhite, 3) Then Return True
+        Next
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' 007-65 (frmKigouPos 拡大/縮小): 記号位置変更 (key K) on the box opens the legend-mark dialog, whose preview shows the box
+    ''' when the dialog is activated; 拡大 draws it larger about the centre (a point right of it turns from white to the box's
+    ''' colour), 縮小 smaller than at the start (a point inside its right edge turns white).
+    ''' </summary>
+    <Fact>
+    Public Sub KigouPos_PreviewZoomsInAndOut()
+        Dim strRoot As String = MakeProject(10201)
+        SeedBoxAndHood(strRoot)
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                Xdotool("mousemove 210 335 click 1 sleep 1.5 key k")
+                Assert.True(PumpUntil(Function()
+                                          For Each strId As String In Xdotool("search --onlyvisible --pid " & p.Id & " --name .").Split(ChrW(10))
+                                              If strId.Trim() <> "" AndAlso Xdotool("getwindowname " & strId.Trim()).Contains("凡例記号位置の調整") Then Xdotool("windowactivate " & strId.Trim())
+                                          Next
+                                          Return Not PixelIs(520, 458, "255,255,255") And Not PixelIs(520, 458, "128,128,128")
+                                      End Function, 60), "the preview did not show the box")
+                Assert.True(PixelIs(598, 458, "255,255,255"), "the box is wider than at the start")
+                Assert.True(ClickUntil("303 549", 598, 458, False), "拡大 did not enlarge the preview")
+                Assert.True(ClickUntil("303 602", 585, 458, True), "縮小 did not make the preview smaller")
+                Assert.False(PixelIs(520, 458, "255,255,255"), "the box left the centre of the preview")
+            End Using
+        Finally
+            KillRun(strRoot)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' 007-64 (frmHinSelect 絞込み解除) from 描画 of the palette's 丸形グリル: 品番決定 lists the grilles GR-100W and GR-150W;
+    ''' 品番絞込み with ダクト径 100φ leaves GR-100W (the second row empties); 絞込み解除 lists both again; GR-150W taken
+    ''' (OK) is placed, and 保存 writes it to tblBuzaiD.
+    ''' </summary>
+    <Fact>
+    Public Sub HinSelect_GrilleNarrowed_KaizyoListsAll()
+        Dim strRoot As String = MakeProject(10201)
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                Xdotool("mousemove 897 364 click 1 sleep 1 mousemove 960 383 click 1 sleep 1")   ' the palette node グリル opened, its row 丸形グリル
+                ClickButton("描画(D)")
+                Assert.True(WaitWindow(p, "品番決定", 60), "the part choice did not open")
+                Assert.True(PumpUntil(Function() PixelIs(400, 309, "255,255,255"), 20), "the second grille is not listed")
+                ClickButton("品番絞込み")
+                Assert.True(WaitWindow(p, "グリル品番絞込み", 30), "品番絞込み did not open")
+                Threading.Thread.Sleep(1000)
+                Xdotool("mousemove 625 259 click 1 sleep 1 key Up sleep 0.5 key Up sleep 0.5 key Return sleep 1")   ' ダクト径: 100φ
+                If Part007Tests.Shown("絞込み開始", 2) Then ClickButton("絞込み開始")   ' (Return in the list may start it already)
+                Assert.True(PumpUntil(Function() PixelIs(400, 309, "128,128,128"), 20), "品番絞込み did not narrow the list")
+                ClickButton("絞込み解除")
+                Assert.True(PumpUntil(Function() PixelIs(400, 309, "255,255,255"), 20), "絞込み解除 did not list all grilles again")
+                Xdotool("mousemove 400 309 click 1")
+                Threading.Thread.Sleep(500)
+                Xdotool("mousemove 917 570 click 1")   ' OK
+                Assert.True(PumpUntil(Function() Not WaitWindow(p, "品番決定", 1), 30), "the part choice stayed open")
+                SaveAndWait(strRoot, "select Kigou||'|'||Hinban from tblBuzaiD", "A|GR-150W")
             End Using
         Finally
             KillRun(strRoot)

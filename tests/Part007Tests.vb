@@ -10,7 +10,7 @@ Public Class Part007Tests
     ''' A run folder with project K0007 handed over with PhaseNo 9: one drawing (plan1.bmp) in tblZumen, two
     ''' rooms on it, the project and plan rows; User\KaisyaDB and User\RunCostDB as 002 leaves them.
     ''' </summary>
-    Private Shared Function MakeProject(Optional ByVal strPhase As String = "PhaseNo=9") As String
+    Friend Shared Function MakeProject(Optional ByVal strPhase As String = "PhaseNo=9") As String
         Dim strRoot As String = MakeRunFolderWithExes()
         File.Copy(Path.Combine(strRoot, "Msta", "KaisyaDB.mdb"), Path.Combine(strRoot, "User", "KaisyaDB.mdb"), True)
         File.Copy(Path.Combine(strRoot, "Msta", "RunCostDB.mdb"), Path.Combine(strRoot, "User", "RunCostDB.mdb"), True)
@@ -30,11 +30,11 @@ Public Class Part007Tests
         Return strRoot
     End Function
 
-    Private Shared Function ProjectDb(ByVal strRoot As String) As String
+    Friend Shared Function ProjectDb(ByVal strRoot As String) As String
         Return Path.Combine(strRoot, "Work", mcstrKanriNo, "EFanPlan.mdb")
     End Function
 
-    Private Shared Function StartPlanning(ByVal strRoot As String) As Process
+    Friend Shared Function StartPlanning(ByVal strRoot As String) As Process
         Dim p As Process = StartExe(strRoot, "EFanPlanPh06.exe")
         Assert.True(WaitWindow(p, "プランニング - (K0007) - プラン邸"), "the planning screen did not open on K0007")
         Threading.Thread.Sleep(3000)   ' Activated loads the plan after the window shows
@@ -42,7 +42,7 @@ Public Class Part007Tests
     End Function
 
     ''' <summary>Ends every program started in the run folder (007 and the phase it handed over to).</summary>
-    Private Shared Sub KillRun(ByVal strRoot As String)
+    Friend Shared Sub KillRun(ByVal strRoot As String)
         For Each prc As Process In Process.GetProcesses()
             Try
                 If File.ReadAllText("/proc/" & prc.Id & "/cmdline").Contains(strRoot) Then prc.Kill()
@@ -52,7 +52,7 @@ Public Class Part007Tests
     End Sub
 
     ''' <summary>True when a program of the run folder runs the exe (the next phase that LinkExe started).</summary>
-    Private Shared Function Running(ByVal strRoot As String, ByVal strExe As String) As Boolean
+    Friend Shared Function Running(ByVal strRoot As String, ByVal strExe As String) As Boolean
         For Each prc As Process In Process.GetProcesses()
             Try
                 If File.ReadAllText("/proc/" & prc.Id & "/cmdline").Contains(Path.Combine(strRoot, strExe)) Then Return True
@@ -63,7 +63,7 @@ Public Class Part007Tests
     End Function
 
     ''' <summary>Clicks the shown button (an X window named by its text), retrying until it is there.</summary>
-    Private Shared Sub ClickButton(ByVal strText As String, Optional ByVal intSeconds As Integer = 30)
+    Friend Shared Sub ClickButton(ByVal strText As String, Optional ByVal intSeconds As Integer = 30)
         Dim strFound As String = ""
         Dim dtEnd As Date = Now.AddSeconds(intSeconds)
         Do
@@ -78,7 +78,7 @@ Public Class Part007Tests
     End Sub
 
     ''' <summary>True while a shown window (a form or a control: Mono makes each an X window) carries exactly the text.</summary>
-    Private Shared Function Shown(ByVal strText As String, Optional ByVal intSeconds As Integer = 30) As Boolean
+    Friend Shared Function Shown(ByVal strText As String, Optional ByVal intSeconds As Integer = 30) As Boolean
         Dim dtEnd As Date = Now.AddSeconds(intSeconds)
         Do
             For Each strId As String In Xdotool("search --onlyvisible --name .").Split(ChrW(10))
@@ -89,7 +89,7 @@ Public Class Part007Tests
         Return False
     End Function
 
-    Private Shared Function HandedOver(ByVal strRoot As String, ByVal strPhase As String) As Boolean
+    Friend Shared Function HandedOver(ByVal strRoot As String, ByVal strPhase As String) As Boolean
         Return PumpUntil(Function() File.ReadAllText(Path.Combine(strRoot, "EFanLink_10.ini")).Contains(strPhase), 60)
     End Function
 
@@ -280,7 +280,7 @@ Public Class Part007Tests
     End Sub
 
     ''' <summary>Places the palette's 天井換気扇 with 描画(D) and its part VF-100J (品番決定 OK, its notch 強).</summary>
-    Private Shared Sub PlaceUnit(ByVal p As Process)
+    Friend Shared Sub PlaceUnit(ByVal p As Process)
         Xdotool("mousemove 987 344 click 1")   ' the palette row 天井換気扇 (the screen is laid out from the ini's defaults)
         Threading.Thread.Sleep(1000)
         ClickButton("描画(D)")
@@ -290,7 +290,7 @@ Public Class Part007Tests
     End Sub
 
     ''' <summary>VF-100J has two notches (tbl_Hontai.notch 2): ノッチ選択 asks; Return takes the first (強).</summary>
-    Private Shared Sub AnswerNotch(ByVal p As Process)
+    Friend Shared Sub AnswerNotch(ByVal p As Process)
         Assert.True(WaitWindow(p, "ノッチ選択", 60), "the notch choice did not open")
         Threading.Thread.Sleep(1000)
         Xdotool("key Return")
@@ -482,7 +482,7 @@ Public Class Part007Tests
     ''' port joined to a 100φ duct of two drawn segments (A0, λ 0.02 and a bend's ζ 0.3 as entered, no length yet) that
     ''' ends on the grille GR-100W of the room Living; the detail and judgement steps open (tblPhase).
     ''' </summary>
-    Private Shared Function MakePlannedProject(ByVal strPhase As String) As String
+    Friend Shared Function MakePlannedProject(ByVal strPhase As String) As String
         Dim strRoot As String = MakeProject(strPhase)
         Dim strLink As String = Path.Combine(strRoot, "EFanLink_10.ini")
         File.WriteAllText(strLink, File.ReadAllText(strLink).Replace("PlanNo=1", "PlanNo=80"))
@@ -532,6 +532,131 @@ Public Class Part007Tests
             Try
                 Assert.True(Shown("排気側"), "the judgement panel is not shown")
                 Assert.True(Shown("適合"), "no verdict of the shared area")
+            Finally
+                KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 007-24, the mistake it checks: the planned unit's RA port marked unused (9999), 判定 refuses it (未接続ﾁｪｯｸ: VF-100J needs
+    ''' one RA port) and the plan stays open.
+    ''' </summary>
+    <Fact>
+    Public Sub Check_UnusedPortIsRefused()
+        Dim strRoot As String = MakePlannedProject("PhaseNo=9")
+        Sqlite(ProjectDb(strRoot), "UPDATE tblPointD SET AiteBuzaiID=9999 WHERE SR='RA';")
+        Using p As Process = StartPlanning(strRoot)
+            Try
+                ClickButton("判定")
+                Assert.True(WaitWindow(p, "未接続", 30), "the unused RA port was not refused")
+                ClickButton("OK")
+                Assert.False(p.HasExited)
+            Finally
+                KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 007-18/007-4/007-5/007-6: the unit picked in the system list is selected on the plan, so the keys act on it: R turns it
+    ''' 90° right, Delete asks (本体削除の確認) and with Yes deletes it with the duct and grille joined to it (保存: no parts
+    ''' left); B (元に戻す) three times gives back the grille, the duct and the unit, turned (保存: tblZukeiD Value6 -90).
+    ''' </summary>
+    <Fact>
+    Public Sub SystemListPick_RotateDeleteUndo()
+        Dim strRoot As String = MakePlannedProject("PhaseNo=9")
+        Using p As Process = StartPlanning(strRoot)
+            Try
+                Xdotool("mousemove 933 133 click 1 sleep 1 key r sleep 1 key Delete")   ' the unit's row of the system list
+                Assert.True(WaitWindow(p, "本体削除の確認", 30), "Delete did not act on the picked unit")
+                ClickButton("Yes")
+                ClickButton("保存")
+                Assert.True(PumpUntil(Function() Sqlite(ProjectDb(strRoot), "select count(*) from tblBuzaiD") = "0", 30), "the unit and its parts were not deleted")
+                ClickButton("OK")
+                Xdotool("key b sleep 1 key b sleep 1 key b sleep 1")
+                ClickButton("保存")
+                Assert.True(PumpUntil(Function() Sqlite(ProjectDb(strRoot), "select group_concat(Kigou) from (select Kigou from tblBuzaiD order by BuzaiID)") = "D,R,A", 30), "undo did not give the parts back")
+                Assert.Equal("-90", Sqlite(ProjectDb(strRoot), "select Value6 from tblZukeiD where ZukeiType='zktSymbolMainUnit'"))
+            Finally
+                KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 007-16/007-29: 設定ダクト種類 set to フレキダクト (W0); closing asks 物件ファイル保存の確認 (frmCopy); キャンセル keeps the
+    ''' plan open; 保存せず終了 closes it, clears the hand-over (KanriNo), keeps the duct kind in the settings
+    ''' (strDuctSyurui=W0) and deletes the undo files (Work\Undo*) the plan kept.
+    ''' </summary>
+    <Fact>
+    Public Sub Close_AsksThenDeletesTheUndoFiles()
+        Dim strRoot As String = MakeProject()
+        Using p As Process = StartPlanning(strRoot)
+            Try
+                Assert.NotEmpty(Directory.GetFiles(Path.Combine(strRoot, "Work"), "Undo*"))
+                ClickButton("塩ビ管")
+                Xdotool("sleep 1 key Down sleep 0.5 key Return sleep 1")   ' the list's second kind, フレキダクト
+                CloseWindow(p)
+                Assert.True(WaitWindow(p, "物件ファイル保存の確認", 30), "closing did not ask")
+                ClickButton("キャンセル")
+                Threading.Thread.Sleep(2000)
+                Assert.False(p.HasExited, "キャンセル did not keep the plan open")
+                CloseWindow(p)
+                Assert.True(WaitWindow(p, "物件ファイル保存の確認", 30), "closing did not ask again")
+                ClickButton("保存せず終了")
+                Assert.True(p.WaitForExit(30000), "007 did not close")
+                Assert.Empty(Directory.GetFiles(Path.Combine(strRoot, "Work"), "Undo*"))
+                Assert.Contains("KanriNo=" & vbLf, File.ReadAllText(Path.Combine(strRoot, "EFanLink_10.ini")).Replace(vbCr, ""))
+                Assert.Contains("strDuctSyurui=W0", File.ReadAllText(Path.Combine(strRoot, "EFanPlan_10.ini")))
+            Finally
+                KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 007-28: 物件情報 in the menu bar backs the project database up (Work\EFanPlan_E001.mdb), hands over PhaseNo 3 and starts
+    ''' the project information screen (EFanPlanPh00); 007 closes.
+    ''' </summary>
+    <Fact>
+    Public Sub Jump_PropertyInfo_HandsOverToPhase3()
+        Dim strRoot As String = MakeProject()
+        Using p As Process = StartPlanning(strRoot)
+            Try
+                Assert.True(PumpUntil(Function()
+                                          Xdotool("mousemove 131 49 click 1")   ' 物件情報 (the menu bar's second button)
+                                          Return HandedOverWithin(strRoot, "PhaseNo=3", 5)
+                                      End Function, 60), "PhaseNo 3 was not handed over")
+                Assert.True(p.WaitForExit(30000), "007 did not close after the hand-over")
+                Assert.True(Running(strRoot, "EFanPlanPh00.exe"), "phase 3 (EFanPlanPh00) was not started")
+                Assert.True(File.Exists(Path.Combine(strRoot, "Work", "EFanPlan_E001.mdb")), "the project database was not backed up")
+            Finally
+                KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    Private Shared Function HandedOverWithin(ByVal strRoot As String, ByVal strPhase As String, ByVal intSeconds As Integer) As Boolean
+        Return PumpUntil(Function() File.ReadAllText(Path.Combine(strRoot, "EFanLink_10.ini")).Contains(strPhase), intSeconds)
+    End Function
+
+    ''' <summary>
+    ''' 007-10: シンボル一括移動 from the unit's context menu frames the unit with the duct and grille joined to it; dragged
+    ''' 100 dots right and 50 down and ended with 選択, 保存 writes all of them moved by that (tblZukeiD), the frame gone.
+    ''' </summary>
+    <Fact>
+    Public Sub GroupMove_MovesTheUnitWithItsParts()
+        Dim strRoot As String = MakePlannedProject("PhaseNo=9")
+        Using p As Process = StartPlanning(strRoot)
+            Try
+                Xdotool("mousemove 330 456 click 1 sleep 1 click 3 sleep 1.5 mousemove 444 578 click 1 sleep 2")   ' the unit, its menu, シンボル一括移動(M)
+                Xdotool("mousemove 330 456 mousedown 1 sleep 0.5 mousemove 360 470 sleep 0.3 mousemove 400 490 sleep 0.3 mousemove 430 506 sleep 0.5 mouseup 1 sleep 2")
+                Xdotool("mousemove 75 93 click 1 sleep 1")   ' 選択 (the toolbar's third button) ends the move
+                ClickButton("保存")
+                Assert.True(PumpUntil(Function() Sqlite(ProjectDb(strRoot), "select group_concat(ZukeiType||':'||Value1||','||Value2,' ') from tblZukeiD") =
+                                          "zktSymbolMainUnit:417,371 zktBezier:292,371 zktBezier:199,375 zktSymbolAirIn:199,215", 30),
+                            "the group was not moved: " & Sqlite(ProjectDb(strRoot), "select group_concat(ZukeiType||':'||Value1||','||Value2,' ') from tblZukeiD"))
             Finally
                 KillRun(strRoot)
             End Try

@@ -1,6 +1,8 @@
 Option Strict Off
 Option Explicit On
 
+Imports C1.Win.C1FlexGrid
+
 Partial Public Class diaKiki
 
     ''' <summary>Fills the control arrays from the designer's numbered controls.</summary>
@@ -79,13 +81,15 @@ Partial Public Class diaKiki
         cbo.Items.AddRange(strItems)
         lst.Items.Clear()
         lst.Items.AddRange(strCodes)
+        ' Index 0 until Activated selects the project's code (it skips a blank colour code).
+        cbo.SelectedIndex = 0
     End Sub
 
     ''' <summary>
     ''' Reads the combos and options back into KikiBaseFlgNew(0/1) (the inverse of what Activated
     ''' shows: each combo's index picks the code in its list box; only panels in use are read).
-    ''' When any code changed,
-    ''' frmMain.mstrKikiChg becomes 1 so the caller re-selects.
+    ''' When any code changed (not for a parts-only change, mintRevSw 1), frmMain.mstrKikiChg becomes 1
+    ''' so the caller re-selects.
     ''' </summary>
     Private Sub UpdateBukkenData()
         Dim f As Short
@@ -133,7 +137,7 @@ Partial Public Class diaKiki
                     If f = 1 And optKW_V(i).Checked Then .QhiKW_KWC = i
                 Next i
             End With
-            If Not KikiBaseFlgNew(f).Equals(objOld) Then frmMain.mstrKikiChg = 1
+            If Not KikiBaseFlgNew(f).Equals(objOld) And mintRevSw = 0 Then frmMain.mstrKikiChg = 1
         Next f
     End Sub
 
@@ -143,17 +147,98 @@ Partial Public Class diaKiki
         Me.Close()
     End Sub
 
-    ' 屋外ﾌｰﾄﾞのみ変更: diaHoodChg picks all/supply/exhaust hoods; the conditions are taken and the
-    ' caller (cmdKikiInit_Click) re-selects.
+    ' 屋外ﾌｰﾄﾞのみ変更: diaHoodChg picks all (1), supply-side (2) or exhaust-side (3) hoods; the conditions are taken
+    ' as スイッチのみ変更 takes them (no re-selection), then only the hoods of the rows are looked up again.
     Private Sub cmdHoodRev_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdHoodRev.Click
+        Dim intHoodChg As Short
         If diaHoodChg.ShowDialog() <> DialogResult.OK Then
             diaHoodChg.Dispose()
             Exit Sub
         End If
+        intHoodChg = diaHoodChg.mintHoodChg
         diaHoodChg.Dispose()
+        mintRevSw = 1
         UpdateBukkenData()
-        frmMain.mstrKikiChg = 1
+        mintRevSw = 0
+        setNowBaseFlg(0)
+        HoodRev(frmMain.flexSelect, 3, 23, 26, 38, intHoodChg)
+        setNowBaseFlg(1)
+        HoodRev(frmMain.flexOther, 1, 6, 9, 17, intHoodChg)
+        setNowBaseFlg(gintHinbanSw)
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
+    End Sub
+
+    ''' <summary>
+    ''' The hood (name intColHood - 1, part intColHood, price intColTanka) of each row whose unit (intColPN) has hoods
+    ''' (MstHinS0New.HDNum), on the chosen side, and on flexSelect no duct calculation (column 42 = 1), chosen from the
+    ''' current conditions as SenHinbanAutoNew chooses it: getHoodHinban_Color, else tblHinHood.
+    ''' </summary>
+    Private Sub HoodRev(ByVal flex As C1FlexGrid, ByVal intTop As Short, ByVal intColPN As Short, ByVal intColHood As Short, ByVal intColTanka As Short, ByVal intHoodChg As Short)
+        Dim i As Short
+        Dim intKikiFlg_N As Integer
+        Dim intKokei, intHDNum, intInOut, intKikiType, intHoodWind As Short
+        Dim intZai, intShape, intUse, intWind, intGarari, intAmi, intFD, intVB As Short
+        Dim strIro, strHood, strName As String
+        Dim lngTanka As Integer
+        For i = intTop To flex.Rows.Count - 1
+            If intTop = 3 AndAlso CIntSafty(flex(i, 42)) = 1 Then Continue For
+            intHDNum = 0
+            gcmdMst.Parameters.Clear()
+            gcmdMst.CommandText = "select * from MstHinS0New WHERE MainPN=?"
+            gcmdMst.Parameters.AddWithValue("@MainPN", GetMainPN(Trim(CStr(flex(i, intColPN) & ""))))
+            gdbRDMst = gcmdMst.ExecuteReader()
+            If gdbRDMst.Read() Then
+                intKikiFlg_N = CLngSafty(gdbRDMst("KikiFlg_N").ToString)
+                intKokei = CIntSafty(gdbRDMst("Kokei").ToString)
+                intHDNum = CIntSafty(gdbRDMst("HDNum").ToString)
+            End If
+            gdbRDMst.Close()
+            gcmdMst.Parameters.Clear()
+            If intHDNum = 0 Then Continue For
+            ' 0 exhaust (EA), 1 supply (OA); output (2) counts as exhaust, intermediate (3) as supply.
+            intInOut = GetInOut(intKikiFlg_N)
+            If intInOut = 2 Then intInOut = 0
+            If intInOut = 3 Then intInOut = 1
+            If (intHoodChg = 2 And intInOut <> 1) Or (intHoodChg = 3 And intInOut <> 0) Then Continue For
+            intKikiType = GetKikiType(intKikiFlg_N)
+            If intKikiType = 1 Or intKikiType = 2 Or intKikiType = 21 Or intKikiType = 22 Or intKikiType = 25 Or intKikiType = 120 Then
+                intZai = IIf(mTarKikiBaseFlg.QhiZai = 0, 93, 91)
+                intShape = IIf(mTarKikiBaseFlg.QhiShape = 0, 91, 94)
+                intUse = 0 : intGarari = 0 : intAmi = 0 : intWind = 2 : intHoodWind = 2
+                intFD = mTarKikiBaseFlg.QhiFD : intVB = mTarKikiBaseFlg.QhiVB : strIro = mTarKikiBaseFlg.QhiIro
+            Else
+                With mtargetKikiBaseInout(intInOut)
+                    intZai = .Zai : intShape = .Shape : intUse = .Use : intGarari = .Garari : intAmi = .Ami
+                    intFD = .FD : intVB = .VB : strIro = .Iro
+                End With
+                intWind = IIf(intKikiType = 9, 0, 1)
+                intHoodWind = IIf(intInOut = 0, 1, 0)
+            End If
+            If IsPaipe_All_In(intKikiFlg_N) = 1 Then intWind = 0
+            If intTop = 1 Then intHoodWind = intHoodWind + 3
+            strHood = getHoodHinban_Color(intKokei, intZai, intShape, intUse, intWind, intGarari, intAmi, intFD, intVB, strIro, intKikiType)
+            If strHood = "" Then
+                gcmdMstHinAuto.Connection = IIf(L_W.PlanGroupNo = 1, gcnMstHinAutoPESDatabase, gcnMstHinAutoSPDatabase)
+                gcmdMstHinAuto.CommandText = "select * from tblHinHood WHERE duct=? AND Zaisitu=? AND Keijyou=? AND Youto=? AND Wind=? AND Fuzoku_Garari=? AND Fuzoku_Musiami=? AND GroupNo=? order by FY_Hinban"
+                gcmdMstHinAuto.Parameters.Clear()
+                For Each objValue As Object In New Object() {intKokei, intZai, intShape, intUse, intHoodWind, intGarari, intAmi, L_W.PlanGroupNo}
+                    gcmdMstHinAuto.Parameters.AddWithValue("?", objValue)
+                Next
+                gdbRDMstHinAuto = gcmdMstHinAuto.ExecuteReader
+                ' FY/VB/other part by VB, the FD variant by FD (kiki type 8: FD120).
+                If gdbRDMstHinAuto.Read And intVB >= 0 And intVB <= 2 And intFD >= 0 And intFD <= 1 Then
+                    strHood = gdbRDMstHinAuto(Choose(intVB + 1, "FY_Hinban", "VB_Hinban", "Other_Hinban") & IIf(intFD = 0, "", IIf(intKikiType = 8, "_FD120", "_FD"))).ToString
+                End If
+                gdbRDMstHinAuto.Close()
+                gcmdMstHinAuto.Parameters.Clear()
+            End If
+            strName = ""
+            lngTanka = 0
+            If strHood <> "" Then Call SetHinmeiTanka(strHood, lngTanka, strName)
+            flex(i, intColHood - 1) = strName
+            flex(i, intColHood) = strHood
+            flex(i, intColTanka) = lngTanka
+        Next i
     End Sub
 End Class

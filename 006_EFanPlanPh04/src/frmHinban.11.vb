@@ -188,10 +188,10 @@ Partial Class frmHinban
         frmDuctExtension.Dispose()
     End Sub
 
-    'ダクト種類変更 (自然給気天井): the duct type of the row goes into cmdDuctSyu.Tag for ApplyData.
+    'ダクト種類変更 (自然給気天井): frmDuctSyu keeps the row's duct type in tblDuctPipe.
     Private Sub cmdDuctSyu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDuctSyu.Click
-        Dim strSyu As String = InputBox("ダクト種類コードを入力してください。", "ダクト種類変更", CStr(cmdDuctSyu.Tag & ""))
-        If strSyu <> "" Then cmdDuctSyu.Tag = strSyu
+        frmDuctSyu.ShowDialog()
+        frmDuctSyu.Dispose()
     End Sub
 
     '部材選定(ｴﾙﾎﾞ、延長ﾊﾟｲﾌﾟ): the Q-hi class code in cmdQhiBu.Tag (applied to flexSelect col 42 / flexOther col 23).

@@ -13,12 +13,15 @@ Partial Module basZumen
     Public Sub ZukeiSelectMode(ByVal lngBuzaiID As Integer)
         Dim objZukei As Zukei
         Dim strPart() As String = {}
+        ChangeMode(CShort(0))
         For Each objZukei In mcolZukeis
             objZukei.blnSelect = False
             If SplitStringByDelimiter(objZukei.strStrings, strPart, ",") > 6 Then
                 If CLngSafty(strPart(6)) = lngBuzaiID And lngBuzaiID <> 0 Then objZukei.blnSelect = True
             End If
         Next
+        ' then select mode: the tools (削除, 回転...) follow the picked shapes, as frmUnitSet's pick does
+        If mcolZukeis.Cast(Of Zukei).Any(Function(z) z.blnSelect) Then ChangeMode(CShort(2))
         frmMain.leadMain(frmMain.TabControl.SelectedIndex).ForceRepaint()
     End Sub
 

@@ -11,6 +11,7 @@ Partial Public Class frmHinSelect
     Public Sub Gril_Hood_Read(ByVal strKubun As String, ByVal intKikiType As Short)
         Dim strSQL As String
         Dim strLike As String
+        Dim strDuct As String = ""
         Dim intRow As Integer
 
         If Len(strKubun) > 1 Then
@@ -24,10 +25,16 @@ Partial Public Class frmHinSelect
             strSQL = "select Hinban_H as Hinban, duct, Comment, 0 as Shape, KikiFlg_N from tbl_hood where Hinban_H like ? order by Hinban_H"
         End If
 
+        ' 品番絞込み (frmKensaku): a grille duct size chosen (not "999" 指定なし) lists only that size.
+        If (strKubun = "A" Or strKubun = "G" Or strKubun = "a") And frmKensaku.cboHood_0.SelectedIndex >= 0 And frmKensaku.cboHood_0.SelectedIndex < frmKensaku.lstHood_0.Items.Count Then
+            strDuct = CStr(frmKensaku.lstHood_0.Items(frmKensaku.cboHood_0.SelectedIndex))
+            If strDuct <> "999" Then strSQL = strSQL.Replace(" order by", " and duct = ? order by")
+        End If
         flexHinban.Rows.Count = flexHinban.Rows.Fixed
         gcmdMst.CommandText = strSQL
         gcmdMst.Parameters.Clear()
         gcmdMst.Parameters.AddWithValue("@Hinban", strLike)
+        If strSQL.Contains("duct = ?") Then gcmdMst.Parameters.AddWithValue("@duct", CSngSafty(strDuct))
         gdbRDMst = gcmdMst.ExecuteReader()
         Do While gdbRDMst.Read()
             flexHinban.Rows.Add()

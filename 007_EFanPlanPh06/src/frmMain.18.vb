@@ -159,7 +159,7 @@ Partial Public Class frmMain
 
         strPath = gIni.strWorkFolder & "\Undo*.*"
         ' Only the top level of the work folder is searched; subfolders are left alone.
-        For Each strPath In My.Computer.FileSystem.GetFiles(gIni.strWorkFolder, FileIO.SearchOption.SearchTopLevelOnly, "undo*.*")
+        For Each strPath In My.Computer.FileSystem.GetFiles(gIni.strWorkFolder, FileIO.SearchOption.SearchTopLevelOnly, "Undo*.*")
             File.Delete(strPath)
         Next
 

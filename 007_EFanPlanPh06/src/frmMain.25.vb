@@ -540,6 +540,9 @@ Partial Public Class frmMain
 
 		sngCalcX = CSngSafty((txtCalQ.Text))
 		Call mSpline(sngCalcQ, sngCalcP)
+		' The linked plot's pipe-fan path (PlanNo < 80) reads the P-Q duct form's inputs (set up once) and its unit.
+		If frmHinPQDuct.txtInput(0) Is Nothing Then frmHinPQDuct.InitilizeControls()
+		frmHinPQDuct.lblHinban.Text = Trim(lblHinban.Text)
 		Call mPQ_Plot(sngCalcQ, sngCalcP, sngCalcX0, sngCalcY0)
 		' The operating airflow is taken from the plot intersection, replacing the value read from
 		' txtCalQ.

@@ -229,6 +229,7 @@ Partial Public Class frmMain
         mintNotchTypeB = False
         mintSystem2ChgSw = 0
         Call ProcessPageInCalcDuct()
+        Call setHinbanRASADisp()
         PanelSyousai.Visible = False
         PanelKanki.Visible = True
         PanelKanki.Dock = DockStyle.Left
@@ -267,6 +268,10 @@ Partial Public Class frmMain
             Exit Sub
         End If
         strName = Trim(CStr(flexSymbol.Item(flexSymbol.Row, SymbolIdx.HinName) & ""))
+        ' A new part, not an edit of the selected one (frmHinSelect edits a selected shape).
+        For Each objZ As Zukei In mcolZukeis
+            objZ.blnSelect = False
+        Next
         If frmHinSelect.ShowDialog(Me) <> System.Windows.Forms.DialogResult.OK Then
             frmHinSelect.Dispose()
             Exit Sub
@@ -327,9 +332,6 @@ Partial Public Class frmMain
         objZukei.lngValue1 = c2bX(lngX)
         objZukei.lngValue2 = c2bY(lngY)
 
-        For Each objZ As Zukei In mcolZukeis
-            objZ.blnSelect = False
-        Next
         objZukei.blnSelect = True
         mcolZukeis.Add(objZukei)
         hDC = leadMain(intTab).GetClientDC()

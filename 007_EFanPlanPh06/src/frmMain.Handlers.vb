@@ -174,6 +174,8 @@ Partial Public Class frmMain
         gcmd.Parameters.AddWithValue("@RASA", SelectRASA)
         gcmd.ExecuteNonQuery()
         gcmd.Parameters.Clear()
+        flexSystem2.Item(flexSystem2.Row, IIf(SelectRASA = 0, HontaiIndex.RAQdev, HontaiIndex.SAQdev)) = 0
+        flexSystem.Item(flexSystem2.Row, IIf(SelectRASA = 0, HontaiIndex.RAQdev, HontaiIndex.SAQdev)) = 0
         Call DisplayDuctCalc(Trim(CStr(flexSystem2.Item(flexSystem2.Row, 1) & "")))
     End Sub
 
@@ -188,6 +190,7 @@ Partial Public Class frmMain
                 flexBuzai.Item(i, BuzaiIndex.Dpos) = flexBuzai.Item(i, BuzaiIndex.DposZ)
             End If
         Next i
+        If L_W.PhaseNo = 10 AndAlso flexSystem2.Row > 0 Then Call DisplayDuctCalc(Trim(CStr(flexSystem2.Item(flexSystem2.Row, 1) & "")))
     End Sub
 
     ''' <summary>
@@ -212,7 +215,8 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' 給気側/排気側: the side judged is kept in tblBukken.DuctRASA (0 supply, 1 exhaust).
+    ''' 給気側/排気側: the side judged is kept in tblBukken.DuctRASA (0 supply, 1 exhaust), and the judgement is
+    ''' calculated again on that side (ProcessPageInCalcDuct reads DuctRASA).
     ''' </summary>
     Private Sub optRASA_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optRASA_0.CheckedChanged, optRASA_1.CheckedChanged
         If Me.Tag <> "Start" Then Exit Sub
@@ -222,6 +226,15 @@ Partial Public Class frmMain
         gcmd.Parameters.AddWithValue("@DuctRASA", IIf(optRASA_0.Checked, 0, 1))
         gcmd.ExecuteNonQuery()
         gcmd.Parameters.Clear()
+        Call ProcessPageInCalcDuct()
+        Call setHinbanRASADisp()
+    End Sub
+
+    ' 全て/共用1..6: the judgement shown for the area chosen (addDuctKisyu reads optApplyKbn).
+    Private Sub optApplyKbn_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optApplyKbn_0.CheckedChanged, optApplyKbn_1.CheckedChanged, optApplyKbn_2.CheckedChanged, optApplyKbn_3.CheckedChanged, optApplyKbn_4.CheckedChanged, optApplyKbn_5.CheckedChanged, optApplyKbn_6.CheckedChanged
+        If Me.Tag <> "Start" Then Exit Sub
+        If Not CType(sender, RadioButton).Checked Then Exit Sub
+        Call addDuctKisyu()
     End Sub
 
     ''' <summary>

@@ -115,8 +115,28 @@ Partial Public Class frmPropX
         mintSetti = cboSetti.SelectedIndex
     End Sub
 
-    ' 品番: the box preview again.
+    ' 品番変更: the box's part chosen again in 品番決定 (as frmPropK's); its sizes and ζ from tbl_grille_VHS, kept by OK.
     Private Sub cmdHinban_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdHinban.Click
+        Dim objZukei As New Zukei
+        If frmHinSelect.ShowDialog(Me) <> System.Windows.Forms.DialogResult.OK Then
+            frmHinSelect.Dispose()
+            Exit Sub
+        End If
+        MintKikiType = frmHinSelect.MintKikiType
+        MintDsize = frmHinSelect.MintDsize
+        MstrKigou = frmHinSelect.MstrKigou
+        mstrHinban = frmHinSelect.MstrHinban
+        frmHinSelect.Dispose()
+        lblSetuzoku(0).Text = mstrHinban & vbNewLine & "    " & cboInOut.Text
+        ConPointSetVHS(0, mstrHinban, mintLength, mintWidth, mintF, msngzeta, objZukei.intFaceCnt_R, objZukei.intFaceCnt_L, objZukei.intFaceCnt_D, objZukei.intFaceCnt_U, objZukei.ConPointWork, objZukei)
+        txtSizeW.Text = CStr(mintWidth)
+        txtSizeL.Text = CStr(mintLength)
+        ' 自動設定: the chamber box follows the part (its size plus 50, as Activated sets it).
+        If optAuto_0.Checked Then
+            txtSizeBoxW.Text = CStr(mintWidth + 50)
+            txtSizeBoxL.Text = CStr(mintLength + 50)
+        End If
+        lblP.Text = CStr(GetZeta(mstrHinban, IIf(cboInOut.Text = "給気", 1, 0)))
         DispImage(2)
         OK_Button.Focus()
     End Sub

@@ -17,6 +17,29 @@ Partial Public Class frmUnitSet
         Me.Close()
     End Sub
 
+    ' 適用: the shown unit's changed rows written to the plan (UpdateUnitData), with the check a change of unit makes first.
+    Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
+        If mintRevSw = 1 And cboSW.Visible = True And cboSW.SelectedIndex < 0 Then
+            MsgBox("スイッチが未選択です。", MsgBoxStyle.Information, "確認")
+            Exit Sub
+        End If
+        If mintRevSw = 1 Then UpdateUnitData()
+        mintRevSw = 0
+        frmMain.mintDuctCalc = 0
+        Me.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.Close()
+    End Sub
+
+    ' リングプレート 全てなし (cmdRing_0) / 全てあり (cmdRing_1): the RP check (column 5) of every grille row, marked changed (11).
+    Private Sub cmdRing_0_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRing_0.Click, cmdRing_1.Click
+        Dim i As Integer
+        For i = flexGril.Rows.Fixed To flexGril.Rows.Count - 1
+            flexGril.Item(i, 5) = sender Is cmdRing_1
+            flexGril.Item(i, 11) = 1
+        Next i
+        mintRevSw = 1
+    End Sub
+
     ' Part numbers offered in the hood grid (column 3): the hoods of the master.
     Private Sub setHoodList()
         flexHood.Cols(3).ComboList = MasterList("select Hinban_H from tbl_hood order by Hinban_H")

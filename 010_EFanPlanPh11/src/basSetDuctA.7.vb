@@ -6,7 +6,8 @@ Imports C1.Win.C1FlexGrid
 Partial Module basSetDuctA
     ''' <summary>
     ''' Fills duct sheet B from flexSystem2, one row per row that is not skipped. It starts at row 3
-    ''' below the three header rows. Returns True only when the end is reached.
+    ''' below the three header rows. Returns True only when the end is reached. Columns of flexSystem2 and
+    ''' flexDuctB are taken by the part's HontaiIndex/DuctBIndex, so 007 (which links this file) fills its own layout.
     ''' </summary>
     Function ProcessPageInCalcDuct() As Boolean
         '機種選定ダクトA処理
@@ -99,17 +100,17 @@ Partial Module basSetDuctA
         For QfoundRow = 1 To frmMain.flexSystem2.Rows.Count - 1
 
             '工事区分が２以上は計算しないコード 20120705   2016/07/28 計算しないという並び順を入れる
-            If frmMain.flexSystem2.Item(QfoundRow, 6) = 1 Then
+            If frmMain.flexSystem2.Item(QfoundRow, HontaiIndex.Kobetu) = 1 Then
                 '何もしない
-            ElseIf frmMain.flexSystem2.Item(QfoundRow, 2) = "局所" Or frmMain.flexSystem2.Item(QfoundRow, 6) = 2 Then
+            ElseIf frmMain.flexSystem2.Item(QfoundRow, HontaiIndex.Syu) = "局所" Or frmMain.flexSystem2.Item(QfoundRow, HontaiIndex.Kobetu) = 2 Then
                 '何もしない
-            ElseIf frmMain.flexSystem2.Item(QfoundRow, 2) = "空調" Or frmMain.flexSystem2.Item(QfoundRow, 6) = 2 Then
+            ElseIf frmMain.flexSystem2.Item(QfoundRow, HontaiIndex.Syu) = "空調" Or frmMain.flexSystem2.Item(QfoundRow, HontaiIndex.Kobetu) = 2 Then
                 '何もしない
-            ElseIf frmMain.flexSystem2.Item(QfoundRow, 2) = "循環" Or frmMain.flexSystem2.Item(QfoundRow, 6) = 2 Then
+            ElseIf frmMain.flexSystem2.Item(QfoundRow, HontaiIndex.Syu) = "循環" Or frmMain.flexSystem2.Item(QfoundRow, HontaiIndex.Kobetu) = 2 Then
                 '何もしない
-            ElseIf frmMain.flexSystem2.Item(QfoundRow, 2) = "PAC" Or frmMain.flexSystem2.Item(QfoundRow, 6) = 2 Then
+            ElseIf frmMain.flexSystem2.Item(QfoundRow, HontaiIndex.Syu) = "PAC" Or frmMain.flexSystem2.Item(QfoundRow, HontaiIndex.Kobetu) = 2 Then
                 '何もしない
-            ElseIf frmMain.flexSystem2.Item(QfoundRow, 2) = "*局所" Then
+            ElseIf frmMain.flexSystem2.Item(QfoundRow, HontaiIndex.Syu) = "*局所" Then
                 '2016/07/28追加
                 '何もしない
             Else
@@ -121,7 +122,7 @@ Partial Module basSetDuctA
                 KikiType = 51
                 _RASA = 1
                 For BuzaiROW = 1 To frmMain.flexBuzai.Rows.Count - 1
-                    If frmMain.flexBuzai.Item(BuzaiROW, 2) = frmMain.flexSystem2.Item(QfoundRow, 5) Then
+                    If frmMain.flexBuzai.Item(BuzaiROW, 2) = frmMain.flexSystem2.Item(QfoundRow, HontaiIndex.BuzaiID) Then
                         EdisonBukken = frmMain.flexBuzai.Item(BuzaiROW, 12)
                         KYUMEI = frmMain.flexBuzai.Item(BuzaiROW, 13)
                         KikiType = frmMain.flexBuzai.Item(BuzaiROW, 25)
@@ -147,11 +148,11 @@ Partial Module basSetDuctA
                     _RASA = 1
                     BASYO = "共用" & CStr(KikiType - 50)
                 Else
-                    frmMain.flexDuctB.Item(BfoundRow, 11) = frmMain.flexBuzai.Item(BuzaiROW, 14)
+                    frmMain.flexDuctB.Item(BfoundRow, DuctBIndex.mcintDuctB_RoomID) = frmMain.flexBuzai.Item(BuzaiROW, 14)
                 End If
                 frmMain.flexDuctB.Item(BfoundRow, 0) = BASYO '機器設置場所
-                frmMain.flexDuctB.Item(BfoundRow, 15) = _RASA
-                frmMain.flexDuctB.Item(BfoundRow, 16) = KikiType
+                frmMain.flexDuctB.Item(BfoundRow, DuctBIndex.mcintDuctB_AreaNo) = _RASA
+                frmMain.flexDuctB.Item(BfoundRow, DuctBIndex.mcintDuctB_ApplyKbnCode) = KikiType
                 SyouhinSetForDuct = frmMain.flexSystem2.Item(QfoundRow, 1)
 
                 frmMain.flexDuctB.Item(BfoundRow, 3) = SyouhinSetForDuct
@@ -163,9 +164,9 @@ Partial Module basSetDuctA
                 HontaiNo = CIntSafty(frmMain.flexSystem2.Item(QfoundRow, HontaiIndex.HontID))
                 Edison = GetEffect(SyouhinSetForDuct, HontaiNo)
                 Q_A_SAQ_KINGAKU = CDecSafty(frmMain.flexSystem2.Item(QfoundRow, HontaiIndex.SAQ1))    '基準静圧値の取得
-                frmMain.flexDuctB.Item(BfoundRow, 6) = Format(Q_A_SAQ_KINGAKU, "0.00")
+                frmMain.flexDuctB.Item(BfoundRow, DuctBIndex.mcintDuctB_InQ) = Format(Q_A_SAQ_KINGAKU, "0.00")
                 Q_A_SAQ_KINGAKU = CDecSafty(frmMain.flexSystem2.Item(QfoundRow, HontaiIndex.RAQ1))    '基準静圧値の取得
-                frmMain.flexDuctB.Item(BfoundRow, 4) = Format(Q_A_SAQ_KINGAKU, "0.00")
+                frmMain.flexDuctB.Item(BfoundRow, DuctBIndex.mcintDuctB_OutQ) = Format(Q_A_SAQ_KINGAKU, "0.00")
 
                 OkRow = 0
                 OkBuzddai = 0
@@ -175,29 +176,29 @@ Partial Module basSetDuctA
                 If DuctRASA = 1 Then
                     If intGyoumu12 = 1 Then
                         OkRow = 0
-                        OkBuzddai = frmMain.flexSystem2.Item(QfoundRow, 11)
+                        OkBuzddai = frmMain.flexSystem2.Item(QfoundRow, HontaiIndex.RASelectNotch)
                         Edison = GetEffect(SyouhinSetForDuct, HontaiNo)
                     End If
                     Q_A_SAQ_KINGAKU = CDecSafty(frmMain.flexSystem2.Item(QfoundRow, HontaiIndex.RAQ1))    '基準静圧値の取得
                     ' Example: RAQ1 = 120.5 with Edison = 2 gives "241.00" in column 5.
                     Q_A_SAQ_KINGAKU = Q_A_SAQ_KINGAKU * Edison '機器の台数と静圧範囲の掛け算
-                    frmMain.flexDuctB.Item(BfoundRow, 5) = Format(Q_A_SAQ_KINGAKU, "0.00")
+                    frmMain.flexDuctB.Item(BfoundRow, DuctBIndex.mcintDuctB_CalcQ) = Format(Q_A_SAQ_KINGAKU, "0.00")
 
                     OkRow = OkBuzai
                 Else
                     If intGyoumu12 = 1 Then
                         OkRow = 1
-                        OkBuzddai = frmMain.flexSystem2.Item(QfoundRow, 14)
+                        OkBuzddai = frmMain.flexSystem2.Item(QfoundRow, HontaiIndex.SASelectNotch)
                         Edison = GetEffect(SyouhinSetForDuct, HontaiNo)
                     End If
                     Q_A_SAQ_KINGAKU = CDecSafty(frmMain.flexSystem2.Item(QfoundRow, HontaiIndex.SAQ1))    '基準静圧値の取得
                     Q_A_SAQ_KINGAKU = Q_A_SAQ_KINGAKU * Edison '機器の台数と静圧範囲の掛け算
-                    frmMain.flexDuctB.Item(BfoundRow, 5) = Format(Q_A_SAQ_KINGAKU, "0.00")
+                    frmMain.flexDuctB.Item(BfoundRow, DuctBIndex.mcintDuctB_CalcQ) = Format(Q_A_SAQ_KINGAKU, "0.00")
                     OkRow = OkBuzai
                 End If
 
-                RhiNotch = frmMain.flexSystem2.Item(QfoundRow, 16)      '強運転時のノッチをセット
-                HzSW = frmMain.flexSystem2.Item(QfoundRow, 17)    '50Hz 60Hz SWの取得
+                RhiNotch = frmMain.flexSystem2.Item(QfoundRow, HontaiIndex.NotchType)      '強運転時のノッチをセット
+                HzSW = frmMain.flexSystem2.Item(QfoundRow, HontaiIndex.SelectNotch)    '50Hz 60Hz SWの取得
                 ' Forcing 0 to 1 keeps HzSW - 1 from being negative when it is used as an index
                 ' below.
                 If HzSW = 0 Then
@@ -238,7 +239,7 @@ Partial Module basSetDuctA
                         For i = 0 To frmMain.lstNotch10.Items.Count - 1
                             If frmMain.lstNotch10.Items(i) = NotchStr Then
                                 frmMain.cboNotch.SelectedIndex = i
-                                frmMain.flexDuctB.Item(BfoundRow, 7) = frmMain.cboNotch.Items(i)
+                                frmMain.flexDuctB.Item(BfoundRow, DuctBIndex.mcintDuctB_Noti) = frmMain.cboNotch.Items(i)
                                 Exit For
                             End If
                         Next
@@ -257,9 +258,9 @@ Partial Module basSetDuctA
                             ' HzSW is a 1-based position in cboNotch: 1 reads item 0 and 2 reads
                             ' item 1.
                             If frmMain.cboNotch.Items(HzSW - 1) = "" Then
-                                frmMain.flexDuctB.Item(BfoundRow, 7) = "強弱なし"
+                                frmMain.flexDuctB.Item(BfoundRow, DuctBIndex.mcintDuctB_Noti) = "強弱なし"
                             Else
-                                frmMain.flexDuctB.Item(BfoundRow, 7) = frmMain.cboNotch.Items(HzSW - 1)
+                                frmMain.flexDuctB.Item(BfoundRow, DuctBIndex.mcintDuctB_Noti) = frmMain.cboNotch.Items(HzSW - 1)
                             End If
 
                         End If
@@ -267,24 +268,24 @@ Partial Module basSetDuctA
 
                 End If
 
-                If frmMain.flexSystem2.Item(QfoundRow, 7) = 1 Or frmMain.flexSystem2.Item(QfoundRow, 7) = 24 _
-                    Or frmMain.flexSystem2.Item(QfoundRow, 7) = 23 _
-                    Or frmMain.flexSystem2.Item(QfoundRow, 7) = 4 _
-                    Or frmMain.flexSystem2.Item(QfoundRow, 7) = 12 _
-                    Or frmMain.flexSystem2.Item(QfoundRow, 7) = 120 Then
+                If frmMain.flexSystem2.Item(QfoundRow, HontaiIndex.KikiType) = 1 Or frmMain.flexSystem2.Item(QfoundRow, HontaiIndex.KikiType) = 24 _
+                    Or frmMain.flexSystem2.Item(QfoundRow, HontaiIndex.KikiType) = 23 _
+                    Or frmMain.flexSystem2.Item(QfoundRow, HontaiIndex.KikiType) = 4 _
+                    Or frmMain.flexSystem2.Item(QfoundRow, HontaiIndex.KikiType) = 12 _
+                    Or frmMain.flexSystem2.Item(QfoundRow, HontaiIndex.KikiType) = 120 Then
 
                     ' When column 27 is 10 or 11, the Q values are not recalculated. Only type 4
                     ' gets a gold cell: column 6 if InQ is non-zero, otherwise column 4.
-                    If frmMain.flexSystem2.Item(QfoundRow, 27) = 10 Or frmMain.flexSystem2.Item(QfoundRow, 27) = 11 Then
+                    If frmMain.flexSystem2.Item(QfoundRow, HontaiIndex.Rotation) = 10 Or frmMain.flexSystem2.Item(QfoundRow, HontaiIndex.Rotation) = 11 Then
                         If CIntSafty(frmMain.flexSystem2.Item(QfoundRow, HontaiIndex.KikiType)) = 4 Then
                             Dim aRange As CellRange
                             Dim aStyle As CellStyle
                             aStyle = frmMain.flexDuctB.Styles.Add("Gold")    '色をつける
                             aStyle.BackColor = Color.Gold
                             If CDecSafty(frmMain.flexDuctB.Item(BfoundRow, DuctBIndex.mcintDuctB_InQ)) <> 0 Then  'Qiがあれば
-                                aRange = frmMain.flexDuctB.GetCellRange(BfoundRow, 6, BfoundRow, 6)
+                                aRange = frmMain.flexDuctB.GetCellRange(BfoundRow, DuctBIndex.mcintDuctB_InQ, BfoundRow, DuctBIndex.mcintDuctB_InQ)
                             Else        'Qiがなければ
-                                aRange = frmMain.flexDuctB.GetCellRange(BfoundRow, 4, BfoundRow, 4)
+                                aRange = frmMain.flexDuctB.GetCellRange(BfoundRow, DuctBIndex.mcintDuctB_OutQ, BfoundRow, DuctBIndex.mcintDuctB_OutQ)
                             End If
                             aRange.Style = aStyle
                         End If
@@ -296,8 +297,8 @@ Partial Module basSetDuctA
                         sumcalcQ1_B = 0
                         CellComment = ""
 
-                        IFKUMI = frmMain.flexSystem2.Item(QfoundRow, 4)
-                        IFToColNo = frmMain.flexSystem2.Item(QfoundRow, 5)
+                        IFKUMI = frmMain.flexSystem2.Item(QfoundRow, HontaiIndex.HontID)
+                        IFToColNo = frmMain.flexSystem2.Item(QfoundRow, HontaiIndex.BuzaiID)
                         BuzaiROW = frmMain.flexBuzai.FindRow(CStr(IFKUMI), 1, 1, False, True, False)
                         IFBUZAItoROWNO = frmMain.flexBuzai.FindRow(CStr(IFKUMI), BuzaiROW + 1, 1, False, True, False)
                         ChkRow = 0
@@ -343,55 +344,55 @@ Partial Module basSetDuctA
                         End If
 
                         gintHinbanSw = 0
-                        If frmMain.flexSystem2.Item(QfoundRow, 2) = "局所" Then
+                        If frmMain.flexSystem2.Item(QfoundRow, HontaiIndex.Syu) = "局所" Then
                             gintHinbanSw = 1
                         End If
-                        If frmMain.flexSystem2.Item(QfoundRow, 2) = "*局所" Then
+                        If frmMain.flexSystem2.Item(QfoundRow, HontaiIndex.Syu) = "*局所" Then
                             gintHinbanSw = 1
                         End If
-                        If frmMain.flexSystem2.Item(QfoundRow, 2) = "空調" Then
+                        If frmMain.flexSystem2.Item(QfoundRow, HontaiIndex.Syu) = "空調" Then
                             gintHinbanSw = 1
                         End If
-                        If frmMain.flexSystem2.Item(QfoundRow, 2) = "循環" Then
+                        If frmMain.flexSystem2.Item(QfoundRow, HontaiIndex.Syu) = "循環" Then
                             gintHinbanSw = 1
                         End If
-                        If frmMain.flexSystem2.Item(QfoundRow, 2) = "PAC" Then
+                        If frmMain.flexSystem2.Item(QfoundRow, HontaiIndex.Syu) = "PAC" Then
                             gintHinbanSw = 1
                         End If
 
                         GetNonDuctQ(SyouhinSetForDuct, HontaiNAME, sumcalcQ1_C, sumcalcQ1_A, sumcalcQ1_B, HzSW, RhiNotch, CellComment)
 
-                        If frmMain.flexSystem2.Item(QfoundRow, 7) = 24 Then
+                        If frmMain.flexSystem2.Item(QfoundRow, HontaiIndex.KikiType) = 24 Then
                             intBuzaiID = CIntSafty(frmMain.flexSystem2.Item(QfoundRow, HontaiIndex.BuzaiID))
                             getQhiDuctQ(IFKUMI, intBuzaiID, sumcalcQ1_A, sumcalcQ1_C, sumcalcQ1_B)
                         End If
 
                         ' These overwrite the SAQ1 and RAQ1 values written into columns 6 and 4
                         ' earlier.
-                        frmMain.flexDuctB.Item(BfoundRow, 6) = Format(sumcalcQ1_B, "0.00")
-                        frmMain.flexDuctB.Item(BfoundRow, 4) = Format(sumcalcQ1_A, "0.00")
+                        frmMain.flexDuctB.Item(BfoundRow, DuctBIndex.mcintDuctB_InQ) = Format(sumcalcQ1_B, "0.00")
+                        frmMain.flexDuctB.Item(BfoundRow, DuctBIndex.mcintDuctB_OutQ) = Format(sumcalcQ1_A, "0.00")
 
                         ' Types 1, 24, 23, 12 and 120 take column 5 from sumcalcQ1_C. Type 4
                         ' reaches the Else branch, where the A or B sum is multiplied by Edison.
-                        If frmMain.flexSystem2.Item(QfoundRow, 7) = 1 Or frmMain.flexSystem2.Item(QfoundRow, 7) = 24 _
-                            Or frmMain.flexSystem2.Item(QfoundRow, 7) = 23 _
-                            Or frmMain.flexSystem2.Item(QfoundRow, 7) = 12 _
-                            Or frmMain.flexSystem2.Item(QfoundRow, 7) = 120 Then
-                            frmMain.flexDuctB.Item(BfoundRow, 5) = Format(sumcalcQ1_C, "0.00")
+                        If frmMain.flexSystem2.Item(QfoundRow, HontaiIndex.KikiType) = 1 Or frmMain.flexSystem2.Item(QfoundRow, HontaiIndex.KikiType) = 24 _
+                            Or frmMain.flexSystem2.Item(QfoundRow, HontaiIndex.KikiType) = 23 _
+                            Or frmMain.flexSystem2.Item(QfoundRow, HontaiIndex.KikiType) = 12 _
+                            Or frmMain.flexSystem2.Item(QfoundRow, HontaiIndex.KikiType) = 120 Then
+                            frmMain.flexDuctB.Item(BfoundRow, DuctBIndex.mcintDuctB_CalcQ) = Format(sumcalcQ1_C, "0.00")
                         Else
                             If DuctRASA = 1 Then
                                 Q_A_SAQ_KINGAKU = sumcalcQ1_A * Edison
-                                frmMain.flexDuctB.Item(BfoundRow, 5) = Format(Q_A_SAQ_KINGAKU, "0.00")
+                                frmMain.flexDuctB.Item(BfoundRow, DuctBIndex.mcintDuctB_CalcQ) = Format(Q_A_SAQ_KINGAKU, "0.00")
                             Else
                                 Q_A_SAQ_KINGAKU = CDecSafty(frmMain.flexSystem2.Item(QfoundRow, HontaiIndex.SAQ1))
                                 Q_A_SAQ_KINGAKU = sumcalcQ1_B * Edison
-                                frmMain.flexDuctB.Item(BfoundRow, 5) = Format(Q_A_SAQ_KINGAKU, "0.00")
+                                frmMain.flexDuctB.Item(BfoundRow, DuctBIndex.mcintDuctB_CalcQ) = Format(Q_A_SAQ_KINGAKU, "0.00")
                             End If
                         End If
 
                         ' A non-empty comment replaces any notch text already in column 7.
                         If CellComment <> "" Then
-                            frmMain.flexDuctB.Item(BfoundRow, 7) = CellComment
+                            frmMain.flexDuctB.Item(BfoundRow, DuctBIndex.mcintDuctB_Noti) = CellComment
                         End If
                     End If
                 End If
@@ -439,10 +440,10 @@ Partial Module basSetDuctA
                         floorNO = 70
                 End Select
 
-                frmMain.flexDuctB.Item(BfoundRow, 13) = floorNO
+                frmMain.flexDuctB.Item(BfoundRow, DuctBIndex.mcintDuctB_FloorID) = floorNO
                 ' Stores the source row of flexSystem2, so each row can still be traced back after
                 ' the sort.
-                frmMain.flexDuctB.Item(BfoundRow, 14) = QfoundRow
+                frmMain.flexDuctB.Item(BfoundRow, DuctBIndex.mcintDuctB_LineNo) = QfoundRow
 
                 BfoundRow += 1
 
@@ -465,10 +466,10 @@ Partial Module basSetDuctA
 
         ' Only columns 15 and 13 are given an ascending direction. Rows are ordered by the _RASA
         ' value and by the floor code.
-        frmMain.flexDuctB.Cols(15).Sort = SortFlags.Ascending
-        frmMain.flexDuctB.Cols(13).Sort = SortFlags.Ascending
+        frmMain.flexDuctB.Cols(DuctBIndex.mcintDuctB_AreaNo).Sort = SortFlags.Ascending
+        frmMain.flexDuctB.Cols(DuctBIndex.mcintDuctB_FloorID).Sort = SortFlags.Ascending
 
-        frmMain.flexDuctB.Sort(SortFlags.UseColSort, 15, 13)
+        frmMain.flexDuctB.Sort(SortFlags.UseColSort, DuctBIndex.mcintDuctB_AreaNo, DuctBIndex.mcintDuctB_FloorID)
 
         Dim CountOfB As Short
         Dim CountOfD As Short
@@ -491,7 +492,7 @@ Partial Module basSetDuctA
             .MergedRanges.Add(Ccell)
             Ccell = .GetCellRange(0, 3, 1, 3)
             .MergedRanges.Add(Ccell)
-            Ccell = .GetCellRange(0, 7, 2, 7)
+            Ccell = .GetCellRange(0, DuctBIndex.mcintDuctB_Noti, 2, DuctBIndex.mcintDuctB_Noti)
             .MergedRanges.Add(Ccell)
         End With
 
@@ -508,9 +509,9 @@ Partial Module basSetDuctA
         ' This loop skips only rows where column 6 is 1, so rows skipped by the fill loop above,
         ' such as "局所" or column 6 = 2, are still counted here.
         For QfoundRow = 1 To frmMain.flexSystem2.Rows.Count - 1
-            If frmMain.flexSystem2.Item(QfoundRow, 6) = 1 Then
+            If frmMain.flexSystem2.Item(QfoundRow, HontaiIndex.Kobetu) = 1 Then
             Else
-                Select Case frmMain.flexSystem2.Item(QfoundRow, 7)
+                Select Case frmMain.flexSystem2.Item(QfoundRow, HontaiIndex.KikiType)
                     ' Select Case stops at the first matching Case, so code 56 is counted only in
                     ' GroupA.
                     Case 52, 56, 57, 58

@@ -331,6 +331,8 @@ Module basRoomList
             frmMain.flexAreaCalc.Item(4, 10) = Kekka_4(10)
             frmMain.flexAreaCalc.Item(5, 10) = Kekka_5(10)
             frmMain.flexAreaCalc.Item(6, 10) = Kekka_6(10)
+            frmMain.flexAreaCalc.Item(8, 10) = Kekka_A2_1(10)
+            frmMain.flexAreaCalc.Item(10, 10) = Kekka_Need7(10)
 
             'ワーク用に計算表を保存
             For intRow = 0 To frmMain.flexAreaCalc.Rows.Count - 1

@@ -362,4 +362,13 @@ INSERT INTO tblHinDisplayList (GroupNo, Node, MainPN, KikiFlg_N, KubunKigou, Rec
   VALUES (1, 2, 'GR-100W', 0, 'A', 1, 2, 0, 'グリル', '丸形グリル', 'AirIn');
 INSERT INTO tblHinDisplayList (GroupNo, Node, MainPN, KikiFlg_N, KubunKigou, RecNo, TypeFlg, MESC, NodeName, TypeName, SymbolName)
   VALUES (1, 3, '', 0, 'R', 1, 100, 0, 'ダクト', 'ダクト100φ', 'Duct100');
+-- 007: a VHS box (X) and a kitchen hood (h) in the palette of group 1; MainPN '' lists the parts of the kind (tbl_grille_VHS/KITCHEN KikiFlg_N 0).
+INSERT INTO tblHinDisplayList (GroupNo, Node, MainPN, KikiFlg_N, KubunKigou, RecNo, TypeFlg, MESC, NodeName, TypeName, SymbolName)
+  VALUES (1, 4, '', 0, 'X', 1, 3, 0, 'ボックス', 'VHSボックス', 'AirInVHS'), (1, 5, '', 0, 'h', 1, 4, 0, 'フード', 'キッチンフード', 'AirInKitch');
 UPDATE tblHinGroupName_ACHRate SET IAQ_SW10 = '', IAQ_SW20 = '' WHERE IAQ_SW10 IS NULL;
+-- 006: plan パイプファン24 shows the outdoor hood conditions (switch settings as without the row); the exhaust-side
+-- 100φ hoods of the main grid (Wind 1), standard and stainless; the fan with a hood listed with 天井換気扇.
+INSERT INTO tblHinHoodControl (HoodDisp, GroupNo, ButtonNo, HoodDisp_V, SW, SWC) VALUES (1, 1, 22, 1, 0, 0);
+INSERT INTO tblHinDisplayList_ND (Node, GroupNo, KikiFlg_N, RecNo, NodeName, HoodCtrl, SW_ONOFF, MainPN, mesc) VALUES (1, 1, 10201, 1, '天井換気扇', 0, 1, 'KF-100H', 0);
+INSERT INTO tblHinHood (GroupNo, FY_Hinban, duct, Zaisitu, Keijyou, Youto, Wind, Fuzoku_Garari, Fuzoku_Musiami) VALUES
+  (1, 'FY-HD100', 100, 0, 0, 0, 1, 0, 0), (1, 'FY-HD100S', 100, 1, 0, 0, 1, 0, 0);

@@ -853,12 +853,18 @@ INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (2, 'DuctColorMo
 INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (3, 'DuctColorMode', 0, '3', 'ダクト径別に色分け');
 -- 007: the most units a shared area takes before leaving the judgement asks (supply / exhaust side).
 INSERT INTO MstHinS20 (MAX_a_SA, MAX_a_RA) VALUES (10, 10);
--- 007: a ceiling fan for constant ventilation (Flg_Jouji 1: the ones 描画 offers for symbol D), one RA port of 100φ.
+-- 007: a ceiling fan for constant ventilation (Flg_Jouji 1: the ones 描画 offers for symbol D), one RA port of 100φ; effect 100 % (GetEffect reads EffectK50/60 in percent).
 INSERT INTO tbl_Hontai (MainPN, KikiFlg_N, grille, notch, notchtype, SizeW, SizeD, Hinmei1, Hinmei2, EffectK50, EffectK60, Flg_Jouji, RA_Max, RA1_SizeP, DispQ_Jouji50, DispQ_Jouji60)
-  VALUES ('VF-100J', 10201, 1, 2, '1', 250, 250, '天井換気扇', '100φ 常時換気', 1, 1, 1, 1, 100, 90, 100);
+  VALUES ('VF-100J', 10201, 1, 2, '1', 250, 250, '天井換気扇', '100φ 常時換気', 100, 100, 1, 1, 100, 90, 100);
 -- 007: the ceiling fan's part row; MainPN_D names its P-Q curves in tbl_fan_pq (GetMainPN_D).
 INSERT INTO MstHin0New (Hinban, Hinban_P, MainPN, MainPN_D, Hinmei, Hinmei_L, Tanka1, TDate1, KikiFlg_N, ReleaseDate)
   VALUES ('VF-100J', 'VF-100J', 'VF-100J', 'VF-100J', '天井換気扇 100φ', '天井換気扇 100φ 常時換気', 20000, '2024/04/01', 10201, '2024/04/01');
+-- 007: the palette's grilles (品番決定 lists tbl_grille_V), two VHS boxes and a kitchen hood of blocks A/B/C (width x length mm).
+INSERT INTO tbl_grille_V (Hinban_GR, zetaRA, zetaSA, duct, Shape, youto_Tenjo, MainPN_GR) VALUES ('GR-100W', 0, 0, 100, 1, 1, 'GR-100W'), ('GR-150W', 0, 0, 150, 1, 1, 'GR-150W');
+-- 007: the duct sizes 品番絞込み offers for grilles (Code2 = tbl_grille_V.duct).
+INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (1, 'Grille_Dsize', 0, '100', '100φ'), (2, 'Grille_Dsize', 0, '150', '150φ');
+INSERT INTO tbl_grille_VHS (Hinban, zetaSA, zetaRA, KikiFlg_N, width, length, f, Comment) VALUES ('VHS-150', 1.0, 1.2, 0, 150, 300, 50, 'VHS 150'), ('VHS-200', 1.3, 1.5, 0, 200, 400, 60, 'VHS 200');
+INSERT INTO tbl_grille_KITCHEN (Hinban, zetaRA, KikiFlg_N, width_A, width_B, width_C, GF_Pa, length_A, length_B, length_C, Comment, zetaSA) VALUES ('KH-600', 0.8, 0, 300, 300, 300, 20, 400, 300, 200, 'フード 600', 0);
 -- 007: λ and the bend's ζ (zeta3) of the planning screen's duct kinds (GetDuctMas: A0/A1 are read at duct=900, others at their size in mm).
 INSERT INTO tbl_duct (Syu, duct, lambda, zeta1, zeta2, zeta3) VALUES ('A0', 900, 0.02, 999, 999, 0.3), ('W0', 100, 0.03, 999, 999, 0.5);
 -- 007: the exhaust P-Q curves (5 points, Q m3/h and P Pa) of the seeded ceiling fans, both notches (強/弱), 50 and 60 Hz, one grille.
@@ -943,3 +949,11 @@ INSERT INTO MstHin0New (Hinban, Hinban_P, MainPN, MainPN_D, Hinmei, Hinmei_L, Ta
 INSERT INTO tbl_fan_pq (PN,SAEA,Hz,notch,grille,QPa,data,d1,d2,d3,d4,d5) VALUES
   ('FY-CF01','EA',50,1,0,'Q',5,0,40,80,110,130), ('FY-CF01','EA',50,1,0,'P',5,130,110,75,35,0),
   ('FY-CF01','EA',50,2,0,'Q',5,0,30,60,85,100), ('FY-CF01','EA',50,2,0,'P',5,90,75,50,25,0);
+-- 006: a fan with one outdoor hood (HDNum 1, exhaust side) and its hoods, standard and stainless (tblHinHood in
+-- MstHinAutoPES picks them by the hood conditions; 屋外ﾌｰﾄﾞのみ変更).
+INSERT INTO MstHin0New (Hinban, Hinban_P, MainPN, Hinmei, Hinmei_L, Tanka1, TDate1, KikiFlg_N, ReleaseDate) VALUES
+  ('KF-100H', 'KF-100H', 'KF-100H', '換気扇 フード付', '換気扇 100φ 屋外フード付', 21000, '2024/04/01', 20101, '2024/04/01'),
+  ('FY-HD100', 'FY-HD100', 'FY-HD100', '屋外フード', '屋外フード 100φ', 2500, '2024/04/01', 0, '2024/04/01'),
+  ('FY-HD100S', 'FY-HD100S', 'FY-HD100S', '屋外フード ステンレス', '屋外フード 100φ ステンレス', 4800, '2024/04/01', 0, '2024/04/01');
+INSERT INTO MstHinS0New (MainPN, KikiFlg_N, Kokei, HDType, CRType, LVType, CRName, LVMainPN, HDNum, SWType, SWNum, SWHinban, SWCHinban, Flg_Jouji, grille, T1, T2, T3, PName1)
+  VALUES ('KF-100H', 20101, 100, 'H1', '', '', '', '', 1, '', 0, '', '', 1, 0, 1, 1, 1, '換気扇 フード付');

@@ -1,0 +1,135 @@
+﻿Imports System.IO
+Imports Xunit
+
+''' <summary>007 EFanPlanPh06's whole-building calculation and judgement (phase 11), started as LinkExe starts it.</summary>
+Public Class Part007CalcTests
+
+    ''' <summary>
+    ''' Part007Tests' planned project with the unit VF-100J as an exhaust duct unit (KikiType 9) whose flow the detail
+    ''' step left (RAQ1 130); the rooms shared as the room reader takes them (ApplyKbn 51/52): Living in 共用1 with the
+    ''' unit, Bed in 共用2; DuctRASA the side judged.
+    ''' </summary>
+    Private Shared Function MakeCalcProject(ByVal strPhase As String, ByVal intRASA As Integer) As String
+        Dim strRoot As String = Part007Tests.MakePlannedProject(strPhase)
+        Sqlite(Part007Tests.ProjectDb(strRoot), "UPDATE tblHinbanD SET RAQ1=130, RAP1=7.61, RASelectNotch=1, KikiType=9; UPDATE tblRoom SET ApplyKbn=51; UPDATE tblRoom SET AreaNo=2, ApplyKbn=52 WHERE RoomName='Bed'; UPDATE tblBukken SET DuctRASA=" & intRASA)
+        Return strRoot
+    End Function
+
+    ''' <summary>How many shown windows (labels are X windows too) carry exactly the text.</summary>
+    Private Shared Function CountShown(ByVal strText As String) As Integer
+        Dim intCount As Integer = 0
+        For Each strId As String In Xdotool("search --onlyvisible --name .").Split(ChrW(10))
+            If strId.Trim() <> "" AndAlso Xdotool("getwindowname " & strId.Trim()).TrimEnd(ChrW(10), ChrW(13)) = strText Then intCount += 1
+        Next
+        Return intCount
+    End Function
+
+    ''' <summary>
+    ''' 007-37/007-40/007-41: on the supply side the exhaust unit gives no effective flow; 詳細表示 shows the verdict panel,
+    ''' and 排気側 calculates again (the sheet set up anew, back in the list view): in the detail the unit's 130 m³/h is the
+    ''' shared area's effective flow (beside the exhaust balance).
+    ''' </summary>
+    <Fact>
+    Public Sub Phase11_ExhaustSide_SumsTheUnitsFlow()
+        Dim strRoot As String = MakeCalcProject("PhaseNo=11", 0)
+        Using p As Process = Part007Tests.StartPlanning(strRoot)
+            Try
+                Part007Tests.ClickButton("詳細表示")
+                Assert.True(Part007Tests.Shown("機器風量合計(m3/h)"), "the detail view is not shown")
+                Assert.Equal(1, CountShown("130.00"))
+                Part007Tests.ClickButton("排気側")
+                Assert.True(PumpUntil(Function() Not Part007Tests.Shown("機器風量合計(m3/h)", 1), 30), "the judgement was not calculated again")
+                Part007Tests.ClickButton("詳細表示")
+                Assert.True(PumpUntil(Function() CountShown("130.00") = 2, 30), "the exhaust side did not sum the unit's flow")
+                Assert.Equal("1", Sqlite(Part007Tests.ProjectDb(strRoot), "select DuctRASA from tblBukken"))
+            Finally
+                Part007Tests.KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>007-39: 共用2 shows that area's judgement (no unit, no flow); 共用1 the unit's 130 m³/h again.</summary>
+    <Fact>
+    Public Sub Phase11_AreaChoice_ShowsThatAreasFlow()
+        Dim strRoot As String = MakeCalcProject("PhaseNo=11", 1)
+        Using p As Process = Part007Tests.StartPlanning(strRoot)
+            Try
+                Part007Tests.ClickButton("詳細表示")
+                Assert.True(PumpUntil(Function() CountShown("130.00") = 2, 30), "the unit's flow is not shown on the exhaust side")
+                Part007Tests.ClickButton("共用2")
+                Assert.True(PumpUntil(Function() CountShown("130.00") = 1, 30), "共用2 still shows 共用1's flow")
+                Part007Tests.ClickButton("共用1")
+                Assert.True(PumpUntil(Function() CountShown("130.00") = 2, 30), "共用1 does not show the unit's flow")
+            Finally
+                Part007Tests.KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 007-43: 次へ leaves the judgement: 共用2 has no unit, so 不適合 is asked (Cancel stays); answered OK, the duct part
+    ''' check (frmDuctMitu) confirmed, the verdicts (不適合: air changes, flow) go to tblBukken, the unit's RA P-Q sheet to tblPQDuct, and phase 12 is
+    ''' handed over.
+    ''' </summary>
+    <Fact>
+    Public Sub Phase11_Next_KeepsTheVerdictAndHandsOver()
+        Dim strRoot As String = MakeCalcProject("PhaseNo=11", 1)
+        Using p As Process = Part007Tests.StartPlanning(strRoot)
+            Try
+                Part007Tests.ClickButton("次へ")
+                Assert.True(WaitWindow(p, "ﾃﾞｰﾀ登録"), "no 不適合 question")
+                Part007Tests.ClickButton("Cancel")
+                Threading.Thread.Sleep(3000)
+                Assert.DoesNotContain("PhaseNo=12", File.ReadAllText(Path.Combine(strRoot, "EFanLink_10.ini")))
+                Part007Tests.ClickButton("次へ")
+                While WaitWindow(p, "ﾃﾞｰﾀ登録", 5)
+                    Part007Tests.ClickButton("OK")
+                    Threading.Thread.Sleep(1000)
+                End While
+                Assert.True(Part007Tests.Shown("ダクト品番組合せの確認・設定"), "the duct part check is not shown")
+                Part007Tests.ClickButton("OK")
+                Assert.True(Part007Tests.HandedOver(strRoot, "PhaseNo=12"), "phase 12 was not handed over")
+                Assert.Equal("1|1|0", Sqlite(Part007Tests.ProjectDb(strRoot), "select Judge_Sw||'|'||Judge_SwQ||'|'||Judge_SwLocal from tblBukken"))
+                Assert.Equal("1|RA|1", Sqlite(Part007Tests.ProjectDb(strRoot), "select BuzaiID||'|'||RASA||'|'||OutFlg from tblPQDuct"))
+            Finally
+                Part007Tests.KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>007-48: FDあり on the planning screen is saved with the plan (tblBukken2.FDType 1).</summary>
+    <Fact>
+    Public Sub Planning_FD_IsSavedWithThePlan()
+        Dim strRoot As String = MakeCalcProject("PhaseNo=9", 1)
+        Using p As Process = Part007Tests.StartPlanning(strRoot)
+            Try
+                Assert.True(Part007Tests.Shown("必要換気量表示"))
+                ' cboFD stands left of 必要換気量表示 (its own window has no name): open it, take the second item.
+                For Each strId As String In Xdotool("search --onlyvisible --name .").Split(ChrW(10))
+                    If strId.Trim() <> "" AndAlso Xdotool("getwindowname " & strId.Trim()).Trim() = "必要換気量表示" Then Xdotool("mousemove --window " & strId.Trim() & " -- -40 10 click 1")
+                Next
+                Threading.Thread.Sleep(1000)
+                Xdotool("key Down Return")
+                Part007Tests.ClickButton("保存")
+                Assert.True(PumpUntil(Function() Sqlite(Part007Tests.ProjectDb(strRoot), "select FDType from tblBukken2") = "1.0", 30), "FDあり was not saved")
+            Finally
+                Part007Tests.KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>007-47: 詳細表示 of the system list opens the room details (部屋詳細) for the placed unit.</summary>
+    <Fact>
+    Public Sub Planning_RoomDetails_Open()
+        Dim strRoot As String = MakeCalcProject("PhaseNo=9", 1)
+        Using p As Process = Part007Tests.StartPlanning(strRoot)
+            Try
+                Part007Tests.ClickButton("詳細表示")
+                Assert.True(Part007Tests.Shown("部屋詳細"), "the room details are not shown")
+            Finally
+                Part007Tests.KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+End Class
