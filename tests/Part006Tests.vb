@@ -300,6 +300,29 @@ Public Class Part006Tests
         Assert.Equal("0", Sqlite(strDb, "select DuctRASA from tblBukken"))
     End Sub
 
+    ''' <summary>006-23 with 006-24: 詳細表示 shows the detail panel in place of the area list; 共用2 leaves only its own area panel, 全て all six.</summary>
+    <Fact>
+    Public Sub JudgementView_DetailAndAreaChoice()
+        Dim strRoot As String = MakeRunFolder()
+        MakeProject(strRoot)
+        Dim strShown As String = ""
+        OnUi(Sub()
+                 Dim f As Ph04.frmMain = ShowPage(strRoot)
+                 Try
+                     f.optHanteiMode_1.Checked = True
+                     strShown = f.panHantei_0.Visible & "," & f.panHantei_1.Visible & ";"
+                     f.optHanteiMode_0.Checked = True
+                     f.optApplyKbn_2.Checked = True
+                     strShown &= f.panKyouyou_0.Visible & "," & f.panKyouyou_1.Visible & ";"
+                     f.optApplyKbn_0.Checked = True
+                     strShown &= f.panKyouyou_0.Visible & "," & f.panKyouyou_5.Visible
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Equal("False,True;False,True;True,True", strShown)
+    End Sub
+
     ''' <summary>006-3 with 006-4: プラン変更, plan 21 (Ｑ－ｈｉシステム) chosen in frmPlanSet, the change confirmed: tblPlan is rewritten and the parts re-selected by the new plan's rules (none here).</summary>
     <Fact>
     Public Sub PlanChange_WritesTheNewPlan()

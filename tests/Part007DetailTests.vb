@@ -153,8 +153,9 @@ Public Class Part007DetailTests
     End Sub
 
     ''' <summary>
-    ''' 007-35: the duct's length typed into the sheet (3 m for the drawing's 1.5 m) is recalculated (loss 11.42 Pa at
-    ''' 130 m³/h); ダクト長・曲り 再取得 takes the drawing's 1.5 m again and recalculates (7.61 Pa), as 保存 shows.
+    ''' 007-35: the duct's length typed into the sheet (3 m for the drawing's 1.5 m) is recalculated (11.42 Pa at 130 m³/h,
+    ''' so the curve is met at 124.0 m³/h: 10.39 Pa); ダクト長・曲り 再取得 takes the drawing's 1.5 m again and recalculates
+    ''' (125.5 m³/h: 7.09 Pa), as 保存 shows.
     ''' </summary>
     <Fact>
     Public Sub DuctLen_Refetch_TakesTheDrawingsLengthAgain()
@@ -166,9 +167,9 @@ Public Class Part007DetailTests
                 Xdotool("mousemove 292 358 click 1 sleep 0.5 key Down Down Down Down Down Down Down Down Down")   ' the duct's length (row 25; the sheet shows rows to 24)
                 Xdotool("type 3")
                 Xdotool("key Return")
-                Assert.Equal("3.0|11.42", SaveAndRead(strRoot, strSql, "3.0|11.42"))
+                Assert.Equal("3.0|10.39", SaveAndRead(strRoot, strSql, "3.0|10.39"))
                 Part007Tests.ClickButton("ダクト長・曲り　再取得")
-                Assert.Equal("1.5|7.61", SaveAndRead(strRoot, strSql, "1.5|7.61"))
+                Assert.Equal("1.5|7.09", SaveAndRead(strRoot, strSql, "1.5|7.09"))
             Finally
                 Part007Tests.KillRun(strRoot)
             End Try

@@ -316,4 +316,79 @@ Public Class Part007DialogTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' 007-66/007-67 (frmUnitSet): the planned unit (VF-100J, a duct and two grilles) chosen in 一括設定・天井's 機種選択, its
+    ''' grilles listed; リングプレート 全てあり marks every grille row and 適用 writes them to the plan (the unit's switch list
+    ''' filled as its own dialog fills it); 保存 writes Ring_Sw 1 to both grilles in tblBuzaiD.
+    ''' </summary>
+    <Fact>
+    Public Sub UnitSet_RingPlatesAllOn_WrittenToEveryGrille()
+        Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=9")
+        Sqlite(ProjectDb(strRoot),
+               "INSERT INTO tblBuzaiD (Kigou,BuzaiID,HontID,Hinban,ZumenID,Dsyu,FloorID,Name,Dsize,Mas,P1,AreaNo,RoomID,RoomName,FloorName,SWHinban,LVHinban) VALUES ('A',4,1,'GR-100W',1,'',1,'丸形グリル',0.1,0,0,1,2,'Bed','1F','','');" &
+               "UPDATE tblBuzaiD SET Ring_Sw=2 WHERE Kigou='A';" &
+               "INSERT INTO tblZukeiD (ZumenID,ZumenType,ZukeiType,Strings,Value1,Value2,Value3,Value4,Value5,Value6,Value7,Value8,Value9,KikiType,Kigou,Hinban,RoomID,FaceCnt_L,ZukeiID,Scale_S,ColorCodeName) VALUES " &
+               "(1,0,'zktSymbolAirIn','1,A,3,丸形グリル,,0,4,GR-100W,,0,0,2,4',160,165,0,0,40,0,40,0,1.0,2,'A','GR-100W',2,1,5,1.0,'');")
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                ClickButton("一括設定・天井")
+                Assert.True(WaitWindow(p, "天井設置機器の一括設定", 60), "the ceiling-unit dialog did not open")
+                Threading.Thread.Sleep(2000)
+                Xdotool("key Down")   ' 機種選択 (it has the focus): the unit
+                Threading.Thread.Sleep(3000)
+                ClickButton("全てあり")
+                ClickButton("適用")
+                Assert.True(PumpUntil(Function() Not WaitWindow(p, "天井設置機器の一括設定", 1), 30), "適用 did not close the dialog")
+                SaveAndWait(strRoot, "select group_concat(Ring_Sw) from tblBuzaiD where Kigou='A'", "1,1")
+            End Using
+        Finally
+            KillRun(strRoot)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' 007-68 (frmUnitSetKabe): 一括設定・壁 opens on パイプファン等 with 部材変更 hidden; 産業有圧扇・一般扇・屋上扇 switches the list and
+    ''' shows 部材変更 in the hood button's place; パイプファン等 switches back and hides it.
+    ''' </summary>
+    <Fact>
+    Public Sub UnitSetKabe_KindSwitchesListAndPartButton()
+        Dim strRoot As String = Part007Tests.MakeProject()
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                ClickButton("一括設定・壁")
+                Assert.True(WaitWindow(p, "壁設置機器の一括設定", 60), "the wall-unit dialog did not open")
+                Assert.False(Part007Tests.Shown("部材変更", 3), "部材変更 shown for パイプファン等")
+                ClickButton("産業有圧扇・一般扇・屋上扇")
+                Assert.True(Part007Tests.Shown("部材変更", 10), "産業有圧扇・一般扇・屋上扇 did not switch the list")
+                ClickButton("パイプファン等")
+                Assert.True(PumpUntil(Function() Not Part007Tests.Shown("部材変更", 1), 10), "パイプファン等 did not switch back")
+            End Using
+        Finally
+            KillRun(strRoot)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' 007-58 (frmPropD ﾙｰﾊﾞｰ品番変更): a unit whose part row names a louvre (tbl_grille_V LVMainPN) shows ﾙｰﾊﾞｰ品番変更 in its
+    ''' property dialog; it opens ルーバー選択 on the unit, whose OK closes it back to the dialog.
+    ''' </summary>
+    <Fact>
+    Public Sub PropD_LouverButtonOpensLouverChoice()
+        Dim strRoot As String = Part007Tests.MakeProject()
+        Sqlite(MstDb(strRoot), "INSERT INTO tbl_grille_V (Hinban_GR, MainPN_GR, LVMainPN) VALUES ('VF-100J', 'VF-100J', 'LV-100')")
+        Try
+            Using p As Process = StartAndPlaceUnit(strRoot)
+                OpenProperties(p, "frmPropD")
+                ClickButton("ﾙｰﾊﾞｰ品番変更")
+                Assert.True(WaitWindow(p, "ルーバー選択", 30), "ﾙｰﾊﾞｰ品番変更 did not open the louvre choice")
+                Threading.Thread.Sleep(1000)
+                Xdotool("key Return")   ' its OK (the dialog's AcceptButton; the property dialog has an OK too)
+                Assert.True(PumpUntil(Function() Not WaitWindow(p, "ルーバー選択", 1), 30), "the louvre choice stayed open")
+                Assert.True(WaitWindow(p, "VF-100J の情報", 5), "the property dialog closed with the louvre choice")
+            End Using
+        Finally
+            KillRun(strRoot)
+        End Try
+    End Sub
+
 End Class

@@ -505,6 +505,9 @@ Public Class Part007Tests
     ''' 007-31 from the start (PhaseNo 10, as LinkExe hands over): the detail opens on the unit's RA sheet, the duct's length
     ''' taken from the drawing (DuctLen_2: 1.5 m, one bend), its loss against VF-100J's 強 P-Q curve (tbl_fan_pq); 保存 writes
     ''' the unit's flow, the duct loss at it and the notch (tblHinbanD), and the duct's length and bends (tblBuzaiD).
+    ''' The flow is where the curve meets the duct loss (7.61 Pa at 130 m³/h, ∝ Q²): the plot's spline between 110/35 and
+    ''' 130/0 Pa meets it at 125.9 m³/h, kept on the half step below (125.5), the loss recalculated there (7.09 Pa). It was
+    ''' the curve's end (130.0|7.61) while 007's linked mPQ_Plot ran no duct calculation on a duct plan (PlanNo >= 80).
     ''' </summary>
     <Fact>
     Public Sub Phase10_PQCurve_SaveWritesTheUnitsFlowAndLoss()
@@ -513,7 +516,7 @@ Public Class Part007Tests
             Try
                 Assert.True(Shown("強"), "the notch buttons of the P-Q curve are not shown")
                 ClickButton("保存")
-                Assert.True(PumpUntil(Function() Sqlite(ProjectDb(strRoot), "select RAQ1||'|'||RAP1||'|'||RASelectNotch from tblHinbanD") = "130.0|7.61|1", 60), "the unit's flow and loss were not saved")
+                Assert.True(PumpUntil(Function() Sqlite(ProjectDb(strRoot), "select RAQ1||'|'||RAP1||'|'||RASelectNotch from tblHinbanD") = "125.5|7.09|1", 60), "the unit's flow and loss were not saved")
                 Assert.Equal("1.5|1.5|1", Sqlite(ProjectDb(strRoot), "select Dlen||'|'||DlenZ||'|'||Dpos from tblBuzaiD where Kigou='R'"))
             Finally
                 KillRun(strRoot)

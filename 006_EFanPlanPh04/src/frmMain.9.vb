@@ -289,11 +289,11 @@ Partial Public Class frmMain
     '一覧表示 / 詳細表示
     Private Sub optHanteiMode_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optHanteiMode_0.CheckedChanged, optHanteiMode_1.CheckedChanged
         If Not mblnPageReady Then Exit Sub
-        panItiran.Visible = optHanteiMode_0.Checked
-        panKyouyou_0.Visible = optHanteiMode_1.Checked
+        panHantei_0.Visible = optHanteiMode_0.Checked
+        panHantei_1.Visible = optHanteiMode_1.Checked
     End Sub
 
-    '全て/共用1-6/個別: the area's judgement grid in flexAreaCalc.
+    '全て/共用1-6/個別: every area's panel (全て) or the chosen one's; the judgement again.
     Private Sub optApplyKbn_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optApplyKbn_0.CheckedChanged, optApplyKbn_1.CheckedChanged,
         optApplyKbn_2.CheckedChanged, optApplyKbn_3.CheckedChanged, optApplyKbn_4.CheckedChanged, optApplyKbn_5.CheckedChanged, optApplyKbn_6.CheckedChanged, optApplyKbn_7.CheckedChanged
         If Not mblnPageReady Then Exit Sub
@@ -301,7 +301,7 @@ Partial Public Class frmMain
         Dim intArea As Short = Array.IndexOf(optApplyKbn, sender)
         Dim intPan As Short
         For intPan = 0 To 5
-            Controls.Find("panKyouyou_" & intPan, True)(0).Visible = (intPan = intArea - 1)
+            Controls.Find("panKyouyou_" & intPan, True)(0).Visible = (intArea = 0 Or intPan = intArea - 1)
         Next intPan
         CalcEffect()
     End Sub

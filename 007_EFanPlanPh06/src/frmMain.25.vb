@@ -81,6 +81,10 @@ Partial Public Class frmMain
 		End If
 		' The flag is cleared on every path, so it applies to a single click.
 		mintNoti_On = 0
+		' The linked plot's pipe-fan path (PlanNo < 80) reads the P-Q duct form's inputs (set up once) and its unit. Set up
+		' before the calculation: the set-up runs the hidden form's own P-Q calculation on the shared curve and spline.
+		If frmHinPQDuct.txtInput(0) Is Nothing Then frmHinPQDuct.InitilizeControls()
+		frmHinPQDuct.lblHinban.Text = Trim(lblHinban.Text)
 
 		ctl = CStr(sender.name) '呼んだコントロールへの参照を得る
 
@@ -540,9 +544,6 @@ Partial Public Class frmMain
 
 		sngCalcX = CSngSafty((txtCalQ.Text))
 		Call mSpline(sngCalcQ, sngCalcP)
-		' The linked plot's pipe-fan path (PlanNo < 80) reads the P-Q duct form's inputs (set up once) and its unit.
-		If frmHinPQDuct.txtInput(0) Is Nothing Then frmHinPQDuct.InitilizeControls()
-		frmHinPQDuct.lblHinban.Text = Trim(lblHinban.Text)
 		Call mPQ_Plot(sngCalcQ, sngCalcP, sngCalcX0, sngCalcY0)
 		' The operating airflow is taken from the plot intersection, replacing the value read from
 		' txtCalQ.

@@ -129,14 +129,15 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' リングプレート初期設定: every grille and hood row gets the spec's ring plate (chkRing) set or removed.
+    ''' リングプレート初期設定: every grille and hood row gets the spec's ring plate (chkRing) set (Ring_Sw 1) or removed (2, as
+    ''' frmPropA writes it; 0 means "not set" and is turned back to 1 when the plan is read).
     ''' </summary>
     Private Sub cmdRing_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRing.Click
         Dim i As Short
         For i = 1 To flexBuzai.Rows.Count - 1
             Select Case Trim(CStr(flexBuzai.Item(i, BuzaiIndex.Kigou) & ""))
                 Case "A", "G", "a", "H", "F", "E"
-                    flexBuzai.Item(i, BuzaiIndex.Ring_Sw) = IIf(chkRing.Checked, 1, 0)
+                    flexBuzai.Item(i, BuzaiIndex.Ring_Sw) = IIf(chkRing.Checked, 1, 2)
             End Select
         Next i
     End Sub

@@ -182,4 +182,15 @@ Partial Public Class frmPropD
     Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click
         Me.Close()
     End Sub
+    ' ﾙｰﾊﾞｰ品番変更: the louvre of the unit chosen in frmLouver (as the grille dialog frmPropA does); kept on cancel.
+    Private Sub cmdLouver_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdLouver.Click
+        frmLouver.lblHinban.Text = "品番：" & mstrHinban
+        frmLouver.MstrHinbanD = mstrHinban
+        frmLouver.MstrLVHinban = mstrLVHinban
+        frmLouver.MintMode = 1
+        If frmLouver.ShowDialog = System.Windows.Forms.DialogResult.OK Then mstrLVHinban = frmLouver.MstrLVHinban
+        frmLouver.Dispose()
+        Call SetLouverDisp()
+    End Sub
+
 End Class

@@ -120,6 +120,20 @@ Partial Public Class frmUnitSet
                 End Select
             Next i
         End With
+
+        ' The unit's switch list, filled as the unit's own dialog fills it (frmPropD): shown when the unit has a
+        ' switch, the unit's stored switch (column 26) chosen, else the default one.
+        strKigou = getSWHinban_INI(GetMainPN(mstrNowHinban))
+        lblSW.Visible = (strKigou <> "")
+        cboSW.Visible = lblSW.Visible
+        If cboSW.Visible Then
+            Call setSWHinban_List(mstrNowHinban, cboSW)
+            r = frmMain.flexBuzai.FindRow(CStr(mintNowBuzaiID), 1, BuzaiIndex.BuzaiID, False, True, False)
+            If r > 0 Then cboSW.SelectedIndex = cboSW.Items.IndexOf(Trim(CStr(frmMain.flexBuzai.Item(r, BuzaiIndex.SWHinban) & "")))
+            If cboSW.SelectedIndex < 0 Then cboSW.SelectedIndex = cboSW.Items.IndexOf(strKigou)
+        End If
+        lblSW.Enabled = True
+        cboSW.Enabled = True
     End Sub
 
     ' Leaving a grid: a pending cell edit is already in the grid (the grid commits an edit when its

@@ -39,4 +39,15 @@ Partial Public Class frmUnitSetKabe
         frmMain.mintHoodReadInOut = 0
     End Sub
 
+    ''' <summary>
+    ''' 機器の種類: パイプファン等 (optMode_0) lists the wall units in flexKabe with the hood button 一括変更; 産業有圧扇・一般扇・屋上扇
+    ''' (optMode_1) lists them in flexKabeY, which InitiailizeControl put in flexKabe's place, with 部材変更 in the hood button's place.
+    ''' </summary>
+    Private Sub optMode_0_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optMode_0.CheckedChanged, optMode_1.CheckedChanged
+        flexKabe.Visible = optMode_0.Checked
+        cmdHoodAll.Visible = optMode_0.Checked
+        flexKabeY.Visible = optMode_1.Checked
+        cmdBuzai.Visible = optMode_1.Checked
+    End Sub
+
 End Class

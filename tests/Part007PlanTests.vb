@@ -1,0 +1,82 @@
+Imports System.IO
+Imports Xunit
+
+''' <summary>007 EFanPlanPh06's planning screen (phase 9), started as LinkExe starts it (Part007Tests' project K0007).</summary>
+Public Class Part007PlanTests
+
+    ''' <summary>
+    ''' 007-2: a project with two drawings (tblZumen 1 and 2, ZumenCnt 2); the tab 図面2 loads drawing 2 (L_W.ZumenID 2), so
+    ''' a unit placed there with 描画(D) is saved on drawing 2, while drawing 1 keeps its own unit.
+    ''' </summary>
+    <Fact>
+    Public Sub DrawingTab_SwitchesTheDrawing()
+        Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=9")
+        Dim strLink As String = Path.Combine(strRoot, "EFanLink_10.ini")
+        File.WriteAllText(strLink, File.ReadAllText(strLink).Replace("ZumenCnt=1", "ZumenCnt=2"))
+        File.Copy(Path.Combine(strRoot, "Work", "K0007", "plan1.bmp"), Path.Combine(strRoot, "Work", "K0007", "plan2.bmp"))
+        Sqlite(Part007Tests.ProjectDb(strRoot), "INSERT INTO tblZumen (SeqNumber,FileName,ScaleFactor,ZumenName,Scale_S) VALUES (2,'plan2.bmp',1,'2階',1);")
+        Using p As Process = Part007Tests.StartPlanning(strRoot)
+            Try
+                Xdotool("mousemove 125 120 click 1")   ' the tab 図面2
+                Threading.Thread.Sleep(3000)
+                Part007Tests.PlaceUnit(p)
+                Part007Tests.ClickButton("保存")
+                Assert.True(PumpUntil(Function() Sqlite(Part007Tests.ProjectDb(strRoot), "select group_concat(ZumenID) from (select ZumenID from tblZukeiD where Kigou='D' order by ZumenID)") = "1,2", 60), "the unit was not placed on drawing 2")
+                Assert.Equal("1,2", Sqlite(Part007Tests.ProjectDb(strRoot), "select group_concat(ZumenID) from (select ZumenID from tblBuzaiD where Kigou='D' order by ZumenID)"))
+            Finally
+                Part007Tests.KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 007-21: the spec PES標準 has no ring plate (RingFlg 0); the plan's grille, read with its ring plate on (Ring_Sw 1, the
+    ''' master has one), gets it removed by リングプレート初期設定: 保存 writes Ring_Sw 2 (off, as frmPropA writes it).
+    ''' </summary>
+    <Fact>
+    Public Sub RingDefault_RemovesThePlateBySpec()
+        Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=9")
+        Sqlite(Part007Tests.ProjectDb(strRoot), "UPDATE tblBuzaiD SET Ring_Sw=1 WHERE Kigou='A'")
+        Using p As Process = Part007Tests.StartPlanning(strRoot)
+            Try
+                Part007Tests.ClickButton("リングプレート初期設定")
+                Threading.Thread.Sleep(1000)
+                Part007Tests.ClickButton("保存")
+                Assert.True(PumpUntil(Function() Sqlite(Part007Tests.ProjectDb(strRoot), "select Ring_Sw from tblBuzaiD where Kigou='A'") = "2", 60), "the ring plate was not removed")
+            Finally
+                Part007Tests.KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 007-9: シンボル一括コピー on the unit of drawing 1 (its duct and grille come with it), then a right click on drawing 2
+    ''' offers the paste menu (drawing 1's control carries its own menu from the designer, drawing 2's takes the form's):
+    ''' 貼付け（通常） places the copies there, and 保存 writes them on drawing 2.
+    ''' </summary>
+    <Fact>
+    Public Sub CopyPaste_OnTheSecondDrawing()
+        Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=9")
+        Dim strLink As String = Path.Combine(strRoot, "EFanLink_10.ini")
+        File.WriteAllText(strLink, File.ReadAllText(strLink).Replace("ZumenCnt=1", "ZumenCnt=2"))
+        File.Copy(Path.Combine(strRoot, "Work", "K0007", "plan1.bmp"), Path.Combine(strRoot, "Work", "K0007", "plan2.bmp"))
+        Sqlite(Part007Tests.ProjectDb(strRoot), "INSERT INTO tblZumen (SeqNumber,FileName,ScaleFactor,ZumenName,Scale_S) VALUES (2,'plan2.bmp',1,'2階',1);")
+        Using p As Process = Part007Tests.StartPlanning(strRoot)
+            Try
+                Xdotool("mousemove 328 456 click 1 sleep 1 click 3 sleep 1.5 mousemove 445 556 click 1")   ' the unit, its menu: シンボル一括コピー
+                Assert.True(WaitWindow(p, "シンボル一括コピー", 30), "the copy was not confirmed")
+                Part007Tests.ClickButton("OK")
+                Threading.Thread.Sleep(1000)
+                Xdotool("mousemove 125 120 click 1")   ' the tab 図面2
+                Threading.Thread.Sleep(3000)
+                Xdotool("mousemove 500 400 sleep 0.5 mousemove 505 405 sleep 0.5 click 3 sleep 1.5 mousemove 596 417 click 1")   ' 貼付け（通常）
+                Threading.Thread.Sleep(2000)
+                Part007Tests.ClickButton("保存")
+                Assert.True(PumpUntil(Function() Sqlite(Part007Tests.ProjectDb(strRoot), "select group_concat(ZumenID||Kigou) from (select ZumenID,Kigou from tblBuzaiD where Kigou in ('D','A') order by ZumenID,Kigou)") = "1A,1D,2A,2D", 60), "the copies were not pasted on drawing 2")
+            Finally
+                Part007Tests.KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+End Class
