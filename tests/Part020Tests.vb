@@ -44,7 +44,7 @@ Public Class Part020Tests
     ''' row; the grille's coefficient in tbl_grille_V.
     ''' </summary>
     Private Shared Sub SeedRoutes(ByVal strRoot As String)
-        Sqlite(Path.Combine(strRoot, "Msta", "MstHinE.mdb"), "INSERT INTO tbl_grille_V (Hinban_GR,zetaRA,zetaSA,duct) VALUES ('GR-100W',1.2,1.5,100);")
+        Sqlite(Path.Combine(strRoot, "Msta", "MstHinE.mdb"), "UPDATE tbl_grille_V SET zetaRA=1.2, zetaSA=1.5 WHERE Hinban_GR='GR-100W';")
         Sqlite(Path.Combine(strRoot, "Work", "T1", "EFanPlan.mdb"),
                "INSERT INTO tblHinbanD (BuzaiID,HontID,Hinban,Syu,KikiType,ZumenID,SAQ1) VALUES (1,1,'AC-250',2,2,1,200);" &
                "INSERT INTO tblBuzaiD (Kigou,BuzaiID,HontID,Hinban,ZumenID,FloorID,FloorName,RoomName,RoomID,Dsyu,Dsize,Dlen,DlenZ) VALUES ('v',1,1,'AC-250',1,1,'1F','居間',1,'',0.1,0,0)," &
