@@ -132,4 +132,52 @@ Public Class Part007CalcTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' 007-42: the unit made 個別 (Kobetu 1) in Living, both rooms 個別 (ApplyKbn 2): table C lists Living with the unit and
+    ''' Bed without one; on the supply side neither gets the 24/12 m³/h needed, so 次へ asks 個別 不適合 and the verdict
+    ''' kept (tblBukken.Judge_Sw, which no shared-area air change sets here) is 1.
+    ''' </summary>
+    <Fact>
+    Public Sub Phase11_KobetuRooms_JudgedInTableC()
+        Dim strRoot As String = MakeCalcProject("PhaseNo=11", 0)
+        Sqlite(Part007Tests.ProjectDb(strRoot), "UPDATE tblHinbanD SET Kobetu=1; UPDATE tblRoom SET ApplyKbn=2, AreaNo=0; UPDATE tblBuzaiD SET RoomID=1, RoomName='Living', FloorName='1F' WHERE BuzaiID=1")
+        Using p As Process = Part007Tests.StartPlanning(strRoot)
+            Try
+                Part007Tests.ClickButton("次へ")
+                While WaitWindow(p, "ﾃﾞｰﾀ登録", 5)
+                    Part007Tests.ClickButton("OK")
+                    Threading.Thread.Sleep(1000)
+                End While
+                Assert.True(PumpUntil(Function() Sqlite(Part007Tests.ProjectDb(strRoot), "select Judge_Sw from tblBukken") = "1", 30), "the 個別 rooms were not judged")
+            Finally
+                Part007Tests.KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 007-42: in table C the 個別 unit's notch (強, as stored) is changed to 弱 (double-click, the second item): the room is
+    ''' calculated again at 弱 and 保存 keeps notch 2 for the unit (tblHinbanD.SelectNotch).
+    ''' </summary>
+    <Fact>
+    Public Sub Phase11_KobetuNotchEdited_IsKept()
+        Dim strRoot As String = MakeCalcProject("PhaseNo=11", 1)
+        Sqlite(Part007Tests.ProjectDb(strRoot), "UPDATE tblHinbanD SET Kobetu=1, NotchType=1, SelectNotch=1; UPDATE tblRoom SET ApplyKbn=2, AreaNo=0; UPDATE tblBuzaiD SET RoomID=1, RoomName='Living', FloorName='1F' WHERE BuzaiID=1")
+        Using p As Process = Part007Tests.StartPlanning(strRoot)
+            Try
+                Assert.True(Part007Tests.Shown("詳細表示"), "the judgement is not shown")
+                Threading.Thread.Sleep(2000)
+                Xdotool("mousemove 329 173 click --repeat 2 --delay 120 1")   ' Living's 風量ノッチ (table C, column 6)
+                Threading.Thread.Sleep(1500)
+                Xdotool("key Down Return")
+                Threading.Thread.Sleep(1000)
+                Part007Tests.ClickButton("保存")
+                Assert.True(PumpUntil(Function() Sqlite(Part007Tests.ProjectDb(strRoot), "select SelectNotch from tblHinbanD") = "2", 30), "the notch chosen in table C was not kept")
+                Part007Tests.ClickButton("OK")
+            Finally
+                Part007Tests.KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
 End Class

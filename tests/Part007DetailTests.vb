@@ -1,4 +1,4 @@
-Imports System.IO
+﻿Imports System.IO
 Imports Xunit
 
 ''' <summary>007 EFanPlanPh06, 詳細確認設定 (phase 10: the unit's duct sheet, P-Q curve, notch and air distribution), started as LinkExe starts it.</summary>
@@ -120,7 +120,7 @@ Public Class Part007DetailTests
     ''' <summary>
     ''' 007-33/007-34 on a duct branched to Living and Bed: 最終風量分配率入力 offers both grilles at 50 %; a total of 120 %
     ''' is refused and nothing is written; 70/30 is written to tblDevQ (ratios 0.7/0.3) and 保存 keeps the unit marked
-    ''' (RAQdev 1). 風量分配率指定解除 deletes the rows and the mark (保存: RAQdev 0).
+    ''' (RAQdev 1) with the duct loss at the split flows (RAP1 > 0; every loss was 0). 風量分配率指定解除 deletes the rows and the mark (保存: RAQdev 0).
     ''' </summary>
     <Fact>
     Public Sub DevQ_RatiosWritten_ThenReleased()
@@ -144,7 +144,7 @@ Public Class Part007DetailTests
                 Part007Tests.ClickButton("OK")
                 Assert.True(PumpUntil(Function() Sqlite(Part007Tests.ProjectDb(strRoot), strDevQ) = "3:0.7,7:0.3", 30), "the ratios were not written")
                 Assert.True(Part007Tests.Shown("風量分配率指定解除"), "the release is not offered")
-                Assert.Equal("1", SaveAndRead(strRoot, "select RAQdev from tblHinbanD", "1"))
+                Assert.Equal("1|1", SaveAndRead(strRoot, "select RAQdev||'|'||(RAP1>0) from tblHinbanD", "1|1"))   ' the routes' losses at the split flows
                 Part007Tests.ClickButton("風量分配率指定解除")
                 Assert.True(PumpUntil(Function() Sqlite(Part007Tests.ProjectDb(strRoot), strDevQ) = "", 30), "the ratios were not deleted")
                 Assert.Equal("0", SaveAndRead(strRoot, "select RAQdev from tblHinbanD", "0"))

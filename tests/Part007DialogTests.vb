@@ -391,4 +391,94 @@ Public Class Part007DialogTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' 007-69/70 (frmUnitSetKabe): two pipe fans (KikiFlg_N 40201, IsKabeFan) VF-100J and VF-090K are listed in 一括設定・壁;
+    ''' 品番絞込み on VF-090K's row leaves that row, 本体 一括変更 sets the part chosen in 品番決定 (VF-080L) on it only; after
+    ''' 絞込み解除, 個別 without a room is refused by 適用; with a room, 適用 writes the part to the plan and 保存 to tblBuzaiD (VF-100J kept).
+    ''' </summary>
+    <Fact>
+    Public Sub UnitSetKabe_NarrowedRowsGetThePart_WrittenBack()
+        Dim strRoot As String = MakeProject(40201)
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                Part007Tests.PlaceUnit(p)
+                AddPart(strRoot, "VF-090K")
+                Part007Tests.PlaceUnit(p)
+                AddPart(strRoot, "VF-080L")
+                ClickButton("一括設定・壁")
+                Assert.True(WaitWindow(p, "壁設置機器の一括設定", 60), "the wall-unit dialog did not open")
+                Threading.Thread.Sleep(2000)
+                Xdotool("mousemove 250 270 click 1")   ' VF-090K's row
+                Threading.Thread.Sleep(500)
+                ClickButton("品番絞込み")
+                Threading.Thread.Sleep(500)
+                Dim strIds = Xdotool("search --onlyvisible --name .").Split(ChrW(10)).Where(Function(s) s.Trim() <> "" AndAlso Xdotool("getwindowname " & s.Trim()).Trim() = "一括変更")
+                Xdotool("mousemove --window " & strIds.OrderBy(Function(s) CInt(Xdotool("getwindowgeometry --shell " & s.Trim()).Split(ChrW(10))(1).Substring(2))).Last().Trim() & " 20 10 click 1")   ' 本体 (right of 室外端末)
+                Assert.True(WaitWindow(p, "品番決定", 60), "本体 一括変更 did not open the part choice")
+                Threading.Thread.Sleep(1000)
+                Xdotool("mousemove 300 277 click 1")   ' VF-080L, listed first (the unit's own part is chosen at open)
+                Threading.Thread.Sleep(500)
+                ClickButton("OK")
+                Part007Tests.AnswerNotch(p)
+                ClickButton("絞込み解除")
+                Threading.Thread.Sleep(500)
+                Xdotool("mousemove 500 254 click 1")   ' VF-100J's 個別/共用 (column 5): 個別 without a room
+                Threading.Thread.Sleep(1000)
+                Xdotool("key Up Return")
+                Threading.Thread.Sleep(500)
+                ClickButton("適用")
+                Assert.True(WaitWindow(p, "「個別」部屋設定ﾁｪｯｸ", 30), "個別 without a room was not refused")
+                Xdotool("key Return")
+                Threading.Thread.Sleep(1000)
+                Xdotool("mousemove 645 254 click 1")   ' its room (column 7): the rooms of its area
+                Threading.Thread.Sleep(1000)
+                Xdotool("key Down Down Return")
+                Threading.Thread.Sleep(500)
+                ClickButton("適用")
+                Assert.True(PumpUntil(Function() Not WaitWindow(p, "壁設置機器の一括設定", 1), 30), "適用 did not close the dialog")
+                SaveAndWait(strRoot, "select group_concat(Hinban) from (select Hinban from tblBuzaiD where Kigou='D' order by BuzaiID)", "VF-100J,VF-080L")
+            End Using
+        Finally
+            KillRun(strRoot)
+        End Try
+    End Sub
+
+    ''' <summary>A second part like VF-100J (pipe fan 40201) listed first (by part number) in 品番決定.</summary>
+    Private Shared Sub AddPart(ByVal strRoot As String, ByVal strHinban As String)
+        Sqlite(MstDb(strRoot), "CREATE TEMP TABLE h AS SELECT * FROM tbl_Hontai WHERE MainPN='VF-100J'; UPDATE h SET MainPN='" & strHinban & "'; INSERT INTO tbl_Hontai SELECT * FROM h;" &
+               "CREATE TEMP TABLE m AS SELECT * FROM MstHin0New WHERE Hinban='VF-100J'; UPDATE m SET Hinban='" & strHinban & "', Hinban_P='" & strHinban & "', MainPN='" & strHinban & "'; INSERT INTO MstHin0New SELECT * FROM m;")
+        Sqlite(Path.Combine(strRoot, "Msta", "MstHinAutoPES.mdb"), "CREATE TEMP TABLE d AS SELECT * FROM tblHinDisplayList WHERE MainPN='VF-100J'; UPDATE d SET MainPN='" & strHinban & "'; INSERT INTO tblHinDisplayList SELECT * FROM d;")
+    End Sub
+
+    ''' <summary>
+    ''' 007-66 (frmUnitSet): the planned unit (VF-100J, no room) chosen in 一括設定・天井's 機種選択 enables and shows its 個別/共用,
+    ''' room and floor; the room Bed chosen in cboRoom, 適用 writes it to the plan and 保存 to tblBuzaiD.
+    ''' </summary>
+    <Fact>
+    Public Sub UnitSet_RoomChosen_WrittenBack()
+        Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=9")
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                ClickButton("一括設定・天井")
+                Assert.True(WaitWindow(p, "天井設置機器の一括設定", 60), "the ceiling-unit dialog did not open")
+                Threading.Thread.Sleep(2000)
+                Xdotool("key Down")   ' 機種選択 (it has the focus): the unit
+                Threading.Thread.Sleep(3000)
+                Xdotool("mousemove 438 135 click 1")   ' 換気対応区分: 共用1
+                Threading.Thread.Sleep(1000)
+                Xdotool("key Home Down Return")
+                Threading.Thread.Sleep(1000)
+                Xdotool("mousemove 420 167 click 1")   ' 部屋名: (直接入力), 1F Living, 1F Bed
+                Threading.Thread.Sleep(1000)
+                Xdotool("key Home Down Down Return")
+                Threading.Thread.Sleep(1000)
+                ClickButton("適用")
+                Assert.True(PumpUntil(Function() Not WaitWindow(p, "天井設置機器の一括設定", 1), 30), "適用 did not close the dialog")
+                SaveAndWait(strRoot, "select RoomName from tblBuzaiD where Kigou='D'", "Bed")
+            End Using
+        Finally
+            KillRun(strRoot)
+        End Try
+    End Sub
+
 End Class

@@ -79,4 +79,48 @@ Public Class Part007PlanTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' 007-11: 基準線描画ON on the unit (its context menu) draws the base lines; 補助線ON asks the pitch (補助線ピッチ, frmHozyoPit):
+    ''' 100 mm on the 1:1 drawing gives dotted guide lines every 100 px (6 columns left and right of the base line); 補助線OFF
+    ''' hides them.
+    ''' </summary>
+    <Fact>
+    Public Sub GuideLines_PitchAppliedThenHidden()
+        Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=9")
+        Using p As Process = Part007Tests.StartPlanning(strRoot)
+            Try
+                Xdotool("mousemove 328 456 click 1 sleep 1 click 3 sleep 1.5 mousemove 428 601 click 1 sleep 2")   ' the unit, its menu: 基準線描画ON
+                Xdotool("mousemove 768 807 click 1")   ' the status item 補助線ON
+                Assert.True(WaitWindow(p, "補助線ピッチ", 30), "the pitch was not asked")
+                Threading.Thread.Sleep(1000)
+                Xdotool("type 100")
+                Xdotool("key Return")
+                Assert.True(PumpUntil(Function() GuideColumns(strRoot) = 6, 30), "the guide lines were not drawn at 100 mm")
+                Xdotool("mousemove 768 807 click 1")   ' 補助線OFF
+                Assert.True(PumpUntil(Function() GuideColumns(strRoot) = 0, 30), "the guide lines stayed")
+            Finally
+                Part007Tests.KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>Columns of the drawing (screen x 12-640, y 140-690) holding a dotted gray (128,128,128) guide line.</summary>
+    Private Shared Function GuideColumns(ByVal strRoot As String) As Integer
+        Dim strShot As String = Path.Combine(strRoot, "shot.png")
+        Dim intCols As Integer = 0
+        Using pShot As Process = Process.Start("import", "-window root """ & strShot & """")
+            pShot.WaitForExit()
+        End Using
+        Using bShot As New Drawing.Bitmap(strShot)
+            For x As Integer = 12 To 640
+                Dim intGray As Integer = 0
+                For y As Integer = 140 To 690
+                    If bShot.GetPixel(x, y).ToArgb() = Drawing.Color.FromArgb(128, 128, 128).ToArgb() Then intGray += 1
+                Next
+                If intGray >= 20 Then intCols += 1
+            Next
+        End Using
+        Return intCols
+    End Function
+
 End Class

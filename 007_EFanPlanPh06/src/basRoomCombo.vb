@@ -66,7 +66,7 @@ Module basRoomCombo
     End Sub
 
     ''' <summary>
-    ''' A room chosen in cboRoom: a listed room gives txtRoom its name and lbl6.Tag its ID (lstRoomIDNew in
+    ''' A room chosen in cboRoom: a listed room ("階 部屋") gives txtRoom its name and lbl6.Tag its ID (lstRoomIDNew in
     ''' step with the list); the direct-entry item of the shared areas (index 0) frees txtRoom for a typed name.
     ''' </summary>
     Public Sub RoomComboChosen(ByVal cboRoom As System.Windows.Forms.ComboBox, ByVal lstRoomIDNew As System.Windows.Forms.ListBox, _
@@ -76,7 +76,7 @@ Module basRoomCombo
             txtRoom.Enabled = True
             Exit Sub
         End If
-        txtRoom.Text = cboRoom.Text
+        txtRoom.Text = Mid(cboRoom.Text, InStr(cboRoom.Text, " ") + 1)
         lbl6.Tag = lstRoomIDNew.Items(cboRoom.SelectedIndex)
         txtRoom.Enabled = False
     End Sub

@@ -11,7 +11,8 @@ Partial Module basSetDuctSheet
     ''' the unit, two total rows, the unit block "D", then the outside side (EA, else OA) as blocks
     ''' from the unit down to the route's end; last the room row, the ▲ marks and three total rows.
     ''' A block is 15 rows for a duct (R), 13 for any other part; its first row holds the kind in
-    ''' column 1 and the part number per column, then +1 part ID, +5 size (m), and for a duct +4 base
+    ''' column 1 and the part number per column, then +1 part ID, +2 the kind again (the column's type, which CalcDuct's
+    ''' ratio branch reads: a route's flow follows only typed cells, a branch B sums its routes), +5 size (m), and for a duct +4 base
     ''' flow, +10 length, +11 λ (Mas), +12 ζ of a bend (P1; both from tbl_duct when the part has none), +13 bends;
     ''' for other parts +11 ζ (P1).
     ''' Flows, pressures and losses are written by CalcDuct.
@@ -227,6 +228,7 @@ Partial Module basSetDuctSheet
                 sngSize = CSngSafty(BuzaiItem(intIDs(i), BuzaiIndex.Dsize)) / 1000
                 .Item(intRow, intCols(i)) = BuzaiItem(intIDs(i), BuzaiIndex.Hinban)
                 .Item(intRow + 1, intCols(i)) = intIDs(i)
+                .Item(intRow + 2, intCols(i)) = strKind
                 .Item(intRow + 5, intCols(i)) = sngSize
                 If BlockRows(strKind) = 15 Then
                     If sngSize > 0 Then .Item(intRow + 4, intCols(i)) = SetBaseQ(sngSize)

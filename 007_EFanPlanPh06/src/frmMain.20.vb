@@ -353,6 +353,7 @@ Label_MOVE:
                 mintNotchTypeB = False
                 mintSystem2ChgSw = 0
                 Call ProcessPageInCalcDuct()
+                Call ProcessPageInCalcDuctC(IIf(optRASA_0.Checked, 0, 1), 0)
             End If
 
 NEXT_SHIRABE:

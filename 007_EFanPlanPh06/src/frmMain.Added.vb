@@ -14,8 +14,8 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' Room lists per shared area (lstRoom0(n-1), lstRoomID0(n-1) for 共用n, ApplyKbnCode 50+n) and for
-    ''' 個別 rooms (lstRoom1, lstRoomID1), taken from flexRoom; the property dialogs fill their room
-    ''' combos from them.
+    ''' 個別 rooms (lstRoom1, lstRoomID1), taken from flexRoom as "階 部屋" (the property dialogs split
+    ''' them on the first space); the dialogs fill their room combos from them.
     ''' </summary>
     Private Sub RoomNameSet()
         Dim i As Short
@@ -36,13 +36,13 @@ Partial Public Class frmMain
         For i = 1 To flexRoom.Rows.Count - 1
             If Trim(CStr(flexRoom.Item(i, flexRoomTextMatrixIndex.RoomName) & "")) = "" Then Continue For
             If CStr(flexRoom.Item(i, flexRoomTextMatrixIndex.ApplyKbn) & "") = "個別" Then
-                lstRoom1.Items.Add(flexRoom.Item(i, flexRoomTextMatrixIndex.RoomName))
+                lstRoom1.Items.Add(flexRoom.Item(i, flexRoomTextMatrixIndex.Floor) & " " & flexRoom.Item(i, flexRoomTextMatrixIndex.RoomName))
                 lstFloor1.Items.Add(flexRoom.Item(i, flexRoomTextMatrixIndex.Floor))
                 lstRoomID1.Items.Add(flexRoom.Item(i, flexRoomTextMatrixIndex.RoomID))
             Else
                 intArea = CIntSafty(CStr(flexRoom.Item(i, flexRoomTextMatrixIndex.ApplyKbnCode) & "")) - 50
                 If intArea < 1 Or intArea > 6 Then intArea = 1
-                lstRoom0(intArea - 1).Items.Add(flexRoom.Item(i, flexRoomTextMatrixIndex.RoomName))
+                lstRoom0(intArea - 1).Items.Add(flexRoom.Item(i, flexRoomTextMatrixIndex.Floor) & " " & flexRoom.Item(i, flexRoomTextMatrixIndex.RoomName))
                 lstFloor0(intArea - 1).Items.Add(flexRoom.Item(i, flexRoomTextMatrixIndex.Floor))
                 lstRoomID0(intArea - 1).Items.Add(flexRoom.Item(i, flexRoomTextMatrixIndex.RoomID))
             End If
@@ -229,6 +229,7 @@ Partial Public Class frmMain
         mintNotchTypeB = False
         mintSystem2ChgSw = 0
         Call ProcessPageInCalcDuct()
+        Call ProcessPageInCalcDuctC(IIf(optRASA_0.Checked, 0, 1), 0)
         Call setHinbanRASADisp()
         PanelSyousai.Visible = False
         PanelKanki.Visible = True

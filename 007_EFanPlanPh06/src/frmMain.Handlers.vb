@@ -228,7 +228,46 @@ Partial Public Class frmMain
         gcmd.ExecuteNonQuery()
         gcmd.Parameters.Clear()
         Call ProcessPageInCalcDuct()
+        Call ProcessPageInCalcDuctC(IIf(optRASA_0.Checked, 0, 1), 0)
         Call setHinbanRASADisp()
+    End Sub
+
+    ''' <summary>
+    ''' 個別 table: a notch chosen in column 6 (BeforeEdit offered cboNotchK's list) becomes the unit's notch in the system
+    ''' list (its place in the full list cboNotchKAll; for IsGyoumu10 units lstNotch10's "SSRR" code, as BeforeEdit and table C
+    ''' read it), its stored flows are dropped so table C takes the flow at that notch again, the room's verdict is rebuilt,
+    ''' and the system list (what 保存 writes to tblHinbanD) keeps the notch and the flows.
+    ''' </summary>
+    Private Sub flexDuctC_AfterEdit(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flexDuctC.AfterEdit
+        Dim strNotch As String
+        Dim intRow As Short
+        Dim intNotch As Short
+
+        If e.Row < 2 Or e.Col <> DuctCIndex.Noti Then Exit Sub
+        strNotch = Trim(CStr(flexDuctC.Item(e.Row, e.Col) & ""))
+        If strNotch = Trim(mstrBeforeNotchC & "") Then Exit Sub
+        intNotch = cboNotchK.Items.IndexOf(strNotch)
+        If intNotch < 0 Then Exit Sub
+        intRow = CIntSafty(CStr(flexDuctC.Item(e.Row, DuctCIndex.LineNo) & ""))
+        If IsGyoumu10(GetKikiFlg_N(Trim(CStr(flexDuctC.Item(e.Row, DuctCIndex.Hinban) & "")))) = 1 Then
+            flexSystem2.Item(intRow, HontaiIndex.SelectNotch) = CIntSafty(lstNotch10.Items(intNotch))
+            flexSystem2.Item(intRow, HontaiIndex.SASelectNotch) = CIntSafty(Strings.Left(lstNotch10.Items(intNotch), 2))
+            flexSystem2.Item(intRow, HontaiIndex.RASelectNotch) = CIntSafty(Strings.Right(lstNotch10.Items(intNotch), 2))
+        Else
+            flexSystem2.Item(intRow, HontaiIndex.SelectNotch) = cboNotchKAll.Items.IndexOf(strNotch) + 1
+        End If
+        flexSystem2.Item(intRow, HontaiIndex.RAQ1) = 0
+        flexSystem2.Item(intRow, HontaiIndex.SAQ1) = 0
+        Call ProcessPageInCalcDuctC(IIf(optRASA_0.Checked, 0, 1), 0)
+        Call setHinbanRASADisp()
+        ' The system list (what 保存 writes) takes the unit's new notch and flows.
+        For i As Short = 1 To flexSystem.Rows.Count - 1
+            If CStr(flexSystem.Item(i, HontaiIndex.HontID) & "") = CStr(flexSystem2.Item(intRow, HontaiIndex.HontID) & "") Then
+                For Each intCol As Integer In New Integer() {HontaiIndex.SelectNotch, HontaiIndex.RASelectNotch, HontaiIndex.SASelectNotch, HontaiIndex.RAQ1, HontaiIndex.SAQ1}
+                    flexSystem.Item(i, intCol) = flexSystem2.Item(intRow, intCol)
+                Next
+            End If
+        Next i
     End Sub
 
     ' 全て/共用1..6: the judgement shown for the area chosen (addDuctKisyu reads optApplyKbn).

@@ -52,7 +52,8 @@ Partial Public Class frmPropD
         SetRoomCombo(cboRoom, lstRoomIDNew, MintKobetu, mintAreaNo, cboFloor.Text)
     End Sub
 
-    ' The louvre button is offered only for a part whose grille row names a louvre (tbl_grille_V).
+    ' The louvre button and the unit's louvre (else the grille row's own, as frmPropA does) are shown only for a part
+    ' whose grille row names a louvre (tbl_grille_V).
     Private Sub SetLouverDisp()
         Dim strLVMainPN As String = ""
         gcmdMst.CommandText = "select * from tbl_grille_V WHERE MainPN_GR=? Order by MainPN_GR"
@@ -64,7 +65,8 @@ Partial Public Class frmPropD
         gcmdMst.Parameters.Clear()
         cmdLouver.Visible = (strLVMainPN <> "")
         lblHinbanL.Visible = (strLVMainPN <> "")
-        If strLVMainPN = "" Then lblHinbanL.Text = ""
+        If strLVMainPN <> "" And mstrLVHinban = "" Then mstrLVHinban = strLVMainPN
+        lblHinbanL.Text = IIf(strLVMainPN = "", "", " [ " & mstrLVHinban & " ]")
     End Sub
 
     ' Connection limits of the unit (frmMain.mintRA/SA/... and mintFanType).
@@ -175,7 +177,7 @@ Partial Public Class frmPropD
     ' 部屋名: the room chosen and its ID (lstRoomIDNew in step with the list).
     Private Sub cboRoom_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboRoom.SelectedIndexChanged
         If Me.Tag <> "" Or cboRoom.SelectedIndex < 0 Then Exit Sub
-        txtRoom.Text = cboRoom.Text
+        txtRoom.Text = Mid(cboRoom.Text, InStr(cboRoom.Text, " ") + 1)
         lbl6.Tag = lstRoomIDNew.Items(cboRoom.SelectedIndex)
     End Sub
 

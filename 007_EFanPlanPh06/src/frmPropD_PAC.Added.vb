@@ -60,11 +60,13 @@ Partial Public Class frmPropD_PAC
         cmdSitugai.Visible = (IsPAC(GetKikiFlg_N(strHinban)) = 1)
     End Sub
 
-    ' 必須部材変更 is offered when the unit has required parts to choose (kitchen units, kind 51).
+    ' 必須部材変更 is offered when the unit has required parts to choose (kitchen units, kind 51); flexBuzai_Hitu2 is filled
+    ' anew (getRACBuzai_Hitu appends), as 品番変更 fills it.
     Private Sub Chk_Hitu51(ByVal strHinban As String)
         cmdHitu51.Visible = False
         If gintKisyuNo = 51 Then
-            If getRACBuzai_Hitu(strHinban) > 0 Then cmdHitu51.Visible = True
+            frmMain.flexBuzai_Hitu2.Rows.Count = 1
+            If getRACBuzai_Hitu(strHinban) > 0 Then cmdHitu51.Visible = True : cmdHitu51.Text = "必須部材変更" : cmdHitu51.Tag = "Multi_Off"
         End If
     End Sub
 
@@ -117,6 +119,37 @@ Partial Public Class frmPropD_PAC
             .Item(r, 5) = SetHinmei(strHinban)
             .Item(r, 6) = intNum
         End With
+    End Sub
+
+    ' 必須部材変更 (設置場所変更 when Tag is Multi_On): frmSelectBuzaiHitu asked again as 品番変更 asks it; the required part
+    ' chosen is ticked in place of the other choices and the ticked required parts (31) are listed again.
+    Private Sub cmdHitu51_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdHitu51.Click
+        Dim i As Integer
+        Dim r As Integer
+        frmSelectBuzaiHitu.mintMultiSw = IIf(CStr(cmdHitu51.Tag) = "Multi_On", 1, 2)
+        If frmSelectBuzaiHitu.ShowDialog(Me) = DialogResult.OK And frmSelectBuzaiHitu.mintMultiSw = 2 And frmSelectBuzaiHitu.lstTokuHitu2.SelectedIndex >= 0 Then
+            With frmMain.flexBuzai_Hitu2
+                For i = 1 To .Rows.Count - 1
+                    If CIntSafty(.Item(i, flexBuzai_Index.Bu_Flg)) = 1 And AnsiLenB(CStr(.Item(i, 9) & "")) = 4 Then
+                        .Item(i, 3) = (.Item(i, 9) = frmSelectBuzaiHitu.lstSyuCode2.Items(frmSelectBuzaiHitu.lstTokuHitu2.SelectedIndex))
+                    End If
+                Next i
+                For r = flexSelectBuzai.Rows.Count - 1 To 1 Step -1
+                    If CIntSafty(flexSelectBuzai.Item(r, 3)) = 31 Then flexSelectBuzai.Rows.Remove(r)
+                Next r
+                For i = 1 To .Rows.Count - 1
+                    If CBool(.Item(i, 3)) Then
+                        flexSelectBuzai.Rows.Count = flexSelectBuzai.Rows.Count + 1
+                        r = flexSelectBuzai.Rows.Count - 1
+                        flexSelectBuzai.Item(r, 0) = r : flexSelectBuzai.Item(r, 1) = r : flexSelectBuzai.Item(r, 2) = "必須" : flexSelectBuzai.Item(r, 3) = 31
+                        flexSelectBuzai.Item(r, 4) = .Item(i, 4)
+                        flexSelectBuzai.Item(r, 5) = SetHinmei(.Item(i, flexBuzai_Index.Bu_Hinban))
+                        flexSelectBuzai.Item(r, 6) = CIntSafty(.Item(i, flexBuzai_Index.Bu_Num))
+                    End If
+                Next i
+            End With
+        End If
+        frmSelectBuzaiHitu.Dispose()
     End Sub
 
     Private Sub cboRoom_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboRoom.SelectedIndexChanged

@@ -595,7 +595,7 @@ Partial Public Class frmPropK
                 OK_Button.Focus()
                 MintKobetu = 0
                 mintKobetu_Cancel = 1
-                cboKobetu.SelectedIndex = 0
+                cboKobetu.SelectedIndex = mintAreaNo
                 Exit Sub
             End If
         End If

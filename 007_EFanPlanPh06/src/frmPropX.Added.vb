@@ -67,11 +67,15 @@ Partial Public Class frmPropX
         lblP.Text = CStr(GetZeta(mstrHinban, IIf(cboInOut.Text = "給気", 1, 0)))
     End Sub
 
-    ' 換気対応区分: index 0 個別 (ApplyKbn 2), index n 共用n (ApplyKbn 50 + n); 個別 needs 個別 rooms.
+    ' 換気対応区分: index 0 個別 (ApplyKbn 2), index n 共用n (ApplyKbn 50 + n); 個別 needs 個別 rooms, else the
+    ' area is put back (mintKobetu_Cancel: the put-back changes nothing else).
     Private Sub cboKobetu_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboKobetu.SelectedIndexChanged
         If Me.Tag <> "" Then Exit Sub
+        If mintKobetu_Cancel = 1 Then mintKobetu_Cancel = 0 : Exit Sub
         If cboKobetu.SelectedIndex = 0 And frmMain.lstRoom1.Items.Count = 0 Then
             MsgBox("個別換気の部屋がありません。" & vbCrLf & "部屋設定画面で個別換気の部屋を設定してください。", MsgBoxStyle.OkOnly, "部屋一覧")
+            mintKobetu_Cancel = 1
+            cboKobetu.SelectedIndex = mintAreaNo
             Exit Sub
         End If
         If cboKobetu.SelectedIndex = 0 Then

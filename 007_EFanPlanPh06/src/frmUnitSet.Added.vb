@@ -4,7 +4,15 @@ Option Explicit On
 Partial Public Class frmUnitSet
 
     Private Sub InitiailizeControl()
+        Dim i As Short
         Me.KeyPreview = True
+        ' The unit's floor and 個別/共用 choices, as frmUnitSetKabe lists them (lstFloor, lstKobetu).
+        cboFloor.Items.AddRange(New Object() {L_W.Floor_1, L_W.Floor_2, L_W.Floor_3, L_W.Floor_4, L_W.Floor_5, L_W.Floor_6, L_W.Floor_7, L_W.Floor_8, L_W.Floor_9})
+        cboKobetu.Items.Add("個別")
+        cboKobetu.Items.Add("共用1")
+        For i = 2 To gintMaxAreaNo
+            cboKobetu.Items.Add("共用" & CStr(i))
+        Next i
     End Sub
 
     ' All rooms of the shared areas (the unit's own are chosen after it is picked).
@@ -134,6 +142,61 @@ Partial Public Class frmUnitSet
         End If
         lblSW.Enabled = True
         cboSW.Enabled = True
+
+        ' The unit's 個別/共用, room and floor (UpdateUnitData writes them back when changed); 個別/共用 is kept for
+        ' 局所, 循環, 空調 and PAC units (UpdateUnitData: "cboKobetu.Enabled").
+        strKigou = Me.Tag
+        Me.Tag = "SetBuzaiDisp"
+        MintKobetu = CIntSafty(CStr(frmMain.flexSystem.Item(intSysRow, HontaiIndex.Kobetu) & ""))
+        mintAreaNo = CIntSafty(CStr(frmMain.flexSystem.Item(intSysRow, HontaiIndex.AreaNo) & ""))
+        mintApplyKbn = CIntSafty(CStr(frmMain.flexSystem.Item(intSysRow, HontaiIndex.ApplyKbn) & ""))
+        cboKobetu.SelectedIndex = IIf(MintKobetu = 1, 0, IIf(mintAreaNo >= 1 And mintAreaNo < cboKobetu.Items.Count, mintAreaNo, -1))
+        Call RoomNameSet()
+        strRoomNameBak = Trim(CStr(frmMain.flexSystem.Item(intSysRow, HontaiIndex.RoomName) & ""))
+        txtRoomName.Text = strRoomNameBak
+        cboRoom.SelectedIndex = -1
+        For i = 0 To cboRoom.Items.Count - 1
+            If Mid(cboRoom.Items(i).ToString, InStr(cboRoom.Items(i).ToString, " ") + 1) = strRoomNameBak Then cboRoom.SelectedIndex = i
+        Next i
+        r = frmMain.flexBuzai.FindRow(CStr(mintNowBuzaiID), 1, BuzaiIndex.BuzaiID, False, True, False)
+        If r > 0 Then cboFloor.Text = Trim(CStr(frmMain.flexBuzai.Item(r, BuzaiIndex.FloorName) & ""))
+        cboFloor.Tag = cboFloor.Text
+        Select Case Trim(CStr(frmMain.flexSystem.Item(intSysRow, HontaiIndex.Syu) & ""))
+            Case "局所", "循環", "空調", "PAC"
+                cboKobetu.Enabled = False
+            Case Else
+                cboKobetu.Enabled = True
+        End Select
+        cboRoom.Enabled = True
+        cboFloor.Enabled = True
+        Me.Tag = strKigou
+    End Sub
+
+    ' 個別 (index 0) or 共用N: the unit's area and apply kind, and the rooms offered for it.
+    Private Sub cboKobetu_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboKobetu.SelectedIndexChanged
+        If Me.Tag <> "" Or cboKobetu.SelectedIndex < 0 Then Exit Sub
+        If cboKobetu.SelectedIndex = 0 Then
+            MintKobetu = 1
+            mintAreaNo = 0
+            mintApplyKbn = 2
+        Else
+            MintKobetu = 0
+            mintAreaNo = cboKobetu.SelectedIndex
+            mintApplyKbn = cboKobetu.SelectedIndex + 50
+        End If
+        Call RoomNameSet()
+        mintRevSw = 1
+    End Sub
+
+    Private Sub cboRoom_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboRoom.SelectedIndexChanged
+        If Me.Tag <> "" Or cboRoom.SelectedIndex = -1 Then Exit Sub
+        RoomComboChosen(cboRoom, lstRoomIDNew, txtRoomName, lbl6, MintKobetu)
+        mintRevSw = 1
+    End Sub
+
+    Private Sub cboFloor_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboFloor.SelectedIndexChanged
+        If Me.Tag <> "" Then Exit Sub
+        mintRevSw = 1
     End Sub
 
     ' Leaving a grid: a pending cell edit is already in the grid (the grid commits an edit when its

@@ -203,7 +203,7 @@ Partial Public Class frmUnitSetKabe
 
         '4-1.部材情報表(flexKabe)
         With flexKabe
-            ' Leaves only the header row; the data rows are added elsewhere.
+            ' Leaves only the header row; the data rows are added by SetKabeDisp on the first activation.
             .Rows.Count = 1                 'ヘッダー行数
 
             .Cols.Count = 28              '列数

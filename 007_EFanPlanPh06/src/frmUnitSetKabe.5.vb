@@ -3,19 +3,19 @@ Option Explicit On
 
 Partial Class frmUnitSetKabe
 
-	' flexKabe columns, declared because the code uses them: the columns the code names by number (4 switch, 5 個別, 6 floor, 7 room, 10 room ID, 17 area, 18 ApplyKbn, 19 switch flag) keep them, the rest in first-use order
+	' flexKabe columns, declared because the code uses them: the columns the code names by number (4 switch, 5 個別, 6 floor, 7 room, 10 room ID, 17 area, 18 ApplyKbn, 19 switch flag) keep them, the shown columns 1 and 2 the unit's and its hood's part numbers, the rest in first-use order
 	Private Enum KabeIndex
-		HooMD = 1
-		ID = 2
+		HooMD = 14
+		ID = 8
 		Ducting = 3
 		SW_Text = 4
 		Floor = 6
-		Hinban = 8
+		Hinban = 2
 		HoodName = 9
 		HoodY = 11
 		HooID = 12
 		Flg = 13
-		HooPN = 14
+		HooPN = 1
 		HooPN_Buzai = 15
 		YoyakuID = 16
 		ApplyKbn = 18
@@ -26,13 +26,13 @@ Partial Class frmUnitSetKabe
 		HoodID = 23
 	End Enum
 
-	' flexKabeY columns, as flexKabe with the numbered columns 5 further on
+	' flexKabeY columns, as flexKabe with the numbered columns 5 further on (the shown column 1 the unit's part number)
 	Private Enum KabeIndexY
-		Flg = 1
+		Flg = 5
 		ID = 2
 		HoodY = 3
 		HooID = 4
-		Hinban = 5
+		Hinban = 1
 		YoyakuID = 6
 		Buzai = 7
 		StartX = 8

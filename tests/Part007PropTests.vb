@@ -1,0 +1,172 @@
+Imports System.IO
+Imports Xunit
+
+''' <summary>007 EFanPlanPh06's property dialogs (kitchen hood, box, fan louvre), opened from the planning screen as the user opens them.</summary>
+Public Class Part007PropTests
+
+    ''' <summary>
+    ''' Part007Tests' project K0007 (rooms Living and Bed of 共用1 on 1F) with, as saved plans hold them, the VHS box VHS-150
+    ''' (記号 X, part 1, at 200,200) and the kitchen hood KH-600 (記号 h, part 2, at 500,300), both of 共用1 (ApplyKbn 51).
+    ''' </summary>
+    Private Shared Function MakeBoxAndHood() As String
+        Dim strRoot As String = Part007Tests.MakeProject()
+        Sqlite(Part007Tests.ProjectDb(strRoot),
+               "INSERT INTO tblBuzaiD (Kigou,BuzaiID,HontID,Hinban,ZumenID,Dsyu,FloorID,Name,Dsize,Mas,P1,AreaNo,RoomID,RoomName,FloorName,SWHinban,LVHinban,ApplyKbn) VALUES " &
+               "('X',1,0,'VHS-150',1,'',1,'VHSボックス',0.1,0,0,1,0,'','1F','','',51),('h',2,0,'KH-600',1,'',1,'キッチンフード',0.1,0,0,1,0,'','1F','','',51);" &
+               "INSERT INTO tblPointD (BuzaiID,SubNo,SR,AiteBuzaiID,Kigou,Dsize,AiteKigou,X,Y,AiteSubNo,ChkFlg) VALUES (1,1,'',0,'X',0.1,'',140,200,0,0),(1,2,'',0,'X',0.1,'',260,200,0,0),(2,1,'RA',0,'h',0.1,'',500,260,0,0);" &
+               "INSERT INTO tblZukeiD (ZumenID,ZumenType,ZukeiType,Strings,Value1,Value2,Value3,Value4,Value5,Value6,Value7,Value8,Value9,KikiType,Kigou,Hinban,RoomID,FaceCnt_L,FaceCnt_R,FaceCnt_U,ZukeiID,Scale_S,ColorCodeName) VALUES " &
+               "(1,0,'zktSymbolAirInVHS','1,X,0,VHSボックス,AirInVHS,0,1,VHS-150,,0,0,0,0',200,200,0,0,120,0,60,0,1.0,0,'X','VHS-150',0,1,1,0,1,1.0,'')," &
+               "(1,0,'zktSymbolAirInKitch','1,h,0,キッチンフード,,0,2,KH-600,,0,0,0,0',500,300,0,0,120,0,80,0,1.0,0,'h','KH-600',0,0,0,1,2,1.0,'');")
+        Return strRoot
+    End Function
+
+    ''' <summary>Selects the symbol under the point and opens its properties (key I), waiting for the dialog to fill itself.</summary>
+    Private Shared Sub OpenSymbol(ByVal p As Process, ByVal strPoint As String, ByVal strForm As String, ByVal strTitle As String)
+        Xdotool("mousemove " & strPoint & " click 1 sleep 1.5 key i")
+        Assert.True(PumpUntil(Function()
+                                  For Each strId As String In Xdotool("search --onlyvisible --name " & strForm).Split(ChrW(10))
+                                      If strId.Trim() <> "" Then Xdotool("windowactivate " & strId.Trim())
+                                  Next
+                                  Return WaitWindow(p, strTitle, 2)
+                              End Function, 60), strForm & " did not open on the symbol")
+        Threading.Thread.Sleep(2000)
+    End Sub
+
+    Private Shared Sub SaveAndWait(ByVal strRoot As String, ByVal strSql As String, ByVal strExpected As String)
+        Part007Tests.ClickButton("保存")
+        Assert.True(PumpUntil(Function() Sqlite(Part007Tests.ProjectDb(strRoot), strSql) = strExpected, 60), "not written back: " & Sqlite(Part007Tests.ProjectDb(strRoot), strSql))
+    End Sub
+
+    ''' <summary>
+    ''' 007-61 (frmPropK 部屋名): the hood's room list shows the rooms as "階 部屋" (1F Living), which the dialog's own handler
+    ''' splits into floor and room; Living chosen, A+B, OK writes the room and its ID to the plan and 保存 to tblBuzaiD.
+    ''' </summary>
+    <Fact>
+    Public Sub PropK_ListedRoom_IsWrittenBack()
+        Dim strRoot As String = MakeBoxAndHood()
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                OpenSymbol(p, "511 435", "frmPropK", "KH-600 の情報")
+                Xdotool("mousemove 541 497 click 1 sleep 1 key Down sleep 0.5 key Down sleep 0.5 key Return sleep 1")   ' 部屋名: 1F Living
+                Xdotool("mousemove 802 294 click 1 sleep 1 mousemove 916 647 click 1")                               ' A+B, OK
+                Assert.True(PumpUntil(Function() Not WaitWindow(p, "KH-600 の情報", 1), 30), "OK did not close the dialog")
+                SaveAndWait(strRoot, "select RoomName||'|'||RoomID||'|'||ApplyKbn from tblBuzaiD where BuzaiID=2", "Living|1|51")
+            End Using
+        Finally
+            Part007Tests.KillRun(strRoot)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' 007-61 (frmPropX 換気対応区分): with no 個別 room, 個別 is refused (部屋一覧) and the class goes back to 共用1 (it showed
+    ''' 個別 and saved 51); the room Living then chosen is written with its ID and 共用1 (ApplyKbn 51).
+    ''' </summary>
+    <Fact>
+    Public Sub PropX_Kobetu_RefusedWithoutRooms_ClassPutBack()
+        Dim strRoot As String = MakeBoxAndHood()
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                OpenSymbol(p, "210 335", "frmPropX", "VHS-150 の情報")
+                Xdotool("mousemove 329 565 click 1 sleep 1 mousemove 300 583 click 1")   ' 換気対応区分: 個別
+                Assert.True(WaitWindow(p, "部屋一覧", 30), "個別 without 個別 rooms was not refused")
+                Xdotool("key Return")
+                Threading.Thread.Sleep(1000)
+                Xdotool("key Up")   ' back on 共用1, the class above it (個別) is chosen and refused again
+                Assert.True(WaitWindow(p, "部屋一覧", 30), "the class was not put back to 共用1")
+                Xdotool("key Return")
+                Threading.Thread.Sleep(1000)
+                Xdotool("mousemove 557 524 click 1 sleep 1 key Down sleep 0.5 key Down sleep 0.5 key Return sleep 1")   ' 部屋名: 1F Living
+                Xdotool("mousemove 892 610 click 1")                                                                 ' OK
+                Assert.True(PumpUntil(Function() Not WaitWindow(p, "VHS-150 の情報", 1), 30), "OK did not close the dialog")
+                SaveAndWait(strRoot, "select RoomName||'|'||RoomID||'|'||ApplyKbn from tblBuzaiD where BuzaiID=1", "Living|1|51")
+            End Using
+        Finally
+            Part007Tests.KillRun(strRoot)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' 007-58 (frmPropD ﾙｰﾊﾞｰ品番変更): a natural-supply ceiling unit (KikiFlg_N 120201, IsSizen_Ten) whose grille row names the
+    ''' louvre type L1 (default LV-100S); ルーバー選択 lists the louvres of L1 (MstHinS4LNew), LV-100W is chosen, the dialog shows
+    ''' it, OK writes it to the plan and 保存 to tblBuzaiD.LVHinban.
+    ''' </summary>
+    <Fact>
+    Public Sub PropD_LouverChosen_IsWrittenBack()
+        Dim strRoot As String = Part007Tests.MakeProject()
+        Dim strMst As String = Path.Combine(strRoot, "Msta", "MstHinE.mdb")
+        Sqlite(strMst, "UPDATE MstHin0New SET KikiFlg_N=120201 WHERE Hinban='VF-100J'; INSERT INTO tbl_grille_V (Hinban_GR, MainPN_GR, LVType, LVMainPN) VALUES ('VF-100J', 'VF-100J', 'L1', 'LV-100S')")
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                Part007Tests.PlaceUnit(p)
+                Xdotool("mousemove 933 133 click --repeat 2 --delay 80 1")
+                Assert.True(PumpUntil(Function()
+                                          For Each strId As String In Xdotool("search --onlyvisible --name frmPropD").Split(ChrW(10))
+                                              If strId.Trim() <> "" Then Xdotool("windowactivate " & strId.Trim())
+                                          Next
+                                          Return WaitWindow(p, "VF-100J の情報", 2)
+                                      End Function, 60), "frmPropD did not open on the unit")
+                Threading.Thread.Sleep(3000)
+                Assert.True(Part007Tests.Shown(" [ LV-100S ]", 10), "the unit's louvre was not shown")
+                Part007Tests.ClickButton("ﾙｰﾊﾞｰ品番変更")
+                Assert.True(WaitWindow(p, "ルーバー選択", 30), "ﾙｰﾊﾞｰ品番変更 did not open the louvre choice")
+                Threading.Thread.Sleep(1000)
+                Xdotool("key Down sleep 0.5 key Return")   ' LV-100S -> LV-100W, OK
+                Assert.True(Part007Tests.Shown(" [ LV-100W ]", 30), "the louvre chosen was not shown")
+                Xdotool("mousemove 950 674 click 1")        ' OK
+                Assert.True(PumpUntil(Function() Not WaitWindow(p, "VF-100J の情報", 1), 30), "OK did not close the dialog")
+                SaveAndWait(strRoot, "select Hinban||'|'||LVHinban from tblBuzaiD", "VF-100J|LV-100W")
+            End Using
+        Finally
+            Part007Tests.KillRun(strRoot)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' 007-53/007-59 (frmPropD_PAC 必須部材変更, 部材追加・編集): a kitchen package unit (KikiFlg_N 300000, kind 51) with a fixed required
+    ''' part HB-1 and two to choose from (HC-1 C001, HC-2 C002 ×2) in tbl_Buzai_30: 必須部材変更 lists HC-1/HC-2 in 部材選択, HC-2 taken
+    ''' lists HB-1 and HC-2 as 必須; 空調部材 lists the unit's parts, HC-1 with 3 is added; OK writes them to the plan and 保存 to
+    ''' tblBuzaiPAC (必須 31, 部材 30).
+    ''' </summary>
+    <Fact>
+    Public Sub PropPAC_RequiredChoiceAndPartAdded_AreWrittenBack()
+        Dim strRoot As String = Part007Tests.MakeProject()
+        Sqlite(Path.Combine(strRoot, "Msta", "MstHinE.mdb"), "UPDATE MstHin0New SET KikiFlg_N=300000 WHERE Hinban='VF-100J'; INSERT INTO tbl_Hontai_PAC (Hinban,SA_Min,SA_Max,KikiFlg_N) VALUES ('VF-100J',0,4,300000);" &
+               "INSERT INTO tbl_Buzai_30 (Bu_Hinban,SyuCode,SyuCode2,Hinban,Bu_Flg,Bu_Num) VALUES ('HB-1','A','','VF-100J',1,1),('HC-1','B','C001','VF-100J',1,1),('HC-2','B','C002','VF-100J',1,2)")
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                Xdotool("mousemove 987 344 click 1")   ' the palette row 天井換気扇
+                Threading.Thread.Sleep(1000)
+                Part007Tests.ClickButton("描画(D)")
+                Assert.True(WaitWindow(p, "品番決定", 60), "the part choice did not open")
+                Part007Tests.ClickButton("OK")
+                If WaitWindow(p, "ノッチ選択", 10) Then Xdotool("key Return")
+                Threading.Thread.Sleep(2000)
+                Xdotool("mousemove 933 133 click --repeat 2 --delay 80 1")
+                Assert.True(PumpUntil(Function()
+                                          For Each strId As String In Xdotool("search --onlyvisible --name frmPropD_PAC").Split(ChrW(10))
+                                              If strId.Trim() <> "" Then Xdotool("windowactivate " & strId.Trim())
+                                          Next
+                                          Return WaitWindow(p, "VF-100J の情報", 2)
+                                      End Function, 60), "frmPropD_PAC did not open on the unit")
+                Threading.Thread.Sleep(3000)
+                Part007Tests.ClickButton("必須部材変更")
+                Assert.True(WaitWindow(p, "部材選択", 30), "必須部材変更 did not open the required choice")
+                Threading.Thread.Sleep(1000)
+                Xdotool("key Down sleep 0.5 key Return")   ' HC-1 -> HC-2, OK
+                Assert.True(PumpUntil(Function() Not WaitWindow(p, "部材選択", 1), 30), "the required choice stayed open")
+                Part007Tests.ClickButton("部材追加・編集")
+                Assert.True(WaitWindow(p, "空調部材", 30), "部材追加・編集 did not open the parts")
+                Threading.Thread.Sleep(1000)
+                Xdotool("key Down sleep 0.5 key Tab sleep 0.3 key BackSpace type 3")   ' HC-1 (the list: HB-1, HC-1, HC-2), 3
+                Xdotool("key Return")
+                Assert.True(PumpUntil(Function() Not WaitWindow(p, "空調部材", 1), 30), "the parts stayed open")
+                Xdotool("mousemove 1037 674 click 1")   ' OK
+                Assert.True(PumpUntil(Function() Not WaitWindow(p, "VF-100J の情報", 1), 30), "OK did not close the dialog")
+                SaveAndWait(strRoot, "select group_concat(BuHinban||'|'||Daisu||'|'||Kubun, ';') from (select * from tblBuzaiPAC order by RecNo)", "HB-1|1|31;HC-2|2|31;HC-1|3|30")
+            End Using
+        Finally
+            Part007Tests.KillRun(strRoot)
+        End Try
+    End Sub
+
+End Class
