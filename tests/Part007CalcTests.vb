@@ -180,4 +180,29 @@ Public Class Part007CalcTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' 007-42: in the shared-area table B the unit's notch (強, as stored) is changed to 弱 (double-click, the second item):
+    ''' table B and the areas' checks are calculated again and 保存 keeps notch 2 for the unit (tblHinbanD.SelectNotch).
+    ''' </summary>
+    <Fact>
+    Public Sub Phase11_SharedNotchEdited_IsKept()
+        Dim strRoot As String = MakeCalcProject("PhaseNo=11", 1)
+        Sqlite(Part007Tests.ProjectDb(strRoot), "UPDATE tblHinbanD SET NotchType=1, SelectNotch=1")
+        Using p As Process = Part007Tests.StartPlanning(strRoot)
+            Try
+                Assert.True(Part007Tests.Shown("詳細表示"), "the judgement is not shown")
+                Threading.Thread.Sleep(2000)
+                Xdotool("mousemove 551 437 click --repeat 2 --delay 120 1")   ' the unit's 風量ノッチ (table B, column 10)
+                Threading.Thread.Sleep(1500)
+                Xdotool("key Down Return")
+                Threading.Thread.Sleep(1000)
+                Part007Tests.ClickButton("保存")
+                Assert.True(PumpUntil(Function() Sqlite(Part007Tests.ProjectDb(strRoot), "select SelectNotch from tblHinbanD") = "2", 30), "the notch chosen in table B was not kept")
+                Part007Tests.ClickButton("OK")
+            Finally
+                Part007Tests.KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
 End Class

@@ -104,6 +104,68 @@ Public Class Part007PlanTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' 007-8: a placed unit (1:20 drawing), 表示設定 with ｼﾝﾎﾞﾙ記号を表示する and 換気扇 (the mark gate IsKigouDraw), 記号位置変更 on
+    ''' the unit: the preview's mark (type 52, 010's HitTestBoxKigou) is dragged onto the unit, 適用 -> はい, 保存 writes the unit's
+    ''' KigouMove 1 (tblZukeiD).
+    ''' </summary>
+    <Fact>
+    Public Sub KigouPos_MarkDragged_SavedOnTheUnit()
+        Dim strRoot As String = Part007Tests.MakeProject()
+        Sqlite(Part007Tests.ProjectDb(strRoot), "UPDATE tblZumen SET ScaleFactor=20;")
+        Using p As Process = Part007Tests.StartPlanning(strRoot)
+            Try
+                Part007Tests.PlaceUnit(p)
+                Part007Tests.ClickButton("表示設定")
+                Assert.True(WaitWindow(p, "表示設定", 30), "the display settings did not open")
+                Threading.Thread.Sleep(1000)
+                Part007Tests.ClickButton("ｼﾝﾎﾞﾙ記号を表示する")
+                Part007Tests.ClickButton("換気扇")
+                Part007Tests.ClickButton("OK")
+                Threading.Thread.Sleep(2000)
+                Xdotool("mousemove 328 456 click 1 sleep 1 click 3 sleep 1.5 mousemove 425 534 click 1")   ' the unit, its menu: 記号位置変更
+                Assert.True(WaitWindow(p, "凡例記号位置の調整", 30), "the mark dialog did not open")
+                Threading.Thread.Sleep(1000)
+                Xdotool("mousemove 700 140 click 1 sleep 3")   ' activate it (Activated draws the preview)
+                ' the mark is drawn white on white (010's DrawKigouMoveBox): grab it where it sits (a 9 px box on the unit's top right corner)
+                ' until it shows, white, on the unit
+                Dim blnMoved As Boolean = False
+                For y As Integer = 420 To 428 Step 4
+                    For x As Integer = 546 To 554 Step 4
+                        If Not blnMoved Then
+                            Xdotool("mousemove " & x & " " & y & " sleep 0.2 mousedown 1 sleep 0.2 mousemove 530 450 sleep 0.2 mousemove 520 458 sleep 0.2 mouseup 1 sleep 0.5")
+                            blnMoved = WhiteOnUnit(strRoot)
+                        End If
+                    Next
+                Next
+                Assert.True(blnMoved, "the mark could not be dragged")
+                Part007Tests.ClickButton("適用")
+                Part007Tests.ClickButton("Yes")
+                Threading.Thread.Sleep(2000)
+                Part007Tests.ClickButton("保存")
+                Assert.True(PumpUntil(Function() Sqlite(Part007Tests.ProjectDb(strRoot), "SELECT KigouMove FROM tblZukeiD WHERE Kigou='D';").Trim() = "1", 30), "the moved mark was not saved")
+            Finally
+                Part007Tests.KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>True when the preview's unit (the cyan square of 凡例記号位置の調整) holds white pixels (the dragged mark).</summary>
+    Private Shared Function WhiteOnUnit(ByVal strRoot As String) As Boolean
+        Dim strShot As String = Path.Combine(strRoot, "shot.png")
+        Using pShot As Process = Process.Start("import", "-window root """ & strShot & """")
+            pShot.WaitForExit()
+        End Using
+        Using bShot As New Drawing.Bitmap(strShot)
+            For x As Integer = 500 To 540
+                For y As Integer = 438 To 478
+                    If bShot.GetPixel(x, y).ToArgb() = Drawing.Color.White.ToArgb() Then Return True
+                Next
+            Next
+        End Using
+        Return False
+    End Function
+
     ''' <summary>Columns of the drawing (screen x 12-640, y 140-690) holding a dotted gray (128,128,128) guide line.</summary>
     Private Shared Function GuideColumns(ByVal strRoot As String) As Integer
         Dim strShot As String = Path.Combine(strRoot, "shot.png")

@@ -517,7 +517,7 @@ Public Class Part007Tests
                 Assert.True(Shown("強"), "the notch buttons of the P-Q curve are not shown")
                 ClickButton("保存")
                 Assert.True(PumpUntil(Function() Sqlite(ProjectDb(strRoot), "select RAQ1||'|'||RAP1||'|'||RASelectNotch from tblHinbanD") = "125.5|7.09|1", 60), "the unit's flow and loss were not saved")
-                Assert.Equal("1.5|1.5|1", Sqlite(ProjectDb(strRoot), "select Dlen||'|'||DlenZ||'|'||Dpos from tblBuzaiD where Kigou='R'"))
+                Assert.True(PumpUntil(Function() Sqlite(ProjectDb(strRoot), "select Dlen||'|'||DlenZ||'|'||Dpos from tblBuzaiD where Kigou='R'") = "1.5|1.5|1", 30), "the duct's length was not saved")
             Finally
                 KillRun(strRoot)
             End Try

@@ -76,40 +76,6 @@ Partial Friend Class Zukei
 
     End Function
 
-    Private Function HitTestBoxKigou(ByRef lngClickX As Integer, ByRef lngClickY As Integer) As Boolean
-        ' -----------------------------------------------------------
-        ' 機能      :ボックス（記号用）を囲む四角形を作成し、クリック位置が
-        '　　　　　：四角形内に含まれているかどうかを判断します
-        '　　　　　：クリック位置が四角形内に含まれていればTrue
-        '　　　　　：を返し、含まれていなければFalseを返します
-        ' 返り値    :Boolean型
-        ' 機能説明  :
-        ' 備考      :
-        ' -----------------------------------------------------------
-
-        Dim lngX(1) As Integer
-        Dim lngY(1) As Integer
-        Dim lngX_H_Ori As Integer
-        Dim lngY_H_Ori As Integer
-
-        lngX_H_Ori = lngValue5
-        lngY_H_Ori = lngValue6
-
-        If sngValue9 = 0 Then sngValue9 = 1
-        lngValue5 = lngValue5 * sngValue9
-        lngValue6 = lngValue6 * sngValue9
-        If Scale_S > 1 Then
-            lngValue5 = lngValue5 * Scale_S
-            lngValue6 = lngValue6 * Scale_S
-        Else
-        End If
-
-        HitTestBoxKigou = False
-
-        lngValue5 = lngX_H_Ori
-        lngValue6 = lngY_H_Ori
-
-    End Function
     Private Function HitTestFillBox(ByRef lngClickX As Integer, ByRef lngClickY As Integer) As Boolean
         ' -----------------------------------------------------------
         ' 機能      :ボックスを囲む四角形を作成し、クリック位置が

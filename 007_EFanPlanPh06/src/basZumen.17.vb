@@ -14,6 +14,7 @@ Module basZumen
         ' The Integer assignment rounds, so scale 30 gives 100/30 = 3.33, stored as 3.
         gintDuctPenSize100 = CDblSafty(ZUMEN_SCALE) / CDblSafty(frmMain.lblScalePlanning.Text)
         gsngZumenZoom = CDblSafty(frmMain.lblScalePlanning.Text)
+        ZumenArea.Zoom = gsngZumenZoom
         gsngZumenRatio = 1
         '********** Code End   **********
     End Sub

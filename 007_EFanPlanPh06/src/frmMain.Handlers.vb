@@ -270,6 +270,82 @@ Partial Public Class frmMain
         Next i
     End Sub
 
+    ''' <summary>
+    ''' 共用 table: only a unit row's notch (column 10) is edited; its choices are the unit's notches in the list
+    ''' ProcessPageInCalcDuct took the cell's text from (cboNotch by NotchType, IsGyoumu10 units SetNotch10's).
+    ''' </summary>
+    Private Sub flexDuctB_BeforeEdit(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flexDuctB.BeforeEdit
+        Dim intRow As Short
+        Dim strHinban As String
+        Dim intGyoumu As Integer
+        Dim strNotchPat As String = ""
+
+        e.Cancel = True
+        If e.Row < 3 Or e.Col <> DuctBIndex.mcintDuctB_Noti Then Exit Sub
+        intRow = CIntSafty(CStr(flexDuctB.Item(e.Row, DuctBIndex.mcintDuctB_LineNo) & ""))
+        If intRow < 1 Or intRow > flexSystem2.Rows.Count - 1 Then Exit Sub
+        If CIntSafty(flexSystem2.Item(intRow, HontaiIndex.NotchType)) = 0 Then Exit Sub
+        strHinban = Trim(CStr(flexDuctB.Item(e.Row, DuctBIndex.mcintDuctB_Hinban) & ""))
+        intGyoumu = GetKikiFlg_N(strHinban)
+        If IsGyoumu12(intGyoumu) = 1 And intRow < flexSystem2.Rows.Count - 1 AndAlso CIntSafty(flexSystem2.Item(intRow, 34)) = 1 Then
+            MsgBox("選択した品番は 局所兼用に設定している為、" & vbNewLine & "ここでノッチは変更できません。" & vbNewLine & vbNewLine & "プランニング画面に戻って変更してください。", vbInformation, "ノッチ変更不可")
+            Exit Sub
+        End If
+        cboNotch.Items.Clear()
+        If IsGyoumu10(intGyoumu) = 1 Then
+            SetNotchOnOff(strHinban, 0, lstNotchOnOff)
+            SetNotch10(cboNotch, cboNotchKAll, lstNotch10, lstNotchOnOff, intGyoumu, 0)
+        Else
+            SetNotch(CIntSafty(flexSystem2.Item(intRow, HontaiIndex.NotchType)), cboNotch)
+        End If
+        ' A cell holding no notch of the list (強弱なし, GetNonDuctQ's comment) is not edited.
+        mstrBeforeNotchB = Trim(CStr(flexDuctB.Item(e.Row, e.Col) & ""))
+        If cboNotch.Items.IndexOf(mstrBeforeNotchB) < 0 Then Exit Sub
+        For i As Short = 0 To cboNotch.Items.Count - 1
+            strNotchPat &= IIf(i > 0, "|", "") & Trim(cboNotch.Items(i))
+        Next i
+        flexDuctB.Cols(DuctBIndex.mcintDuctB_Noti).ComboList = strNotchPat
+        flexDuctB.AllowEditing = True
+        e.Cancel = False
+    End Sub
+
+    ''' <summary>
+    ''' The notch chosen becomes the unit's notch in the system list (its 1-based place in cboNotch, as
+    ''' ProcessPageInCalcDuct reads SelectNotch back; IsGyoumu10 units lstNotch10's "SSRR" code), and table B, its
+    ''' flows and the areas' checks (addDuctKisyu) are calculated again; the system list (what 保存 writes) keeps it.
+    ''' </summary>
+    Private Sub flexDuctB_AfterEdit(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flexDuctB.AfterEdit
+        Dim intRow As Short
+        Dim intNotch As Short
+
+        If e.Row < 3 Or e.Col <> DuctBIndex.mcintDuctB_Noti Then Exit Sub
+        intNotch = cboNotch.Items.IndexOf(Trim(CStr(flexDuctB.Item(e.Row, e.Col) & "")))
+        If intNotch < 0 Or Trim(CStr(flexDuctB.Item(e.Row, e.Col) & "")) = mstrBeforeNotchB Then Exit Sub
+        intRow = CIntSafty(CStr(flexDuctB.Item(e.Row, DuctBIndex.mcintDuctB_LineNo) & ""))
+        If IsGyoumu10(GetKikiFlg_N(Trim(CStr(flexDuctB.Item(e.Row, DuctBIndex.mcintDuctB_Hinban) & "")))) = 1 Then
+            flexSystem2.Item(intRow, HontaiIndex.SelectNotch) = CIntSafty(lstNotch10.Items(intNotch))
+            flexSystem2.Item(intRow, HontaiIndex.SASelectNotch) = CIntSafty(Strings.Left(lstNotch10.Items(intNotch), 2))
+            flexSystem2.Item(intRow, HontaiIndex.RASelectNotch) = CIntSafty(Strings.Right(lstNotch10.Items(intNotch), 2))
+        Else
+            flexSystem2.Item(intRow, HontaiIndex.SelectNotch) = intNotch + 1
+        End If
+        For i As Short = 1 To flexSystem.Rows.Count - 1
+            If CStr(flexSystem.Item(i, HontaiIndex.HontID) & "") = CStr(flexSystem2.Item(intRow, HontaiIndex.HontID) & "") Then
+                For Each intCol As Integer In New Integer() {HontaiIndex.SelectNotch, HontaiIndex.RASelectNotch, HontaiIndex.SASelectNotch}
+                    flexSystem.Item(i, intCol) = flexSystem2.Item(intRow, intCol)
+                Next
+            End If
+        Next i
+        Call ProcessPageInCalcDuct()
+        Call ProcessPageInCalcDuctC(IIf(optRASA_0.Checked, 0, 1), 0)
+        Call setHinbanRASADisp()
+    End Sub
+
+    ' The Click mirrors BeforeEdit: below the three title rows only the notch column is editable.
+    Private Sub flexDuctB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles flexDuctB.Click
+        flexDuctB.AllowEditing = (flexDuctB.Row > 2 And flexDuctB.Col = DuctBIndex.mcintDuctB_Noti)
+    End Sub
+
     ' 全て/共用1..6: the judgement shown for the area chosen (addDuctKisyu reads optApplyKbn).
     Private Sub optApplyKbn_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optApplyKbn_0.CheckedChanged, optApplyKbn_1.CheckedChanged, optApplyKbn_2.CheckedChanged, optApplyKbn_3.CheckedChanged, optApplyKbn_4.CheckedChanged, optApplyKbn_5.CheckedChanged, optApplyKbn_6.CheckedChanged
         If Me.Tag <> "Start" Then Exit Sub

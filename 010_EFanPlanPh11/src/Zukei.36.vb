@@ -89,8 +89,8 @@ Partial Friend Class Zukei
 		'図面種類
 		If intType = 34 Or intType = 35 Then
 		Else
-			' Types 34 and 35 are drawn even when MintLabelON is 0.
-			If basZumen.MintLabelON = 0 Then Exit Sub
+			' Types 34 and 35 are drawn even when IsKigouLabelDraw gives 0.
+			If basZumen.IsKigouLabelDraw(strStrings) = 0 Then Exit Sub
 		End If
 		
 		' The scaled symbol size is written back into the field, so the original is kept here and

@@ -28,7 +28,7 @@ Partial Class Zukei
                 Msize = Msize * gsngKigouRatio
             End If
 
-            If MintLabelON = 0 Then
+            If IsKigouLabelDraw(strStrings) = 0 Then
                 Exit Sub
             End If
 

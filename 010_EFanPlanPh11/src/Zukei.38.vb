@@ -82,7 +82,7 @@ Partial Friend Class Zukei
 		' Types 34 and 35 are drawn even when labels are switched off.
 		If intType = 34 Or intType = 35 Then
 		Else
-			If basZumen.MintLabelON = 0 Then Exit Sub
+			If basZumen.IsKigouLabelDraw(strStrings) = 0 Then Exit Sub
 		End If
 		
 		Dim intX As Integer

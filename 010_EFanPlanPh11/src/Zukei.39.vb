@@ -67,7 +67,7 @@ Partial Friend Class Zukei
             ' taiki edit from 100 by point
         Else
             ' Types 34 and 35 are drawn even when labels are switched off.
-            If basZumen.MintLabelON = 0 Then Exit Sub
+            If basZumen.IsKigouLabelDraw(strStrings) = 0 Then Exit Sub
         End If
         '
         lngWk5 = lngValue5
@@ -308,7 +308,7 @@ Partial Friend Class Zukei
         If intType = 34 Or intType = 35 Then
             ' taiki edit from 100 by point
         Else
-            If basZumen.MintLabelON = 0 Then Exit Sub
+            If basZumen.IsKigouLabelDraw(strStrings) = 0 Then Exit Sub
         End If
         '
 

@@ -372,4 +372,11 @@ Partial Module basZumen
     Public gintKigouY As Short = 0
     Public gsngRatioBak As Single = 0
 
+    ''' <summary>
+    ''' The gate of the symbol labels (Zukei.DrawKigou*): here the labels follow MintLabelON.
+    ''' </summary>
+    Public Function IsKigouLabelDraw(ByVal strStrings As String) As Short
+        IsKigouLabelDraw = MintLabelON
+    End Function
+
 End Module

@@ -309,6 +309,8 @@ Module basRoomList
                 frmMain.flexAreaCalc.Item(4, i) = Kekka_4(i)
                 frmMain.flexAreaCalc.Item(5, i) = Kekka_5(i)
                 frmMain.flexAreaCalc.Item(6, i) = Kekka_6(i)
+                frmMain.flexAreaCalc.Item(8, i) = Kekka_A2_1(i)
+                frmMain.flexAreaCalc.Item(10, i) = Kekka_Need7(i)
 
                 ' Column 10 totals only columns 1 to 9.
                 Kekka_1(10) = Kekka_1(10) + Kekka_1(i)
