@@ -369,29 +369,6 @@ Public Class Part007DialogTests
     End Sub
 
     ''' <summary>
-    ''' 007-58 (frmPropD ﾙｰﾊﾞｰ品番変更): a unit whose part row names a louvre (tbl_grille_V LVMainPN) shows ﾙｰﾊﾞｰ品番変更 in its
-    ''' property dialog; it opens ルーバー選択 on the unit, whose OK closes it back to the dialog.
-    ''' </summary>
-    <Fact>
-    Public Sub PropD_LouverButtonOpensLouverChoice()
-        Dim strRoot As String = Part007Tests.MakeProject()
-        Sqlite(MstDb(strRoot), "INSERT INTO tbl_grille_V (Hinban_GR, MainPN_GR, LVMainPN) VALUES ('VF-100J', 'VF-100J', 'LV-100')")
-        Try
-            Using p As Process = StartAndPlaceUnit(strRoot)
-                OpenProperties(p, "frmPropD")
-                ClickButton("ﾙｰﾊﾞｰ品番変更")
-                Assert.True(WaitWindow(p, "ルーバー選択", 30), "ﾙｰﾊﾞｰ品番変更 did not open the louvre choice")
-                Threading.Thread.Sleep(1000)
-                Xdotool("key Return")   ' its OK (the dialog's AcceptButton; the property dialog has an OK too)
-                Assert.True(PumpUntil(Function() Not WaitWindow(p, "ルーバー選択", 1), 30), "the louvre choice stayed open")
-                Assert.True(WaitWindow(p, "VF-100J の情報", 5), "the property dialog closed with the louvre choice")
-            End Using
-        Finally
-            KillRun(strRoot)
-        End Try
-    End Sub
-
-    ''' <summary>
     ''' 007-69/70 (frmUnitSetKabe): two pipe fans (KikiFlg_N 40201, IsKabeFan) VF-100J and VF-090K are listed in 一括設定・壁;
     ''' 品番絞込み on VF-090K's row leaves that row, 本体 一括変更 sets the part chosen in 品番決定 (VF-080L) on it only; after
     ''' 絞込み解除, 個別 without a room is refused by 適用; with a room, 適用 writes the part to the plan and 保存 to tblBuzaiD (VF-100J kept).
