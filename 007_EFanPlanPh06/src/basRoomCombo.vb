@@ -90,4 +90,17 @@ Module basRoomCombo
         End If
     End Sub
 
+    ''' <summary>換気対応区分 chosen: index 0 個別 (area 0, apply 2), index n 共用n (area n, apply n + 50).</summary>
+    Public Sub KobetuChosen(ByVal intIndex As Short, ByRef MintKobetu As Short, ByRef mintAreaNo As Short, ByRef mintApplyKbn As Short)
+        If intIndex = 0 Then
+            MintKobetu = 1
+            mintAreaNo = 0
+            mintApplyKbn = 2
+        Else
+            MintKobetu = 0
+            mintAreaNo = intIndex
+            mintApplyKbn = intIndex + 50
+        End If
+    End Sub
+
 End Module

@@ -153,15 +153,7 @@ Partial Public Class frmPropD
     ' 換気対応区分: index 0 個別 (area 0, apply 2), index n 共用n (area n, apply n + 50); the room list follows it.
     Private Sub cboKobetu_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboKobetu.SelectedIndexChanged
         If Me.Tag <> "" Then Exit Sub
-        If cboKobetu.SelectedIndex = 0 Then
-            MintKobetu = 1
-            mintAreaNo = 0
-            mintApplyKbn = 2
-        Else
-            MintKobetu = 0
-            mintAreaNo = cboKobetu.SelectedIndex
-            mintApplyKbn = cboKobetu.SelectedIndex + 50
-        End If
+        Call KobetuChosen(cboKobetu.SelectedIndex, MintKobetu, mintAreaNo, mintApplyKbn)
         If mintKobetu_Cancel = 0 Then
             mintFloorChg = 1
             Room_Set()

@@ -78,15 +78,7 @@ Partial Public Class frmPropX
             cboKobetu.SelectedIndex = mintAreaNo
             Exit Sub
         End If
-        If cboKobetu.SelectedIndex = 0 Then
-            MintKobetu = 1
-            mintAreaNo = 0
-            mintApplyKbn = 2
-        Else
-            MintKobetu = 0
-            mintAreaNo = cboKobetu.SelectedIndex
-            mintApplyKbn = cboKobetu.SelectedIndex + 50
-        End If
+        Call KobetuChosen(cboKobetu.SelectedIndex, MintKobetu, mintAreaNo, mintApplyKbn)
         mintFloorChg = 1
         Call Room_Set()
         mintFloorChg = 0

@@ -175,15 +175,7 @@ Partial Public Class frmUnitSet
     ' 個別 (index 0) or 共用N: the unit's area and apply kind, and the rooms offered for it.
     Private Sub cboKobetu_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboKobetu.SelectedIndexChanged
         If Me.Tag <> "" Or cboKobetu.SelectedIndex < 0 Then Exit Sub
-        If cboKobetu.SelectedIndex = 0 Then
-            MintKobetu = 1
-            mintAreaNo = 0
-            mintApplyKbn = 2
-        Else
-            MintKobetu = 0
-            mintAreaNo = cboKobetu.SelectedIndex
-            mintApplyKbn = cboKobetu.SelectedIndex + 50
-        End If
+        Call KobetuChosen(cboKobetu.SelectedIndex, MintKobetu, mintAreaNo, mintApplyKbn)
         Call RoomNameSet()
         mintRevSw = 1
     End Sub
