@@ -133,10 +133,13 @@ Public Class Part008Tests
         Dim strSeen As String = ""
         Dim intNext As Integer = 0
         Dim lstDone As New List(Of Form)
+        Dim dicSeen As New Dictionary(Of Form, Date)
         Dim tmr As New Timer With {.Interval = 200}
         AddHandler tmr.Tick, Sub()
                                  For Each w As Form In Application.OpenForms
-                                     If w IsNot fMain AndAlso w.Visible AndAlso w.Modal AndAlso Not lstDone.Contains(w) Then
+                                     If w IsNot fMain AndAlso w.Visible AndAlso w.Modal AndAlso Not lstDone.Contains(w) AndAlso Not dicSeen.ContainsKey(w) Then dicSeen(w) = Now
+                                     ' Answered once activated (forms set up their controls in Activated), or after 5 s without.
+                                     If w IsNot fMain AndAlso w.Visible AndAlso w.Modal AndAlso Not lstDone.Contains(w) AndAlso (Form.ActiveForm Is w OrElse Now > dicSeen(w).AddSeconds(5)) Then
                                          lstDone.Add(w)
                                          strSeen &= w.Text & "|"
                                          For Each fi As Reflection.FieldInfo In w.GetType().GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)

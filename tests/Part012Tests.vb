@@ -387,10 +387,14 @@ Public Class Part012Tests
     ''' </summary>
     Private Shared Function Answer(ByVal f As Form, ByVal answerOf As Func(Of Form, Boolean)) As Timer
         Dim objLast As Form = Nothing
+        Dim objSeen As Form = Nothing, dtSeen As Date
         Dim tmr As New Timer With {.Interval = 300}
         AddHandler tmr.Tick, Sub()
                                  Dim w As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(x) x IsNot f AndAlso x.Visible AndAlso Not x.IsDisposed)
                                  If w Is Nothing OrElse w Is objLast Then Exit Sub
+                                 If w IsNot objSeen Then objSeen = w : dtSeen = Now
+                                 ' Answered once activated (the dialogs set up their controls in Activated), or after 5 s without.
+                                 If Form.ActiveForm IsNot w AndAlso Now < dtSeen.AddSeconds(5) Then Exit Sub
                                  If answerOf(w) Then objLast = w
                              End Sub
         tmr.Start()
