@@ -257,6 +257,7 @@ CREATE TABLE tbl_Buzai_20 (
   SyuCode TEXT(255),
   Bu_Hinban TEXT(255),
   SyuCode2 TEXT(255),
+  Bu_Flg INTEGER DEFAULT 0,
   Bu_Num INTEGER DEFAULT 0
 );
 
