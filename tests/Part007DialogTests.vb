@@ -458,4 +458,27 @@ Public Class Part007DialogTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' 007-56 (frmPropX 接続なし): the box VHS-150 whose port 2 is joined to the hood; ticking 接続なし says the duct is released
+    ''' too (ダクト接続未使用) and ticks 接続解除, so OK marks the box unused (9999) and frees both ends; 保存 writes tblPointD.
+    ''' </summary>
+    <Fact>
+    Public Sub PropX_NonUse_ReleasesTheJoinedDuct_WrittenBack()
+        Dim strRoot As String = MakeProject(10201)
+        SeedBoxAndHood(strRoot)
+        Sqlite(ProjectDb(strRoot), "UPDATE tblPointD SET AiteBuzaiID=2,AiteSubNo=1,AiteKigou='h' WHERE BuzaiID=1 AND SubNo=2; UPDATE tblPointD SET AiteBuzaiID=1,AiteSubNo=2,AiteKigou='X' WHERE BuzaiID=2")
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                OpenSymbol(p, "210 335", "frmPropX", "VHS-150 の情報")
+                Xdotool("mousemove 512 356 click 1")   ' 接続なし
+                Assert.True(WaitWindow(p, "ダクト接続未使用", 30), "接続なし did not release the joined duct")
+                Xdotool("key Return sleep 1 mousemove 892 610 click 1")   ' OK
+                Assert.True(PumpUntil(Function() Not WaitWindow(p, "VHS-150 の情報", 1), 30), "OK did not close the dialog")
+                SaveAndWait(strRoot, "select group_concat(x,' ') from (select BuzaiID||'.'||SubNo||':'||AiteBuzaiID as x from tblPointD order by BuzaiID,SubNo)", "1.1:9999 1.2:0 2.1:0")
+            End Using
+        Finally
+            KillRun(strRoot)
+        End Try
+    End Sub
+
 End Class

@@ -169,4 +169,37 @@ Public Class Part007PropTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' issue 14 (frmPropD スイッチ, 階数, 部屋名): a ceiling unit whose part names a switch type (tbl_Hontai.SWType S1: SW-1, SW-1C);
+    ''' SW-1C chosen (cboSW) and 1F Living; the floor changed to 2F drops the room of 1F (cboFloor: list and room ID cleared);
+    ''' "Hall" typed into the room combo (cboRoom.Validated: the typed name is the room); OK and 保存 write them to tblBuzaiD.
+    ''' </summary>
+    <Fact>
+    Public Sub PropD_SwitchFloorAndTypedRoom_AreWrittenBack()
+        Dim strRoot As String = Part007Tests.MakeProject()
+        Sqlite(Path.Combine(strRoot, "Msta", "MstHinE.mdb"), "UPDATE tbl_Hontai SET SWType='S1', SWHinban='SW-1' WHERE MainPN='VF-100J'")
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                Part007Tests.PlaceUnit(p)
+                Xdotool("mousemove 933 133 click --repeat 2 --delay 80 1")
+                Assert.True(PumpUntil(Function()
+                                          For Each strId As String In Xdotool("search --onlyvisible --name frmPropD").Split(ChrW(10))
+                                              If strId.Trim() <> "" Then Xdotool("windowactivate " & strId.Trim())
+                                          Next
+                                          Return WaitWindow(p, "VF-100J の情報", 2)
+                                      End Function, 60), "frmPropD did not open on the unit")
+                Threading.Thread.Sleep(2000)
+                Xdotool("mousemove 654 240 click 1 sleep 1 mousemove 424 274 click 1 sleep 1")   ' スイッチ: SW-1C
+                Xdotool("mousemove 440 619 click 1 sleep 1")                                     ' 部屋名: 1F Living
+                Xdotool("mousemove 311 581 click 1 sleep 1 mousemove 237 615 click 1 sleep 1")   ' 階数: 2F
+                Xdotool("mousemove 495 580 click 1 sleep 0.5 type Hall")
+                Xdotool("key Tab sleep 1 mousemove 950 674 click 1")                             ' 部屋名 left, OK
+                Assert.True(PumpUntil(Function() Not WaitWindow(p, "VF-100J の情報", 1), 30), "OK did not close the dialog")
+                SaveAndWait(strRoot, "select RoomID||'|'||RoomName||'|'||FloorName||'|'||SWHinban from tblBuzaiD", "0|Hall|2F|SW-1C")
+            End Using
+        Finally
+            Part007Tests.KillRun(strRoot)
+        End Try
+    End Sub
+
 End Class

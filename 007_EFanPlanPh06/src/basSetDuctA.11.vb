@@ -236,8 +236,8 @@ Partial Module basSetDuctA
         ZKBN = 45
         ZSFKBN1 = 46
         ZumenBc = 47
-        ZumenBuzai1 = 48
-        ZumenBuzai1Kbn = 49
+        ZumenBuzai1 = FloorName
+        ZumenBuzai1Kbn = FloorID
         ZumenBuzai1YoyakuNo = 50
         ZumenBuzai2 = 51
         ZumenBuzai3 = 52

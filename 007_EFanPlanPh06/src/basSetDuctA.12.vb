@@ -10,7 +10,7 @@ Partial Module basSetDuctA
 		BuzaiID = HontaiIndex.BuzaiID
 		KikiID = HontaiIndex.HontID
 		MainHinban = HontaiIndex.ProductNo
-		Floor = HontaiIndex.Floor
+		Floor = HontaiIndex.FloorID
 		KikiFlg_N = HontaiIndex.KikiFlg_N
 		HooPN = 48
 		MainHinmei1 = 49

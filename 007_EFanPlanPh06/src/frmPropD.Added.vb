@@ -187,4 +187,101 @@ Partial Public Class frmPropD
         Call SetLouverDisp()
     End Sub
 
+    ' 階数: the room list follows the floor (as frmPropD_QD's); a room chosen on the old floor is cleared.
+    Private Sub cboFloor_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboFloor.SelectedIndexChanged
+        OK_Button.Focus()
+        If Me.Tag <> "" Then Exit Sub
+        If CIntSafty(lbl6.Tag) Then
+            txtRoom.Text = ""
+            cboRoom.Text = ""
+            cboRoom.SelectedIndex = -1
+            lbl6.Tag = ""
+        End If
+        mintFloorChg = 1
+        Room_Set()
+        mintFloorChg = 0
+        If MintKobetu = 1 Then
+            txtRoom.Text = ""
+            cboRoom.Text = ""
+            cboRoom.SelectedIndex = -1
+            lbl6.Tag = ""
+        End If
+    End Sub
+
+    ' ノッチ / フィルタ / NOxフィルタ: OK reads the combos themselves (as frmPropD_QD's and frmPropS's).
+    Private Sub cboNotch_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboNotch.SelectedIndexChanged, cboFilter.SelectedIndexChanged, cboNOxFilter.SelectedIndexChanged
+        OK_Button.Focus()
+    End Sub
+
+    Private Sub cboRoom_DropDown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboRoom.DropDown
+        If MintKobetu = 1 And cboRoom.Items.Count = 0 Then
+            MsgBox("個別換気の部屋がありません。" & vbCrLf & "部屋設定画面で個別換気の部屋を設定してください。", MsgBoxStyle.OkOnly, "部屋一覧")
+            OK_Button.Focus()
+        End If
+    End Sub
+
+    Private Sub cboRoom_Validated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboRoom.Validated
+        RoomComboTyped(cboRoom, txtRoom, MintKobetu)
+    End Sub
+
+    ' スイッチ: the part chosen (OK writes it to the unit's row).
+    Private Sub cboSW_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboSW.SelectedIndexChanged
+        If Me.Tag = "" And cboSW.SelectedIndex >= 0 Then mstrSWHinban = cboSW.Items.Item(cboSW.SelectedIndex)
+    End Sub
+
+    ' 局所換気兼用: its notch is chosen only while the unit is used locally.
+    Private Sub chkLocal_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkLocal.CheckedChanged
+        If Me.Tag <> "" Then Exit Sub
+        cboNotch_L.Enabled = chkLocal.Checked
+    End Sub
+
+    ' 部屋名適用: the sibling dialogs' handler is empty (frmPropD_QD.7.vb:53, frmPropD_QC.7.vb:56).
+    Private Sub cmdRoom_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRoom.Click
+    End Sub
+
+    ' 未使用 (column NonUse) of a port, in eco mode or for type 9 units: the flow box is closed only for a type 1 unit
+    ' with the port unused (as frmPropD_QC's).
+    Private Sub flexSetuzoku_AfterEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flexSetuzoku.AfterEdit
+        If e.Col <> SetuzokuIndex.NonUse Or frmMain.mintFanType <= 0 Then Exit Sub
+        If gIni.intEcoMode = 1 Or MintKikiType = 9 Then
+            txtFanQ.Enabled = Not (flexSetuzoku.Item(e.Row, e.Col) = True And MintKikiType = 1)
+        End If
+    End Sub
+
+    ' フード選択 (hidden): the hood chosen in frmHood and the unit's flow with it (as frmPropD_QC's).
+    Private Sub cmdHood_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdHood.Click
+        Dim tmpHinban As String = lblHoodHinban.Text
+        Dim dblFlow1 As Single = 0
+        Dim dblFanQ As Single = 0
+        Dim dblFlow3 As Single = 0
+        Dim strParts As String = ""
+        Dim GenValue As Short = 1
+        frmHood.flexHinban.Tag = Trim(lblHoodHinban.Text)
+        frmHood.MintYuatuBuzaiFlg = 0
+        If frmHood.ShowDialog = System.Windows.Forms.DialogResult.Cancel Or frmHood.MstrHinbanH = tmpHinban Then
+            frmHood.Dispose()
+            Exit Sub
+        End If
+        lblHoodHinban.Text = frmHood.MstrHinbanH
+        frmHood.Dispose()
+        Call GetNotch_Calc_Setting(mstrHinban, 0, GenValue)
+        gintHinbanSw = 0
+        Call GetNonDuctQ(mstrHinban, lblHoodHinban.Text, dblFanQ, dblFlow1, dblFlow3, 1, GenValue, strParts)
+        txtFanQ.Text = Format(dblFanQ, IIf(dblFanQ = 0, "0", "0.00"))
+        lblFanQOrg.Text = Format(dblFanQ, IIf(dblFanQ = 0, "---", "0.00"))
+    End Sub
+
+    Private Sub txtKeitou_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtKeitou.KeyDown
+        If e.KeyCode = Keys.Enter Then cboFloor.Focus()
+    End Sub
+
+    ' ζ typed in: digits, backspace and one dot not first (as frmPropA's).
+    Private Sub txtZeta_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtZeta.KeyPress
+        If e.KeyChar = "."c Then
+            If txtZeta.Text.IndexOf(".") >= 0 Or txtZeta.Text.Length = 0 Then e.Handled = True
+        ElseIf (e.KeyChar < "0"c OrElse "9"c < e.KeyChar) AndAlso e.KeyChar <> ChrW(8) Then
+            e.Handled = True
+        End If
+    End Sub
+
 End Class

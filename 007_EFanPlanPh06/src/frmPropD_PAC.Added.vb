@@ -42,6 +42,13 @@ Partial Public Class frmPropD_PAC
         Next i
         ' The connection grid starts header-only (Activated adds a row per port, as frmPropK's starts).
         flexSetuzoku.Rows.Count = 1
+        ' The composition grid likewise (its row 1 is the first part, frmPropD_PAC.3.vb:150), with the KouseiIndex columns
+        ' Activated fills; 5 on are kept out of sight.
+        flexKousei.Rows.Count = 1
+        flexKousei.Cols.Count = KouseiIndex.strLine13Rev + 1
+        For i = KouseiIndex.BuzaiID To KouseiIndex.strLine13Rev
+            flexKousei.Cols(i).Visible = False
+        Next i
         ' 換気対応区分: index 0 個別, index n 共用n; 階数: index 0 is Floor_1 (as the other property dialogs list them).
         cboKobetu.Items.Add("個別")
         cboKobetu.Items.Add("共用1")
@@ -163,6 +170,42 @@ Partial Public Class frmPropD_PAC
 
     Private Sub txtKeitou_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtKeitou.KeyDown
         If e.KeyCode = Keys.Enter Then cboFloor.Focus()
+    End Sub
+
+    ' 塗色: the preview is drawn again with the colour ticked (20 the stored points, 21 the new part's), as frmPropB's.
+    Private Sub optColorCode_0_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optColorCode_0.CheckedChanged, optColorCode_1.CheckedChanged, optColorCode_2.CheckedChanged, optColorCode_3.CheckedChanged, optColorCode_4.CheckedChanged, optColorCode_5.CheckedChanged, optColorCode_6.CheckedChanged, optColorCode_7.CheckedChanged, optColorCode_8.CheckedChanged, optColorCode_9.CheckedChanged, optColorCode_10.CheckedChanged, optColorCode_11.CheckedChanged, optColorCode_12.CheckedChanged, optColorCode_13.CheckedChanged, optColorCode_14.CheckedChanged
+        Dim intRow As Short
+        Dim intRowFC As Short = 0
+        If Me.Tag <> "" Then Exit Sub
+        For intRow = 2 To flexSetuzoku.Rows.Count - 1
+            intRowFC = intRowFC + 1
+        Next intRow
+        If mstrHinban <> lblHinban.Tag Then
+            Call DispImage(21, intRowFC, 0, 0, 0, 0)
+        Else
+            Call DispImage(20, intRowFC, 0, 0, 0, 0)
+        End If
+    End Sub
+
+    ' 構成品番一覧: only the drawing (column 4) of an indoor/outdoor row is chosen, among the names OK reads (図面1-4).
+    Private Sub flexKousei_BeforeEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flexKousei.BeforeEdit
+        Dim i As Short
+        Dim strList As String = "図面1"
+        Select Case CIntSafty(flexKousei.Item(e.Row, KouseiIndex.Kubun))
+            Case 1, 2
+            Case Else
+                e.Cancel = True : Exit Sub
+        End Select
+        If e.Col <> KouseiIndex.Zumen Then e.Cancel = True : Exit Sub
+        For i = 2 To IIf(frmMain.TabControl.TabPages.Count < 4, frmMain.TabControl.TabPages.Count, 4)
+            strList = strList & "|図面" & i
+        Next i
+        flexKousei.Cols(KouseiIndex.Zumen).ComboList = strList
+    End Sub
+
+    ' The row edited is marked (column 10, RevSW) so OK moves the part to the drawing chosen.
+    Private Sub flexKousei_AfterEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flexKousei.AfterEdit
+        flexKousei.Item(e.Row, KouseiIndex.RevSW) = 1
     End Sub
 
 End Class

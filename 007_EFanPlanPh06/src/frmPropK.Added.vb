@@ -39,4 +39,11 @@ Partial Public Class frmPropK
         If objStyle IsNot Nothing AndAlso objStyle.Name = "emp" Then flexSetuzoku.Item(e.Row, e.Col) = ""
     End Sub
 
+    ' A click on a size cell opens its editor (as frmUnitSet's grids do); box A's 上下 (the grey "-") is not edited.
+    Private Sub flexBoxSize_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles flexBoxSize.Click
+        If flexBoxSize.Row < 1 Or flexBoxSize.Col < 1 Then Exit Sub
+        If flexBoxSize.Row = BoxSizeRow.Distance And flexBoxSize.Col = BoxSizeCol.A Then Exit Sub
+        flexBoxSize.StartEditing()
+    End Sub
+
 End Class

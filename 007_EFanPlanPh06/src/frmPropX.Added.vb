@@ -137,4 +137,13 @@ Partial Public Class frmPropX
         OK_Button.Focus()
     End Sub
 
+    ' 接続なし: a duct still connected is released too (接続解除 ticked), as frmPropA's.
+    Private Sub chkNonUse_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkNonUse.CheckedChanged
+        If Me.Tag <> "" Then Exit Sub
+        If chkNonUse.Checked = True And chkSetuzoku_1.Visible = True Then
+            MsgBox("既にダクトが接続されているため、ダクト接続も解除します。", MsgBoxStyle.Information, "ダクト接続未使用")
+            chkSetuzoku_1.Checked = True
+        End If
+    End Sub
+
 End Class

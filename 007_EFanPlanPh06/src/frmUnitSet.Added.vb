@@ -13,6 +13,9 @@ Partial Public Class frmUnitSet
         For i = 2 To gintMaxAreaNo
             cboKobetu.Items.Add("共用" & CStr(i))
         Next i
+        ' 機種選択's kinds (frmUnitSetKabe's words), in the order of the Activated lists: All, 0 (共用/個別), 1 (局所, 空調, 循環 of 全熱).
+        cboSyuSet.Items.AddRange(New Object() {"常時/局所/循環", "常時", "局所/循環"})
+        cboSyuSet.SelectedIndex = 0
     End Sub
 
     ' All rooms of the shared areas (the unit's own are chosen after it is picked).
@@ -104,6 +107,7 @@ Partial Public Class frmUnitSet
                         flexHood.Item(r, 5) = .Item(i, BuzaiIndex.Floor)
                         flexHood.Item(r, 6) = .Item(i, BuzaiIndex.BuzaiID)
                         flexHood.Item(r, 7) = 0
+                        flexHood.Item(r, HoodIndex.KankiID) = .Item(i, BuzaiIndex.ApplyKbn)
                     Case "A", "G", "a"
                         flexGril.Rows.Add()
                         r = flexGril.Rows.Count - 1
@@ -115,7 +119,11 @@ Partial Public Class frmUnitSet
                         flexGril.Item(r, GrilIndex.BuzaiID) = .Item(i, BuzaiIndex.BuzaiID)
                         flexGril.Item(r, 11) = 0
                         flexGril.Item(r, GrilIndex.ZumenID) = .Item(i, BuzaiIndex.Floor)
-                        flexGril.Item(r, 13) = .Item(i, BuzaiIndex.AreaNo)
+                        flexGril.Item(r, 13) = .Item(i, BuzaiIndex.RoomID)
+                        ' What UpdateUnitData writes back from an edited row: floor (6), apply kind (9), ring plate (5: 1 あり, 2 なし).
+                        flexGril.Item(r, 6) = .Item(i, BuzaiIndex.FloorName)
+                        flexGril.Item(r, GrilIndex.KankiID) = .Item(i, BuzaiIndex.ApplyKbn)
+                        flexGril.Item(r, 5) = IIf(CIntSafty(CStr(.Item(i, BuzaiIndex.Ring_Sw) & "")) = 1, True, IIf(CIntSafty(CStr(.Item(i, BuzaiIndex.Ring_Sw) & "")) = 2, False, ""))
                     Case "R"
                         flexDuct.Rows.Add()
                         r = flexDuct.Rows.Count - 1
@@ -169,6 +177,10 @@ Partial Public Class frmUnitSet
         End Select
         cboRoom.Enabled = True
         cboFloor.Enabled = True
+        ' The grids cboKisyu disabled while the unit was read.
+        flexHood.Enabled = True
+        flexGril.Enabled = True
+        flexDuct.Enabled = True
         Me.Tag = strKigou
     End Sub
 
@@ -189,6 +201,126 @@ Partial Public Class frmUnitSet
     Private Sub cboFloor_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboFloor.SelectedIndexChanged
         If Me.Tag <> "" Then Exit Sub
         mintRevSw = 1
+    End Sub
+
+    Private Sub cboRoom_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboRoom.DropDown
+        If MintKobetu = 1 And cboRoom.Items.Count = 0 Then
+            MsgBox("個別換気の部屋がありません。" & vbCrLf & "部屋設定画面で個別換気の部屋を設定してください。", MsgBoxStyle.OkOnly, "部屋一覧")
+            OK_Button.Focus()
+        End If
+    End Sub
+
+    Private Sub cboRoom_Validated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboRoom.Validated
+        If Me.Tag <> "" Then Exit Sub
+        RoomComboTyped(cboRoom, txtRoomName, MintKobetu)
+    End Sub
+
+    ' 機種選択: the units of the chosen kind in 機種 (lists filled in Activated); the shown unit stays chosen when listed.
+    Private Sub cboSyuSet_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboSyuSet.SelectedIndexChanged
+        Dim lstH As System.Windows.Forms.ListBox = lstHinbanAll
+        Dim lstB As System.Windows.Forms.ListBox = lstBuzaiIDAll
+        Dim lstR As System.Windows.Forms.ListBox = lstHontaiRowAll
+        Dim i As Integer
+        If Me.Tag <> "" Or cboSyuSet.SelectedIndex = mintNowSyuSet Then Exit Sub
+        mintNowSyuSet = cboSyuSet.SelectedIndex
+        If mintNowSyuSet = 1 Then lstH = lstHinban0 : lstB = lstBuzaiID0 : lstR = lstHontaiRow0
+        If mintNowSyuSet = 2 Then lstH = lstHinban1 : lstB = lstBuzaiID1 : lstR = lstHontaiRow1
+        Me.Tag = "SyuSet"
+        cboKisyu.Items.Clear()
+        lstBuzaiID.Items.Clear()
+        lstHontaiRow.Items.Clear()
+        mintNowIndex = -1
+        For i = 0 To lstH.Items.Count - 1
+            cboKisyu.Items.Add(lstH.Items(i))
+            lstBuzaiID.Items.Add(lstB.Items(i))
+            lstHontaiRow.Items.Add(lstR.Items(i))
+            If CIntSafty(CStr(lstB.Items(i))) = mintNowBuzaiID Then mintNowIndex = i
+        Next i
+        cboKisyu.SelectedIndex = mintNowIndex
+        If mintNowIndex = -1 Then
+            ' The shown unit is not of this kind: nothing is shown or applied.
+            flexHood.Rows.Count = flexHood.Rows.Fixed
+            flexGril.Rows.Count = flexGril.Rows.Fixed
+            flexDuct.Rows.Count = flexDuct.Rows.Fixed
+            cboKobetu.Enabled = False
+            cboRoom.Enabled = False
+            cboFloor.Enabled = False
+            mintNowBuzaiID = -1
+            mintRevSw = 0
+        End If
+        Me.Tag = ""
+    End Sub
+
+    ' グリル: a cell's value kept before the edit (as flexDuct's); columns 2-7 as flexGril_Click opens them.
+    Private Sub flexGril_BeforeEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flexGril.BeforeEdit
+        If Me.Tag <> "" Then Exit Sub
+        Select Case e.Col
+            Case 2, 3, 5, 6, 7
+                sender.Tag = sender(e.Row, e.Col)
+            Case 4
+                If CIntSafty(CStr(flexGril(e.Row, 14) & "")) = 0 Then e.Cancel = True Else sender.Tag = sender(e.Row, e.Col)
+            Case Else
+                e.Cancel = True
+        End Select
+    End Sub
+
+    ' A changed grille cell marks its row (column 11) for UpdateUnitData.
+    Private Sub flexGril_AfterEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flexGril.AfterEdit
+        If Me.Tag <> "" Then Exit Sub
+        If CStr(sender.Tag & "") <> CStr(sender(e.Row, e.Col) & "") Then
+            mintRevSw = 1
+            sender(e.Row, 11) = 1
+        End If
+    End Sub
+
+    ' フード: the row's part picked on the plan (as flexGril_Click); ダクト径 (2) and 品番 (3) edited.
+    Private Sub flexHood_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles flexHood.Click
+        Dim intBuzaiID As Short
+        If sender.Row < 1 Or sender.Rows.Count < 2 Then Exit Sub
+        If frmMain.TabControl.SelectedIndex <> sender(sender.Row, 5) - 1 Then frmMain.TabControl.SelectedIndex = sender(sender.Row, 5) - 1
+        intBuzaiID = sender(sender.Row, 6)
+        ZukeiSelectMode(intBuzaiID)
+        Select Case CShort(sender.Col)
+            Case 2, 3
+                sender.Tag = sender(sender.Row, sender.Col)
+                sender.StartEditing()
+        End Select
+    End Sub
+
+    Private Sub flexHood_BeforeEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flexHood.BeforeEdit
+        If Me.Tag <> "" Then Exit Sub
+        Select Case e.Col
+            Case 2, 3
+                sender.Tag = sender(e.Row, e.Col)
+            Case Else
+                e.Cancel = True
+        End Select
+    End Sub
+
+    ' A changed hood cell marks its row (column 7) for UpdateUnitData.
+    Private Sub flexHood_AfterEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flexHood.AfterEdit
+        If Me.Tag <> "" Then Exit Sub
+        If CStr(sender.Tag & "") <> CStr(sender(e.Row, e.Col) & "") Then
+            mintRevSw = 1
+            sender(e.Row, 7) = 1
+        End If
+    End Sub
+
+    ' 番号 double-clicked: as flexGril_DoubleClick (the part picked, the dialog closed for its 情報ウィンドウ).
+    Private Sub flexHood_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles flexHood.DoubleClick
+        Dim strErrMsg As String
+        Dim intBuzaiID As Short
+        If sender.Col <> 0 Or sender.Row < 1 Then Exit Sub
+        strErrMsg = "情報ウィンドウを表示するには この画面を閉じる必要があります。" & vbCrLf & "情報ウィンドウを表示しますか？"
+        If MsgBox(strErrMsg, MsgBoxStyle.YesNo Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, "情報ウィンドウの表示") = vbNo Then Exit Sub
+        If mintRevSw = 1 Then
+            strErrMsg = "現在表示されている内容は変更されたものです。" & vbCrLf & "変更を適用しますか？"
+            MsgBox(strErrMsg, MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "情報ウィンドウの表示")
+        End If
+        intBuzaiID = sender(sender.Row, 6)
+        ZukeiSelectMode(intBuzaiID)
+        mintZyouhou = 1
+        Close()
     End Sub
 
     ' Leaving a grid: a pending cell edit is already in the grid (the grid commits an edit when its

@@ -225,4 +225,44 @@ Partial Public Class frmUnitSetKabe
         If strKobetu.StartsWith("共用") Then sender(e.Row, 17 + intOff) = CIntSafty(strKobetu.Substring(2))
     End Sub
 
+    ''' <summary>
+    ''' 機種選択: the rows of the chosen kind (系統区分, column 5 / flexKabeY 10: 常時 = 個別/共用N, 局所, 循環); 常時/局所/循環 shows all.
+    ''' </summary>
+    Private Sub cboSyuSet_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboSyuSet.SelectedIndexChanged
+        Dim flexWork As C1.Win.C1FlexGrid.C1FlexGrid
+        Dim strSyu As String
+        Dim i As Integer
+        mintNowSyuSet = cboSyuSet.SelectedIndex
+        For Each flexWork In New C1.Win.C1FlexGrid.C1FlexGrid() {flexKabe, flexKabeY}
+            For i = 1 To flexWork.Rows.Count - 1
+                strSyu = CStr(flexWork(i, IIf(flexWork Is flexKabeY, 10, 5)) & "")
+                Select Case mintNowSyuSet
+                    Case 1
+                        flexWork.Rows(i).Visible = (strSyu = "個別" Or strSyu.StartsWith("共用"))
+                    Case 2
+                        flexWork.Rows(i).Visible = (strSyu = "局所")
+                    Case 3
+                        flexWork.Rows(i).Visible = (strSyu = "循環")
+                    Case Else
+                        flexWork.Rows(i).Visible = True
+                End Select
+            Next i
+        Next
+    End Sub
+
+    Private Sub flexKabe_ComboCloseUp(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flexKabe.ComboCloseUp, flexKabeY.ComboCloseUp
+
+    End Sub
+
+    ''' <summary>Column 0 double-clicked: as frmUnitSet's flexGril_DoubleClick (the unit picked, the dialog closed for its 情報ウィンドウ).</summary>
+    Private Sub flexKabe_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles flexKabe.DoubleClick, flexKabeY.DoubleClick
+        Dim strErrMsg As String
+        If sender.Col <> 0 Or sender.Row < 1 Then Exit Sub
+        strErrMsg = "情報ウィンドウを表示するには この画面を閉じる必要があります。" & vbCrLf & "情報ウィンドウを表示しますか？"
+        If MsgBox(strErrMsg, MsgBoxStyle.YesNo Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, "情報ウィンドウの表示") = vbNo Then Exit Sub
+        ZukeiSelectMode(CIntSafty(CStr(sender(sender.Row, IIf(sender Is flexKabeY, KabeIndexY.ID, KabeIndex.ID)) & "")))
+        mintZyouhou = 1
+        Close()
+    End Sub
+
 End Class

@@ -1,0 +1,87 @@
+Imports System.IO
+Imports Xunit
+
+''' <summary>007's bulk-setting dialogs 一括設定・天井 (frmUnitSet) and 一括設定・壁 (frmUnitSetKabe), opened from the planning screen.</summary>
+Public Class Part007UnitSetTests
+
+    ''' <summary>
+    ''' 007-66 (frmUnitSet grid edits): the planned unit VF-100J with its grille GR-100W and an exhaust hood HD-100A (共用1,
+    ''' ApplyKbn 51); in 一括設定・天井 the hood's 品番 is changed to HD-100B (flexHood Click/BeforeEdit/AfterEdit) and the grille's
+    ''' to GR-150W (flexGril BeforeEdit/AfterEdit); 適用 and 保存 write both to tblBuzaiD, the hood keeping its ApplyKbn.
+    ''' </summary>
+    <Fact>
+    Public Sub UnitSet_HoodAndGrillePartsEdited_WrittenBack()
+        Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=9")
+        Sqlite(Path.Combine(strRoot, "Msta", "MstHinE.mdb"), "INSERT INTO tbl_hood (Hinban_H,duct,rect_size) VALUES ('HD-100A',100,0),('HD-100B',100,0);")
+        Sqlite(Part007Tests.ProjectDb(strRoot),
+               "INSERT INTO tblBuzaiD (Kigou,BuzaiID,HontID,Hinban,ZumenID,Dsyu,FloorID,Name,Dsize,Mas,P1,AreaNo,RoomID,RoomName,FloorName,SWHinban,LVHinban,ApplyKbn) VALUES ('F',4,1,'HD-100A',1,'',1,'排気フード',0.1,0,0,1,0,'','1F','','',51);" &
+               "INSERT INTO tblZukeiD (ZumenID,ZumenType,ZukeiType,Strings,Value1,Value2,Value3,Value4,Value5,Value6,Value7,Value8,Value9,KikiType,Kigou,Hinban,RoomID,FaceCnt_L,ZukeiID,Scale_S,ColorCodeName) VALUES " &
+               "(1,0,'zktSymbolHoodEx','1,F,4,排気ﾌｰﾄﾞ,HoodEx,0,4,HD-100A,,0,0,2,4',600,400,0,0,40,0,40,0,1.0,2,'F','HD-100A',0,1,5,1.0,'');")
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                Part007Tests.ClickButton("一括設定・天井")
+                Dim strId As String = DialogId(p, "天井設置機器の一括設定")
+                Threading.Thread.Sleep(2000)
+                Xdotool("windowactivate --sync " & strId & " key Down")   ' 機種選択 (it has the focus): the unit
+                Threading.Thread.Sleep(3000)
+                ChooseNext(strId, 240, 222)   ' the hood's 品番: HD-100A -> HD-100B
+                ChooseNext(strId, 282, 449)   ' the grille's 品番: GR-100W -> GR-150W
+                Part007Tests.ClickButton("適用")
+                Assert.True(PumpUntil(Function() Not WaitWindow(p, "天井設置機器の一括設定", 1), 30), "適用 did not close the dialog")
+                SaveAndWait(strRoot, "select group_concat(Kigou||'|'||Hinban||'|'||ApplyKbn,';') from tblBuzaiD where Kigou in ('A','F')", "A|GR-150W|0;F|HD-100B|51")
+            End Using
+        Finally
+            Part007Tests.KillRun(strRoot)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' 007-69/70 (frmUnitSetKabe grid edits): the planned unit VF-100J as a pipe fan (KikiFlg_N 40201) is listed in 一括設定・壁;
+    ''' its floor (column 6) changed from 1F to 2F, 適用 and 保存 write it to tblBuzaiD (FloorName 2F, FloorID 2) and leave the
+    ''' unit on its drawing (tblHinbanD ZumenID 1).
+    ''' </summary>
+    <Fact>
+    Public Sub UnitSetKabe_FloorEdited_WrittenBack()
+        Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=9")
+        Sqlite(Path.Combine(strRoot, "Msta", "MstHinE.mdb"), "UPDATE MstHin0New SET KikiFlg_N=40201 WHERE Hinban='VF-100J'; UPDATE tbl_Hontai SET KikiFlg_N=40201 WHERE MainPN='VF-100J';")
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                Part007Tests.ClickButton("一括設定・壁")
+                Dim strId As String = DialogId(p, "壁設置機器の一括設定")
+                Threading.Thread.Sleep(2000)
+                ChooseNext(strId, 407, 101)   ' the unit's floor: 1F -> 2F
+                Part007Tests.ClickButton("適用")
+                Assert.True(PumpUntil(Function() Not WaitWindow(p, "壁設置機器の一括設定", 1), 30), "適用 did not close the dialog")
+                SaveAndWait(strRoot, "select FloorName||'|'||FloorID||'|'||(select ZumenID from tblHinbanD) from tblBuzaiD where Kigou='D'", "2F|2|1")
+            End Using
+        Finally
+            Part007Tests.KillRun(strRoot)
+        End Try
+    End Sub
+
+    ''' <summary>The shown dialog window of the process with the title (xdotool search cannot match Japanese titles).</summary>
+    Private Shared Function DialogId(ByVal p As Process, ByVal strTitle As String) As String
+        Dim strFound As String = ""
+        Assert.True(PumpUntil(Function()
+                                  For Each strId As String In Xdotool("search --onlyvisible --pid " & p.Id & " --name .").Split(ChrW(10))
+                                      If strId.Trim() <> "" AndAlso Xdotool("getwindowname " & strId.Trim()).Trim() = strTitle Then strFound = strId.Trim()
+                                  Next
+                                  Return strFound <> ""
+                              End Function, 60), strTitle & " did not open")
+        Return strFound
+    End Function
+
+    ''' <summary>Clicks a grid cell of the dialog (its list opens) and takes the next item of the list.</summary>
+    Private Shared Sub ChooseNext(ByVal strId As String, ByVal intX As Integer, ByVal intY As Integer)
+        Xdotool("windowactivate --sync " & strId & " mousemove --window " & strId & " " & intX & " " & intY & " click 1")
+        Threading.Thread.Sleep(1500)
+        Xdotool("key Down Return")
+        Threading.Thread.Sleep(1000)
+    End Sub
+
+    Private Shared Sub SaveAndWait(ByVal strRoot As String, ByVal strSql As String, ByVal strExpected As String)
+        Part007Tests.ClickButton("保存")
+        Assert.True(PumpUntil(Function() Sqlite(Part007Tests.ProjectDb(strRoot), strSql) = strExpected, 60), "not written back: " & Sqlite(Part007Tests.ProjectDb(strRoot), strSql))
+    End Sub
+
+End Class
