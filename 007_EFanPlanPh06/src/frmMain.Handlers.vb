@@ -366,4 +366,60 @@ Partial Public Class frmMain
         flexSystem_RowColChange(flexSystem, New System.EventArgs())
     End Sub
 
+    ''' <summary>
+    ''' ｼﾝﾎﾞﾙｻｲｽﾞ変更 (_0) / ｼﾝﾎﾞﾙ一括移動 (_1): a range is dragged on the drawing (mode 63); the symbols in it are
+    ''' rescaled (mcintRangeSW 1: basZumen.14 asks frmRatio) or selected to be moved (0). A second click ends the
+    ''' range mode. As phase 9's twin (008 frmMain.6.vb cmdMoveZukeiAll_Click).
+    ''' </summary>
+    Private Sub cmdMoveZukeiAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdMoveZukeiAll_0.Click, cmdMoveZukeiAll_1.Click
+        Dim intCase As Short = IIf(sender Is cmdMoveZukeiAll_1, 1, 0)
+        Dim intCount As Short
+
+        If mcintRangeMode = 1 Or System.Drawing.ColorTranslator.ToOle(cmdMoveZukeiAll_0.BackColor) = &HFFFF00 _
+                Or System.Drawing.ColorTranslator.ToOle(cmdMoveZukeiAll_1.BackColor) = &HFFFF00 Then
+            '移動エリアの実線を削除
+            For intCount = mcolZukeis.Count To 1 Step -1
+                If CType(mcolZukeis(intCount), Zukei).intType = 44 Then
+                    mcolZukeis.Remove(intCount)
+                Else
+                    CType(mcolZukeis(intCount), Zukei).blnSelect = False
+                End If
+            Next intCount
+            mcintRangeMode = 0
+            For intCount = 0 To 1
+                cmdMoveZukeiAll(intCount).BackColor = System.Drawing.ColorTranslator.FromOle(&HE0E0E0)
+            Next intCount
+            ChangeMode(0)
+            leadMain(L_W.ZumenID - 1).ForceRepaint()
+        Else
+            If MsgBox("範囲を指定して下さい。" & vbCrLf & "　　指定した範囲内のシンボルを" & IIf(intCase = 0, "拡大・縮小します。", "一括移動します。") & vbCrLf & "よろしいですか？", _
+                    MsgBoxStyle.YesNo + MsgBoxStyle.Question, IIf(intCase = 0, "シンボルの拡大・縮小", "シンボルの一括移動")) = MsgBoxResult.No Then
+                Exit Sub
+            End If
+            UndoFileSet()
+            For intCount = 0 To 1
+                cmdMoveZukeiAll(intCount).BackColor = System.Drawing.ColorTranslator.FromOle(&HE0E0E0)
+            Next intCount
+            mcintRangeSW = IIf(intCase = 0, 1, 0)
+            cmdMoveZukeiAll(intCase).BackColor = System.Drawing.ColorTranslator.FromOle(&HFFFF00)
+            ChangeMode(63) '一括の拡大・縮小、一括移動
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Detail sheet (phase 10): the clicked cell's value is kept as the value before a part type is entered
+    ''' (mstrBeforeSelect, read by flexRA_AfterEdit), as frmUnitSet.flexGril_Click keeps its cell's in Tag.
+    ''' </summary>
+    Private Sub flexRA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles flexRA.Click
+        If flexRA.Row < 0 Or flexRA.Col < 0 Then Exit Sub
+        mstrBeforeSelect = Trim(CStr(flexRA.Item(flexRA.Row, flexRA.Col) & ""))
+    End Sub
+
+    ' Tables B and C keep nothing on leaving: empty as the first commit's flexSymbol_LostFocus (frmMain.23.vb); the grid ends an open edit itself.
+    Private Sub flexDuctB_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles flexDuctB.LostFocus
+    End Sub
+
+    Private Sub flexDuctC_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles flexDuctC.LostFocus
+    End Sub
+
 End Class
