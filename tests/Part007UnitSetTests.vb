@@ -8,6 +8,8 @@ Public Class Part007UnitSetTests
     ''' 007-66 (frmUnitSet grid edits): the planned unit VF-100J with its grille GR-100W and an exhaust hood HD-100A (共用1,
     ''' ApplyKbn 51); in 一括設定・天井 the hood's 品番 is changed to HD-100B (flexHood Click/BeforeEdit/AfterEdit) and the grille's
     ''' to GR-150W (flexGril BeforeEdit/AfterEdit); 適用 and 保存 write both to tblBuzaiD, the hood keeping its ApplyKbn.
+    ''' Reopened in the same session the unit is still listed (適用 wrote its 種別 as "共用-50" while the dialog read the
+    ''' apply kind from a system-list column the plan's loader leaves empty; then 天井設置用機器がありません).
     ''' </summary>
     <Fact>
     Public Sub UnitSet_HoodAndGrillePartsEdited_WrittenBack()
@@ -29,6 +31,10 @@ Public Class Part007UnitSetTests
                 Part007Tests.ClickButton("適用")
                 Assert.True(PumpUntil(Function() Not WaitWindow(p, "天井設置機器の一括設定", 1), 30), "適用 did not close the dialog")
                 SaveAndWait(strRoot, "select group_concat(Kigou||'|'||Hinban||'|'||ApplyKbn,';') from tblBuzaiD where Kigou in ('A','F')", "A|GR-150W|0;F|HD-100B|51")
+                Part007Tests.ClickButton("OK")   ' 保存しました
+                Part007Tests.ClickButton("一括設定・天井")   ' reopened in the same session: the unit is still listed
+                DialogId(p, "天井設置機器の一括設定")
+                Assert.False(Part007Tests.Shown("ユニット毎での一括設定", 5), "天井設置用機器がありません: the unit is no longer listed after 適用")
             End Using
         Finally
             Part007Tests.KillRun(strRoot)

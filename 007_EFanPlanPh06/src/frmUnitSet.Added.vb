@@ -156,9 +156,12 @@ Partial Public Class frmUnitSet
         strKigou = Me.Tag
         Me.Tag = "SetBuzaiDisp"
         MintKobetu = CIntSafty(CStr(frmMain.flexSystem.Item(intSysRow, HontaiIndex.Kobetu) & ""))
-        mintAreaNo = CIntSafty(CStr(frmMain.flexSystem.Item(intSysRow, HontaiIndex.AreaNo) & ""))
-        mintApplyKbn = CIntSafty(CStr(frmMain.flexSystem.Item(intSysRow, HontaiIndex.ApplyKbn) & ""))
-        cboKobetu.SelectedIndex = IIf(MintKobetu = 1, 0, IIf(mintAreaNo >= 1 And mintAreaNo < cboKobetu.Items.Count, mintAreaNo, -1))
+        ' The apply kind is read from the unit's part row, as frmPropD reads it (the system list's columns 5/7 are not loaded
+        ' from the plan); 共用N gives area N and 50 + N (KobetuChosen), so UpdateUnitData writes "共用N", never "共用-50".
+        r = frmMain.flexBuzai.FindRow(CStr(mintNowBuzaiID), 1, BuzaiIndex.BuzaiID, False, True, False)
+        If r > 0 Then mintApplyKbn = CIntSafty(CStr(frmMain.flexBuzai.Item(r, BuzaiIndex.ApplyKbn) & ""))
+        cboKobetu.SelectedIndex = IIf(MintKobetu = 1, 0, IIf(mintApplyKbn > 50 And mintApplyKbn - 50 < cboKobetu.Items.Count, mintApplyKbn - 50, 1))
+        Call KobetuChosen(cboKobetu.SelectedIndex, MintKobetu, mintAreaNo, mintApplyKbn)
         Call RoomNameSet()
         strRoomNameBak = Trim(CStr(frmMain.flexSystem.Item(intSysRow, HontaiIndex.RoomName) & ""))
         txtRoomName.Text = strRoomNameBak
