@@ -202,4 +202,35 @@ Public Class Part007PropTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' issues 13/14 (007-51/007-57 局所換気兼用 and 系統番号, 007-26 保存): the placed VF-100J (共用, notch 強) gets the local use
+    ''' ticked with its notch 弱 and the system K-1; OK adds the magenta *局所 row below it; 保存 writes one tblHinbanD row whose
+    ''' own notch stays 強 (1) with KeitouNo and Local_Sw, the local notch going to SelectNotch_L (2), as ReadHontaiData reads it back.
+    ''' </summary>
+    <Fact>
+    Public Sub PropD_LocalUseAndKeitou_SurviveSave()
+        Dim strRoot As String = Part007Tests.MakeProject()
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                Part007Tests.PlaceUnit(p)
+                Xdotool("mousemove 933 133 click --repeat 2 --delay 80 1")
+                Assert.True(PumpUntil(Function()
+                                          For Each strId As String In Xdotool("search --onlyvisible --name frmPropD").Split(ChrW(10))
+                                              If strId.Trim() <> "" Then Xdotool("windowactivate " & strId.Trim())
+                                          Next
+                                          Return WaitWindow(p, "VF-100J の情報", 2)
+                                      End Function, 60), "frmPropD did not open on the unit")
+                Threading.Thread.Sleep(2000)
+                Xdotool("mousemove 219 637 click 1 sleep 1")                                   ' 局所換気兼用
+                Xdotool("mousemove 274 550 click 1 sleep 0.5 type K-1")                         ' 系統番号
+                Xdotool("mousemove 470 635 click 1 sleep 1 mousemove 440 669 click 1 sleep 1")   ' ノッチ(局所): 弱
+                Xdotool("mousemove 950 674 click 1")                                           ' OK
+                Assert.True(PumpUntil(Function() Not WaitWindow(p, "VF-100J の情報", 1), 30), "OK did not close the dialog")
+                SaveAndWait(strRoot, "select count(*)||'|'||Syu||'|'||SelectNotch||'|'||RASelectNotch||'|'||KeitouNo||'|'||Local_Sw||'|'||SelectNotch_L from tblHinbanD", "1|0|1|1|K-1|1|2")
+            End Using
+        Finally
+            Part007Tests.KillRun(strRoot)
+        End Try
+    End Sub
+
 End Class

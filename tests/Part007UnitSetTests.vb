@@ -42,6 +42,32 @@ Public Class Part007UnitSetTests
     End Sub
 
     ''' <summary>
+    ''' 007-19/007-66 (a 局所 unit in 一括設定・天井): the planned unit VF-100J stored as 局所 (tblHinbanD Syu 2) is picked and its
+    ''' grille's 品番 changed (GR-100W -> GR-150W); 適用 and 保存 keep its kind (Syu 2). It was saved as 共用 (Syu 0) while the dialog
+    ''' showed the unit's 個別/共用 as 共用1, which UpdateUnitData writes for any unit whose kind the combo does not show.
+    ''' </summary>
+    <Fact>
+    Public Sub UnitSet_LocalUnitKeepsItsKind()
+        Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=9")
+        Sqlite(Part007Tests.ProjectDb(strRoot), "UPDATE tblHinbanD SET Syu=2;")
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                Part007Tests.ClickButton("一括設定・天井")
+                Dim strId As String = DialogId(p, "天井設置機器の一括設定")
+                Threading.Thread.Sleep(2000)
+                Xdotool("windowactivate --sync " & strId & " key Down")   ' 機種選択: the unit
+                Threading.Thread.Sleep(3000)
+                ChooseNext(strId, 282, 449)   ' the grille's 品番: GR-100W -> GR-150W
+                Part007Tests.ClickButton("適用")
+                Assert.True(PumpUntil(Function() Not WaitWindow(p, "天井設置機器の一括設定", 1), 30), "適用 did not close the dialog")
+                SaveAndWait(strRoot, "select Syu||'|'||(select Hinban from tblBuzaiD where Kigou='A') from tblHinbanD", "2|GR-150W")
+            End Using
+        Finally
+            Part007Tests.KillRun(strRoot)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' 007-69/70 (frmUnitSetKabe grid edits): the planned unit VF-100J as a pipe fan (KikiFlg_N 40201) is listed in 一括設定・壁;
     ''' its floor (column 6) changed from 1F to 2F, 適用 and 保存 write it to tblBuzaiD (FloorName 2F, FloorID 2) and leave the
     ''' unit on its drawing (tblHinbanD ZumenID 1).

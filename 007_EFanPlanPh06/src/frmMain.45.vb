@@ -7,9 +7,10 @@ Partial Public Class frmMain
     ' UpdateHontaiData は 007 の列（HontaiIndex）で読む。UpdateData が使う他の書き込みは 004 の frmMain.Writers.vb（linked）。
 
     ''' <summary>
-    ''' Empties tblHinbanD and rebuilds it from every grid row after row 0. It returns True only if
-    ''' no exception escapes. The filter cells in columns 21 and 22 are rewritten in the grid
-    ''' itself.
+    ''' Empties tblHinbanD and rebuilds it from the grid rows after row 0: one row per unit. A "*局所"
+    ''' row (the local use below its unit) is written back into its unit's _L columns, as
+    ''' ReadHontaiData reads them. It returns True only if no exception escapes. The filter cells in
+    ''' columns 25 and 26 are rewritten in the grid itself.
     ''' </summary>
     Private Function UpdateHontaiData(ByRef objTarget As C1FlexGrid) As Boolean
 
@@ -24,9 +25,7 @@ Partial Public Class frmMain
 
         gcmd.Parameters.Clear()
         gcmd.CommandText = "DELETE from " & TableName
-        ' Every earlier row is deleted first. This means the existence check below finds a row
-        ' only when a HontID appears twice in the grid, and then the later grid row overwrites the
-        ' earlier one.
+        ' Every earlier row is deleted first, so each unit row is inserted below.
         gcmd.ExecuteNonQuery()
 
         '------------------------------------------------------------------------------
@@ -36,6 +35,26 @@ Partial Public Class frmMain
 
             'Rowの格納
             xHontID = objTarget.Item(xRow, HontaiIndex.HontID)
+
+            '局所の行：本体の行（直前の行で書いた）の _L 列へ戻す（ReadHontaiData の逆）
+            If objTarget.Item(xRow, HontaiIndex.Syu) = "*局所" Then
+                gcmd.Parameters.Clear()
+                gcmd.CommandText = "UPDATE " & TableName & " SET RAQ1_L=?,RAP1_L=?,SAQ1_L=?,SAP1_L=?,SelectNotch_L=?" _
+                                   & ",DC_chkRA_L=?,DC_chkSA_L=?,SP_chkRA_L=?,SP_chkSA_L=? WHERE HontID=?"
+                gcmd.Parameters.AddWithValue("@RAQ1_L", CSngSafty(objTarget.Item(xRow, HontaiIndex.RAQ1)))
+                gcmd.Parameters.AddWithValue("@RAP1_L", CSngSafty(objTarget.Item(xRow, HontaiIndex.RAP1)))
+                gcmd.Parameters.AddWithValue("@SAQ1_L", CSngSafty(objTarget.Item(xRow, HontaiIndex.SAQ1)))
+                gcmd.Parameters.AddWithValue("@SAP1_L", CSngSafty(objTarget.Item(xRow, HontaiIndex.SAP1)))
+                gcmd.Parameters.AddWithValue("@SelectNotch_L", CIntSafty(objTarget.Item(xRow, HontaiIndex.SelectNotch)))
+                gcmd.Parameters.AddWithValue("@DC_chkRA_L", CIntSafty(objTarget.Item(xRow, HontaiIndex.DC_chkRA)))
+                gcmd.Parameters.AddWithValue("@DC_chkSA_L", CIntSafty(objTarget.Item(xRow, HontaiIndex.DC_chkSA)))
+                gcmd.Parameters.AddWithValue("@SP_chkRA_L", CIntSafty(objTarget.Item(xRow, HontaiIndex.SP_chkRA)))
+                gcmd.Parameters.AddWithValue("@SP_chkSA_L", CIntSafty(objTarget.Item(xRow, HontaiIndex.SP_chkSA)))
+                gcmd.Parameters.AddWithValue("@HontID", objTarget.Item(xRow, HontaiIndex.HontID))
+                gcmd.ExecuteNonQuery()
+                gcmd.Parameters.Clear()
+                Continue For
+            End If
 
             'レコードがあるかチェック
             gcmd.CommandText = "select * from " & TableName & " WHERE HontID=" & xHontID _
@@ -175,6 +194,15 @@ Partial Public Class frmMain
             gcmd.CommandText += " ,TypeFlg=" & CIntSafty(objTarget.Item(xRow, HontaiIndex.TypeFlg))
             gcmd.CommandText += " ,KikiFlg_N=" & CLngSafty(objTarget.Item(xRow, HontaiIndex.KikiFlg_N))
             gcmd.CommandText += " ,Rotation=" & CLngSafty(objTarget.Item(xRow, HontaiIndex.Rotation))
+            '系統・局所兼用・チェック（ReadHontaiData が読む列）
+            gcmd.CommandText += " ,KeitouNo=?,BCFD=?,Local_Sw=?,DC_chkRA=?,DC_chkSA=?,SP_chkRA=?,SP_chkSA=?"
+            gcmd.Parameters.AddWithValue("@KeitouNo", Trim(objTarget.Item(xRow, HontaiIndex.KeitouNo) & ""))
+            gcmd.Parameters.AddWithValue("@BCFD", CIntSafty(objTarget.Item(xRow, HontaiIndex.BCFD)))
+            gcmd.Parameters.AddWithValue("@Local_Sw", CIntSafty(objTarget.Item(xRow, HontaiIndex.Local_Sw)))
+            gcmd.Parameters.AddWithValue("@DC_chkRA", CIntSafty(objTarget.Item(xRow, HontaiIndex.DC_chkRA)))
+            gcmd.Parameters.AddWithValue("@DC_chkSA", CIntSafty(objTarget.Item(xRow, HontaiIndex.DC_chkSA)))
+            gcmd.Parameters.AddWithValue("@SP_chkRA", CIntSafty(objTarget.Item(xRow, HontaiIndex.SP_chkRA)))
+            gcmd.Parameters.AddWithValue("@SP_chkSA", CIntSafty(objTarget.Item(xRow, HontaiIndex.SP_chkSA)))
             gcmd.CommandText += " WHERE HontID=?"
             gcmd.Parameters.AddWithValue("@HontID", objTarget.Item(xRow, HontaiIndex.HontID))
 

@@ -152,9 +152,14 @@ Partial Public Class frmUnitSet
         cboSW.Enabled = True
 
         ' The unit's 個別/共用, room and floor (UpdateUnitData writes them back when changed); 個別/共用 is kept for
-        ' 局所, 循環, 空調 and PAC units (UpdateUnitData: "cboKobetu.Enabled").
+        ' 局所, 循環, 空調 and PAC units, whose kind is shown as an item of its own (UpdateUnitData: "cboKobetu.Text").
         strKigou = Me.Tag
         Me.Tag = "SetBuzaiDisp"
+        ' The kind item added for the last unit shown is not offered to this one.
+        Select Case cboKobetu.Text
+            Case "局所", "循環", "空調", "PAC"
+                cboKobetu.Items.Remove(cboKobetu.Text)
+        End Select
         MintKobetu = CIntSafty(CStr(frmMain.flexSystem.Item(intSysRow, HontaiIndex.Kobetu) & ""))
         ' The apply kind is read from the unit's part row, as frmPropD reads it (the system list's columns 5/7 are not loaded
         ' from the plan); 共用N gives area N and 50 + N (KobetuChosen), so UpdateUnitData writes "共用N", never "共用-50".
@@ -175,6 +180,8 @@ Partial Public Class frmUnitSet
         Select Case Trim(CStr(frmMain.flexSystem.Item(intSysRow, HontaiIndex.Syu) & ""))
             Case "局所", "循環", "空調", "PAC"
                 cboKobetu.Enabled = False
+                ' The kind shown as an added item, as frmPropD shows it.
+                cboKobetu.SelectedIndex = cboKobetu.Items.Add(Trim(CStr(frmMain.flexSystem.Item(intSysRow, HontaiIndex.Syu) & "")))
             Case Else
                 cboKobetu.Enabled = True
         End Select
