@@ -108,7 +108,7 @@ Public Class Part007DialogTests
                 Xdotool("mousemove 1037 674 click 1")
                 Assert.True(PumpUntil(Function() Not WaitWindow(p, "VF-100J の情報", 1), 30), "OK did not close the dialog")
                 SaveAndWait(strRoot, "select RoomName||'|'||RoomID from tblBuzaiD", "Living|1")
-                Assert.Equal("Orange_0", Sqlite(ProjectDb(strRoot), "select ColorCodeName from tblZukeiD"))
+                Assert.True(PumpUntil(Function() Sqlite(ProjectDb(strRoot), "select ColorCodeName from tblZukeiD") = "Orange_0", 30), "colour not written")
             End Using
         Finally
             KillRun(strRoot)
@@ -206,7 +206,7 @@ Public Class Part007DialogTests
                 Xdotool("mousemove 892 610 click 1")                                                                 ' OK
                 Assert.True(PumpUntil(Function() Not WaitWindow(p, "VHS-150 の情報", 1), 30), "OK did not close the dialog")
                 SaveAndWait(strRoot, "select Kigou||'|'||Hinban||'|'||RoomName||'|'||RoomID from tblBuzaiD where BuzaiID=1", "Y|VHS-200|Living|1")
-                Assert.Equal("200|400|250|450", Sqlite(ProjectDb(strRoot), "select Width||'|'||Length||'|'||Box_W||'|'||Box_L from tblBuzaiVHS where BuzaiID=1"))
+                Assert.True(PumpUntil(Function() Sqlite(ProjectDb(strRoot), "select Width||'|'||Length||'|'||Box_W||'|'||Box_L from tblBuzaiVHS where BuzaiID=1") = "200|400|250|450", 30), "box sizes not written")
             End Using
         Finally
             KillRun(strRoot)
