@@ -260,6 +260,25 @@ Public Class Part015Tests
         Assert.Matches("^換気回数のめやす（火を使用する部屋）\|5\|台所（住宅）\|10～15 回/h\|[1-9]", strShown)
     End Sub
 
+    ''' <summary>015-6: the saved kitchen of room 10 edited (OK in 火を使用する部屋) and saved again keeps its RoomID 10.</summary>
+    <Fact>
+    Public Sub Kitchen_EditedKeepsItsRoom()
+        Dim strRoot As String = MakeRunFolder()
+        Dim strDb As String = MakeProject(strRoot, "INSERT INTO tblKanki (ID, IDSub, RecNo, Floor, RoomName, HoodName, CalcCode, NeedQ, FloorID, RoomID, In_0, In_1, In_2) VALUES (1, 0, 1, '1F', 'Kitchen', '', 'C03', 240, 1, 10, 10, 2.4, 10);")
+        OnUi(Sub()
+                 Dim f As Sub05.frmMain = ShowHost(strRoot)
+                 Try
+                     f.flexRoomK.Row = 1
+                     Steps(Sub() f.GetType().GetMethod("flexRoomK_DoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, New Object() {f.flexRoomK, EventArgs.Empty}),
+                           Function(w) Later(w, DirectCast(w, Sub05.frmKankiSub04).OK_Button))
+                     Steps(Sub() f.cmdSave.PerformClick(), Press("OK"))
+                 Finally
+                     CloseHost(f)
+                 End Try
+             End Sub)
+        Assert.Equal("Kitchen/10", Sqlite(strDb, "select RoomName||'/'||RoomID from tblKanki where IDSub = 0"))
+    End Sub
+
     ''' <summary>015-6: the host reads the project's saved tblKanki rows back (the kitchen and its hood) into flexRoomK.</summary>
     <Fact>
     Public Sub Start_ReadsTheSavedRows()

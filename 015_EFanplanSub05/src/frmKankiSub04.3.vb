@@ -57,6 +57,7 @@ Partial Public Class frmKankiSub04
 					txtIn_2.Text = CStr(CSngSafty(frmMain.flexRoomK(intRow, flexRoomKIndex.In_2)))
 					txtIn_3.Text = CStr(CDecSafty(frmMain.flexRoomK(intRow, flexRoomKIndex.In_3)))
 					txtCalcQ.Text = CStr(CDecSafty(frmMain.flexRoomK(intRow, flexRoomKIndex.NeedQ)))
+					cmdRoom.Tag = frmMain.flexRoomK(intRow, 15)
 
 					intID = CIntSafty(frmMain.flexRoomK(intRow, flexRoomKIndex.ID))
 					' Hood rows sit directly under the selected room row and share its ID; the
