@@ -725,7 +725,8 @@ Public Class Part006Tests
 
     ''' <summary>
     ''' 006-20: 一括変更 from VF-100A to VF-100J (frmAllRev, then OK in 変更品番の確認, which lists both rooms and tells that
-    ''' no hood fits the conditions) rewrites the part of both rooms; 保存 writes them.
+    ''' no hood fits the conditions) rewrites the part of both rooms; 保存 writes them. It starts as a 局所換気 品番変更
+    ''' leaves the page (gintHinbanSw 1): 一括変更 on the 常時換気 grid still lists and changes that grid's parts.
     ''' </summary>
     <Fact>
     Public Sub BulkChange_ReplacesThePartInEveryRoom()
@@ -737,6 +738,7 @@ Public Class Part006Tests
         OnUi(Sub()
                  Dim f As Ph04.frmMain = ShowPage(strRoot)
                  Try
+                     Ph04.basFanPlanning.gintHinbanSw = 1
                      Answer(Function(w)
                                 Dim a As Ph04.frmAllRev = TryCast(w, Ph04.frmAllRev)
                                 If a Is Nothing Then Return False

@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 ''' <summary>
-''' 一括変更: pick a part number in use (cboOrgHinban, from both grids) and the part to put in its
+''' 一括変更: pick a part number in use (cboOrgHinban, from the grid shown) and the part to put in its
 ''' place (cboNewHinban, from MstHin0New), then confirm in frmChgHinban. Items read "品番 : 品名".
 ''' mintQhiMode goes on to frmChgHinban (1 from 一括変更(Q-hi)).
 ''' </summary>
@@ -36,12 +36,16 @@ Public Class frmAllRev
     Private Sub frmAllRev_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim i As Integer
         cboOrgHinban.Items.Clear()
-        For i = 1 To frmMain.flexSelect.Rows.Count - 1
-            AddOrg(frmMain.flexSelect.Item(i, HinbanIndex.Fdhinban), frmMain.flexSelect.Item(i, HinbanIndex.Fdhinmei))
-        Next
-        For i = 1 To frmMain.flexOther.Rows.Count - 1
-            AddOrg(frmMain.flexOther.Item(i, OtherIndex.Fdhinban), frmMain.flexOther.Item(i, OtherIndex.Fdhinmei))
-        Next
+        ' The parts of the grid frmChgHinban will scan (gintHinbanSw 0 flexSelect, 1 flexOther).
+        If gintHinbanSw = 0 Then
+            For i = 3 To frmMain.flexSelect.Rows.Count - 1
+                AddOrg(frmMain.flexSelect.Item(i, HinbanIndex.Fdhinban), frmMain.flexSelect.Item(i, HinbanIndex.Fdhinmei))
+            Next
+        Else
+            For i = 1 To frmMain.flexOther.Rows.Count - 1
+                AddOrg(frmMain.flexOther.Item(i, OtherIndex.Fdhinban), frmMain.flexOther.Item(i, OtherIndex.Fdhinmei))
+            Next
+        End If
         cboNewHinban.Items.Clear()
         gcmdMst.Parameters.Clear()
         gcmdMst.CommandText = "select Hinban, Hinmei from MstHin0New Order By Hinban"

@@ -272,8 +272,9 @@ Partial Public Class frmMain
         CalcEffect()
     End Sub
 
-    '一括変更 / 一括変更(Q-hi)
+    '一括変更 / 一括変更(Q-hi): on the grid shown (常時換気 flexSelect, 局所換気 flexOther), as 品番変更 picks it.
     Private Sub cmdUnitSet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdUnitSet.Click, cmdUnitSetQhi.Click
+        gintHinbanSw = IIf(optZyouji_1.Checked, 1, 0)
         frmAllRev.mintQhiMode = IIf(sender Is cmdUnitSetQhi, 1, 0)
         If frmAllRev.ShowDialog() = DialogResult.OK Then CalcEffect()
         frmAllRev.Dispose()
