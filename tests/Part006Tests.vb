@@ -527,38 +527,32 @@ Public Class Part006Tests
         Assert.Equal("LV-100S,LV-100W:風量取得|:VF-100ALW;VF-100ALW", strShown)
     End Sub
 
-    ''' <summary>Runs body while a timer types strValue into the input window (InputBox) it opens and presses OK.</summary>
-    Private Shared Sub AnswerInput(ByVal strValue As String, ByVal body As Action)
-        Dim tmr As New Timer With {.Interval = 300}
-        AddHandler tmr.Tick, Sub()
-                                 For Each w As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                     Dim t As TextBox = w.Controls.OfType(Of TextBox)().FirstOrDefault()
-                                     Dim b As Button = FindButton(w, "OK")
-                                     If w.Visible AndAlso w.Modal AndAlso t IsNot Nothing AndAlso b IsNot Nothing Then
-                                         tmr.Stop()
-                                         t.Text = strValue
-                                         b.PerformClick()
-                                     End If
-                                 Next
-                             End Sub
-        tmr.Start()
-        body()
-        tmr.Stop()
-    End Sub
-
     ''' <summary>
-    ''' 006-17: 品番情報 on Living's saved Q-hi unit FY-QH01 shows 部材選定(ｴﾙﾎﾞ、延長ﾊﾟｲﾌﾟ); code 12001000 (2 elbows,
-    ''' 1 extension pipe) goes to the row with 適用, and 保存 puts the fittings in tblBuzai.
+    ''' 006-17: 品番情報 on Living's saved Q-hi unit FY-QH01 shows 部材選定(ｴﾙﾎﾞ、延長ﾊﾟｲﾌﾟ); its dialog opens on the default
+    ''' (1 extension pipe FY-PW041); 2 elbows FY-ETH04 chosen and OK give code 12001000, which 適用 puts on the row and
+    ''' 保存 turns into the fittings in tblBuzai.
     ''' </summary>
     <Fact>
     Public Sub QhiParts_AreSavedAsFittings()
         Dim strRoot As String = MakeRunFolder()
         Dim strShown As String = OnHinban(strRoot, Function(h)
                                                        Dim blnShown As Boolean = h.cmdQhiBu.Visible
-                                                       AnswerInput("12001000", Sub() h.cmdQhiBu.PerformClick())
-                                                       Return blnShown & "," & CStr(h.cmdQhiBu.Tag)
+                                                       Dim strPicked As String = ""
+                                                       Dim tmr As New Timer With {.Interval = 300}
+                                                       AddHandler tmr.Tick, Sub()
+                                                                                Dim q As Ph04.frmQhiBuzai = Application.OpenForms.OfType(Of Ph04.frmQhiBuzai)().FirstOrDefault()
+                                                                                If q Is Nothing OrElse Not q.Visible Then Exit Sub
+                                                                                tmr.Stop()
+                                                                                strPicked = q.cboNum(3).Text & "," & q.cboNum(1).Text & ","
+                                                                                q.cboNum(1).SelectedIndex = 2
+                                                                                q.OK_Button.PerformClick()
+                                                                            End Sub
+                                                       tmr.Start()
+                                                       h.cmdQhiBu.PerformClick()
+                                                       tmr.Stop()
+                                                       Return blnShown & "," & strPicked & CStr(h.cmdQhiBu.Tag)
                                                    End Function, "INSERT INTO tblHinban (ZumenID, RoomID, RoomIDSub, KikiType, Hinban, Daisu) VALUES (1, 1, 0, 0, 'FY-QH01', 1), (1, 2, 0, 0, 'VF-100A', 1);", False, True)
-        Assert.Equal("True,12001000::FY-QH01;FY-QH01", strShown)
+        Assert.Equal("True,1,0,12001000::FY-QH01;FY-QH01", strShown)
         Assert.Equal("FY-ETH04:2|FY-PW041:1", Sqlite(Path.Combine(strRoot, "Work", mcstrKanriNo, "EFanPlan.mdb"), "select group_concat(HinbanB||':'||Daisu,'|') from (select * from tblBuzai where RoomID = 1 and HinbanB like 'FY-%' order by HinbanB)"))
     End Sub
 

@@ -194,9 +194,9 @@ Partial Class frmHinban
         frmDuctSyu.Dispose()
     End Sub
 
-    '部材選定(ｴﾙﾎﾞ、延長ﾊﾟｲﾌﾟ): the Q-hi class code in cmdQhiBu.Tag (applied to flexSelect col 42 / flexOther col 23).
+    '部材選定(ｴﾙﾎﾞ、延長ﾊﾟｲﾌﾟ): the fittings chosen in frmQhiBuzai go as its code into cmdQhiBu.Tag (applied to flexSelect col 42 / flexOther col 23).
     Private Sub cmdQhiBu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdQhiBu.Click
-        Dim strBu As String = InputBox("部材区分コードを入力してください。", "部材選定(ｴﾙﾎﾞ、延長ﾊﾟｲﾌﾟ)", CStr(cmdQhiBu.Tag & ""))
-        If strBu <> "" Then cmdQhiBu.Tag = strBu
+        frmQhiBuzai.ShowDialog()
+        frmQhiBuzai.Dispose()
     End Sub
 End Class
