@@ -127,6 +127,14 @@ Public Class Part006Tests
         Xdotool("mousemove --window " & strFound & " 8 8 click 1")
     End Sub
 
+    ''' <summary>Presses OK on a shown message (the judgement's 不適合 warnings on leaving the page); always False.</summary>
+    Private Shared Function AnswerOk() As Boolean
+        For Each strId As String In Xdotool("search --onlyvisible --name .").Split(ChrW(10))
+            If strId.Trim() <> "" AndAlso Xdotool("getwindowname " & strId.Trim()).TrimEnd(ChrW(10)) = "OK" Then Xdotool("mousemove --window " & strId.Trim() & " 8 8 click 1")
+        Next
+        Return False
+    End Function
+
     ''' <summary>006-1 from the program's start: started as LinkExe starts it (PhaseNo 7, KanriNo in EFanLink_10.ini), the page opens.</summary>
     <Fact>
     Public Sub Start_AsLinkExe_ShowsThePage()
@@ -151,7 +159,7 @@ Public Class Part006Tests
                 Assert.True(WaitWindow(p, "機器設定"), "the equipment page did not open")
                 Threading.Thread.Sleep(2000)
                 ClickButton("戻る")
-                Assert.True(PumpUntil(Function() File.ReadAllText(Path.Combine(strRoot, "EFanLink_10.ini")).Contains("PhaseNo=6"), 60), "PhaseNo 6 was not handed over")
+                Assert.True(PumpUntil(Function() AnswerOk() OrElse File.ReadAllText(Path.Combine(strRoot, "EFanLink_10.ini")).Contains("PhaseNo=6"), 60), "PhaseNo 6 was not handed over")
                 Assert.True(p.WaitForExit(30000), "006 did not close after the hand-over")
                 Assert.True(Running(strRoot, "EFanPlanPh03.exe"), "phase 6 (EFanPlanPh03) was not started")
                 Assert.Equal("VF-100A|VF-100A", Sqlite(strDb, "select group_concat(Hinban,'|') from tblHinban"))
@@ -171,7 +179,7 @@ Public Class Part006Tests
                 Assert.True(WaitWindow(p, "機器設定"), "the equipment page did not open")
                 Threading.Thread.Sleep(2000)
                 ClickButton("次へ")
-                Assert.True(PumpUntil(Function() File.ReadAllText(Path.Combine(strRoot, "EFanLink_10.ini")).Contains("PhaseNo=9"), 60), "PhaseNo 9 was not handed over")
+                Assert.True(PumpUntil(Function() AnswerOk() OrElse File.ReadAllText(Path.Combine(strRoot, "EFanLink_10.ini")).Contains("PhaseNo=9"), 60), "PhaseNo 9 was not handed over")
                 Assert.True(p.WaitForExit(30000), "006 did not close after the hand-over")
                 Assert.True(Running(strRoot, "EFanPlanPh06.exe"), "phase 9 (EFanPlanPh06) was not started")
             Finally
@@ -300,7 +308,7 @@ Public Class Part006Tests
         Assert.Equal("0", Sqlite(strDb, "select DuctRASA from tblBukken"))
     End Sub
 
-    ''' <summary>006-23 with 006-24: 詳細表示 shows the detail panel in place of the area list; 共用2 leaves only its own area panel, 全て all six.</summary>
+    ''' <summary>006-23 with 006-24: 詳細表示 shows the detail panel in place of the area list; 共用2 leaves only its own area panel, 全て all six; the labels judge the area in use (必要 vs 設計換気量) and mark the others (未使用).</summary>
     <Fact>
     Public Sub JudgementView_DetailAndAreaChoice()
         Dim strRoot As String = MakeRunFolder()
@@ -315,15 +323,19 @@ Public Class Part006Tests
                      f.optApplyKbn_2.Checked = True
                      strShown &= f.panKyouyou_0.Visible & "," & f.panKyouyou_1.Visible & ";"
                      f.optApplyKbn_0.Checked = True
-                     strShown &= f.panKyouyou_0.Visible & "," & f.panKyouyou_5.Visible
+                     strShown &= f.panKyouyou_0.Visible & "," & f.panKyouyou_5.Visible & ";"
+                     ' One area in use: 共用2-6 read (未使用); 共用1's verdicts and figures are shown in both views.
+                     Dim decNeed As Decimal = CDec(f.flexAreaCalcArea(1)(10, 10))
+                     Dim strVerdict As String = If(decNeed > Ph04.basRoomList.Area_Data(0).EffectQ, "不適合", "適合")
+                     strShown &= f.lblHantei3_5.Text & "," & f.lblHantei2_5.Visible & "," & (f.lblHantei1_0.Text = strVerdict) & "," & (f.lblKanki_1.Text = strVerdict) & "," & (f.lblKanki_0.Text = decNeed.ToString("0.00"))
                  Finally
                      ClosePage(f)
                  End Try
              End Sub)
-        Assert.Equal("False,True;False,True;True,True", strShown)
+        Assert.Equal("False,True;False,True;True,True;(未使用),False,True,True,True", strShown)
     End Sub
 
-    ''' <summary>006-3 with 006-4: プラン変更, plan 21 (Ｑ－ｈｉシステム) chosen in frmPlanSet, the change confirmed: tblPlan is rewritten and the parts re-selected by the new plan's rules (none here).</summary>
+    ''' <summary>006-3 with 006-4: プラン変更, plan 21 (Ｑ－ｈｉシステム) chosen in frmPlanSet, the change confirmed: tblPlan is rewritten, the parts re-selected by the new plan's rules (none here) and the page shows the new plan.</summary>
     <Fact>
     Public Sub PlanChange_WritesTheNewPlan()
         Dim strRoot As String = MakeRunFolder()
@@ -345,13 +357,13 @@ Public Class Part006Tests
                                           End If
                                           Return False
                                       End Function, Sub() f.cmdPlan.PerformClick())
-                     strShown = Ph04.basFanPlanning.L_W.PlanNo & ";" & Parts(f)
+                     strShown = Ph04.basFanPlanning.L_W.PlanNo & ";" & Parts(f) & ";" & f.lblStatic6_21.Text & "," & f.lblStatic6_10.Text
                  Finally
                      ClosePage(f)
                  End Try
              End Sub)
         Assert.Contains("修正後 換気プラン：Ｑ－ｈｉシステム", strSeen)
-        Assert.Equal("21;Living:|Bed:", strShown)
+        Assert.Equal("21;Living:|Bed:;Ｑ－ｈｉシステム,第三種", strShown)
         Assert.Equal("21,Ｑ－ｈｉシステム,1", Sqlite(strDb, "select PlanNo||','||PlanName||','||PlanGroupNo from tblPlan"))
     End Sub
 
@@ -381,7 +393,10 @@ Public Class Part006Tests
         Assert.Equal("1", Sqlite(strDb, "select SwType from tblKikiBaseFlgNew_0"))
     End Sub
 
-    ''' <summary>006-1 with 006-2: in-process, the page opens on the rooms and, nothing being chosen yet, selects VF-100A for both by the plan's rule, with its switch (反映).</summary>
+    ''' <summary>
+    ''' 006-1 with 006-2: in-process, the page opens on the rooms and, nothing being chosen yet, selects VF-100A for both by
+    ''' the plan's rule, with its switch (反映); title, 周波数, 仕様 (the plan group's name) and the grid's captions shown.
+    ''' </summary>
     <Fact>
     Public Sub Start_SelectsThePartsByThePlanRule()
         Dim strRoot As String = MakeRunFolder()
@@ -390,12 +405,12 @@ Public Class Part006Tests
         OnUi(Sub()
                  Dim f As Ph04.frmMain = ShowPage(strRoot)
                  Try
-                     strShown = Parts(f) & ";" & CStr(f.flexSelect(3, 30)) & ";" & f.lblStatic6_21.Text
+                     strShown = Parts(f) & ";" & CStr(f.flexSelect(3, 30)) & ";" & f.lblStatic6_21.Text & ";" & f.Text & ";" & f.lblStatic6_2.Text & f.lblStatic6_12.Text & "," & f.lblPtn.Text & "," & CStr(f.flexSelect(0, 23))
                  Finally
                      ClosePage(f)
                  End Try
              End Sub)
-        Assert.Equal("Living:VF-100A|Bed:VF-100A;SW-1;パイプファン24", strShown)
+        Assert.Equal("Living:VF-100A|Bed:VF-100A;SW-1;パイプファン24;V-upⅢ いい換気プラン - 機器設定 - (T006);周波数：50Hz,PES標準,品番", strShown)
     End Sub
 
     ''' <summary>006-28: 保存 writes the chosen parts into tblHinban (one row per room, automatic flag).</summary>

@@ -35,6 +35,15 @@ Partial Public Class frmMain
         ' flexOther: 1 header row and 36 columns.
         flexSelect.Rows.Count = 3 : flexSelect.Rows.Fixed = 3 : flexSelect.Cols.Count = 58
         flexOther.Rows.Count = 1 : flexOther.Rows.Fixed = 1 : flexOther.Cols.Count = 36
+        ' flexSelect's header: the column captions (row 0; 排気/有効/給気 as frmChgHinban names 16-18), and the
+        ' labels of the area totals CalcEffect writes in column 7 of rows 1 and 2.
+        Dim strCaption() As String = {"区分", "階", "部屋名", "部屋種別", "", "", "", "床面積(㎡)", "天井高(m)", "気積(㎥)", "", "換気回数(回/h)", "", "",
+            "必要換気量(㎥/h)", "", "排気(㎥/h)", "有効(㎥/h)", "給気(㎥/h)", "判定", "換気区分", "ダクト", "品名", "品番", "台数",
+            "フード品名", "屋外フード", "台数", "OEM", "スイッチ品名", "スイッチ", "台数"}
+        For intCol As Short = 0 To UBound(strCaption)
+            flexSelect(0, intCol) = strCaption(intCol)
+        Next intCol
+        flexSelect(1, 6) = "床面積合計" : flexSelect(2, 6) = "換気対象面積"
         ' flexRoom: the room list CalcFloor reads (columns 0-30); the area sheets: 12 rows x 11 columns.
         flexRoom.Cols.Count = 31
         For Each flexArea As C1.Win.C1FlexGrid.C1FlexGrid In flexAreaCalcArea
@@ -74,15 +83,7 @@ Partial Public Class frmMain
             L_W.PlanGroupNo = CIntSafty(gdbRD("PlanGroupNo").ToString)
         End If
         gdbRD.Close()
-        lblStatic6_21.Text = L_W.PlanName
-        If L_W.PlanNo >= 30 Then
-            lblStatic6_10.Text = "第一種+第三種"
-        ElseIf L_W.PlanNo >= 20 Then
-            lblStatic6_10.Text = "第三種"
-        Else
-            lblStatic6_10.Text = "第一種"
-        End If
-        lblStatic6_2.Text = L_W.Hz & "Hz"
+        DisplayPage()
 
         ReDim KikiBaseFlgNew(1)
         ReadKikiBaseFlg()
@@ -91,6 +92,7 @@ Partial Public Class frmMain
         ShowSwitchFlg()
         ReadRoomData(flexRoom, 0)
         CalcFloor()
+        InitHanteiLabels()
         ReadRoomDataSen(flexSelect)
 
         ' Nothing chosen yet (every part number blank): run the automatic selection once.
@@ -113,6 +115,43 @@ Partial Public Class frmMain
         flexOtherOrg = CopyGrid(flexOther)
         mblnPageReady = True
         Me.Cursor = System.Windows.Forms.Cursors.Default
+    End Sub
+
+    ''' <summary>
+    ''' Title and status bar as the other phases' DisplayPage (005, 007) show them, and the project's labels:
+    ''' 地域 and 周波数, the plan (換気種別, プラン名, the RA/SA frame for 第一種 only, as プラン変更 restores them) and
+    ''' its 仕様 (lblPtn: the group name of tblHinGroupName_ACHRate, as 007's title reads it). frmPlanSet's OK shows
+    ''' the chosen plan here, so プラン変更 asks with the new plan's 仕様 and the page shows the plan taken.
+    ''' </summary>
+    Public Sub DisplayPage()
+        Dim strGroupName As String = "標準"
+        If L_W.PlanGroupNo = 1 Then
+            gcmdMstHinAuto.Connection = gcnMstHinAutoPESDatabase
+        Else
+            gcmdMstHinAuto.Connection = gcnMstHinAutoSPDatabase
+        End If
+        gcmdMstHinAuto.CommandText = "select * from tblHinGroupName_ACHRate WHERE GroupNo=" & L_W.PlanGroupNo & " ORDER BY RecNo"
+        gdbRDMstHinAuto = gcmdMstHinAuto.ExecuteReader()
+        If gdbRDMstHinAuto.Read() Then strGroupName = Trim(gdbRDMstHinAuto("GroupName").ToString())
+        gdbRDMstHinAuto.Close()
+
+        Me.Text = "V-upⅢ いい換気プラン - 機器設定 - (" & L_W.KanriNo & ")"
+        If Trim(L_W.Kenmei) <> "" Then Me.Text = Me.Text & " - " & L_W.Kenmei
+        If gIni.intEcoMode = 1 Then Me.Text = Me.Text & " - " & L_W.Hz & "Hz - " & strGroupName
+        stbMain.Items(0).Text = "【機器設定】　部屋ごとに機器を設定します。"
+
+        lblStatic6_13.Text = IIf(L_W.Location >= 0 And L_W.Location <= 7, CStr(L_W.Location + 1) & "地域", "")
+        lblStatic6_12.Text = L_W.Hz & "Hz"
+        lblStatic6_21.Text = L_W.PlanName
+        lblPtn.Text = strGroupName
+        Select Case Int(L_W.PlanNo / 10)
+            Case 1 : lblStatic6_10.Text = "第一種"
+            Case 2 : lblStatic6_10.Text = "第三種"
+            Case 3 : lblStatic6_10.Text = "第一種 + 第三種"
+            Case Else : lblStatic6_10.Text = ""
+        End Select
+        fraRASA.Visible = (Int(L_W.PlanNo / 10) = 1)
+        If Int(L_W.PlanNo / 10) <> 1 Then optRASA_1.Checked = True
     End Sub
 
     ''' <summary>A data copy of a grid, for ProcessPageOutSelect to compare against.</summary>

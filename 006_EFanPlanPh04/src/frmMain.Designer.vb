@@ -30,14 +30,14 @@ Partial Class frmMain
 
     Public optApplyKbn(7) As System.Windows.Forms.RadioButton
 
-    Private lblTitle1(5) As System.Windows.Forms.Label
-    Private lblTitle2(5) As System.Windows.Forms.Label
-    Private lblTitle3(5) As System.Windows.Forms.Label
-    Private lblTitle4(5) As System.Windows.Forms.Label
+    Public lblTitle1(5) As System.Windows.Forms.Label
+    Public lblTitle2(5) As System.Windows.Forms.Label
+    Public lblTitle3(5) As System.Windows.Forms.Label
+    Public lblTitle4(5) As System.Windows.Forms.Label
 
     Public lblHantei1(5) As System.Windows.Forms.Label
     Public lblHantei2(5) As System.Windows.Forms.Label
-    Private lblHantei3(5) As System.Windows.Forms.Label
+    Public lblHantei3(5) As System.Windows.Forms.Label
 
     Public mintSyousaiDisp As Short = 0
 

@@ -81,6 +81,8 @@ Partial Public Class frmPlanSet
         L_W.PlanNo = mintSelectPlanNo
         L_W.PlanName = lblSelectPlan.Text
         If cboSiyou.SelectedIndex >= 0 Then L_W.PlanGroupNo = CIntSafty(lstSiyou.Items(cboSiyou.SelectedIndex))
+        ' The page shows the plan chosen (プラン変更 puts the old one back where it is not taken).
+        frmMain.DisplayPage()
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
     End Sub

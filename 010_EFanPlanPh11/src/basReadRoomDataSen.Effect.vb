@@ -251,5 +251,10 @@ Partial Module basReadRoomDataSen
 
         Next
 
+        CalcEffectShown()
+    End Sub
+
+    ''' <summary>The areas' judgement from Area_Data, where a program shows it (006's 共用換気 判定); none here.</summary>
+    Partial Private Sub CalcEffectShown()
     End Sub
 End Module
