@@ -9,6 +9,8 @@
 '   IIf(a, b, c)             -> (CASE WHEN a THEN b ELSE c END)
 '   SELECT [DISTINCT] TOP n  -> ... LIMIT n
 '   DELETE * FROM            -> DELETE FROM
+'   UPDATE t SET 2 = ...     -> SET "2" = ... (Jet reads a bare number left of = in a SET list as the
+'                               column of that name)
 '   [;database=path].t       -> the file attached for the statement (jetdb0.t)
 '   SELECT * INTO t FROM s   -> t created with s's column definitions, then filled; other SELECT INTO
 '                               lists -> CREATE TABLE t AS SELECT
@@ -73,6 +75,8 @@ Namespace Global.System.Data.OleDb
             If strVerb = "DELETE" Then
                 Dim intStar As Integer = NextToken(lstTok, intFirst + 1)
                 If intStar < lstTok.Count AndAlso lstTok(intStar) = "*" Then lstTok.RemoveRange(intFirst + 1, intStar - intFirst)
+            ElseIf strVerb = "UPDATE" Then
+                QuoteNumberedColumns(lstTok, intFirst)
             ElseIf strVerb = "SELECT" Then
                 TranslateSelect(lstTok, intFirst, stmResult)
                 Return stmResult
@@ -170,6 +174,28 @@ Namespace Global.System.Data.OleDb
             Else
                 stmResult.Sql = "ALTER TABLE " & Quote(stmResult.Table) & " ADD COLUMN " & Quote(stmResult.Column) & " " & strType & strRest
             End If
+        End Sub
+
+        ''' <summary>UPDATE t SET 2 = ..., 3 = ...: each bare number that is assigned to is the column of that name.</summary>
+        Private Shared Sub QuoteNumberedColumns(ByVal lstTok As Global.System.Collections.Generic.List(Of String), ByVal intFirst As Integer)
+            Dim intDepth As Integer = 0
+            Dim blnSet As Boolean = False
+            Dim blnTarget As Boolean = False
+            Dim i As Integer
+            For i = intFirst + 1 To lstTok.Count - 1
+                If lstTok(i) = "(" Then intDepth += 1
+                If lstTok(i) = ")" Then intDepth -= 1
+                If intDepth <> 0 OrElse lstTok(i) = " " OrElse lstTok(i) = ")" Then Continue For
+                If IsWord(lstTok(i), "WHERE") Then Exit For
+                If IsWord(lstTok(i), "SET") OrElse (blnSet AndAlso lstTok(i) = ",") Then
+                    blnSet = True
+                    blnTarget = True
+                ElseIf blnTarget Then
+                    blnTarget = False
+                    Dim intEq As Integer = NextToken(lstTok, i + 1)
+                    If Char.IsDigit(lstTok(i)(0)) AndAlso intEq < lstTok.Count AndAlso lstTok(intEq) = "=" Then lstTok(i) = Quote(lstTok(i))
+                End If
+            Next
         End Sub
 
         ''' <summary>Jet's IIf(a, b, c) as a CASE expression, innermost calls included.</summary>
