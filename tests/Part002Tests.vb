@@ -4,16 +4,21 @@ Imports Xunit
 ''' <summary>002 EFanPlan, the main program.</summary>
 Public Class Part002Tests
 
-    ''' <summary>002-1/002-2: started without arguments, the program opens its 初期設定 page and seeds the user folder.</summary>
+    ''' <summary>002-1/002-2: started without arguments, the program opens its 初期設定 page, seeds the user folder and promotes the staged updaters.</summary>
     <Fact>
     Public Sub Start_ShowsSyokiPageAndSeedsUserFolder()
         Dim strRoot As String = MakeRunFolderWithExes()
         File.Delete(Path.Combine(strRoot, "User", "RunCostDB.mdb"))
+        For Each strExe As String In {"EFanPlanUp00.EXE", "EFanPlanUp00S.exe"}
+            File.SetLastWriteTime(Path.Combine(strRoot, strExe), Now.AddDays(-1))
+            File.WriteAllText(Path.Combine(strRoot, strExe.Substring(0, strExe.Length - 4) & "N.EXE"), "staged " & strExe)
+        Next
         Using p As Process = StartExe(strRoot, "EFanPlan.exe")
             Try
                 Assert.True(WaitWindow(p, "初期設定"), "the 初期設定 page did not open")
                 Assert.True(PumpUntil(Function() File.Exists(Path.Combine(strRoot, "User", "MethodDB.mdb")) AndAlso
                                                  File.Exists(Path.Combine(strRoot, "User", "RunCostDB.mdb"))), "the user folder was not seeded")
+                Assert.Equal("staged EFanPlanUp00.EXE|staged EFanPlanUp00S.exe", File.ReadAllText(Path.Combine(strRoot, "EFanPlanUp00.EXE")) & "|" & File.ReadAllText(Path.Combine(strRoot, "EFanPlanUp00S.exe")))
             Finally
                 If Not p.HasExited Then p.Kill()
             End Try
