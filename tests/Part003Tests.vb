@@ -358,18 +358,21 @@ Public Class Part003Tests
         End Using
     End Sub
 
-    ''' <summary>003-13: 記載文章変更 takes the building-material note and writes tblBukken.KenzaiNote.</summary>
+    ''' <summary>003-13: on a new project (no tblBukken row yet), 記載文章変更 then 保存 writes the note to tblBukken.KenzaiNote.</summary>
     <Fact>
     Public Sub KenzaiNote_IsWritten()
         Dim strRoot As String = MakeRunFolder()
-        Dim strDb As String = MakeProject(strRoot, mcstrBukken & " UPDATE tblBukken SET KenzaiCode=1;")
+        Dim strDb As String = MakeProject(strRoot, "")
         OnUi(Sub()
                  Dim f As Ph00.frmMain = ShowPage(strRoot)
                  Try
+                     f.optPowerSource_0.Checked = True : f.optFloor_1.Checked = True
+                     f.optLocation_3.Checked = True : f.optKenzai_1.Checked = True
                      Answer(Sub(w)
                                 Find(Of TextBox)(w).Text = "Note A"
                                 DirectCast(w.AcceptButton, Button).PerformClick()
                             End Sub, Sub() f.cmdKenzai.PerformClick())
+                     f.cmdSave.PerformClick()
                  Finally
                      ClosePage(f)
                  End Try

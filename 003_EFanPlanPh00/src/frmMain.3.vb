@@ -280,7 +280,7 @@ Partial Public Class frmMain
 
         gcmd.Parameters.Clear()
         gcmd.CommandText = "UPDATE tblBukken SET KanriNo=?, Person=?, Kenmei=?, EditDate=?, PowerSourceCode=?, Floor=?," & _
-                           " LocationCodeNew=?, KenzaiCode=?, Kenzai4=?, DuctHinSw=?, RoofMin=?, RoofMax=?"
+                           " LocationCodeNew=?, KenzaiCode=?, Kenzai4=?, DuctHinSw=?, RoofMin=?, RoofMax=?, KenzaiNote=?"
         gcmd.Parameters.AddWithValue("@KanriNo", L_W.KanriNo)
         gcmd.Parameters.AddWithValue("@Person", Trim(txtInputArray(0).Text))
         gcmd.Parameters.AddWithValue("@Kenmei", RTrim(txtInputArray(1).Text))
@@ -293,6 +293,7 @@ Partial Public Class frmMain
         gcmd.Parameters.AddWithValue("@DuctHinSw", IIf(chkDuctHinSw.Checked, 1, 0))
         gcmd.Parameters.AddWithValue("@RoofMin", mintRoofMin)
         gcmd.Parameters.AddWithValue("@RoofMax", mintRoofMax)
+        gcmd.Parameters.AddWithValue("@KenzaiNote", Trim(lblKenzai.Text))
         gcmd.ExecuteNonQuery()
         gcmd.Parameters.Clear()
         mintDuctSwChg = 0
