@@ -722,7 +722,8 @@ Public Class Part012Tests
     ''' <summary>
     ''' 012-10: the revision job ("Rev" with the plan's 8 scale values, as 004 writes it): 画像ファイル in the Rev mode dialog,
     ''' the new drawing picked and kept in 差替え図面の編集 (saved as other_REV.JPG), its scale refused while blank and then
-    ''' given, 位置決定: 決定 writes other_REV1.JPG and the 23-line reply (the 8 values echoed, then the new drawing's).
+    ''' given (0.25 where the plan's is 0.5), 位置決定: 決定 writes other_REV1.JPG at the plan's scale (200 px wide → 100) and
+    ''' the 23-line reply (the 8 values echoed, then the new drawing's).
     ''' </summary>
     <Fact>
     Public Sub Revision_ReplacesTheDrawingAndReplies23Lines()
@@ -763,7 +764,7 @@ Public Class Part012Tests
                                                          dlg.leadMain_1.GetType().GetMethod(CStr(a(0)), Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic, Nothing, {GetType(MouseEventArgs)}, Nothing).Invoke(dlg.leadMain_1, New Object() {New MouseEventArgs(MouseButtons.Left, 1, CInt(a(1)), CInt(a(1)) \ 2, 0)})
                                                      Next
                                                      dlg.txtRealWidth_1.Text = "1000"
-                                                     dlg.txtScaleFactor_1.Text = "0.5"
+                                                     dlg.txtScaleFactor_1.Text = "0.25"
                                                      dlg.OK_Button.PerformClick()
                                                  End Sub))
                     End If
@@ -782,10 +783,12 @@ Public Class Part012Tests
         Assert.Equal(23, strReply.Length)
         Assert.Equal({"other_REV1.JPG", "Rev"}, strReply.Skip(4).Take(2).ToArray())
         Assert.Equal(strValues, strReply.Skip(6).Take(8).ToArray())
-        Assert.Equal("0.5", strReply(14))
+        Assert.Equal("0.25", strReply(14))
         Assert.True(CInt(strReply(17)) > 0, "the new drawing's area was not handed back: " & strReply(17))
         Assert.Equal("1000", strReply(19))
-        Assert.True(File.Exists(Path.Combine(strDir, "other_REV1.JPG")), "no JPG written")
+        Using img As Image = Image.FromStream(New MemoryStream(File.ReadAllBytes(Path.Combine(strDir, "other_REV1.JPG"))))
+            Assert.Equal(100, img.Width)
+        End Using
     End Sub
 
 End Class

@@ -253,6 +253,12 @@ Public Class frmCompRev
         ' 現在の図面の左上から見た差替え図面の左上（現在の図面のピクセル）
         glngPosX = CInt((z2.lngValue1 - z1.lngValue1) / mdblScale)
         glngPosY = CInt((z2.lngValue2 - z1.lngValue2) / mdblScale)
+        ' 差替え図面は現在の図面の縮尺（ピクセル）に直して返す（frmComp の図面２と同じく mBeem2 / mBeem1 倍）
+        If mBeem1 <> mBeem2 Then
+            leadSub.Load(gFileName1, 24, 1, 1)
+            leadSub.Size(leadSub.BitmapWidth * mBeem2 / mBeem1, leadSub.BitmapHeight * mBeem2 / mBeem1, 0)
+            leadSub.Save(gFileName1, 10, 24, 2, 0)
+        End If
         gFileNameCmp = gFileName1
         Me.DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()
