@@ -447,12 +447,7 @@ Public Class Part003Tests
     <Fact>
     Public Sub CsvReread_ImportsTheProjectCsvAgain()
         Dim strRoot As String = MakeRunFolder()
-        ' The CSV tables as GetNots fills them, by field position (line 1 → tblNots01, 2 → tblNots02, 3/5 → tblNots022, 8 → tblNots08).
-        Dim cols = Function(n As Integer) String.Join(", ", Enumerable.Range(1, n).Select(Function(i) "F" & i & " TEXT"))
-        Dim strDb As String = MakeProject(strRoot, mcstrBukken & " DROP TABLE tblNots01; CREATE TABLE tblNots01 (RecNo INTEGER, " & cols(80) & ");" &
-                                          " DROP TABLE tblNots02; CREATE TABLE tblNots02 (RecNo INTEGER, " & cols(125) & ");" &
-                                          " DROP TABLE tblNots022; CREATE TABLE tblNots022 (RecNo INTEGER, " & cols(60) & ");" &
-                                          " DROP TABLE tblNots08; CREATE TABLE tblNots08 (RecNo INTEGER, " & cols(10) & ");")
+        Dim strDb As String = MakeProject(strRoot, mcstrBukken)
         Dim strNotes As String = Path.Combine(strRoot, "Notes")
         Directory.CreateDirectory(strNotes)
         Dim strField(124) As String
@@ -492,6 +487,6 @@ Public Class Part003Tests
         Assert.Contains("kenki_" & mcstrKanriNo & ".csv", strSeen(2))
         Assert.Equal("CSV House", strKenmei)
         Assert.Equal("換気邸|1", Sqlite(strDb, "select Kenmei||'|'||PowerSourceCode from tblBukken"))
-        Assert.Equal("換気邸", Sqlite(strDb, "select F29 from tblNots01"))
+        Assert.Equal("換気邸", Sqlite(strDb, "select [30] from tblNots01"))
     End Sub
 End Class
