@@ -4,16 +4,21 @@ Imports Xunit
 ''' <summary>002 EFanPlan, the main program.</summary>
 Public Class Part002Tests
 
-    ''' <summary>002-1/002-2: started without arguments, the program opens its 初期設定 page and seeds the user folder.</summary>
+    ''' <summary>002-1/002-2: started without arguments, the program opens its 初期設定 page, seeds the user folder and promotes the staged updaters.</summary>
     <Fact>
     Public Sub Start_ShowsSyokiPageAndSeedsUserFolder()
         Dim strRoot As String = MakeRunFolderWithExes()
         File.Delete(Path.Combine(strRoot, "User", "RunCostDB.mdb"))
+        For Each strExe As String In {"EFanPlanUp00.EXE", "EFanPlanUp00S.exe"}
+            File.SetLastWriteTime(Path.Combine(strRoot, strExe), Now.AddDays(-1))
+            File.WriteAllText(Path.Combine(strRoot, strExe.Substring(0, strExe.Length - 4) & "N.EXE"), "staged " & strExe)
+        Next
         Using p As Process = StartExe(strRoot, "EFanPlan.exe")
             Try
                 Assert.True(WaitWindow(p, "初期設定"), "the 初期設定 page did not open")
                 Assert.True(PumpUntil(Function() File.Exists(Path.Combine(strRoot, "User", "MethodDB.mdb")) AndAlso
                                                  File.Exists(Path.Combine(strRoot, "User", "RunCostDB.mdb"))), "the user folder was not seeded")
+                Assert.Equal("staged EFanPlanUp00.EXE|staged EFanPlanUp00S.exe", File.ReadAllText(Path.Combine(strRoot, "EFanPlanUp00.EXE")) & "|" & File.ReadAllText(Path.Combine(strRoot, "EFanPlanUp00S.exe")))
             Finally
                 If Not p.HasExited Then p.Kill()
             End Try
@@ -40,6 +45,45 @@ Public Class Part002Tests
              End Sub)
         Assert.True(File.Exists(Path.Combine(strRoot, "Work", "T100", "EFanPlan.mdb")))
         Assert.True(File.Exists(Path.Combine(strRoot, "Data", "EKenmeiDB.mdb")))
+    End Sub
+
+    ''' <summary>002-11: in eco mode (set here, behind the special-mode file) 物件読込 lists the project CSV, and OK reads it into tblNots01 and tblBukken.</summary>
+    <Fact>
+    Public Sub NewPlan_EcoMode_ReadsTheProjectCsv()
+        Dim strRoot As String = MakeRunFolder()
+        Dim strNotes As String = Path.Combine(strRoot, "Notes")
+        Directory.CreateDirectory(strNotes)
+        Dim strField As String() = Enumerable.Repeat("", 125).ToArray()
+        strField(0) = "N1" : strField(1) = "山田" : strField(28) = "CSV House" : strField(30) = "60Hz"
+        File.WriteAllText(Path.Combine(strNotes, "kenki_2501001.csv"), String.Join(",", strField) & vbCrLf &
+                          String.Concat(Enumerable.Repeat(New String(","c, 124) & vbCrLf, 7)), Text.Encoding.Default)
+        OnUi(Sub()
+                 PointIni(EFanPlan.basFanPlanning.gIni, strRoot)
+                 EFanPlan.basFanPlanning.gIni.intEcoMode = 1
+                 EFanPlan.basFanPlanning.gIni.intCustomer = 0
+                 EFanPlan.basFanPlanning.gIni.intEigyou = 0
+                 EFanPlan.basFanPlanning.gMesc.strEcoIn = strNotes
+                 EFanPlan.basFanPlanning.L_W.JobNo = EFanPlan.basCommon.SetKenmei
+                 Dim tmr As New Timer With {.Interval = 100}
+                 AddHandler tmr.Tick, Sub()
+                                          Dim dlg As EFanPlan.frmBukkenNew = EFanPlan.My.MyProject.Forms.frmBukkenNew
+                                          If Not dlg.Visible OrElse CStr(dlg.Tag) <> "" Then Exit Sub
+                                          tmr.Stop()
+                                          dlg.txtKanriNo.Text = "2501001"
+                                          dlg.cmdNots.PerformClick()
+                                          dlg.cmdOK.PerformClick()
+                                      End Sub
+                 tmr.Start()
+                 Try
+                     EFanPlan.My.MyProject.Forms.frmMain.ProcessPageOutStart()
+                 Finally
+                     EFanPlan.basFanPlanning.gIni.intEcoMode = 0
+                     EFanPlan.basFanPlanning.gMesc.strEcoIn = ""
+                 End Try
+             End Sub)
+        Dim strDb As String = Path.Combine(strRoot, "Work", "2501001", "EFanPlan.mdb")
+        Assert.Equal("2501001|山田", Sqlite(strDb, "select [2]||'|'||[3] from tblNots01"))
+        Assert.Equal("CSV House|1", Sqlite(strDb, "select Kenmei||'|'||PowerSourceCode from tblBukken"))
     End Sub
 
     ''' <summary>Shown as Mono keeps it (Control.Visible also asks the parents, and these forms are not shown).</summary>
