@@ -773,13 +773,14 @@ Public Class Part008Tests
 
     ''' <summary>
     ''' 008-19: コメント追加（一覧選択） lists the comments of PlanComment.mdb (copied to the user folder) and pastes the chosen one as a
-    ''' comment shape (text, type 26, beside the drawing's own text); キャンセル pastes nothing.
+    ''' comment shape (text, type 26, beside the drawing's own text) ending in a line break and sized by its lines as pasted text is;
+    ''' キャンセル pastes nothing.
     ''' </summary>
     <Fact>
     Public Sub StockComment_PastesChosenComment()
         Dim strRoot As String = MakePlannedProject()
         Sqlite(Path.Combine(strRoot, "Msta", "PlanComment.mdb"), "INSERT INTO tblPlanComment (RecNo,ID,PlanComment) VALUES (1,1,'換気扇は常時運転'),(2,2,'給気口を開ける');")
-        Dim lstSeen As New List(Of String), intCount(1) As Integer
+        Dim lstSeen As New List(Of String), intCount(1) As Integer, lngSize(1) As Integer
         OnUi(Sub()
                  Dim f As Global.EFanPlanPh09.frmMain = ShowEditor(strRoot)
                  Try
@@ -795,6 +796,7 @@ Public Class Part008Tests
                                     End Sub}, Sub() f.cmdComment.PerformClick())
                      For Each z In Shapes(26)
                          lstSeen.Add(z.strStrings)
+                         lngSize(0) = z.lngValue5 : lngSize(1) = z.lngValue6
                      Next
                      intCount(1) = Shapes(26).Count
                  Finally
@@ -802,7 +804,8 @@ Public Class Part008Tests
                  End Try
              End Sub)
         Assert.Equal({1, 2}, intCount)
-        Assert.Equal({"換気扇は常時運転", "給気口を開ける", "テスト文字", "給気口を開ける"}, lstSeen)
+        Assert.Equal({"換気扇は常時運転", "給気口を開ける", "テスト文字", "給気口を開ける" & vbCrLf}, lstSeen)
+        Assert.True(lngSize(0) > 0 AndAlso lngSize(1) > 0, "size " & lngSize(0) & "x" & lngSize(1))
         Assert.True(File.Exists(Path.Combine(strRoot, "User", "PlanComment.mdb")))
     End Sub
 

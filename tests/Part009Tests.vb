@@ -396,7 +396,7 @@ Public Class Part009Tests
                                                      dlg.cmdOK.PerformClick()
                                                  End Sub}, Sub() f.cmdComment.PerformClick())
                      For Each z As Global.EFanPlanPh10.Zukei In Global.EFanPlanPh10.basZumen.mcolZukeis
-                         If z.intType = 26 Then strPasted &= z.strStrings & ";"
+                         If z.intType = 26 Then strPasted &= z.strStrings & ";" & z.lngValue6 & ";"
                          z.blnSelect = False
                      Next
                      Dim c(2) As Global.EFanPlanPh10.Zukei
@@ -414,7 +414,7 @@ Public Class Part009Tests
                      CloseEditor(f)
                  End Try
              End Sub)
-        Assert.EndsWith(";給気口を開ける;", strPasted)
+        Assert.Matches(";給気口を開ける\r\n;[1-9][0-9]*;$", strPasted)
         Assert.Equal({3000, 3000, 4000}, lngLeft)
     End Sub
 

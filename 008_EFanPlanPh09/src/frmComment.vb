@@ -71,6 +71,8 @@ Friend Class frmComment
             Exit Sub
         End If
         strString = lstComment.SelectedItem.ToString
+        '文字図形の文字列は frmTextPaste と同じく改行で終える（GetTextWidth/GetTextHeight は改行で行を数える）
+        If Microsoft.VisualBasic.Right(strString, 2) <> vbCrLf Then strString = strString & vbCrLf
         pic = frmMain.leadMain(frmMain.TabControl.SelectedIndex)
 
         Call UndoFileSet()
