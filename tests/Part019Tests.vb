@@ -126,6 +126,41 @@ Public Class Part019Tests
         Assert.Equal("-9", File.ReadAllText(Path.Combine(strRoot, "User", "SUB09.DAT")).Trim())
     End Sub
 
+    ''' <summary>
+    ''' 019-1 on a plan with an air conditioner: the project of SeedRoutes with an AC-250 supply unit beside the fan, whose
+    ''' duct (kind A0) carries no part number, as 007 saves it. The book is written with the fan's routes (the A0 route takes no
+    ''' non-combustible pieces) and the reply is -9.
+    ''' </summary>
+    <Fact>
+    Public Sub Mode0_WithAirConditioner_WritesTheBook()
+        Dim strRoot As String = MakeDuctRun()
+        SeedRoutes(strRoot)
+        Sqlite(Path.Combine(strRoot, "Work", "T1", "EFanPlan.mdb"),
+               "INSERT INTO tblHinbanD (BuzaiID,HontID,Hinban,Syu,KikiType,ZumenID,SAQ1) VALUES (21,2,'AC-250',2,2,1,200);" &
+               "INSERT INTO tblBuzaiD (Kigou,BuzaiID,HontID,Hinban,ZumenID,RoomName,FloorName,Dsyu,Dsize,Dlen,Mas,P1,Dpos) VALUES ('v',21,2,'AC-250',1,'居間','1F','',0.1,0,0,0,0)," &
+               "('R',22,2,'',1,'居間','1F','A0',0.1,3.5,0,0,0),('A',23,2,'GR-100W',1,'居間','1F','',0.1,0,0,1.5,0);" &
+               "INSERT INTO tblPointD (BuzaiID,SubNo,Kigou,SR,AiteBuzaiID,AiteSubNo,Dsize) VALUES (21,1,'v','SA',22,1,0.1),(22,1,'R','',21,1,0.1),(22,2,'R','',23,1,0.1),(23,1,'A','',22,2,0.1);")
+        WriteSubDat(strRoot, "SUB09.DAT", "T1", "0")
+        Using p As Process = StartExe(strRoot, "EFanPlanSub09.exe")
+            Try
+                Assert.True(PressEnterOn(p, "経路別ダクト組合せ表"), "no end-of-output message")
+                Assert.True(PressEnterOn(p, "経路別ダクト組合せ表"), "no offer to open the book")
+                Assert.True(p.WaitForExit(30000), "the program did not end")
+            Finally
+                If Not p.HasExited Then p.Kill()
+            End Try
+        End Using
+        Dim book As ExcelStandIn.XlWorkbook = New ExcelStandIn.XlApplication().Workbooks.Open(Path.Combine(strRoot, "Work", "T1", "Doc", "T1経路別ダクト組合せ表.XLSX"))
+        Dim sh As Object = book.WorkSheets("経路別ダクト組合せ表")
+        Dim strRows As New List(Of String)
+        For r As Integer = 12 To 17
+            strRows.Add(CStr(sh.Cells(r, 1).Value) & "," & CStr(sh.Cells(r, 2).Value) & "," & CStr(sh.Cells(r, 3).Value) & "," & CStr(sh.Cells(r, 5).Value))
+        Next
+        book.Close()
+        Assert.Equal({"品番：PF100　設置場所：1F　　系統：給気,,,", "1次ダクト（－）,1,NB-100-1,1", "2次ダクト（－）,5,NB-100-1,1", ",,NB-100-2,2", ",,,", ",,,"}, strRows.ToArray())
+        Assert.Equal("-9", File.ReadAllText(Path.Combine(strRoot, "User", "SUB09.DAT")).Trim())
+    End Sub
+
     ''' <summary>019-1: a SUB09.DAT naming a project that is not in Work makes no book and replies -9.</summary>
     <Fact>
     Public Sub UnknownProject_RepliesMinus9WithoutBook()

@@ -11,7 +11,7 @@ Partial Module basSetDuctSheet
     ''' the unit, two total rows, the unit block "D", then the outside side (EA, else OA) as blocks
     ''' from the unit down to the route's end; last the room row, the ▲ marks and three total rows.
     ''' A block is 15 rows for a duct (R), 13 for any other part; its first row holds the kind in
-    ''' column 1 and the part number per column, then +1 part ID, +2 the kind again (the column's type, which CalcDuct's
+    ''' column 1 and the part number per column (a duct with none: its kind), then +1 part ID, +2 the kind again (the column's type, which CalcDuct's
     ''' ratio branch reads: a route's flow follows only typed cells, a branch B sums its routes), +5 size (m), and for a duct +4 base
     ''' flow, +10 length, +11 λ (Mas), +12 ζ of a bend (P1; both from tbl_duct when the part has none), +13 bends;
     ''' for other parts +11 ζ (P1).
@@ -220,13 +220,17 @@ Partial Module basSetDuctSheet
         Dim sngSize As Single
         Dim sngP As Single
         Dim sngMas As Single
+        Dim strHinban As String
         Dim i As Integer
 
         With frmMain.flexRA
             .Item(intRow, 1) = strKind
             For i = 0 To intCols.Length - 1
                 sngSize = CSngSafty(BuzaiItem(intIDs(i), BuzaiIndex.Dsize)) / 1000
-                .Item(intRow, intCols(i)) = BuzaiItem(intIDs(i), BuzaiIndex.Hinban)
+                strHinban = BuzaiItem(intIDs(i), BuzaiIndex.Hinban)
+                ' A duct saved with no part number (an air conditioner's A0/W0 duct) is known by its kind.
+                If strHinban = "" And BlockRows(strKind) = 15 Then strHinban = BuzaiItem(intIDs(i), BuzaiIndex.Dsyu)
+                .Item(intRow, intCols(i)) = strHinban
                 .Item(intRow + 1, intCols(i)) = intIDs(i)
                 .Item(intRow + 2, intCols(i)) = strKind
                 .Item(intRow + 5, intCols(i)) = sngSize
@@ -237,7 +241,7 @@ Partial Module basSetDuctSheet
                     .Item(intRow + 12, intCols(i)) = CSngSafty(BuzaiItem(intIDs(i), BuzaiIndex.P1))
                     ' A drawn duct carries no λ and ζ of its own: they come from the duct master by its kind and size.
                     If .Item(intRow + 11, intCols(i)) = 0 And .Item(intRow + 12, intCols(i)) = 0 Then
-                        GetDuctMas(BuzaiItem(intIDs(i), BuzaiIndex.Hinban), sngSize, sngP, sngMas)
+                        GetDuctMas(strHinban, sngSize, sngP, sngMas)
                         .Item(intRow + 11, intCols(i)) = sngMas
                         .Item(intRow + 12, intCols(i)) = sngP
                     End If
