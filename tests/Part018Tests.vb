@@ -90,6 +90,39 @@ Public Class Part018Tests
         book.Close()
         Assert.Equal("省エネ表紙,省エネ内訳,省エネ（仕様基準）|" & mcstrKanriNo & "|省エネテスト邸|50.00,80.00", strRead)
     End Sub
+    ''' <summary>
+    ''' 018-2/018-3 on a PlanNo 80 project (the duct plan's units in tblHinbanD: a fan FY-CF01 and an AC-250 supply unit, each
+    ''' with a duct): the unit list is read into the grids 020's ReadHontaiData fills, and the book is written, listing the fan
+    ''' (the AC unit, a local unit, stays off the list).
+    ''' </summary>
+    <Fact>
+    Public Sub Mode0_Plan80_WritesEnergyWorkbook()
+        Dim strRoot As String = MakeRun(String.Join(vbCrLf, {mcstrKanriNo, "0", "80", " ", " ", " ", "1", "1"}) & vbCrLf)
+        Sqlite(Path.Combine(strRoot, "Work", mcstrKanriNo, "EFanPlan.mdb"),
+               "UPDATE tblPlan SET PlanNo=80; INSERT INTO tblHinbanD (BuzaiID,HontID,Hinban,Syu,KikiType,ZumenID,RAQ1,SAQ1) VALUES (1,1,'FY-CF01',0,2,1,100,0),(11,2,'AC-250',2,2,1,0,200);" &
+               "INSERT INTO tblBuzaiD (Kigou,BuzaiID,HontID,Hinban,ZumenID,RoomName,FloorName,Dsyu,Dsize,Dlen,Mas,P1,Dpos) VALUES ('D',1,1,'FY-CF01',1,'','1F','',0.1,0,0,0,0)," &
+               "('R',2,1,'N1',1,'居間','1F','N1',0.1,3,0.02,0.3,1),('G',3,1,'GR-100W',1,'居間','1F','',0.1,0,0,1.5,0)," &
+               "('v',11,2,'AC-250',1,'寝室','1F','',0.1,0,0,0,0),('R',12,2,'',1,'寝室','1F','A0',0.1,3.5,0,0,0),('A',13,2,'GR-100W',1,'寝室','1F','',0.1,0,0,1.5,0);" &
+               "INSERT INTO tblPointD (BuzaiID,SubNo,Kigou,SR,AiteBuzaiID,AiteSubNo,Dsize) VALUES (1,1,'D','RA',2,1,0.1),(2,1,'R','',1,1,0.1),(2,2,'R','',3,1,0.1),(3,1,'G','',2,2,0.1)," &
+               "(11,1,'v','SA',12,1,0.1),(12,1,'R','',11,1,0.1),(12,2,'R','',13,1,0.1),(13,1,'A','',12,2,0.1);")
+        Using p As Process = StartExe(strRoot, "EFanPlanSub08.exe")
+            Try
+                Dim strEnd As String = Part019Tests.KeysOn(p, "一次エネルギー消費量入力値一覧表", "Return")
+                Assert.True(strEnd <> "", "the end message did not come")
+                Assert.True(Part019Tests.KeysOn(p, "一次エネルギー消費量入力値一覧表", "Tab space", strEnd) <> "", "no offer to open the book")
+                Assert.True(p.WaitForExit(30000), "the program did not end")
+            Finally
+                If Not p.HasExited Then p.Kill()
+            End Try
+        End Using
+        Dim strBooks() As String = Directory.GetFiles(Path.Combine(strRoot, "Work", mcstrKanriNo, "Doc"), mcstrKanriNo & "一次エネルギー消費量入力値一覧表.*")
+        Assert.Single(strBooks)
+        Dim book As ExcelStandIn.XlWorkbook = New ExcelStandIn.XlApplication().Workbooks.Open(strBooks(0))
+        Dim strRead As String = CStr(book.WorkSheets("省エネ内訳").Cells(12, 2).Value) & "," & CStr(book.WorkSheets("省エネ内訳").Cells(13, 2).Value)
+        book.Close()
+        Assert.Equal("FY-CF01,", strRead)
+    End Sub
+
     ''' <summary>018-3 mistake: without the template KankiMituE in Msta the build stops at the code's "Excel変換" message, writes no book and replies -9.</summary>
     <Fact>
     Public Sub Mode0_WithoutTemplate_MessageAndNoBook()

@@ -236,13 +236,13 @@ Module basSub08
             '全量を初期化してReadHontaiData
             With frmMain.flexSystem2
                 .Rows.Count = 1
-                .Cols.Count = 30
+                .Cols.Count = 33
                 .Rows.Fixed = 1
                 .Cols.Fixed = 0
             End With
             With frmMain.flexSystem
                 .Rows.Count = 1
-                .Cols.Count = 30
+                .Cols.Count = 33
                 .Rows.Fixed = 1
                 .Cols.Fixed = 0
             End With
