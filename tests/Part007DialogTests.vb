@@ -481,4 +481,27 @@ Public Class Part007DialogTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' 007 frmPropD_PAC 室外機設定 (shown for a package air conditioner, here a kind-51 unit, KikiFlg_N 290200): 耐重塩害室外 chosen
+    ''' from its menu is kept by OK in the unit's Rotation column and 保存 writes it to tblHinbanD.
+    ''' </summary>
+    <Fact>
+    Public Sub PropPAC_OutdoorKindChosen_WrittenBack()
+        Dim strRoot As String = MakeProject(290200)
+        Sqlite(MstDb(strRoot), "INSERT INTO tbl_Hontai_PAC (Hinban,SA_Min,SA_Max,KikiFlg_N) VALUES ('VF-100J',0,4,290200)")
+        Try
+            Using p As Process = StartAndPlaceUnit(strRoot)
+                OpenProperties(p, "frmPropD_PAC")
+                ClickButton("室外機設定")
+                Threading.Thread.Sleep(1000)
+                Xdotool("key Down sleep 0.3 key Down sleep 0.3 key Down sleep 0.3 key Return sleep 1")   ' 耐重塩害室外
+                Xdotool("mousemove 1037 674 click 1")                                                  ' OK
+                Assert.True(PumpUntil(Function() Not WaitWindow(p, "VF-100J の情報", 1), 30), "OK did not close the dialog")
+                SaveAndWait(strRoot, "select Rotation from tblHinbanD", "3")
+            End Using
+        Finally
+            KillRun(strRoot)
+        End Try
+    End Sub
+
 End Class

@@ -67,6 +67,55 @@ Partial Public Class frmPropD_PAC
         cmdSitugai.Visible = (IsPAC(GetKikiFlg_N(strHinban)) = 1)
     End Sub
 
+    ' 室外機設定: the outdoor unit's kind (外機フラグ mintGaikiFlg: 1 標準, 2 耐塩害, 3 耐重塩害, which OK keeps in the unit's
+    ' Rotation column) chosen from a menu under the button. The label shows it as Activated does, and a set's parts in the
+    ' composition (its "*" rows) become those of that kind (Get_Kousei, listed as Activated lists them).
+    Private Sub cmdSitugai_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSitugai.Click
+        Dim mnu As New System.Windows.Forms.ContextMenuStrip
+        Dim strKind() As String = {"標準室外", "耐塩害室外", "耐重塩害室外"}
+        Dim itm As System.Windows.Forms.ToolStripMenuItem
+        Dim i As Short
+        For i = 1 To 3
+            itm = New System.Windows.Forms.ToolStripMenuItem(strKind(i - 1))
+            itm.Tag = i
+            itm.Checked = (i = Math.Max(mintGaikiFlg, 1))
+            AddHandler itm.Click, AddressOf mnuSitugai_Click
+            mnu.Items.Add(itm)
+        Next i
+        mnu.Show(cmdSitugai, 0, cmdSitugai.Height)
+    End Sub
+
+    Private Sub mnuSitugai_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim r As Integer
+        Dim strBuzai As String
+        mintGaikiFlg = CShort(sender.Tag)
+        lblTokusyu.Visible = (mintGaikiFlg >= 2)
+        If mintGaikiFlg = 2 Then lblTokusyu.Text = "耐塩害室外"
+        If mintGaikiFlg = 3 Then lblTokusyu.Text = "耐重塩害室外"
+        If PAC_Kousei.SW <> 1 Then Exit Sub
+        For r = 1 To flexKousei.Rows.Count - 1
+            If CStr(flexKousei.Item(r, 0) & "") = "*" Then
+                flexKousei.Rows.Count = r
+                Exit For
+            End If
+        Next r
+        Call Get_Kousei(frmMain.flexKousei, mstrHinban, mintGaikiFlg, 1)
+        For r = 1 To frmMain.flexKousei.Rows.Count - 1
+            If CStr(frmMain.flexKousei.Item(r, 0) & "") = "部材" Then
+                strBuzai = CStr(frmMain.flexKousei.Item(r, 1) & "")
+                flexKousei.Rows.Count = flexKousei.Rows.Count + 1
+                flexKousei.Item(flexKousei.Rows.Count - 1, 0) = "*"
+                flexKousei.Item(flexKousei.Rows.Count - 1, 1) = "部材"
+                flexKousei.Item(flexKousei.Rows.Count - 1, 2) = strBuzai
+                flexKousei.Item(flexKousei.Rows.Count - 1, 3) = SetHinmei(strBuzai)
+                flexKousei.Item(flexKousei.Rows.Count - 1, 4) = ""
+                flexKousei.Item(flexKousei.Rows.Count - 1, 6) = 3
+                flexKousei.Item(flexKousei.Rows.Count - 1, 9) = strBuzai
+                flexKousei.Item(flexKousei.Rows.Count - 1, 10) = 0
+            End If
+        Next r
+    End Sub
+
     ' 必須部材変更 is offered when the unit has required parts to choose (kitchen units, kind 51); flexBuzai_Hitu2 is filled
     ' anew (getRACBuzai_Hitu appends), as 品番変更 fills it.
     Private Sub Chk_Hitu51(ByVal strHinban As String)
