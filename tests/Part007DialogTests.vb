@@ -504,4 +504,35 @@ Public Class Part007DialogTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' 007 frmPropD 品番選択 2 (シャッター・ガラリ; its panel stays hidden, so the click is raised on the button): the part list
+    ''' offers the parts with a loss curve (tbl_fan_pq_M by MainPN_D), and the part chosen there fills the slot, set to あり;
+    ''' while the slot is なし its 品番選択 is off.
+    ''' </summary>
+    <Fact>
+    Public Sub PropD_SlotPartChosen_SlotIsSet()
+        Dim strRoot As String = MakeProject(1)
+        Sqlite(MstDb(strRoot), "INSERT INTO MstHin0New (Hinban,MainPN,MainPN_D,KikiFlg_N,Hinmei) VALUES ('SH-30','SH-30','SH-30',0,'シャッター');" &
+               "INSERT INTO tbl_fan_pq_M (PN,SAEA,data,QPa) VALUES ('SH-30',0,1,'0,10');")
+        Dim strSeen As String = ""
+        OnUi(Sub()
+                 PointIni(Global.EFanPlanPh06.basFanPlanning.gIni, strRoot)
+                 Global.EFanPlanPh06.basCommon.OpenMstDB()
+                 Using f As New Global.EFanPlanPh06.frmPropD()
+                     f.optBuzai2_0.Checked = True
+                     strSeen = f.cmdBuzai2.Enabled & "|"
+                     f.optBuzai2_1.Checked = True
+                     Part008Tests.AnswerEach(f, {Sub(w)
+                                                     Dim h As Global.EFanPlanPh06.frmHood = DirectCast(w, Global.EFanPlanPh06.frmHood)
+                                                     strSeen &= CStr(h.flexHinban(1, 1)) & "|" & h.MintYuatuBuzaiFlg & "|"
+                                                     h.flexHinban.Row = 1
+                                                     h.OK_Button.PerformClick()
+                                                 End Sub},
+                                             Sub() GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.cmdBuzai2, {EventArgs.Empty}))
+                     strSeen &= f.lblBuzai2.Text & "|" & f.optBuzai2_1.Checked & "|" & f.cmdBuzai2.Enabled
+                 End Using
+             End Sub)
+        Assert.Equal("False|SH-30|2|SH-30|True|True", strSeen)
+    End Sub
+
 End Class

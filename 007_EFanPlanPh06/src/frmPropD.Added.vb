@@ -271,6 +271,42 @@ Partial Public Class frmPropD
         lblFanQOrg.Text = Format(dblFanQ, IIf(dblFanQ = 0, "---", "0.00"))
     End Sub
 
+    ' 品番選択 1-4 (網, シャッター・ガラリ, フィルターボックス, 保護ガード on panYuatuBuzai, hidden): the slot's part is chosen in
+    ' the part list (frmHood in its accessory mode, MintYuatuBuzaiFlg = the slot) among the parts whose loss curve calcYuatu
+    ' reads for a slot (tbl_fan_pq_M by MainPN_D); the slot is then あり with it, as OK keeps it in flexBuzaiYuatu.
+    Private Sub cmdBuzai1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBuzai1.Click, cmdBuzai2.Click, cmdBuzai3.Click, cmdBuzai4.Click
+        Dim i As Integer = Array.IndexOf(New Object() {cmdBuzai1, cmdBuzai2, cmdBuzai3, cmdBuzai4}, sender)
+        Dim lbl() As System.Windows.Forms.Label = {lblBuzai1, lblBuzai2, lblBuzai3, lblBuzai4}
+        Dim opt() As System.Windows.Forms.RadioButton = {optBuzai1_1, optBuzai2_1, optBuzai3_1, optBuzai4_1}
+        Dim cmd As New OleDb.OleDbCommand("select Hinban from MstHin0New WHERE MainPN_D IN (select PN from tbl_fan_pq_M) order by Hinban", gcnMstDatabase)
+        Dim rd As OleDb.OleDbDataReader
+        frmHood.MintYuatuBuzaiFlg = i + 1
+        frmHood.Text = "品番選択"
+        frmHood.flexHinban.Tag = Trim(lbl(i).Text)
+        frmHood.flexHinban.Cols.Count = 2
+        frmHood.flexHinban.Rows.Count = 1
+        rd = cmd.ExecuteReader
+        Do While rd.Read
+            frmHood.flexHinban.Rows.Count = frmHood.flexHinban.Rows.Count + 1
+            frmHood.flexHinban(frmHood.flexHinban.Rows.Count - 1, 1) = rd("Hinban").ToString
+        Loop
+        rd.Close()
+        If frmHood.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK AndAlso Trim(frmHood.MstrHinbanH & "") <> "" Then
+            lbl(i).Text = frmHood.MstrHinbanH
+            opt(i).Checked = True
+        End If
+        frmHood.Dispose()
+    End Sub
+
+    ' なし/あり of a slot: its part and 品番選択 are in use only while the slot is あり (OK and calcYuatu take the part only then).
+    Private Sub optBuzai1_0_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optBuzai1_0.CheckedChanged, optBuzai1_1.CheckedChanged, _
+            optBuzai2_0.CheckedChanged, optBuzai2_1.CheckedChanged, optBuzai3_0.CheckedChanged, optBuzai3_1.CheckedChanged, optBuzai4_0.CheckedChanged, optBuzai4_1.CheckedChanged
+        lblBuzai1.Enabled = optBuzai1_1.Checked : cmdBuzai1.Enabled = optBuzai1_1.Checked
+        lblBuzai2.Enabled = optBuzai2_1.Checked : cmdBuzai2.Enabled = optBuzai2_1.Checked
+        lblBuzai3.Enabled = optBuzai3_1.Checked : cmdBuzai3.Enabled = optBuzai3_1.Checked
+        lblBuzai4.Enabled = optBuzai4_1.Checked : cmdBuzai4.Enabled = optBuzai4_1.Checked
+    End Sub
+
     Private Sub txtKeitou_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtKeitou.KeyDown
         If e.KeyCode = Keys.Enter Then cboFloor.Focus()
     End Sub
