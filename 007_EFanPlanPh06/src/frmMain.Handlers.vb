@@ -415,6 +415,11 @@ Partial Public Class frmMain
         mstrBeforeSelect = Trim(CStr(flexRA.Item(flexRA.Row, flexRA.Col) & ""))
     End Sub
 
+    ' Detail sheet double-clicked: the grid itself opens the cell's editor (flexRA_BeforeEdit decides whether it may), and
+    ' the Click raised before it has kept the value flexRA_AfterEdit compares with; nothing is left for the double-click.
+    Private Sub flexRA_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles flexRA.DoubleClick
+    End Sub
+
     ' Tables B and C keep nothing on leaving: empty as the first commit's flexSymbol_LostFocus (frmMain.23.vb); the grid ends an open edit itself.
     Private Sub flexDuctB_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles flexDuctB.LostFocus
     End Sub

@@ -225,6 +225,11 @@ Partial Public Class frmUnitSet
         RoomComboTyped(cboRoom, txtRoomName, MintKobetu)
     End Sub
 
+    ' Leaving the room box (a drop-down list here): the room is taken when chosen (SelectedIndexChanged) and a typed name
+    ' on Validated, which follows this event; nothing is left for Leave.
+    Private Sub cboRoom_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboRoom.Leave
+    End Sub
+
     ' 機種選択: the units of the chosen kind in 機種 (lists filled in Activated); the shown unit stays chosen when listed.
     Private Sub cboSyuSet_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboSyuSet.SelectedIndexChanged
         Dim lstH As System.Windows.Forms.ListBox = lstHinbanAll
