@@ -356,7 +356,8 @@ CREATE TABLE tblEstimateNew (
 );
 
 -- tblHinban: column order as 006 writes it ("insert into tblHinban values(...)", 27 values).
--- RoomKbn is the one slot no part reads by name (006 writes 0, or 1 for its other rooms).
+-- RoomKbn is the one slot no part reads by name (006 writes 0); KikiType follows DuctSw2, where
+-- 006 writes 0 for a constant-ventilation row and 1 for a local one.
 CREATE TABLE tblHinban (
   ZumenID INTEGER DEFAULT 0,
   RoomID INTEGER DEFAULT 0,
@@ -378,9 +379,9 @@ CREATE TABLE tblHinban (
   RoomIDSub INTEGER DEFAULT 0,
   RoomType TEXT(255),
   EffectQ REAL DEFAULT 0,
-  KikiType INTEGER DEFAULT 0,
-  DuctSw2 INTEGER DEFAULT 0,
   RoomKbn INTEGER DEFAULT 0,
+  DuctSw2 INTEGER DEFAULT 0,
+  KikiType INTEGER DEFAULT 0,
   BikouNote TEXT(255),
   HinAutoFlg INTEGER DEFAULT 0,
   SelectNotch INTEGER DEFAULT 0,
