@@ -15,9 +15,9 @@ cp -u "$top"/bin/*.exe "$top"/bin/*.EXE "$top"/bin/*.dll "$run"/ 2>/dev/null || 
 # where that file is not there yet (a run folder keeps its data between starts).
 dbs=$(mktemp -d); bash "$top/data/build-dbs.sh" "$dbs"; cp -rn "$dbs"/. "$run"/; rm -rf "$dbs"
 # The workbook templates (Msta\KankiMituE.xlsx...): sheets named as the code looks them up, no content.
-cp -n "$top"/data/Msta/*.xls "$top"/data/Msta/*.xlsx "$top"/data/Msta/*.XLS Msta/
-# Pict: white placeholders for the pictures 007's frmPropD_QC loads by name (not the product pictures).
-cp -n "$top"/data/Pict/*.jpg Pict/
+cp -n "$top"/data/Msta/*.xls "$top"/data/Msta/*.xlsx "$top"/data/Msta/*.XLS "$top"/data/Msta/*.XLSX Msta/
+# Pict: white placeholders for the pictures the programs load by name (not the product pictures).
+cp -n "$top"/data/Pict/* Pict/
 # Doc\EULA.VDE3: a plain zip holding EULA.rtf.
 [ -f Doc/EULA.VDE3 ] || (cd "$top/data/Doc" && python3 -c "import zipfile,sys; z=zipfile.ZipFile(sys.argv[1],'w'); z.write('EULA.rtf'); z.close()" "$run/Doc/EULA.VDE3")
 # The settings file points every folder variable inside the run folder.

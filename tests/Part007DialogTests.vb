@@ -6,15 +6,10 @@ Public Class Part007DialogTests
 
     ''' <summary>
     ''' A run folder with project K0007 handed over with PhaseNo 9 (Part007Tests.MakeProject: one drawing, the rooms Living
-    ''' and Bed of 共用1), the product pictures the Q-hi dialog shows, and the part VF-100J of the kind given (KikiFlg_N).
+    ''' and Bed of 共用1; the shipped pictures the Q-hi dialog shows), and the part VF-100J of the kind given (KikiFlg_N).
     ''' </summary>
     Private Shared Function MakeProject(ByVal lngKikiFlg_N As Integer) As String
         Dim strRoot As String = Part007Tests.MakeProject()
-        Using b As New Drawing.Bitmap(80, 60)
-            For Each strPict As String In {"QhiFood", "FY-ETH04ICO", "FY-ETV04ICO", "FY-PW041ICO", "P_FY-8R-WICO", "Fy-piw04", "Fy-pfw04", "FY-PW042", "Dampar_1", "P_FY-MWP04"}
-                b.Save(Path.Combine(strRoot, "Pict", strPict & ".jpg"), Drawing.Imaging.ImageFormat.Jpeg)
-            Next
-        End Using
         Sqlite(MstDb(strRoot), "UPDATE MstHin0New SET KikiFlg_N=" & lngKikiFlg_N & " WHERE Hinban='VF-100J'")
         Return strRoot
     End Function

@@ -9,11 +9,6 @@ Public Class Part009Tests
     Public Sub Start_AsLinkExe_OpensCustomerPlanOfProject()
         Dim strRoot As String = Part008Tests.MakePlannedProject()
         File.WriteAllText(Path.Combine(strRoot, "EFanLink_10.ini"), File.ReadAllText(Path.Combine(strRoot, "EFanLink_10.ini")).Replace("PhaseNo=12", "PhaseNo=13"))
-        ' The print-sheet frame (010 basZumen.10) loads these two pictures from the Pict folder.
-        Using b As New Drawing.Bitmap(200, 40, Drawing.Imaging.PixelFormat.Format24bppRgb)
-            b.Save(Path.Combine(strRoot, "Pict", "NATIONAL_kiribari.bmp"), Drawing.Imaging.ImageFormat.Bmp)
-            b.Save(Path.Combine(strRoot, "Pict", "caution.jpg"), Drawing.Imaging.ImageFormat.Jpeg)
-        End Using
         Using p As Process = StartExe(strRoot, "EFanPlanPh10.exe")
             Try
                 Assert.True(WaitWindow(p, "客先用プラン図編集 - (K0008) - プラン邸"), "the customer plan editor did not open on K0008")
@@ -25,14 +20,10 @@ Public Class Part009Tests
         End Using
     End Sub
 
-    ''' <summary>A planned project (008's) handed over as phase 13, with the two pictures the print-sheet frame loads.</summary>
+    ''' <summary>A planned project (008's) handed over as phase 13 (the print-sheet frame's two pictures are the shipped ones).</summary>
     Private Shared Function MakeCustomerProject() As String
         Dim strRoot As String = Part008Tests.MakePlannedProject()
         File.WriteAllText(Path.Combine(strRoot, "EFanLink_10.ini"), File.ReadAllText(Path.Combine(strRoot, "EFanLink_10.ini")).Replace("PhaseNo=12", "PhaseNo=13"))
-        Using b As New Drawing.Bitmap(200, 40, Drawing.Imaging.PixelFormat.Format24bppRgb)
-            b.Save(Path.Combine(strRoot, "Pict", "NATIONAL_kiribari.bmp"), Drawing.Imaging.ImageFormat.Bmp)
-            b.Save(Path.Combine(strRoot, "Pict", "caution.jpg"), Drawing.Imaging.ImageFormat.Jpeg)
-        End Using
         Return strRoot
     End Function
 

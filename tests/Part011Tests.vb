@@ -26,10 +26,7 @@ Public Class Part011Tests
         ' Master remarks: "0000" + the remarks number, then "<no><col><text>" lines.
         File.WriteAllText(Path.Combine(strRoot, "Msta", "MstKanki_E.DAT"), "000001" & vbCrLf & "0101Remark-1" & vbCrLf)
         For Each strExt As String In {".xls", ".xlsx"}
-            If blnShippedTemplate Then
-                File.Copy(Path.Combine(RepoRoot, "data", "Msta", "KankiMituE" & strExt), Path.Combine(strRoot, "Msta", "KankiMituE" & strExt))
-                Continue For
-            End If
+            If blnShippedTemplate Then Continue For
             Dim app As New ExcelStandIn.XlApplication()
             Dim book As ExcelStandIn.XlWorkbook = app.Workbooks.Add()
             book.WorkSheets(1).Name = "B換気計算書"

@@ -6,7 +6,7 @@ Public Class Part018Tests
 
     Private Const mcstrKanriNo As String = "K0018"
 
-    ''' <summary>A run folder with a project of two rooms and the Msta template KankiMituE.xls(x) holding the B sheets.</summary>
+    ''' <summary>A run folder with a project of two rooms (the shipped templates KankiMituE.xls(x) in Msta).</summary>
     Private Shared Function MakeRun(ByVal strSub08 As String) As String
         Dim strRoot As String = MakeRunFolderWithExes()
         Dim strDb As String = StandInRulesTests.MakeProject(strRoot, "Work", mcstrKanriNo, "省エネテスト邸")
@@ -20,17 +20,6 @@ Public Class Part018Tests
         ' The user company table as 002 leaves it (tblKaisyaNew, read for the PQ company name).
         Sqlite(Path.Combine(strRoot, "User", "KaisyaDB.mdb"), "ATTACH '" & Path.Combine(strRoot, "Msta", "KaisyaDB.mdb") & "' AS m; CREATE TABLE tblKaisyaNew AS SELECT * FROM m.tblKaisyaNew;")
         File.WriteAllText(Path.Combine(strRoot, "EFanLink_10.ini"), "[Link]" & vbCrLf & "KanriNo=" & mcstrKanriNo & vbCrLf)
-        For Each strExt As String In {".xls", ".xlsx"}
-            Dim app As New ExcelStandIn.XlApplication()
-            Dim book As ExcelStandIn.XlWorkbook = app.Workbooks.Add()
-            book.WorkSheets(1).Name = "B省エネ表紙"
-            For Each strName As String In {"BB省エネ表紙", "B省エネ内訳", "BB省エネ内訳", "B省エネ（仕様基準）", "BB省エネ（仕様基準）"}
-                book.WorkSheets(1).Copy(After:=book.WorkSheets(book.WorkSheets.Count))
-                book.WorkSheets(book.WorkSheets.Count).Name = strName
-            Next
-            book.SaveAs(Path.Combine(strRoot, "Msta", "KankiMituE" & strExt))
-            book.Close()
-        Next
         File.WriteAllText(Path.Combine(strRoot, "User", "SUB08.DAT"), strSub08, System.Text.Encoding.GetEncoding(932))
         Return strRoot
     End Function
@@ -89,6 +78,33 @@ Public Class Part018Tests
             "|" & CStr(book.WorkSheets("省エネ内訳").Cells(12, 5).Value) & "," & CStr(book.WorkSheets("省エネ内訳").Cells(13, 5).Value)
         book.Close()
         Assert.Equal("省エネ表紙,省エネ内訳,省エネ（仕様基準）|" & mcstrKanriNo & "|省エネテスト邸|50.00,80.00", strRead)
+    End Sub
+
+    ''' <summary>
+    ''' 018-3 with only 仕様基準 ticked in 010 (ENEONE_A 0, ENEONE_B 1): the cover and breakdown are built on the renamed
+    ''' BB originals and go with the template sheets, so the book holds the 省エネ（仕様基準） sheet alone.
+    ''' </summary>
+    <Fact>
+    Public Sub Mode0_SpecBasisOnly_WritesItsSheet()
+        Dim strRoot As String = MakeRun(String.Join(vbCrLf, {mcstrKanriNo, "0", "1", " ", " ", " ", "0", "1"}) & vbCrLf)
+        Using p As Process = StartExe(strRoot, "EFanPlanSub08.exe")
+            Try
+                Dim strEnd As String = Part019Tests.KeysOn(p, "一次エネルギー消費量入力値一覧表", "Return")
+                Assert.True(strEnd <> "", "the end message did not come")
+                Assert.True(Part019Tests.KeysOn(p, "一次エネルギー消費量入力値一覧表", "Return", strEnd) <> "", "no offer to open the book")
+                Assert.True(p.WaitForExit(30000), "the program did not end")
+            Finally
+                If Not p.HasExited Then p.Kill()
+            End Try
+        End Using
+        Dim strBooks() As String = Directory.GetFiles(Path.Combine(strRoot, "Work", mcstrKanriNo, "Doc"), mcstrKanriNo & "一次エネルギー消費量入力値一覧表.*")
+        Dim book As ExcelStandIn.XlWorkbook = New ExcelStandIn.XlApplication().Workbooks.Open(strBooks.Single())
+        Dim strNames As New List(Of String)
+        For i As Integer = 1 To book.WorkSheets.Count
+            strNames.Add(CStr(book.WorkSheets(i).Name))
+        Next
+        book.Close()
+        Assert.Equal("省エネ（仕様基準）", String.Join(",", strNames))
     End Sub
     ''' <summary>018-3 mistake: without the template KankiMituE in Msta the build stops at the code's "Excel変換" message, writes no book and replies -9.</summary>
     <Fact>

@@ -3,7 +3,8 @@ Imports System.Threading
 
 ''' <summary>
 ''' What the tests share: a run folder laid out as start.sh lays it out (the folders, the databases built
-''' from data/, Doc\EULA.VDE3), the settings of a part pointed at it, and a UI thread to run a form on.
+''' from data/, the workbook templates, the pictures, Doc\EULA.VDE3), the settings of a part pointed at it,
+''' and a UI thread to run a form on.
 ''' </summary>
 Friend Module TestRun
 
@@ -13,7 +14,7 @@ Friend Module TestRun
         End Get
     End Property
 
-    ''' <summary>A new run folder under the temp folder, with the databases built from data/.</summary>
+    ''' <summary>A new run folder under the temp folder, with the databases built from data/ and the shipped templates and pictures.</summary>
     Friend Function MakeRunFolder() As String
         Dim strRoot As String = Path.Combine(Path.GetTempPath(), "efp-" & Guid.NewGuid().ToString("N").Substring(0, 8))
         For Each strDir As String In {"Msta", "User", "Data", "Work", "Doc", "Tmp", "Pict", "PictWeb", "JpgPQ"}
@@ -25,6 +26,12 @@ Friend Module TestRun
             p.WaitForExit()
             If p.ExitCode <> 0 Then Throw New InvalidOperationException("build-dbs.sh failed")
         End Using
+        For Each strFile As String In Directory.GetFiles(Path.Combine(RepoRoot, "data", "Msta"))
+            If Path.GetExtension(strFile).ToLowerInvariant().StartsWith(".xls") Then File.Copy(strFile, Path.Combine(strRoot, "Msta", Path.GetFileName(strFile)))
+        Next
+        For Each strFile As String In Directory.GetFiles(Path.Combine(RepoRoot, "data", "Pict"))
+            File.Copy(strFile, Path.Combine(strRoot, "Pict", Path.GetFileName(strFile)))
+        Next
         Using z As New IO.Compression.ZipArchive(File.Create(Path.Combine(strRoot, "Doc", "EULA.VDE3")), IO.Compression.ZipArchiveMode.Create)
             Using w As New StreamWriter(z.CreateEntry("EULA.rtf").Open())
                 w.Write(File.ReadAllText(Path.Combine(RepoRoot, "data", "Doc", "EULA.rtf")))
