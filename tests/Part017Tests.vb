@@ -15,8 +15,7 @@ Public Class Part017Tests
         HandOver(strRoot, mcstrKanriNo, "PlanNo=1")
         Sqlite(Path.Combine(strRoot, "User", "KaisyaDB.mdb"), "CREATE TABLE tblKaisyaNew (Code TEXT(10), NAME_0 TEXT(64), NAME_1 TEXT(64), NAME_2 TEXT(64), NAME_3 TEXT(64), NAME_4 TEXT(64), NAME_5 TEXT(64), NAME_6 TEXT(64), NAME_7 TEXT(64), NAME_8 TEXT(64), KankiName_0 TEXT(64), KankiName_1 TEXT(64), KankiName_2 TEXT(64), PlanName_0 TEXT(64), PQName_0 TEXT(64));" &
                "INSERT INTO tblKaisyaNew (Code,NAME_0,NAME_1) SELECT Code,Name_0,Name_1 FROM tblKaisya;")
-        Sqlite(Path.Combine(strRoot, "Msta", "MstHeadDB.mdb"), "INSERT INTO tbl_FORM (Form_Ptn,Kaisya_Code,Nouki_Sw,Select_Pat_No) VALUES (0,'',0,1);" &
-               "INSERT INTO tbl_Bikou (Pat_No,RecNo,Bikou,ColorCodeName,Font_Style) VALUES (1,1,'標準の備考','Black',0),(2,1,'工事費別途','Blue',1),(2,2,'消費税別途','Black',0);")
+        Sqlite(Path.Combine(strRoot, "Msta", "MstHeadDB.mdb"), "INSERT INTO tbl_Bikou (Pat_No,RecNo,Bikou,ColorCodeName,Font_Style) VALUES (1,1,'標準の備考','Black',0),(2,1,'工事費別途','Blue',1),(2,2,'消費税別途','Black',0);")
         File.WriteAllLines(Path.Combine(strRoot, "User", "SUB07.DAT"), {strType, If(strType = "MITU", mcstrKanriNo, ""), "1"})
         Return strRoot
     End Function

@@ -24,6 +24,8 @@ CREATE TABLE tbl_FORM (
   Nouki_Sw INTEGER DEFAULT 0,
   Select_Pat_No INTEGER DEFAULT 0
 );
+-- The one row (Form_Ptn 0) that 017's 登録 updates: no company yet, first cover option, remark pattern 1.
+INSERT INTO tbl_FORM (Form_Ptn, Kaisya_Code, Nouki_Sw, Select_Pat_No) VALUES (0, '', 0, 1);
 
 CREATE TABLE tbl_Head (
   RecNo INTEGER DEFAULT 0,
