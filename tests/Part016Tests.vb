@@ -7,8 +7,8 @@ Public Class Part016Tests
     Private Const mcstrKanriNo As String = "K0016"
 
     ''' <summary>
-    ''' A run folder with a project of two rooms (a fan and a part each), the work folder's ESTCalc.mdb, the
-    ''' Msta template KankiMituE.xlsx holding the B sheets, and SUB06.DAT as given.
+    ''' A run folder with a project of two rooms (a fan and a part each), the work folder's ESTCalc.mdb
+    ''' and SUB06.DAT as given (the shipped template KankiMituE.xlsx in Msta).
     ''' </summary>
     Private Shared Function MakeRun(ByVal strSub06 As String) As String
         Dim strRoot As String = MakeRunFolderWithExes()
@@ -20,15 +20,6 @@ Public Class Part016Tests
         File.Copy(Path.Combine(strRoot, "Msta", "ESTCalc.mdb"), Path.Combine(strRoot, "Work", "ESTCalc.mdb"))
         File.WriteAllText(Path.Combine(strRoot, "EFanLink_10.ini"), "[Link]" & vbCrLf & "KanriNo=" & mcstrKanriNo & vbCrLf & "PlanNo=1" & vbCrLf &
                           "Floor_1=1F" & vbCrLf & "Floor_2=2F" & vbCrLf)
-        Dim app As New ExcelStandIn.XlApplication()
-        Dim book As ExcelStandIn.XlWorkbook = app.Workbooks.Add()
-        book.WorkSheets(1).Name = "B表紙"
-        For Each strName As String In {"B明細1", "B空調明細1"}
-            book.WorkSheets(1).Copy(After:=book.WorkSheets(book.WorkSheets.Count))
-            book.WorkSheets(book.WorkSheets.Count).Name = strName
-        Next
-        book.SaveAs(Path.Combine(strRoot, "Msta", "KankiMituE.xlsx"))
-        book.Close()
         File.WriteAllText(Path.Combine(strRoot, "User", "SUB06.DAT"), strSub06, System.Text.Encoding.GetEncoding(932))
         Return strRoot
     End Function
@@ -87,8 +78,8 @@ Public Class Part016Tests
 
     ''' <summary>
     ''' 016-5: the cover totals come from ESTCalc.mdb tblHyousiCalc, rewritten per floor from the detail lines
-    ''' (1F: fan 18,000 + grille 1,500; 2F: two fans 52,000 + duct 7,200; an old row goes), and the cover's
-    ''' table sums them.
+    ''' (1F: fan 18,000 + grille 1,500; 2F: two fans 52,000 + duct 7,200; an old row goes), each under its floor's
+    ''' 換気設備機器 line (the fans' kind 2 in tblKikiFlg.flg_Estimate), and the cover's table sums them.
     ''' </summary>
     <Fact>
     Public Sub Mode2_RewritesCoverTotals()
@@ -99,9 +90,10 @@ Public Class Part016Tests
         Assert.Equal("1|19500" & vbLf & "2|59200", Sqlite(strEst, "SELECT FloorID, Kingaku FROM tblHyousiCalc ORDER BY FloorID").Replace(vbCr, ""))
         Dim app As New ExcelStandIn.XlApplication()
         Dim book As ExcelStandIn.XlWorkbook = app.Workbooks.Open(Path.Combine(strRoot, "Work", mcstrKanriNo, "Doc", mcstrKanriNo & "見積書.XLSX"))
-        Dim strTotal As String = Trim(CStr(book.WorkSheets("表紙").Cells(51, 4).Value))
+        Dim cover As ExcelStandIn.XlWorksheet = book.WorkSheets("表紙")
+        Dim strLines As String = CStr(cover.Cells(35, 1).Value) & "," & CStr(cover.Cells(36, 1).Value) & "|" & Trim(CStr(cover.Cells(51, 4).Value))
         book.Close()
-        Assert.Equal("78,700", strTotal)
+        Assert.Equal("1F 換気設備機器,2F 換気設備機器|78,700", strLines)
     End Sub
 
     ''' <summary>
@@ -163,7 +155,7 @@ Public Class Part016Tests
     <Fact>
     Public Sub Mode2_CoverCompanyBlockAndNoticeLines()
         Dim strRoot As String = MakeRun(String.Join(vbCrLf, {mcstrKanriNo, "2", "1", " ", " ", " "}) & vbCrLf)
-        Sqlite(Path.Combine(strRoot, "Msta", "MstHeadDB.mdb"), "INSERT INTO tbl_FORM (Form_Ptn,Kaisya_Code,Nouki_Sw,Select_Pat_No) VALUES (0,'101',0,1);")
+        Sqlite(Path.Combine(strRoot, "Msta", "MstHeadDB.mdb"), "UPDATE tbl_FORM SET Kaisya_Code='101' WHERE Form_Ptn=0;")
         Sqlite(Path.Combine(strRoot, "User", "KaisyaDB.mdb"), "CREATE TABLE tblKaisyaNew AS SELECT Code,Name_0 AS NAME_0,Name_1 AS NAME_1,Name_2 AS NAME_2,Name_3 AS NAME_3,Name_4 AS NAME_4,Name_5 AS NAME_5,Name_6 AS NAME_6,Name_7 AS NAME_7,Name_8 AS NAME_8 FROM tblKaisya;")
         File.WriteAllLines(Path.Combine(strRoot, "Msta", "PES09.DAT"), {"NOTICE-A1", "NOTICE-A2", "NOTICE-B1", "NOTICE-B2"})
         File.AppendAllText(Path.Combine(strRoot, "EFanLink_10.ini"), "PriceSw=1" & vbCrLf)

@@ -6,8 +6,8 @@ Imports Xunit
 Public Class Part019Tests
 
     ''' <summary>
-    ''' A run folder with a project T1 handed over, and the KankiMituE.xlsx template in Msta holding the
-    ''' sheets the two duct tables copy ("B..." sheets are dropped after filling; Sheet1 stays).
+    ''' A run folder with a project T1 handed over (the shipped KankiMituE.xlsx template in Msta: "B..." sheets are
+    ''' dropped after filling).
     ''' </summary>
     Friend Shared Function MakeDuctRun() As String
         Dim strRoot As String = MakeRunFolderWithExes()
@@ -15,30 +15,8 @@ Public Class Part019Tests
         ' tblMath_Method is read from the project database (SetMathMethod); the template lacks it.
         Sqlite(Path.Combine(strRoot, "Work", "T1", "EFanPlan.mdb"),
                "ATTACH '" & Path.Combine(strRoot, "Msta", "MethodDB.mdb") & "' AS m; CREATE TABLE IF NOT EXISTS tblMath_Method AS SELECT * FROM m.tblMath_Method;")
-        Dim strNames() As String = {"Sheet1", "B経路別ダクト表", "B空調機ダクト一覧表", "B空調機ダクト一覧表2020"}
-        Using z As New ZipArchive(File.Create(Path.Combine(strRoot, "Msta", "KankiMituE.xlsx")), ZipArchiveMode.Create)
-            Dim strTypes As String = "<Types xmlns=""http://schemas.openxmlformats.org/package/2006/content-types""><Default Extension=""rels"" ContentType=""application/vnd.openxmlformats-package.relationships+xml""/><Default Extension=""xml"" ContentType=""application/xml""/><Override PartName=""/xl/workbook.xml"" ContentType=""application/vnd.openxmlformats-officedocument.spreadsheetml.sheet.main+xml""/>"
-            Dim strBook As String = "<workbook xmlns=""http://schemas.openxmlformats.org/spreadsheetml/2006/main"" xmlns:r=""http://schemas.openxmlformats.org/officeDocument/2006/relationships""><sheets>"
-            Dim strRels As String = "<Relationships xmlns=""http://schemas.openxmlformats.org/package/2006/relationships"">"
-            For i As Integer = 1 To strNames.Length
-                strTypes &= "<Override PartName=""/xl/worksheets/sheet" & i & ".xml"" ContentType=""application/vnd.openxmlformats-officedocument.spreadsheetml.worksheet+xml""/>"
-                strBook &= "<sheet name=""" & strNames(i - 1) & """ sheetId=""" & i & """ r:id=""rId" & i & """/>"
-                strRels &= "<Relationship Id=""rId" & i & """ Type=""http://schemas.openxmlformats.org/officeDocument/2006/relationships/worksheet"" Target=""worksheets/sheet" & i & ".xml""/>"
-                ZipText(z, "xl/worksheets/sheet" & i & ".xml", "<worksheet xmlns=""http://schemas.openxmlformats.org/spreadsheetml/2006/main""><sheetData/></worksheet>")
-            Next
-            ZipText(z, "[Content_Types].xml", strTypes & "</Types>")
-            ZipText(z, "_rels/.rels", "<Relationships xmlns=""http://schemas.openxmlformats.org/package/2006/relationships""><Relationship Id=""rId1"" Type=""http://schemas.openxmlformats.org/officeDocument/2006/relationships/officeDocument"" Target=""xl/workbook.xml""/></Relationships>")
-            ZipText(z, "xl/workbook.xml", strBook & "</sheets></workbook>")
-            ZipText(z, "xl/_rels/workbook.xml.rels", strRels & "</Relationships>")
-        End Using
         Return strRoot
     End Function
-
-    Private Shared Sub ZipText(ByVal z As ZipArchive, ByVal strName As String, ByVal strText As String)
-        Using w As New StreamWriter(z.CreateEntry(strName).Open())
-            w.Write("<?xml version=""1.0"" encoding=""UTF-8""?>" & strText)
-        End Using
-    End Sub
 
     ''' <summary>Writes the hand-over file as 010's PrintDuctSub09/PrintDuctSub11 writes it.</summary>
     Friend Shared Sub WriteSubDat(ByVal strRoot As String, ByVal strFile As String, ByVal strKanriNo As String, ByVal strMode As String)
@@ -73,7 +51,7 @@ Public Class Part019Tests
     ''' <summary>
     ''' Project T1 on plan 80 with a duct fan PF100 (exhaust and supply curves) and N1 ducts (tblBuzaiD/tblPointD as the
     ''' drawing saves them): exhaust ports to 居間 (3 m) and 寝室 (4 m) and an outside EA duct (2 m); a supply port to 居間
-    ''' (5 m) and an OA duct (1 m). The master sells N1 100φ in 1 m and 2 m lengths.
+    ''' (5 m) and an OA duct (1 m). The shipped master sells N1 100φ in 1 m and 2 m lengths.
     ''' </summary>
     Private Shared Sub SeedRoutes(ByVal strRoot As String)
         Sqlite(Path.Combine(strRoot, "Work", "T1", "EFanPlan.mdb"),
@@ -88,8 +66,7 @@ Public Class Part019Tests
                "(8,2,'END','',9,1,0.1),(9,1,'G','',8,2,0.1),(10,1,'START','',1,5,0.1),(10,2,'END','',11,1,0.1),(11,1,'H','',10,2,0.1);")
         Sqlite(Path.Combine(strRoot, "Msta", "MstHinE.mdb"),
                "INSERT INTO MstHin0New (Hinban,MainPN,MainPN_D,KikiFlg_N,Hinmei) VALUES ('PF100','PF100','PF100',5,'パイプファン');" &
-               "INSERT INTO tbl_fan_pq (PN,SAEA,Hz,notch,grille,QPa,data) VALUES ('PF100','EA',0,1,0,'0,150',1),('PF100','EA',0,1,0,'200,0',2),('PF100','SA',0,1,0,'0,120',1),('PF100','SA',0,1,0,'180,0',2);" &
-               "INSERT INTO tblDuctHin (Code,Syu,Hinban,Dlen,ID,Hinmei2) VALUES (100,'N1','NB-100-1',1,1,'不燃1m'),(100,'N1','NB-100-2',2,2,'不燃2m');")
+               "INSERT INTO tbl_fan_pq (PN,SAEA,Hz,notch,grille,QPa,data) VALUES ('PF100','EA',0,1,0,'0,150',1),('PF100','EA',0,1,0,'200,0',2),('PF100','SA',0,1,0,'0,120',1),('PF100','SA',0,1,0,'180,0',2);")
     End Sub
 
     ''' <summary>
@@ -120,7 +97,7 @@ Public Class Part019Tests
         Next
         Dim strLast As String = CStr(book.WorkSheets.Count) & CStr(book.WorkSheets(book.WorkSheets.Count).Name)
         book.Close()
-        Assert.Equal("2経路別ダクト組合せ表", strLast)
+        Assert.Equal("1経路別ダクト組合せ表", strLast)
         Assert.Equal({"品番：PF100　設置場所：1F　　系統：排気,,,", "1次ダクト（－）,2,NB-100-2,1", "2次ダクト（－）,3,NB-100-1,1", ",,NB-100-2,1", "2次ダクト（－）,4,NB-100-2,2", ",,,",
                       "品番：PF100　設置場所：1F　　系統：給気,,,", "1次ダクト（－）,1,NB-100-1,1", "2次ダクト（－）,5,NB-100-1,1", ",,NB-100-2,2"}, strRows.ToArray())
         Assert.Equal("-9", File.ReadAllText(Path.Combine(strRoot, "User", "SUB09.DAT")).Trim())

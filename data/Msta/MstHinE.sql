@@ -806,14 +806,17 @@ CREATE TABLE tblBathToiletQ (
   Hz INTEGER DEFAULT 0
 );
 
+-- The duct pieces sold per kind and size (019 reads them by Syu, the kind code such as 'N1', and Code, the size in mm;
+-- Dlen is a piece's length in m): 不燃 N1 100φ in 1 m and 2 m lengths.
 CREATE TABLE tblDuctHin (
   Code INTEGER DEFAULT 0,
-  Syu INTEGER DEFAULT 0,
+  Syu TEXT(255),
   Hinban TEXT(255),
   Dlen REAL DEFAULT 0,
   ID INTEGER DEFAULT 0,
   Hinmei2 TEXT(255)
 );
+INSERT INTO tblDuctHin (Code, Syu, Hinban, Dlen, ID, Hinmei2) VALUES (100, 'N1', 'NB-100-1', 1, 1, '不燃1m'), (100, 'N1', 'NB-100-2', 2, 2, '不燃2m');
 
 CREATE TABLE tblKankiHelp (
   KankiCode TEXT(255),
@@ -832,7 +835,8 @@ CREATE TABLE tblKikiFlg (
   TypeFlg REAL DEFAULT 0,
   flg_Estimate INTEGER DEFAULT 0
 );
-INSERT INTO tblKikiFlg (KikiFlg_N, ShapeNo) VALUES (1, 'T1');
+-- flg_Estimate is the estimate cover's line kind (016: 2 換気設備機器, the floor's line for ventilation units).
+INSERT INTO tblKikiFlg (KikiFlg_N, ShapeNo, flg_Estimate) VALUES (1, 'T1', 2);
 
 CREATE TABLE tblKizyun (
   Dsize REAL DEFAULT 0,
@@ -965,7 +969,7 @@ INSERT INTO tbl_NotchJoji (PN, Joji_1, Joji_2, Joji_3) VALUES ('VF-100A', '強',
 -- 006: units whose 品番情報 shows the duct buttons: a Q-hi unit (KikiFlg_N 30001, kind 23: 部材選定), a natural-supply
 -- ceiling inlet (120201, kind 4: ダクト種類変更), a duct fan of shape S3 (10301: ダクト延長設定) and a central fan (80001, kind 8: ダクト計算 on its P-Q curve);
 -- the Q-hi fittings (elbow FY-ETH04, extension pipe FY-PW041) that 保存 puts in tblBuzai.
-INSERT INTO tblKikiFlg (KikiFlg_N, ShapeNo, DuctCode, TypeFlg) VALUES (30001, 'Q1', '', 23), (120201, 'T4', '', 4), (10301, 'S3', '', 1), (80001, 'K1', '', 8);
+INSERT INTO tblKikiFlg (KikiFlg_N, ShapeNo, DuctCode, TypeFlg, flg_Estimate) VALUES (30001, 'Q1', '', 23, 2), (120201, 'T4', '', 4, 2), (10301, 'S3', '', 1, 2), (80001, 'K1', '', 8, 2);
 INSERT INTO MstHin0New (Hinban, Hinban_P, MainPN, Hinmei, Hinmei_L, Tanka1, TDate1, Tanka2, TDate2, Tanka3, TDate3, KikiFlg_N, ReleaseDate) VALUES
   ('FY-QH01', 'FY-QH01', 'FY-QH01', 'Ｑ－ｈｉ本体', 'Ｑ－ｈｉ本体 100φ', 60000, '2024/04/01', 0, NULL, 0, NULL, 30001, '2024/04/01'),
   ('FY-GK01', 'FY-GK01', 'FY-GK01', '自然給気口(天井)', '自然給気口(天井) 100φ', 3000, '2024/04/01', 0, NULL, 0, NULL, 120201, '2024/04/01'),
