@@ -80,6 +80,23 @@ Public Class Part021Tests
         End Using
         Assert.Equal("Blue", Sqlite(Path.Combine(strRoot, "User", "RunCostDB.mdb"), "SELECT ColorName FROM tblColorName WHERE Kigou='B'"))
     End Sub
+    ''' <summary>
+    ''' 021-13 on the shipped colour names (tblColorName as 002 copies it from the master): the dialog opens with Y管 and
+    ''' チャンバー on Yellow and 立上り／立下り on Purple, the options those names stand for.
+    ''' </summary>
+    <Fact>
+    Public Sub UserSettings_SymbolColour_OpensOnTheShippedNames()
+        Dim strRoot As String = MakeRunFolder()
+        Sqlite(Path.Combine(strRoot, "User", "RunCostDB.mdb"), "ATTACH '" & Path.Combine(strRoot, "Msta", "RunCostDB.mdb") & "' AS m; CREATE TABLE tblColorName AS SELECT * FROM m.tblColorName")
+        Dim strChecked As String = ""
+        RunDialog(strRoot, False, 5, Sub(f)
+                                         Dim dlg As VallaFen.frmColorName = DirectCast(f, VallaFen.frmColorName)
+                                         strChecked = dlg.optColorCodeB_0.Checked & "," & dlg.optColorCodeC_0.Checked & "," & dlg.optColorCodeP_0.Checked
+                                         dlg.Cancel_Button.PerformClick()
+                                     End Sub)
+        Assert.Equal("True,True,True", strChecked)
+    End Sub
+
     ''' <summary>Answers each message box (Yes where it asks, else OK) and keeps "caption|text" of each.</summary>
     Private Shared Function AnswerAll(ByVal lstSeen As List(Of String)) As Timer
         Dim tmr As New Timer With {.Interval = 100}

@@ -7,14 +7,15 @@ CREATE TABLE tblCost (
 );
 INSERT INTO tblCost (RunCost, ConsTax, TaxDispFlg) VALUES (31, 10, 0);
 
--- Duct colour names by symbol (021 frmColorName edits B, C and P).
+-- Duct colour names by symbol (021 frmColorName edits B, C and P): names of the options it offers,
+-- the ones 007 and 021 take when the table is empty.
 CREATE TABLE tblColorName (
   Kigou TEXT(10),
   ColorName TEXT(50)
 );
-INSERT INTO tblColorName (Kigou, ColorName) VALUES ('B', 'ブラック');
-INSERT INTO tblColorName (Kigou, ColorName) VALUES ('C', 'シルバー');
-INSERT INTO tblColorName (Kigou, ColorName) VALUES ('P', 'ホワイト');
+INSERT INTO tblColorName (Kigou, ColorName) VALUES ('B', 'Yellow');
+INSERT INTO tblColorName (Kigou, ColorName) VALUES ('C', 'Yellow');
+INSERT INTO tblColorName (Kigou, ColorName) VALUES ('P', 'Purple');
 
 -- Duct length added per floor (mm).
 CREATE TABLE tblDuctFloorLen (
