@@ -415,6 +415,36 @@ Public Class Part006Tests
     End Sub
 
     ''' <summary>
+    ''' 006-28, local rows: a part chosen for the local room 台所 is saved as its tblHinban row with KikiType 1 (the column
+    ''' the save's own delete and the local reader look at), so on reopening the constant grid lists the two living rooms only.
+    ''' </summary>
+    <Fact>
+    Public Sub Save_LocalRowStaysLocal()
+        Dim strRoot As String = MakeRunFolder()
+        Dim strDb As String = MakeProject(strRoot)
+        Sqlite(strDb, "INSERT INTO tblRoom (ZumenID, SeqNumber, FloorID, FloorNew, Floor, RoomName, RoomHeight, RoomType, RoomTypeID, RoomArea, RoomCapacity, RoomID, Ventilation, KikiType_1, ApplyKbn) VALUES (1, 3, 1, '1F', '1F', '台所', 2.4, '台所', 3, 8, 19.2, 3, 0.5, 1, 51);")
+        Dim strParts As String = ""
+        OnUi(Sub()
+                 Dim f As Ph04.frmMain = ShowPage(strRoot)
+                 Try
+                     Dim r As Integer = Enumerable.Range(1, f.flexOther.Rows.Count - 1).First(Function(i) CStr(f.flexOther(i, 1)) = "台所")
+                     f.flexOther(r, 6) = "VF-150B" : f.flexOther(r, 5) = "天井換気扇 150φ" : f.flexOther(r, 7) = 1
+                     Answer(Press("OK", "はい", "Yes"), Sub() f.cmdSave.PerformClick())
+                 Finally
+                     ClosePage(f)
+                 End Try
+                 f = ShowPage(strRoot)
+                 Try
+                     strParts = Parts(f)
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Equal("VF-150B:1", Sqlite(strDb, "select Hinban||':'||KikiType from tblHinban where RoomID=3"))
+        Assert.Equal("Living:VF-100A|Bed:VF-100A", strParts)
+    End Sub
+
+    ''' <summary>
     ''' 006-27: 機器設定一覧表 → Excel (はい) copies the shipped KankiMituE.xls to Work\T006\Doc\T006機器設定一覧.XLS and fills
     ''' sheet 常時換気機器設定一覧 (the "B" template sheets removed): project, both rooms and their part VF-100A. The designer
     ''' hides the button (Visible False, as the first commit has it), so its Click handler is called.
@@ -423,7 +453,6 @@ Public Class Part006Tests
     Public Sub Print_WritesTheEquipmentListWorkbook()
         Dim strRoot As String = MakeRunFolder()
         MakeProject(strRoot)
-        File.Copy(Path.Combine(RepoRoot, "data", "Msta", "KankiMituE.xls"), Path.Combine(strRoot, "Msta", "KankiMituE.xls"))
         Dim strSeen As String = ""
         OnUi(Sub()
                  Dim f As Ph04.frmMain = ShowPage(strRoot)
@@ -453,7 +482,7 @@ Public Class Part006Tests
         Finally
             book.Close()
         End Try
-        Assert.Equal("[Sheet1][常時換気機器設定一覧]管理No：T006;1F,Living,,VF-100A,1,1F,Bed,,VF-100A,1,", strCells)
+        Assert.Equal("[常時換気機器設定一覧]管理No：T006;1F,Living,,VF-100A,1,1F,Bed,,VF-100A,1,", strCells)
     End Sub
 
     ''' <summary>
