@@ -270,15 +270,6 @@ Public Class Part002Tests
             End Try
         End Using
     End Sub
-    ''' <summary>A licence text long enough to scroll (同意します waits for the end of it), as Doc\EULA.VDE3.</summary>
-    Private Shared Sub WriteLongEula(ByVal strRoot As String)
-        Using z As New IO.Compression.ZipArchive(File.Create(Path.Combine(strRoot, "Doc", "EULA.VDE3")), IO.Compression.ZipArchiveMode.Create)
-            Using w As New StreamWriter(z.CreateEntry("EULA.rtf").Open())
-                w.Write("{\rtf1\ansi\deff0{\fonttbl{\f0 Sans;}}\f0\fs28 " & String.Join("", Enumerable.Range(1, 120).Select(Function(i) "Article " & i & "\par ")) & "}")
-            End Using
-        End Using
-    End Sub
-
     ''' <summary>Clicks the point (x, y) of the window; negative values count from its right or bottom edge.</summary>
     Private Shared Sub ClickAt(ByVal strId As String, ByVal x As Integer, ByVal y As Integer)
         Dim strSize() As String = Xdotool("getwindowgeometry --shell " & strId).Split(ChrW(10))
@@ -335,14 +326,22 @@ Public Class Part002Tests
     End Function
 
     ''' <summary>
-    ''' 002-5: entering the menu the first time shows the licence with 同意します disabled; scrolled to the end it
-    ''' enables, and accepting stores the licence file's date (gIni.strEULA) and goes on to the menu page.
+    ''' 002-5: entering the menu the first time shows the shipped licence with 同意します disabled; scrolled to the end it
+    ''' enables, and accepting stores the licence file's date (gIni.strEULA) and goes on to the menu page. The program
+    ''' runs with start.sh's font settings (the UI font the fixed-size licence box is laid out for).
     ''' </summary>
     <Fact>
     Public Sub Eula_AcceptAfterScrolling_StoresTheDate()
         Dim strRoot As String = MakeRunFolderWithExes()
-        WriteLongEula(strRoot)
-        Using p As Process = StartAndNext(strRoot)
+        Dim strFonts As String = Environment.GetEnvironmentVariable("FONTCONFIG_FILE")
+        Environment.SetEnvironmentVariable("FONTCONFIG_FILE", Path.Combine(RepoRoot, "data", "fonts.conf"))
+        Dim pStarted As Process
+        Try
+            pStarted = StartAndNext(strRoot)
+        Finally
+            Environment.SetEnvironmentVariable("FONTCONFIG_FILE", strFonts)
+        End Try
+        Using p As Process = pStarted
             Try
                 Dim strId As String = WaitWin(p, Function(t) t = "V-upⅢ いい換気プラン")
                 Assert.True(strId <> "", "the licence did not open")
