@@ -116,10 +116,16 @@ Public Class Part021Tests
     ''' In-process: opens the dialog the way its menu button does (frmUserSet's button index, or frmMain's menu index
     ''' when blnMain), waits until its Activated has loaded it, runs the user's steps on it, and returns the messages seen.
     ''' </summary>
-    Private Shared Function RunDialog(ByVal strRoot As String, ByVal blnMain As Boolean, ByVal intButton As Integer, ByVal steps As Action(Of Form)) As List(Of String)
+    Private Shared Function RunDialog(ByVal strRoot As String, ByVal blnMain As Boolean, ByVal intButton As Integer, ByVal steps As Action(Of Form), Optional ByVal blnShippedIni As Boolean = False) As List(Of String)
         Dim lstSeen As New List(Of String)
         OnUi(Sub()
                  PointIni(VallaFen.basFanPlanning.gIni, strRoot)
+                 If blnShippedIni Then
+                     ' The folders as the run folder's EFanPlan_10.ini (data/EFanPlan_10.ini) gives them.
+                     For Each strLine As String In File.ReadAllLines(Path.Combine(RepoRoot, "data", "EFanPlan_10.ini"))
+                         If strLine.StartsWith("str") Then VallaFen.basFanPlanning.gIni.GetType().GetField(strLine.Split("="c)(0)).SetValue(VallaFen.basFanPlanning.gIni, strLine.Split("="c)(1).Replace("@RUN@", strRoot))
+                     Next
+                 End If
                  Dim host As Form = If(blnMain, CType(New VallaFen.frmMain(), Form), New VallaFen.frmUserSet())
                  host.Show()
                  PumpUntil(Function() host.Visible, 5)
@@ -376,6 +382,19 @@ Public Class Part021Tests
         Assert.Equal(Path.Combine(strRoot, "PQ2", "JpgPQ"), CStr(VallaFen.basFanPlanning.gIni.strPicPQFolder).Replace("\", "/"))
         Assert.True(Directory.Exists(Path.Combine(strRoot, "PQ2", "JpgPQ")), "no JpgPQ folder made")
     End Sub
+    ''' <summary>
+    ''' 021-6 on the shipped settings: 環境設定 and OK (confirmed) keep the PQ folder <run>\JpgPQ as it is, without offering
+    ''' to make a JpgPQ folder inside it (the dialog takes the last "\" part of the folder as its name).
+    ''' </summary>
+    <Fact>
+    Public Sub Environment_ShippedSettings_KeepThePQFolder()
+        Dim strRoot As String = MakeRunFolder()
+        Dim lstSeen As List(Of String) = RunDialog(strRoot, True, 3, Sub(f) DirectCast(f, VallaFen.frmOption).cmdOK.PerformClick(), True)
+        Assert.Equal(1, lstSeen.Count)
+        Assert.Equal(strRoot & "\JpgPQ", CStr(VallaFen.basFanPlanning.gIni.strPicPQFolder))
+        Assert.False(Directory.Exists(Path.Combine(strRoot, "JpgPQ", "JpgPQ")), "a JpgPQ folder was made in JpgPQ")
+    End Sub
+
     ''' <summary>The ids of the shown windows on the display.</summary>
     Private Shared Function WindowIds() As List(Of Long)
         Return Xdotool("search --onlyvisible --name .").Split(ChrW(10)).Where(Function(l) l.Trim() <> "").Select(Function(l) CLng(l.Trim())).ToList()
