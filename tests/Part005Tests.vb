@@ -768,11 +768,6 @@ Public Class Part005Tests
     Public Sub Print_WritesTheRoomListWorkbook()
         Dim strRoot As String = MakeRunFolder()
         MakeProject(strRoot, mcstrRooms)
-        Dim app As New ExcelStandIn.XlApplication()
-        Dim book As ExcelStandIn.XlWorkbook = app.Workbooks.Add()
-        book.WorkSheets(1).Name = "B部屋設定"
-        book.SaveAs(Path.Combine(strRoot, "Msta", "KankiMituE.xlsx"))
-        book.Close()
         Dim strSeen As String = ""
         OnUi(Sub()
                  Dim f As Ph03.frmMain = ShowPage(strRoot)

@@ -6,7 +6,7 @@ Public Class Part022Tests
 
     Private Const mcstrKanriNo As String = "K0022"
 
-    ''' <summary>A run folder with the project, the [Link] hand-over and the template AttentionList.XLS (sheet B留意項目).</summary>
+    ''' <summary>A run folder with the project and the [Link] hand-over (the shipped template AttentionList.XLS, sheet B留意項目).</summary>
     Private Shared Function MakeRun(ByVal blnProject As Boolean) As String
         Dim strRoot As String = MakeRunFolderWithExes()
         If blnProject Then
@@ -15,12 +15,6 @@ Public Class Part022Tests
             Directory.CreateDirectory(Path.Combine(strRoot, "Work", mcstrKanriNo))
         End If
         File.WriteAllText(Path.Combine(strRoot, "EFanLink_10.ini"), "[Link]" & vbCrLf & "KanriNo=" & mcstrKanriNo & vbCrLf)
-        Dim app As New ExcelStandIn.XlApplication()
-        Dim book As ExcelStandIn.XlWorkbook = app.Workbooks.Add()
-        book.WorkSheets(1).Name = "B留意項目"
-        book.WorkSheets(1).Cells(1, 1).Value = "留意項目"
-        book.SaveAs(Path.Combine(strRoot, "Msta", "AttentionList.XLS"))
-        book.Close()
         Return strRoot
     End Function
 
