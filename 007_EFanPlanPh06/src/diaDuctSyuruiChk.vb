@@ -1,23 +1,43 @@
 Option Strict Off
 Option Explicit On
 ''' <summary>
-''' ダクト種類確認（呼び出し側が使うメンバーだけの最も簡単なフォーム）
+''' The bathroom check of 判定 (chkConectAll, mintBRChk = 1): a duct on the way from a unit's bathroom
+''' terminal is of an N kind (不燃ﾁｭｰﾌﾞ..., flexBuzai column 15). Built as 008's diaSymbolChk:
+''' OK gives mintSymbolChk_OK 1 (the duct is selected and shown) or, with 無視して次へ ticked, 2 (the check
+''' goes on); closing the window is Cancel (the check ends).
 ''' </summary>
-Friend Class diaDuctSyuruiChk
-    Inherits System.Windows.Forms.Form
+Public Class diaDuctSyuruiChk
 
     Public mintBRChk As Short
     Public mintSymbolChk_OK As Short
-    Public WithEvents OK_Button As New Button
-    Public WithEvents Cancel_Button As New Button
 
-    Public Sub New()
-        MyBase.New()
-        Me.Text = "ダクト種類確認"
-        OK_Button.Text = "OK" : OK_Button.DialogResult = System.Windows.Forms.DialogResult.OK : OK_Button.SetBounds(100, 200, 75, 23)
-        Cancel_Button.Text = "ｷｬﾝｾﾙ" : Cancel_Button.DialogResult = System.Windows.Forms.DialogResult.Cancel : Cancel_Button.SetBounds(190, 200, 75, 23)
-        Me.AcceptButton = OK_Button : Me.CancelButton = Cancel_Button
-        Me.Controls.AddRange(New Control() {OK_Button, Cancel_Button})
+    Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
+        If chkOK.Checked = True Then
+            mintSymbolChk_OK = 2
+        Else
+            mintSymbolChk_OK = 1
+        End If
+        Me.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.Close()
+    End Sub
+
+    Private Sub diaDuctSyuruiChk_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+        If Me.Tag = "Initialize" Then
+            If mintBRChk = 1 Then
+                lblStatic.Text = "浴室端末からの経路に 不燃ﾁｭｰﾌﾞ等（N系）の" & vbCrLf & "ダクト種類が設定されています。" & vbCrLf & "ダクト種類を確認して下さい。"
+            End If
+            Me.Tag = ""
+        End If
+    End Sub
+
+    Private Sub diaDuctSyuruiChk_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        Dim bm As Bitmap = New Bitmap(32, 32)
+        Dim gr As Graphics = Graphics.FromImage(bm)
+        '（i）をデフォルトアイコンで出力する
+        gr.DrawIcon(SystemIcons.Information, 0, 0)
+        PictureBox1.Image = bm
+
+        Me.Tag = "Initialize"
     End Sub
 
 End Class

@@ -1,23 +1,20 @@
 Option Strict Off
 Option Explicit On
 ''' <summary>
-''' 色選択（呼び出し側が使うメンバーだけの最も簡単なフォーム）
+''' 色選択 of a propeller fan (frmHinSelect, a part whose MstHinS0New row has a CRType): the colours of its
+''' colour type (MstHinS7.CRMainPN, the suffix the part number takes), filled by SetColor with the part's own
+''' colour chosen. The caller reads cboColor.Text after OK.
 ''' </summary>
-Friend Class frmColor
-    Inherits System.Windows.Forms.Form
+Public Class frmColor
 
-    Public cboColor As New ComboBox
-    Public lblHinban As New Label
-    Public WithEvents OK_Button As New Button
-    Public WithEvents Cancel_Button As New Button
+    Private Sub frmColor_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' The caller hands the part number in lblHinban ("品番：" & part number).
+        Call SetColor(Trim(Replace(lblHinban.Text, "品番：", "")), cboColor)
+    End Sub
 
-    Public Sub New()
-        MyBase.New()
-        Me.Text = "色選択"
-        OK_Button.Text = "OK" : OK_Button.DialogResult = System.Windows.Forms.DialogResult.OK : OK_Button.SetBounds(100, 200, 75, 23)
-        Cancel_Button.Text = "ｷｬﾝｾﾙ" : Cancel_Button.DialogResult = System.Windows.Forms.DialogResult.Cancel : Cancel_Button.SetBounds(190, 200, 75, 23)
-        Me.AcceptButton = OK_Button : Me.CancelButton = Cancel_Button
-        Me.Controls.AddRange(New Control() {OK_Button, Cancel_Button})
+    Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
+        Me.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.Close()
     End Sub
 
 End Class

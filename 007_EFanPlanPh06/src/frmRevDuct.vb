@@ -1,21 +1,51 @@
 Option Strict Off
 Option Explicit On
 ''' <summary>
-''' ダクト変更（呼び出し側が使うメンバーだけの最も簡単なフォーム）
+''' ダクト 径別変更 of 天井設置機器の一括設定 (frmUnitSet.cmdDuctKei): one row per duct size of the shown unit's
+''' ducts, a duct kind chosen for a size (the plan's list, frmMain's cboSyurui names / lstSyurui codes) changes
+''' every duct row of that size as frmRevDuctAll does (column 2 name, 8 code, 5 marked; frmUnitSet.mintRevSw);
+''' a size left blank, and rows of a locked kind (A0/A1), stay.
 ''' </summary>
-Friend Class frmRevDuct
-    Inherits System.Windows.Forms.Form
+Public Class frmRevDuct
 
-    Public WithEvents OK_Button As New Button
-    Public WithEvents Cancel_Button As New Button
+    Private Sub frmRevDuct_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Dim i As Integer
+        Dim strList As String = ""
+        For i = 0 To frmMain.lstSyurui.Items.Count - 1
+            strList = strList & IIf(i = 0, "", "|") & frmMain.cboSyurui.Items(i)
+            lstSyurui.Items.Add(frmMain.lstSyurui.Items(i))
+        Next i
+        flexKei.Cols(1).ComboList = strList
+        With frmUnitSet.flexDuct
+            For i = .Rows.Fixed To .Rows.Count - 1
+                If .Item(i, 8) = "A0" Or .Item(i, 8) = "A1" Then Continue For
+                If flexKei.FindRow(CStr(.Item(i, 1)), flexKei.Rows.Fixed, 0, False, True, False) >= 0 Then Continue For
+                flexKei.Rows.Count = flexKei.Rows.Count + 1
+                flexKei.Item(flexKei.Rows.Count - 1, 0) = CStr(.Item(i, 1))
+                flexKei.Item(flexKei.Rows.Count - 1, 1) = ""   ' blank: the size stays as it is
+            Next i
+        End With
+    End Sub
 
-    Public Sub New()
-        MyBase.New()
-        Me.Text = "ダクト変更"
-        OK_Button.Text = "OK" : OK_Button.DialogResult = System.Windows.Forms.DialogResult.OK : OK_Button.SetBounds(100, 200, 75, 23)
-        Cancel_Button.Text = "ｷｬﾝｾﾙ" : Cancel_Button.DialogResult = System.Windows.Forms.DialogResult.Cancel : Cancel_Button.SetBounds(190, 200, 75, 23)
-        Me.AcceptButton = OK_Button : Me.CancelButton = Cancel_Button
-        Me.Controls.AddRange(New Control() {OK_Button, Cancel_Button})
+    Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
+        Dim i As Integer
+        Dim intKei As Integer
+        Dim intSyurui As Integer
+        With frmUnitSet.flexDuct
+            For i = .Rows.Fixed To .Rows.Count - 1
+                If .Item(i, 8) = "A0" Or .Item(i, 8) = "A1" Then Continue For
+                intKei = flexKei.FindRow(CStr(.Item(i, 1)), flexKei.Rows.Fixed, 0, False, True, False)
+                If intKei < 0 Then Continue For
+                intSyurui = frmMain.cboSyurui.Items.IndexOf(CStr(flexKei.Item(intKei, 1) & ""))
+                If intSyurui < 0 Or intSyurui >= lstSyurui.Items.Count Then Continue For
+                .Item(i, 2) = flexKei.Item(intKei, 1)
+                .Item(i, 8) = lstSyurui.Items(intSyurui)
+                .Item(i, 5) = 1
+                frmUnitSet.mintRevSw = 1
+            Next i
+        End With
+        Me.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.Close()
     End Sub
 
 End Class

@@ -1,21 +1,36 @@
 Option Strict Off
 Option Explicit On
 ''' <summary>
-''' ダクト一括変更（呼び出し側が使うメンバーだけの最も簡単なフォーム）
+''' ダクト 一括変更 of 天井設置機器の一括設定 (frmUnitSet.cmdDuctAll): one duct kind (the plan's list, frmMain's
+''' cboSyurui names / lstSyurui codes) for every duct row of the shown unit. A row is changed as its own cell
+''' edit changes it: kind name in column 2, its code in column 8, column 5 marked for 適用 (UpdateUnitData),
+''' and frmUnitSet.mintRevSw set; rows of a locked kind (A0/A1, as flexDuct_BeforeEdit refuses them) stay.
 ''' </summary>
-Friend Class frmRevDuctAll
-    Inherits System.Windows.Forms.Form
+Public Class frmRevDuctAll
 
-    Public WithEvents OK_Button As New Button
-    Public WithEvents Cancel_Button As New Button
+    Private Sub frmRevDuctAll_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Dim i As Short
+        For i = 0 To frmMain.lstSyurui.Items.Count - 1
+            cboSyurui.Items.Add(frmMain.cboSyurui.Items(i))
+            lstSyurui.Items.Add(frmMain.lstSyurui.Items(i))
+        Next i
+        If cboSyurui.Items.Count > 0 Then cboSyurui.SelectedIndex = 0
+    End Sub
 
-    Public Sub New()
-        MyBase.New()
-        Me.Text = "ダクト一括変更"
-        OK_Button.Text = "OK" : OK_Button.DialogResult = System.Windows.Forms.DialogResult.OK : OK_Button.SetBounds(100, 200, 75, 23)
-        Cancel_Button.Text = "ｷｬﾝｾﾙ" : Cancel_Button.DialogResult = System.Windows.Forms.DialogResult.Cancel : Cancel_Button.SetBounds(190, 200, 75, 23)
-        Me.AcceptButton = OK_Button : Me.CancelButton = Cancel_Button
-        Me.Controls.AddRange(New Control() {OK_Button, Cancel_Button})
+    Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
+        Dim i As Integer
+        If cboSyurui.SelectedIndex < 0 Then Exit Sub
+        With frmUnitSet.flexDuct
+            For i = .Rows.Fixed To .Rows.Count - 1
+                If .Item(i, 8) = "A0" Or .Item(i, 8) = "A1" Then Continue For
+                .Item(i, 2) = cboSyurui.Text
+                .Item(i, 8) = lstSyurui.Items(cboSyurui.SelectedIndex)
+                .Item(i, 5) = 1
+                frmUnitSet.mintRevSw = 1
+            Next i
+        End With
+        Me.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.Close()
     End Sub
 
 End Class

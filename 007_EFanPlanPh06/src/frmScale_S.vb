@@ -1,22 +1,24 @@
 Option Strict Off
 Option Explicit On
 ''' <summary>
-''' シンボルサイズ変更（呼び出し側が使うメンバーだけの最も簡単なフォーム）
+''' シンボルサイズ変更: the size (times the standard) of the symbols drawn from now on on the shown drawing.
+''' The caller (cmdScale_S_Click) takes minScale_S into gintScale_S of the drawing after OK; 1.5 is the one
+''' fractional size (the caller shows every other size full-width).
 ''' </summary>
-Friend Class frmScale_S
-    Inherits System.Windows.Forms.Form
+Public Class frmScale_S
 
-    Public minScale_S As Short
-    Public WithEvents OK_Button As New Button
-    Public WithEvents Cancel_Button As New Button
+    Public minScale_S As Single
 
-    Public Sub New()
-        MyBase.New()
-        Me.Text = "シンボルサイズ変更"
-        OK_Button.Text = "OK" : OK_Button.DialogResult = System.Windows.Forms.DialogResult.OK : OK_Button.SetBounds(100, 200, 75, 23)
-        Cancel_Button.Text = "ｷｬﾝｾﾙ" : Cancel_Button.DialogResult = System.Windows.Forms.DialogResult.Cancel : Cancel_Button.SetBounds(190, 200, 75, 23)
-        Me.AcceptButton = OK_Button : Me.CancelButton = Cancel_Button
-        Me.Controls.AddRange(New Control() {OK_Button, Cancel_Button})
+    Private Sub frmScale_S_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' The drawing's current size is shown chosen (ZumenID counts from 1, gintScale_S from 0).
+        cboScale.SelectedIndex = cboScale.Items.IndexOf(CStr(gintScale_S(L_W.ZumenID - 1)))
+        If cboScale.SelectedIndex < 0 Then cboScale.SelectedIndex = 0
+    End Sub
+
+    Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
+        minScale_S = CSngSafty(cboScale.Text)
+        Me.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.Close()
     End Sub
 
 End Class

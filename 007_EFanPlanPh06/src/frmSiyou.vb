@@ -1,22 +1,28 @@
 Option Strict Off
 Option Explicit On
 ''' <summary>
-''' 仕様（呼び出し側が使うメンバーだけの最も簡単なフォーム）
+''' 仕様 (eco mode's spec group): the groups the plan screen loaded into cboSiyou, their numbers in lstSiyou
+''' (tblHinGroupName_ACHRate), the one in use chosen. OK (or a double-click) hands the chosen group's number
+''' in mintGroupNo; the caller selects it in cboSiyou.
 ''' </summary>
-Friend Class frmSiyou
-    Inherits System.Windows.Forms.Form
+Public Class frmSiyou
 
     Public mintGroupNo As Short
-    Public WithEvents OK_Button As New Button
-    Public WithEvents Cancel_Button As New Button
 
-    Public Sub New()
-        MyBase.New()
-        Me.Text = "仕様"
-        OK_Button.Text = "OK" : OK_Button.DialogResult = System.Windows.Forms.DialogResult.OK : OK_Button.SetBounds(100, 200, 75, 23)
-        Cancel_Button.Text = "ｷｬﾝｾﾙ" : Cancel_Button.DialogResult = System.Windows.Forms.DialogResult.Cancel : Cancel_Button.SetBounds(190, 200, 75, 23)
-        Me.AcceptButton = OK_Button : Me.CancelButton = Cancel_Button
-        Me.Controls.AddRange(New Control() {OK_Button, Cancel_Button})
+    Private Sub frmSiyou_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Dim i As Short
+        lstGroup.Items.Clear()
+        For i = 0 To frmMain.cboSiyou.Items.Count - 1
+            lstGroup.Items.Add(frmMain.cboSiyou.Items(i))
+        Next i
+        If frmMain.cboSiyou.SelectedIndex < lstGroup.Items.Count Then lstGroup.SelectedIndex = frmMain.cboSiyou.SelectedIndex
+    End Sub
+
+    Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click, lstGroup.DoubleClick
+        If lstGroup.SelectedIndex < 0 Then Exit Sub
+        mintGroupNo = CIntSafty(frmMain.lstSiyou.Items(lstGroup.SelectedIndex))
+        Me.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.Close()
     End Sub
 
 End Class
