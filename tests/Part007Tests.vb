@@ -666,4 +666,152 @@ Public Class Part007Tests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' 007-22: シンボルサイズ変更 takes 2 (the size the symbols drawn from now on get): the button reads （現在：２ 倍）and 保存
+    ''' writes the drawing's size (tblZumen.Scale_S).
+    ''' </summary>
+    <Fact>
+    Public Sub SymbolSize_Chosen_IsShownAndSaved()
+        Dim strRoot As String = MakeProject()
+        Using p As Process = StartPlanning(strRoot)
+            Try
+                ClickButton("シンボルサイズ変更（現在：１ 倍）")
+                Assert.True(WaitWindow(p, "シンボルサイズ変更", 30), "the size dialog did not open")
+                Xdotool("sleep 1 key Down sleep 0.5 key Down sleep 0.5 key Return")   ' 1 → 1.5 → 2, OK
+                Assert.True(Shown("シンボルサイズ変更（現在：２ 倍）"), "the button does not show the chosen size")
+                ClickButton("保存")
+                Assert.True(PumpUntil(Function() Sqlite(ProjectDb(strRoot), "select Scale_S from tblZumen") = "2.0", 30), "the size was not saved: " & Sqlite(ProjectDb(strRoot), "select Scale_S from tblZumen"))
+            Finally
+                KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>Activates the information window (frmPropD fills itself when activated) until it shows VF-100J.</summary>
+    Private Shared Function UnitInformationShown(ByVal p As Process) As Boolean
+        Return PumpUntil(Function()
+                             For Each strId As String In Xdotool("search --onlyvisible --name frmPropD").Split(ChrW(10))
+                                 If strId.Trim() <> "" Then Xdotool("windowactivate " & strId.Trim())
+                             Next
+                             Return WaitWindow(p, "VF-100J の情報", 2)
+                         End Function, 60)
+    End Function
+
+    ''' <summary>
+    ''' 007-47: 詳細表示 lists the plan's units (部屋詳細); 情報表示 on the unit's row closes it and opens the unit's information
+    ''' window (frmPropD) on VF-100J.
+    ''' </summary>
+    <Fact>
+    Public Sub RoomDetails_Information_OpensTheUnit()
+        Dim strRoot As String = MakePlannedProject("PhaseNo=9")
+        Using p As Process = StartPlanning(strRoot)
+            Try
+                ClickButton("詳細表示")
+                Assert.True(WaitWindow(p, "部屋詳細", 30), "the room details did not open")
+                ClickButton("情報表示")
+                Assert.True(UnitInformationShown(p), "the unit's information window did not open")
+            Finally
+                KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 007-62 (frmColor): a part with colours (MstHinS0New.CRType 1: -W, -C) chosen again with 品番変更 asks 色選択; -C taken,
+    ''' the information window's OK and 保存 keep it with the unit (tblHinbanD.Opt).
+    ''' </summary>
+    <Fact>
+    Public Sub Colour_Chosen_IsSavedWithTheUnit()
+        Dim strRoot As String = MakePlannedProject("PhaseNo=9")
+        Sqlite(Path.Combine(strRoot, "Msta", "MstHinE.mdb"), "INSERT INTO MstHinS0New (MainPN, KikiFlg_N, Kokei, CRType, CRName) VALUES ('VF-100J', 10201, 100, 1, '-W');")
+        Using p As Process = StartPlanning(strRoot)
+            Try
+                Xdotool("mousemove 933 133 click --repeat 2 --delay 80 1")   ' the unit's row of the system list
+                Assert.True(UnitInformationShown(p), "the unit's information window did not open")
+                Threading.Thread.Sleep(2000)
+                ClickButton("品番変更")
+                Assert.True(WaitWindow(p, "品番決定", 60), "品番変更 did not open the part choice")
+                Xdotool("sleep 2 mousemove 916 570 click 1")   ' 品番決定 OK
+                Assert.True(WaitWindow(p, "色選択", 30), "no colour was asked")
+                Xdotool("sleep 1 key Down sleep 0.5 key Return")   ' -W → -C, OK
+                AnswerNotch(p)
+                ClickButton("OK")   ' the information window's OK
+                Assert.True(PumpUntil(Function() Not WaitWindow(p, "VF-100J の情報", 1), 30), "OK did not close the information window")
+                ClickButton("保存")
+                Assert.True(PumpUntil(Function() Sqlite(ProjectDb(strRoot), "select Opt from tblHinbanD") = "-C", 30), "the colour was not saved: " & Sqlite(ProjectDb(strRoot), "select Opt from tblHinbanD"))
+            Finally
+                KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>Clicks the shown button of the text that stands nth from the left (0 first; buttons of one text, e.g. 一括変更).</summary>
+    Private Shared Sub ClickNthFromLeft(ByVal strText As String, ByVal intNth As Integer)
+        Dim lst As New List(Of KeyValuePair(Of Integer, String))
+        For Each strId As String In Xdotool("search --onlyvisible --name .").Split(ChrW(10))
+            If strId.Trim() = "" OrElse Xdotool("getwindowname " & strId.Trim()).TrimEnd(ChrW(10), ChrW(13)) <> strText Then Continue For
+            lst.Add(New KeyValuePair(Of Integer, String)(CInt(Text.RegularExpressions.Regex.Match(Xdotool("getwindowgeometry " & strId.Trim()), "Position: (\d+),").Groups(1).Value), strId.Trim()))
+        Next
+        lst.Sort(Function(a, b) a.Key.CompareTo(b.Key))
+        Xdotool("mousemove --window " & lst(intNth).Value & " 8 8 click 1")
+    End Sub
+
+    ''' <summary>Opens 一括設定・天井 and chooses the unit VF-100J in 機種選択.</summary>
+    Private Shared Sub OpenUnitSetOnTheUnit(ByVal p As Process)
+        ClickButton("一括設定・天井")
+        Assert.True(WaitWindow(p, "天井設置機器の一括設定", 60), "the ceiling-unit dialog did not open")
+        Xdotool("sleep 1 mousemove 200 135 click 1 sleep 1 key Down key Return sleep 4")   ' 機種選択: VF-100J
+    End Sub
+
+    ''' <summary>
+    ''' 007-66 (frmRevDuctAll, frmRevGril): in 天井設置機器の一括設定 the duct 一括変更 makes the unit's ducts フレキダクト and the
+    ''' indoor-terminal 一括変更 its 100φ grilles GR-100C; 適用 and 保存 write both (tblBuzaiD).
+    ''' </summary>
+    <Fact>
+    Public Sub UnitSet_BulkDuctKindAndGrille_WrittenBack()
+        Dim strRoot As String = MakePlannedProject("PhaseNo=9")
+        Sqlite(ProjectDb(strRoot), "UPDATE tblBuzaiD SET HontID=1 WHERE Kigou='R';")
+        Sqlite(Path.Combine(strRoot, "Msta", "MstHinE.mdb"), "INSERT INTO tbl_grille_V (Hinban_GR, duct, Shape, youto_Tenjo, MainPN_GR) VALUES ('GR-100C', 100, 1, 1, 'GR-100C');")
+        Using p As Process = StartPlanning(strRoot)
+            Try
+                OpenUnitSetOnTheUnit(p)
+                ClickNthFromLeft("一括変更", 2)   ' ●ダクト
+                Assert.True(WaitWindow(p, "ダクト一括変更", 30), "the duct bulk change did not open")
+                Xdotool("sleep 1 key Down sleep 0.5 key Return sleep 2")   ' 塩ビ管 → フレキダクト, OK
+                ClickNthFromLeft("一括変更", 0)   ' ●室内端末
+                Assert.True(WaitWindow(p, "室内端末一括変更", 30), "the grille bulk change did not open")
+                Xdotool("sleep 1 key Return sleep 2")   ' GR-100C (the first), OK
+                ClickButton("適用")
+                Assert.True(PumpUntil(Function() Not WaitWindow(p, "天井設置機器の一括設定", 1), 30), "適用 did not close the dialog")
+                ClickButton("保存")
+                Assert.True(PumpUntil(Function() Sqlite(ProjectDb(strRoot), "select group_concat(Kigou||':'||Hinban||':'||Dsyu,' ') from tblBuzaiD where Kigou<>'D'") = "R:W0:W0 A:GR-100C:", 30),
+                            "not written back: " & Sqlite(ProjectDb(strRoot), "select group_concat(Kigou||':'||Hinban||':'||Dsyu,' ') from tblBuzaiD where Kigou<>'D'"))
+            Finally
+                KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>007-66 (frmRevDuct): 径別変更 lists the unit's duct size 100; フレキダクト chosen for it, 適用 and 保存 write it (tblBuzaiD).</summary>
+    <Fact>
+    Public Sub UnitSet_DuctKindBySize_WrittenBack()
+        Dim strRoot As String = MakePlannedProject("PhaseNo=9")
+        Sqlite(ProjectDb(strRoot), "UPDATE tblBuzaiD SET HontID=1 WHERE Kigou='R';")
+        Using p As Process = StartPlanning(strRoot)
+            Try
+                OpenUnitSetOnTheUnit(p)
+                ClickButton("径別変更")
+                Assert.True(WaitWindow(p, "ダクト径別変更", 30), "径別変更 did not open")
+                Xdotool("sleep 1 mousemove 559 350 click 1 sleep 1 mousemove 510 383 click 1 sleep 1 mousemove 565 535 click 1 sleep 2")   ' ダクト種類 of 100: フレキダクト, OK
+                ClickButton("適用")
+                Assert.True(PumpUntil(Function() Not WaitWindow(p, "天井設置機器の一括設定", 1), 30), "適用 did not close the dialog")
+                ClickButton("保存")
+                Assert.True(PumpUntil(Function() Sqlite(ProjectDb(strRoot), "select Hinban||':'||Dsyu from tblBuzaiD where Kigou='R'") = "W0:W0", 30),
+                            "not written back: " & Sqlite(ProjectDb(strRoot), "select Hinban||':'||Dsyu from tblBuzaiD where Kigou='R'"))
+            Finally
+                KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
 End Class
