@@ -27,6 +27,10 @@ fi
 # MONO_WINFORMS_XIM_STYLE: typed keys go straight to the controls (the X input method crashes Mono under Xvfb).
 export MONO_IOMAP=all MONO_WINFORMS_XIM_STYLE=disabled
 export FONTCONFIG_FILE="$top/data/fonts.conf"
+# The product assumes a Japanese culture (month names, date order): Mono takes it from LANG. Where the ja_JP
+# locale is not installed, the C.UTF-8 categories keep the character set UTF-8.
+unset LC_ALL; export LANG=ja_JP.UTF-8
+locale -a 2>/dev/null | grep -qix 'ja_JP.utf-\?8' || for c in CTYPE NUMERIC TIME COLLATE MONETARY MESSAGES PAPER NAME ADDRESS TELEPHONE MEASUREMENT IDENTIFICATION; do export LC_$c=C.UTF-8; done
 if [ -z "${DISPLAY:-}" ]; then
   Xvfb :7 -screen 0 1280x1024x24 >/dev/null 2>&1 & export DISPLAY=:7; sleep 1
   # A window manager: the programs start their work in Form.Activated, which Mono raises only when
