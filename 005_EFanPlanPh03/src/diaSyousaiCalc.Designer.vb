@@ -183,7 +183,7 @@ Partial Class diaSyousaiCalc
         '
         'lblMath_2
         '
-        Me.lblMath_2.AutoSize = True
+        Me.lblMath_2.AutoSize = False
         Me.lblMath_2.BackColor = System.Drawing.Color.Transparent
         Me.lblMath_2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.lblMath_2.Location = New System.Drawing.Point(183, 36)
@@ -203,7 +203,7 @@ Partial Class diaSyousaiCalc
         '
         'lblMath_3
         '
-        Me.lblMath_3.AutoSize = True
+        Me.lblMath_3.AutoSize = False
         Me.lblMath_3.BackColor = System.Drawing.Color.Transparent
         Me.lblMath_3.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.lblMath_3.Location = New System.Drawing.Point(259, 36)
@@ -223,7 +223,7 @@ Partial Class diaSyousaiCalc
         '
         'lblMath_01
         '
-        Me.lblMath_01.AutoSize = True
+        Me.lblMath_01.AutoSize = False
         Me.lblMath_01.BackColor = System.Drawing.Color.Transparent
         Me.lblMath_01.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.lblMath_01.Location = New System.Drawing.Point(474, 35)
@@ -234,7 +234,7 @@ Partial Class diaSyousaiCalc
         '
         'lblMath_1
         '
-        Me.lblMath_1.AutoSize = True
+        Me.lblMath_1.AutoSize = False
         Me.lblMath_1.BackColor = System.Drawing.Color.Transparent
         Me.lblMath_1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.lblMath_1.Location = New System.Drawing.Point(530, 35)
@@ -245,7 +245,7 @@ Partial Class diaSyousaiCalc
         '
         'lblMath_02
         '
-        Me.lblMath_02.AutoSize = True
+        Me.lblMath_02.AutoSize = False
         Me.lblMath_02.BackColor = System.Drawing.Color.Transparent
         Me.lblMath_02.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.lblMath_02.Location = New System.Drawing.Point(438, 138)

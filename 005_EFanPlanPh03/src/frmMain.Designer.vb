@@ -1052,7 +1052,7 @@ Partial Class frmMain
         '
         'lblMath_0
         '
-        Me.lblMath_0.AutoSize = True
+        Me.lblMath_0.AutoSize = False
         Me.lblMath_0.BackColor = System.Drawing.Color.Transparent
         Me.lblMath_0.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.lblMath_0.Location = New System.Drawing.Point(578, 186)
@@ -1063,7 +1063,7 @@ Partial Class frmMain
         '
         'lblMath_1
         '
-        Me.lblMath_1.AutoSize = True
+        Me.lblMath_1.AutoSize = False
         Me.lblMath_1.BackColor = System.Drawing.Color.Transparent
         Me.lblMath_1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.lblMath_1.Location = New System.Drawing.Point(660, 186)

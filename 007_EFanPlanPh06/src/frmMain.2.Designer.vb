@@ -119,7 +119,6 @@ Partial Class frmMain
         Me.KigouRatioUpDown.Name = "KigouRatioUpDown"
         Me.KigouRatioUpDown.Size = New System.Drawing.Size(50, 19)
         Me.KigouRatioUpDown.TabIndex = 355
-        Me.KigouRatioUpDown.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.KigouRatioUpDown.Value = New Decimal(New Integer() {30, 0, 0, 0})
         '
         'lblKigouSize
@@ -533,7 +532,6 @@ Partial Class frmMain
         Me.DispBackgroundUpDown.Name = "DispBackgroundUpDown"
         Me.DispBackgroundUpDown.Size = New System.Drawing.Size(50, 19)
         Me.DispBackgroundUpDown.TabIndex = 353
-        Me.DispBackgroundUpDown.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'cmdUnitSetKabe
         '

@@ -453,6 +453,7 @@ Partial Class frmUnitSetKabe
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.ClientSize = New System.Drawing.Size(659, 457)
         Me.Controls.Add(Me.lblStatic_31)
         Me.Controls.Add(Me.cmdHontaiAll)

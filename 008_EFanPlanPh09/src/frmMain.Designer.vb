@@ -1079,7 +1079,6 @@ Partial Class frmMain
         Me.DispBackgroundUpDown.Name = "DispBackgroundUpDown"
         Me.DispBackgroundUpDown.Size = New System.Drawing.Size(50, 19)
         Me.DispBackgroundUpDown.TabIndex = 68
-        Me.DispBackgroundUpDown.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.DispBackgroundUpDown.Value = New Decimal(New Integer() {68, 0, 0, 0})
         '
         'lstNotch10
@@ -1173,7 +1172,6 @@ Partial Class frmMain
         Me.KigouRatioUpDown.Name = "KigouRatioUpDown"
         Me.KigouRatioUpDown.Size = New System.Drawing.Size(50, 19)
         Me.KigouRatioUpDown.TabIndex = 65
-        Me.KigouRatioUpDown.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.KigouRatioUpDown.Value = New Decimal(New Integer() {30, 0, 0, 0})
         '
         'Label2

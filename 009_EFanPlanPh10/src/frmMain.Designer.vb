@@ -1094,7 +1094,6 @@ Partial Class frmMain
 		Me.DispBackgroundUpDown.Name = "DispBackgroundUpDown"
 		Me.DispBackgroundUpDown.Size = New System.Drawing.Size(50, 19)
 		Me.DispBackgroundUpDown.TabIndex = 81
-		Me.DispBackgroundUpDown.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
 		'
 		'cboVentSize
 		'
@@ -1158,7 +1157,6 @@ Partial Class frmMain
 		Me.KigouRatioUpDown.Name = "KigouRatioUpDown"
 		Me.KigouRatioUpDown.Size = New System.Drawing.Size(50, 19)
 		Me.KigouRatioUpDown.TabIndex = 78
-		Me.KigouRatioUpDown.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
 		Me.KigouRatioUpDown.Value = New Decimal(New Integer() {30, 0, 0, 0})
 		'
 		'Label2
