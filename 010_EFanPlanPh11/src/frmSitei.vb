@@ -2,9 +2,8 @@ Option Strict Off
 Option Explicit On
 
 ''' <summary>
-''' 帳票印刷の確認ダイアログ (frmMituSitei 見積書印刷指定, frmKankiSitei 換気計算書印刷指定,
-''' frmChkZumen プラン図出力指定, diaKankiOK 換気計算判定の確認): the plainest forms the callers
-''' need — a message with 了解/キャンセル; the callers read DialogResult (and the fields below).
+''' 帳票印刷の確認ダイアログ (diaKankiOK 換気計算判定の確認): a message with 了解/キャンセル; the callers read
+''' DialogResult (and the fields below).
 ''' </summary>
 Public Class frmSitei
     Inherits System.Windows.Forms.Form
@@ -36,36 +35,6 @@ Public Class frmSitei
 
     Private Sub cmdCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
         Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
-    End Sub
-End Class
-
-Public Class frmMituSitei
-    Inherits frmSitei
-    Public Sub New()
-        Me.Text = "見積書印刷指定"
-        lblMsg.Text = "見積書を出力します。"
-    End Sub
-End Class
-
-Public Class frmKankiSitei
-    Inherits frmSitei
-    Public Sub New()
-        Me.Text = "換気計算書印刷指定"
-        lblMsg.Text = "換気計算書を出力します。"
-    End Sub
-End Class
-
-Public Class frmChkZumen
-    Inherits frmSitei
-    ''' <summary>1 申請用, 2 客先用, 3 一括</summary>
-    Public intZumenMode As Short
-    Private Sub frmChkZumen_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        Me.Text = "プラン図出力指定"
-        Select Case intZumenMode
-            Case 1 : lblMsg.Text = "申請用プラン図を出力します。"
-            Case 2 : lblMsg.Text = "客先用プラン図を出力します。"
-            Case Else : lblMsg.Text = "プラン図を出力します。"
-        End Select
     End Sub
 End Class
 
