@@ -100,15 +100,22 @@ Namespace WinApi
         Private Function OnGraphics(ByVal st As DcState, ByVal body As Action(Of Graphics)) As Integer
             If st.Hdc = IntPtr.Zero Then Return 0
             Dim g As Graphics = Graphics.FromHdc(st.Hdc)
+            ' A printer's Graphics comes back as itself (the same native object), still held by the caller's
+            ' GetHdc (libgdiplus answers "Object is busy"): let go while drawn on, held again after; not ours to free.
+            Dim blnSame As Boolean = mNative IsNot Nothing AndAlso CType(mNative.GetValue(g), IntPtr) = st.Hdc
+            Dim hdcHeld As IntPtr = IntPtr.Zero
             Try
+                If blnSame Then GdipReleaseDC(st.Hdc, st.Hdc)
                 g.SmoothingMode = SmoothingMode.None
                 body(g)
             Finally
-                ' A printer's Graphics comes back as itself (the same native object): not ours to free.
-                If mNative IsNot Nothing AndAlso CType(mNative.GetValue(g), IntPtr) = st.Hdc Then GC.SuppressFinalize(g) Else g.Dispose()
+                If blnSame Then GdipGetDC(st.Hdc, hdcHeld) : GC.SuppressFinalize(g) Else g.Dispose()
             End Try
             Return 1
         End Function
+
+        Private Declare Function GdipGetDC Lib "gdiplus" (ByVal graphics As IntPtr, ByRef hdc As IntPtr) As Integer
+        Private Declare Function GdipReleaseDC Lib "gdiplus" (ByVal graphics As IntPtr, ByVal hdc As IntPtr) As Integer
 
         Friend Function State(ByVal dc As DeviceContext) As DcState
             If dc.State Is Nothing Then dc.State = New DcState With {.Pen = Stock(7), .Brush = Stock(0), .Font = Stock(13)}
