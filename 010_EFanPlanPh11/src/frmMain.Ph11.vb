@@ -33,8 +33,56 @@ Partial Public Class frmMain
                 chkSyu(i).CheckState = IIf(Mid(strOutChk, i + 1, 1) = "1", CheckState.Checked, CheckState.Unchecked)
             End If
         Next i
+
+        ' The plan outputs take the project's drawings (図面1..ZumenCnt); frmChkZumen narrows them.
+        For i = 0 To 3
+            chkZumenA(i).Checked = (i < L_W.ZumenCnt)
+        Next i
+
+        ' 客先用プラン図を作成しない (tblPhase.mcintPhaseEdit2 9, as 008 and cmdPlanDel_Click leave it): its outputs stay off.
+        If gtblPhaseFlg(PhaseCode.mcintPhaseEdit2) = 9 Then
+            cmdPrint(3).Enabled = False
+            cmdPreview(3).Enabled = False
+            cmdJpeg(1).Enabled = False
+            chkSyu_3.Enabled = False
+            chkSyu_3.Checked = False
+            cmdPlanDel.Enabled = False
+        End If
+
+        ' 部屋設定一覧表 (PrintRoomList): the rooms and the area sheets of each 共用 area, as 005 keeps them.
+        Call ReadRoomList()
         ProcessPageInPrint = True
     End Function
+
+    '********************************************************************************
+    '部屋設定一覧表の部屋 (flexRoom) と区画の計算書 (flexAreaCalcArea) を tblRoom から作る
+    '	(007/018 と同じ手順)。005 の一覧表 (RoomList_Print) は 005 の部屋グリッドの列を読む:
+    '	ReadRoomData の列 (flexRoomTextMatrixIndex) の一つ右なので、計算の後に先頭へ 1 列足す。
+    '********************************************************************************
+    Sub ReadRoomList()
+        Dim j As Short
+
+        Call SetMathMethod()
+        flexRoom.Cols.Count = 31
+        Call ReadRoomData(flexRoom, 0)
+        flexAreaCalcArea(0) = flexAreaCalc
+        flexAreaCalcArea(1) = flexAreaCalc_1
+        flexAreaCalcArea(2) = flexAreaCalc_2
+        flexAreaCalcArea(3) = flexAreaCalc_3
+        flexAreaCalcArea(4) = flexAreaCalc_4
+        flexAreaCalcArea(5) = flexAreaCalc_5
+        flexAreaCalcArea(6) = flexAreaCalc_6
+        For j = 0 To 6
+            With flexAreaCalcArea(j)
+                .Rows.Count = 12
+                .Cols.Count = 11
+                .Rows.Fixed = 1
+                .Cols.Fixed = 1
+            End With
+        Next j
+        Call CalcFloor()
+        flexRoom.Cols.Insert(0)
+    End Sub
 
     '********************************************************************************
     '出力指定(chkSyu_0..9)を tblMituSitei.OutChkTbl へ保存
