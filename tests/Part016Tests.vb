@@ -86,6 +86,22 @@ Public Class Part016Tests
     End Sub
 
     ''' <summary>
+    ''' 016-2: with the tblMituSitei row that 010's 保存 leaves (OutChkTbl only, the other flags as the table gives
+    ''' them) the cover is written without the Hyosi Mid Print error and prints the project name.
+    ''' </summary>
+    <Fact>
+    Public Sub Mode2_SettingsRowFromTheOutputChoices_WritesTheCover()
+        Dim strRoot As String = MakeRun(String.Join(vbCrLf, {mcstrKanriNo, "2", "1", " ", " ", " "}) & vbCrLf)
+        Sqlite(Path.Combine(strRoot, "Work", mcstrKanriNo, "EFanPlan.mdb"), "INSERT INTO tblMituSitei (OutChkTbl) VALUES ('1000000000');")
+        RunToEnd(strRoot)
+        Dim app As New ExcelStandIn.XlApplication()
+        Dim book As ExcelStandIn.XlWorkbook = app.Workbooks.Open(Path.Combine(strRoot, "Work", mcstrKanriNo, "Doc", mcstrKanriNo & "見積書.XLSX"))
+        Dim strName As String = CStr(book.WorkSheets("表紙").Cells(14, 1).Value)
+        book.Close()
+        Assert.Equal("件　　　　名 ： 見積テスト邸", strName)
+    End Sub
+
+    ''' <summary>
     ''' 016-5: the cover totals come from ESTCalc.mdb tblHyousiCalc, rewritten per floor from the detail lines
     ''' (1F: fan 18,000 + grille 1,500; 2F: two fans 52,000 + duct 7,200; an old row goes), and the cover's
     ''' table sums them.
