@@ -488,7 +488,8 @@ Public Class Part002Tests
             Try
                 Assert.True(WaitWindow(p, "処理メニュー"), "the menu page did not open")
                 Threading.Thread.Sleep(1500)
-                ClickAt(FindWin(p, Function(t) t.EndsWith("処理メニュー")), 240, 505)     'ｼｽﾃﾑｱｯﾌﾟﾃﾞｰﾄ
+                Xdotool("windowactivate --sync " & FindWin(p, Function(t) t.EndsWith("処理メニュー")))
+                Xdotool("mousemove --window " & FindWin(p, Function(t) t = "ｼｽﾃﾑｱｯﾌﾟﾃﾞｰﾄ") & " 8 8 click 1")
                 Assert.True(p.WaitForExit(30000), "the main program did not end")
                 Dim dtEnd As Date = Now.AddSeconds(60)
                 Do Until UpdaterPids(strRoot).Count > 0 OrElse Now > dtEnd
