@@ -125,7 +125,7 @@ Module basConPointSet
 
     ''' <summary>
     ''' Connection point and sizes of a kitchen hood from tbl_grille_KITCHEN: blocks A, B, C (width,
-    ''' length), grease-filter loss and ζ; one exhaust port on top.
+    ''' length), grease-filter loss and ζ; one exhaust port, on face L (the only face DrawSymbolAirKitchen places points on).
     ''' </summary>
     Public Sub ConPointSetKitchen(ByVal intMode As Short, ByVal strHinban As String, ByRef intLength As Integer, ByRef intWidth As Integer, _
                                   ByRef intSizeD_A As Integer, ByRef intSizeW_A As Integer, ByRef intSizeD_B As Integer, ByRef intSizeW_B As Integer, _
@@ -150,7 +150,7 @@ Module basConPointSet
             intLength = Math.Max(intSizeD_A, Math.Max(intSizeD_B, intSizeD_C))
             intGFPa = CSngSafty(gdbRDMst("GF_Pa").ToString)
             sngZeta = CSngSafty(gdbRDMst("zetaRA").ToString)
-            AddConPoint(intCnt, ConPointWork, "U", "RA", 0, intFaceCnt_R, intFaceCnt_L, intFaceCnt_D, intFaceCnt_U)
+            AddConPoint(intCnt, ConPointWork, "L", "RA", 0, intFaceCnt_R, intFaceCnt_L, intFaceCnt_D, intFaceCnt_U)
         End If
         gdbRDMst.Close()
         gcmdMst.Parameters.Clear()
@@ -185,7 +185,7 @@ Module basConPointSet
 
     ''' <summary>
     ''' Kitchen hood drawn with the sizes typed in the dialog: the shape takes width W and depth D (the
-    ''' sum of the blocks) and keeps one exhaust port on top.
+    ''' sum of the blocks) and keeps its one exhaust port (face L).
     ''' </summary>
     Public Sub SetKitchenSizeforZukei(ByRef W As Integer, ByRef D As Integer, ByVal intSizeD_A As Integer, ByVal intSizeW_A As Integer, _
                                       ByVal intSizeD_B As Integer, ByVal intSizeW_B As Integer, ByVal intSizeD_C As Integer, ByVal intSizeW_C As Integer, _
@@ -196,7 +196,7 @@ Module basConPointSet
         W = intSizeW_A + intSizeW_B + intSizeW_C
         D = Math.Max(intSizeD_A, Math.Max(intSizeD_B + intLength_B, intSizeD_C + intLength_C))
         Call ClearConPoints(ConPointWork, intFaceCnt_R, intFaceCnt_L, intFaceCnt_D, intFaceCnt_U)
-        AddConPoint(intCnt, ConPointWork, "U", "RA", 0, intFaceCnt_R, intFaceCnt_L, intFaceCnt_D, intFaceCnt_U)
+        AddConPoint(intCnt, ConPointWork, "L", "RA", 0, intFaceCnt_R, intFaceCnt_L, intFaceCnt_D, intFaceCnt_U)
     End Sub
 
 End Module

@@ -220,6 +220,19 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
+    ''' The system list's room (部屋名) after the plan is read: tblHinbanD holds none, so each unit takes the room of its
+    ''' part row (tblBuzaiD RoomName), which the property dialogs write together with the list's column.
+    ''' </summary>
+    Private Sub SetSystemRoomName()
+        Dim i As Short
+        Dim intRow As Integer
+        For i = 1 To flexSystem.Rows.Count - 1
+            intRow = flexBuzai.FindRow(CStr(flexSystem.Item(i, HontaiIndex.BuzaiID)), 1, BuzaiIndex.BuzaiID, False, True, False)
+            If intRow > 0 Then flexSystem.Item(i, HontaiIndex.RoomName) = flexBuzai.Item(intRow, BuzaiIndex.RoomName)
+        Next i
+    End Sub
+
+    ''' <summary>
     ''' 物件全体の換気計算/判定表示: phase 11, the whole building calculated (ProcessPageInCalcDuct: tables A/B from the
     ''' system list, then addDuctKisyu's judgement, as leaving phase 10 does) and the judgement panel in place of the detail panel.
     ''' </summary>
@@ -257,6 +270,9 @@ Partial Public Class frmMain
         Dim lngDummy As Integer = 0
         Dim intFaceC As Short = 0
         Dim hDC As Integer
+        Dim lngLength As Integer
+        Dim intF As Integer
+        Dim sngZeta As Single
 
         If flexSymbol.Row < 1 Then Exit Sub
         If CStr(flexSymbol.Item(flexSymbol.Row, SymbolIdx.Code) & "") = "" Then Exit Sub
@@ -273,6 +289,8 @@ Partial Public Class frmMain
         For Each objZ As Zukei In mcolZukeis
             objZ.blnSelect = False
         Next
+        ' Placing a symbol: the part list records the choice in User\PrePN.mdb (frmHinSelect's symbol paste mode).
+        frmHinSelect.MintSymbolPasteMode = 1
         If frmHinSelect.ShowDialog(Me) <> System.Windows.Forms.DialogResult.OK Then
             frmHinSelect.Dispose()
             Exit Sub
@@ -298,7 +316,8 @@ Partial Public Class frmMain
         Try
             objZukei.intType = CShort([Enum].Parse(GetType(Zukei.ZukeiType), "zktSymbol" & strSymbolName))
         Catch ex As ArgumentException
-            objZukei.intType = Zukei.ZukeiType.zktSymbolMainUnit
+            ' The kitchen hood's palette name is the short one tblZukeiD uses (zktSymbolAirInKitch).
+            objZukei.intType = IIf(strSymbolName = "AirInKitch", zktSymbolAirInKitch, Zukei.ZukeiType.zktSymbolMainUnit)
         End Try
         objZukei.intZumenID = L_W.ZumenID
         objZukei.strKigou = frmHinSelect.MstrKigou
@@ -310,9 +329,55 @@ Partial Public Class frmMain
         objZukei.strStrings = L_W.ZumenID & "," & objZukei.strKigou & "," & objZukei.lngKikiType & "," & strName & ",," & intHontID & "," & intBuzaiID & "," & objZukei.strHinban & ",,0,0," & objZukei.lngKikiType & "," & GetKikiFlg_N(objZukei.strHinban)
         frmHinSelect.Dispose()
 
-        ' Sizes and connection points of the part (mm), then in drawing units by the plan's scale.
-        Call ConPointSet(2, objZukei.strHinban, objZukei.lngValue7, objZukei.lngValue5, objZukei.lngValue4, objZukei.lngValue3, objZukei.lngValue8, lngDummy, lngDummy, _
-                         objZukei.intFaceCnt_R, objZukei.intFaceCnt_L, objZukei.intFaceCnt_D, objZukei.intFaceCnt_U, intFaceC, objZukei.ConPointWork, objZukei)
+        ' Sizes and connection points of the part (mm) by its kind, then in drawing units by the plan's scale.
+        Select Case objZukei.intType
+            Case Zukei.ZukeiType.zktSymbolAirOutVHS, Zukei.ZukeiType.zktSymbolAirInVHS
+                ' A box: size, f and ζ from tbl_grille_VHS; its row in the box list as frmPropX adds one.
+                Call ConPointSetVHS(0, objZukei.strHinban, lngLength, objZukei.lngValue5, intF, sngZeta, _
+                                    objZukei.intFaceCnt_R, objZukei.intFaceCnt_L, objZukei.intFaceCnt_D, objZukei.intFaceCnt_U, objZukei.ConPointWork, objZukei)
+                objZukei.lngValue7 = lngLength
+                flexBuzaiVHS.Rows.Count = flexBuzaiVHS.Rows.Count + 1
+                intRow = flexBuzaiVHS.Rows.Count - 1
+                flexBuzaiVHS.Item(intRow, BuzaiVHSIndex.BuzaiID) = intBuzaiID
+                flexBuzaiVHS.Item(intRow, BuzaiVHSIndex.Width) = objZukei.lngValue5
+                flexBuzaiVHS.Item(intRow, BuzaiVHSIndex.Length) = lngLength
+                flexBuzaiVHS.Item(intRow, BuzaiVHSIndex.f) = intF
+                flexBuzaiVHS.Item(intRow, BuzaiVHSIndex.Syu) = IIf(objZukei.intType = Zukei.ZukeiType.zktSymbolAirOutVHS, "SA", "RA")
+                flexBuzaiVHS.Item(intRow, BuzaiVHSIndex.zeta) = sngZeta
+                flexBuzaiVHS.Item(intRow, BuzaiVHSIndex.Box_SizeFlg) = 0
+                flexBuzaiVHS.Item(intRow, BuzaiVHSIndex.Box_W) = objZukei.lngValue5 + 50
+                flexBuzaiVHS.Item(intRow, BuzaiVHSIndex.Box_L) = lngLength + 50
+            Case zktSymbolAirInKitch
+                ' A kitchen hood: blocks A/B/C, grease filter and ζ from tbl_grille_KITCHEN; its row as frmPropK adds one.
+                Dim intSize(5) As Integer
+                Call ConPointSetKitchen(0, objZukei.strHinban, lngLength, objZukei.lngValue5, intSize(0), intSize(1), intSize(2), intSize(3), intSize(4), intSize(5), intF, sngZeta, _
+                                        objZukei.intFaceCnt_R, objZukei.intFaceCnt_L, objZukei.intFaceCnt_D, objZukei.intFaceCnt_U, objZukei.ConPointWork, objZukei)
+                objZukei.lngValue7 = lngLength
+                flexBuzaiKitchen.Rows.Count = flexBuzaiKitchen.Rows.Count + 1
+                intRow = flexBuzaiKitchen.Rows.Count - 1
+                flexBuzaiKitchen.Item(intRow, 1) = intBuzaiID
+                flexBuzaiKitchen.Item(intRow, 2) = objZukei.lngValue5
+                flexBuzaiKitchen.Item(intRow, 3) = lngLength
+                flexBuzaiKitchen.Item(intRow, 4) = intSize(1)
+                flexBuzaiKitchen.Item(intRow, 5) = intSize(0)
+                flexBuzaiKitchen.Item(intRow, 6) = intSize(3)
+                flexBuzaiKitchen.Item(intRow, 7) = intSize(2)
+                flexBuzaiKitchen.Item(intRow, 9) = intSize(5)
+                flexBuzaiKitchen.Item(intRow, 10) = intSize(4)
+                flexBuzaiKitchen.Item(intRow, 12) = "RA"
+                flexBuzaiKitchen.Item(intRow, 13) = sngZeta
+                flexBuzaiKitchen.Item(intRow, 14) = intF
+            Case Zukei.ZukeiType.zktSymbolVentBox, Zukei.ZukeiType.zktSymbolAirOut To Zukei.ZukeiType.zktSymbolAirIn3
+                ' A grille or hood: one port of its duct size in its centre (the face L point Draw places there), RA on the
+                ' air-in kinds and SA on the air-out ones, as ReadZukeiDCon gives it from tbl_grille_V.
+                objZukei.ConPointWork(0).Face = "L"
+                objZukei.ConPointWork(0).Syu = IIf(objZukei.intType = Zukei.ZukeiType.zktSymbolAirOut Or objZukei.intType = Zukei.ZukeiType.zktSymbolAirOut2 Or objZukei.intType = Zukei.ZukeiType.zktSymbolAirOut3, "SA", "RA")
+                objZukei.ConPointWork(0).Dsize = objZukei.lngDsize
+                objZukei.intFaceCnt_L = 1
+            Case Else
+                Call ConPointSet(2, objZukei.strHinban, objZukei.lngValue7, objZukei.lngValue5, objZukei.lngValue4, objZukei.lngValue3, objZukei.lngValue8, lngDummy, lngDummy, _
+                                 objZukei.intFaceCnt_R, objZukei.intFaceCnt_L, objZukei.intFaceCnt_D, objZukei.intFaceCnt_U, intFaceC, objZukei.ConPointWork, objZukei)
+        End Select
         sngScale = CSngSafty(lblScalePlanning.Text)
         If sngScale <= 0 Then sngScale = 1
         If objZukei.lngValue5 = 0 Then objZukei.lngValue5 = 250
@@ -376,6 +441,8 @@ Partial Public Class frmMain
         ' Its connection points (placed by Draw), not yet connected.
         For i = 0 To 20
             If objZukei.ConPointWork(i).Face = "" Then Exit For
+            ' A face Draw places no point on (a box's right port) gets no row, as the loader and the move loop skip it.
+            If objZukei.RAPointWork(i).X = 0 Then Continue For
             flexPoint.Rows.Count = flexPoint.Rows.Count + 1
             intRow = flexPoint.Rows.Count - 1
             flexPoint.Item(intRow, PointIndex.BuzaiID) = intBuzaiID
