@@ -77,6 +77,7 @@ Partial Public Class frmMain
         ' applied only afterwards and is shown as a percent: 1.5 shows as 150.
         gsngKigouRatio = 1
         ReadData()
+        SetSystemRoomName()
 
         gsngKigouRatio = gsngKigouRatio06(L_W.ZumenID - 1)
         KigouRatioUpDown.Value = CDec(gsngKigouRatio * 100)
