@@ -61,6 +61,13 @@ namespace AxTalsaZa
         protected override void OnKeyDown(KeyEventArgs e) { base.OnKeyDown(e); ocxObject.OnKey(true, e); }
         protected override void OnKeyUp(KeyEventArgs e) { base.OnKeyUp(e); ocxObject.OnKey(false, e); }
         protected override void OnKeyPress(KeyPressEventArgs e) { base.OnKeyPress(e); ocxObject.OnKeyPress(e); }
+        // The hosted control takes the right button itself and leaves the menu to its container: a menu set on the
+        // host (007's leadMain_0 has one in its designer) is not shown, the container's is (007 switches the form's).
+        protected override void WndProc(ref Message m)
+        {
+            if (m.Msg == 0x007B) { DefWndProc(ref m); return; }   // WM_CONTEXTMENU
+            base.WndProc(ref m);
+        }
         protected override bool IsInputKey(Keys keyData)
         {
             Keys k = keyData & Keys.KeyCode;
