@@ -104,6 +104,8 @@ Partial Public Class frmMain
         gcmd.ExecuteNonQuery()
 
         For Each objTmp In mcolZukeis
+            ' A paste's range frame (type 44) and its shadow box (type 0 in group 8888), shown until the paste ends, are not stored.
+            If objTmp.intType = Zukei.ZukeiType.zktRangeArea Or (objTmp.intType = zktBox And objTmp.lngGroopNo = 8888) Then Continue For
             ' strTmp is not reset per shape. A type matching no Case is saved with the previous
             ' shape's name, or "" for the first shape.
             Select Case objTmp.intType

@@ -28,6 +28,8 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub cmdSyousai_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSyousai_0.Click, cmdSyousai_1.Click
         If sender Is cmdSyousai(0) Then
+            ' A range selection or paste still shown on the plan ends first (its frames are no plan shapes), as a click beside it ends it.
+            ChangeMode(2)
             Panel_0.Visible = False
             TabControl.Visible = False
             tlbMain.Visible = False
