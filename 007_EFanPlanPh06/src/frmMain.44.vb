@@ -9,13 +9,21 @@ Partial Public Class frmMain
     Private msngDuctLenB As Single
 
     ''' <summary>
-    ''' 判定：接続・IAQ・Sブロックの各チェックを順に行い、最初の不合格で止める（各チェックがメッセージを出す）。
+    ''' 判定：削除された図形の部材・接続点を除き（BuzaiDataDeleteCheck）、本体から経路をたどって部材に本体ID を入れ
+    ''' （SetHontaiID_Rev：別の本体や分岐・合流の逆接続なら mintBCDV_Chk = 1 でメッセージ済み）、接続・IAQ・Sブロック・合流・
+    ''' 空調機の各チェックを順に行い、最初の不合格で止める（各チェックがメッセージを出す）。
     ''' 呼び出し側が mintMsgOn = 1 にして呼んだときは、全部合格で 0 に戻す（1 のままなら不合格）。
     ''' </summary>
     Private Sub cmdCheck_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCheck.Click
+        Call BuzaiDataDeleteCheck()
+        mintBCDV_Chk = 0
+        Call SetHontaiID_Rev()
+        If mintBCDV_Chk = 1 Then Exit Sub
         If Not chkConectAll() Then Exit Sub
         If Not chkIAQConect() Then Exit Sub
         If Not chkSBoxConect() Then Exit Sub
+        If Not chkGouryuSetuzoku(CShort(L_W.ZumenID - 1)) Then Exit Sub
+        If Not chkAirSetuzoku(CShort(L_W.ZumenID - 1)) Then Exit Sub
         If mintMsgOn = 1 Then
             mintMsgOn = 0
         Else
