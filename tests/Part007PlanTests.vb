@@ -150,6 +150,97 @@ Public Class Part007PlanTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' 007-12: the palette's 丸形グリル placed with 描画(D) gets its port in its centre (a tblPointD row a duct end snaps to;
+    ''' it had none, being placed as a unit with no tbl_Hontai row), and the choice is recorded in User\PrePN.mdb (symbol
+    ''' paste mode).
+    ''' </summary>
+    <Fact>
+    Public Sub Draw_Grille_GetsItsCentrePort()
+        Dim strRoot As String = Part007Tests.MakeProject()
+        Using p As Process = Part007Tests.StartPlanning(strRoot)
+            Try
+                Xdotool("mousemove 938 364 click 1 sleep 1 mousemove 987 384 click 1")   ' the palette's グリル opened, 丸形グリル
+                Threading.Thread.Sleep(1000)
+                Part007Tests.ClickButton("描画(D)")
+                Assert.True(WaitWindow(p, "品番決定", 60), "the part choice did not open")
+                Part007Tests.ClickButton("OK")
+                Threading.Thread.Sleep(2000)
+                Part007Tests.ClickButton("保存")
+                Assert.True(PumpUntil(Function() Sqlite(Part007Tests.ProjectDb(strRoot), "select p.SR||'|'||(p.X=z.Value1 and p.Y=z.Value2) from tblPointD p, tblZukeiD z where p.Kigou='A' and z.Kigou='A'") = "RA|1", 60), "the grille has no port in its centre")
+                Assert.Equal("A|GR-100W", Sqlite(Path.Combine(strRoot, "User", "PrePN.mdb"), "select KubunKigou||'|'||MainPN from tblPrePN"))
+            Finally
+                Part007Tests.KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 007-1: a saved plan reopened (the unit's port in tblZukeDCon, face L, RA): the unit dragged 100 px right takes its
+    ''' tblPointD port and the duct end joined to it along (tblZukeDCon's Face read back as 0 gave the unit no port).
+    ''' </summary>
+    <Fact>
+    Public Sub Reopened_UnitDragged_ItsPortAndDuctFollow()
+        Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=9")
+        Sqlite(Part007Tests.ProjectDb(strRoot), "INSERT INTO tblZukeDCon (SubNo,ZukeiID,Face,Syu,Dsize,ZumenID) VALUES (1,1,'L','RA',100,1);")
+        Using p As Process = Part007Tests.StartPlanning(strRoot)
+            Try
+                Xdotool("mousemove 328 456 click 1 sleep 1 mousedown 1 sleep 0.3 mousemove 338 456 sleep 0.3 mousemove 428 456 sleep 0.3 mouseup 1 sleep 1")
+                Part007Tests.ClickButton("保存")
+                Assert.True(PumpUntil(Function() Sqlite(Part007Tests.ProjectDb(strRoot), "select group_concat(X,',') from (select X from tblPointD where BuzaiID in (1,2) and SubNo=1 order by BuzaiID)") = "292,292", 60), "the port and the duct end stayed: " & Sqlite(Part007Tests.ProjectDb(strRoot), "select group_concat(X,',') from tblPointD"))
+            Finally
+                Part007Tests.KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 007-9/007-28: シンボル一括コピー on the unit, then a right click beside it on drawing 1 offers 貼付け (the LEAD stand-in showed
+    ''' leadMain_0's own menu); 保存 right after the paste stores the copies but not the paste's frames (they went in with no
+    ''' Strings and broke the duct lengths of 詳細確認設定).
+    ''' </summary>
+    <Fact>
+    Public Sub CopyPaste_OnTheFirstDrawing_FramesNotStored()
+        Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=9")
+        Using p As Process = Part007Tests.StartPlanning(strRoot)
+            Try
+                Xdotool("mousemove 328 456 click 1 sleep 1 click 3 sleep 1.5 mousemove 445 556 click 1")   ' the unit, its menu: シンボル一括コピー
+                Assert.True(WaitWindow(p, "シンボル一括コピー", 30), "the copy was not confirmed")
+                Part007Tests.ClickButton("OK")
+                Threading.Thread.Sleep(1000)
+                Xdotool("mousemove 550 250 sleep 0.5 mousemove 555 255 sleep 0.5 click 3 sleep 1.5 mousemove 646 267 click 1")   ' 貼付け（通常）
+                Threading.Thread.Sleep(2000)
+                Part007Tests.ClickButton("保存")
+                Assert.True(PumpUntil(Function() Sqlite(Part007Tests.ProjectDb(strRoot), "select count(*) from tblZukeiD where ZukeiType='zktSymbolMainUnit'") = "2", 60), "the copy was not pasted on drawing 1")
+                Assert.Equal("0", Sqlite(Part007Tests.ProjectDb(strRoot), "select count(*) from tblZukeiD where ifnull(Strings,'')=''"))
+            Finally
+                Part007Tests.KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 007-24: 判定 on the planned unit whose duct and grille carry no unit yet (HontID 0): SetHontaiID_Rev walks the unit's route
+    ''' and gives them its HontID and side (RA), written by 保存.
+    ''' </summary>
+    <Fact>
+    Public Sub Check_GivesTheRouteItsUnit()
+        Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=9")
+        Sqlite(Part007Tests.ProjectDb(strRoot), "UPDATE tblBuzaiD SET HontID=0 WHERE Kigou in ('A','R')")
+        Using p As Process = Part007Tests.StartPlanning(strRoot)
+            Try
+                Part007Tests.ClickButton("判定")
+                Assert.True(WaitWindow(p, "判定", 30), "no judgement")
+                Part007Tests.ClickButton("OK")
+                Threading.Thread.Sleep(1000)
+                Part007Tests.ClickButton("保存")
+                Assert.True(PumpUntil(Function() Sqlite(Part007Tests.ProjectDb(strRoot), "select group_concat(Kigou||HontID||Syu,',') from (select * from tblBuzaiD where Kigou in ('A','R') order by Kigou)") = "A1RA,R1RA", 60), "the route did not get its unit")
+            Finally
+                Part007Tests.KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
     ''' <summary>True when the preview's unit (the cyan square of 凡例記号位置の調整) holds white pixels (the dragged mark).</summary>
     Private Shared Function WhiteOnUnit(ByVal strRoot As String) As Boolean
         Dim strShot As String = Path.Combine(strRoot, "shot.png")
