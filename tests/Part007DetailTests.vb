@@ -92,8 +92,8 @@ Public Class Part007DetailTests
     End Sub
 
     ''' <summary>
-    ''' The planned project with the unit's duct branched (B) to two grilles, Living and Bed: two routes on the sheet, so
-    ''' 最終風量分配率入力 is offered.
+    ''' The planned project with the unit's duct branched (B, its shape too: 判定 drops the rows of a part with no shape) to two
+    ''' grilles, Living and Bed: two routes on the sheet, so 最終風量分配率入力 is offered.
     ''' </summary>
     Private Shared Function MakeBranchedProject() As String
         Dim strRoot As String = PlannedProject("PhaseNo=10")
@@ -113,7 +113,8 @@ Public Class Part007DetailTests
                "(1,0,'zktBezier','1,R,100,ダクト100φ,Duct100,0,5,A0,999,999,999,',150,321,99,165,125,243,5,1,1.0,0,'','',0,0,3,0.0,'')," &
                "(1,0,'zktBezier','1,R,100,ダクト100φ,Duct100,0,6,A0,999,999,999,',150,321,500,165,325,243,5,1,1.0,0,'','',0,0,4,0.0,'')," &
                "(1,0,'zktSymbolAirIn','1,A,2,丸形グリル,,0,3,GR-100W,,0,0,2,3',99,165,0,0,40,0,40,0,1.0,2,'A','GR-100W',1,1,5,1.0,'')," &
-               "(1,0,'zktSymbolAirIn','1,A,2,丸形グリル,,0,7,GR-100W,,0,0,2,3',500,165,0,0,40,0,40,0,1.0,2,'A','GR-100W',2,1,6,1.0,'');")
+               "(1,0,'zktSymbolAirIn','1,A,2,丸形グリル,,0,7,GR-100W,,0,0,2,3',500,165,0,0,40,0,40,0,1.0,2,'A','GR-100W',2,1,6,1.0,'')," &
+               "(1,0,'zktSymbolYKan','1,B,1,分岐,,1,4,,,0,0,1,0',150,321,0,0,20,0,20,0,1.0,1,'B','',0,0,7,1.0,'');")
         Return strRoot
     End Function
 

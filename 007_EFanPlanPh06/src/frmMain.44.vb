@@ -37,7 +37,7 @@ Partial Public Class frmMain
     Private Sub cmdSyousai_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSyousai_0.Click, cmdSyousai_1.Click
         If sender Is cmdSyousai(0) Then
             ' A range selection or paste still shown on the plan ends first (its frames are no plan shapes), as a click beside it ends it.
-            ChangeMode(2)
+            If mcintRangeMode = 1 Then ChangeMode(2)
             Panel_0.Visible = False
             TabControl.Visible = False
             tlbMain.Visible = False
