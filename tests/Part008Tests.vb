@@ -26,15 +26,14 @@ Public Class Part008Tests
         Return strRoot
     End Function
 
-    ''' <summary>Clicks 次へ (client 1071,748 of the main window) and answers the question with the default button.</summary>
+    ''' <summary>Clicks 次へ (the button's window, found by its name) and answers the question with the default button.</summary>
     Private Shared Sub ClickNextAndAnswerYes(ByVal p As Process)
-        Dim strId As String = ""
-        For Each strW As String In Xdotool("search --onlyvisible --pid " & p.Id & " --name .").Split(ChrW(10))
-            If strW.Trim() <> "" AndAlso Xdotool("getwindowname " & strW.Trim()).Contains("申請用プラン図編集") Then strId = strW.Trim()
-        Next
-        Xdotool("windowactivate --sync " & strId)
-        Xdotool("mousemove --window " & strId & " 1071 748 click 1")
-        Assert.True(WaitWindow(p, "EFanPlanPh09", 20), "no question after 次へ")
+        ' A click lost while the editor is still busy after its start is given again.
+        Dim dtEnd As Date = Now.AddSeconds(20)
+        Do
+            Part007Tests.ClickButton("次へ")
+        Loop Until WaitWindow(p, "EFanPlanPh09", 5) OrElse Now > dtEnd
+        Assert.True(WaitWindow(p, "EFanPlanPh09", 1), "no question after 次へ")
         Threading.Thread.Sleep(1000)
         Xdotool("key --clearmodifiers Return")
     End Sub
@@ -848,7 +847,7 @@ Public Class Part008Tests
         Return strRoot
     End Function
 
-    ''' <summary>Clicks the main window at the point (client coordinates, as ClickNextAndAnswerYes does).</summary>
+    ''' <summary>Clicks the main window at the point (client coordinates of the main window).</summary>
     Private Shared Sub ClickMain(ByVal p As Process, ByVal x As Integer, ByVal y As Integer)
         For Each strW As String In Xdotool("search --onlyvisible --pid " & p.Id & " --name .").Split(ChrW(10))
             If strW.Trim() <> "" AndAlso Xdotool("getwindowname " & strW.Trim()).Contains("申請用プラン図編集") Then
@@ -879,7 +878,7 @@ Public Class Part008Tests
                 Threading.Thread.Sleep(3000)
                 Dim dtEnd As Date = Now.AddSeconds(60)
                 Do Until WaitWindow(p, "Open", 3) OrElse Now > dtEnd
-                    ClickMain(p, 998, 516)
+                    Part007Tests.ClickButton("画像を読込（写真、ｲﾒｰｼﾞ）")
                 Loop
                 Threading.Thread.Sleep(1000)
                 Xdotool("type --delay 20 """ & Path.Combine(strRoot, "photo1.bmp") & """")
@@ -899,8 +898,8 @@ Public Class Part008Tests
         Assert.True(File.Exists(Path.Combine(strRoot, "Work", "K0008", "Pic", "photo1.bmp")), "the picture was not copied to the project")
         Dim intRed As Integer = 0
         Using bShot As New Drawing.Bitmap(strShot)
-            For x As Integer = 0 To 880 Step 4
-                For y As Integer = 130 To 760 Step 4
+            For x As Integer = 0 To 756 Step 4
+                For y As Integer = 130 To 676 Step 4
                     If bShot.GetPixel(x, y).ToArgb() = Drawing.Color.Red.ToArgb() Then intRed += 1
                 Next
             Next
@@ -949,11 +948,11 @@ Public Class Part008Tests
             Try
                 Assert.True(WaitWindow(p, "凡例ラベル作成"), "the legend dialog did not open")
                 Threading.Thread.Sleep(3000)
-                ClickMain(p, 322, 186)
+                Part007Tests.ClickButton("凡例に風量設定を表示する")
                 Threading.Thread.Sleep(2000)
                 Dim dtEnd As Date = Now.AddSeconds(60)
                 Do Until WaitWindow(p, "シンボル記号設定の流用", 3) OrElse Now > dtEnd
-                    ClickMain(p, 889, 560)
+                    Part007Tests.ClickButton("OK")
                 Loop
                 Threading.Thread.Sleep(1000)
                 Xdotool("key --clearmodifiers Return")
