@@ -233,4 +233,29 @@ Public Class Part007PropTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' issue 45 (007-70, 一括設定・壁 on a unit with local use): the planned unit as a pipe fan (KikiFlg_N 40201) with 局所換気兼用
+    ''' (Local_Sw 1: the plan loader puts its *局所 row below it); its floor changed 1F -> 2F, 適用 and 保存 write 2F. The dialog
+    ''' listed the *局所 row as a unit of its own, written after the unit with 1F.
+    ''' </summary>
+    <Fact>
+    Public Sub UnitSetKabe_LocalUseUnit_FloorEditedIsKept()
+        Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=9")
+        Sqlite(Path.Combine(strRoot, "Msta", "MstHinE.mdb"), "UPDATE MstHin0New SET KikiFlg_N=40201 WHERE Hinban='VF-100J'; UPDATE tbl_Hontai SET KikiFlg_N=40201 WHERE MainPN='VF-100J';")
+        Sqlite(Part007Tests.ProjectDb(strRoot), "UPDATE tblHinbanD SET Local_Sw=1;")
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                Part007Tests.ClickButton("一括設定・壁")
+                Dim strId As String = Part007UnitSetTests.DialogId(p, "壁設置機器の一括設定")
+                Threading.Thread.Sleep(2000)
+                Part007UnitSetTests.ChooseNext(strId, 407, 101)   ' the unit's floor: 1F -> 2F
+                Part007Tests.ClickButton("適用")
+                Assert.True(PumpUntil(Function() Not WaitWindow(p, "壁設置機器の一括設定", 1), 30), "適用 did not close the dialog")
+                SaveAndWait(strRoot, "select FloorName||'|'||FloorID from tblBuzaiD where Kigou='D'", "2F|2")
+            End Using
+        Finally
+            Part007Tests.KillRun(strRoot)
+        End Try
+    End Sub
+
 End Class

@@ -92,7 +92,7 @@ Public Class Part007UnitSetTests
     End Sub
 
     ''' <summary>The shown dialog window of the process with the title (xdotool search cannot match Japanese titles).</summary>
-    Private Shared Function DialogId(ByVal p As Process, ByVal strTitle As String) As String
+    Friend Shared Function DialogId(ByVal p As Process, ByVal strTitle As String) As String
         Dim strFound As String = ""
         Assert.True(PumpUntil(Function()
                                   For Each strId As String In Xdotool("search --onlyvisible --pid " & p.Id & " --name .").Split(ChrW(10))
@@ -104,7 +104,7 @@ Public Class Part007UnitSetTests
     End Function
 
     ''' <summary>Clicks a grid cell of the dialog (its list opens) and takes the next item of the list.</summary>
-    Private Shared Sub ChooseNext(ByVal strId As String, ByVal intX As Integer, ByVal intY As Integer)
+    Friend Shared Sub ChooseNext(ByVal strId As String, ByVal intX As Integer, ByVal intY As Integer)
         Xdotool("windowactivate --sync " & strId & " mousemove --window " & strId & " " & intX & " " & intY & " click 1")
         Threading.Thread.Sleep(1500)
         Xdotool("key Down Return")

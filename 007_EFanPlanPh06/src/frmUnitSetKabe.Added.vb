@@ -68,6 +68,8 @@ Partial Public Class frmUnitSetKabe
             For i = 1 To .Rows.Count - 1
                 intKikiFlg = CLngSafty(CStr(.Item(i, HontaiIndex.KikiFlg_N) & ""))
                 If IsKabeFan(intKikiFlg) = 0 Then Continue For
+                ' A unit's local use (the copy of its row that the plan loader puts below it): UpdateUnitData writes it with its unit.
+                If Trim(CStr(.Item(i, HontaiIndex.Syu) & "")) = "*局所" Then Continue For
                 intBuzaiID = CIntSafty(CStr(.Item(i, HontaiIndex.BuzaiID) & ""))
                 strHinban = Trim(CStr(.Item(i, HontaiIndex.ProductNo) & ""))
                 b = frmMain.flexBuzai.FindRow(CStr(intBuzaiID), 1, BuzaiIndex.BuzaiID, False, True, False)
