@@ -258,4 +258,28 @@ Public Class Part007PropTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' issue 45 (007-50 情報表示 on a grille, 007-7): the planned grille GR-100W opened with key I fills itself without being clicked
+    ''' active (its title names the part; it kept the designer's frmPropA until clicked, then threw on the empty 図面の移動 list);
+    ''' its room list offers 1F Living and 1F Bed; Bed chosen, OK (the ring-plate question answered OK) and 保存 write it.
+    ''' </summary>
+    <Fact>
+    Public Sub PropA_OpensFilled_RoomChosenIsWrittenBack()
+        Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=9")
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                Xdotool("mousemove 110 300 click 1 sleep 1.5 key i")
+                Assert.True(WaitWindow(p, "GR-100W の情報", 30), "frmPropA did not fill itself on the grille")
+                Threading.Thread.Sleep(2000)
+                Xdotool("mousemove 564 509 click 1 sleep 1 key Down sleep 0.5 key Return sleep 1 mousemove 883 601 click 1")   ' 部屋名: 1F Bed, OK
+                Assert.True(WaitWindow(p, "リングプレート確認", 30), "no ring-plate question")
+                Xdotool("key shift+Tab sleep 0.5 key Return")
+                Assert.True(PumpUntil(Function() Not WaitWindow(p, "GR-100W の情報", 1), 30), "OK did not close the dialog")
+                SaveAndWait(strRoot, "select RoomName||'|'||RoomID from tblBuzaiD where Kigou='A'", "Bed|2")
+            End Using
+        Finally
+            Part007Tests.KillRun(strRoot)
+        End Try
+    End Sub
+
 End Class

@@ -476,6 +476,8 @@ Partial Public Class frmMain
             End Select
         End If
 
+        ' The dialog shown is made the active window: it fills itself in Activated.
+        If f.Visible Then f.Activate()
         ' The repaint runs whether or not a dialog was opened.
         leadMain(intZumen).ForceRepaint()
     End Sub

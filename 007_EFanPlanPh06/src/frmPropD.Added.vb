@@ -45,6 +45,11 @@ Partial Public Class frmPropD
             .Items.Add(L_W.Floor_8)
             .Items.Add(L_W.Floor_9)
         End With
+        ' 図面の移動 of the hood: the drawings of the project (as frmPropConn lists them).
+        Dim strZumen() As String = {"図面１", "図面２", "図面３", "図面４"}
+        For iLoop = 0 To 3
+            If iLoop = 0 Or iLoop < L_W.ZumenCnt Then cboZumenMove.Items.Add(strZumen(iLoop))
+        Next iLoop
     End Sub
 
     ' The rooms the unit may be set to: 個別 rooms or those of its shared area, on its floor.
