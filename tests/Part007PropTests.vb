@@ -282,4 +282,35 @@ Public Class Part007PropTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' issue 45 (007-8/007-65 記号位置変更): on the planned grille, key K opens 凡例記号位置の調整 (filled without being clicked
+    ''' active) with the legend mark to drag drawn as its text says, a green square; it was drawn white on white.
+    ''' </summary>
+    <Fact>
+    Public Sub KigouPos_LegendMarkIsDrawnGreen()
+        Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=9")
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                Xdotool("mousemove 110 300 click 1 sleep 1.5 key k")
+                Assert.True(WaitWindow(p, "凡例記号位置の調整", 30), "記号位置変更 did not open")
+                Assert.True(PumpUntil(Function() CInt("0" & GreenPixels()) > 20, 30), "no green legend mark in the preview")
+            End Using
+        Finally
+            Part007Tests.KillRun(strRoot)
+        End Try
+    End Sub
+
+    ''' <summary>How many green pixels (the legend mark's fill, RGB(0,128,0)) the screen shows.</summary>
+    Private Shared Function GreenPixels() As String
+        Dim strPng As String = Path.Combine(Path.GetTempPath(), "efp-007-" & Guid.NewGuid().ToString("N") & ".png")
+        Dim psi As New ProcessStartInfo("bash", "-c ""import -window root " & strPng & " && convert " & strPng & " -fx '(r<0.1&&b<0.1&&g>0.4&&g<0.6)?1:0' -format '%[fx:round(mean*w*h)]' info:; rm -f " & strPng & """")
+        psi.UseShellExecute = False
+        psi.RedirectStandardOutput = True
+        Using prc As Process = Process.Start(psi)
+            Dim strOut As String = prc.StandardOutput.ReadToEnd()
+            prc.WaitForExit()
+            Return strOut.Trim()
+        End Using
+    End Function
+
 End Class

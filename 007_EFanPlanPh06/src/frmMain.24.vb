@@ -90,6 +90,8 @@ Partial Public Class frmMain
             f = My.Forms.frmKigouPos
             ' Passing Me as owner keeps the window above the main form.
             f.Show(Me)
+            ' Made the active window: it draws its preview in Activated.
+            f.Activate()
             '---------------------------------------------
             leadMain(lngZumenID).ForceRepaint()
             '---------------------------------------------

@@ -313,15 +313,15 @@ Partial Friend Class Zukei
 			ptBox(3).X = lngBoxX(1) - intMarginX
 			ptBox(3).Y = lngBoxY(1) + basZumen.m2tH(sngMoji) + intMarginY
 
-			' With intKigouTest = 1 the box is black on green so it can be seen. Otherwise it is
-			' drawn white on white.
-			If basFanPlanning.gIni.intKigouTest = 1 Then
+			' With intKigouTest = 1, or in the legend-position dialog (gintKigouMode, 007's frmKigouPos: the
+			' mark to drag), the box is black on green so it can be seen. Otherwise it is drawn white on white.
+			If basFanPlanning.gIni.intKigouTest = 1 Or basZumen.gintKigouMode > 0 Then
 				hPen = basZumen.CreatePen(0, 1, ColorTranslator.ToOle(Color.Black))
 			Else
 				hPen = basZumen.CreatePen(0, 1, ColorTranslator.ToOle(Color.White))
 			End If
 			hOldPen = basZumen.SelectObject(hdc, hPen)
-			If basFanPlanning.gIni.intKigouTest = 1 Then
+			If basFanPlanning.gIni.intKigouTest = 1 Or basZumen.gintKigouMode > 0 Then
 				hBrush = basZumen.CreateSolidBrush(ColorTranslator.ToOle(Color.Green))
 			Else
 				hBrush = basZumen.CreateSolidBrush(ColorTranslator.ToOle(Color.White))
