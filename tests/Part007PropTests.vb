@@ -300,6 +300,35 @@ Public Class Part007PropTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' issue 45 (007-48/007-69): with FDあり chosen (cboFD), 一括設定・壁's 室外端末 一括変更 on the planned unit as a pipe fan
+    ''' (KikiFlg_N 40201) with its exhaust hood HD-100A opens the hood part choice, its filter set to duct size 100 and the project's FD type (the master's Hood_Dsize and
+    ''' Hood_Fuzoku_FD codes; frmPropA's connection labels, which it reads); it threw (物件ファイル保存の確認 followed).
+    ''' </summary>
+    <Fact>
+    Public Sub UnitSetKabe_HoodAllWithFD_OpensThePartChoice()
+        Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=9")
+        Sqlite(Path.Combine(strRoot, "Msta", "MstHinE.mdb"), "UPDATE MstHin0New SET KikiFlg_N=40201 WHERE Hinban='VF-100J'; UPDATE tbl_Hontai SET KikiFlg_N=40201 WHERE MainPN='VF-100J';" &
+               "INSERT INTO tbl_hood (Hinban_H,duct,rect_size,Fuzoku_FD) VALUES ('HD-100A',100,0,0),('HD-100F',100,0,1);")
+        Sqlite(Part007Tests.ProjectDb(strRoot),
+               "INSERT INTO tblBuzaiD (Kigou,BuzaiID,HontID,Hinban,ZumenID,Dsyu,FloorID,Name,Dsize,Mas,P1,AreaNo,RoomID,RoomName,FloorName,SWHinban,LVHinban,ApplyKbn) VALUES ('F',4,1,'HD-100A',1,'',1,'排気フード',0.1,0,0,1,0,'','1F','','',51);" &
+               "INSERT INTO tblZukeiD (ZumenID,ZumenType,ZukeiType,Strings,Value1,Value2,Value3,Value4,Value5,Value6,Value7,Value8,Value9,KikiType,Kigou,Hinban,RoomID,FaceCnt_L,ZukeiID,Scale_S,ColorCodeName) VALUES " &
+               "(1,0,'zktSymbolHoodEx','1,F,4,排気ﾌｰﾄﾞ,HoodEx,0,4,HD-100A,,0,0,2,4',600,400,0,0,40,0,40,0,1.0,2,'F','HD-100A',0,1,5,1.0,'');")
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                Xdotool("mousemove 930 252 click 1 sleep 1 mousemove 912 286 click 1 sleep 1")   ' FDあり
+                Part007Tests.ClickButton("一括設定・壁")
+                Part007UnitSetTests.DialogId(p, "壁設置機器の一括設定")
+                Threading.Thread.Sleep(2000)
+                Xdotool("mousemove 460 207 click 1")   ' 室外端末: 一括変更
+                Assert.True(WaitWindow(p, "品番決定", 30), "the hood part choice did not open")
+                Assert.False(WaitWindow(p, "物件ファイル保存の確認", 5), "the hood part choice threw")
+            End Using
+        Finally
+            Part007Tests.KillRun(strRoot)
+        End Try
+    End Sub
+
     ''' <summary>How many green pixels (the legend mark's fill, RGB(0,128,0)) the screen shows.</summary>
     Private Shared Function GreenPixels() As String
         Dim strPng As String = Path.Combine(Path.GetTempPath(), "efp-007-" & Guid.NewGuid().ToString("N") & ".png")

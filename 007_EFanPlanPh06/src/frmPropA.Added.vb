@@ -6,8 +6,6 @@ Partial Public Class frmPropA
     ' Control arrays over the designer's numbered controls.
     Private Sub InitiailizeControl()
         Me.KeyPreview = True
-        lblSetuzoku(0) = lblSetuzoku_0
-        lblSetuzoku(1) = lblSetuzoku_1
         chkSetuzoku(0) = New System.Windows.Forms.CheckBox   ' no numbered box 0 on the form
         chkSetuzoku(1) = chkSetuzoku_1
         ' The lists Activated selects in, filled as the twin dialogs fill them (frmPropX: 給気/排気, 個別/共用n,

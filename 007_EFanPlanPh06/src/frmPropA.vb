@@ -100,6 +100,9 @@ Partial Public Class frmPropA
     ''' </summary>
     Public Sub New()
         InitializeComponent()
+        ' The connection labels as an array: frmHinSelect reads lblSetuzoku(1) of this form whenever a placed grille or hood is given a new part.
+        lblSetuzoku(0) = lblSetuzoku_0
+        lblSetuzoku(1) = lblSetuzoku_1
     End Sub
 
 End Class
