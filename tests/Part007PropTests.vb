@@ -329,6 +329,25 @@ Public Class Part007PropTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' issue 45 (007-49 情報表示 on a duct): frmPropDuct shows the duct's bends as the drawing gives them (曲がり数 1, as its
+    ''' length); the label kept its designer text Label1.
+    ''' </summary>
+    <Fact>
+    Public Sub PropDuct_ShowsTheBends()
+        Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=9")
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                Xdotool("mousemove 110 400 click 1 sleep 1.5 key i")   ' the duct from the grille down
+                Assert.True(WaitWindow(p, "ﾀﾞｸﾄ の情報", 30), "frmPropDuct did not open on the duct")
+                Threading.Thread.Sleep(2000)
+                Assert.False(Part007Tests.Shown("Label1", 3), "a label of the duct dialog kept its designer text")
+            End Using
+        Finally
+            Part007Tests.KillRun(strRoot)
+        End Try
+    End Sub
+
     ''' <summary>How many green pixels (the legend mark's fill, RGB(0,128,0)) the screen shows.</summary>
     Private Shared Function GreenPixels() As String
         Dim strPng As String = Path.Combine(Path.GetTempPath(), "efp-007-" & Guid.NewGuid().ToString("N") & ".png")

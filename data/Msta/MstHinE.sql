@@ -880,6 +880,8 @@ INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (3, 'RoomType3',
 -- 007: the duct kinds of the planning screen (設定ダクト種類; Code2 is the kind code the ducts carry).
 INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (1, 'DuctSyu', 0, 'A0', '塩ビ管');
 INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (2, 'DuctSyu', 0, 'W0', 'フレキダクト');
+-- 007: the same kinds by the names the riser dialogs (ダクト種類) and the duct sheet show (DuctSyu_S).
+INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (1, 'DuctSyu_S', 0, 'A0', '塩ビ管'), (2, 'DuctSyu_S', 0, 'W0', 'フレキダクト');
 -- 007: the hood part choice's filters: FD (item n is the project's FD type n, cboFD; Code2 is tbl_hood.Fuzoku_FD) and duct size (Code2 = tbl_hood.duct).
 INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (1, 'Hood_Fuzoku_FD', 0, '0', 'FDなし'), (2, 'Hood_Fuzoku_FD', 0, '1', 'FDあり');
 INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (1, 'Hood_Dsize', 0, '100', '100'), (2, 'Hood_Dsize', 0, '150', '150');
