@@ -348,6 +348,33 @@ Public Class Part007PropTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' issue 45 (007-54 情報表示 on a filter unit J): the master's filter unit FU-100 (tbl_filterunit: filter F2, NOx N0) placed
+    ''' with its two ports opens frmPropJ with its filter kinds (フィルター, なし) and OK closes it; the master had no filter
+    ''' unit nor filter codes, so Activated threw on the empty lists (cboFilter.SelectedIndex = 0) and 物件ファイル保存の確認 followed.
+    ''' </summary>
+    <Fact>
+    Public Sub PropJ_OpensWithItsFilterKinds()
+        Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=9")
+        Sqlite(Part007Tests.ProjectDb(strRoot),
+               "INSERT INTO tblBuzaiD (Kigou,BuzaiID,HontID,Hinban,ZumenID,Dsyu,FloorID,Name,Dsize,Mas,P1,AreaNo,RoomID,RoomName,FloorName,SWHinban,LVHinban) VALUES ('J',31,0,'FU-100',1,'',1,'フィルターユニット',0.1,0,0,0,0,'','','','');" &
+               "INSERT INTO tblPointD (BuzaiID,SubNo,SR,AiteBuzaiID,Kigou,Dsize,AiteKigou,X,Y,AiteSubNo,ChkFlg) VALUES (31,1,'',0,'J',0.1,'',480,480,0,0),(31,2,'',0,'J',0.1,'',520,480,0,0);" &
+               "INSERT INTO tblZukeiD (ZumenID,ZumenType,ZukeiType,Strings,Value1,Value2,Value3,Value4,Value5,Value6,Value7,Value8,Value9,KikiType,Kigou,Hinban,RoomID,FaceCnt_L,ZukeiID,Scale_S,ColorCodeName) VALUES " &
+               "(1,0,'zktSymbolJUnit','1,J,0,フィルターユニット,JUnit,0,31,FU-100,,0,F2N0',500,480,0,0,40,0,40,0,1.0,0,'J','FU-100',0,1,9,1.0,'');")
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                Xdotool("mousemove 511 615 click 1 sleep 1.5 key i")
+                Assert.True(WaitWindow(p, "FU-100 の情報", 30), "frmPropJ did not open on the filter unit")
+                Threading.Thread.Sleep(2000)
+                Part007Tests.ClickButton("OK")
+                Assert.True(PumpUntil(Function() Not WaitWindow(p, "FU-100 の情報", 1), 30), "OK did not close the dialog")
+                Assert.False(WaitWindow(p, "物件ファイル保存の確認", 3), "frmPropJ threw")
+            End Using
+        Finally
+            Part007Tests.KillRun(strRoot)
+        End Try
+    End Sub
+
     ''' <summary>How many green pixels (the legend mark's fill, RGB(0,128,0)) the screen shows.</summary>
     Private Shared Function GreenPixels() As String
         Dim strPng As String = Path.Combine(Path.GetTempPath(), "efp-007-" & Guid.NewGuid().ToString("N") & ".png")

@@ -904,6 +904,9 @@ INSERT INTO MstHinS1New (MainPN, Length_flg, Q1_RA50, Q1_EV50, Q2_RA50, Q2_EV50,
 INSERT INTO tbl_grille_V (Hinban_GR, zetaRA, zetaSA, duct, Shape, youto_Tenjo, MainPN_GR) VALUES ('GR-100W', 0, 0, 100, 1, 1, 'GR-100W'), ('GR-150W', 0, 0, 150, 1, 1, 'GR-150W');
 -- 007: the duct sizes 品番絞込み offers for grilles (Code2 = tbl_grille_V.duct).
 INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (1, 'Grille_Dsize', 0, '100', '100φ'), (2, 'Grille_Dsize', 0, '150', '150φ');
+-- 007: a filter unit (記号 J: frmPropJ lists its filter and NOx filter kinds from tbl_filterunit, named by the codes filter/NoxFilter; duct in m).
+INSERT INTO tbl_filterunit (PN_filterunit, duct, flg_filter, flg_Nox, DefoFlg, zeta, KikiFlg_N, Comment) VALUES ('FU-100', 0.1, 'F2', 'N0', 1, 0, 0, 'フィルターユニット 100');
+INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (1, 'filter', 0, 'F2', 'フィルター'), (1, 'NoxFilter', 0, 'N0', 'なし');
 INSERT INTO tbl_grille_VHS (Hinban, zetaSA, zetaRA, KikiFlg_N, width, length, f, Comment) VALUES ('VHS-150', 1.0, 1.2, 0, 150, 300, 50, 'VHS 150'), ('VHS-200', 1.3, 1.5, 0, 200, 400, 60, 'VHS 200');
 INSERT INTO tbl_grille_KITCHEN (Hinban, zetaRA, KikiFlg_N, width_A, width_B, width_C, GF_Pa, length_A, length_B, length_C, Comment, zetaSA) VALUES ('KH-600', 0.8, 0, 300, 300, 300, 20, 400, 300, 200, 'フード 600', 0);
 -- 007: λ and the bend's ζ (zeta3) of the planning screen's duct kinds (GetDuctMas: A0/A1 are read at duct=900, others at their size in mm).
