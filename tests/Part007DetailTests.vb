@@ -92,8 +92,8 @@ Public Class Part007DetailTests
     End Sub
 
     ''' <summary>
-    ''' The planned project with the unit's duct branched (B) to two grilles, Living and Bed: two routes on the sheet, so
-    ''' 最終風量分配率入力 is offered.
+    ''' The planned project with the unit's duct branched (B, the part YB-100 as 品番決定 gives every branch) to two grilles,
+    ''' Living and Bed: two routes on the sheet, so 最終風量分配率入力 is offered.
     ''' </summary>
     Private Shared Function MakeBranchedProject() As String
         Dim strRoot As String = PlannedProject("PhaseNo=10")
@@ -101,7 +101,7 @@ Public Class Part007DetailTests
                "DELETE FROM tblBuzaiD WHERE Kigou<>'D'; DELETE FROM tblPointD; DELETE FROM tblZukeiD WHERE ZukeiType<>'zktSymbolMainUnit';" &
                "INSERT INTO tblBuzaiD (Kigou,BuzaiID,HontID,Hinban,ZumenID,Dsyu,FloorID,Name,Dsize,Mas,P1,AreaNo,RoomID,RoomName,FloorName,SWHinban,LVHinban) VALUES " &
                "('R',2,0,'A0',1,'A0',0,'',0.1,0.02,0.3,0,0,'','','',''),('A',3,1,'GR-100W',1,'',1,'丸形グリル',0.1,0,0,1,1,'Living','1F','','')," &
-               "('B',4,1,'',1,'',1,'分岐',0.1,0,0,0,0,'','','',''),('R',5,0,'A0',1,'A0',0,'',0.1,0.02,0.3,0,0,'','','','')," &
+               "('B',4,1,'YB-100',1,'',1,'分岐',0.1,0,0,0,0,'','','',''),('R',5,0,'A0',1,'A0',0,'',0.1,0.02,0.3,0,0,'','','','')," &
                "('R',6,0,'A0',1,'A0',0,'',0.1,0.02,0.3,0,0,'','','',''),('A',7,1,'GR-100W',1,'',1,'丸形グリル',0.1,0,0,1,2,'Bed','1F','','');" &
                "INSERT INTO tblPointD (BuzaiID,SubNo,SR,AiteBuzaiID,Kigou,Dsize,AiteKigou,X,Y,AiteSubNo,ChkFlg) VALUES " &
                "(1,1,'RA',2,'D',0.1,'R',192,321,1,0),(2,1,'',1,'START',0.1,'D',192,321,1,0),(2,2,'',4,'END',0.1,'B',150,321,1,0)," &
@@ -200,5 +200,40 @@ Public Class Part007DetailTests
             End Try
         End Using
     End Sub
+
+    ''' <summary>
+    ''' issue 45 (007-31 on a branched duct, no ratios entered): the sheet splits the fan's flow over the two routes at the
+    ''' branch (the no-ratio calculation shares it by the branch's port counts, 63.5 m³/h each: 127.0 m³/h at 4.54 Pa), and its
+    ''' rows carry their captions (風量, 圧力損失...: they were blank), as the sheet the detail keeps for undo (Work\UndoRAT.xls) shows.
+    ''' </summary>
+    <Fact>
+    Public Sub BranchedSheet_RoutesShareTheFlow_RowsCaptioned()
+        Dim strRoot As String = MakeBranchedProject()
+        Using p As Process = Part007Tests.StartPlanning(strRoot)
+            Try
+                Assert.True(Part007Tests.Shown("強"), "the detail panel is not shown")
+                Dim strSheet As String = ""
+                Assert.True(PumpUntil(Function()
+                                          strSheet = SheetText(Path.Combine(strRoot, "Work", "UndoRAT.xls"))
+                                          Return strSheet.Contains("63.5")
+                                      End Function, 30), "the routes do not share the flow: " & strSheet)
+                Assert.True(strSheet.Contains("風量(m3/h)") AndAlso strSheet.Contains("圧力損失(Pa)"), "the sheet's rows have no captions")
+                Assert.Equal("127.0|4.54", SaveAndRead(strRoot, "select RAQ1||'|'||RAP1 from tblHinbanD", "127.0|4.54"))
+            Finally
+                Part007Tests.KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>The text of every part of a workbook the grid saved (an xlsx zip), "" while it is not there or being written.</summary>
+    Private Shared Function SheetText(ByVal strFile As String) As String
+        Try
+            Using z As IO.Compression.ZipArchive = IO.Compression.ZipFile.OpenRead(strFile)
+                Return String.Join("", z.Entries.Select(Function(e) New StreamReader(e.Open()).ReadToEnd()))
+            End Using
+        Catch
+            Return ""
+        End Try
+    End Function
 
 End Class

@@ -14,7 +14,7 @@ Partial Module basSetDuctSheet
     ''' column 1 and the part number per column, then +1 part ID, +2 the kind again (the column's type, which CalcDuct's
     ''' ratio branch reads: a route's flow follows only typed cells, a branch B sums its routes), +5 size (m), and for a duct +4 base
     ''' flow, +10 length, +11 λ (Mas), +12 ζ of a bend (P1; both from tbl_duct when the part has none), +13 bends;
-    ''' for other parts +11 ζ (P1).
+    ''' for other parts +11 ζ (P1); column 2 captions each block's rows.
     ''' Flows, pressures and losses are written by CalcDuct.
     ''' </summary>
     Public Sub SetDuctSheet(ByVal intBuzaiID As Integer, ByVal strKey As String)
@@ -220,10 +220,20 @@ Partial Module basSetDuctSheet
         Dim sngSize As Single
         Dim sngP As Single
         Dim sngMas As Single
+        Dim strCaps() As String
         Dim i As Integer
 
         With frmMain.flexRA
             .Item(intRow, 1) = strKind
+            ' The row captions (column 2), as CalcDuct fills the rows.
+            If BlockRows(strKind) = 15 Then
+                strCaps = {"品番", "部材ID", "種類", "風量(m3/h)", "基準風量(m3/h)", "ダクト径(m)", "", "", "基準動圧(Pa)", "動圧(Pa)", "ダクト長(m)", "摩擦係数λ", "曲がりのζ", "曲がり数", "圧力損失(Pa)"}
+            Else
+                strCaps = {"品番", "部材ID", "種類", "風量(m3/h)", "", "径(m)", "", "", "基準風量(m3/h)", "基準動圧(Pa)", "動圧(Pa)", "ζ", "圧力損失(Pa)"}
+            End If
+            For i = 0 To strCaps.Length - 1
+                .Item(intRow + i, 2) = strCaps(i)
+            Next i
             For i = 0 To intCols.Length - 1
                 sngSize = CSngSafty(BuzaiItem(intIDs(i), BuzaiIndex.Dsize)) / 1000
                 .Item(intRow, intCols(i)) = BuzaiItem(intIDs(i), BuzaiIndex.Hinban)
