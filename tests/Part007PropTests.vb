@@ -233,4 +233,159 @@ Public Class Part007PropTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' issue 45 (007-70, 一括設定・壁 on a unit with local use): the planned unit as a pipe fan (KikiFlg_N 40201) with 局所換気兼用
+    ''' (Local_Sw 1: the plan loader puts its *局所 row below it); its floor changed 1F -> 2F, 適用 and 保存 write 2F. The dialog
+    ''' listed the *局所 row as a unit of its own, written after the unit with 1F.
+    ''' </summary>
+    <Fact>
+    Public Sub UnitSetKabe_LocalUseUnit_FloorEditedIsKept()
+        Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=9")
+        Sqlite(Path.Combine(strRoot, "Msta", "MstHinE.mdb"), "UPDATE MstHin0New SET KikiFlg_N=40201 WHERE Hinban='VF-100J'; UPDATE tbl_Hontai SET KikiFlg_N=40201 WHERE MainPN='VF-100J';")
+        Sqlite(Part007Tests.ProjectDb(strRoot), "UPDATE tblHinbanD SET Local_Sw=1;")
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                Part007Tests.ClickButton("一括設定・壁")
+                Dim strId As String = Part007UnitSetTests.DialogId(p, "壁設置機器の一括設定")
+                Threading.Thread.Sleep(2000)
+                Part007UnitSetTests.ChooseNext(strId, 407, 101)   ' the unit's floor: 1F -> 2F
+                Part007Tests.ClickButton("適用")
+                Assert.True(PumpUntil(Function() Not WaitWindow(p, "壁設置機器の一括設定", 1), 30), "適用 did not close the dialog")
+                SaveAndWait(strRoot, "select FloorName||'|'||FloorID from tblBuzaiD where Kigou='D'", "2F|2")
+            End Using
+        Finally
+            Part007Tests.KillRun(strRoot)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' issue 45 (007-50 情報表示 on a grille, 007-7): the planned grille GR-100W opened with key I fills itself without being clicked
+    ''' active (its title names the part; it kept the designer's frmPropA until clicked, then threw on the empty 図面の移動 list);
+    ''' its room list offers 1F Living and 1F Bed; Bed chosen, OK (the ring-plate question answered OK) and 保存 write it.
+    ''' </summary>
+    <Fact>
+    Public Sub PropA_OpensFilled_RoomChosenIsWrittenBack()
+        Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=9")
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                Xdotool("mousemove 110 300 click 1 sleep 1.5 key i")
+                Assert.True(WaitWindow(p, "GR-100W の情報", 30), "frmPropA did not fill itself on the grille")
+                Threading.Thread.Sleep(2000)
+                Xdotool("mousemove 564 509 click 1 sleep 1 key Down sleep 0.5 key Return sleep 1 mousemove 883 601 click 1")   ' 部屋名: 1F Bed, OK
+                Assert.True(WaitWindow(p, "リングプレート確認", 30), "no ring-plate question")
+                Xdotool("key shift+Tab sleep 0.5 key Return")
+                Assert.True(PumpUntil(Function() Not WaitWindow(p, "GR-100W の情報", 1), 30), "OK did not close the dialog")
+                SaveAndWait(strRoot, "select RoomName||'|'||RoomID from tblBuzaiD where Kigou='A'", "Bed|2")
+            End Using
+        Finally
+            Part007Tests.KillRun(strRoot)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' issue 45 (007-8/007-65 記号位置変更): on the planned grille, key K opens 凡例記号位置の調整 (filled without being clicked
+    ''' active) with the legend mark to drag drawn as its text says, a green square; it was drawn white on white.
+    ''' </summary>
+    <Fact>
+    Public Sub KigouPos_LegendMarkIsDrawnGreen()
+        Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=9")
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                Xdotool("mousemove 110 300 click 1 sleep 1.5 key k")
+                Assert.True(WaitWindow(p, "凡例記号位置の調整", 30), "記号位置変更 did not open")
+                Assert.True(PumpUntil(Function() CInt("0" & GreenPixels()) > 20, 30), "no green legend mark in the preview")
+            End Using
+        Finally
+            Part007Tests.KillRun(strRoot)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' issue 45 (007-48/007-69): with FDあり chosen (cboFD), 一括設定・壁's 室外端末 一括変更 on the planned unit as a pipe fan
+    ''' (KikiFlg_N 40201) with its exhaust hood HD-100A opens the hood part choice, its filter set to duct size 100 and the project's FD type (the master's Hood_Dsize and
+    ''' Hood_Fuzoku_FD codes; frmPropA's connection labels, which it reads); it threw (物件ファイル保存の確認 followed).
+    ''' </summary>
+    <Fact>
+    Public Sub UnitSetKabe_HoodAllWithFD_OpensThePartChoice()
+        Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=9")
+        Sqlite(Path.Combine(strRoot, "Msta", "MstHinE.mdb"), "UPDATE MstHin0New SET KikiFlg_N=40201 WHERE Hinban='VF-100J'; UPDATE tbl_Hontai SET KikiFlg_N=40201 WHERE MainPN='VF-100J';" &
+               "INSERT INTO tbl_hood (Hinban_H,duct,rect_size,Fuzoku_FD) VALUES ('HD-100A',100,0,0),('HD-100F',100,0,1);")
+        Sqlite(Part007Tests.ProjectDb(strRoot),
+               "INSERT INTO tblBuzaiD (Kigou,BuzaiID,HontID,Hinban,ZumenID,Dsyu,FloorID,Name,Dsize,Mas,P1,AreaNo,RoomID,RoomName,FloorName,SWHinban,LVHinban,ApplyKbn) VALUES ('F',4,1,'HD-100A',1,'',1,'排気フード',0.1,0,0,1,0,'','1F','','',51);" &
+               "INSERT INTO tblZukeiD (ZumenID,ZumenType,ZukeiType,Strings,Value1,Value2,Value3,Value4,Value5,Value6,Value7,Value8,Value9,KikiType,Kigou,Hinban,RoomID,FaceCnt_L,ZukeiID,Scale_S,ColorCodeName) VALUES " &
+               "(1,0,'zktSymbolHoodEx','1,F,4,排気ﾌｰﾄﾞ,HoodEx,0,4,HD-100A,,0,0,2,4',600,400,0,0,40,0,40,0,1.0,2,'F','HD-100A',0,1,5,1.0,'');")
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                Xdotool("mousemove 930 252 click 1 sleep 1 mousemove 912 286 click 1 sleep 1")   ' FDあり
+                Part007Tests.ClickButton("一括設定・壁")
+                Part007UnitSetTests.DialogId(p, "壁設置機器の一括設定")
+                Threading.Thread.Sleep(2000)
+                Xdotool("mousemove 460 207 click 1")   ' 室外端末: 一括変更
+                Assert.True(WaitWindow(p, "品番決定", 30), "the hood part choice did not open")
+                Assert.False(WaitWindow(p, "物件ファイル保存の確認", 5), "the hood part choice threw")
+            End Using
+        Finally
+            Part007Tests.KillRun(strRoot)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' issue 45 (007-49 情報表示 on a duct): frmPropDuct shows the duct's bends as the drawing gives them (曲がり数 1, as its
+    ''' length); the label kept its designer text Label1.
+    ''' </summary>
+    <Fact>
+    Public Sub PropDuct_ShowsTheBends()
+        Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=9")
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                Xdotool("mousemove 110 400 click 1 sleep 1.5 key i")   ' the duct from the grille down
+                Assert.True(WaitWindow(p, "ﾀﾞｸﾄ の情報", 30), "frmPropDuct did not open on the duct")
+                Threading.Thread.Sleep(2000)
+                Assert.False(Part007Tests.Shown("Label1", 3), "a label of the duct dialog kept its designer text")
+            End Using
+        Finally
+            Part007Tests.KillRun(strRoot)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' issue 45 (007-54 情報表示 on a filter unit J): the master's filter unit FU-100 (tbl_filterunit: filter F2, NOx N0) placed
+    ''' with its two ports opens frmPropJ with its filter kinds (フィルター, なし) and OK closes it; the master had no filter
+    ''' unit nor filter codes, so Activated threw on the empty lists (cboFilter.SelectedIndex = 0) and 物件ファイル保存の確認 followed.
+    ''' </summary>
+    <Fact>
+    Public Sub PropJ_OpensWithItsFilterKinds()
+        Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=9")
+        Sqlite(Part007Tests.ProjectDb(strRoot),
+               "INSERT INTO tblBuzaiD (Kigou,BuzaiID,HontID,Hinban,ZumenID,Dsyu,FloorID,Name,Dsize,Mas,P1,AreaNo,RoomID,RoomName,FloorName,SWHinban,LVHinban) VALUES ('J',31,0,'FU-100',1,'',1,'フィルターユニット',0.1,0,0,0,0,'','','','');" &
+               "INSERT INTO tblPointD (BuzaiID,SubNo,SR,AiteBuzaiID,Kigou,Dsize,AiteKigou,X,Y,AiteSubNo,ChkFlg) VALUES (31,1,'',0,'J',0.1,'',480,480,0,0),(31,2,'',0,'J',0.1,'',520,480,0,0);" &
+               "INSERT INTO tblZukeiD (ZumenID,ZumenType,ZukeiType,Strings,Value1,Value2,Value3,Value4,Value5,Value6,Value7,Value8,Value9,KikiType,Kigou,Hinban,RoomID,FaceCnt_L,ZukeiID,Scale_S,ColorCodeName) VALUES " &
+               "(1,0,'zktSymbolJUnit','1,J,0,フィルターユニット,JUnit,0,31,FU-100,,0,F2N0',500,480,0,0,40,0,40,0,1.0,0,'J','FU-100',0,1,9,1.0,'');")
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                Xdotool("mousemove 511 615 click 1 sleep 1.5 key i")
+                Assert.True(WaitWindow(p, "FU-100 の情報", 30), "frmPropJ did not open on the filter unit")
+                Threading.Thread.Sleep(2000)
+                Part007Tests.ClickButton("OK")
+                Assert.True(PumpUntil(Function() Not WaitWindow(p, "FU-100 の情報", 1), 30), "OK did not close the dialog")
+                Assert.False(WaitWindow(p, "物件ファイル保存の確認", 3), "frmPropJ threw")
+            End Using
+        Finally
+            Part007Tests.KillRun(strRoot)
+        End Try
+    End Sub
+
+    ''' <summary>How many green pixels (the legend mark's fill, RGB(0,128,0)) the screen shows.</summary>
+    Private Shared Function GreenPixels() As String
+        Dim strPng As String = Path.Combine(Path.GetTempPath(), "efp-007-" & Guid.NewGuid().ToString("N") & ".png")
+        Dim psi As New ProcessStartInfo("bash", "-c ""import -window root " & strPng & " && convert " & strPng & " -fx '(r<0.1&&b<0.1&&g>0.4&&g<0.6)?1:0' -format '%[fx:round(mean*w*h)]' info:; rm -f " & strPng & """")
+        psi.UseShellExecute = False
+        psi.RedirectStandardOutput = True
+        Using prc As Process = Process.Start(psi)
+            Dim strOut As String = prc.StandardOutput.ReadToEnd()
+            prc.WaitForExit()
+            Return strOut.Trim()
+        End Using
+    End Function
+
 End Class

@@ -884,6 +884,11 @@ INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (3, 'RoomType3',
 -- 007: the duct kinds of the planning screen (設定ダクト種類; Code2 is the kind code the ducts carry).
 INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (1, 'DuctSyu', 0, 'A0', '塩ビ管');
 INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (2, 'DuctSyu', 0, 'W0', 'フレキダクト');
+-- 007: the same kinds by the names the riser dialogs (ダクト種類) and the duct sheet show (DuctSyu_S).
+INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (1, 'DuctSyu_S', 0, 'A0', '塩ビ管'), (2, 'DuctSyu_S', 0, 'W0', 'フレキダクト');
+-- 007: the hood part choice's filters: FD (item n is the project's FD type n, cboFD; Code2 is tbl_hood.Fuzoku_FD) and duct size (Code2 = tbl_hood.duct).
+INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (1, 'Hood_Fuzoku_FD', 0, '0', 'FDなし'), (2, 'Hood_Fuzoku_FD', 0, '1', 'FDあり');
+INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (1, 'Hood_Dsize', 0, '100', '100'), (2, 'Hood_Dsize', 0, '150', '150');
 -- 008: the duct colour modes of the plan drawing (cboDuctColor; item n is mode n, as 021's ini modes 0-2 plus 1).
 INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (1, 'DuctColorMode', 0, '1', 'ダクト材質別に色分け');
 INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (2, 'DuctColorMode', 0, '2', '系統（給気・排気）別に２色');
@@ -903,6 +908,9 @@ INSERT INTO MstHinS1New (MainPN, Length_flg, Q1_RA50, Q1_EV50, Q2_RA50, Q2_EV50,
 INSERT INTO tbl_grille_V (Hinban_GR, zetaRA, zetaSA, duct, Shape, youto_Tenjo, MainPN_GR) VALUES ('GR-100W', 0, 0, 100, 1, 1, 'GR-100W'), ('GR-150W', 0, 0, 150, 1, 1, 'GR-150W');
 -- 007: the duct sizes 品番絞込み offers for grilles (Code2 = tbl_grille_V.duct).
 INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (1, 'Grille_Dsize', 0, '100', '100φ'), (2, 'Grille_Dsize', 0, '150', '150φ');
+-- 007: a filter unit (記号 J: frmPropJ lists its filter and NOx filter kinds from tbl_filterunit, named by the codes filter/NoxFilter; duct in m).
+INSERT INTO tbl_filterunit (PN_filterunit, duct, flg_filter, flg_Nox, DefoFlg, zeta, KikiFlg_N, Comment) VALUES ('FU-100', 0.1, 'F2', 'N0', 1, 0, 0, 'フィルターユニット 100');
+INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (1, 'filter', 0, 'F2', 'フィルター'), (1, 'NoxFilter', 0, 'N0', 'なし');
 INSERT INTO tbl_grille_VHS (Hinban, zetaSA, zetaRA, KikiFlg_N, width, length, f, Comment) VALUES ('VHS-150', 1.0, 1.2, 0, 150, 300, 50, 'VHS 150'), ('VHS-200', 1.3, 1.5, 0, 200, 400, 60, 'VHS 200');
 INSERT INTO tbl_grille_KITCHEN (Hinban, zetaRA, KikiFlg_N, width_A, width_B, width_C, GF_Pa, length_A, length_B, length_C, Comment, zetaSA) VALUES ('KH-600', 0.8, 0, 300, 300, 300, 20, 400, 300, 200, 'フード 600', 0);
 -- 007: λ and the bend's ζ (zeta3) of the planning screen's duct kinds (GetDuctMas: A0/A1 are read at duct=900, others at their size in mm).
