@@ -36,7 +36,7 @@ Public Class Part007DialogTests
     ''' </summary>
     Private Shared Function StartAndPlaceUnit(ByVal strRoot As String) As Process
         Dim p As Process = Part007Tests.StartPlanning(strRoot)
-        Xdotool("mousemove 987 344 click 1")   ' the palette row 天井換気扇
+        Xdotool("mousemove 820 322 click 1")   ' the palette row 天井換気扇
         Threading.Thread.Sleep(1000)
         ClickButton("描画(D)")
         Assert.True(WaitWindow(p, "品番決定", 60), "the part choice did not open")
@@ -133,7 +133,7 @@ Public Class Part007DialogTests
         Sqlite(MstDb(strRoot), "UPDATE MstHin0New SET ProduceEnd='2020/01/01' WHERE Hinban='VF-100J'")
         Try
             Using p As Process = Part007Tests.StartPlanning(strRoot)
-                Xdotool("mousemove 987 344 click 1")   ' the palette row 天井換気扇
+                Xdotool("mousemove 820 322 click 1")   ' the palette row 天井換気扇
                 Threading.Thread.Sleep(1000)
                 ClickButton("描画(D)")
                 Assert.True(WaitWindow(p, "品番決定", 60), "the part choice did not open")

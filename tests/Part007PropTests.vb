@@ -134,7 +134,7 @@ Public Class Part007PropTests
                "INSERT INTO tbl_Buzai_30 (Bu_Hinban,SyuCode,SyuCode2,Hinban,Bu_Flg,Bu_Num) VALUES ('HB-1','A','','VF-100J',1,1),('HC-1','B','C001','VF-100J',1,1),('HC-2','B','C002','VF-100J',1,2)")
         Try
             Using p As Process = Part007Tests.StartPlanning(strRoot)
-                Xdotool("mousemove 987 344 click 1")   ' the palette row 天井換気扇
+                Xdotool("mousemove 820 322 click 1")   ' the palette row 天井換気扇
                 Threading.Thread.Sleep(1000)
                 Part007Tests.ClickButton("描画(D)")
                 Assert.True(WaitWindow(p, "品番決定", 60), "the part choice did not open")

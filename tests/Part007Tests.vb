@@ -243,7 +243,7 @@ Public Class Part007Tests
         Dim strRoot As String = MakeProject()
         Using p As Process = StartPlanning(strRoot)
             Try
-                Xdotool("mousemove 987 344 click 1")   ' the palette row 天井換気扇 (the screen is laid out from the ini's defaults)
+                Xdotool("mousemove 820 322 click 1")   ' the palette row 天井換気扇 (the screen is laid out from the ini's defaults)
                 Threading.Thread.Sleep(1000)
                 ClickButton("描画(D)")
                 Assert.True(WaitWindow(p, "品番決定", 60), "the part choice did not open")
@@ -281,7 +281,7 @@ Public Class Part007Tests
 
     ''' <summary>Places the palette's 天井換気扇 with 描画(D) and its part VF-100J (品番決定 OK, its notch 強).</summary>
     Friend Shared Sub PlaceUnit(ByVal p As Process)
-        Xdotool("mousemove 987 344 click 1")   ' the palette row 天井換気扇 (the screen is laid out from the ini's defaults)
+        Xdotool("mousemove 820 322 click 1")   ' the palette row 天井換気扇 (the screen is laid out from the ini's defaults)
         Threading.Thread.Sleep(1000)
         ClickButton("描画(D)")
         Assert.True(WaitWindow(p, "品番決定", 60), "the part choice did not open")
