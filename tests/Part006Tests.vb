@@ -497,7 +497,7 @@ Public Class Part006Tests
         Finally
             book.Close()
         End Try
-        Assert.Equal("[常時換気機器設定一覧]管理No：T006;1F,Living,,VF-100A,1,1F,Bed,,VF-100A,1,", strCells)
+        Assert.Equal("[Sheet1][常時換気機器設定一覧]管理No：T006;1F,Living,,VF-100A,1,1F,Bed,,VF-100A,1,", strCells)
     End Sub
 
     ''' <summary>

@@ -72,7 +72,7 @@ Public Class Part016Tests
             "|" & CStr(cover.Cells(11, 1).Value) & "|" & CStr(detail.Cells(5, 2).Value) & "," & CStr(detail.Cells(7, 2).Value) &
             "," & CStr(detail.Cells(9, 2).Value) & "," & CStr(detail.Cells(11, 2).Value) & "|" & Trim(CStr(detail.Cells(13, 9).Value))
         book.Close()
-        Assert.Equal("表紙,換気送風設備機器明細|管理No. " & mcstrKanriNo & "|件　　　　名 ： 見積テスト邸|　金　￥78,700.-（税込）|" &
+        Assert.Equal("Sheet1,表紙,換気送風設備機器明細|管理No. " & mcstrKanriNo & "|件　　　　名 ： 見積テスト邸|　金　￥78,700.-（税込）|" &
                      "VF-100A,GR-100W,VF-150B,DU-100|78,700", strRead)
     End Sub
 

@@ -77,12 +77,12 @@ Public Class Part018Tests
         Dim strRead As String = String.Join(",", strNames) & "|" & CStr(book.WorkSheets("省エネ表紙").Cells(2, 11).Value) & "|" & CStr(book.WorkSheets("省エネ表紙").Cells(6, 3).Value) &
             "|" & CStr(book.WorkSheets("省エネ内訳").Cells(12, 5).Value) & "," & CStr(book.WorkSheets("省エネ内訳").Cells(13, 5).Value)
         book.Close()
-        Assert.Equal("省エネ表紙,省エネ内訳,省エネ（仕様基準）|" & mcstrKanriNo & "|省エネテスト邸|50.00,80.00", strRead)
+        Assert.Equal("Sheet1,省エネ表紙,省エネ内訳,省エネ（仕様基準）|" & mcstrKanriNo & "|省エネテスト邸|50.00,80.00", strRead)
     End Sub
 
     ''' <summary>
     ''' 018-3 with only 仕様基準 ticked in 010 (ENEONE_A 0, ENEONE_B 1): the cover and breakdown are built on the renamed
-    ''' BB originals and go with the template sheets, so the book holds the 省エネ（仕様基準） sheet alone.
+    ''' BB originals and go with the template sheets, so the book holds the 省エネ（仕様基準） sheet besides the template's Sheet1.
     ''' </summary>
     <Fact>
     Public Sub Mode0_SpecBasisOnly_WritesItsSheet()
@@ -104,7 +104,7 @@ Public Class Part018Tests
             strNames.Add(CStr(book.WorkSheets(i).Name))
         Next
         book.Close()
-        Assert.Equal("省エネ（仕様基準）", String.Join(",", strNames))
+        Assert.Equal("Sheet1,省エネ（仕様基準）", String.Join(",", strNames))
     End Sub
 
     ''' <summary>

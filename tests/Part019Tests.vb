@@ -97,7 +97,7 @@ Public Class Part019Tests
         Next
         Dim strLast As String = CStr(book.WorkSheets.Count) & CStr(book.WorkSheets(book.WorkSheets.Count).Name)
         book.Close()
-        Assert.Equal("1経路別ダクト組合せ表", strLast)
+        Assert.Equal("2経路別ダクト組合せ表", strLast)
         Assert.Equal({"品番：PF100　設置場所：1F　　系統：排気,,,", "1次ダクト（－）,2,NB-100-2,1", "2次ダクト（－）,3,NB-100-1,1", ",,NB-100-2,1", "2次ダクト（－）,4,NB-100-2,2", ",,,",
                       "品番：PF100　設置場所：1F　　系統：給気,,,", "1次ダクト（－）,1,NB-100-1,1", "2次ダクト（－）,5,NB-100-1,1", ",,NB-100-2,2"}, strRows.ToArray())
         Assert.Equal("-9", File.ReadAllText(Path.Combine(strRoot, "User", "SUB09.DAT")).Trim())
