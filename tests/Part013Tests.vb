@@ -41,9 +41,9 @@ Public Class Part013Tests
                 Dim strWin As String = Xdotool("search --onlyvisible --pid " & p.Id & " --name 見積明細追加").Split(ChrW(10))(0).Trim()
                 Xdotool("windowmove " & strWin & " 24 23")
                 Threading.Thread.Sleep(3000)
-                Xdotool("mousemove 437 241 click --repeat 2 --delay 80 1")        '4行目（DU-100）の印字
+                Xdotool("mousemove 435 223 click --repeat 2 --delay 80 1")        '4行目（DU-100）の印字
                 Threading.Thread.Sleep(1000)
-                Xdotool("mousemove 725 620 click 1")                               '登録
+                Xdotool("mousemove 627 537 click 1")                               '登録
                 Assert.True(WaitWindow(p, "Sub03", 20), "no question before saving")
                 Xdotool("key Return")
                 Assert.True(p.WaitForExit(30000), "the editor did not close after saving")
@@ -70,17 +70,17 @@ Public Class Part013Tests
                 Dim strWin As String = Xdotool("search --onlyvisible --pid " & p.Id & " --name 見積明細追加").Split(ChrW(10))(0).Trim()
                 Xdotool("windowmove " & strWin & " 24 23")
                 Threading.Thread.Sleep(3000)
-                Xdotool("mousemove 724 105 click 1")                               '印字「無」設定のログ表示
+                Xdotool("mousemove 625 97 click 1")                                '印字「無」設定のログ表示
                 Threading.Thread.Sleep(2000)
                 Xdotool("mousemove 450 101 click 1")                               'ログ画面を前面に
                 Threading.Thread.Sleep(2000)
                 For Each strId As String In Xdotool("search --onlyvisible --pid " & p.Id & " --name .").Split(ChrW(10))
-                    If strId.Trim() <> "" AndAlso Xdotool("getwindowgeometry " & strId.Trim()).Contains("880x") Then Xdotool("windowmove " & strId.Trim() & " 100 102")
+                    If strId.Trim() <> "" AndAlso Xdotool("getwindowgeometry " & strId.Trim()).Contains("754x") Then Xdotool("windowmove " & strId.Trim() & " 100 102")
                 Next
                 Threading.Thread.Sleep(1000)
-                Xdotool("mousemove 216 590 click 1")                               '全選択
+                Xdotool("mousemove 200 522 click 1")                               '全選択
                 Threading.Thread.Sleep(500)
-                Xdotool("mousemove 800 590 click 1")                               '選択データ削除
+                Xdotool("mousemove 702 522 click 1")                               '選択データ削除
                 Assert.True(WaitWindow(p, "ログデータ削除", 20), "no question before deleting")
                 Threading.Thread.Sleep(1000)
                 Xdotool("mousemove 594 543 click 1")                               'Yes

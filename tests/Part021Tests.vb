@@ -35,15 +35,15 @@ Public Class Part021Tests
             Try
                 Assert.True(WaitWindow(p, "補助機能"), "the utility menu did not open")
                 Threading.Thread.Sleep(2000)
-                Xdotool("mousemove 319 416 click 1")                                '各種ﾕｰｻﾞｰ設定値変更
+                ClickButton(New List(Of Long), "各種ﾕｰｻﾞｰ設定値変更")
                 Assert.True(WaitWindow(p, "設定値変更", 20), "the user settings did not open")
                 Threading.Thread.Sleep(1000)
-                Xdotool("mousemove 216 452 click 1")                                '電気代、消費税率の設定
+                ClickButton(New List(Of Long), "電気代、消費税率の設定")
                 Assert.True(WaitWindow(p, "消費税率の設定", 20), "the cost dialog did not open")
                 Threading.Thread.Sleep(1000)
-                Xdotool("mousemove 451 284 click --repeat 3 1 key ctrl+a type 31")
-                Xdotool("mousemove 451 405 click --repeat 3 1 key ctrl+a type 8")
-                Xdotool("mousemove 579 495 click 1")                                'OK
+                Xdotool("mousemove 454 303 click --repeat 3 1 key ctrl+a type 31")
+                Xdotool("mousemove 454 396 click --repeat 3 1 key ctrl+a type 8")
+                ClickButton(New List(Of Long), "OK")
                 Threading.Thread.Sleep(2000)
             Finally
                 If Not p.HasExited Then p.Kill()
@@ -65,14 +65,14 @@ Public Class Part021Tests
                 Sqlite(Path.Combine(strRoot, "User", "RunCostDB.mdb"), "ATTACH '" & Path.Combine(strRoot, "Msta", "RunCostDB.mdb") & "' AS m; CREATE TABLE tblColorName AS SELECT * FROM m.tblColorName")
                 Assert.True(WaitWindow(p, "補助機能"), "the utility menu did not open")
                 Threading.Thread.Sleep(2000)
-                Xdotool("mousemove 319 416 click 1")                                '各種ﾕｰｻﾞｰ設定値変更
+                ClickButton(New List(Of Long), "各種ﾕｰｻﾞｰ設定値変更")
                 Assert.True(WaitWindow(p, "設定値変更", 20), "the user settings did not open")
                 Threading.Thread.Sleep(1000)
-                Xdotool("mousemove 484 172 click 1")                                'シンボル表示色設定
+                ClickButton(New List(Of Long), "シンボル表示色設定")
                 Assert.True(WaitWindow(p, "シンボル表示色設定", 20), "the colour dialog did not open")
                 Threading.Thread.Sleep(1000)
-                Xdotool("mousemove 183 223 click 1")                                'Y管: Blue
-                Xdotool("mousemove 723 601 click 1")                                'OK
+                Xdotool("mousemove 245 242 click 1")                                'Y管: Blue
+                ClickButton(New List(Of Long), "OK")
                 Threading.Thread.Sleep(2000)
             Finally
                 If Not p.HasExited Then p.Kill()
