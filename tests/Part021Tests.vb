@@ -31,19 +31,20 @@ Public Class Part021Tests
     <Fact>
     Public Sub UserSettings_CostAndTax_WritesRunCostDbAndIni()
         Dim strRoot As String = ""
+        Dim lstBefore As List(Of Long) = WindowIds()
         Using p As Process = StartMenu(strRoot)
             Try
                 Assert.True(WaitWindow(p, "補助機能"), "the utility menu did not open")
                 Threading.Thread.Sleep(2000)
-                ClickButton(New List(Of Long), "各種ﾕｰｻﾞｰ設定値変更")
+                ClickButton(lstBefore, "各種ﾕｰｻﾞｰ設定値変更")
                 Assert.True(WaitWindow(p, "設定値変更", 20), "the user settings did not open")
                 Threading.Thread.Sleep(1000)
-                ClickButton(New List(Of Long), "電気代、消費税率の設定")
+                ClickButton(lstBefore, "電気代、消費税率の設定")
                 Assert.True(WaitWindow(p, "消費税率の設定", 20), "the cost dialog did not open")
                 Threading.Thread.Sleep(1000)
                 Xdotool("mousemove 454 303 click --repeat 3 1 key ctrl+a type 31")
                 Xdotool("mousemove 454 396 click --repeat 3 1 key ctrl+a type 8")
-                ClickButton(New List(Of Long), "OK")
+                ClickButton(lstBefore, "OK")
                 Threading.Thread.Sleep(2000)
             Finally
                 If Not p.HasExited Then p.Kill()
@@ -60,19 +61,20 @@ Public Class Part021Tests
     <Fact>
     Public Sub UserSettings_SymbolColour_WritesColorName()
         Dim strRoot As String = ""
+        Dim lstBefore As List(Of Long) = WindowIds()
         Using p As Process = StartMenu(strRoot)
             Try
                 Sqlite(Path.Combine(strRoot, "User", "RunCostDB.mdb"), "ATTACH '" & Path.Combine(strRoot, "Msta", "RunCostDB.mdb") & "' AS m; CREATE TABLE tblColorName AS SELECT * FROM m.tblColorName")
                 Assert.True(WaitWindow(p, "補助機能"), "the utility menu did not open")
                 Threading.Thread.Sleep(2000)
-                ClickButton(New List(Of Long), "各種ﾕｰｻﾞｰ設定値変更")
+                ClickButton(lstBefore, "各種ﾕｰｻﾞｰ設定値変更")
                 Assert.True(WaitWindow(p, "設定値変更", 20), "the user settings did not open")
                 Threading.Thread.Sleep(1000)
-                ClickButton(New List(Of Long), "シンボル表示色設定")
+                ClickButton(lstBefore, "シンボル表示色設定")
                 Assert.True(WaitWindow(p, "シンボル表示色設定", 20), "the colour dialog did not open")
                 Threading.Thread.Sleep(1000)
                 Xdotool("mousemove 245 242 click 1")                                'Y管: Blue
-                ClickButton(New List(Of Long), "OK")
+                ClickButton(lstBefore, "OK")
                 Threading.Thread.Sleep(2000)
             Finally
                 If Not p.HasExited Then p.Kill()
