@@ -386,12 +386,19 @@ Public Class Part021Tests
     End Sub
     ''' <summary>
     ''' 021-6 on the shipped settings: 環境設定 and OK (confirmed) keep the PQ folder <run>\JpgPQ as it is, without offering
-    ''' to make a JpgPQ folder inside it (the dialog takes the last "\" part of the folder as its name).
+    ''' to make a JpgPQ folder inside it (the dialog takes the last "\" part of the folder as its name). Under the run's fonts
+    ''' the dialog, cut to Height 490 by its code, still holds its OK button.
     ''' </summary>
     <Fact>
     Public Sub Environment_ShippedSettings_KeepThePQFolder()
         Dim strRoot As String = MakeRunFolder()
-        Dim lstSeen As List(Of String) = RunDialog(strRoot, True, 3, Sub(f) DirectCast(f, VallaFen.frmOption).cmdOK.PerformClick(), True)
+        Dim blnFits As Boolean
+        Dim lstSeen As List(Of String) = RunDialog(strRoot, True, 3, Sub(f)
+                                                                         Dim dlg As VallaFen.frmOption = DirectCast(f, VallaFen.frmOption)
+                                                                         blnFits = dlg.cmdOK.Bottom <= dlg.ClientSize.Height
+                                                                         dlg.cmdOK.PerformClick()
+                                                                     End Sub, True)
+        Assert.True(blnFits, "OK lies below the dialog's edge")
         Assert.Equal(1, lstSeen.Count)
         Assert.Equal(strRoot & "\JpgPQ", CStr(VallaFen.basFanPlanning.gIni.strPicPQFolder))
         Assert.False(Directory.Exists(Path.Combine(strRoot, "JpgPQ", "JpgPQ")), "a JpgPQ folder was made in JpgPQ")
