@@ -51,7 +51,8 @@ Public Class Part019Tests
     ''' <summary>
     ''' Project T1 on plan 80 with a duct fan PF100 (exhaust and supply curves) and N1 ducts (tblBuzaiD/tblPointD as the
     ''' drawing saves them): exhaust ports to 居間 (3 m) and 寝室 (4 m) and an outside EA duct (2 m); a supply port to 居間
-    ''' (5 m) and an OA duct (1 m). The shipped master sells N1 100φ in 1 m and 2 m lengths.
+    ''' (5 m) and an OA duct (1 m). The shipped master sells N1 100φ in 1 m and 2 m lengths, joined by NJ-100 (tbl_Tugite,
+    ''' under the plan group's flag column that tblHinGroupName_ACHRate.TugiteFlg names).
     ''' </summary>
     Private Shared Sub SeedRoutes(ByVal strRoot As String)
         Sqlite(Path.Combine(strRoot, "Work", "T1", "EFanPlan.mdb"),
@@ -72,7 +73,7 @@ Public Class Part019Tests
     ''' <summary>
     ''' 019-1..019-4, 019-6: started with SUB09.DAT in mode 0 on a project with ducts, it builds each side's duct sheet
     ''' (exhaust, then supply through cmdSA), lists each N/S route with its length (work file UndoDuW.xls) and the pieces
-    ''' it takes (3 m: 1 m + 2 m), writes Doc\T1経路別ダクト組合せ表.XLSX, offers to open it, and replies -9.
+    ''' it takes (3 m: 1 m + 2 m and the joint between them), writes Doc\T1経路別ダクト組合せ表.XLSX, offers to open it, and replies -9.
     ''' </summary>
     <Fact>
     Public Sub Mode0_WritesTheDuctCombinationBookIntoDoc()
@@ -92,14 +93,14 @@ Public Class Part019Tests
         Dim book As ExcelStandIn.XlWorkbook = New ExcelStandIn.XlApplication().Workbooks.Open(Path.Combine(strRoot, "Work", "T1", "Doc", "T1経路別ダクト組合せ表.XLSX"))
         Dim sh As Object = book.WorkSheets("経路別ダクト組合せ表")
         Dim strRows As New List(Of String)
-        For r As Integer = 6 To 15
+        For r As Integer = 6 To 18
             strRows.Add(CStr(sh.Cells(r, 1).Value) & "," & CStr(sh.Cells(r, 2).Value) & "," & CStr(sh.Cells(r, 3).Value) & "," & CStr(sh.Cells(r, 5).Value))
         Next
         Dim strLast As String = CStr(book.WorkSheets.Count) & CStr(book.WorkSheets(book.WorkSheets.Count).Name)
         book.Close()
         Assert.Equal("1経路別ダクト組合せ表", strLast)
-        Assert.Equal({"品番：PF100　設置場所：1F　　系統：排気,,,", "1次ダクト（－）,2,NB-100-2,1", "2次ダクト（－）,3,NB-100-1,1", ",,NB-100-2,1", "2次ダクト（－）,4,NB-100-2,2", ",,,",
-                      "品番：PF100　設置場所：1F　　系統：給気,,,", "1次ダクト（－）,1,NB-100-1,1", "2次ダクト（－）,5,NB-100-1,1", ",,NB-100-2,2"}, strRows.ToArray())
+        Assert.Equal({"品番：PF100　設置場所：1F　　系統：排気,,,", "1次ダクト（－）,2,NB-100-2,1", "2次ダクト（－）,3,NB-100-1,1", ",,NB-100-2,1", ",,NJ-100,1", "2次ダクト（－）,4,NB-100-2,2", ",,NJ-100,1", ",,,",
+                      "品番：PF100　設置場所：1F　　系統：給気,,,", "1次ダクト（－）,1,NB-100-1,1", "2次ダクト（－）,5,NB-100-1,1", ",,NB-100-2,2", ",,NJ-100,2"}, strRows.ToArray())
         Assert.Equal("-9", File.ReadAllText(Path.Combine(strRoot, "User", "SUB09.DAT")).Trim())
     End Sub
 
@@ -130,11 +131,11 @@ Public Class Part019Tests
         Dim book As ExcelStandIn.XlWorkbook = New ExcelStandIn.XlApplication().Workbooks.Open(Path.Combine(strRoot, "Work", "T1", "Doc", "T1経路別ダクト組合せ表.XLSX"))
         Dim sh As Object = book.WorkSheets("経路別ダクト組合せ表")
         Dim strRows As New List(Of String)
-        For r As Integer = 12 To 17
+        For r As Integer = 14 To 20
             strRows.Add(CStr(sh.Cells(r, 1).Value) & "," & CStr(sh.Cells(r, 2).Value) & "," & CStr(sh.Cells(r, 3).Value) & "," & CStr(sh.Cells(r, 5).Value))
         Next
         book.Close()
-        Assert.Equal({"品番：PF100　設置場所：1F　　系統：給気,,,", "1次ダクト（－）,1,NB-100-1,1", "2次ダクト（－）,5,NB-100-1,1", ",,NB-100-2,2", ",,,", ",,,"}, strRows.ToArray())
+        Assert.Equal({"品番：PF100　設置場所：1F　　系統：給気,,,", "1次ダクト（－）,1,NB-100-1,1", "2次ダクト（－）,5,NB-100-1,1", ",,NB-100-2,2", ",,NJ-100,2", ",,,", ",,,"}, strRows.ToArray())
         Assert.Equal("-9", File.ReadAllText(Path.Combine(strRoot, "User", "SUB09.DAT")).Trim())
     End Sub
 

@@ -107,7 +107,7 @@ CREATE TABLE tblHinGroupName_ACHRate (
   DuctFlg INTEGER DEFAULT 0,
   SetFlg INTEGER DEFAULT 0,
   GroupName TEXT(255),
-  TugiteFlg INTEGER DEFAULT 0,
+  TugiteFlg TEXT(255),
   mesc INTEGER DEFAULT 0,
   Revision_flg INTEGER DEFAULT 0,
   Revision_ini INTEGER DEFAULT 0,
@@ -324,10 +324,10 @@ CREATE TABLE tblHinSP_Check (
   n16_Max INTEGER DEFAULT 0
 );
 
--- Master version and the plan group 1 settings.
+-- Master version and the plan group 1 settings (TugiteFlg names the group's flag column in MstHinE's tbl_Tugite).
 INSERT INTO tblDispVer (Ver, yymmdd) VALUES ('3.10', '2024/04/01');
 INSERT INTO tblHinGroupName_ACHRate (GroupNo, RecNo, GroupName, SetFlg, UpdateDate, Important, DuctFlg, TugiteFlg, Revision_flg, Revision_ini, Revision_id, ACHRate)
-  VALUES (1, 1, 'PES標準', 0, '2024/04/01', '', 1, 1, 0, 1, 1, 5);
+  VALUES (1, 1, 'PES標準', 0, '2024/04/01', '', 1, 'Flg_PES', 0, 1, 1, 5);
 
 -- Duct length rules of the plan groups (021 lists group 1 from here).
 CREATE TABLE tblDuct_Method (
@@ -355,6 +355,7 @@ INSERT INTO tblHinDisplayList_ND (Node, GroupNo, KikiFlg_N, RecNo, NodeName, Hoo
 -- 007: the duct kinds group 1 may use (設定ダクト種類).
 INSERT INTO tblHinDuctList (GroupNo, Code2, mesc_ND, mesc) VALUES (1, 'A0', 0, 0);
 INSERT INTO tblHinDuctList (GroupNo, Code2, mesc_ND, mesc) VALUES (1, 'W0', 0, 0);
+INSERT INTO tblHinDuctList (GroupNo, Code2, mesc_ND, mesc) VALUES (1, 'N1', 0, 0);
 -- 007: the symbol palette of group 1 (a ceiling fan, a grille and a 100φ duct), and the IAQ switch texts it reads.
 INSERT INTO tblHinDisplayList (GroupNo, Node, MainPN, KikiFlg_N, KubunKigou, RecNo, TypeFlg, MESC, NodeName, TypeName, SymbolName)
   VALUES (1, 1, 'VF-100J', 10201, 'D', 1, 1, 0, '換気扇', '天井換気扇', 'MainUnit');

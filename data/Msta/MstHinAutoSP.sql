@@ -91,7 +91,7 @@ CREATE TABLE tblHinGroupName_ACHRate (
   DuctFlg INTEGER DEFAULT 0,
   SetFlg INTEGER DEFAULT 0,
   GroupName TEXT(255),
-  TugiteFlg INTEGER DEFAULT 0,
+  TugiteFlg TEXT(255),
   mesc INTEGER DEFAULT 0,
   Revision_flg INTEGER DEFAULT 0,
   Revision_ini INTEGER DEFAULT 0,
@@ -308,10 +308,10 @@ CREATE TABLE tblHinSP_Check (
   n16_Max INTEGER DEFAULT 0
 );
 
--- Master version and the plan group 2 settings.
+-- Master version and the plan group 2 settings (TugiteFlg names the group's flag column in MstHinE's tbl_Tugite).
 INSERT INTO tblDispVer (Ver, yymmdd) VALUES ('3.10', '2024/04/01');
 INSERT INTO tblHinGroupName_ACHRate (GroupNo, RecNo, GroupName, SetFlg, UpdateDate, Important, DuctFlg, TugiteFlg, Revision_flg, Revision_ini, Revision_id, ACHRate)
-  VALUES (2, 1, 'SP標準', 0, '2024/04/01', '', 1, 1, 0, 1, 1, 5);
+  VALUES (2, 1, 'SP標準', 0, '2024/04/01', '', 1, 'Flg_SP', 0, 1, 1, 5);
 
 -- Duct length rules of the plan groups (021 lists group 1 from here).
 CREATE TABLE tblDuct_Method (

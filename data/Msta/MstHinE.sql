@@ -783,8 +783,13 @@ CREATE TABLE tbl_Tugite (
   PN_Damper TEXT(255),
   zeta REAL DEFAULT 0,
   Youto INTEGER DEFAULT 0,
-  Comment TEXT(255)
+  Comment TEXT(255),
+  Flg_PES INTEGER DEFAULT 0,
+  Flg_SP INTEGER DEFAULT 0
 );
+-- The joints of duct pieces (019's and 013's SetTugite: by size (duct), the kind's DuctCode_ column, the flange type FYVB
+-- and the plan group's flag column, whose name tblHinGroupName_ACHRate.TugiteFlg gives): 不燃 100φ, both groups.
+INSERT INTO tbl_Tugite (PN_Tugite, duct, FYVB, Zaisitu, DuctCode_N, Youto, Comment, Flg_PES, Flg_SP) VALUES ('NJ-100', 100, 0, 0, 1, 0, '', 1, 1);
 
 CREATE TABLE tbl_Tugite_PAC (
   PN_Tugite TEXT(255),
@@ -817,6 +822,11 @@ CREATE TABLE tblDuctHin (
   Hinmei2 TEXT(255)
 );
 INSERT INTO tblDuctHin (Code, Syu, Hinban, Dlen, ID, Hinmei2) VALUES (100, 'N1', 'NB-100-1', 1, 1, '不燃1m'), (100, 'N1', 'NB-100-2', 2, 2, '不燃2m');
+-- Their part rows and the joint's (019 prints the names; 013 prices them).
+INSERT INTO MstHin0New (Hinban, Hinban_P, MainPN, Hinmei, Hinmei_L, Tanka1, TDate1, ReleaseDate) VALUES
+  ('NB-100-1', 'NB-100-1', 'NB-100-1', '不燃ダクト 100φ 1m', '不燃ダクト 100φ 1m', 1500, '2024/04/01', '2024/04/01'),
+  ('NB-100-2', 'NB-100-2', 'NB-100-2', '不燃ダクト 100φ 2m', '不燃ダクト 100φ 2m', 2800, '2024/04/01', '2024/04/01'),
+  ('NJ-100', 'NJ-100', 'NJ-100', '不燃ダクト継手 100φ', '不燃ダクト継手 100φ', 400, '2024/04/01', '2024/04/01');
 
 CREATE TABLE tblKankiHelp (
   KankiCode TEXT(255),
@@ -884,6 +894,7 @@ INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (3, 'RoomType3',
 -- 007: the duct kinds of the planning screen (設定ダクト種類; Code2 is the kind code the ducts carry).
 INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (1, 'DuctSyu', 0, 'A0', '塩ビ管');
 INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (2, 'DuctSyu', 0, 'W0', 'フレキダクト');
+INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (3, 'DuctSyu', 0, 'N1', '不燃(VB)');
 -- 008: the duct colour modes of the plan drawing (cboDuctColor; item n is mode n, as 021's ini modes 0-2 plus 1).
 INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (1, 'DuctColorMode', 0, '1', 'ダクト材質別に色分け');
 INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (2, 'DuctColorMode', 0, '2', '系統（給気・排気）別に２色');
@@ -906,7 +917,7 @@ INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (1, 'Grille_Dsiz
 INSERT INTO tbl_grille_VHS (Hinban, zetaSA, zetaRA, KikiFlg_N, width, length, f, Comment) VALUES ('VHS-150', 1.0, 1.2, 0, 150, 300, 50, 'VHS 150'), ('VHS-200', 1.3, 1.5, 0, 200, 400, 60, 'VHS 200');
 INSERT INTO tbl_grille_KITCHEN (Hinban, zetaRA, KikiFlg_N, width_A, width_B, width_C, GF_Pa, length_A, length_B, length_C, Comment, zetaSA) VALUES ('KH-600', 0.8, 0, 300, 300, 300, 20, 400, 300, 200, 'フード 600', 0);
 -- 007: λ and the bend's ζ (zeta3) of the planning screen's duct kinds (GetDuctMas: A0/A1 are read at duct=900, others at their size in mm).
-INSERT INTO tbl_duct (Syu, duct, lambda, zeta1, zeta2, zeta3) VALUES ('A0', 900, 0.02, 999, 999, 0.3), ('W0', 100, 0.03, 999, 999, 0.5);
+INSERT INTO tbl_duct (Syu, duct, lambda, zeta1, zeta2, zeta3) VALUES ('A0', 900, 0.02, 999, 999, 0.3), ('W0', 100, 0.03, 999, 999, 0.5), ('N1', 100, 0.02, 999, 999, 0.3);
 -- 007: the exhaust P-Q curves (5 points, Q m3/h and P Pa) of the seeded ceiling fans, both notches (強/弱), 50 and 60 Hz, one grille.
 INSERT INTO tbl_fan_pq (PN,SAEA,Hz,notch,grille,QPa,data,d1,d2,d3,d4,d5) VALUES
   ('VF-100J','EA',50,1,1,'Q',5,0,40,80,110,130),
