@@ -149,6 +149,9 @@ Partial Public Class frmMain
             L_W.PriceSw = 0
 
             gcintPrnSw = 0
+            ' The batch panel (一括印刷・一括Excel出力, chkSyu_0..9) whose parts the mode block below shows or hides:
+            ' its designer leaves it hidden and nothing else shows it.
+            panEco.Visible = True
             'エコモード・ライト時に仕様以外は全てはずす
             '見積印刷　仕様＆機器構成表　全てを印刷する
             If gIni.intEcoMode = 1 Then
