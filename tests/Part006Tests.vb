@@ -514,7 +514,7 @@ Public Class Part006Tests
 
     ''' <summary>
     ''' 006-10: 本体色変更 lists the colours of the fan's colour type (MstHinS7); クリーム and 選択 make the part VF-100A-C, which
-    ''' 適用 writes to the row (the master holds no air-flow rows for the fan: 選択 says so, 風量取得).
+    ''' 適用 writes to the row (its air flows found in the master: no 風量取得 message).
     ''' </summary>
     <Fact>
     Public Sub Colour_ChangesThePartNumber()
@@ -523,10 +523,10 @@ Public Class Part006Tests
                                                                 h.flexKiki.Row = 1
                                                                 Return CStr(h.flexKiki(1, 2)) & "," & CStr(h.flexKiki(2, 2))
                                                             End Function)
-        Assert.Equal("クリーム,ホワイト:風量取得|:VF-100A-C;VF-100A-C", strShown)
+        Assert.Equal("クリーム,ホワイト::VF-100A-C;VF-100A-C", strShown)
     End Sub
 
-    ''' <summary>006-11: on Living's saved VF-100AS (louver S; the part numbers with louvers are the test's own master rows), ﾙｰﾊﾞｰ品番変更 lists the louvers of the fan's louver type (MstHinS4LNew); LV-100W and 選択 make the part VF-100ALW (MstHinS4's suffix).</summary>
+    ''' <summary>006-11: on Living's saved VF-100AS (louver S, with its outdoor hood; the part numbers with louvers are the test's own master rows), ﾙｰﾊﾞｰ品番変更 lists the louvers of the fan's louver type (MstHinS4LNew); LV-100W and 選択 make the part VF-100ALW (MstHinS4's suffix).</summary>
     <Fact>
     Public Sub Louver_ChangesThePartNumber()
         Dim strRoot As String = MakeRunFolder()
@@ -538,14 +538,14 @@ Public Class Part006Tests
                                                                 h.cmdLouver.PerformClick()
                                                                 h.flexKiki.Row = 2
                                                                 Return CStr(h.flexKiki(1, 2)) & "," & CStr(h.flexKiki(2, 2))
-                                                            End Function, "INSERT INTO tblHinban (ZumenID, RoomID, RoomIDSub, KikiType, Hinban, Daisu) VALUES (1, 1, 0, 0, 'VF-100AS', 1), (1, 2, 0, 0, 'VF-100A', 1);")
-        Assert.Equal("LV-100S,LV-100W:風量取得|:VF-100ALW;VF-100ALW", strShown)
+                                                            End Function, "INSERT INTO tblHinban (ZumenID, RoomID, RoomIDSub, KikiType, Hinban, Daisu) VALUES (1, 1, 0, 0, 'VF-100AS', 1), (1, 2, 0, 0, 'VF-100A', 1); INSERT INTO tblBuzai VALUES (1, 1, 'FY-HD100', '屋外フード', 1, 2500, 0, 0, 0);")
+        Assert.Equal("LV-100S,LV-100W::VF-100ALW;VF-100ALW", strShown)
     End Sub
 
     ''' <summary>
     ''' 006-17: 品番情報 on Living's saved Q-hi unit FY-QH01 shows 部材選定(ｴﾙﾎﾞ、延長ﾊﾟｲﾌﾟ); its dialog opens on the default
     ''' (1 extension pipe FY-PW041); 2 elbows FY-ETH04 chosen and OK give code 12001000, which 適用 puts on the row and
-    ''' 保存 turns into the fittings in tblBuzai.
+    ''' 保存 turns into the fittings in tblBuzai (Bed's VF-100A saved with its outdoor hood, which 保存 asks for).
     ''' </summary>
     <Fact>
     Public Sub QhiParts_AreSavedAsFittings()
@@ -566,7 +566,7 @@ Public Class Part006Tests
                                                        h.cmdQhiBu.PerformClick()
                                                        tmr.Stop()
                                                        Return blnShown & "," & strPicked & CStr(h.cmdQhiBu.Tag)
-                                                   End Function, "INSERT INTO tblHinban (ZumenID, RoomID, RoomIDSub, KikiType, Hinban, Daisu) VALUES (1, 1, 0, 0, 'FY-QH01', 1), (1, 2, 0, 0, 'VF-100A', 1);", False, True)
+                                                   End Function, "INSERT INTO tblHinban (ZumenID, RoomID, RoomIDSub, KikiType, Hinban, Daisu) VALUES (1, 1, 0, 0, 'FY-QH01', 1), (1, 2, 0, 0, 'VF-100A', 1); INSERT INTO tblBuzai VALUES (2, 1, 'FY-HD100', '屋外フード', 1, 2500, 0, 0, 0);", False, True)
         Assert.Equal("True,1,0,12001000::FY-QH01;FY-QH01", strShown)
         Assert.Equal("FY-ETH04:2|FY-PW041:1", Sqlite(Path.Combine(strRoot, "Work", mcstrKanriNo, "EFanPlan.mdb"), "select group_concat(HinbanB||':'||Daisu,'|') from (select * from tblBuzai where RoomID = 1 and HinbanB like 'FY-%' order by HinbanB)"))
     End Sub
@@ -601,7 +601,8 @@ Public Class Part006Tests
     ''' <summary>
     ''' 006-14: on Living's saved central fan FY-CF01, 本体品番変更 and 選択 take it again (the master has no air-flow rows
     ''' for it: 風量取得 says so); ダクト計算開始 opens the P-Q duct screen, where フレキダクト, 2 m and the notch 強 give the
-    ''' operating point 125.5 m³/h on its P-Q curve, and 適用 writes tblDuctPipe and shows the duct result (lblDuct).
+    ''' operating point 125.5 m³/h on its P-Q curve, and 適用 writes tblDuctPipe and shows the duct result (lblDuct) (Bed's
+    ''' VF-100A saved with its outdoor hood).
     ''' </summary>
     <Fact>
     Public Sub DuctCalc_WritesTheDuctPipe()
@@ -634,7 +635,7 @@ Public Class Part006Tests
                                                        h.cmdDuctCalc.PerformClick()
                                                        tmr.Stop()
                                                        Return h.lblDuct.Visible & "," & strMsg
-                                                   End Function, "INSERT INTO tblHinban (ZumenID, RoomID, RoomIDSub, KikiType, Hinban, Daisu) VALUES (1, 1, 0, 0, 'FY-CF01', 1), (1, 2, 0, 0, 'VF-100A', 1);", False)
+                                                   End Function, "INSERT INTO tblHinban (ZumenID, RoomID, RoomIDSub, KikiType, Hinban, Daisu) VALUES (1, 1, 0, 0, 'FY-CF01', 1), (1, 2, 0, 0, 'VF-100A', 1); INSERT INTO tblBuzai VALUES (2, 1, 'FY-HD100', '屋外フード', 1, 2500, 0, 0, 0);", False)
         Assert.Equal("True,風量取得|125.50|::FY-CF01;FY-CF01", strShown)
         Assert.Equal("1|FY-CF01|8|W0|2", Sqlite(Path.Combine(strRoot, "Work", mcstrKanriNo, "EFanPlan.mdb"), "select RoomID||'|'||Hinban||'|'||cast(KikiFlg as integer)||'|'||DuctCode||'|'||cast(Dlen as integer) from tblDuctPipe"))
     End Sub

@@ -578,14 +578,14 @@ Public Class Part008Tests
     End Sub
 
     ''' <summary>
-    ''' K0008 with a room (LDK) whose 24-hour unit VF-100A ×2 the equipment step set (tblHinban), a room label already on the
+    ''' K0008 with a room (LDK) whose 24-hour unit VF-100A ×2 on notch 強 the equipment step set (tblHinban), a room label already on the
     ''' drawing (the text in group 100, so the start runs no legend), and the master's shape T1 (fan) for the unit's kind.
     ''' </summary>
     Private Shared Function MakeRoomProject() As String
         Dim strRoot As String = MakePlannedProject()
         Sqlite(Path.Combine(strRoot, "Work", "K0008", "EFanPlan.mdb"),
                "INSERT INTO tblRoom (ZumenID,SeqNumber,FloorID,FloorNew,Floor,RoomName,RoomHeight,RoomType,RoomTypeID,RoomArea,RoomCapacity,RoomID,Ventilation,KikiType_0,ApplyKbn) VALUES (1,1,1,'1F','1F','LDK',2.4,'居室',1,20,48,1,0.5,1,51);" &
-               "INSERT INTO tblHinban (ZumenID,RoomID,RoomIDSub,KikiType,Hinban,HinName,Daisu) VALUES (1,1,0,0,'VF-100A','天井換気扇',2);" &
+               "INSERT INTO tblHinban (ZumenID,RoomID,RoomIDSub,KikiType,Hinban,HinName,Daisu,NotchType) VALUES (1,1,0,0,'VF-100A','天井換気扇',2,'強');" &
                "UPDATE tblZukei SET GroopNo=100;")
         Return strRoot
     End Function

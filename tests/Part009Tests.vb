@@ -188,12 +188,12 @@ Public Class Part009Tests
         Assert.Equal("1", Sqlite(strDb, "SELECT COUNT(*) FROM tblZukei WHERE ZumenID=1 AND ZumenType=2 AND ZukeiType='zktBackground';"))
     End Sub
 
-    ''' <summary>Two rooms on drawing 1, each with a 24h fan of the master (VF-100A, VF-150B): the start then opens the room legend dialog.</summary>
+    ''' <summary>Two rooms on drawing 1, each with a 24h fan of the master (VF-100A, VF-150B, notch 強): the start then opens the room legend dialog.</summary>
     Private Shared Function MakeProjectWithRooms() As String
         Dim strRoot As String = MakeCustomerProject()
         Sqlite(Path.Combine(strRoot, "Work", "K0008", "EFanPlan.mdb"),
                "INSERT INTO tblRoom (ZumenID,SeqNumber,FloorID,FloorNew,Floor,RoomName,RoomHeight,RoomType,RoomTypeID,RoomArea,RoomCapacity,RoomID,Ventilation,KikiType_0,ApplyKbn) VALUES (1,1,1,'1F','1F','Living',2.5,'居室',1,12.5,31.25,1,0.5,1,51),(1,2,1,'1F','1F','Bed',2.4,'居室',1,10,24,2,0.5,1,51);" &
-               "INSERT INTO tblHinban (ZumenID,RoomID,RoomIDSub,KikiType,Hinban,HinName,Daisu,KikiFlg,Tanka) VALUES (1,1,0,0,'VF-100A','天井換気扇',1,1,18000),(1,2,0,0,'VF-150B','天井換気扇',1,1,26000);")
+               "INSERT INTO tblHinban (ZumenID,RoomID,RoomIDSub,KikiType,Hinban,HinName,Daisu,KikiFlg,Tanka,NotchType) VALUES (1,1,0,0,'VF-100A','天井換気扇',1,1,18000,'強'),(1,2,0,0,'VF-150B','天井換気扇',1,1,26000,'強');")
         Return strRoot
     End Function
 

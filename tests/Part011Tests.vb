@@ -241,7 +241,7 @@ Public Class Part011Tests
     ''' <summary>
     ''' 011-5/011-6 branch ducts: plan 1 with the 24h P-Q print chosen and the living-room fan on ducts (DuctSw2 1) with its
     ''' branch-duct row in tblDuctPipeMulti (one grille, A0 3 m to 居間), the shipped template and the seeded notch master:
-    ''' PrintPQPipeMulti fills the hidden frmHinPQDuctMulti from that row and writes the sheet "(1)1F-居間" headed with the fan: one room terminal, the room
+    ''' PrintPQPipeMulti fills the hidden frmHinPQDuctMulti from that row and writes the sheet "(1)1F-居間" headed with the fan (exhaust: its P-Q rows, by MainPN_D, are EA): one room terminal, the room
     ''' 居間 and the 100φ duct.
     ''' </summary>
     <Fact>
@@ -267,7 +267,7 @@ Public Class Part011Tests
         Dim sh As Object = book.WorkSheets("(1)1F-居間")
         Dim strRead As String = CStr(sh.Cells(1, 2).Value) & "|" & CStr(sh.Cells(5, 5).Value) & "," & CStr(sh.Cells(10, 6).Value) & "," & CStr(sh.Cells(12, 6).Value)
         book.Close()
-        Assert.Equal("■給気用計算シート  VF-100A + |1,居間,0.10", strRead)
+        Assert.Equal("■排気用計算シート  VF-100A + |1,居間,0.10", strRead)
     End Sub
 
     ''' <summary>

@@ -895,6 +895,13 @@ INSERT INTO MstHin0New (Hinban, Hinban_P, MainPN, MainPN_D, Hinmei, Hinmei_L, Ta
 -- 007: the ceiling fan's catalogue flows without a duct (Get_Q_HinS1New, by MainPN_D): notch 1 (強) 130, notch 2 (弱) 100 m3/h exhaust.
 INSERT INTO MstHinS1New (MainPN, Length_flg, Q1_RA50, Q1_EV50, Q2_RA50, Q2_EV50, Q1_RA60, Q1_EV60, Q2_RA60, Q2_EV60)
   VALUES ('VF-100J', 1, 130, 130, 100, 100, 130, 130, 100, 100);
+-- 006: the 24-hour ceiling fan that plan パイプファン24 selects, by the same figures as its P-Q curves (notch 1 (強) 130,
+-- notch 2 (弱) 100 m3/h exhaust at 50/60 Hz); MainPN_D names its rows here, in tbl_NotchJoji and in tbl_fan_pq (GetMainPN_D).
+-- The selection reads these flows only for a fan with an outdoor hood (SenHinbanAutoNew: HDNum > 0), so its MstHinS0New row has
+-- one, of KF-100H's hood type H1 (the hood FY-HD100 chosen with it; 品番情報 and 保存 ask for it).
+INSERT INTO MstHinS1New (MainPN, Length_flg, Q1_RA50, Q1_EV50, Q2_RA50, Q2_EV50, Q1_RA60, Q1_EV60, Q2_RA60, Q2_EV60)
+  VALUES ('VF-100A', 1, 130, 130, 100, 100, 130, 130, 100, 100);
+UPDATE MstHin0New SET MainPN_D = 'VF-100A' WHERE Hinban = 'VF-100A';
 -- 007: the palette's grilles (品番決定 lists tbl_grille_V), two VHS boxes and a kitchen hood of blocks A/B/C (width x length mm).
 INSERT INTO tbl_grille_V (Hinban_GR, zetaRA, zetaSA, duct, Shape, youto_Tenjo, MainPN_GR) VALUES ('GR-100W', 0, 0, 100, 1, 1, 'GR-100W'), ('GR-150W', 0, 0, 150, 1, 1, 'GR-150W');
 -- 007: the duct sizes 品番絞込み offers for grilles (Code2 = tbl_grille_V.duct).
@@ -944,7 +951,7 @@ INSERT INTO tblKankiHelp (KankiCode, RecSyu, RecNo, Syu_Name, Val_Inp, DispKoumo
   ('C04', 'Bikou', 11, '※ 床面積の合計が 500㎡以上の駐車場が対象です。', 0, '');
 -- 006: the fan's selection data (exhaust, ceiling: KikiFlg_N 10201; fit for every region T1-T3) and their switches.
 INSERT INTO MstHinS0New (MainPN, KikiFlg_N, Kokei, HDType, CRType, LVType, CRName, LVMainPN, HDNum, SWType, SWNum, SWHinban, SWCHinban, Flg_Jouji, grille, T1, T2, T3, PName1)
-  VALUES ('VF-100A', 10201, 100, '', 1, 'L1', '', '', 0, 'S1', 1, 'SW-1', 'SW-1C', 1, 1, 1, 1, 1, '天井換気扇 100φ');
+  VALUES ('VF-100A', 10201, 100, 'H1', 1, 'L1', '', '', 1, 'S1', 1, 'SW-1', 'SW-1C', 1, 1, 1, 1, 1, '天井換気扇 100φ');
 -- 006: the fan's colours (本体色変更: CRType 1, code suffix CRMainPN) and louvers (ﾙｰﾊﾞｰ品番変更: LVType L1; MstHinS4 gives the suffix).
 INSERT INTO MstHinS7 (CRType, CRMainPN, CRName) VALUES ('1', '-W', 'ホワイト');
 INSERT INTO MstHinS7 (CRType, CRMainPN, CRName) VALUES ('1', '-C', 'クリーム');
@@ -954,14 +961,14 @@ INSERT INTO MstHinS4 (LVHinban, LVMainPN) VALUES ('LV-100S', 'S');
 INSERT INTO MstHinS4 (LVHinban, LVMainPN) VALUES ('LV-100W', 'LW');
 INSERT INTO MstHinS3L (SWHinban, SWType, cover_flg) VALUES ('SW-1', 'S1', 0);
 INSERT INTO MstHinS3L (SWHinban, SWType, cover_flg) VALUES ('SW-1C', 'S1', 1);
--- 006: the notch names per model that 品番情報 lists (SetNotchOnOff reads Joji_1.. until a null or '0').
+-- 006: the notches in use per model, by number (SetNotchOnOff reads Joji_1.. until a null or '0'; Get_Q_HinS1New turns them on).
 CREATE TABLE tbl_NotchJoji (
   PN TEXT(255),
   Joji_1 TEXT(50),
   Joji_2 TEXT(50),
   Joji_3 TEXT(50)
 );
-INSERT INTO tbl_NotchJoji (PN, Joji_1, Joji_2, Joji_3) VALUES ('VF-100A', '強', '弱', '0');
+INSERT INTO tbl_NotchJoji (PN, Joji_1, Joji_2, Joji_3) VALUES ('VF-100A', '1', '2', '0');
 -- 006: units whose 品番情報 shows the duct buttons: a Q-hi unit (KikiFlg_N 30001, kind 23: 部材選定), a natural-supply
 -- ceiling inlet (120201, kind 4: ダクト種類変更), a duct fan of shape S3 (10301: ダクト延長設定) and a central fan (80001, kind 8: ダクト計算 on its P-Q curve);
 -- the Q-hi fittings (elbow FY-ETH04, extension pipe FY-PW041) that 保存 puts in tblBuzai.
