@@ -127,14 +127,6 @@ Public Class Part006Tests
         Xdotool("mousemove --window " & strFound & " 8 8 click 1")
     End Sub
 
-    ''' <summary>Presses OK on a shown message (the judgement's 不適合 warnings on leaving the page); always False.</summary>
-    Private Shared Function AnswerOk() As Boolean
-        For Each strId As String In Xdotool("search --onlyvisible --name .").Split(ChrW(10))
-            If strId.Trim() <> "" AndAlso Xdotool("getwindowname " & strId.Trim()).TrimEnd(ChrW(10)) = "OK" Then Xdotool("mousemove --window " & strId.Trim() & " 8 8 click 1")
-        Next
-        Return False
-    End Function
-
     ''' <summary>006-1 from the program's start: started as LinkExe starts it (PhaseNo 7, KanriNo in EFanLink_10.ini), the page opens.</summary>
     <Fact>
     Public Sub Start_AsLinkExe_ShowsThePage()
@@ -159,7 +151,7 @@ Public Class Part006Tests
                 Assert.True(WaitWindow(p, "機器設定"), "the equipment page did not open")
                 Threading.Thread.Sleep(2000)
                 ClickButton("戻る")
-                Assert.True(PumpUntil(Function() AnswerOk() OrElse File.ReadAllText(Path.Combine(strRoot, "EFanLink_10.ini")).Contains("PhaseNo=6"), 60), "PhaseNo 6 was not handed over")
+                Assert.True(PumpUntil(Function() File.ReadAllText(Path.Combine(strRoot, "EFanLink_10.ini")).Contains("PhaseNo=6"), 60), "PhaseNo 6 was not handed over")
                 Assert.True(p.WaitForExit(30000), "006 did not close after the hand-over")
                 Assert.True(Running(strRoot, "EFanPlanPh03.exe"), "phase 6 (EFanPlanPh03) was not started")
                 Assert.Equal("VF-100A|VF-100A", Sqlite(strDb, "select group_concat(Hinban,'|') from tblHinban"))
@@ -169,7 +161,7 @@ Public Class Part006Tests
         End Using
     End Sub
 
-    ''' <summary>006-29 次へ: the page hands over to planning (PhaseNo 9, EFanPlanPh06), closing itself.</summary>
+    ''' <summary>006-29 次へ: the page hands over to planning (PhaseNo 9, EFanPlanPh06), closing itself (the selected fans serve the area: no 不適合 question).</summary>
     <Fact>
     Public Sub Next_HandsOverToPlanning()
         Dim strRoot As String = MakeRunFolderWithExes()
@@ -179,7 +171,7 @@ Public Class Part006Tests
                 Assert.True(WaitWindow(p, "機器設定"), "the equipment page did not open")
                 Threading.Thread.Sleep(2000)
                 ClickButton("次へ")
-                Assert.True(PumpUntil(Function() AnswerOk() OrElse File.ReadAllText(Path.Combine(strRoot, "EFanLink_10.ini")).Contains("PhaseNo=9"), 60), "PhaseNo 9 was not handed over")
+                Assert.True(PumpUntil(Function() File.ReadAllText(Path.Combine(strRoot, "EFanLink_10.ini")).Contains("PhaseNo=9"), 60), "PhaseNo 9 was not handed over")
                 Assert.True(p.WaitForExit(30000), "006 did not close after the hand-over")
                 Assert.True(Running(strRoot, "EFanPlanPh06.exe"), "phase 9 (EFanPlanPh06) was not started")
             Finally
@@ -308,7 +300,7 @@ Public Class Part006Tests
         Assert.Equal("0", Sqlite(strDb, "select DuctRASA from tblBukken"))
     End Sub
 
-    ''' <summary>006-23 with 006-24: 詳細表示 shows the detail panel in place of the area list; 共用2 leaves only its own area panel, 全て all six; the labels judge the area in use (必要 vs 設計換気量) and mark the others (未使用).</summary>
+    ''' <summary>006-23 with 006-24: 詳細表示 shows the detail panel in place of the area list; 共用2 leaves only its own area panel, 全て all six; the labels judge the area in use (必要 vs 設計換気量: the selected fans' flows serve it) and mark the others (未使用).</summary>
     <Fact>
     Public Sub JudgementView_DetailAndAreaChoice()
         Dim strRoot As String = MakeRunFolder()
@@ -324,15 +316,15 @@ Public Class Part006Tests
                      strShown &= f.panKyouyou_0.Visible & "," & f.panKyouyou_1.Visible & ";"
                      f.optApplyKbn_0.Checked = True
                      strShown &= f.panKyouyou_0.Visible & "," & f.panKyouyou_5.Visible & ";"
-                     ' One area in use: 共用2-6 read (未使用); 共用1's verdicts and figures are shown in both views.
+                     ' One area in use: 共用2-6 read (未使用); 共用1's verdicts and figures are shown in both views: the two
+                     ' selected fans' catalogue flow (VF-100A 強, 130 m3/h each) serves the area's need.
                      Dim decNeed As Decimal = CDec(f.flexAreaCalcArea(1)(10, 10))
-                     Dim strVerdict As String = If(decNeed > Ph04.basRoomList.Area_Data(0).EffectQ, "不適合", "適合")
-                     strShown &= f.lblHantei3_5.Text & "," & f.lblHantei2_5.Visible & "," & (f.lblHantei1_0.Text = strVerdict) & "," & (f.lblKanki_1.Text = strVerdict) & "," & (f.lblKanki_0.Text = decNeed.ToString("0.00"))
+                     strShown &= f.lblHantei3_5.Text & "," & f.lblHantei2_5.Visible & "," & f.lblHantei1_0.Text & f.lblHantei2_0.Text & "," & f.lblKanki_1.Text & f.lblTekigou_0.Text & "," & f.lblKanki_2.Text & "," & (f.lblKanki_0.Text = decNeed.ToString("0.00"))
                  Finally
                      ClosePage(f)
                  End Try
              End Sub)
-        Assert.Equal("False,True;False,True;True,True;(未使用),False,True,True,True", strShown)
+        Assert.Equal("False,True;False,True;True,True;(未使用),False,適合適合,適合適合,260.00,True", strShown)
     End Sub
 
     ''' <summary>006-3 with 006-4: プラン変更, plan 21 (Ｑ－ｈｉシステム) chosen in frmPlanSet, the change confirmed: tblPlan is rewritten, the parts re-selected by the new plan's rules (none here) and the page shows the new plan.</summary>

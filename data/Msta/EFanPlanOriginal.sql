@@ -3,12 +3,13 @@
 -- Columns and types are those the parts' SQL and reads use (Jet INTEGER = SQLite INTEGER, Jet
 -- SINGLE = REAL, text = TEXT(n)); numbers default to 0 as Access number fields do.
 
+-- tblBukken.DuctRASA, the side judged, is 1 (排気側) for a new project, as its readers take a null and 006/007 show it.
 CREATE TABLE tblBukken (
   Kenmei TEXT(255),
   VentChk INTEGER DEFAULT 0,
   VentilationCountCode INTEGER DEFAULT 0,
   Sesyu TEXT(255),
-  DuctRASA INTEGER DEFAULT 0,
+  DuctRASA INTEGER DEFAULT 1,
   EditDate TEXT(255),
   Siten TEXT(255),
   Tantou TEXT(255),

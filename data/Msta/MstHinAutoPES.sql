@@ -324,10 +324,10 @@ CREATE TABLE tblHinSP_Check (
   n16_Max INTEGER DEFAULT 0
 );
 
--- Master version and the plan group 1 settings.
+-- Master version and the plan group 1 settings (ACHRate, the margin on the needed air changes that the 判定 takes above 1: none).
 INSERT INTO tblDispVer (Ver, yymmdd) VALUES ('3.10', '2024/04/01');
 INSERT INTO tblHinGroupName_ACHRate (GroupNo, RecNo, GroupName, SetFlg, UpdateDate, Important, DuctFlg, TugiteFlg, Revision_flg, Revision_ini, Revision_id, ACHRate)
-  VALUES (1, 1, 'PES標準', 0, '2024/04/01', '', 1, 1, 0, 1, 1, 5);
+  VALUES (1, 1, 'PES標準', 0, '2024/04/01', '', 1, 1, 0, 1, 1, 1);
 
 -- Duct length rules of the plan groups (021 lists group 1 from here).
 CREATE TABLE tblDuct_Method (
