@@ -770,7 +770,7 @@ Public Class Part007Tests
     <Fact>
     Public Sub UnitSet_BulkDuctKindAndGrille_WrittenBack()
         Dim strRoot As String = MakePlannedProject("PhaseNo=9")
-        Sqlite(ProjectDb(strRoot), "UPDATE tblBuzaiD SET HontID=1 WHERE Kigou='R';")
+        Sqlite(ProjectDb(strRoot), "UPDATE tblBuzaiD SET HontID=1, Hinban='N1', Dsyu='N1' WHERE Kigou='R';")
         Sqlite(Path.Combine(strRoot, "Msta", "MstHinE.mdb"), "INSERT INTO tbl_grille_V (Hinban_GR, duct, Shape, youto_Tenjo, MainPN_GR) VALUES ('GR-100C', 100, 1, 1, 'GR-100C');")
         Using p As Process = StartPlanning(strRoot)
             Try
@@ -796,7 +796,7 @@ Public Class Part007Tests
     <Fact>
     Public Sub UnitSet_DuctKindBySize_WrittenBack()
         Dim strRoot As String = MakePlannedProject("PhaseNo=9")
-        Sqlite(ProjectDb(strRoot), "UPDATE tblBuzaiD SET HontID=1 WHERE Kigou='R';")
+        Sqlite(ProjectDb(strRoot), "UPDATE tblBuzaiD SET HontID=1, Hinban='N1', Dsyu='N1' WHERE Kigou='R';")
         Using p As Process = StartPlanning(strRoot)
             Try
                 OpenUnitSetOnTheUnit(p)

@@ -116,4 +116,59 @@ Public Class Part007UnitSetTests
         Assert.True(PumpUntil(Function() Sqlite(Part007Tests.ProjectDb(strRoot), strSql) = strExpected, 60), "not written back: " & Sqlite(Part007Tests.ProjectDb(strRoot), strSql))
     End Sub
 
+    ''' <summary>
+    ''' 007-66 (flexDuct 径): the planned unit's duct (HontID 1, kind N1 不燃(VB)) picked in 一括設定・天井, its 径 edited 100 -> 150;
+    ''' 適用 and 保存 write it, the kind kept (tblBuzaiD Dsize 0.15, N1). The cell edit marked its row in column 6 (DuctIndex.RevSw)
+    ''' while 適用 (UpdateUnitData) applies the rows marked in column 5, so the edit was dropped.
+    ''' </summary>
+    <Fact>
+    Public Sub UnitSet_DuctSizeEdited_WrittenBack()
+        Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=9")
+        Sqlite(Part007Tests.ProjectDb(strRoot), "UPDATE tblBuzaiD SET HontID=1, Hinban='N1', Dsyu='N1' WHERE Kigou='R';")
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                Dim strId As String = OpenOnTheUnit(p)
+                Xdotool("mousemove --window " & strId & " 734 203 click 1 sleep 1 type 150")   ' the duct's 径
+                Xdotool("key Return sleep 1")
+                Part007Tests.ClickButton("適用")
+                Assert.True(PumpUntil(Function() Not WaitWindow(p, "天井設置機器の一括設定", 1), 30), "適用 did not close the dialog")
+                SaveAndWait(strRoot, "select Hinban||'|'||Dsyu||'|'||Dsize from tblBuzaiD where Kigou='R'", "N1|N1|0.15")
+            End Using
+        Finally
+            Part007Tests.KillRun(strRoot)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' 007-66 (flexDuct ダクト種類): the duct of kind N1 shows its name 不燃(VB); a click opens the plan's kinds (塩ビ管, フレキダクト,
+    ''' 不燃(VB)), フレキダクト taken; 適用 and 保存 write its code (tblBuzaiD W0). The dialog's kind lists were never filled, the
+    ''' cell held the code and its edit was cancelled (flexDuct_BeforeEdit), so no kind could be chosen.
+    ''' </summary>
+    <Fact>
+    Public Sub UnitSet_DuctKindChosenInTheGrid_WrittenBack()
+        Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=9")
+        Sqlite(Part007Tests.ProjectDb(strRoot), "UPDATE tblBuzaiD SET HontID=1, Hinban='N1', Dsyu='N1' WHERE Kigou='R';")
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                Dim strId As String = OpenOnTheUnit(p)
+                Xdotool("mousemove --window " & strId & " 803 203 click 1 sleep 1.5 key Up sleep 0.5 key Return sleep 1")   ' 不燃(VB) -> フレキダクト
+                Part007Tests.ClickButton("適用")
+                Assert.True(PumpUntil(Function() Not WaitWindow(p, "天井設置機器の一括設定", 1), 30), "適用 did not close the dialog")
+                SaveAndWait(strRoot, "select Hinban||'|'||Dsyu from tblBuzaiD where Kigou='R'", "W0|W0")
+            End Using
+        Finally
+            Part007Tests.KillRun(strRoot)
+        End Try
+    End Sub
+
+    ''' <summary>Opens 一括設定・天井 and picks the unit in 機種選択 (it has the focus); returns the dialog's window.</summary>
+    Private Shared Function OpenOnTheUnit(ByVal p As Process) As String
+        Part007Tests.ClickButton("一括設定・天井")
+        Dim strId As String = DialogId(p, "天井設置機器の一括設定")
+        Threading.Thread.Sleep(2000)
+        Xdotool("windowactivate --sync " & strId & " key Down")
+        Threading.Thread.Sleep(3000)
+        Return strId
+    End Function
+
 End Class

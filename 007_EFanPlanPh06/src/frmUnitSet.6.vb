@@ -4,7 +4,7 @@ Option Explicit On
 Partial Public Class frmUnitSet
 
 	' Grid columns, declared because the code uses them: the numbers the code and the grid captions
-	' give (hood 2 径, 3 品番, 6 部材ID; grille 3 品番, 10 部材ID; duct 1 径, 3 図面番号, 4 部材ID);
+	' give (hood 2 径, 3 品番, 6 部材ID; grille 3 品番, 10 部材ID; duct 1 径, 3 図面番号, 4 部材ID, 5 the change mark UpdateUnitData reads);
 	' the rest in free columns or appended.
 	Private Enum HoodIndex
 		Dsize = 2
@@ -22,7 +22,7 @@ Partial Public Class frmUnitSet
 		Dsize = 1
 		ZumenID = 3
 		BuzaiID = 4
-		RevSw = 6
+		RevSw = 5
 		SyuruiChk = 9
 	End Enum
 

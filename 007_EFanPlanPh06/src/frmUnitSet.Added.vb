@@ -16,6 +16,11 @@ Partial Public Class frmUnitSet
         ' 機種選択's kinds (frmUnitSetKabe's words), in the order of the Activated lists: All, 0 (共用/個別), 1 (局所, 空調, 循環 of 全熱).
         cboSyuSet.Items.AddRange(New Object() {"常時/局所/循環", "常時", "局所/循環"})
         cboSyuSet.SelectedIndex = 0
+        ' The plan's duct kinds (names / codes), as frmPropDuct fills its ダクト種類; their names are the duct grid's kind list.
+        Call setDuctSyurui(frmMain.mintSelectPlanGroupNo, cboSyurui, lstSyurui)
+        For i = 0 To cboSyurui.Items.Count - 1
+            mstrDuct_Syurui = mstrDuct_Syurui & IIf(i = 0, "", "|") & cboSyurui.Items(i)
+        Next i
     End Sub
 
     ' All rooms of the shared areas (the unit's own are chosen after it is picked).
@@ -129,7 +134,11 @@ Partial Public Class frmUnitSet
                         r = flexDuct.Rows.Count - 1
                         flexDuct.Item(r, 0) = r
                         flexDuct.Item(r, DuctIndex.Dsize) = .Item(i, BuzaiIndex.Dsize)
-                        flexDuct.Item(r, 2) = .Item(i, BuzaiIndex.Hinban)
+                        ' The kind's name (2; also 7, offered with the list when the plan's kinds lack it: SyuruiChk 1) and code (8).
+                        flexDuct.Item(r, 2) = SetCodeFiguretoName("DuctSyu", CStr(.Item(i, BuzaiIndex.Hinban) & ""))
+                        flexDuct.Item(r, 7) = flexDuct.Item(r, 2)
+                        flexDuct.Item(r, 8) = .Item(i, BuzaiIndex.Hinban)
+                        flexDuct.Item(r, DuctIndex.SyuruiChk) = IIf(lstSyurui.Items.IndexOf(CStr(.Item(i, BuzaiIndex.Hinban) & "")) < 0, 1, 0)
                         flexDuct.Item(r, DuctIndex.ZumenID) = .Item(i, BuzaiIndex.Floor)
                         flexDuct.Item(r, DuctIndex.BuzaiID) = .Item(i, BuzaiIndex.BuzaiID)
                         flexDuct.Item(r, 5) = 0
