@@ -161,6 +161,40 @@ Public Class Part007UnitSetTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' 007-19 after 007-61: a unit placed with 描画(D), its 情報表示 (the system list's row), 品番変更 and OK; 一括設定・天井 still lists
+    ''' it. The placed unit had no apply kind (0), which frmPropD's OK wrote as its kind "共用-50", which the dialog's loader skips
+    ''' (天井設置用機器がありません).
+    ''' </summary>
+    <Fact>
+    Public Sub UnitSet_AfterThePartChange_ListsTheUnit()
+        Dim strRoot As String = Part007Tests.MakeProject()
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                Part007Tests.PlaceUnit(p)
+                Xdotool("mousemove 805 119 click --repeat 2 --delay 80 1")   ' the unit's row of the system list
+                Assert.True(PumpUntil(Function()
+                                          For Each strWin As String In Xdotool("search --onlyvisible --name frmPropD").Split(ChrW(10))
+                                              If strWin.Trim() <> "" Then Xdotool("windowactivate " & strWin.Trim())
+                                          Next
+                                          Return WaitWindow(p, "VF-100J の情報", 2)
+                                      End Function, 60), "frmPropD did not open on the unit")
+                Threading.Thread.Sleep(2000)
+                Part007Tests.ClickButton("品番変更")
+                Assert.True(WaitWindow(p, "品番決定", 60), "品番変更 did not open the part choice")
+                Xdotool("sleep 2 mousemove 925 490 click 1")   ' 品番決定 OK
+                Part007Tests.AnswerNotch(p)
+                Part007Tests.ClickButton("OK")
+                Assert.True(PumpUntil(Function() Not WaitWindow(p, "VF-100J の情報", 1), 30), "OK did not close the information window")
+                Part007Tests.ClickButton("一括設定・天井")
+                DialogId(p, "天井設置機器の一括設定")
+                Assert.False(Part007Tests.Shown("ユニット毎での一括設定", 5), "天井設置用機器がありません: the unit is no longer listed")
+            End Using
+        Finally
+            Part007Tests.KillRun(strRoot)
+        End Try
+    End Sub
+
     ''' <summary>Opens 一括設定・天井 and picks the unit in 機種選択 (it has the focus); returns the dialog's window.</summary>
     Private Shared Function OpenOnTheUnit(ByVal p As Process) As String
         Part007Tests.ClickButton("一括設定・天井")

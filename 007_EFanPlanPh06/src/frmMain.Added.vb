@@ -414,7 +414,7 @@ Partial Public Class frmMain
             flexSystem.Item(intRow, HontaiIndex.Dsize) = objZukei.lngDsize
             flexSystem.Item(intRow, HontaiIndex.AreaNo) = 1
             flexSystem.Item(intRow, HontaiIndex.FloorID) = 1
-            flexSystem.Item(intRow, HontaiIndex.ApplyKbn) = 0
+            flexSystem.Item(intRow, HontaiIndex.ApplyKbn) = 51
             flexSystem.Item(intRow, HontaiIndex.HontID) = intHontID
             flexSystem.Item(intRow, HontaiIndex.BuzaiID) = intBuzaiID
             flexSystem.Item(intRow, HontaiIndex.Kobetu) = 0
@@ -437,6 +437,8 @@ Partial Public Class frmMain
         flexBuzai.Item(intRow, BuzaiIndex.Dsize) = objZukei.lngDsize
         flexBuzai.Item(intRow, BuzaiIndex.FloorID) = 1
         flexBuzai.Item(intRow, BuzaiIndex.AreaNo) = 1
+        ' 共用1 (51), as a part placed with no package row gets it (basZumen.8): frmPropD and frmUnitSet read the unit's apply kind here.
+        flexBuzai.Item(intRow, BuzaiIndex.ApplyKbn) = 51
 
         ' Its connection points (placed by Draw), not yet connected.
         For i = 0 To 20
