@@ -862,4 +862,24 @@ Public Class Part006Tests
         Assert.Equal("zktBackground|zktLabel", Sqlite(strDb, "select group_concat(ZukeiType,'|') from (select ZukeiType from tblZukei order by ZukeiType)"))
         Assert.Equal("0", Sqlite(strDb, "select count(*) from tblHinban"))
     End Sub
+
+    ''' <summary>006-25 judges the side chosen at once: 給気側 hands DuctRASA 0 to what CalcEffect reads, so the exhaust fans' 260 m3/h no longer count (設計換気量 0.00, 不適合); 排気側 judges them again.</summary>
+    <Fact>
+    Public Sub SupplyBasis_JudgesTheChosenSide()
+        Dim strRoot As String = MakeRunFolder()
+        Dim strDb As String = MakeProject(strRoot)
+        Dim strShown As String = ""
+        OnUi(Sub()
+                 Dim f As Ph04.frmMain = ShowPage(strRoot)
+                 Try
+                     f.optRASA_0.Checked = True
+                     strShown = f.lblKanki_2.Text & f.lblKanki_1.Text & "," & Sqlite(strDb, "select DuctRASA from tblBukken") & ";"
+                     f.optRASA_1.Checked = True
+                     strShown &= f.lblKanki_2.Text & f.lblKanki_1.Text
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Equal("0.00不適合,0;260.00適合", strShown)
+    End Sub
 End Class

@@ -346,9 +346,14 @@ Partial Public Class frmMain
         CalcEffect()
     End Sub
 
-    '給気側 (air-flow basis): totals again; ProcessPageOutSelect saves it as tblBukken.DuctRASA.
+    '給気側/排気側 (air-flow basis): kept as tblBukken.DuctRASA (0 supply, 1 exhaust), the side CalcEffect reads, and totals again.
     Private Sub optRASA_0_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optRASA_0.CheckedChanged
         If Not mblnPageReady Then Exit Sub
+        gcmd.CommandText = "UPDATE tblBukken set DuctRASA=?"
+        gcmd.Parameters.Clear()
+        gcmd.Parameters.AddWithValue("@DuctRASA", IIf(optRASA_0.Checked, 0, 1))
+        gcmd.ExecuteNonQuery()
+        gcmd.Parameters.Clear()
         CalcEffect()
     End Sub
 
