@@ -102,17 +102,23 @@ Namespace WinApi
             Dim g As Graphics = Graphics.FromHdc(st.Hdc)
             ' A printer's Graphics comes back as itself (the same native object), still held by the caller's
             ' GetHdc (libgdiplus answers "Object is busy"): let go while drawn on, held again after; not ours to free.
+            ' A DC counts in device pixels whatever page unit the caller's Graphics has (010 prints in millimetres).
             Dim blnSame As Boolean = mNative IsNot Nothing AndAlso CType(mNative.GetValue(g), IntPtr) = st.Hdc
             Dim hdcHeld As IntPtr = IntPtr.Zero
+            Dim unit As GraphicsUnit = GraphicsUnit.Pixel, sngScale As Single = 1
             Try
-                If blnSame Then GdipReleaseDC(st.Hdc, st.Hdc)
+                If blnSame Then GdipReleaseDC(st.Hdc, st.Hdc) : unit = g.PageUnit : sngScale = g.PageScale : g.PageUnit = GraphicsUnit.Pixel : g.PageScale = 1
                 g.SmoothingMode = SmoothingMode.None
+                mPrinting = blnSame
                 body(g)
             Finally
-                If blnSame Then GdipGetDC(st.Hdc, hdcHeld) : GC.SuppressFinalize(g) Else g.Dispose()
+                mPrinting = False
+                If blnSame Then g.PageUnit = unit : g.PageScale = sngScale : GdipGetDC(st.Hdc, hdcHeld) : GC.SuppressFinalize(g) Else g.Dispose()
             End Try
             Return 1
         End Function
+
+        <ThreadStatic> Private mPrinting As Boolean   ' drawing on a printer's Graphics (OnGraphics)
 
         Private Declare Function GdipGetDC Lib "gdiplus" (ByVal graphics As IntPtr, ByRef hdc As IntPtr) As Integer
         Private Declare Function GdipReleaseDC Lib "gdiplus" (ByVal graphics As IntPtr, ByVal hdc As IntPtr) As Integer
@@ -430,7 +436,15 @@ Namespace WinApi
                             End If
                             Using b As New SolidBrush(WinColor(st.TextColor))
                                 g.TextRenderingHint = Drawing.Text.TextRenderingHint.SingleBitPerPixelGridFit
-                                g.DrawString(s, f.Font, b, 0, 0, StringFormat.GenericTypographic)
+                                If Not mPrinting Then
+                                    g.DrawString(s, f.Font, b, 0, 0, StringFormat.GenericTypographic)
+                                Else
+                                    ' On a print page as outlines: libgdiplus sets a printer's text in points, not in the page's units.
+                                    Using gp As New GraphicsPath()
+                                        gp.AddString(s, f.Font.FontFamily, CInt(f.Font.Style), f.Font.Size, PointF.Empty, StringFormat.GenericTypographic)
+                                        g.FillPath(b, gp)
+                                    End Using
+                                End If
                             End Using
                         End Sub)
         End Function
