@@ -14,8 +14,9 @@ cp -u "$top"/bin/*.exe "$top"/bin/*.EXE "$top"/bin/*.dll "$run"/ 2>/dev/null || 
 # The databases: each data/<Folder>/<Name>.sql becomes <run>/<Folder>/<Name>.mdb (an SQLite file),
 # where that file is not there yet (a run folder keeps its data between starts).
 dbs=$(mktemp -d); bash "$top/data/build-dbs.sh" "$dbs"; cp -rn "$dbs"/. "$run"/; rm -rf "$dbs"
-# The workbook templates (Msta\KankiMituE.xlsx...): sheets named as the code looks them up, no content.
-cp -n "$top"/data/Msta/*.xls "$top"/data/Msta/*.xlsx "$top"/data/Msta/*.XLS "$top"/data/Msta/*.XLSX Msta/
+# The workbook templates (Msta\KankiMituE.xlsx...): sheets named as the code looks them up, no content;
+# Msta\MstKanki_E.DAT: the 換気計算書 remarks master (pattern 1, its lines without text).
+cp -n "$top"/data/Msta/*.xls "$top"/data/Msta/*.xlsx "$top"/data/Msta/*.XLS "$top"/data/Msta/*.XLSX "$top"/data/Msta/*.DAT Msta/
 # Pict: white placeholders for the pictures the programs load by name (not the product pictures).
 cp -n "$top"/data/Pict/* Pict/
 # Doc\EULA.VDE3: a plain zip holding EULA.rtf.

@@ -7,7 +7,7 @@ Public Class Part011Tests
     Private Const mcstrKanriNo As String = "K0011"
 
     ''' <summary>
-    ''' A run folder with a project of two rooms with one fan each (plan 1), the master remarks file, the Msta
+    ''' A run folder with a project of two rooms with one fan each (plan 1), the user's remarks file, the Msta
     ''' template KankiMituE.xls(x) holding the cover, route, local judgement and plan sheets (or the shipped one from
     ''' data/Msta), and SUB01.DAT as given.
     ''' </summary>
@@ -23,8 +23,8 @@ Public Class Part011Tests
         End If
         Sqlite(Path.Combine(strRoot, "User", "KaisyaDB.mdb"), "ATTACH '" & Path.Combine(strRoot, "Msta", "KaisyaDB.mdb") & "' AS m; CREATE TABLE IF NOT EXISTS tblKaisyaNew AS SELECT * FROM m.tblKaisyaNew;")
         File.WriteAllText(Path.Combine(strRoot, "EFanLink_10.ini"), "[Link]" & vbCrLf & "KanriNo=" & mcstrKanriNo & vbCrLf)
-        ' Master remarks: "0000" + the remarks number, then "<no><col><text>" lines.
-        File.WriteAllText(Path.Combine(strRoot, "Msta", "MstKanki_E.DAT"), "000001" & vbCrLf & "0101Remark-1" & vbCrLf)
+        ' The user's remarks as 021's 換気計算書印刷設定 registers them: "0000" + the pattern, then "<pattern><line><text>" lines.
+        File.WriteAllText(Path.Combine(strRoot, "User", "MstKanki_E.DAT"), "000001" & vbCrLf & "0101Remark-1" & vbCrLf)
         For Each strExt As String In {".xls", ".xlsx"}
             If blnShippedTemplate Then Continue For
             Dim app As New ExcelStandIn.XlApplication()
@@ -79,7 +79,7 @@ Public Class Part011Tests
 
     ''' <summary>
     ''' 011-1..011-3, 011-9, 011-11: mode 0 builds Doc\KanriNo換気計算.XLS(X): the cover 換気計算書 with KanriNo (M2), the
-    ''' project name (C4), the remark from MstKanki_E.DAT (C10; the file copied to the user folder) and one row per room
+    ''' project name (C4), the remark from the user's MstKanki_E.DAT (C10) and one row per room
     ''' from row 30 (name, area, needed airflow, fan, fan airflow); the B sheets deleted; reply -9.
     ''' </summary>
     <Fact>
@@ -93,7 +93,6 @@ Public Class Part011Tests
             End Try
         End Using
         Assert.Equal("-9", File.ReadAllText(Path.Combine(strRoot, "User", "SUB01.DAT")).Trim())
-        Assert.True(File.Exists(Path.Combine(strRoot, "User", "MstKanki_E.DAT")))
         Dim strBooks() As String = Directory.GetFiles(Path.Combine(strRoot, "Work", mcstrKanriNo, "Doc"), mcstrKanriNo & "換気計算.*")
         Assert.Single(strBooks)
         Dim app As New ExcelStandIn.XlApplication()
@@ -325,5 +324,23 @@ Public Class Part011Tests
         Dim strRead As String = String.Join(",", strNames) & "|" & CStr(book.WorkSheets("換気計算書").Cells(30, 3).Value)
         book.Close()
         Assert.Equal("換気計算書,B換気計算書,B排気1,B（局所）計算判定一覧,Bプラン図|居間", strRead)
+    End Sub
+
+    ''' <summary>
+    ''' 011-11 for a user folder without remarks: the workbook takes the shipped remarks master (Msta\MstKanki_E.DAT) into
+    ''' User\MstKanki_E.DAT, the copy that 021's 換気計算書印刷設定 edits afterwards.
+    ''' </summary>
+    <Fact>
+    Public Sub Mode0_NewUser_TakesTheShippedRemarksMaster()
+        Dim strRoot As String = MakeRun(Sub01("0", "1"))
+        File.Delete(Path.Combine(strRoot, "User", "MstKanki_E.DAT"))
+        Using p As Process = StartExe(strRoot, "EFanPlanSub01.exe")
+            Try
+                Assert.True(EnterUntilExit(p), "the program did not end")
+            Finally
+                If Not p.HasExited Then p.Kill()
+            End Try
+        End Using
+        Assert.Equal(File.ReadAllText(Path.Combine(strRoot, "Msta", "MstKanki_E.DAT")), File.ReadAllText(Path.Combine(strRoot, "User", "MstKanki_E.DAT")))
     End Sub
 End Class

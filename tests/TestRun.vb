@@ -14,7 +14,7 @@ Friend Module TestRun
         End Get
     End Property
 
-    ''' <summary>A new run folder under the temp folder, with the databases built from data/ and the shipped templates and pictures.</summary>
+    ''' <summary>A new run folder under the temp folder, with the databases built from data/ and the shipped templates, remarks master and pictures.</summary>
     Friend Function MakeRunFolder() As String
         Dim strRoot As String = Path.Combine(Path.GetTempPath(), "efp-" & Guid.NewGuid().ToString("N").Substring(0, 8))
         For Each strDir As String In {"Msta", "User", "Data", "Work", "Doc", "Tmp", "Pict", "PictWeb", "JpgPQ"}
@@ -27,7 +27,7 @@ Friend Module TestRun
             If p.ExitCode <> 0 Then Throw New InvalidOperationException("build-dbs.sh failed")
         End Using
         For Each strFile As String In Directory.GetFiles(Path.Combine(RepoRoot, "data", "Msta"))
-            If Path.GetExtension(strFile).ToLowerInvariant().StartsWith(".xls") Then File.Copy(strFile, Path.Combine(strRoot, "Msta", Path.GetFileName(strFile)))
+            If Path.GetExtension(strFile).ToLowerInvariant().StartsWith(".xls") OrElse Path.GetExtension(strFile) = ".DAT" Then File.Copy(strFile, Path.Combine(strRoot, "Msta", Path.GetFileName(strFile)))
         Next
         For Each strFile As String In Directory.GetFiles(Path.Combine(RepoRoot, "data", "Pict"))
             File.Copy(strFile, Path.Combine(strRoot, "Pict", Path.GetFileName(strFile)))
