@@ -73,8 +73,8 @@ Public Class Part007DialogTests
         Try
             Using p As Process = StartAndPlaceUnit(strRoot)
                 OpenProperties(p, "frmPropD_QC")
-                Xdotool("mousemove 543 698 click 1 sleep 1 key Down sleep 0.5 key Down sleep 0.5 key Return sleep 1")   ' 部屋名: Living
-                Xdotool("mousemove 815 753 click 1")                                                                 ' OK
+                Xdotool("mousemove 468 600 click 1 sleep 1 key Down sleep 0.5 key Down sleep 0.5 key Return sleep 1")   ' 部屋名: Living
+                ClickButton("OK")
                 Assert.True(PumpUntil(Function() Not WaitWindow(p, "VF-100J の情報", 1), 30), "OK did not close the dialog")
                 SaveAndWait(strRoot, "select RoomName||'|'||RoomID from tblBuzaiD", "Living|1")
             End Using
@@ -94,13 +94,13 @@ Public Class Part007DialogTests
         Try
             Using p As Process = StartAndPlaceUnit(strRoot)
                 OpenProperties(p, "frmPropD_PAC")
-                Xdotool("mousemove 343 637 click 1 sleep 1 mousemove 828 491 click 1 sleep 1")   ' 部屋名: Living; colour 0
-                Xdotool("mousemove 1037 674 click 1")                                             ' OK
+                Xdotool("mousemove 300 549 click 1 sleep 1 mousemove 715 422 click 1 sleep 1")   ' 部屋名: Living; colour 0
+                ClickButton("OK")
                 Assert.True(WaitWindow(p, "接続ﾁｪｯｸ", 30), "OK did not check the unit's ports")
                 Xdotool("key Return")
                 Assert.True(WaitWindow(p, "VF-100J の情報", 5), "the dialog closed on the refusal")
                 Sqlite(MstDb(strRoot), "INSERT INTO tbl_Hontai_PAC (Hinban,SA_Min,SA_Max,KikiFlg_N) VALUES ('VF-100J',0,4,260000)")
-                Xdotool("mousemove 1037 674 click 1")
+                ClickButton("OK")
                 Assert.True(PumpUntil(Function() Not WaitWindow(p, "VF-100J の情報", 1), 30), "OK did not close the dialog")
                 SaveAndWait(strRoot, "select RoomName||'|'||RoomID from tblBuzaiD", "Living|1")
                 Assert.True(PumpUntil(Function() Sqlite(ProjectDb(strRoot), "select ColorCodeName from tblZukeiD") = "Orange_0", 30), "colour not written")
@@ -138,9 +138,9 @@ Public Class Part007DialogTests
                 ClickButton("描画(D)")
                 Assert.True(WaitWindow(p, "品番決定", 60), "the part choice did not open")
                 Threading.Thread.Sleep(2000)
-                Assert.NotEqual("128,128,128", ScreenPixel(300, 277))   ' the row VF-100J
+                Assert.NotEqual("128,128,128", ScreenPixel(300, 241))   ' the row VF-100J
                 ClickButton("生産終了品を除外する")
-                Assert.True(PumpUntil(Function() ScreenPixel(300, 277) = "128,128,128", 20), "the ended part stayed listed")
+                Assert.True(PumpUntil(Function() ScreenPixel(300, 241) = "128,128,128", 20), "the ended part stayed listed")
                 ClickButton("キャンセル")
                 Threading.Thread.Sleep(2000)
                 ClickButton("戻る")
@@ -195,10 +195,10 @@ Public Class Part007DialogTests
                 ClickButton("品番変更")
                 Assert.True(WaitWindow(p, "品番決定", 60), "品番変更 did not open the part choice")
                 Threading.Thread.Sleep(2000)
-                Xdotool("mousemove 261 294 click 1 sleep 0.5 mousemove 852 570 click 1")   ' VHS-200, OK
+                Xdotool("mousemove 261 255 click 1 sleep 0.5 mousemove 731 491 click 1")   ' VHS-200, OK (品番決定's: the dialog below has one too)
                 Assert.True(PumpUntil(Function() Not WaitWindow(p, "品番決定", 1), 30), "the part choice stayed open")
-                Xdotool("mousemove 557 524 click 1 sleep 1 key Down sleep 0.5 key Down sleep 0.5 key Return sleep 1")   ' 部屋名: Living
-                Xdotool("mousemove 892 610 click 1")                                                                 ' OK
+                Xdotool("mousemove 480 451 click 1 sleep 1 key Down sleep 0.5 key Down sleep 0.5 key Return sleep 1")   ' 部屋名: Living
+                ClickButton("OK")
                 Assert.True(PumpUntil(Function() Not WaitWindow(p, "VHS-150 の情報", 1), 30), "OK did not close the dialog")
                 SaveAndWait(strRoot, "select Kigou||'|'||Hinban||'|'||RoomName||'|'||RoomID from tblBuzaiD where BuzaiID=1", "Y|VHS-200|Living|1")
                 Assert.True(PumpUntil(Function() Sqlite(ProjectDb(strRoot), "select Width||'|'||Length||'|'||Box_W||'|'||Box_L from tblBuzaiVHS where BuzaiID=1") = "200|400|250|450", 30), "box sizes not written")
@@ -219,15 +219,18 @@ Public Class Part007DialogTests
         Try
             Using p As Process = Part007Tests.StartPlanning(strRoot)
                 OpenSymbol(p, "511 435", "frmPropK", "KH-600 の情報")
-                Xdotool("mousemove 752 369 click 1 sleep 0.5 type 350")                   ' 横 A
-                Xdotool("key Return sleep 0.5 mousemove 791 369 click 1 sleep 0.5 type 200")   ' 横 B
-                Xdotool("key Return sleep 0.5 mousemove 802 294 click 1 sleep 1")         ' A+B
-                Xdotool("mousemove 916 647 click 1")                                     ' OK
+                Xdotool("mousemove 652 318 click 1 sleep 0.5 type 350")                   ' 横 A
+                Xdotool("key Return sleep 0.5 mousemove 692 318 click 1 sleep 0.5 type 200")   ' 横 B
+                Xdotool("key Return sleep 0.5")
+                ClickButton("A+B")
+                Threading.Thread.Sleep(1000)
+                ClickButton("OK")
                 Assert.True(WaitWindow(p, "サイズチェック", 30), "B below its minimum was not refused")
                 Xdotool("key Return")
                 Assert.True(WaitWindow(p, "KH-600 の情報", 5), "the dialog closed on the refusal")
-                Xdotool("mousemove 791 369 click 1 sleep 0.5 type 300")
-                Xdotool("key Return sleep 0.5 mousemove 916 647 click 1")
+                Xdotool("mousemove 692 318 click 1 sleep 0.5 type 300")
+                Xdotool("key Return sleep 0.5")
+                ClickButton("OK")
                 Assert.True(PumpUntil(Function() Not WaitWindow(p, "KH-600 の情報", 1), 30), "OK did not close the dialog")
                 SaveAndWait(strRoot, "select Width_A||'|'||Length_A||'|'||Width_B||'|'||Length_B||'|'||Box_Flg from tblBuzaiKitchen where BuzaiID=2", "350|400|300|300|1")
             End Using
@@ -266,12 +269,12 @@ Public Class Part007DialogTests
                                           For Each strId As String In Xdotool("search --onlyvisible --pid " & p.Id & " --name .").Split(ChrW(10))
                                               If strId.Trim() <> "" AndAlso Xdotool("getwindowname " & strId.Trim()).Contains("凡例記号位置の調整") Then Xdotool("windowactivate " & strId.Trim())
                                           Next
-                                          Return Not PixelIs(520, 458, "255,255,255") And Not PixelIs(520, 458, "128,128,128")
+                                          Return Not PixelIs(446, 394, "255,255,255") And Not PixelIs(446, 394, "128,128,128")
                                       End Function, 60), "the preview did not show the box")
-                Assert.True(PixelIs(598, 458, "255,255,255"), "the box is wider than at the start")
-                Assert.True(ClickUntil("303 549", 598, 458, False), "拡大 did not enlarge the preview")
-                Assert.True(ClickUntil("303 602", 585, 458, True), "縮小 did not make the preview smaller")
-                Assert.False(PixelIs(520, 458, "255,255,255"), "the box left the centre of the preview")
+                Assert.True(PixelIs(524, 394, "255,255,255"), "the box is wider than at the start")
+                Assert.True(ClickUntil("261 466", 524, 394, False), "拡大 did not enlarge the preview")
+                Assert.True(ClickUntil("261 519", 511, 394, True), "縮小 did not make the preview smaller")
+                Assert.False(PixelIs(446, 394, "255,255,255"), "the box left the centre of the preview")
             End Using
         Finally
             KillRun(strRoot)
@@ -288,21 +291,21 @@ Public Class Part007DialogTests
         Dim strRoot As String = MakeProject(10201)
         Try
             Using p As Process = Part007Tests.StartPlanning(strRoot)
-                Xdotool("mousemove 897 364 click 1 sleep 1 mousemove 960 383 click 1 sleep 1")   ' the palette node グリル opened, its row 丸形グリル
+                Xdotool("mousemove 771 340 click 1 sleep 1 mousemove 820 360 click 1 sleep 1")   ' the palette node グリル opened, its row 丸形グリル
                 ClickButton("描画(D)")
                 Assert.True(WaitWindow(p, "品番決定", 60), "the part choice did not open")
-                Assert.True(PumpUntil(Function() PixelIs(400, 309, "255,255,255"), 20), "the second grille is not listed")
+                Assert.True(PumpUntil(Function() PixelIs(300, 273, "255,255,255"), 20), "the second grille is not listed")
                 ClickButton("品番絞込み")
                 Assert.True(WaitWindow(p, "グリル品番絞込み", 30), "品番絞込み did not open")
                 Threading.Thread.Sleep(1000)
-                Xdotool("mousemove 625 259 click 1 sleep 1 key Up sleep 0.5 key Up sleep 0.5 key Return sleep 1")   ' ダクト径: 100φ
+                Xdotool("mousemove 606 228 click 1 sleep 1 key Up sleep 0.5 key Up sleep 0.5 key Return sleep 1")   ' ダクト径: 100φ
                 If Part007Tests.Shown("絞込み開始", 2) Then ClickButton("絞込み開始")   ' (Return in the list may start it already)
-                Assert.True(PumpUntil(Function() PixelIs(400, 309, "128,128,128"), 20), "品番絞込み did not narrow the list")
+                Assert.True(PumpUntil(Function() PixelIs(300, 273, "128,128,128"), 20), "品番絞込み did not narrow the list")
                 ClickButton("絞込み解除")
-                Assert.True(PumpUntil(Function() PixelIs(400, 309, "255,255,255"), 20), "絞込み解除 did not list all grilles again")
-                Xdotool("mousemove 400 309 click 1")
+                Assert.True(PumpUntil(Function() PixelIs(300, 273, "255,255,255"), 20), "絞込み解除 did not list all grilles again")
+                Xdotool("mousemove 300 273 click 1")
                 Threading.Thread.Sleep(500)
-                Xdotool("mousemove 917 570 click 1")   ' OK
+                ClickButton("OK")
                 Assert.True(PumpUntil(Function() Not WaitWindow(p, "品番決定", 1), 30), "the part choice stayed open")
                 SaveAndWait(strRoot, "select Kigou||'|'||Hinban from tblBuzaiD", "A|GR-150W")
             End Using
@@ -380,7 +383,7 @@ Public Class Part007DialogTests
                 ClickButton("一括設定・壁")
                 Assert.True(WaitWindow(p, "壁設置機器の一括設定", 60), "the wall-unit dialog did not open")
                 Threading.Thread.Sleep(2000)
-                Xdotool("mousemove 250 270 click 1")   ' VF-090K's row
+                Xdotool("mousemove 250 237 click 1")   ' VF-090K's row
                 Threading.Thread.Sleep(500)
                 ClickButton("品番絞込み")
                 Threading.Thread.Sleep(500)
@@ -388,13 +391,13 @@ Public Class Part007DialogTests
                 Xdotool("mousemove --window " & strIds.OrderBy(Function(s) CInt(Xdotool("getwindowgeometry --shell " & s.Trim()).Split(ChrW(10))(1).Substring(2))).Last().Trim() & " 20 10 click 1")   ' 本体 (right of 室外端末)
                 Assert.True(WaitWindow(p, "品番決定", 60), "本体 一括変更 did not open the part choice")
                 Threading.Thread.Sleep(1000)
-                Xdotool("mousemove 300 277 click 1")   ' VF-080L, listed first (the unit's own part is chosen at open)
+                Xdotool("mousemove 300 241 click 1")   ' VF-080L, listed first (the unit's own part is chosen at open)
                 Threading.Thread.Sleep(500)
                 ClickButton("OK")
                 Part007Tests.AnswerNotch(p)
                 ClickButton("絞込み解除")
                 Threading.Thread.Sleep(500)
-                Xdotool("mousemove 500 254 click 1")   ' VF-100J's 個別/共用 (column 5): 個別 without a room
+                Xdotool("mousemove 493 221 click 1")   ' VF-100J's 個別/共用 (column 5): 個別 without a room
                 Threading.Thread.Sleep(1000)
                 Xdotool("key Up Return")
                 Threading.Thread.Sleep(500)
@@ -402,7 +405,7 @@ Public Class Part007DialogTests
                 Assert.True(WaitWindow(p, "「個別」部屋設定ﾁｪｯｸ", 30), "個別 without a room was not refused")
                 Xdotool("key Return")
                 Threading.Thread.Sleep(1000)
-                Xdotool("mousemove 645 254 click 1")   ' its room (column 7): the rooms of its area
+                Xdotool("mousemove 618 221 click 1")   ' its room (column 7): the rooms of its area
                 Threading.Thread.Sleep(1000)
                 Xdotool("key Down Down Return")
                 Threading.Thread.Sleep(500)
@@ -436,11 +439,11 @@ Public Class Part007DialogTests
                 Threading.Thread.Sleep(2000)
                 Xdotool("key Down")   ' 機種選択 (it has the focus): the unit
                 Threading.Thread.Sleep(3000)
-                Xdotool("mousemove 438 135 click 1")   ' 換気対応区分: 共用1
+                Xdotool("mousemove 378 118 click 1")   ' 換気対応区分: 共用1
                 Threading.Thread.Sleep(1000)
                 Xdotool("key Home Down Return")
                 Threading.Thread.Sleep(1000)
-                Xdotool("mousemove 420 167 click 1")   ' 部屋名: (直接入力), 1F Living, 1F Bed
+                Xdotool("mousemove 362 145 click 1")   ' 部屋名: (直接入力), 1F Living, 1F Bed
                 Threading.Thread.Sleep(1000)
                 Xdotool("key Home Down Down Return")
                 Threading.Thread.Sleep(1000)
@@ -465,9 +468,10 @@ Public Class Part007DialogTests
         Try
             Using p As Process = Part007Tests.StartPlanning(strRoot)
                 OpenSymbol(p, "210 335", "frmPropX", "VHS-150 の情報")
-                Xdotool("mousemove 512 356 click 1")   ' 接続なし
+                ClickButton("接続なし")
                 Assert.True(WaitWindow(p, "ダクト接続未使用", 30), "接続なし did not release the joined duct")
-                Xdotool("key Return sleep 1 mousemove 892 610 click 1")   ' OK
+                Xdotool("key Return sleep 1")
+                ClickButton("OK")
                 Assert.True(PumpUntil(Function() Not WaitWindow(p, "VHS-150 の情報", 1), 30), "OK did not close the dialog")
                 SaveAndWait(strRoot, "select group_concat(x,' ') from (select BuzaiID||'.'||SubNo||':'||AiteBuzaiID as x from tblPointD order by BuzaiID,SubNo)", "1.1:9999 1.2:0 2.1:0")
             End Using
@@ -490,7 +494,7 @@ Public Class Part007DialogTests
                 ClickButton("室外機設定")
                 Threading.Thread.Sleep(1000)
                 Xdotool("key Down sleep 0.3 key Down sleep 0.3 key Down sleep 0.3 key Return sleep 1")   ' 耐重塩害室外
-                Xdotool("mousemove 1037 674 click 1")                                                  ' OK
+                ClickButton("OK")
                 Assert.True(PumpUntil(Function() Not WaitWindow(p, "VF-100J の情報", 1), 30), "OK did not close the dialog")
                 SaveAndWait(strRoot, "select Rotation from tblHinbanD", "3")
             End Using
