@@ -303,6 +303,7 @@ Partial Class frmKensaku
         Me.AcceptButton = Me.OK_Button
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.CancelButton = Me.Cancel_Button
         Me.ClientSize = New System.Drawing.Size(236, 340)
         Me.Controls.Add(Me.cboHood_7)
