@@ -167,7 +167,7 @@ Public Class Part007CalcTests
             Try
                 Assert.True(Part007Tests.Shown("詳細表示"), "the judgement is not shown")
                 Threading.Thread.Sleep(2000)
-                Xdotool("mousemove 329 173 click --repeat 2 --delay 120 1")   ' Living's 風量ノッチ (table C, column 6)
+                Xdotool("mousemove 329 148 click --repeat 2 --delay 120 1")   ' Living's 風量ノッチ (table C, column 6)
                 Threading.Thread.Sleep(1500)
                 Xdotool("key Down Return")
                 Threading.Thread.Sleep(1000)
@@ -192,7 +192,7 @@ Public Class Part007CalcTests
             Try
                 Assert.True(Part007Tests.Shown("詳細表示"), "the judgement is not shown")
                 Threading.Thread.Sleep(2000)
-                Xdotool("mousemove 551 437 click --repeat 2 --delay 120 1")   ' the unit's 風量ノッチ (table B, column 10)
+                Xdotool("mousemove 560 378 click --repeat 2 --delay 120 1")   ' the unit's 風量ノッチ (table B, column 10)
                 Threading.Thread.Sleep(1500)
                 Xdotool("key Down Return")
                 Threading.Thread.Sleep(1000)

@@ -361,7 +361,7 @@ Public Class Part007Tests
         Using p As Process = StartPlanning(strRoot)
             Try
                 PlaceUnit(p)
-                Xdotool("mousemove 933 133 click --repeat 2 --delay 80 1")   ' the unit's row of the system list
+                Xdotool("mousemove 800 119 click --repeat 2 --delay 80 1")   ' the unit's row of the system list
                 Assert.True(PumpUntil(Function()
                                           ' the dialog fills itself when it is activated (the list may keep the focus)
                                           For Each strId As String In Xdotool("search --onlyvisible --name frmPropD").Split(ChrW(10))
@@ -369,11 +369,11 @@ Public Class Part007Tests
                                           Next
                                           Return WaitWindow(p, "VF-100J の情報", 2)
                                       End Function, 60), "the property dialog did not open on the unit")
-                Xdotool("mousemove 274 611 click 1 sleep 1 key Up sleep 0.5 key Return sleep 1")   ' 換気対応区分: 個別
-                Xdotool("mousemove 950 674 click 1")                                             ' OK
+                Xdotool("mousemove 232 525 click 1 sleep 1 key Up sleep 0.5 key Return sleep 1")   ' 換気対応区分: 個別
+                Xdotool("mousemove 815 579 click 1")                                             ' OK
                 Assert.True(WaitWindow(p, "部屋設定", 30), "個別 without a room was not refused")
-                Xdotool("key Return sleep 1 mousemove 274 611 click 1 sleep 1 key Down sleep 0.5 key Return sleep 1")   ' 共用1
-                Xdotool("mousemove 428 620 click 1 sleep 1 mousemove 950 674 click 1")         ' the room Living, OK
+                Xdotool("key Return sleep 1 mousemove 232 525 click 1 sleep 1 key Down sleep 0.5 key Return sleep 1")   ' 共用1
+                Xdotool("mousemove 390 534 click 1 sleep 1 mousemove 815 579 click 1")         ' the room Living, OK
                 Assert.True(PumpUntil(Function() Not WaitWindow(p, "VF-100J の情報", 1), 30), "OK did not close the dialog")
                 ClickButton("保存")
                 Assert.True(PumpUntil(Function() Sqlite(ProjectDb(strRoot), "select RoomName||'|'||RoomID from tblBuzaiD") = "Living|1", 60), "the room was not written back")
@@ -394,11 +394,11 @@ Public Class Part007Tests
         Using p As Process = StartPlanning(strRoot)
             Try
                 PlaceUnit(p)
-                Xdotool("mousemove 946 403 click 1")   ' the palette row ダクト100φ
+                Xdotool("mousemove 815 380 click 1")   ' the palette row ダクト100φ
                 Threading.Thread.Sleep(1000)
                 ClickButton("描画(D)")
                 Threading.Thread.Sleep(1000)
-                Xdotool("mousemove 203 456 click 1 sleep 1 mousemove 150 458 sleep 0.5 mousemove 110 460 click 1 sleep 1 mousemove 110 380 sleep 0.5 mousemove 110 300 click 1 sleep 1")
+                Xdotool("mousemove 352 396 click 1 sleep 1 mousemove 300 397 sleep 0.5 mousemove 259 398 click 1 sleep 1 mousemove 259 318 sleep 0.5 mousemove 259 238 click 1 sleep 1")
                 ClickButton("保存")
                 Assert.True(PumpUntil(Function() Sqlite(ProjectDb(strRoot), "select count(*) from tblZukeiD where ZukeiType='zktBezier'") = "2", 60), "the duct was not drawn and saved")
                 Assert.Equal("R|A0", Sqlite(ProjectDb(strRoot), "select Kigou||'|'||Hinban from tblBuzaiD where Kigou='R'"))
@@ -571,7 +571,7 @@ Public Class Part007Tests
         Dim strRoot As String = MakePlannedProject("PhaseNo=9")
         Using p As Process = StartPlanning(strRoot)
             Try
-                Xdotool("mousemove 933 133 click 1 sleep 1 key r sleep 1 key Delete")   ' the unit's row of the system list
+                Xdotool("mousemove 800 119 click 1 sleep 1 key r sleep 1 key Delete")   ' the unit's row of the system list
                 Assert.True(WaitWindow(p, "本体削除の確認", 30), "Delete did not act on the picked unit")
                 ClickButton("Yes")
                 ClickButton("保存")
@@ -655,7 +655,7 @@ Public Class Part007Tests
             Try
                 Xdotool("mousemove 330 456 click 1 sleep 1 click 3 sleep 1.5 mousemove 444 578 click 1 sleep 2")   ' the unit, its menu, シンボル一括移動(M)
                 Xdotool("mousemove 330 456 mousedown 1 sleep 0.5 mousemove 360 470 sleep 0.3 mousemove 400 490 sleep 0.3 mousemove 430 506 sleep 0.5 mouseup 1 sleep 2")
-                Xdotool("mousemove 75 93 click 1 sleep 1")   ' 選択 (the toolbar's third button) ends the move
+                Xdotool("mousemove 75 82 click 1 sleep 1")   ' 選択 (the toolbar's third button) ends the move
                 ClickButton("保存")
                 Assert.True(PumpUntil(Function() Sqlite(ProjectDb(strRoot), "select group_concat(ZukeiType||':'||Value1||','||Value2,' ') from tblZukeiD") =
                                           "zktSymbolMainUnit:417,371 zktBezier:292,371 zktBezier:199,375 zktSymbolAirIn:199,215", 30),
@@ -726,12 +726,12 @@ Public Class Part007Tests
         Sqlite(Path.Combine(strRoot, "Msta", "MstHinE.mdb"), "INSERT INTO MstHinS0New (MainPN, KikiFlg_N, Kokei, CRType, CRName) VALUES ('VF-100J', 10201, 100, 1, '-W');")
         Using p As Process = StartPlanning(strRoot)
             Try
-                Xdotool("mousemove 933 133 click --repeat 2 --delay 80 1")   ' the unit's row of the system list
+                Xdotool("mousemove 800 119 click --repeat 2 --delay 80 1")   ' the unit's row of the system list
                 Assert.True(UnitInformationShown(p), "the unit's information window did not open")
                 Threading.Thread.Sleep(2000)
                 ClickButton("品番変更")
                 Assert.True(WaitWindow(p, "品番決定", 60), "品番変更 did not open the part choice")
-                Xdotool("sleep 2 mousemove 916 570 click 1")   ' 品番決定 OK
+                Xdotool("sleep 2 mousemove 925 491 click 1")   ' 品番決定 OK
                 Assert.True(WaitWindow(p, "色選択", 30), "no colour was asked")
                 Xdotool("sleep 1 key Down sleep 0.5 key Return")   ' -W → -C, OK
                 AnswerNotch(p)
@@ -760,7 +760,7 @@ Public Class Part007Tests
     Private Shared Sub OpenUnitSetOnTheUnit(ByVal p As Process)
         ClickButton("一括設定・天井")
         Assert.True(WaitWindow(p, "天井設置機器の一括設定", 60), "the ceiling-unit dialog did not open")
-        Xdotool("sleep 1 mousemove 200 135 click 1 sleep 1 key Down key Return sleep 4")   ' 機種選択: VF-100J
+        Xdotool("sleep 1 mousemove 160 117 click 1 sleep 1 key Down key Return sleep 4")   ' 機種選択: VF-100J
     End Sub
 
     ''' <summary>
@@ -802,7 +802,7 @@ Public Class Part007Tests
                 OpenUnitSetOnTheUnit(p)
                 ClickButton("径別変更")
                 Assert.True(WaitWindow(p, "ダクト径別変更", 30), "径別変更 did not open")
-                Xdotool("sleep 1 mousemove 559 350 click 1 sleep 1 mousemove 510 383 click 1 sleep 1 mousemove 565 535 click 1 sleep 2")   ' ダクト種類 of 100: フレキダクト, OK
+                Xdotool("sleep 1 mousemove 500 303 click 1 sleep 1 mousemove 470 335 click 1 sleep 1 mousemove 487 458 click 1 sleep 2")   ' ダクト種類 of 100: フレキダクト, OK
                 ClickButton("適用")
                 Assert.True(PumpUntil(Function() Not WaitWindow(p, "天井設置機器の一括設定", 1), 30), "適用 did not close the dialog")
                 ClickButton("保存")

@@ -26,8 +26,8 @@ Public Class Part007UnitSetTests
                 Threading.Thread.Sleep(2000)
                 Xdotool("windowactivate --sync " & strId & " key Down")   ' 機種選択 (it has the focus): the unit
                 Threading.Thread.Sleep(3000)
-                ChooseNext(strId, 240, 222)   ' the hood's 品番: HD-100A -> HD-100B
-                ChooseNext(strId, 282, 449)   ' the grille's 品番: GR-100W -> GR-150W
+                ChooseNext(strId, 243, 194)   ' the hood's 品番: HD-100A -> HD-100B
+                ChooseNext(strId, 293, 387)   ' the grille's 品番: GR-100W -> GR-150W
                 Part007Tests.ClickButton("適用")
                 Assert.True(PumpUntil(Function() Not WaitWindow(p, "天井設置機器の一括設定", 1), 30), "適用 did not close the dialog")
                 SaveAndWait(strRoot, "select group_concat(Kigou||'|'||Hinban||'|'||ApplyKbn,';') from tblBuzaiD where Kigou in ('A','F')", "A|GR-150W|0;F|HD-100B|51")
@@ -57,7 +57,7 @@ Public Class Part007UnitSetTests
                 Threading.Thread.Sleep(2000)
                 Xdotool("windowactivate --sync " & strId & " key Down")   ' 機種選択: the unit
                 Threading.Thread.Sleep(3000)
-                ChooseNext(strId, 282, 449)   ' the grille's 品番: GR-100W -> GR-150W
+                ChooseNext(strId, 293, 387)   ' the grille's 品番: GR-100W -> GR-150W
                 Part007Tests.ClickButton("適用")
                 Assert.True(PumpUntil(Function() Not WaitWindow(p, "天井設置機器の一括設定", 1), 30), "適用 did not close the dialog")
                 SaveAndWait(strRoot, "select Syu||'|'||(select Hinban from tblBuzaiD where Kigou='A') from tblHinbanD", "2|GR-150W")
@@ -81,7 +81,7 @@ Public Class Part007UnitSetTests
                 Part007Tests.ClickButton("一括設定・壁")
                 Dim strId As String = DialogId(p, "壁設置機器の一括設定")
                 Threading.Thread.Sleep(2000)
-                ChooseNext(strId, 407, 101)   ' the unit's floor: 1F -> 2F
+                ChooseNext(strId, 401, 89)   ' the unit's floor: 1F -> 2F
                 Part007Tests.ClickButton("適用")
                 Assert.True(PumpUntil(Function() Not WaitWindow(p, "壁設置機器の一括設定", 1), 30), "適用 did not close the dialog")
                 SaveAndWait(strRoot, "select FloorName||'|'||FloorID||'|'||(select ZumenID from tblHinbanD) from tblBuzaiD where Kigou='D'", "2F|2|1")
