@@ -46,9 +46,11 @@ Public Class Part007PropTests
         Dim strRoot As String = MakeBoxAndHood()
         Try
             Using p As Process = Part007Tests.StartPlanning(strRoot)
-                OpenSymbol(p, "511 435", "frmPropK", "KH-600 の情報")
-                Xdotool("mousemove 541 497 click 1 sleep 1 key Down sleep 0.5 key Down sleep 0.5 key Return sleep 1")   ' 部屋名: 1F Living
-                Xdotool("mousemove 802 294 click 1 sleep 1 mousemove 916 647 click 1")                               ' A+B, OK
+                OpenSymbol(p, "510 419", "frmPropK", "KH-600 の情報")
+                Xdotool("mousemove 460 428 click 1 sleep 1 key Down sleep 0.5 key Down sleep 0.5 key Return sleep 1")   ' 部屋名: 1F Living
+                Part007Tests.ClickButton("A+B")                                                                      ' A+B, OK
+                Threading.Thread.Sleep(1000)
+                Part007Tests.ClickButton("OK")
                 Assert.True(PumpUntil(Function() Not WaitWindow(p, "KH-600 の情報", 1), 30), "OK did not close the dialog")
                 SaveAndWait(strRoot, "select RoomName||'|'||RoomID||'|'||ApplyKbn from tblBuzaiD where BuzaiID=2", "Living|1|51")
             End Using
@@ -66,8 +68,8 @@ Public Class Part007PropTests
         Dim strRoot As String = MakeBoxAndHood()
         Try
             Using p As Process = Part007Tests.StartPlanning(strRoot)
-                OpenSymbol(p, "210 335", "frmPropX", "VHS-150 の情報")
-                Xdotool("mousemove 329 565 click 1 sleep 1 mousemove 300 583 click 1")   ' 換気対応区分: 個別
+                OpenSymbol(p, "209 319", "frmPropX", "VHS-150 の情報")
+                Xdotool("mousemove 313 485 click 1 sleep 1 mousemove 270 503 click 1")   ' 換気対応区分: 個別
                 Assert.True(WaitWindow(p, "部屋一覧", 30), "個別 without 個別 rooms was not refused")
                 Xdotool("key Return")
                 Threading.Thread.Sleep(1000)
@@ -75,8 +77,8 @@ Public Class Part007PropTests
                 Assert.True(WaitWindow(p, "部屋一覧", 30), "the class was not put back to 共用1")
                 Xdotool("key Return")
                 Threading.Thread.Sleep(1000)
-                Xdotool("mousemove 557 524 click 1 sleep 1 key Down sleep 0.5 key Down sleep 0.5 key Return sleep 1")   ' 部屋名: 1F Living
-                Xdotool("mousemove 892 610 click 1")                                                                 ' OK
+                Xdotool("mousemove 480 452 click 1 sleep 1 key Down sleep 0.5 key Down sleep 0.5 key Return sleep 1")   ' 部屋名: 1F Living
+                Part007Tests.ClickButton("OK")                                                                       ' OK
                 Assert.True(PumpUntil(Function() Not WaitWindow(p, "VHS-150 の情報", 1), 30), "OK did not close the dialog")
                 SaveAndWait(strRoot, "select RoomName||'|'||RoomID||'|'||ApplyKbn from tblBuzaiD where BuzaiID=1", "Living|1|51")
             End Using
@@ -98,7 +100,7 @@ Public Class Part007PropTests
         Try
             Using p As Process = Part007Tests.StartPlanning(strRoot)
                 Part007Tests.PlaceUnit(p)
-                Xdotool("mousemove 933 133 click --repeat 2 --delay 80 1")
+                Xdotool("mousemove 933 119 click --repeat 2 --delay 80 1")
                 Assert.True(PumpUntil(Function()
                                           For Each strId As String In Xdotool("search --onlyvisible --name frmPropD").Split(ChrW(10))
                                               If strId.Trim() <> "" Then Xdotool("windowactivate " & strId.Trim())
@@ -112,7 +114,7 @@ Public Class Part007PropTests
                 Threading.Thread.Sleep(1000)
                 Xdotool("key Down sleep 0.5 key Return")   ' LV-100S -> LV-100W, OK
                 Assert.True(Part007Tests.Shown(" [ LV-100W ]", 30), "the louvre chosen was not shown")
-                Xdotool("mousemove 950 674 click 1")        ' OK
+                Part007Tests.ClickButton("OK")
                 Assert.True(PumpUntil(Function() Not WaitWindow(p, "VF-100J の情報", 1), 30), "OK did not close the dialog")
                 SaveAndWait(strRoot, "select Hinban||'|'||LVHinban from tblBuzaiD", "VF-100J|LV-100W")
             End Using
@@ -141,7 +143,7 @@ Public Class Part007PropTests
                 Part007Tests.ClickButton("OK")
                 If WaitWindow(p, "ノッチ選択", 10) Then Xdotool("key Return")
                 Threading.Thread.Sleep(2000)
-                Xdotool("mousemove 933 133 click --repeat 2 --delay 80 1")
+                Xdotool("mousemove 933 119 click --repeat 2 --delay 80 1")
                 Assert.True(PumpUntil(Function()
                                           For Each strId As String In Xdotool("search --onlyvisible --name frmPropD_PAC").Split(ChrW(10))
                                               If strId.Trim() <> "" Then Xdotool("windowactivate " & strId.Trim())
@@ -160,7 +162,7 @@ Public Class Part007PropTests
                 Xdotool("key Down sleep 0.5 key Tab sleep 0.3 key BackSpace type 3")   ' HC-1 (the list: HB-1, HC-1, HC-2), 3
                 Xdotool("key Return")
                 Assert.True(PumpUntil(Function() Not WaitWindow(p, "空調部材", 1), 30), "the parts stayed open")
-                Xdotool("mousemove 1037 674 click 1")   ' OK
+                Part007Tests.ClickButton("OK")
                 Assert.True(PumpUntil(Function() Not WaitWindow(p, "VF-100J の情報", 1), 30), "OK did not close the dialog")
                 SaveAndWait(strRoot, "select group_concat(BuHinban||'|'||Daisu||'|'||Kubun, ';') from (select * from tblBuzaiPAC order by RecNo)", "HB-1|1|31;HC-2|2|31;HC-1|3|30")
             End Using
@@ -181,7 +183,7 @@ Public Class Part007PropTests
         Try
             Using p As Process = Part007Tests.StartPlanning(strRoot)
                 Part007Tests.PlaceUnit(p)
-                Xdotool("mousemove 933 133 click --repeat 2 --delay 80 1")
+                Xdotool("mousemove 933 119 click --repeat 2 --delay 80 1")
                 Assert.True(PumpUntil(Function()
                                           For Each strId As String In Xdotool("search --onlyvisible --name frmPropD").Split(ChrW(10))
                                               If strId.Trim() <> "" Then Xdotool("windowactivate " & strId.Trim())
@@ -189,11 +191,12 @@ Public Class Part007PropTests
                                           Return WaitWindow(p, "VF-100J の情報", 2)
                                       End Function, 60), "frmPropD did not open on the unit")
                 Threading.Thread.Sleep(2000)
-                Xdotool("mousemove 654 240 click 1 sleep 1 mousemove 424 274 click 1 sleep 1")   ' スイッチ: SW-1C
-                Xdotool("mousemove 440 619 click 1 sleep 1")                                     ' 部屋名: 1F Living
-                Xdotool("mousemove 311 581 click 1 sleep 1 mousemove 237 615 click 1 sleep 1")   ' 階数: 2F
-                Xdotool("mousemove 495 580 click 1 sleep 0.5 type Hall")
-                Xdotool("key Tab sleep 1 mousemove 950 674 click 1")                             ' 部屋名 left, OK
+                Xdotool("mousemove 560 207 click 1 sleep 1 mousemove 380 236 click 1 sleep 1")   ' スイッチ: SW-1C
+                Xdotool("mousemove 385 533 click 1 sleep 1")                                     ' 部屋名: 1F Living
+                Xdotool("mousemove 266 500 click 1 sleep 1 mousemove 205 528 click 1 sleep 1")   ' 階数: 2F
+                Xdotool("mousemove 425 498 click 1 sleep 0.5 type Hall")
+                Xdotool("key Tab sleep 1")                                                       ' 部屋名 left, OK
+                Part007Tests.ClickButton("OK")
                 Assert.True(PumpUntil(Function() Not WaitWindow(p, "VF-100J の情報", 1), 30), "OK did not close the dialog")
                 SaveAndWait(strRoot, "select RoomID||'|'||RoomName||'|'||FloorName||'|'||SWHinban from tblBuzaiD", "0|Hall|2F|SW-1C")
             End Using
@@ -213,7 +216,7 @@ Public Class Part007PropTests
         Try
             Using p As Process = Part007Tests.StartPlanning(strRoot)
                 Part007Tests.PlaceUnit(p)
-                Xdotool("mousemove 933 133 click --repeat 2 --delay 80 1")
+                Xdotool("mousemove 933 119 click --repeat 2 --delay 80 1")
                 Assert.True(PumpUntil(Function()
                                           For Each strId As String In Xdotool("search --onlyvisible --name frmPropD").Split(ChrW(10))
                                               If strId.Trim() <> "" Then Xdotool("windowactivate " & strId.Trim())
@@ -221,10 +224,10 @@ Public Class Part007PropTests
                                           Return WaitWindow(p, "VF-100J の情報", 2)
                                       End Function, 60), "frmPropD did not open on the unit")
                 Threading.Thread.Sleep(2000)
-                Xdotool("mousemove 219 637 click 1 sleep 1")                                   ' 局所換気兼用
-                Xdotool("mousemove 274 550 click 1 sleep 0.5 type K-1")                         ' 系統番号
-                Xdotool("mousemove 470 635 click 1 sleep 1 mousemove 440 669 click 1 sleep 1")   ' ノッチ(局所): 弱
-                Xdotool("mousemove 950 674 click 1")                                           ' OK
+                Xdotool("mousemove 190 550 click 1 sleep 1")                                   ' 局所換気兼用
+                Xdotool("mousemove 236 472 click 1 sleep 0.5 type K-1")                         ' 系統番号
+                Xdotool("mousemove 445 548 click 1 sleep 1 mousemove 380 577 click 1 sleep 1")   ' ノッチ(局所): 弱
+                Part007Tests.ClickButton("OK")                                                 ' OK
                 Assert.True(PumpUntil(Function() Not WaitWindow(p, "VF-100J の情報", 1), 30), "OK did not close the dialog")
                 SaveAndWait(strRoot, "select count(*)||'|'||Syu||'|'||SelectNotch||'|'||RASelectNotch||'|'||KeitouNo||'|'||Local_Sw||'|'||SelectNotch_L from tblHinbanD", "1|0|1|1|K-1|1|2")
             End Using
@@ -248,7 +251,7 @@ Public Class Part007PropTests
                 Part007Tests.ClickButton("一括設定・壁")
                 Dim strId As String = Part007UnitSetTests.DialogId(p, "壁設置機器の一括設定")
                 Threading.Thread.Sleep(2000)
-                Part007UnitSetTests.ChooseNext(strId, 407, 101)   ' the unit's floor: 1F -> 2F
+                Part007UnitSetTests.ChooseNext(strId, 401, 89)   ' the unit's floor: 1F -> 2F
                 Part007Tests.ClickButton("適用")
                 Assert.True(PumpUntil(Function() Not WaitWindow(p, "壁設置機器の一括設定", 1), 30), "適用 did not close the dialog")
                 SaveAndWait(strRoot, "select FloorName||'|'||FloorID from tblBuzaiD where Kigou='D'", "2F|2")
@@ -268,10 +271,11 @@ Public Class Part007PropTests
         Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=9")
         Try
             Using p As Process = Part007Tests.StartPlanning(strRoot)
-                Xdotool("mousemove 110 300 click 1 sleep 1.5 key i")
+                Xdotool("mousemove 109 284 click 1 sleep 1.5 key i")
                 Assert.True(WaitWindow(p, "GR-100W の情報", 30), "frmPropA did not fill itself on the grille")
                 Threading.Thread.Sleep(2000)
-                Xdotool("mousemove 564 509 click 1 sleep 1 key Down sleep 0.5 key Return sleep 1 mousemove 883 601 click 1")   ' 部屋名: 1F Bed, OK
+                Xdotool("mousemove 485 437 click 1 sleep 1 key Down sleep 0.5 key Return sleep 1")   ' 部屋名: 1F Bed, OK
+                Part007Tests.ClickButton("OK")
                 Assert.True(WaitWindow(p, "リングプレート確認", 30), "no ring-plate question")
                 Xdotool("key shift+Tab sleep 0.5 key Return")
                 Assert.True(PumpUntil(Function() Not WaitWindow(p, "GR-100W の情報", 1), 30), "OK did not close the dialog")
@@ -291,7 +295,7 @@ Public Class Part007PropTests
         Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=9")
         Try
             Using p As Process = Part007Tests.StartPlanning(strRoot)
-                Xdotool("mousemove 110 300 click 1 sleep 1.5 key k")
+                Xdotool("mousemove 109 284 click 1 sleep 1.5 key k")
                 Assert.True(WaitWindow(p, "凡例記号位置の調整", 30), "記号位置変更 did not open")
                 Assert.True(PumpUntil(Function() CInt("0" & GreenPixels()) > 20, 30), "no green legend mark in the preview")
             End Using
@@ -316,11 +320,11 @@ Public Class Part007PropTests
                "(1,0,'zktSymbolHoodEx','1,F,4,排気ﾌｰﾄﾞ,HoodEx,0,4,HD-100A,,0,0,2,4',600,400,0,0,40,0,40,0,1.0,2,'F','HD-100A',0,1,5,1.0,'');")
         Try
             Using p As Process = Part007Tests.StartPlanning(strRoot)
-                Xdotool("mousemove 930 252 click 1 sleep 1 mousemove 912 286 click 1 sleep 1")   ' FDあり
+                Xdotool("mousemove 823 235 click 1 sleep 1 mousemove 800 267 click 1 sleep 1")   ' FDあり
                 Part007Tests.ClickButton("一括設定・壁")
                 Part007UnitSetTests.DialogId(p, "壁設置機器の一括設定")
                 Threading.Thread.Sleep(2000)
-                Xdotool("mousemove 460 207 click 1")   ' 室外端末: 一括変更
+                Xdotool("mousemove 395 180 click 1")   ' 室外端末: 一括変更
                 Assert.True(WaitWindow(p, "品番決定", 30), "the hood part choice did not open")
                 Assert.False(WaitWindow(p, "物件ファイル保存の確認", 5), "the hood part choice threw")
             End Using
@@ -338,7 +342,7 @@ Public Class Part007PropTests
         Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=9")
         Try
             Using p As Process = Part007Tests.StartPlanning(strRoot)
-                Xdotool("mousemove 110 400 click 1 sleep 1.5 key i")   ' the duct from the grille down
+                Xdotool("mousemove 109 384 click 1 sleep 1.5 key i")   ' the duct from the grille down
                 Assert.True(WaitWindow(p, "ﾀﾞｸﾄ の情報", 30), "frmPropDuct did not open on the duct")
                 Threading.Thread.Sleep(2000)
                 Assert.False(Part007Tests.Shown("Label1", 3), "a label of the duct dialog kept its designer text")
@@ -363,7 +367,7 @@ Public Class Part007PropTests
                "(1,0,'zktSymbolJUnit','1,J,0,フィルターユニット,JUnit,0,31,FU-100,,0,F2N0',500,480,0,0,40,0,40,0,1.0,0,'J','FU-100',0,1,9,1.0,'');")
         Try
             Using p As Process = Part007Tests.StartPlanning(strRoot)
-                Xdotool("mousemove 511 615 click 1 sleep 1.5 key i")
+                Xdotool("mousemove 510 599 click 1 sleep 1.5 key i")
                 Assert.True(WaitWindow(p, "FU-100 の情報", 30), "frmPropJ did not open on the filter unit")
                 Threading.Thread.Sleep(2000)
                 Part007Tests.ClickButton("OK")
