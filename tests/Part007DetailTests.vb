@@ -168,7 +168,7 @@ Public Class Part007DetailTests
         Using p As Process = Part007Tests.StartPlanning(strRoot)
             Try
                 Assert.True(Part007Tests.Shown("強"), "the detail panel is not shown")
-                Xdotool("mousemove 292 358 click 1 sleep 0.5 key Down Down Down Down Down Down Down Down Down")   ' the duct's length (row 25; the sheet shows rows to 24)
+                Xdotool("mousemove 292 345 click 1 sleep 0.5 key Down Down Down Down Down Down Down Down Down")   ' the duct's length (row 25; the sheet shows rows to 20)
                 Xdotool("type 3")
                 Xdotool("key Return")
                 Assert.Equal("3.0|10.39", SaveAndRead(strRoot, strSql, "3.0|10.39"))
@@ -191,7 +191,7 @@ Public Class Part007DetailTests
         Using p As Process = Part007Tests.StartPlanning(strRoot)
             Try
                 Part007Tests.ClickButton("ﾀﾞｸﾄ長取得計算時の余裕率")
-                ClickFrom("登録", 0, -334, 2)   ' 塩ビ管 100φ's 加算長さ (0.5)
+                ClickFrom("登録", 50, -279, 2)   ' 塩ビ管 100φ's 加算長さ (0.5)
                 TypeInCell("2")
                 Part007Tests.ClickButton("登録")
                 Assert.True(PumpUntil(Function() Sqlite(Path.Combine(strRoot, "User", "MethodDB.mdb"), "select AddLen from tblDuct_Method where Syu='A0' and Code=100") = "2.0", 30), "the margin was not stored")
