@@ -17,7 +17,7 @@ Public Class Part007PlanTests
         Sqlite(Part007Tests.ProjectDb(strRoot), "INSERT INTO tblZumen (SeqNumber,FileName,ScaleFactor,ZumenName,Scale_S) VALUES (2,'plan2.bmp',1,'2階',1);")
         Using p As Process = Part007Tests.StartPlanning(strRoot)
             Try
-                Xdotool("mousemove 125 120 click 1")   ' the tab 図面2
+                Xdotool("mousemove 125 106 click 1")   ' the tab 図面2
                 Threading.Thread.Sleep(3000)
                 Part007Tests.PlaceUnit(p)
                 Part007Tests.ClickButton("保存")
@@ -63,13 +63,13 @@ Public Class Part007PlanTests
         Sqlite(Part007Tests.ProjectDb(strRoot), "INSERT INTO tblZumen (SeqNumber,FileName,ScaleFactor,ZumenName,Scale_S) VALUES (2,'plan2.bmp',1,'2階',1);")
         Using p As Process = Part007Tests.StartPlanning(strRoot)
             Try
-                Xdotool("mousemove 328 456 click 1 sleep 1 click 3 sleep 1.5 mousemove 445 556 click 1")   ' the unit, its menu: シンボル一括コピー
+                Xdotool("mousemove 327 440 click 1 sleep 1 click 3 sleep 1.5 mousemove 444 540 click 1")   ' the unit, its menu: シンボル一括コピー
                 Assert.True(WaitWindow(p, "シンボル一括コピー", 30), "the copy was not confirmed")
                 Part007Tests.ClickButton("OK")
                 Threading.Thread.Sleep(1000)
-                Xdotool("mousemove 125 120 click 1")   ' the tab 図面2
+                Xdotool("mousemove 125 106 click 1")   ' the tab 図面2
                 Threading.Thread.Sleep(3000)
-                Xdotool("mousemove 500 400 sleep 0.5 mousemove 505 405 sleep 0.5 click 3 sleep 1.5 mousemove 596 417 click 1")   ' 貼付け（通常）
+                Xdotool("mousemove 499 384 sleep 0.5 mousemove 504 389 sleep 0.5 click 3 sleep 1.5 mousemove 595 401 click 1")   ' 貼付け（通常）
                 Threading.Thread.Sleep(2000)
                 Part007Tests.ClickButton("保存")
                 Assert.True(PumpUntil(Function() Sqlite(Part007Tests.ProjectDb(strRoot), "select group_concat(ZumenID||Kigou) from (select ZumenID,Kigou from tblBuzaiD where Kigou in ('D','A') order by ZumenID,Kigou)") = "1A,1D,2A,2D", 60), "the copies were not pasted on drawing 2")
@@ -89,14 +89,14 @@ Public Class Part007PlanTests
         Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=9")
         Using p As Process = Part007Tests.StartPlanning(strRoot)
             Try
-                Xdotool("mousemove 328 456 click 1 sleep 1 click 3 sleep 1.5 mousemove 428 601 click 1 sleep 2")   ' the unit, its menu: 基準線描画ON
-                Xdotool("mousemove 768 807 click 1")   ' the status item 補助線ON
+                Xdotool("mousemove 327 440 click 1 sleep 1 click 3 sleep 1.5 mousemove 427 585 click 1 sleep 2")   ' the unit, its menu: 基準線描画ON
+                Xdotool("mousemove 682 693 click 1")   ' the status item 補助線ON
                 Assert.True(WaitWindow(p, "補助線ピッチ", 30), "the pitch was not asked")
                 Threading.Thread.Sleep(1000)
                 Xdotool("type 100")
                 Xdotool("key Return")
                 Assert.True(PumpUntil(Function() GuideColumns(strRoot) = 6, 30), "the guide lines were not drawn at 100 mm")
-                Xdotool("mousemove 768 807 click 1")   ' 補助線OFF
+                Xdotool("mousemove 682 693 click 1")   ' 補助線OFF
                 Assert.True(PumpUntil(Function() GuideColumns(strRoot) = 0, 30), "the guide lines stayed")
             Finally
                 Part007Tests.KillRun(strRoot)
@@ -123,18 +123,18 @@ Public Class Part007PlanTests
                 Part007Tests.ClickButton("換気扇")
                 Part007Tests.ClickButton("OK")
                 Threading.Thread.Sleep(2000)
-                Xdotool("mousemove 328 456 click 1 sleep 1 click 3 sleep 1.5 mousemove 425 534 click 1")   ' the unit, its menu: 記号位置変更
+                Xdotool("mousemove 477 396 click 1 sleep 1 click 3 sleep 1.5 mousemove 574 474 click 1")   ' the unit, its menu: 記号位置変更
                 Assert.True(WaitWindow(p, "凡例記号位置の調整", 30), "the mark dialog did not open")
                 Threading.Thread.Sleep(1000)
                 Xdotool("mousemove 700 140 click 1 sleep 3")   ' activate it (Activated draws the preview)
-                ' the mark is drawn white on white (010's DrawKigouMoveBox): grab it where it sits (a 9 px box on the unit's top right corner)
-                ' until it shows, white, on the unit
+                ' the mark (010's DrawKigouMoveBox, green while this dialog draws): grab it where it sits (a 9 px box on the unit's top right
+                ' corner) until it shows on the unit
                 Dim blnMoved As Boolean = False
-                For y As Integer = 420 To 428 Step 4
-                    For x As Integer = 546 To 554 Step 4
+                For y As Integer = 356 To 364 Step 4
+                    For x As Integer = 472 To 480 Step 4
                         If Not blnMoved Then
-                            Xdotool("mousemove " & x & " " & y & " sleep 0.2 mousedown 1 sleep 0.2 mousemove 530 450 sleep 0.2 mousemove 520 458 sleep 0.2 mouseup 1 sleep 0.5")
-                            blnMoved = WhiteOnUnit(strRoot)
+                            Xdotool("mousemove " & x & " " & y & " sleep 0.2 mousedown 1 sleep 0.2 mousemove 456 386 sleep 0.2 mousemove 446 394 sleep 0.2 mouseup 1 sleep 0.5")
+                            blnMoved = MarkOnUnit(strRoot)
                         End If
                     Next
                 Next
@@ -160,7 +160,7 @@ Public Class Part007PlanTests
         Dim strRoot As String = Part007Tests.MakeProject()
         Using p As Process = Part007Tests.StartPlanning(strRoot)
             Try
-                Xdotool("mousemove 938 364 click 1 sleep 1 mousemove 987 384 click 1")   ' the palette's グリル opened, 丸形グリル
+                Xdotool("mousemove 800 340 click 1 sleep 1 mousemove 830 360 click 1")   ' the palette's グリル opened, 丸形グリル
                 Threading.Thread.Sleep(1000)
                 Part007Tests.ClickButton("描画(D)")
                 Assert.True(WaitWindow(p, "品番決定", 60), "the part choice did not open")
@@ -185,7 +185,7 @@ Public Class Part007PlanTests
         Sqlite(Part007Tests.ProjectDb(strRoot), "INSERT INTO tblZukeDCon (SubNo,ZukeiID,Face,Syu,Dsize,ZumenID) VALUES (1,1,'L','RA',100,1);")
         Using p As Process = Part007Tests.StartPlanning(strRoot)
             Try
-                Xdotool("mousemove 328 456 click 1 sleep 1 mousedown 1 sleep 0.3 mousemove 338 456 sleep 0.3 mousemove 428 456 sleep 0.3 mouseup 1 sleep 1")
+                Xdotool("mousemove 327 440 click 1 sleep 1 mousedown 1 sleep 0.3 mousemove 337 440 sleep 0.3 mousemove 427 440 sleep 0.3 mouseup 1 sleep 1")
                 Part007Tests.ClickButton("保存")
                 Assert.True(PumpUntil(Function() Sqlite(Part007Tests.ProjectDb(strRoot), "select group_concat(X,',') from (select X from tblPointD where BuzaiID in (1,2) and SubNo=1 order by BuzaiID)") = "292,292", 60), "the port and the duct end stayed: " & Sqlite(Part007Tests.ProjectDb(strRoot), "select group_concat(X,',') from tblPointD"))
             Finally
@@ -204,11 +204,11 @@ Public Class Part007PlanTests
         Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=9")
         Using p As Process = Part007Tests.StartPlanning(strRoot)
             Try
-                Xdotool("mousemove 328 456 click 1 sleep 1 click 3 sleep 1.5 mousemove 445 556 click 1")   ' the unit, its menu: シンボル一括コピー
+                Xdotool("mousemove 327 440 click 1 sleep 1 click 3 sleep 1.5 mousemove 444 540 click 1")   ' the unit, its menu: シンボル一括コピー
                 Assert.True(WaitWindow(p, "シンボル一括コピー", 30), "the copy was not confirmed")
                 Part007Tests.ClickButton("OK")
                 Threading.Thread.Sleep(1000)
-                Xdotool("mousemove 550 250 sleep 0.5 mousemove 555 255 sleep 0.5 click 3 sleep 1.5 mousemove 646 267 click 1")   ' 貼付け（通常）
+                Xdotool("mousemove 549 234 sleep 0.5 mousemove 554 239 sleep 0.5 click 3 sleep 1.5 mousemove 645 251 click 1")   ' 貼付け（通常）
                 Threading.Thread.Sleep(2000)
                 Part007Tests.ClickButton("保存")
                 Assert.True(PumpUntil(Function() Sqlite(Part007Tests.ProjectDb(strRoot), "select count(*) from tblZukeiD where ZukeiType='zktSymbolMainUnit'") = "2", 60), "the copy was not pasted on drawing 1")
@@ -241,23 +241,23 @@ Public Class Part007PlanTests
         End Using
     End Sub
 
-    ''' <summary>True when the preview's unit (the cyan square of 凡例記号位置の調整) holds white pixels (the dragged mark).</summary>
-    Private Shared Function WhiteOnUnit(ByVal strRoot As String) As Boolean
+    ''' <summary>True when the preview's unit (the cyan square of 凡例記号位置の調整) holds the dragged mark's green (0,128,0) pixels.</summary>
+    Private Shared Function MarkOnUnit(ByVal strRoot As String) As Boolean
         Dim strShot As String = Path.Combine(strRoot, "shot.png")
         Using pShot As Process = Process.Start("import", "-window root """ & strShot & """")
             pShot.WaitForExit()
         End Using
         Using bShot As New Drawing.Bitmap(strShot)
-            For x As Integer = 500 To 540
-                For y As Integer = 438 To 478
-                    If bShot.GetPixel(x, y).ToArgb() = Drawing.Color.White.ToArgb() Then Return True
+            For x As Integer = 426 To 466
+                For y As Integer = 374 To 414
+                    If bShot.GetPixel(x, y).ToArgb() = Drawing.Color.FromArgb(0, 128, 0).ToArgb() Then Return True
                 Next
             Next
         End Using
         Return False
     End Function
 
-    ''' <summary>Columns of the drawing (screen x 12-640, y 140-690) holding a dotted gray (128,128,128) guide line.</summary>
+    ''' <summary>Columns of the drawing (screen x 11-639, y 124-674) holding a dotted gray (128,128,128) guide line.</summary>
     Private Shared Function GuideColumns(ByVal strRoot As String) As Integer
         Dim strShot As String = Path.Combine(strRoot, "shot.png")
         Dim intCols As Integer = 0
@@ -265,9 +265,9 @@ Public Class Part007PlanTests
             pShot.WaitForExit()
         End Using
         Using bShot As New Drawing.Bitmap(strShot)
-            For x As Integer = 12 To 640
+            For x As Integer = 11 To 639
                 Dim intGray As Integer = 0
-                For y As Integer = 140 To 690
+                For y As Integer = 124 To 674
                     If bShot.GetPixel(x, y).ToArgb() = Drawing.Color.FromArgb(128, 128, 128).ToArgb() Then intGray += 1
                 Next
                 If intGray >= 20 Then intCols += 1
