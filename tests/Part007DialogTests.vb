@@ -123,6 +123,23 @@ Public Class Part007DialogTests
     End Function
 
     ''' <summary>
+    ''' 品番決定's 生産区分 (getSeisanKbn, linked from 010) of a part whose production ends next year: 終了予定 with the month as
+    ''' the product's Japanese culture writes it (the process's culture gave 「終了予定(2027年Jun月)」 before the run set LANG).
+    ''' </summary>
+    <Fact>
+    Public Sub SeisanKbn_EndingPart_MonthAsTheCultureWritesIt()
+        Dim strRoot As String = MakeRunFolder()
+        Dim dtEnd As Date = Today.AddYears(1)
+        Sqlite(MstDb(strRoot), "UPDATE MstHin0New SET ProduceEnd='" & dtEnd.ToString("yyyy\/MM\/dd") & "' WHERE Hinban='VF-100J'")
+        Dim strKbn As String = ""
+        OnUi(Sub()
+                 PointIni(EFanPlanPh06.basFanPlanning.gIni, strRoot)
+                 strKbn = EFanPlanPh06.basSetData.getSeisanKbn("VF-100J")
+             End Sub)
+        Assert.Equal("終了予定(" & dtEnd.Year & "年" & dtEnd.Month & "月)", strKbn)
+    End Sub
+
+    ''' <summary>
     ''' 007-62/007-63 (frmHinSelect 生産終了品を除外する): the part VF-100J ended (MstHin0New.ProduceEnd 2020/01/01). 描画(D)
     ''' lists it in 品番決定; ticking 生産終了品を除外する hides its row (the list's grey shows where it was), and the choice is
     ''' kept in L_W: ｷｬﾝｾﾙ, then 戻る hands over SelectSeisan=1.
