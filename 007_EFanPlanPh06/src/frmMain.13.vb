@@ -7,15 +7,16 @@ Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
     ' flexPoint の列（ChkSetuzoku 用）。値はどのファイルにもなく、basSetDuctA.PointIndex の列と、各列に入れる値
-    ' （START/END/P は記号、R/P は SR、相手の ID・SubNo、intCnt はチェック欄）から当てたもの。対応BZ の2列は PointIndex の後ろ。
+    ' （START/END/P は記号、R/P/D/V/A… は相手の記号、系統 RA/SA/OA を入れて比べる列は SR、相手の ID・SubNo、intCnt はチェック欄）
+    ' から当てたもの。対応BZ の2列は PointIndex の後ろ。
     Private Const clngBuzaiNo As Integer = PointIndex.BuzaiID
     Private Const clngSubNo As Integer = PointIndex.SubNo
     Private Const clngSyu As Integer = PointIndex.Kigou
-    Private Const clngKaiten As Integer = PointIndex.SR
+    Private Const clngKaiten As Integer = PointIndex.AiteKigou
     Private Const clngDsize As Integer = PointIndex.Dsize
     Private Const clngSakima As Integer = PointIndex.AiteID
     Private Const clngSakimaSubNo As Integer = PointIndex.AiteSubNo
-    Private Const clngSakiZumenID As Integer = PointIndex.AiteKigou
+    Private Const clngSakiZumenID As Integer = PointIndex.SR
     Private Const clngBuzaiNo2 As Integer = PointIndex.Chk
     Private Const clngTaiouBZ_BID As Integer = PointIndex.DsizeH + 1
     Private Const clngTaiouBZ_CID As Integer = PointIndex.DsizeH + 2

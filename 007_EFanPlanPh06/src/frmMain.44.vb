@@ -10,8 +10,8 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' 判定：削除された図形の部材・接続点を除き（BuzaiDataDeleteCheck）、本体から経路をたどって部材に本体ID を入れ
-    ''' （SetHontaiID_Rev：別の本体や分岐・合流の逆接続なら mintBCDV_Chk = 1 でメッセージ済み）、接続・IAQ・Sブロック・合流・
-    ''' 空調機の各チェックを順に行い、最初の不合格で止める（各チェックがメッセージを出す）。
+    ''' （SetHontaiID_Rev：別の本体や分岐・合流の逆接続なら mintBCDV_Chk = 1 でメッセージ済み）、接続口数・経路の接続・IAQ・
+    ''' Sブロック・合流・空調機の各チェックを順に行い、最初の不合格で止める（各チェックがメッセージを出す）。
     ''' 呼び出し側が mintMsgOn = 1 にして呼んだときは、全部合格で 0 に戻す（1 のままなら不合格）。
     ''' </summary>
     Private Sub cmdCheck_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCheck.Click
@@ -20,6 +20,7 @@ Partial Public Class frmMain
         Call SetHontaiID_Rev()
         If mintBCDV_Chk = 1 Then Exit Sub
         If Not chkConectAll() Then Exit Sub
+        If Not chkSetuzokuAll() Then Exit Sub
         If Not chkIAQConect() Then Exit Sub
         If Not chkSBoxConect() Then Exit Sub
         If Not chkGouryuSetuzoku(CShort(L_W.ZumenID - 1)) Then Exit Sub
@@ -114,6 +115,98 @@ Partial Public Class frmMain
     End Function
     Private Function UpdateLocalData(ByRef objTarget As C1.Win.C1FlexGrid.C1FlexGrid) As Boolean
         Return UpdateGridTable("tblLocalKanki", objTarget, GetType(LocalIndex))
+    End Function
+
+    ''' <summary>
+    ''' 判定の接続チェック：各本体（flexSystem）の接続口（未使用 9999・相手なし 0 を除く）から、経路を ChkSetuzoku で一部材ずつ
+    ''' たどる（返る相手の部材・接続点・径が次の入口、9999 で経路の終わり。入口 1 から入った分岐部材 B/C/c/T は、ChkSetuzoku が
+    ''' たどる最初の分岐口のほかの分岐口（GetBungiCnt と同じく相手 0・9999 を除く）からも続ける）。ChkSetuzoku の不合格は
+    ''' メッセージ済みで False。経路の後、相手のない接続点（離れたダクト端、つながっていないグリル、何にもつながっていない
+    ''' 本体の接続口）があれば、その部材を選んで知らせ False。
+    ''' </summary>
+    Private Function chkSetuzokuAll() As Boolean
+        Dim intRow, intPRow, intExit, i As Integer
+        Dim intHontaiID, intBuzaiID, intSubNo, intDsize As Short
+        Dim intSakiAiteID, intSakiAiteSubNo, intSakiAiteDsize As Short
+        Dim intCnt As Short
+        Dim strSyu As String
+        Dim colHead As New Collection
+        Dim intHead() As Short
+        Dim strData() As String = New String() {}
+        Dim intZumenID As Short
+        Dim objZ As Zukei
+
+        chkSetuzokuAll = False
+        ' 接続済みの印（チェック欄）と分岐の逆配置のメッセージは判定ごとに初めから。
+        For intPRow = 1 To flexPoint.Rows.Count - 1
+            flexPoint.Item(intPRow, clngBuzaiNo2) = 0
+        Next
+        mintSetuzokuSw = 0
+        intCnt = 0
+
+        For intRow = 1 To flexSystem.Rows.Count - 1
+            intHontaiID = CIntSafty(flexSystem.Item(intRow, HontaiIndex.HontID))
+            For intPRow = 1 To flexPoint.Rows.Count - 1
+                If CIntSafty(flexPoint.Item(intPRow, clngBuzaiNo)) = CIntSafty(flexSystem.Item(intRow, HontaiIndex.BuzaiID)) _
+                    AndAlso CIntSafty(flexPoint.Item(intPRow, clngSakima)) <> 0 AndAlso CIntSafty(flexPoint.Item(intPRow, clngSakima)) <> 9999 Then
+                    intCnt = intCnt + 1
+                    flexPoint.Item(intPRow, clngBuzaiNo2) = intCnt
+                    strSyu = CStr(flexPoint.Item(intPRow, clngSakiZumenID))
+                    colHead.Add(New Short() {CIntSafty(flexPoint.Item(intPRow, clngSakima)), CIntSafty(flexPoint.Item(intPRow, clngSakimaSubNo)), CIntSafty(flexPoint.Item(intPRow, clngDsize))})
+                    Do While colHead.Count > 0
+                        intHead = colHead.Item(1)
+                        colHead.Remove(1)
+                        intBuzaiID = intHead(0)
+                        intSubNo = intHead(1)
+                        intDsize = intHead(2)
+                        Do
+                            If Not ChkSetuzoku(intBuzaiID, intSubNo, intDsize, strSyu, intSakiAiteID, intSakiAiteSubNo, intSakiAiteDsize, intCnt, intHontaiID, strSyu) Then Exit Function
+                            If intSubNo = 1 Then
+                                intExit = 0
+                                For i = 1 To flexPoint.Rows.Count - 1
+                                    If CIntSafty(flexPoint.Item(i, clngBuzaiNo)) = intBuzaiID AndAlso CIntSafty(flexPoint.Item(i, clngSubNo)) <> 1 Then
+                                        If intExit = 0 Then
+                                            intExit = i
+                                            Dim strKind As String = AnsiLeftB(CStr(flexPoint.Item(i, clngSyu)), 1)
+                                            If strKind <> "B" And strKind <> "C" And strKind <> "c" And strKind <> "T" Then Exit For
+                                        ElseIf CIntSafty(flexPoint.Item(i, clngSakima)) <> 0 AndAlso CIntSafty(flexPoint.Item(i, clngSakima)) <> 9999 Then
+                                            colHead.Add(New Short() {CIntSafty(flexPoint.Item(i, clngSakima)), CIntSafty(flexPoint.Item(i, clngSakimaSubNo)), CIntSafty(flexPoint.Item(i, clngDsize))})
+                                        End If
+                                    End If
+                                Next i
+                            End If
+                            If intSakiAiteID = 0 Or intSakiAiteID = 9999 Then Exit Do
+                            intBuzaiID = intSakiAiteID
+                            intSubNo = intSakiAiteSubNo
+                            intDsize = intSakiAiteDsize
+                        Loop
+                    Loop
+                End If
+            Next intPRow
+        Next intRow
+
+        ' 相手のない接続点（部材ID 0 の空き行は除く）。
+        For intPRow = 1 To flexPoint.Rows.Count - 1
+            If CIntSafty(flexPoint.Item(intPRow, clngBuzaiNo)) <> 0 AndAlso CIntSafty(flexPoint.Item(intPRow, clngSakima)) = 0 Then
+                MsgBox("接続が完了していません。" & vbCrLf & "  確認してください。", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "判定")
+                intZumenID = 0
+                For i = 1 To mcolZukeis.Count
+                    objZ = mcolZukeis.Item(i)
+                    Call SplitStringByDelimiter(objZ.strStrings, strData, ",")
+                    If CIntSafty(strData(6)) = CIntSafty(flexPoint.Item(intPRow, clngBuzaiNo)) Then
+                        objZ.blnSelect = True
+                        intZumenID = objZ.intZumenID
+                    End If
+                    objZ = Nothing
+                Next i
+                flexPoint.Item(intPRow, clngBuzaiNo2) = -1
+                If intZumenID > 0 And intZumenID <> L_W.ZumenID Then TabControl.SelectedIndex = intZumenID - 1
+                ChangeMode(2)
+                Call leadMain(L_W.ZumenID - 1).ForceRepaint()
+                Exit Function
+            End If
+        Next intPRow
+        chkSetuzokuAll = True
     End Function
 
     ''' <summary>
