@@ -269,6 +269,8 @@ Partial Public Class frmMain
                                 End If
                             End If
                         Next
+                        ' No row holds the current point (a closed end 9999/Z, as an M symbol's first point is stored): the walk ends there.
+                        If i = flexPoint.Rows.Count Then Exit Do
 
                         ' These codes end the walk. Any other code means another hop from the new
                         ' point and end.
