@@ -273,6 +273,7 @@ Partial Public Class frmMain
         Dim lngLength As Integer
         Dim intF As Integer
         Dim sngZeta As Single
+        Dim strColor As String
 
         If flexSymbol.Row < 1 Then Exit Sub
         If CStr(flexSymbol.Item(flexSymbol.Row, SymbolIdx.Code) & "") = "" Then Exit Sub
@@ -327,6 +328,8 @@ Partial Public Class frmMain
         objZukei.Scale_S = gintScale_S(intTab)
         objZukei.strColorCodeName = ""
         objZukei.strStrings = L_W.ZumenID & "," & objZukei.strKigou & "," & objZukei.lngKikiType & "," & strName & ",," & intHontID & "," & intBuzaiID & "," & objZukei.strHinban & ",,0,0," & objZukei.lngKikiType & "," & GetKikiFlg_N(objZukei.strHinban)
+        ' The colour (or louvre) chosen with the part goes to the unit's row, as 品番変更 keeps it (frmPropD).
+        strColor = frmHinSelect.MstrColor
         frmHinSelect.Dispose()
 
         ' Sizes and connection points of the part (mm) by its kind, then in drawing units by the plan's scale.
@@ -422,6 +425,7 @@ Partial Public Class frmMain
             flexSystem.Item(intRow, HontaiIndex.TypeName) = strName
             flexSystem.Item(intRow, HontaiIndex.TypeFlg) = objZukei.lngKikiType
             flexSystem.Item(intRow, HontaiIndex.KikiFlg_N) = GetKikiFlg_N(objZukei.strHinban)
+            flexSystem.Item(intRow, HontaiIndex.Opt) = strColor
             flexSystem.Item(intRow, HontaiIndex.Rotation) = 0
         End If
 
