@@ -276,4 +276,82 @@ Public Class Part007PlanTests
         Return intCols
     End Function
 
+    ''' <summary>
+    ''' 007-24: a second unit placed with the palette and 描画(D) and joined to nothing: 判定 walks each unit's route with
+    ''' ChkSetuzoku (the route marked, the duct's partner kinds kept, its side RA) and reports the unit's free port (marked -1),
+    ''' written by 保存; it said 判定ＯＫです。 (nothing called ChkSetuzoku).
+    ''' </summary>
+    <Fact>
+    Public Sub Check_UnitJoinedToNothing_IsReported()
+        Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=9")
+        Dim strQuery As String = "select group_concat(BuzaiID||Kigou||SR||ChkFlg||AiteKigou,',') from (select * from tblPointD where BuzaiID>0 order by BuzaiID,SubNo)"
+        Using p As Process = Part007Tests.StartPlanning(strRoot)
+            Try
+                Xdotool("mousemove 820 322 click 1")   ' the palette row 天井換気扇
+                Threading.Thread.Sleep(1000)
+                Part007Tests.ClickButton("描画(D)")
+                Assert.True(WaitWindow(p, "品番決定", 60), "the part choice did not open")
+                Part007Tests.ClickButton("OK")
+                Part007Tests.AnswerNotch(p)
+                Part007Tests.ClickButton("判定")
+                Assert.True(WaitWindow(p, "判定", 30), "no judgement")
+                Part007Tests.ClickButton("OK")
+                Threading.Thread.Sleep(1000)
+                Part007Tests.ClickButton("保存")
+                Assert.True(PumpUntil(Function() Sqlite(Part007Tests.ProjectDb(strRoot), strQuery) = "1DRA1R,2STARTRA1D,2ENDRA1A,3ARA1R,4DRA-1", 60),
+                            "the free port was not reported: " & Sqlite(Part007Tests.ProjectDb(strRoot), strQuery))
+            Finally
+                Part007Tests.KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 007-37/007-24: at the phase-11 start (which runs 判定) a plan with an S-block whose first point is closed (9999/Z) opens
+    ''' the judgement; chkSBoxConect's walk from it looped for ever (blank window, 99 % CPU).
+    ''' </summary>
+    <Fact>
+    Public Sub Phase11_SBoxFirstPointClosed_OpensTheJudgement()
+        Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=11")
+        Sqlite(Part007Tests.ProjectDb(strRoot),
+               "INSERT INTO tblBuzaiD (Kigou,BuzaiID,HontID,Hinban,ZumenID,Dsyu,FloorID,Name,Dsize,Mas,P1,AreaNo,RoomID,RoomName,FloorName,SWHinban,LVHinban) VALUES ('M',4,1,'SB-100',1,'',1,'Sブロック',0.1,0,0,1,1,'Living','1F','','');" &
+               "INSERT INTO tblPointD (BuzaiID,SubNo,SR,AiteBuzaiID,Kigou,Dsize,AiteKigou,X,Y,AiteSubNo,ChkFlg) VALUES (4,1,'',9999,'M',0.1,'Z',600,165,0,0);" &
+               "INSERT INTO tblZukeiD (ZumenID,ZumenType,ZukeiType,Strings,Value1,Value2,Value3,Value4,Value5,Value6,Value7,Value8,Value9,KikiType,Kigou,Hinban,RoomID,FaceCnt_L,ZukeiID,Scale_S,ColorCodeName) VALUES " &
+               "(1,0,'zktSymbolSBox','1,M,2,Sブロック,,1,4,SB-100,,0,0,2,0',600,165,0,0,40,0,40,0,1.0,2,'M','SB-100',1,1,5,1.0,'');")
+        Using p As Process = Part007Tests.StartPlanning(strRoot)
+            Try
+                Assert.True(Part007Tests.Shown("排気側"), "the judgement panel is not shown")
+                Assert.True(Part007Tests.Shown("適合"), "no verdict of the shared area")
+            Finally
+                Part007Tests.KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 007-12/007-62: a unit with colours (MstHinS0New.CRType 1) placed with 描画(D): 色選択 asks, -C taken, and 保存 keeps it
+    ''' with the unit (tblHinbanD.Opt) as 品番変更 does; it was dropped.
+    ''' </summary>
+    <Fact>
+    Public Sub Draw_ColourChosen_IsKeptWithTheUnit()
+        Dim strRoot As String = Part007Tests.MakeProject()
+        Sqlite(Path.Combine(strRoot, "Msta", "MstHinE.mdb"), "INSERT INTO MstHinS0New (MainPN, KikiFlg_N, Kokei, CRType, CRName) VALUES ('VF-100J', 10201, 100, 1, '-W');")
+        Using p As Process = Part007Tests.StartPlanning(strRoot)
+            Try
+                Xdotool("mousemove 820 322 click 1")   ' the palette row 天井換気扇
+                Threading.Thread.Sleep(1000)
+                Part007Tests.ClickButton("描画(D)")
+                Assert.True(WaitWindow(p, "品番決定", 60), "the part choice did not open")
+                Part007Tests.ClickButton("OK")
+                Assert.True(WaitWindow(p, "色選択", 30), "no colour was asked")
+                Xdotool("sleep 1 key Down sleep 0.5 key Return")   ' -W → -C, OK
+                Part007Tests.AnswerNotch(p)
+                Part007Tests.ClickButton("保存")
+                Assert.True(PumpUntil(Function() Sqlite(Part007Tests.ProjectDb(strRoot), "select Opt from tblHinbanD") = "-C", 30), "the colour was not kept: " & Sqlite(Part007Tests.ProjectDb(strRoot), "select Opt from tblHinbanD"))
+            Finally
+                Part007Tests.KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
 End Class
