@@ -542,7 +542,9 @@ Public Class Part007DialogTests
                                                      Dim h As Global.EFanPlanPh06.frmHood = DirectCast(w, Global.EFanPlanPh06.frmHood)
                                                      strSeen &= CStr(h.flexHinban(1, 1)) & "|" & h.MintYuatuBuzaiFlg & "|"
                                                      h.flexHinban.Row = 1
-                                                     h.OK_Button.PerformClick()
+                                                     ' OK's handler and its DialogResult: Mono ignores PerformClick on a dialog not yet active.
+                                                     h.GetType().GetMethod("OK_Button_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(h, {h.OK_Button, EventArgs.Empty})
+                                                     h.DialogResult = h.OK_Button.DialogResult
                                                  End Sub},
                                              Sub() GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.cmdBuzai2, {EventArgs.Empty}))
                      strSeen &= f.lblBuzai2.Text & "|" & f.optBuzai2_1.Checked & "|" & f.cmdBuzai2.Enabled
