@@ -134,6 +134,7 @@ Public Class Part007DialogTests
         Dim strKbn As String = ""
         OnUi(Sub()
                  PointIni(EFanPlanPh06.basFanPlanning.gIni, strRoot)
+                 EFanPlanPh06.basFanPlanning.gcnMstDatabase.Close()   ' an earlier in-process test's master stays open
                  strKbn = EFanPlanPh06.basSetData.getSeisanKbn("VF-100J")
              End Sub)
         Assert.Equal("終了予定(" & dtEnd.Year & "年" & dtEnd.Month & "月)", strKbn)
@@ -533,6 +534,7 @@ Public Class Part007DialogTests
         Dim strSeen As String = ""
         OnUi(Sub()
                  PointIni(Global.EFanPlanPh06.basFanPlanning.gIni, strRoot)
+                 Global.EFanPlanPh06.basFanPlanning.gcnMstDatabase.Close()   ' an earlier in-process test's master stays open
                  Global.EFanPlanPh06.basCommon.OpenMstDB()
                  Using f As New Global.EFanPlanPh06.frmPropD()
                      f.optBuzai2_0.Checked = True
