@@ -134,6 +134,7 @@ Public Class Part007DialogTests
         Dim strKbn As String = ""
         OnUi(Sub()
                  PointIni(EFanPlanPh06.basFanPlanning.gIni, strRoot)
+                 EFanPlanPh06.basFanPlanning.gcnMstDatabase.Close()   ' an earlier in-process test's master stays open
                  strKbn = EFanPlanPh06.basSetData.getSeisanKbn("VF-100J")
              End Sub)
         Assert.Equal("終了予定(" & dtEnd.Year & "年" & dtEnd.Month & "月)", strKbn)
@@ -533,6 +534,7 @@ Public Class Part007DialogTests
         Dim strSeen As String = ""
         OnUi(Sub()
                  PointIni(Global.EFanPlanPh06.basFanPlanning.gIni, strRoot)
+                 Global.EFanPlanPh06.basFanPlanning.gcnMstDatabase.Close()   ' an earlier in-process test's master stays open
                  Global.EFanPlanPh06.basCommon.OpenMstDB()
                  Using f As New Global.EFanPlanPh06.frmPropD()
                      f.optBuzai2_0.Checked = True
@@ -542,7 +544,9 @@ Public Class Part007DialogTests
                                                      Dim h As Global.EFanPlanPh06.frmHood = DirectCast(w, Global.EFanPlanPh06.frmHood)
                                                      strSeen &= CStr(h.flexHinban(1, 1)) & "|" & h.MintYuatuBuzaiFlg & "|"
                                                      h.flexHinban.Row = 1
-                                                     h.OK_Button.PerformClick()
+                                                     ' OK's handler and its DialogResult: Mono ignores PerformClick on a dialog not yet active.
+                                                     h.GetType().GetMethod("OK_Button_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(h, {h.OK_Button, EventArgs.Empty})
+                                                     h.DialogResult = h.OK_Button.DialogResult
                                                  End Sub},
                                              Sub() GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.cmdBuzai2, {EventArgs.Empty}))
                      strSeen &= f.lblBuzai2.Text & "|" & f.optBuzai2_1.Checked & "|" & f.cmdBuzai2.Enabled
