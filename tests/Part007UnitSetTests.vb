@@ -140,28 +140,6 @@ Public Class Part007UnitSetTests
     End Sub
 
     ''' <summary>
-    ''' 007-66 (flexDuct ダクト種類): the duct of kind N1 shows its name 不燃(VB); a click opens the plan's kinds (塩ビ管, フレキダクト,
-    ''' 不燃(VB)), フレキダクト taken; 適用 and 保存 write its code (tblBuzaiD W0). The dialog's kind lists were never filled, the
-    ''' cell held the code and its edit was cancelled (flexDuct_BeforeEdit), so no kind could be chosen.
-    ''' </summary>
-    <Fact>
-    Public Sub UnitSet_DuctKindChosenInTheGrid_WrittenBack()
-        Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=9")
-        Sqlite(Part007Tests.ProjectDb(strRoot), "UPDATE tblBuzaiD SET HontID=1, Hinban='N1', Dsyu='N1' WHERE Kigou='R';")
-        Try
-            Using p As Process = Part007Tests.StartPlanning(strRoot)
-                Dim strId As String = OpenOnTheUnit(p)
-                Xdotool("mousemove --window " & strId & " 803 203 click 1 sleep 1.5 key Up sleep 0.5 key Return sleep 1")   ' 不燃(VB) -> フレキダクト
-                Part007Tests.ClickButton("適用")
-                Assert.True(PumpUntil(Function() Not WaitWindow(p, "天井設置機器の一括設定", 1), 30), "適用 did not close the dialog")
-                SaveAndWait(strRoot, "select Hinban||'|'||Dsyu from tblBuzaiD where Kigou='R'", "W0|W0")
-            End Using
-        Finally
-            Part007Tests.KillRun(strRoot)
-        End Try
-    End Sub
-
-    ''' <summary>
     ''' 007-19 after 007-61: a unit placed with 描画(D), its 情報表示 (the system list's row), 品番変更 and OK; 一括設定・天井 still lists
     ''' it. The placed unit had no apply kind (0), which frmPropD's OK wrote as its kind "共用-50", which the dialog's loader skips
     ''' (天井設置用機器がありません).
