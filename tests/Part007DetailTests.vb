@@ -132,7 +132,7 @@ Public Class Part007DetailTests
             Try
                 Part007Tests.ClickButton("最終風量分配率入力")
                 Assert.True(Part007Tests.Shown("ｷｬﾝｾﾙ"), "the ratio dialog did not open")
-                Threading.Thread.Sleep(1500)   ' its grid is laid out after the window shows
+                Threading.Thread.Sleep(3000)   ' its grid is laid out after the window shows (later under load)
                 ClickFrom("OK", 108, -165, 2)   ' Living's 分配率(%) (50.0)
                 TypeInCell("70")
                 Part007Tests.ClickButton("OK")
