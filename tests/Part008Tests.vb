@@ -809,6 +809,46 @@ Public Class Part008Tests
     End Sub
 
     ''' <summary>
+    ''' 008-19 (一覧編集): two rounds of 追加 → 登録 store each comment once (numbered by the table), so the picker lists A, B, C;
+    ''' a third round's 削除 of B removes only B.
+    ''' </summary>
+    <Fact>
+    Public Sub StockCommentList_RegisterTwiceThenDelete_KeepsEachOnce()
+        Dim strRoot As String = MakePlannedProject()
+        Dim lstSeen As New List(Of String)
+        Dim edit As Func(Of String, Action(Of Form)) = Function(strText) Sub(w)
+                                                                              DirectCast(w, Global.EFanPlanPh09.frmCommentEdit).txtComment.Text = strText
+                                                                              DirectCast(w, Global.EFanPlanPh09.frmCommentEdit).OK_Button.PerformClick()
+                                                                          End Sub
+        Dim list As Func(Of Integer, Action(Of Form)) = Function(intAdds) Sub(w)
+                                                                             Dim dlg As Global.EFanPlanPh09.frmPlanComment = DirectCast(w, Global.EFanPlanPh09.frmPlanComment)
+                                                                             For i As Integer = 1 To intAdds
+                                                                                 dlg.cmdAdd.PerformClick()
+                                                                             Next
+                                                                             If intAdds = 0 Then dlg.flexComment.Row = 2 : dlg.cmdDel.PerformClick()
+                                                                             dlg.OK_Button.PerformClick()
+                                                                         End Sub
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh09.frmMain = ShowEditor(strRoot)
+                 Try
+                     AnswerEach(f, {Sub(w)
+                                        Dim dlg As Global.EFanPlanPh09.frmComment = DirectCast(w, Global.EFanPlanPh09.frmComment)
+                                        dlg.cmdEdit.PerformClick()
+                                        dlg.cmdEdit.PerformClick()
+                                        lstSeen.AddRange(dlg.lstComment.Items.Cast(Of String))
+                                        dlg.cmdEdit.PerformClick()
+                                        dlg.cmdCansel.PerformClick()
+                                    End Sub, list(2), edit("A"), edit("B"), list(1), edit("C"), list(0), Sub(w) PressButton(w, "Yes")},
+                                Sub() f.cmdComment.PerformClick())
+                 Finally
+                     CloseEditor(f)
+                 End Try
+             End Sub)
+        Assert.Equal({"A", "B", "C"}, lstSeen)
+        Assert.Equal("A" & vbLf & "C", Sqlite(Path.Combine(strRoot, "User", "PlanComment.mdb"), "SELECT PlanComment FROM tblPlanComment ORDER BY RecNo;"))
+    End Sub
+
+    ''' <summary>
     ''' 008-28: leaving the page with fewer fan symbols than the room's units (none for VF-100A ×2) shows the check; OK keeps the
     ''' page (its shapes stay), OK with 無視して次へ lets the page go.
     ''' </summary>
