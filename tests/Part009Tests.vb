@@ -144,6 +144,32 @@ Public Class Part009Tests
     End Sub
 
     ''' <summary>
+    ''' 009-15/16: ｼﾝﾎﾞﾙｻｲｽﾞ変更 (shown here: the start hides it, frmMain.2.vb:232), answered No, changes nothing; answered Yes,
+    ''' starts the range mode (63) for scaling with the button lit; a second click ends it.
+    ''' </summary>
+    <Fact>
+    Public Sub SymbolSize_AskThenRangeMode_SecondClickEnds()
+        Dim strRoot As String = MakeCustomerProject()
+        Dim lstState As New List(Of String)
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh10.frmMain = ShowEditor(strRoot)
+                 Try
+                     Dim state As Action = Sub() lstState.Add(Global.EFanPlanPh10.basZumen.mintCurrentMode & "," & Global.EFanPlanPh10.basZumen.mcintRangeSW & "," & Hex(Drawing.ColorTranslator.ToOle(f.cmdMoveZukeiAll_0.BackColor)))
+                     f.cmdMoveZukeiAll_0.Visible = True
+                     Part008Tests.AnswerEach(f, {Sub(w) Part008Tests.PressButton(w, "No")}, Sub() f.cmdMoveZukeiAll_0.PerformClick())
+                     state()
+                     Part008Tests.AnswerEach(f, {Sub(w) Part008Tests.PressButton(w, "Yes")}, Sub() f.cmdMoveZukeiAll_0.PerformClick())
+                     state()
+                     f.cmdMoveZukeiAll_0.PerformClick()
+                     state()
+                 Finally
+                     CloseEditor(f)
+                 End Try
+             End Sub)
+        Assert.Equal({"0,0,E0E0E0", "63,1,FFFF00", "0,1,E0E0E0"}, lstState)
+    End Sub
+
+    ''' <summary>
     ''' 009-2: choosing the 図面２ tab saves page 1 of the customer plan (its shapes as ZumenType 2, the edit flag) and loads
     ''' drawing 2 (L_W.ZumenID 2, its own text shape); a tab past the last drawing falls back to the last one.
     ''' </summary>
