@@ -695,31 +695,36 @@ Loop01a:
             '見積情報の戻すの場合、集計、部材表を計上しない
 
 
-            '選択機種グリッド内　値あり→値なし
-            Dim intSelect_row As Short
-            ' Data rows in flexSelect start at row 3. A "#" part number in column 23 is cleared
-            ' together with column 22.
-            For intSelect_row = 3 To flexSelect.Rows.Count - 1
-                '品番値を判断する「#」場合、部材表テーブルに個数・品番を記録しない
-                If Trim(flexSelect.Item(intSelect_row, 23)) = "#" Then
-                    flexSelect.SetData(intSelect_row, 23, "")
-                    flexSelect.SetData(intSelect_row, 22, "")
-                End If
-            Next intSelect_row
-
-            'その他機種グリッド内　値あり→値なし
-            Dim intOther_row As Short
-            ' Data rows in flexOther start at row 1. A "#" in column 6 is cleared together with
-            ' column 5.
-            For intOther_row = 1 To flexOther.Rows.Count - 1
-                '品番値を判断する「#」場合、部材表テーブルに個数・品番を記録しない
-                If Trim(flexOther.Item(intOther_row, 6)) = "#" Then
-                    flexOther.SetData(intOther_row, 6, "")
-                    flexOther.SetData(intOther_row, 5, "")
-                End If
-            Next intOther_row
+            ClearNoHinbanMarks()
         End If
 
+    End Sub
+
+    ''' <summary>The "#" that UpdateRoomDataSen writes into rows without a part is taken out of both grids again.</summary>
+    Private Sub ClearNoHinbanMarks()
+        '選択機種グリッド内　値あり→値なし
+        Dim intSelect_row As Short
+        ' Data rows in flexSelect start at row 3. A "#" part number in column 23 is cleared
+        ' together with column 22.
+        For intSelect_row = 3 To flexSelect.Rows.Count - 1
+            '品番値を判断する「#」場合、部材表テーブルに個数・品番を記録しない
+            If Trim(flexSelect.Item(intSelect_row, 23)) = "#" Then
+                flexSelect.SetData(intSelect_row, 23, "")
+                flexSelect.SetData(intSelect_row, 22, "")
+            End If
+        Next intSelect_row
+
+        'その他機種グリッド内　値あり→値なし
+        Dim intOther_row As Short
+        ' Data rows in flexOther start at row 1. A "#" in column 6 is cleared together with
+        ' column 5.
+        For intOther_row = 1 To flexOther.Rows.Count - 1
+            '品番値を判断する「#」場合、部材表テーブルに個数・品番を記録しない
+            If Trim(flexOther.Item(intOther_row, 6)) = "#" Then
+                flexOther.SetData(intOther_row, 6, "")
+                flexOther.SetData(intOther_row, 5, "")
+            End If
+        Next intOther_row
     End Sub
 
 End Class

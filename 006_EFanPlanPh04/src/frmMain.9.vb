@@ -251,9 +251,9 @@ Partial Public Class frmMain
         If mintAutoStartSw = 0 Then CalcEffect()
     End Sub
 
-    '品番変更: cmdHinban_0 for flexSelect, cmdHinban_1 for flexOther.
+    '品番変更: cmdHinban_0 on the grid shown (常時換気 flexSelect, 局所換気 flexOther), cmdHinban_1 for flexOther.
     Private Sub cmdHinban_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdHinban_0.Click, cmdHinban_1.Click
-        If sender Is cmdHinban_1 Then
+        If sender Is cmdHinban_1 Or optZyouji_1.Checked Then
             If flexOther.Row < 1 Then Exit Sub
             gintHinbanSw = 1
         Else
@@ -372,6 +372,7 @@ Partial Public Class frmMain
         Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
         UpdateKikiBaseFlg(L_W.PlanGroupNo, L_W.PlanNo)
         If UpdateRoomDataSen() Then
+            ClearNoHinbanMarks()
             flexSelectOrg = CopyGrid(flexSelect)
             flexOtherOrg = CopyGrid(flexOther)
         End If
@@ -387,6 +388,7 @@ Partial Public Class frmMain
         Else
             L_W.PhaseNo = 7
             Call OpenKenDB(L_W.KanriNo, gIni.strWorkFolder)
+            ClearNoHinbanMarks()
         End If
     End Sub
 
