@@ -126,21 +126,66 @@ Partial Class frmHinban
         RD.Close()
     End Sub
 
-    ''' <summary>Re-reads the notch/air-flow rows of flexHinban for the shown body and hood.</summary>
+    ''' <summary>
+    ''' The notch list (一覧) of flexHinban for the shown body, hood and switch, as 選択 builds it (frmHinban.7): one row per
+    ''' notch in use with a flow (name, exhaust/effective/supply, part name, part, count, hood, switch, price, kind, notch).
+    ''' </summary>
     Private Sub GetItiran_Rev()
         Dim sngRA(15) As Single, sngEV(15) As Single, sngSA(15) As Single
         Dim tblOnOff(15) As Short
         Dim intNotch As Short
         Dim I As Short
+        Dim intRow As Short
+        Dim lngTanka As Integer
+        Dim strHinmei As String = ""
+        Dim intHDNum As Short = 0
+        Dim intSWNum As Short = 0
+        Dim intPictSw As Short = gintPictSw
+        Dim lngKikiFlg_N As Integer = GetKikiFlg_N(Trim(lblHinban(0).Text))
         If Trim(lblHinbanPN.Text) = "" Then Exit Sub
+        gcmdMst.Parameters.Clear()
+        gcmdMst.CommandText = "select HDNum, SWNum from MstHinS0New WHERE MainPN=?"
+        gcmdMst.Parameters.AddWithValue("@MainPN", Trim(lblHinbanPN.Text))
+        gdbRDMst = gcmdMst.ExecuteReader()
+        If gdbRDMst.Read() Then
+            intHDNum = CIntSafty(gdbRDMst("HDNum").ToString)
+            intSWNum = CIntSafty(gdbRDMst("SWNum").ToString)
+        End If
+        gdbRDMst.Close()
+        gcmdMst.Parameters.Clear()
         Get_Q_HinS1New(Trim(lblHinbanPN.Text), Trim(lblHinban(1).Text), sngRA, sngEV, sngSA, tblOnOff, intNotch)
-        For I = 1 To flexHinban.Rows.Count - 1
-            If I - 1 <= 15 Then
-                flexHinban(I, 1) = sngEV(I - 1)
-                flexHinban(I, 2) = sngRA(I - 1)
-                flexHinban(I, 3) = sngSA(I - 1)
+        SetHinmeiTanka(Trim(lblHinban(0).Text), lngTanka, strHinmei)
+        gintPictSw = 1
+        flexHinban.Rows.Count = 1
+        For I = 0 To 9
+            If sngEV(I) <> 0 And tblOnOff(I) = 1 Then
+                intRow = flexHinban.Rows.Count
+                flexHinban.Rows.Count = intRow + 1
+                If intNotch > 0 Then flexHinban(intRow, 0) = My.Forms.frmMain.cboNotch.Items(I)
+                flexHinban(intRow, 1) = sngRA(I)
+                If sngRA(I) <> 0 And sngSA(I) <> 0 Then
+                    flexHinban(intRow, 2) = sngEV(I)
+                Else
+                    flexHinban(intRow, 2) = IIf(My.Forms.frmMain.optRASA_0.Checked, sngSA(I), sngRA(I))
+                End If
+                flexHinban(intRow, 3) = sngSA(I)
+                flexHinban(intRow, 4) = strHinmei
+                flexHinban(intRow, 5) = Trim(lblHinban(0).Text)
+                flexHinban(intRow, 6) = IIf(CIntSafty(lblDaisu.Text) = 0, 1, CIntSafty(lblDaisu.Text))
+                flexHinban(intRow, 8) = Trim(lblHinban(1).Text)
+                flexHinban(intRow, 9) = intHDNum
+                flexHinban(intRow, 11) = Trim(lblHinban(2).Text)
+                flexHinban(intRow, 12) = intSWNum
+                flexHinban(intRow, 13) = lngTanka
+                flexHinban(intRow, 18) = GetKikiType(lngKikiFlg_N)
+                flexHinban(intRow, 19) = intNotch
+                flexHinban(intRow, 20) = I + 1
+                flexHinban(intRow, 24) = lngKikiFlg_N
             End If
         Next I
+        If flexHinban.Rows.Count = 1 Then flexHinban.Rows.Count = 2
+        flexHinban.Row = 1
+        gintPictSw = intPictSw
     End Sub
 
     '本体色変更: colours of the unit's colour type shown in flexKiki (column 2), chosen with 選択 (mode 4).
