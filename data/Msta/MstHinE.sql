@@ -1023,6 +1023,10 @@ INSERT INTO MstHin0New (Hinban, Hinban_P, MainPN, Hinmei, Hinmei_L, Tanka1, TDat
   ('FY-HD100S', 'FY-HD100S', 'FY-HD100S', '屋外フード ステンレス', '屋外フード 100φ ステンレス', 4800, '2024/04/01', 0, '2024/04/01');
 INSERT INTO MstHinS0New (MainPN, KikiFlg_N, Kokei, HDType, CRType, LVType, CRName, LVMainPN, HDNum, SWType, SWNum, SWHinban, SWCHinban, Flg_Jouji, grille, T1, T2, T3, PName1)
   VALUES ('KF-100H', 20101, 100, 'H1', '', '', '', '', 1, '', 0, '', '', 1, 0, 1, 1, 1, '換気扇 フード付');
+-- 006: the outdoor hoods of hood type H1 (VF-100A, KF-100H: 100φ) as 品番情報's hood choice lists them (tbl_hood by duct,
+-- 材質, 形状, FD; FY品番: VB 0), standard and stainless.
+INSERT INTO tbl_hood (Hinban_H, duct, Fuzoku_FD, Zaisitu, Keijyou, Fuzoku_Musiami, Youto, Fuzoku_Garari, VB, Comment) VALUES
+  ('FY-HD100', 100, 0, 0, 0, 0, 0, 0, 0, '屋外フード 100φ'), ('FY-HD100S', 100, 0, 1, 0, 0, 0, 0, 0, '屋外フード 100φ ステンレス');
 -- 010's 機器表 (Excel_VA): the order group each part is listed under (KikiSheetFlg 1-4, read by getVA_Kbn into
 -- tblVAData.Kbn; 0 is taken as 9, which the table leaves out): the seeded parts in group 1.
 UPDATE MstHin0New SET KikiSheetFlg = 1;
