@@ -12,6 +12,9 @@ Public Class Part006Tests
         " INSERT INTO tblRoom (ZumenID, SeqNumber, FloorID, FloorNew, Floor, RoomName, RoomHeight, RoomType, RoomTypeID, RoomArea, RoomCapacity, RoomID, Ventilation, KikiType_0, ApplyKbn) VALUES (1, 1, 1, '1F', '1F', 'Living', 2.5, '居室', 1, 12.5, 31.25, 1, 0.5, 1, 51);" &
         " INSERT INTO tblRoom (ZumenID, SeqNumber, FloorID, FloorNew, Floor, RoomName, RoomHeight, RoomType, RoomTypeID, RoomArea, RoomCapacity, RoomID, Ventilation, KikiType_0, ApplyKbn) VALUES (1, 2, 1, '1F', '1F', 'Bed', 2.4, '居室', 1, 10, 24, 2, 0.5, 1, 51);"
 
+    ''' <summary>The local-ventilation room 台所 (KikiType_1), no part chosen.</summary>
+    Private Const mcstrKitchen As String = "INSERT INTO tblRoom (ZumenID, SeqNumber, FloorID, FloorNew, Floor, RoomName, RoomHeight, RoomType, RoomTypeID, RoomArea, RoomCapacity, RoomID, Ventilation, KikiType_1, ApplyKbn) VALUES (1, 3, 1, '1F', '1F', '台所', 2.4, '台所', 3, 8, 19.2, 3, 0.5, 1, 51);"
+
     ''' <summary>A run folder holding project T006 handed over with PhaseNo 7 as LinkExe does; returns the work database path.</summary>
     Private Shared Function MakeProject(ByVal strRoot As String) As String
         HandOver(strRoot, mcstrKanriNo, "JobNo=1", "PhaseNo=7", "PlanNo=22", "PlanGroupNo=1", "Hz=50", "Floor_1=1F", "Floor_2=2F")
@@ -229,7 +232,7 @@ Public Class Part006Tests
         Assert.Equal("4:Living,1,1;Living:VF-100A|Living:|Bed:VF-100A;True;Living:VF-100A|Bed:VF-100A", strShown)
     End Sub
 
-    ''' <summary>006-8 with 006-9: 品番変更 on Living opens 品番情報 on its part (VF-100A, type 天井換気扇); 台数 2 and 適用 write the count and the switch count back to the row.</summary>
+    ''' <summary>006-8 with 006-9: 品番変更 on Living opens 品番情報 on its part (VF-100A, type 天井換気扇) with its notches listed (強 130, 弱 100 m3/h); 台数 2 and 適用 write the count, the switch count and the notch back to the row.</summary>
     <Fact>
     Public Sub ChangePart_WritesTheCountBack()
         Dim strRoot As String = MakeRunFolder()
@@ -243,16 +246,19 @@ Public Class Part006Tests
                                 Dim h As Ph04.frmHinban = TryCast(w, Ph04.frmHinban)
                                 If h Is Nothing OrElse h.lblHinban_0.Text = "" Then Return False
                                 strShown = h.lblHinban_0.Text & "," & h.cboKikiSyu.Text & ";"
+                                For r As Integer = 1 To h.flexHinban.Rows.Count - 1
+                                    strShown &= CStr(h.flexHinban(r, 0)) & CStr(h.flexHinban(r, 1)) & CStr(h.flexHinban(r, 5)) & ";"
+                                Next
                                 h.NumDai.Value = 2
                                 h.cmdApply.PerformClick()
                                 Return True
                             End Function, Sub() f.cmdHinban_0.PerformClick())
-                     strShown &= Parts(f) & ";" & CStr(f.flexSelect(3, 24)) & "," & CStr(f.flexSelect(3, 31)) & "," & CStr(f.flexSelect(4, 24))
+                     strShown &= Parts(f) & ";" & CStr(f.flexSelect(3, 24)) & "," & CStr(f.flexSelect(3, 31)) & "," & CStr(f.flexSelect(4, 24)) & "," & CStr(f.flexSelect(3, 51))
                  Finally
                      ClosePage(f)
                  End Try
              End Sub)
-        Assert.Equal("VF-100A,天井換気扇;Living:VF-100A|Bed:VF-100A;2,2,1", strShown)
+        Assert.Equal("VF-100A,天井換気扇;強130VF-100A;弱100VF-100A;Living:VF-100A|Bed:VF-100A;2,2,1,強", strShown)
     End Sub
 
     ''' <summary>006-21: 反映 (Yes) with スイッチカバー あり puts the cover switch SW-1C on every fan; with ｽｲｯﾁ有無 両方なし it clears the switches.</summary>
@@ -429,7 +435,7 @@ Public Class Part006Tests
     Public Sub Save_LocalRowStaysLocal()
         Dim strRoot As String = MakeRunFolder()
         Dim strDb As String = MakeProject(strRoot)
-        Sqlite(strDb, "INSERT INTO tblRoom (ZumenID, SeqNumber, FloorID, FloorNew, Floor, RoomName, RoomHeight, RoomType, RoomTypeID, RoomArea, RoomCapacity, RoomID, Ventilation, KikiType_1, ApplyKbn) VALUES (1, 3, 1, '1F', '1F', '台所', 2.4, '台所', 3, 8, 19.2, 3, 0.5, 1, 51);")
+        Sqlite(strDb, mcstrKitchen)
         Dim strParts As String = ""
         OnUi(Sub()
                  Dim f As Ph04.frmMain = ShowPage(strRoot)
@@ -881,5 +887,98 @@ Public Class Part006Tests
                  End Try
              End Sub)
         Assert.Equal("0.00不適合,0;260.00適合", strShown)
+    End Sub
+
+    ''' <summary>
+    ''' issue 53 (006-28 then 006-29): 保存 leaves the local row 台所 without a part as it showed it (no "#" in its part cell),
+    ''' so leaving the page still asks about local rows without a part (局所換気の確認; キャンセル stays).
+    ''' </summary>
+    <Fact>
+    Public Sub Save_LeavesTheRowsAsShown()
+        Dim strRoot As String = MakeRunFolder()
+        Sqlite(MakeProject(strRoot), mcstrKitchen)
+        Dim strShown As String = ""
+        OnUi(Sub()
+                 Dim f As Ph04.frmMain = ShowPage(strRoot)
+                 Try
+                     Answer(Press("OK", "はい", "Yes"), Sub() f.cmdSave.PerformClick())
+                     strShown = CStr(f.flexOther(1, 6)) & ";" & Answer(Press("キャンセル", "OK"), Sub() f.ProcessPageOutSelect()).Contains("局所換気の確認")
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Equal(";True", strShown)
+    End Sub
+
+    ''' <summary>issue 53 (006-8, 局所換気): with the local grid shown, the visible 品番変更 opens 品番情報 on its selected row 台所.</summary>
+    <Fact>
+    Public Sub LocalView_ChangePartOpensTheLocalRow()
+        Dim strRoot As String = MakeRunFolder()
+        Sqlite(MakeProject(strRoot), mcstrKitchen)
+        Dim strShown As String = ""
+        OnUi(Sub()
+                 Dim f As Ph04.frmMain = ShowPage(strRoot)
+                 Try
+                     f.optZyouji_1.Checked = True
+                     f.flexOther.Row = 1
+                     Answer(Function(w)
+                                Dim h As Ph04.frmHinban = TryCast(w, Ph04.frmHinban)
+                                If h Is Nothing OrElse CStr(h.Tag) <> "START" Then Return False
+                                strShown = h.lblRoomName.Text & "," & Ph04.basFanPlanning.gintHinbanSw
+                                h.cmdCancel.PerformClick()
+                                Return True
+                            End Function, Sub() f.cmdHinban_0.PerformClick())
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Equal("台所,1", strShown)
+    End Sub
+
+    ''' <summary>
+    ''' issue 53 (006-8 with 006-28): on Living, saved without a part, 品番情報's 天井換気扇 VF-100A (the plan's own unit) lists
+    ''' the outdoor hoods of its hood type (the shipped FY-HD100, FY-HD100S); FY-HD100, 適用 and 保存 write the unit and its hood.
+    ''' </summary>
+    <Fact>
+    Public Sub HandPickedUnit_TakesItsHoodAndIsSaved()
+        Dim strRoot As String = MakeRunFolder()
+        Dim strDb As String = MakeProject(strRoot)
+        Sqlite(strDb, "INSERT INTO tblHinban (ZumenID, RoomID, RoomIDSub, KikiType, Hinban, Daisu) VALUES (1, 1, 0, 0, '#', 0), (1, 2, 0, 0, 'VF-100A', 1); INSERT INTO tblBuzai VALUES (2, 1, 'FY-HD100', '屋外フード', 1, 2500, 0, 0, 0);")
+        Dim strShown As String = ""
+        OnUi(Sub()
+                 Dim f As Ph04.frmMain = ShowPage(strRoot)
+                 Try
+                     f.flexSelect.Row = 3
+                     Answer(Function(w)
+                                Dim h As Ph04.frmHinban = TryCast(w, Ph04.frmHinban)
+                                If h Is Nothing OrElse CStr(h.Tag) <> "START" Then Return False
+                                ' A message in between (no hood for the unit) is closed and noted.
+                                Dim tmr As New Timer With {.Interval = 300}
+                                AddHandler tmr.Tick, Sub()
+                                                         For Each m As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                                             If m IsNot h AndAlso m IsNot f AndAlso m.Modal AndAlso m.Visible Then strShown &= m.Text & "|" : m.Close()
+                                                         Next
+                                                     End Sub
+                                tmr.Start()
+                                h.cboKikiSyu.SelectedIndex = 0   ' 天井換気扇
+                                h.cmdHontai_0.PerformClick()
+                                h.flexKiki.Row = 2   ' VF-100A
+                                h.cmdSelect_0.PerformClick()
+                                For r As Integer = 1 To h.flexKiki.Rows.Count - 1
+                                    strShown &= CStr(h.flexKiki(r, 2)) & ","
+                                Next
+                                h.flexKiki.Row = 1
+                                h.cmdSelect_0.PerformClick()
+                                h.cmdApply.PerformClick()
+                                tmr.Stop()
+                                Return True
+                            End Function, Sub() f.cmdHinban_0.PerformClick())
+                     Answer(Press("OK", "はい", "Yes"), Sub() f.cmdSave.PerformClick())
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Equal("FY-HD100,FY-HD100S,", strShown)
+        Assert.Equal("VF-100A|FY-HD100", Sqlite(strDb, "select h.Hinban||'|'||b.HinbanB from tblHinban h join tblBuzai b on b.RoomID = h.RoomID and b.Syu = 1 where h.RoomID = 1"))
     End Sub
 End Class
