@@ -229,23 +229,38 @@ Public Class Part003Tests
         Assert.Equal("AiteA|Head Br|TanA|1", Sqlite(strDb, "select Aite||'|'||Siten||'|'||Tan||'|'||OutSw from tblMituAite where RecNo=1"))
     End Sub
 
-    ''' <summary>003-6: 物件情報詳細 saves and shows the detail page with the requester and the first addressee.</summary>
+    ''' <summary>
+    ''' 003-6: 物件情報詳細 saves and shows the detail page with the requester and the first addressee. Every fixed-size
+    ''' caption of the two pages, laid out under the run's fonts, is as high as its lines (Mono draws no line that does
+    ''' not fit whole: the 11.25pt captions 15 px high were scaled to 14 and stood blank).
+    ''' </summary>
     <Fact>
     Public Sub Detail_ShowsRequesterAndAddressee()
         Dim strRoot As String = MakeRunFolder()
         MakeProject(strRoot, mcstrBukken & " UPDATE tblBukken SET Address='Addr 1'; INSERT INTO tblMituAite (RecNo, Aite) VALUES (1, 'AiteX');")
         Dim strShown As String = ""
+        Dim lstBlank As New List(Of String)
         OnUi(Sub()
                  Dim f As Ph00.frmMain = ShowPage(strRoot)
                  Try
                      f.cmdSyousai.PerformClick()
                      strShown = f.picPageBukken70.Visible & "|" & f.txtInput70_9.Text & "|" & f.txtInput70_3.Text & "|" & f.txtInput70_2.Text
+                     Using bmp As New Bitmap(1, 1), g As Graphics = Graphics.FromImage(bmp)
+                         For Each lbl As Label In AllOf(f).OfType(Of Label)().Where(Function(l) Not l.AutoSize AndAlso l.Text.Trim() <> "")
+                             If Math.Ceiling(g.MeasureString(lbl.Text, lbl.Font, lbl.ClientSize.Width).Height) > lbl.ClientSize.Height Then lstBlank.Add(lbl.Name)
+                         Next
+                     End Using
                  Finally
                      ClosePage(f)
                  End Try
              End Sub)
         Assert.Equal("True|Addr 1|AiteX|Kan House", strShown)
+        Assert.True(lstBlank.Count = 0, String.Join(" ; ", lstBlank))
     End Sub
+
+    Private Shared Function AllOf(ByVal c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control)().SelectMany(Function(child) {child}.Concat(AllOf(child)))
+    End Function
 
     ''' <summary>003-7: 戻る on the detail page saves it (tblBukken, tblMituAite RecNo 1) and shows the main page again.</summary>
     <Fact>

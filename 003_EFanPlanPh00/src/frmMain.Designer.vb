@@ -671,7 +671,7 @@ Partial Class frmMain
         Me.lblStatic70_26.Location = New System.Drawing.Point(7, 87)
         Me.lblStatic70_26.Name = "lblStatic70_26"
         Me.lblStatic70_26.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.lblStatic70_26.Size = New System.Drawing.Size(86, 30)
+        Me.lblStatic70_26.Size = New System.Drawing.Size(86, 32)
         Me.lblStatic70_26.TabIndex = 343
         Me.lblStatic70_26.Text = "備 考 １" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "(工事店等)"
         Me.lblStatic70_26.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -760,7 +760,7 @@ Partial Class frmMain
         Me.lblStatic70_6.Location = New System.Drawing.Point(7, 61)
         Me.lblStatic70_6.Name = "lblStatic70_6"
         Me.lblStatic70_6.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.lblStatic70_6.Size = New System.Drawing.Size(86, 15)
+        Me.lblStatic70_6.Size = New System.Drawing.Size(86, 16)
         Me.lblStatic70_6.TabIndex = 337
         Me.lblStatic70_6.Text = "住   所"
         Me.lblStatic70_6.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -849,7 +849,7 @@ Partial Class frmMain
         Me.lblStatic70_21.Location = New System.Drawing.Point(0, 30)
         Me.lblStatic70_21.Name = "lblStatic70_21"
         Me.lblStatic70_21.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.lblStatic70_21.Size = New System.Drawing.Size(86, 15)
+        Me.lblStatic70_21.Size = New System.Drawing.Size(86, 16)
         Me.lblStatic70_21.TabIndex = 331
         Me.lblStatic70_21.Text = "会社名"
         Me.lblStatic70_21.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -968,7 +968,7 @@ Partial Class frmMain
         Me.lblStatic70_4.Location = New System.Drawing.Point(0, 61)
         Me.lblStatic70_4.Name = "lblStatic70_4"
         Me.lblStatic70_4.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.lblStatic70_4.Size = New System.Drawing.Size(86, 15)
+        Me.lblStatic70_4.Size = New System.Drawing.Size(86, 16)
         Me.lblStatic70_4.TabIndex = 339
         Me.lblStatic70_4.Text = "会社名"
         Me.lblStatic70_4.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -1427,7 +1427,7 @@ Partial Class frmMain
         Me.lblStatic70_39.Location = New System.Drawing.Point(0, 171)
         Me.lblStatic70_39.Name = "lblStatic70_39"
         Me.lblStatic70_39.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.lblStatic70_39.Size = New System.Drawing.Size(184, 15)
+        Me.lblStatic70_39.Size = New System.Drawing.Size(184, 16)
         Me.lblStatic70_39.TabIndex = 305
         Me.lblStatic70_39.Text = "物件の階数選択 ※"
         Me.lblStatic70_39.TextAlign = System.Drawing.ContentAlignment.TopRight
@@ -1485,7 +1485,7 @@ Partial Class frmMain
         Me.lblStatic70_37.Location = New System.Drawing.Point(-3, 124)
         Me.lblStatic70_37.Name = "lblStatic70_37"
         Me.lblStatic70_37.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.lblStatic70_37.Size = New System.Drawing.Size(184, 15)
+        Me.lblStatic70_37.Size = New System.Drawing.Size(184, 16)
         Me.lblStatic70_37.TabIndex = 303
         Me.lblStatic70_37.Text = "電源: ※"
         Me.lblStatic70_37.TextAlign = System.Drawing.ContentAlignment.TopRight
@@ -1508,7 +1508,6 @@ Partial Class frmMain
         '
         'lblStatic70_3
         '
-        Me.lblStatic70_3.Anchor = System.Windows.Forms.AnchorStyles.None
         Me.lblStatic70_3.BackColor = System.Drawing.Color.Transparent
         Me.lblStatic70_3.Cursor = System.Windows.Forms.Cursors.Default
         Me.lblStatic70_3.Font = New System.Drawing.Font("MS UI Gothic", 11.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
@@ -1516,7 +1515,7 @@ Partial Class frmMain
         Me.lblStatic70_3.Location = New System.Drawing.Point(-3, 89)
         Me.lblStatic70_3.Name = "lblStatic70_3"
         Me.lblStatic70_3.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.lblStatic70_3.Size = New System.Drawing.Size(193, 15)
+        Me.lblStatic70_3.Size = New System.Drawing.Size(184, 16)
         Me.lblStatic70_3.TabIndex = 301
         Me.lblStatic70_3.Text = "物件名: "
         Me.lblStatic70_3.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -1546,7 +1545,7 @@ Partial Class frmMain
         Me.lblStatic70_1.Location = New System.Drawing.Point(0, 58)
         Me.lblStatic70_1.Name = "lblStatic70_1"
         Me.lblStatic70_1.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.lblStatic70_1.Size = New System.Drawing.Size(184, 15)
+        Me.lblStatic70_1.Size = New System.Drawing.Size(184, 16)
         Me.lblStatic70_1.TabIndex = 299
         Me.lblStatic70_1.Text = "換気プラン作成者:"
         Me.lblStatic70_1.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -1605,7 +1604,7 @@ Partial Class frmMain
         Me.lblStatic70_0.Location = New System.Drawing.Point(0, 28)
         Me.lblStatic70_0.Name = "lblStatic70_0"
         Me.lblStatic70_0.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.lblStatic70_0.Size = New System.Drawing.Size(184, 15)
+        Me.lblStatic70_0.Size = New System.Drawing.Size(184, 16)
         Me.lblStatic70_0.TabIndex = 294
         Me.lblStatic70_0.Text = "管理番号:"
         Me.lblStatic70_0.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -2433,7 +2432,7 @@ Partial Class frmMain
         Me.lblStatic_2.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
         Me.lblStatic_2.Name = "lblStatic_2"
         Me.lblStatic_2.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.lblStatic_2.Size = New System.Drawing.Size(184, 15)
+        Me.lblStatic_2.Size = New System.Drawing.Size(184, 16)
         Me.lblStatic_2.TabIndex = 261
         Me.lblStatic_2.Text = "換気プラン作成者: "
         Me.lblStatic_2.TextAlign = System.Drawing.ContentAlignment.MiddleRight
