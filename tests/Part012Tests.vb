@@ -304,19 +304,37 @@ Public Class Part012Tests
     End Sub
     ''' <summary>
     ''' 012-13: 傾き補正, 2.0° to the right in frmTilt: frmTiltWork turns the image (the canvas grows to hold the turned
-    ''' corners), it is reloaded and the running angle reads 右 2°.
+    ''' corners), it is reloaded and the running angle reads 右 2°. The angle box shows its starting 0.1 on the screen (dark
+    ''' pixels in the left half of its text box; right-aligned, Mono's up/down box draws the number out of sight).
     ''' </summary>
     <Fact>
     Public Sub Tilt_TurnsTheImageAndShowsTheAngle()
         Dim strRoot As String = MakeRunFolder()
         Dim strSeen As String = ""
+        Dim intDark As Integer = 0
         OnUi(Sub()
                  Using f As Global.CaltaLia.frmImage2JPG = LoadForm(strRoot)
                      Dim tmr As New Timer With {.Interval = 300}
+                     Dim dtShown As Date = Date.MaxValue
                      AddHandler tmr.Tick, Sub()
                                               Dim dlg As Global.CaltaLia.frmTilt = Global.CaltaLia.My.MyProject.Forms.frmTilt
                                               If Not dlg.Visible Then Exit Sub
+                                              If dtShown = Date.MaxValue Then dtShown = Now
+                                              If Now < dtShown.AddSeconds(1.5) Then Exit Sub
                                               tmr.Stop()
+                                              Dim txt As TextBox = FindAll(dlg.TiltUpDown).OfType(Of TextBox)().First()
+                                              Dim rect As Rectangle = txt.RectangleToScreen(txt.ClientRectangle)
+                                              Dim strShot As String = Path.Combine(strRoot, "Tmp", "tilt.png")
+                                              Using pShot As Process = Process.Start("import", "-window root """ & strShot & """")
+                                                  pShot.WaitForExit()
+                                              End Using
+                                              Using bShot As New Bitmap(strShot)
+                                                  For x As Integer = rect.Left To rect.Left + rect.Width \ 2
+                                                      For y As Integer = rect.Top To rect.Bottom - 1
+                                                          If bShot.GetPixel(x, y).R < 100 Then intDark += 1
+                                                      Next
+                                                  Next
+                                              End Using
                                               dlg.optRotate_1.Checked = True
                                               dlg.TiltUpDown.Value = 2
                                               dlg.OK_Button.PerformClick()
@@ -328,6 +346,7 @@ Public Class Part012Tests
                  End Using
              End Sub)
         Assert.Equal("右 2°補正済み|True", strSeen)
+        Assert.True(intDark > 10, "the angle box shows no number")
     End Sub
     ''' <summary>
     ''' 012-2: 読込ﾌｧｲﾙの種類変更, cancelled, keeps the mode and the image; with 画像ファイル chosen it asks for the file

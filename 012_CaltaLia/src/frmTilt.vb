@@ -37,7 +37,6 @@ Public Class frmTilt
             .Maximum = 5
             .DecimalPlaces = 1
             .Increment = 0.1
-            .TextAlign = HorizontalAlignment.Right
         End With
 
         Cursor = Cursors.Default
