@@ -158,7 +158,11 @@ Public Class Part004Tests
         Assert.Equal(0, intTab)
     End Sub
 
-    ''' <summary>004-11: 保存 (current number) copies the loaded drawing to Work\K0004\図面1.png and writes its tblZumen row.</summary>
+    ''' <summary>
+    ''' 004-11: 保存 (current number) copies the loaded drawing to Work\K0004\図面1.png and writes its tblZumen row. The
+    ''' dialog's 現在の管理Noで保存 is drawn whole on the screen: dark pixels in the lower half of the option's text (its
+    ''' caption ends in two line breaks; centred, Mono drew the three lines' first one with its upper half cut off).
+    ''' </summary>
     <Fact>
     Public Sub Save_CopiesDrawingAndWritesTblZumen()
         Dim strRoot As String = MakeRunFolder()
@@ -170,6 +174,7 @@ Public Class Part004Tests
         ' Drawing 1 with its scale set (004-9), its image not yet saved under the project's name.
         Sqlite(strDb, "INSERT INTO tblZumen (SeqNumber, ZumenName, Scale_S, ScaleFactor, FileName, SelectWidth, SelectHeight, RealWidth, RealHeight) VALUES (1, '1F', 100, 100, '', 100, 80, 10000, 8000);")
         Dim strSeen As String = Nothing
+        Dim intDark As Integer = 0
         OnUi(Sub()
                  Dim f As Global.EFanPlanPh01.frmMain = ShowPage(strRoot)
                  Try
@@ -180,6 +185,19 @@ Public Class Part004Tests
                      strSeen = Answer(f, Sub(w)
                                              Dim dlg As Global.EFanPlanPh01.frmSave = TryCast(w, Global.EFanPlanPh01.frmSave)
                                              If dlg Is Nothing Then PressFirstButton(w) : Exit Sub
+                                             PumpUntil(Function() False, 1)
+                                             Dim rect As Rectangle = dlg.optSyori_0.RectangleToScreen(dlg.optSyori_0.ClientRectangle)
+                                             Dim strShot As String = Path.Combine(strRoot, "Tmp", "save.png")
+                                             Using pShot As Process = Process.Start("import", "-window root """ & strShot & """")
+                                                 pShot.WaitForExit()
+                                             End Using
+                                             Using bShot As New Bitmap(strShot)
+                                                 For x As Integer = rect.Left + 20 To rect.Right - 1
+                                                     For y As Integer = rect.Top + rect.Height \ 2 To rect.Bottom - 1
+                                                         If bShot.GetPixel(x, y).R < 100 Then intDark += 1
+                                                     Next
+                                                 Next
+                                             End Using
                                              dlg.optSyori_0.Checked = True
                                              dlg.OK_Button.PerformClick()
                                          End Sub, Sub() f.cmdSave.PerformClick())
@@ -190,6 +208,7 @@ Public Class Part004Tests
         Assert.StartsWith("物件ファイル保存の確認", strSeen)
         Assert.True(File.Exists(Path.Combine(strDir, "図面1.png")), "図面1.png not written")
         Assert.Contains("図面1.png", Sqlite(strDb, "select * from tblZumen"))
+        Assert.True(intDark > 20, "現在の管理Noで保存 is cut")
     End Sub
 
     ''' <summary>004-13: 次へ saves and hands over to room setup: PhaseNo 6 in EFanLink_10.ini, 004 closes.</summary>

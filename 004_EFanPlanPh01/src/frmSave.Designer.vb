@@ -102,6 +102,7 @@ Partial Class frmSave
         Me.optSyori_0.TabIndex = 0
         Me.optSyori_0.TabStop = True
         Me.optSyori_0.Text = "現在の管理Noで保存　　　管理No：" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10)
+        Me.optSyori_0.TextAlign = System.Drawing.ContentAlignment.TopLeft
         Me.optSyori_0.UseVisualStyleBackColor = True
         '
         'OK_Button
