@@ -113,6 +113,25 @@ Public Class Part016Tests
     End Sub
 
     ''' <summary>
+    ''' 016-2: every shipped unit has its cover line kind (tblKikiFlg.flg_Estimate): with the hood fan KF-100H and its hood,
+    ''' the 24-hour fan VF-100J, the air-conditioning supply unit AC-250 and the packaged air conditioner PA-56R added, each
+    ''' floor's amounts go under named lines and none under その他.
+    ''' </summary>
+    <Fact>
+    Public Sub Mode2_ShippedUnits_CoverLinesByKind()
+        Dim strRoot As String = MakeRun(String.Join(vbCrLf, {mcstrKanriNo, "2", "1", " ", " ", " "}) & vbCrLf)
+        Sqlite(Path.Combine(strRoot, "Work", mcstrKanriNo, "EFanPlan.mdb"), "INSERT INTO tblRoom (RoomID,FloorID,ZumenID,SeqNumber,FloorNew,RoomName,KikiType_0,KikiType_1) VALUES (3,1,1,3,'1F','浴室',1,0),(4,2,1,4,'2F','ホール',1,0); " &
+               "INSERT INTO tblHinban (RoomID,RoomIDSub,KikiType,Hinban,HinName,Daisu,Tanka) VALUES (3,1,0,'KF-100H','換気扇 フード付',1,21000),(3,2,0,'VF-100J','天井換気扇 100φ',1,20000),(4,1,0,'AC-250','空調給気ユニット',1,120000),(4,2,0,'PA-56R','パッケージエアコン 5.6kW',1,380000); " &
+               "INSERT INTO tblBuzai (RoomID,RoomIDSub,KikiType,Syu,HinbanB,HinName,Daisu,Tanka) VALUES (3,1,0,2,'FY-HD100','屋外フード',1,2500);")
+        RunToEnd(strRoot)
+        Dim book As ExcelStandIn.XlWorkbook = New ExcelStandIn.XlApplication().Workbooks.Open(Path.Combine(strRoot, "Work", mcstrKanriNo, "Doc", mcstrKanriNo & "見積書.XLSX"))
+        Dim cover As ExcelStandIn.XlWorksheet = book.WorkSheets("表紙")
+        Dim strLines As String = String.Join("|", Enumerable.Range(35, 5).Select(Function(r) Trim(CStr(cover.Cells(r, 1).Value)) & " " & Trim(CStr(cover.Cells(r, 4).Value))))
+        book.Close()
+        Assert.Equal("1F 換気設備機器 63,000|2F 換気設備機器 59,200|2F 全館空調システム 120,000|2F 空調設備機器 380,000| ", strLines)
+    End Sub
+
+    ''' <summary>
     ''' 016-6: in the batch Excel run (AllPrintSw 2, 010's all-print with the caller's book in BookName) the
     ''' estimate goes into that book and a fresh Work\VAData_E.mdb gets one tblVAData row per item with its count.
     ''' </summary>
@@ -165,15 +184,15 @@ Public Class Part016Tests
     End Sub
     ''' <summary>
     ''' 016-2, 016-3: with company 101 chosen for the cover (tbl_FORM, as 017 registers it) its name block from the user's
-    ''' KaisyaDB goes into E8.. of 表紙; the notice lines of PES09.DAT picked by L_W.PriceSw (1: lines 3 and 4, not 1
-    ''' and 2) go under the cover's table (A48, A49) and nowhere else.
+    ''' KaisyaDB goes into E8.. of 表紙; the notice lines of the shipped Msta\PES09.DAT picked by L_W.PriceSw (1: lines 3
+    ''' and 4, not 1 and 2) go under the cover's table (A48, A49) and nowhere else.
     ''' </summary>
     <Fact>
     Public Sub Mode2_CoverCompanyBlockAndNoticeLines()
         Dim strRoot As String = MakeRun(String.Join(vbCrLf, {mcstrKanriNo, "2", "1", " ", " ", " "}) & vbCrLf)
         Sqlite(Path.Combine(strRoot, "Msta", "MstHeadDB.mdb"), "UPDATE tbl_FORM SET Kaisya_Code='101' WHERE Form_Ptn=0;")
         Sqlite(Path.Combine(strRoot, "User", "KaisyaDB.mdb"), "CREATE TABLE tblKaisyaNew AS SELECT Code,Name_0 AS NAME_0,Name_1 AS NAME_1,Name_2 AS NAME_2,Name_3 AS NAME_3,Name_4 AS NAME_4,Name_5 AS NAME_5,Name_6 AS NAME_6,Name_7 AS NAME_7,Name_8 AS NAME_8 FROM tblKaisya;")
-        File.WriteAllLines(Path.Combine(strRoot, "Msta", "PES09.DAT"), {"NOTICE-A1", "NOTICE-A2", "NOTICE-B1", "NOTICE-B2"})
+        Dim strShipped() As String = File.ReadAllLines(Path.Combine(RepoRoot, "data", "Msta", "PES09.DAT"))
         File.AppendAllText(Path.Combine(strRoot, "EFanLink_10.ini"), "PriceSw=1" & vbCrLf)
         RunToEnd(strRoot)
         Dim app As New ExcelStandIn.XlApplication()
@@ -186,13 +205,13 @@ Public Class Part016Tests
             For r As Integer = 1 To 80
                 For c As Integer = 1 To 10
                     Dim strCell As String = Trim(CStr(sheet.Cells(r, c).Value))
-                    If strCell.StartsWith("NOTICE") Then strNotices.Add(sheet.Name & "!" & r & "," & c & ":" & strCell)
+                    If strCell <> "" AndAlso strShipped.Contains(strCell) Then strNotices.Add(sheet.Name & "!" & r & "," & c & ":" & strCell)
                 Next
             Next
         Next
         book.Close()
         Assert.Equal("見本商事株式会社,本社,〒100-0001", strCompany)
-        Assert.Equal("表紙!48,1:NOTICE-B1|表紙!49,1:NOTICE-B2", String.Join("|", strNotices))
+        Assert.Equal("表紙!48,1:" & strShipped(2) & "|表紙!49,1:" & strShipped(3), String.Join("|", strNotices))
     End Sub
     ''' <summary>
     ''' 016-1, 016-8 (mode 1, 010's preview button): the estimate is built into Work\KanriNo\KanriNoWork.XLSX and shown in
@@ -220,7 +239,7 @@ Public Class Part016Tests
     ''' <summary>
     ''' 016-4: a packaged air conditioner of the master (PA-56R, KikiFlg_N in the PAC range) in a third room goes onto its
     ''' own sheet 空調機器明細 (floor, part, name, count, amount, total), not among the ventilation items, marked (空調) under
-    ''' the room; below it the spec values its output-spec switches select (read from the user's SpecDB.mdb, copied from the
+    ''' the room; below it the spec values the shipped output-spec switches select (the user's SpecDB.mdb, copied from the
     ''' master on first use; rows 1 and 2 are skipped by position) with the power supply joined to the first line.
     ''' </summary>
     <Fact>
@@ -228,7 +247,6 @@ Public Class Part016Tests
         Dim strRoot As String = MakeRun(String.Join(vbCrLf, {mcstrKanriNo, "2", "1", " ", " ", " "}) & vbCrLf)
         Sqlite(Path.Combine(strRoot, "Work", mcstrKanriNo, "EFanPlan.mdb"), "INSERT INTO tblRoom (RoomID,FloorID,ZumenID,SeqNumber,FloorNew,RoomName,KikiType_0,KikiType_1) VALUES (3,1,1,3,'1F','食堂',1,0); " &
                "INSERT INTO tblHinban (RoomID,RoomIDSub,KikiType,Hinban,HinName,Daisu,Tanka) VALUES (3,1,0,'PA-56R','パッケージエアコン 5.6kW',1,380000);")
-        Sqlite(Path.Combine(strRoot, "Msta", "SpecDB.mdb"), "INSERT INTO tbl_SpecSet (GroupNo,RecNo,Field_Name,Mitu_Sw,KoumokuName,Tan_Name,DispForm) VALUES (20,3,'Den_v',-1,'電源','V','0'),(20,4,'Cool_p',-1,'冷房能力','kW','0.0');")
         RunToEnd(strRoot)
         Dim app As New ExcelStandIn.XlApplication()
         Dim book As ExcelStandIn.XlWorkbook = app.Workbooks.Open(Path.Combine(strRoot, "Work", mcstrKanriNo, "Doc", mcstrKanriNo & "見積書.XLSX"))

@@ -996,6 +996,9 @@ INSERT INTO tbl_NotchJoji (PN, Joji_1, Joji_2, Joji_3) VALUES ('VF-100A', '1', '
 -- ceiling inlet (120201, kind 4: ダクト種類変更), a duct fan of shape S3 (10301: ダクト延長設定) and a central fan (80001, kind 8: ダクト計算 on its P-Q curve);
 -- the Q-hi fittings (elbow FY-ETH04, extension pipe FY-PW041) that 保存 puts in tblBuzai.
 INSERT INTO tblKikiFlg (KikiFlg_N, ShapeNo, DuctCode, TypeFlg, flg_Estimate) VALUES (30001, 'Q1', '', 23, 2), (120201, 'T4', '', 4, 2), (10301, 'S3', '', 1, 2), (80001, 'K1', '', 8, 2);
+-- 016: the estimate cover's line kind of the other shipped units: the ceiling and hood fans 2 (換気設備機器), the
+-- air-conditioning supply unit 4 (全館空調システム), the packaged air conditioner 6 (空調設備機器).
+INSERT INTO tblKikiFlg (KikiFlg_N, ShapeNo, DuctCode, TypeFlg, flg_Estimate) VALUES (10201, '', '', 0, 2), (20101, '', '', 0, 2), (250001, '', '', 0, 4), (260001, '', '', 0, 6);
 INSERT INTO MstHin0New (Hinban, Hinban_P, MainPN, Hinmei, Hinmei_L, Tanka1, TDate1, Tanka2, TDate2, Tanka3, TDate3, KikiFlg_N, ReleaseDate) VALUES
   ('FY-QH01', 'FY-QH01', 'FY-QH01', 'Ｑ－ｈｉ本体', 'Ｑ－ｈｉ本体 100φ', 60000, '2024/04/01', 0, NULL, 0, NULL, 30001, '2024/04/01'),
   ('FY-GK01', 'FY-GK01', 'FY-GK01', '自然給気口(天井)', '自然給気口(天井) 100φ', 3000, '2024/04/01', 0, NULL, 0, NULL, 120201, '2024/04/01'),

@@ -38,4 +38,9 @@ INSERT INTO tbl_SpecSet (GroupNo, RecNo, Field_Name, Mitu_Sw, DispNo, Disp_Sw, K
          (20, 2, 'Zyuryo', 0, 2, -1, 0, 0, '質量', 'kg', 2, 'Zyuryo', '0.0'),
          (30, 1, 'Size_W', -1, 1, -1, -1, 0, '幅', 'mm', 1, 'Size_W', '0'),
          (30, 2, 'Powe_h_L', 0, 2, -1, 0, 1, '暖房消費電力', 'W', 2, 'Powe_h_L', '0');
+-- PAC items past the two that 016's spec lines skip by position: the voltage (joined to the first line as the power
+-- supply) and the cooling capacity, read from tbl_Spec_20 of the master.
+INSERT INTO tbl_SpecSet (GroupNo, RecNo, Field_Name, Mitu_Sw, DispNo, Disp_Sw, Kiki_Sw, Hz_Flg, KoumokuName, Tan_Name, Spec_No, Spec_Field, DispForm)
+  VALUES (20, 3, 'Den_v', -1, 3, -1, 0, 0, '電源', 'V', 3, 'Den_v', '0'),
+         (20, 4, 'Cool_p', -1, 4, -1, -1, 0, '冷房能力', 'kW', 4, 'Cool_p', '0.0');
 INSERT INTO tbl_PAC_Order_BuzaiCode_30 (SyuCode, Order_No) VALUES ('PN', 1), ('RC', 2), ('DP', 3);
