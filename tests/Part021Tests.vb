@@ -798,7 +798,7 @@ Public Class Part021Tests
         Assert.Equal("PN,DP,RC", Sqlite(Path.Combine(strRoot, "User", "SpecDB.mdb"), "SELECT group_concat(SyuCode) FROM (SELECT SyuCode FROM tbl_PAC_Order_BuzaiCode_30 ORDER BY Order_No)"))
     End Sub
     ''' <summary>
-    ''' 021-19: 出力スペックの設定 lists the master's items (PAC: 高さ, 質量; air conditioner: 幅, 暖房消費電力); 見積明細出力
+    ''' 021-19: 出力スペックの設定 lists the master's items (PAC: 高さ, 質量, 電源, 冷房能力; air conditioner: 幅, 暖房消費電力); 見積明細出力
     ''' turned on for 質量 and OK (confirmed): the user's SpecDB tbl_SpecSet carries it, the other switches as the master has them.
     ''' </summary>
     <Fact>
@@ -812,8 +812,8 @@ Public Class Part021Tests
                                           dlg.flexSpec_20(2, 6) = True
                                           dlg.OK_Button.PerformClick()
                                       End Sub)
-        Assert.Equal("高さ,質量|幅,暖房消費電力", strListed)
-        Assert.Equal("20Size_H1,20Zyuryo1,30Size_W1,30Powe_h_L0", Sqlite(Path.Combine(strRoot, "User", "SpecDB.mdb"), "SELECT group_concat(GroupNo || Field_Name || (Mitu_Sw <> 0)) FROM (SELECT * FROM tbl_SpecSet ORDER BY GroupNo, RecNo)"))
+        Assert.Equal("高さ,質量,電源,冷房能力|幅,暖房消費電力", strListed)
+        Assert.Equal("20Size_H1,20Zyuryo1,20Den_v1,20Cool_p1,30Size_W1,30Powe_h_L0", Sqlite(Path.Combine(strRoot, "User", "SpecDB.mdb"), "SELECT group_concat(GroupNo || Field_Name || (Mitu_Sw <> 0)) FROM (SELECT * FROM tbl_SpecSet ORDER BY GroupNo, RecNo)"))
     End Sub
     ''' <summary>
     ''' 021-24/25: P0001 exported with the password abc123: no entry of the archive reads without it; imported as
