@@ -110,13 +110,14 @@ Public Class Part018Tests
     ''' <summary>
     ''' 018-2/018-3 on a PlanNo 80 project (the duct plan's units in tblHinbanD: a fan FY-CF01 and an AC-250 supply unit, each
     ''' with a duct): the unit list is read into the grids 020's ReadHontaiData fills, and the book is written, listing the fan
-    ''' (the AC unit, a local unit, stays off the list).
+    ''' (the AC unit, a local unit, stays off the list) with its exhaust airflow 100 and its power at notch 1 (強) from the
+    ''' shipped MstHinSPEC; the cover marks ダクト式第二種・第三種 (row 12) and totals the power and airflow.
     ''' </summary>
     <Fact>
     Public Sub Mode0_Plan80_WritesEnergyWorkbook()
         Dim strRoot As String = MakeRun(String.Join(vbCrLf, {mcstrKanriNo, "0", "80", " ", " ", " ", "1", "1"}) & vbCrLf)
         Sqlite(Path.Combine(strRoot, "Work", mcstrKanriNo, "EFanPlan.mdb"),
-               "UPDATE tblPlan SET PlanNo=80; INSERT INTO tblHinbanD (BuzaiID,HontID,Hinban,Syu,KikiType,ZumenID,RAQ1,SAQ1) VALUES (1,1,'FY-CF01',0,2,1,100,0),(11,2,'AC-250',2,2,1,0,200);" &
+               "UPDATE tblPlan SET PlanNo=80; INSERT INTO tblHinbanD (BuzaiID,HontID,Hinban,Syu,KikiType,ZumenID,RAQ1,SAQ1,SelectNotch) VALUES (1,1,'FY-CF01',0,2,1,100,0,1),(11,2,'AC-250',2,2,1,0,200,1);" &
                "INSERT INTO tblBuzaiD (Kigou,BuzaiID,HontID,Hinban,ZumenID,RoomName,FloorName,Dsyu,Dsize,Dlen,Mas,P1,Dpos) VALUES ('D',1,1,'FY-CF01',1,'','1F','',0.1,0,0,0,0)," &
                "('R',2,1,'N1',1,'居間','1F','N1',0.1,3,0.02,0.3,1),('G',3,1,'GR-100W',1,'居間','1F','',0.1,0,0,1.5,0)," &
                "('v',11,2,'AC-250',1,'寝室','1F','',0.1,0,0,0,0),('R',12,2,'',1,'寝室','1F','A0',0.1,3.5,0,0,0),('A',13,2,'GR-100W',1,'寝室','1F','',0.1,0,0,1.5,0);" &
@@ -135,9 +136,12 @@ Public Class Part018Tests
         Dim strBooks() As String = Directory.GetFiles(Path.Combine(strRoot, "Work", mcstrKanriNo, "Doc"), mcstrKanriNo & "一次エネルギー消費量入力値一覧表.*")
         Assert.Single(strBooks)
         Dim book As ExcelStandIn.XlWorkbook = New ExcelStandIn.XlApplication().Workbooks.Open(strBooks(0))
-        Dim strRead As String = CStr(book.WorkSheets("省エネ内訳").Cells(12, 2).Value) & "," & CStr(book.WorkSheets("省エネ内訳").Cells(13, 2).Value)
+        Dim list As ExcelStandIn.XlWorksheet = book.WorkSheets("省エネ内訳")
+        Dim cover As ExcelStandIn.XlWorksheet = book.WorkSheets("省エネ表紙")
+        Dim strRead As String = String.Join(",", {list.Cells(12, 2).Value, list.Cells(13, 2).Value, list.Cells(12, 4).Value, list.Cells(12, 5).Value}.Select(Function(v) CStr(v))) & "|" &
+            String.Join(",", {cover.Cells(11, 4).Value, cover.Cells(12, 4).Value, cover.Cells(19, 6).Value, cover.Cells(20, 6).Value}.Select(Function(v) CStr(v)))
         book.Close()
-        Assert.Equal("FY-CF01,", strRead)
+        Assert.Equal("FY-CF01,,20.00,100.00|,●,20.00,100.00", strRead)
     End Sub
     ''' <summary>018-3 mistake: without the template KankiMituE in Msta the build stops at the code's "Excel変換" message, writes no book and replies -9.</summary>
     <Fact>

@@ -49,13 +49,13 @@ Public Class Part019Tests
     End Function
 
     ''' <summary>
-    ''' Project T1 on plan 80 with a duct fan PF100 (exhaust and supply curves) and N1 ducts (tblBuzaiD/tblPointD as the
+    ''' Project T1 on plan 80 with a duct fan PF100 (exhaust and supply curves, added to the master; or strUnit, a shipped unit) and N1 ducts (tblBuzaiD/tblPointD as the
     ''' drawing saves them): exhaust ports to 居間 (3 m) and 寝室 (4 m) and an outside EA duct (2 m); a supply port to 居間
     ''' (5 m) and an OA duct (1 m). The shipped master sells N1 100φ in 1 m and 2 m lengths, joined by NJ-100 (tbl_Tugite,
     ''' under the plan group's flag column that tblHinGroupName_ACHRate.TugiteFlg names).
     ''' </summary>
-    Private Shared Sub SeedRoutes(ByVal strRoot As String)
-        Sqlite(Path.Combine(strRoot, "Work", "T1", "EFanPlan.mdb"),
+    Private Shared Sub SeedRoutes(ByVal strRoot As String, Optional ByVal strUnit As String = "PF100")
+        Sqlite(Path.Combine(strRoot, "Work", "T1", "EFanPlan.mdb"), (
                "UPDATE tblPlan SET PlanNo=80; INSERT INTO tblHinbanD (BuzaiID,HontID,Hinban,KikiType,ZumenID,RAQ1,SAQ1) VALUES (1,1,'PF100',2,1,100,80);" &
                "INSERT INTO tblBuzaiD (Kigou,BuzaiID,HontID,Hinban,ZumenID,RoomName,FloorName,Dsyu,Dsize,Dlen,Mas,P1,Dpos) VALUES ('D',1,1,'PF100',1,'','1F','',0.1,0,0,0,0)," &
                "('R',2,1,'N1',1,'居間','1F','N1',0.1,3,0.02,0.3,2),('R',3,1,'N1',1,'寝室','1F','N1',0.1,4,0.02,0.3,1),('G',4,1,'GR-100W',1,'居間','1F','',0.1,0,0,1.5,0)," &
@@ -64,7 +64,8 @@ Public Class Part019Tests
                "INSERT INTO tblPointD (BuzaiID,SubNo,Kigou,SR,AiteBuzaiID,AiteSubNo,Dsize) VALUES (1,1,'D','RA',2,1,0.1),(1,2,'D','RA',3,1,0.1),(1,3,'D','EA',6,1,0.1)," &
                "(1,4,'D','SA',8,1,0.1),(1,5,'D','OA',10,1,0.1),(2,1,'START','',1,1,0.1),(2,2,'END','',4,1,0.1),(3,1,'START','',1,2,0.1),(3,2,'END','',5,1,0.1)," &
                "(4,1,'G','',2,2,0.1),(5,1,'G','',3,2,0.1),(6,1,'START','',1,3,0.1),(6,2,'END','',7,1,0.1),(7,1,'H','',6,2,0.1),(8,1,'START','',1,4,0.1)," &
-               "(8,2,'END','',9,1,0.1),(9,1,'G','',8,2,0.1),(10,1,'START','',1,5,0.1),(10,2,'END','',11,1,0.1),(11,1,'H','',10,2,0.1);")
+               "(8,2,'END','',9,1,0.1),(9,1,'G','',8,2,0.1),(10,1,'START','',1,5,0.1),(10,2,'END','',11,1,0.1),(11,1,'H','',10,2,0.1);").Replace("PF100", strUnit))
+        If strUnit <> "PF100" Then Return
         Sqlite(Path.Combine(strRoot, "Msta", "MstHinE.mdb"),
                "INSERT INTO MstHin0New (Hinban,MainPN,MainPN_D,KikiFlg_N,Hinmei) VALUES ('PF100','PF100','PF100',5,'パイプファン');" &
                "INSERT INTO tbl_fan_pq (PN,SAEA,Hz,notch,grille,QPa,data) VALUES ('PF100','EA',0,1,0,'0,150',1),('PF100','EA',0,1,0,'200,0',2),('PF100','SA',0,1,0,'0,120',1),('PF100','SA',0,1,0,'180,0',2);")
@@ -102,6 +103,30 @@ Public Class Part019Tests
         Assert.Equal({"品番：PF100　設置場所：1F　　系統：排気,,,", "1次ダクト（－）,2,NB-100-2,1", "2次ダクト（－）,3,NB-100-1,1", ",,NB-100-2,1", ",,NJ-100,1", "2次ダクト（－）,4,NB-100-2,2", ",,NJ-100,1", ",,,",
                       "品番：PF100　設置場所：1F　　系統：給気,,,", "1次ダクト（－）,1,NB-100-1,1", "2次ダクト（－）,5,NB-100-1,1", ",,NB-100-2,2", ",,NJ-100,2"}, strRows.ToArray())
         Assert.Equal("-9", File.ReadAllText(Path.Combine(strRoot, "User", "SUB09.DAT")).Trim())
+    End Sub
+
+    ''' <summary>
+    ''' 019-6 on a shipped unit that supplies air: the routes of SeedRoutes drawn from the Q-hi FY-QH01 (the master's SA and EA
+    ''' curves enable both sides) give the 排気 block and, through cmdSA, the 給気 block.
+    ''' </summary>
+    <Fact>
+    Public Sub Mode0_ShippedSupplyUnit_ListsBothSides()
+        Dim strRoot As String = MakeDuctRun()
+        SeedRoutes(strRoot, "FY-QH01")
+        WriteSubDat(strRoot, "SUB09.DAT", "T1", "0")
+        Using p As Process = StartExe(strRoot, "EFanPlanSub09.exe")
+            Try
+                Assert.True(PressEnterOn(p, "経路別ダクト組合せ表"), "no end-of-output message")
+                Assert.True(PressEnterOn(p, "経路別ダクト組合せ表"), "no offer to open the book")
+                Assert.True(p.WaitForExit(30000), "the program did not end")
+            Finally
+                If Not p.HasExited Then p.Kill()
+            End Try
+        End Using
+        Dim book As ExcelStandIn.XlWorkbook = New ExcelStandIn.XlApplication().Workbooks.Open(Path.Combine(strRoot, "Work", "T1", "Doc", "T1経路別ダクト組合せ表.XLSX"))
+        Dim strTitles As String = CStr(book.WorkSheets("経路別ダクト組合せ表").Cells(6, 1).Value) & "|" & CStr(book.WorkSheets("経路別ダクト組合せ表").Cells(14, 1).Value)
+        book.Close()
+        Assert.Equal("品番：FY-QH01　設置場所：1F　　系統：排気|品番：FY-QH01　設置場所：1F　　系統：給気", strTitles)
     End Sub
 
     ''' <summary>

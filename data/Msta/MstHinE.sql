@@ -254,6 +254,16 @@ CREATE TABLE MstHinSPEC (
   SensibleHeat50 REAL DEFAULT 0,
   SensibleHeat60 REAL DEFAULT 0
 );
+-- The power draw (W) per notch of the seeded fans, by MainPN_D, the side (wind: SA for a supply unit, else EA, as
+-- GetPow_MstHinSPEC asks) and the grille count of their tbl_Hontai row (0 without one); the Q-hi's sensible heat
+-- exchange efficiency (%).
+INSERT INTO MstHinSPEC (MainPN, notch, PowerConsumption50, PowerConsumption60, wind, grille, SensibleHeat50, SensibleHeat60) VALUES
+  ('VF-100A', 1, 15, 18, 'EA', 1, 0, 0), ('VF-100A', 2, 9, 11, 'EA', 1, 0, 0),
+  ('VF-100J', 1, 15, 18, 'EA', 1, 0, 0), ('VF-100J', 2, 9, 11, 'EA', 1, 0, 0),
+  ('VF-150B', 1, 22, 26, 'EA', 1, 0, 0), ('VF-150B', 2, 14, 17, 'EA', 1, 0, 0),
+  ('FY-CF01', 1, 20, 24, 'EA', 0, 0, 0), ('FY-CF01', 2, 12, 15, 'EA', 0, 0, 0),
+  ('KF-100H', 1, 12, 14, 'EA', 0, 0, 0), ('FV-S301', 1, 18, 21, 'EA', 0, 0, 0),
+  ('FY-QH01', 1, 30, 34, 'EA', 0, 70, 70), ('AC-250', 1, 40, 45, 'SA', 1, 0, 0);
 
 CREATE TABLE tbl_AirDensity (
   Code TEXT(255),
@@ -1018,6 +1028,17 @@ INSERT INTO MstHin0New (Hinban, Hinban_P, MainPN, MainPN_D, Hinmei, Hinmei_L, Ta
 INSERT INTO tbl_fan_pq (PN,SAEA,Hz,notch,grille,QPa,data,d1,d2,d3,d4,d5) VALUES
   ('FY-CF01','EA',50,1,0,'Q',5,0,40,80,110,130), ('FY-CF01','EA',50,1,0,'P',5,130,110,75,35,0),
   ('FY-CF01','EA',50,2,0,'Q',5,0,30,60,85,100), ('FY-CF01','EA',50,2,0,'P',5,90,75,50,25,0);
+-- The units that supply air: the air-conditioning supply unit AC-250 (SA, one grille as its tbl_Hontai row) and the Q-hi
+-- FY-QH01 (SA and EA, no tbl_Hontai row: grille 0), 50 and 60 Hz; MainPN_D names their curves and power rows (GetMainPN_D),
+-- as it does for the other fans with power rows.
+INSERT INTO tbl_fan_pq (PN,SAEA,Hz,notch,grille,QPa,data,d1,d2,d3,d4,d5) VALUES
+  ('AC-250','SA',50,1,1,'Q',5,0,60,120,180,240), ('AC-250','SA',50,1,1,'P',5,150,130,95,50,0),
+  ('AC-250','SA',60,1,1,'Q',5,0,60,120,180,240), ('AC-250','SA',60,1,1,'P',5,150,130,95,50,0),
+  ('FY-QH01','SA',50,1,0,'Q',5,0,40,80,110,130), ('FY-QH01','SA',50,1,0,'P',5,130,110,75,35,0),
+  ('FY-QH01','SA',60,1,0,'Q',5,0,40,80,110,130), ('FY-QH01','SA',60,1,0,'P',5,130,110,75,35,0),
+  ('FY-QH01','EA',50,1,0,'Q',5,0,40,80,110,130), ('FY-QH01','EA',50,1,0,'P',5,130,110,75,35,0),
+  ('FY-QH01','EA',60,1,0,'Q',5,0,40,80,110,130), ('FY-QH01','EA',60,1,0,'P',5,130,110,75,35,0);
+UPDATE MstHin0New SET MainPN_D = Hinban WHERE Hinban IN ('AC-250', 'FY-QH01', 'VF-150B', 'FV-S301');
 -- 006: a fan with one outdoor hood (HDNum 1, exhaust side) and its hoods, standard and stainless (tblHinHood in
 -- MstHinAutoPES picks them by the hood conditions; 屋外ﾌｰﾄﾞのみ変更).
 INSERT INTO MstHin0New (Hinban, Hinban_P, MainPN, Hinmei, Hinmei_L, Tanka1, TDate1, KikiFlg_N, ReleaseDate) VALUES
@@ -1026,6 +1047,7 @@ INSERT INTO MstHin0New (Hinban, Hinban_P, MainPN, Hinmei, Hinmei_L, Tanka1, TDat
   ('FY-HD100S', 'FY-HD100S', 'FY-HD100S', '屋外フード ステンレス', '屋外フード 100φ ステンレス', 4800, '2024/04/01', 0, '2024/04/01');
 INSERT INTO MstHinS0New (MainPN, KikiFlg_N, Kokei, HDType, CRType, LVType, CRName, LVMainPN, HDNum, SWType, SWNum, SWHinban, SWCHinban, Flg_Jouji, grille, T1, T2, T3, PName1)
   VALUES ('KF-100H', 20101, 100, 'H1', '', '', '', '', 1, '', 0, '', '', 1, 0, 1, 1, 1, '換気扇 フード付');
+UPDATE MstHin0New SET MainPN_D = Hinban WHERE Hinban = 'KF-100H';
 -- 010's 機器表 (Excel_VA): the order group each part is listed under (KikiSheetFlg 1-4, read by getVA_Kbn into
 -- tblVAData.Kbn; 0 is taken as 9, which the table leaves out): the seeded parts in group 1.
 UPDATE MstHin0New SET KikiSheetFlg = 1;
