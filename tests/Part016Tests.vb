@@ -338,4 +338,22 @@ Public Class Part016Tests
         Assert.False(File.Exists(Path.Combine(strRoot, "Work", mcstrKanriNo, mcstrKanriNo & "Work.XLSX")), "the work book was not deleted")
         Assert.False(File.Exists(Path.Combine(strRoot, "Work", mcstrKanriNo, "Doc", mcstrKanriNo & "見積書.XLSX")))
     End Sub
+
+    ''' <summary>
+    ''' 016-2 with 「参考資料」を記載 ticked in 010 (L_W.SankouOutLocal 1): the printed estimate carries the cover's header
+    ''' picture, the shipped Pict\reference_materials1.png (48×16), and its two pages reach the queue.
+    ''' </summary>
+    <Fact>
+    Public Sub Mode0_ReferenceMaterial_PrintsHeaderPicture()
+        Dim strRoot As String = MakeRun(String.Join(vbCrLf, {mcstrKanriNo, "0", "1", " ", " ", " "}) & vbCrLf)
+        File.AppendAllText(Path.Combine(strRoot, "EFanLink_10.ini"), "SankouOutLocal=1" & vbCrLf)
+        Dim pCups As Process = StartPrintQueue(strRoot)
+        Try
+            RunToEnd(strRoot)
+            Assert.StartsWith("%%Pages: 2" & vbLf, PrintedJob(strRoot))
+            Assert.Contains("/Width 48", File.ReadAllText(Path.Combine(strRoot, "cups", "out", "job.ps")))
+        Finally
+            pCups.Kill()
+        End Try
+    End Sub
 End Class
