@@ -888,12 +888,12 @@ INSERT INTO tbl_Spec_20 (Hinban, Size_H, Zyuryo, Den_v, Cool_p) VALUES ('PA-56R'
 INSERT INTO MstHin0New (Hinban, Hinban_P, MainPN, Hinmei, Hinmei_L, Tanka1, TDate1, Tanka2, TDate2, Tanka3, TDate3, KikiFlg_N, ReleaseDate)
   VALUES ('AC-250', 'AC-250', 'AC-250', '空調給気ユニット', '空調給気ユニット 100φ', 120000, '2024/04/01', 0, NULL, 0, NULL, 250001, '2024/04/01');
 INSERT INTO tbl_Hontai (MainPN, KikiFlg_N, grille, notch, SizeW, SizeD, Hinmei1, Hinmei2, EffectK50, EffectK60)
-  VALUES ('AC-250', 250001, 1, 1, 400, 400, '空調給気ユニット', '100φ', 1, 1);
+  VALUES ('AC-250', 250001, 1, 1, 400, 400, '空調給気ユニット', '100φ', 100, 100);
 INSERT INTO MstHinS15 (UP_KikiFlg_N, DOWN_KikiFlg_N, Comment, FLG_Output_Sheet, UP_TablePosition, DOWN_TablePosition) VALUES (250001, 0, '空調給気', 1, 2, 0);
 INSERT INTO tbl_Hontai (MainPN, KikiFlg_N, grille, notch, notchtype, SizeW, SizeD, Hinmei1, Hinmei2, EffectK50, EffectK60)
-  VALUES ('VF-100A', 1, 1, 2, '1', 250, 250, '天井換気扇', '100φ', 1, 1);
+  VALUES ('VF-100A', 1, 1, 2, '1', 250, 250, '天井換気扇', '100φ', 100, 100);
 INSERT INTO tbl_Hontai (MainPN, KikiFlg_N, grille, notch, notchtype, SizeW, SizeD, Hinmei1, Hinmei2, EffectK50, EffectK60)
-  VALUES ('VF-150B', 1, 1, 2, '1', 300, 300, '天井換気扇', '150φ', 1, 1);
+  VALUES ('VF-150B', 1, 1, 2, '1', 300, 300, '天井換気扇', '150φ', 100, 100);
 -- The notch names of notch type 1 (tbl_Hontai.notchtype; the two-notch fans above): the P-Q sheets' notch list.
 INSERT INTO tbl_notch (id, a1, a2) VALUES (1, '強', '弱');
 INSERT INTO tbl_Price_Revision_Date (Revision_id, Revision_Date, Display_Period, display_flg, Comment_1, Comment_2)
@@ -1021,7 +1021,7 @@ INSERT INTO MstHinS0New (MainPN, KikiFlg_N, Kokei, HDType, CRType, LVType, CRNam
   ('FV-S301', 10301, 100, '', '', '', '', '', 0, '', 0, '', '', 1, 0, 1, 1, 1, 'ダクト用換気扇'),
   ('FY-CF01', 80001, 100, '', '', '', '', '', 0, '', 0, '', '', 1, 0, 1, 1, 1, 'セントラルファン');
 INSERT INTO tbl_Hontai (MainPN, KikiFlg_N, grille, notch, notchtype, SizeW, SizeD, Hinmei1, Hinmei2, EffectK50, EffectK60)
-  VALUES ('FY-CF01', 80001, 0, 2, '1', 300, 300, 'セントラルファン', '100φ', 1, 1);
+  VALUES ('FY-CF01', 80001, 0, 2, '1', 300, 300, 'セントラルファン', '100φ', 100, 100);
 -- (MainPN_D names its P-Q curves, as GetMainPN_D reads it: exhaust, one duct (grille 0), notches 強/弱, 50 Hz)
 INSERT INTO MstHin0New (Hinban, Hinban_P, MainPN, MainPN_D, Hinmei, Hinmei_L, Tanka1, TDate1, KikiFlg_N, ReleaseDate)
   VALUES ('FY-CF01', 'FY-CF01', 'FY-CF01', 'FY-CF01', 'セントラルファン', 'セントラルファン 100φ', 50000, '2024/04/01', 80001, '2024/04/01');
