@@ -76,17 +76,17 @@ Partial Class frmHinban
         gcmdMst.Parameters.Clear()
     End Function
 
-    ''' <summary>Colour of a colour type (MstHinS7): the row named strName, else the type's first row.</summary>
+    ''' <summary>Colour name of a colour type (MstHinS7) whose part-number suffix CRMainPN is strName (as lblCRName); none without a suffix.</summary>
     Private Sub GetColorName(ByVal strCRType As String, ByRef strName As String, ByRef strType As String)
         Dim cmd As New OleDb.OleDbCommand
         Dim RD As OleDb.OleDbDataReader
         strType = ""
         cmd.Connection = gcnMstDatabase
-        cmd.CommandText = "select CRName from MstHinS7 WHERE CRType=? ORDER BY CRMainPN"
+        cmd.CommandText = "select CRMainPN, CRName from MstHinS7 WHERE CRType=? ORDER BY CRMainPN"
         cmd.Parameters.AddWithValue("@CRType", If(strCRType, ""))
         RD = cmd.ExecuteReader()
         Do While RD.Read()
-            If strType = "" Or RD("CRName").ToString = strName Then strType = RD("CRName").ToString
+            If RD("CRMainPN").ToString = strName Then strType = RD("CRName").ToString
         Loop
         RD.Close()
     End Sub

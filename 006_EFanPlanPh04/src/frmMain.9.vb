@@ -44,6 +44,12 @@ Partial Public Class frmMain
             flexSelect(0, intCol) = strCaption(intCol)
         Next intCol
         flexSelect(1, 6) = "床面積合計" : flexSelect(2, 6) = "換気対象面積"
+        ' flexOther's header: the columns its readers fill (ReadRoomDataSen, 品番情報's 適用), duct mark ○ in 4, then as
+        ' flexSelect's 22-31 (part, hood, OEM, switch).
+        strCaption = {"階", "部屋名", "部屋種別", "", "ダクト", "品名", "品番", "台数", "フード品名", "屋外フード", "台数", "OEM", "スイッチ品名", "スイッチ", "台数"}
+        For intCol As Short = 0 To UBound(strCaption)
+            flexOther(0, intCol) = strCaption(intCol)
+        Next intCol
         ' flexRoom: the room list CalcFloor reads (columns 0-30); the area sheets: 12 rows x 11 columns.
         flexRoom.Cols.Count = 31
         For Each flexArea As C1.Win.C1FlexGrid.C1FlexGrid In flexAreaCalcArea
@@ -205,10 +211,12 @@ Partial Public Class frmMain
         CalcEffect()
     End Sub
 
-    '機器クリア (常時換気): body, hood and switch of the current row; select flag back to 0.
+    '機器クリア on the grid shown (常時換気: body, hood and switch of the current row, select flag back to 0;
+    '局所換気: cmdKikiCls_1's clear); the automatic clears always take the 常時換気 row.
     Private Sub cmdKikiCls_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdKikiCls.Click
         Dim intRow As Short = flexSelect.Row
         Dim intCol As Short
+        If optZyouji_1.Checked And mintAutoStartSw = 0 Then cmdKikiCls_1_Click(cmdKikiCls_1, e) : Exit Sub
         If intRow < 3 Then Exit Sub
         If mintAutoStartSw = 0 Then
             If MsgBox("選択行の機器をクリアします。よろしいですか？", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "機器クリア") <> MsgBoxResult.Yes Then Exit Sub
