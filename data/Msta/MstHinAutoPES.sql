@@ -353,6 +353,10 @@ INSERT INTO tblHinDisplayList_ND (Node, GroupNo, KikiFlg_N, RecNo, NodeName, Hoo
 -- 006: the types of 006's duct-button units (MstHinE: Q-hi 30001, natural-supply ceiling inlet 120201, duct fan 10301, central fan 80001).
 INSERT INTO tblHinDisplayList_ND (Node, GroupNo, KikiFlg_N, RecNo, NodeName, HoodCtrl, SW_ONOFF, MainPN, mesc) VALUES
   (1, 1, 30001, 2, 'Ｑ－ｈｉ', 0, 0, 'FY-QH01', 0), (1, 1, 120201, 3, '自然給気口(天井)', 0, 0, 'FY-GK01', 0), (1, 1, 10301, 4, 'ダクト用換気扇', 0, 0, 'FV-S301', 0), (1, 1, 80001, 5, 'セントラルファン', 0, 0, 'FY-CF01', 0);
+-- 006: the 品番情報 type list of a local row (Node 2, 局所換気): 天井換気扇, the local fan VF-150B and the units Node 1
+-- lists with it (VF-100A, KF-100H).
+INSERT INTO tblHinDisplayList_ND (Node, GroupNo, KikiFlg_N, RecNo, NodeName, HoodCtrl, SW_ONOFF, MainPN, mesc) VALUES
+  (2, 1, 10201, 1, '天井換気扇', 0, 1, 'VF-150B', 0), (2, 1, 10201, 1, '天井換気扇', 0, 1, 'VF-100A', 0), (2, 1, 10201, 1, '天井換気扇', 0, 1, 'KF-100H', 0);
 -- 007: the duct kinds group 1 may use (設定ダクト種類).
 INSERT INTO tblHinDuctList (GroupNo, Code2, mesc_ND, mesc) VALUES (1, 'A0', 0, 0);
 INSERT INTO tblHinDuctList (GroupNo, Code2, mesc_ND, mesc) VALUES (1, 'W0', 0, 0);
@@ -374,3 +378,8 @@ INSERT INTO tblHinHoodControl (HoodDisp, GroupNo, ButtonNo, HoodDisp_V, SW, SWC)
 INSERT INTO tblHinDisplayList_ND (Node, GroupNo, KikiFlg_N, RecNo, NodeName, HoodCtrl, SW_ONOFF, MainPN, mesc) VALUES (1, 1, 10201, 1, '天井換気扇', 0, 1, 'KF-100H', 0);
 INSERT INTO tblHinHood (GroupNo, FY_Hinban, duct, Zaisitu, Keijyou, Youto, Wind, Fuzoku_Garari, Fuzoku_Musiami) VALUES
   (1, 'FY-HD100', 100, 0, 0, 0, 1, 0, 0), (1, 'FY-HD100S', 100, 1, 0, 0, 1, 0, 0);
+-- 006: the same hoods on the supply side (Wind 0) and for local units (supply 3, exhaust 4), as 機器の選定条件設定 and
+-- the hood choice read them.
+INSERT INTO tblHinHood (GroupNo, FY_Hinban, duct, Zaisitu, Keijyou, Youto, Wind, Fuzoku_Garari, Fuzoku_Musiami) VALUES
+  (1, 'FY-HD100', 100, 0, 0, 0, 0, 0, 0), (1, 'FY-HD100S', 100, 1, 0, 0, 0, 0, 0), (1, 'FY-HD100', 100, 0, 0, 0, 3, 0, 0),
+  (1, 'FY-HD100S', 100, 1, 0, 0, 3, 0, 0), (1, 'FY-HD100', 100, 0, 0, 0, 4, 0, 0), (1, 'FY-HD100S', 100, 1, 0, 0, 4, 0, 0);

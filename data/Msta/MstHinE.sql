@@ -975,6 +975,10 @@ INSERT INTO tblKankiHelp (KankiCode, RecSyu, RecNo, Syu_Name, Val_Inp, DispKoumo
 -- 006: the fan's selection data (exhaust, ceiling: KikiFlg_N 10201; fit for every region T1-T3) and their switches.
 INSERT INTO MstHinS0New (MainPN, KikiFlg_N, Kokei, HDType, CRType, LVType, CRName, LVMainPN, HDNum, SWType, SWNum, SWHinban, SWCHinban, Flg_Jouji, grille, T1, T2, T3, PName1)
   VALUES ('VF-100A', 10201, 100, 'H1', 1, 'L1', '', '', 1, 'S1', 1, 'SW-1', 'SW-1C', 1, 1, 1, 1, 1, '天井換気扇 100φ');
+-- 006: the local ceiling fan VF-150B (150φ; no outdoor hood or colour type: HDType, CRType null) as 品番情報 lists and
+-- selects it for a local row (not for constant ventilation: Flg_Jouji 0).
+INSERT INTO MstHinS0New (MainPN, KikiFlg_N, Kokei, CRType, LVType, CRName, LVMainPN, HDNum, SWType, SWNum, SWHinban, SWCHinban, Flg_Jouji, grille, T1, T2, T3, PName1)
+  VALUES ('VF-150B', 10201, 150, NULL, '', '', '', 0, 'S1', 1, 'SW-1', 'SW-1C', 0, 1, 1, 1, 1, '天井換気扇 150φ');
 -- 006: the fan's colours (本体色変更: CRType 1, code suffix CRMainPN) and louvers (ﾙｰﾊﾞｰ品番変更: LVType L1; MstHinS4 gives the suffix).
 INSERT INTO MstHinS7 (CRType, CRMainPN, CRName) VALUES ('1', '-W', 'ホワイト');
 INSERT INTO MstHinS7 (CRType, CRMainPN, CRName) VALUES ('1', '-C', 'クリーム');
