@@ -283,7 +283,7 @@ Public Class Part006Tests
         Assert.Equal("SW-1C,SW-1C;,", strShown)
     End Sub
 
-    ''' <summary>006-22 with 006-25: 局所換気 shows the local grid in place of the constant one; 給気側 is kept as tblBukken.DuctRASA 0 when the page is left.</summary>
+    ''' <summary>006-22 with 006-25: 局所換気 shows the local grid in place of the constant one, with its column captions; 給気側 is kept as tblBukken.DuctRASA 0 when the page is left.</summary>
     <Fact>
     Public Sub LocalViewAndSupplyBasis_ShownAndKept()
         Dim strRoot As String = MakeRunFolder()
@@ -293,7 +293,7 @@ Public Class Part006Tests
                  Dim f As Ph04.frmMain = ShowPage(strRoot)
                  Try
                      f.optZyouji_1.Checked = True
-                     strShown = f.flexOther.Visible & "," & f.flexSelect.Visible & ";"
+                     strShown = f.flexOther.Visible & "," & f.flexSelect.Visible & "," & CStr(f.flexOther(0, 1)) & CStr(f.flexOther(0, 6)) & CStr(f.flexOther(0, 13)) & ";"
                      f.optRASA_0.Checked = True
                      Dim blnLeft As Boolean
                      Answer(Press("OK", "はい", "Yes"), Sub() blnLeft = f.ProcessPageOutSelect())
@@ -302,7 +302,7 @@ Public Class Part006Tests
                      ClosePage(f)
                  End Try
              End Sub)
-        Assert.Equal("True,False;True", strShown)
+        Assert.Equal("True,False,部屋名品番スイッチ;True", strShown)
         Assert.Equal("0", Sqlite(strDb, "select DuctRASA from tblBukken"))
     End Sub
 
@@ -937,7 +937,8 @@ Public Class Part006Tests
 
     ''' <summary>
     ''' issue 53 (006-8 with 006-28): on Living, saved without a part, 品番情報's 天井換気扇 VF-100A (the plan's own unit) lists
-    ''' the outdoor hoods of its hood type (the shipped FY-HD100, FY-HD100S); FY-HD100, 適用 and 保存 write the unit and its hood.
+    ''' the outdoor hoods of its hood type (the shipped FY-HD100, FY-HD100S) and no colour name (the part has no colour suffix);
+    ''' FY-HD100, 適用 and 保存 write the unit and its hood.
     ''' </summary>
     <Fact>
     Public Sub HandPickedUnit_TakesItsHoodAndIsSaved()
@@ -964,6 +965,7 @@ Public Class Part006Tests
                                 h.cmdHontai_0.PerformClick()
                                 h.flexKiki.Row = 2   ' VF-100A
                                 h.cmdSelect_0.PerformClick()
+                                strShown &= "[" & h.lblColor.Text & "]"   ' VF-100A carries no colour suffix: no colour name
                                 For r As Integer = 1 To h.flexKiki.Rows.Count - 1
                                     strShown &= CStr(h.flexKiki(r, 2)) & ","
                                 Next
@@ -978,7 +980,70 @@ Public Class Part006Tests
                      ClosePage(f)
                  End Try
              End Sub)
-        Assert.Equal("FY-HD100,FY-HD100S,", strShown)
+        Assert.Equal("[]FY-HD100,FY-HD100S,", strShown)
         Assert.Equal("VF-100A|FY-HD100", Sqlite(strDb, "select h.Hinban||'|'||b.HinbanB from tblHinban h join tblBuzai b on b.RoomID = h.RoomID and b.Syu = 1 where h.RoomID = 1"))
+    End Sub
+
+    ''' <summary>
+    ''' 006-8/9 with 006-18 on the 局所換気 view: 品番変更 on 台所 lists the local type 天井換気扇 and its shipped units (the local
+    ''' fan VF-150B among them); VF-150B, 選択 and 適用 put it on the row; the visible 機器クリア (Yes) then clears that local row,
+    ''' the constant rows keeping their parts.
+    ''' </summary>
+    <Fact>
+    Public Sub LocalView_PickThenClearTheLocalPart()
+        Dim strRoot As String = MakeRunFolder()
+        Sqlite(MakeProject(strRoot), mcstrKitchen)
+        Dim strShown As String = ""
+        OnUi(Sub()
+                 Dim f As Ph04.frmMain = ShowPage(strRoot)
+                 Try
+                     f.optZyouji_1.Checked = True
+                     f.flexOther.Row = 1
+                     Answer(Function(w)
+                                Dim h As Ph04.frmHinban = TryCast(w, Ph04.frmHinban)
+                                If h Is Nothing OrElse CStr(h.Tag) <> "START" Then Return False
+                                h.cboKikiSyu.SelectedIndex = h.cboKikiSyu.FindStringExact("天井換気扇")
+                                strShown = h.cboKikiSyu.SelectedIndex & ";"
+                                If h.cboKikiSyu.SelectedIndex < 0 Then h.cmdCancel.PerformClick() : Return True
+                                h.cmdHontai_0.PerformClick()
+                                For r As Integer = 1 To h.flexKiki.Rows.Count - 1
+                                    strShown &= CStr(h.flexKiki(r, 2)) & ","
+                                    If CStr(h.flexKiki(r, 2)) = "VF-150B" Then h.flexKiki.Row = r
+                                Next
+                                h.cmdSelect_0.PerformClick()
+                                h.cmdApply.PerformClick()
+                                Return True
+                            End Function, Sub() f.cmdHinban_0.PerformClick())
+                     strShown &= ";" & CStr(f.flexOther(1, 6)) & ";"
+                     Answer(Press("Yes", "はい", "はい(Y)"), Sub() f.cmdKikiCls.PerformClick())
+                     strShown &= CStr(f.flexOther(1, 6)) & ";" & Parts(f)
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Equal("0;KF-100H,VF-100A,VF-150B,;VF-150B;;Living:VF-100A|Bed:VF-100A", strShown)
+    End Sub
+
+    ''' <summary>006-5: 機器の選定条件設定 names the series of the shipped outdoor hoods for each side it shows: 常時機器 and 局所機器, 給気 and 排気.</summary>
+    <Fact>
+    Public Sub Conditions_ShowTheHoodSeriesOfEachSide()
+        Dim strRoot As String = MakeRunFolder()
+        MakeProject(strRoot)
+        Dim strShown As String = ""
+        OnUi(Sub()
+                 Dim f As Ph04.frmMain = ShowPage(strRoot)
+                 Try
+                     Answer(Function(w)
+                                Dim d As Ph04.diaKiki = TryCast(w, Ph04.diaKiki)
+                                If d Is Nothing OrElse CStr(d.Tag) = "Initialize" Then Return False
+                                strShown = d.lblMsgHood_OA_0.Text & "|" & d.lblMsgHood_EA_0.Text & "|" & d.lblMsgHood_OA_1.Text & "|" & d.lblMsgHood_EA_1.Text
+                                d.Cancel_Button.PerformClick()
+                                Return True
+                            End Function, Sub() f.cmdKikiInit.PerformClick())
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Equal("｢FY-HD100」シリーズ|｢FY-HD100」シリーズ|｢FY-HD100」シリーズ|｢FY-HD100」シリーズ", strShown)
     End Sub
 End Class
