@@ -555,4 +555,52 @@ Public Class Part007DialogTests
         Assert.Equal("False|SH-30|2|SH-30|True|True", strSeen)
     End Sub
 
+    ''' <summary>
+    ''' 007-31 (a branch's part): the palette's Y分岐 (the last rows: the palette scrolled one row) placed with 描画(D); 品番決定
+    ''' lists the shipped branches (tbl_branchY_V) and BY-100 is taken; 保存 writes it with its three ports from the master.
+    ''' </summary>
+    <Fact>
+    Public Sub Palette_Branch_GetsItsPart()
+        Dim strRoot As String = Part007Tests.MakeProject()
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                Xdotool("mousemove 770 440 click 1 sleep 1 mousemove 941 447 click 1 sleep 1 mousemove 830 440 click 1 sleep 1")   ' 分岐 opened, scrolled, Y分岐
+                ClickButton("描画(D)")
+                Assert.True(WaitWindow(p, "品番決定", 60), "the part choice did not open")
+                ClickButton("OK")
+                Threading.Thread.Sleep(2000)
+                ClickButton("保存")
+                Assert.True(PumpUntil(Function() Sqlite(ProjectDb(strRoot), "select Kigou||'|'||Hinban from tblBuzaiD") = "B|BY-100", 60), "the branch got no part")
+                Assert.Equal("3", Sqlite(ProjectDb(strRoot), "select count(*) from tblPointD where Kigou='B'"))
+            End Using
+        Finally
+            KillRun(strRoot)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' 007-62 (frmColor from 描画(D)): the palette's 天井換気扇(色選択) (its last group, scrolled to) lists VF-100A, the fan with a
+    ''' colour choice (MstHinS0New CRType); 色選択 asks, -C taken, and 保存 keeps it with the placed unit (tblHinbanD.Opt).
+    ''' </summary>
+    <Fact>
+    Public Sub Palette_ColourFan_ColourKept()
+        Dim strRoot As String = Part007Tests.MakeProject()
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                Xdotool("mousemove 941 447 click 1 sleep 0.5 click 1 sleep 1 mousemove 770 440 click 1 sleep 1")   ' scrolled, カラー換気扇 opened
+                Xdotool("mousemove 941 447 click 1 sleep 0.5 click 1 sleep 1 mousemove 830 440 click 1 sleep 1")   ' scrolled, 天井換気扇(色選択)
+                ClickButton("描画(D)")
+                Assert.True(WaitWindow(p, "品番決定", 60), "the part choice did not open")
+                ClickButton("OK")
+                Assert.True(WaitWindow(p, "色選択", 30), "no colour was asked")
+                Xdotool("sleep 1 key Down sleep 0.5 key Return")   ' -W -> -C, OK
+                Part007Tests.AnswerNotch(p)
+                ClickButton("保存")
+                Assert.True(PumpUntil(Function() Sqlite(ProjectDb(strRoot), "select Hinban||'|'||Opt from tblHinbanD") = "VF-100A|-C", 60), "the colour was not kept: " & Sqlite(ProjectDb(strRoot), "select Hinban||'|'||Opt from tblHinbanD"))
+            End Using
+        Finally
+            KillRun(strRoot)
+        End Try
+    End Sub
+
 End Class

@@ -88,6 +88,57 @@ Public Class Part007PropTests
     End Sub
 
     ''' <summary>
+    ''' 007-50 (描画(D) of a kitchen hood): the palette's キッチンフード placed with its shipped part KH-600; its 情報表示 OK takes
+    ''' the master's blocks (it refused 「Ｃブロック 縦サイズの最小値は 300mm」: length_C 200) and 保存 writes them (tblBuzaiKitchen).
+    ''' </summary>
+    <Fact>
+    Public Sub KitchenHood_Placed_InformationOkTakesIt()
+        Dim strRoot As String = Part007Tests.MakeProject()
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                Xdotool("mousemove 770 420 click 1 sleep 1 mousemove 830 440 click 1 sleep 1")   ' the palette's フード opened, キッチンフード
+                Part007Tests.ClickButton("描画(D)")
+                Assert.True(WaitWindow(p, "品番決定", 60), "the part choice did not open")
+                Part007Tests.ClickButton("OK")
+                Threading.Thread.Sleep(2000)
+                OpenSymbol(p, "475 397", "frmPropK", "KH-600 の情報")
+                Part007Tests.ClickButton("OK")
+                Assert.True(PumpUntil(Function() Not WaitWindow(p, "KH-600 の情報", 1), 30), "OK refused the shipped hood")
+                SaveAndWait(strRoot, "select Width_C||'|'||Length_C from tblBuzaiKitchen", "300|300")
+            End Using
+        Finally
+            Part007Tests.KillRun(strRoot)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' 007-58: a unit whose grille row names a louvre but whose louvre OK does not keep (VF-100J, not IsSizen_Ten: tblBuzaiD.LVHinban
+    ''' is written for those only) shows no ﾙｰﾊﾞｰ品番変更.
+    ''' </summary>
+    <Fact>
+    Public Sub PropD_LouverNotKept_NotOffered()
+        Dim strRoot As String = Part007Tests.MakeProject()
+        Sqlite(Path.Combine(strRoot, "Msta", "MstHinE.mdb"), "INSERT INTO tbl_grille_V (Hinban_GR, MainPN_GR, LVType, LVMainPN) VALUES ('VF-100J', 'VF-100J', 'L1', 'LV-100S')")
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                Part007Tests.PlaceUnit(p)
+                Xdotool("mousemove 933 119 click --repeat 2 --delay 80 1")
+                Assert.True(PumpUntil(Function()
+                                          For Each strId As String In Xdotool("search --onlyvisible --name frmPropD").Split(ChrW(10))
+                                              If strId.Trim() <> "" Then Xdotool("windowactivate " & strId.Trim())
+                                          Next
+                                          Return WaitWindow(p, "VF-100J の情報", 2)
+                                      End Function, 60), "frmPropD did not open on the unit")
+                Threading.Thread.Sleep(3000)
+                Assert.True(Part007Tests.Shown("品番変更", 10))
+                Assert.False(Part007Tests.Shown("ﾙｰﾊﾞｰ品番変更", 3), "ﾙｰﾊﾞｰ品番変更 is offered for a louvre OK does not keep")
+            End Using
+        Finally
+            Part007Tests.KillRun(strRoot)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' 007-58 (frmPropD ﾙｰﾊﾞｰ品番変更): a natural-supply ceiling unit (KikiFlg_N 120201, IsSizen_Ten) whose grille row names the
     ''' louvre type L1 (default LV-100S); ルーバー選択 lists the louvres of L1 (MstHinS4LNew), LV-100W is chosen, the dialog shows
     ''' it, OK writes it to the plan and 保存 to tblBuzaiD.LVHinban.

@@ -699,7 +699,7 @@ Public Class Part007Tests
 
     ''' <summary>
     ''' 007-47: 詳細表示 lists the plan's units (部屋詳細); 情報表示 on the unit's row closes it and opens the unit's information
-    ''' window (frmPropD) on VF-100J.
+    ''' window (frmPropD) on VF-100J, filled without a click (it showed its designer text, frmPropD, until activated).
     ''' </summary>
     <Fact>
     Public Sub RoomDetails_Information_OpensTheUnit()
@@ -709,7 +709,30 @@ Public Class Part007Tests
                 ClickButton("詳細表示")
                 Assert.True(WaitWindow(p, "部屋詳細", 30), "the room details did not open")
                 ClickButton("情報表示")
+                Assert.True(WaitWindow(p, "VF-100J の情報", 30), "the unit's information window did not open filled")
+            Finally
+                KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 007-7 浴室接続 (SetConectMinMax: VF-100J's BR_Max 1): the placed unit's RA1 ticked for a bathroom, OK takes it (it refused
+    ''' every tick: 浴室の 最大接続口数は、0 個です) and 保存 writes it (tblHinbanD.BR1).
+    ''' </summary>
+    <Fact>
+    Public Sub Property_BathroomJoined_IsKept()
+        Dim strRoot As String = MakeProject()
+        Using p As Process = StartPlanning(strRoot)
+            Try
+                PlaceUnit(p)
+                Xdotool("mousemove 800 119 click --repeat 2 --delay 80 1")   ' the unit's row of the system list
                 Assert.True(UnitInformationShown(p), "the unit's information window did not open")
+                Threading.Thread.Sleep(2000)
+                Xdotool("mousemove 733 477 click 1 sleep 1 mousemove 815 579 click 1")   ' 浴室接続: RA1, OK
+                Assert.True(PumpUntil(Function() Not WaitWindow(p, "VF-100J の情報", 1), 30), "OK refused the bathroom")
+                ClickButton("保存")
+                Assert.True(PumpUntil(Function() Sqlite(ProjectDb(strRoot), "select BR1 from tblHinbanD") = "RA1", 60), "the bathroom was not kept")
             Finally
                 KillRun(strRoot)
             End Try

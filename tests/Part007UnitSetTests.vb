@@ -91,6 +91,49 @@ Public Class Part007UnitSetTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' 007-69: the planned unit as a pipe fan without a hood; 一括設定・壁's 室外端末 一括変更 opens 品番決定 on the shipped hoods
+    ''' (tbl_hood), whose list has its own 品番絞込み beside the dialog's (it listed nothing: 指定条件の機器がありません).
+    ''' </summary>
+    <Fact>
+    Public Sub UnitSetKabe_HoodAll_ListsTheHoods()
+        Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=9")
+        Sqlite(Path.Combine(strRoot, "Msta", "MstHinE.mdb"), "UPDATE MstHin0New SET KikiFlg_N=40201 WHERE Hinban='VF-100J'; UPDATE tbl_Hontai SET KikiFlg_N=40201 WHERE MainPN='VF-100J';")
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                Part007Tests.ClickButton("一括設定・壁")
+                DialogId(p, "壁設置機器の一括設定")
+                Threading.Thread.Sleep(2000)
+                Xdotool("mousemove 395 180 click 1")   ' 室外端末: 一括変更
+                Assert.True(WaitWindow(p, "品番決定", 30), "the hood part choice did not open")
+                Assert.True(PumpUntil(Function() Xdotool("search --onlyvisible --name .").Split(ChrW(10)).Count(Function(s) s.Trim() <> "" AndAlso Xdotool("getwindowname " & s.Trim()).Trim() = "品番絞込み") = 2, 20), "no hood is listed")
+            End Using
+        Finally
+            Part007Tests.KillRun(strRoot)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' 007-66 after 007-61: the planned unit's room (Living, ID 1) kept when 一括設定・天井 applies another edit of it (its grille
+    ''' GR-100W -> GR-150W): 適用 wrote the room ID the dialog never loaded (RoomID 0, RoomName Living).
+    ''' </summary>
+    <Fact>
+    Public Sub UnitSet_Apply_KeepsTheUnitsRoomID()
+        Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=9")
+        Sqlite(Part007Tests.ProjectDb(strRoot), "UPDATE tblBuzaiD SET RoomName='Living', RoomID=1, FloorName='1F', ApplyKbn=51 WHERE Kigou='D';")
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                Dim strId As String = OpenOnTheUnit(p)
+                ChooseNext(strId, 293, 387)   ' the grille's 品番: GR-100W -> GR-150W
+                Part007Tests.ClickButton("適用")
+                Assert.True(PumpUntil(Function() Not WaitWindow(p, "天井設置機器の一括設定", 1), 30), "適用 did not close the dialog")
+                SaveAndWait(strRoot, "select RoomName||'|'||RoomID from tblBuzaiD where Kigou='D'", "Living|1")
+            End Using
+        Finally
+            Part007Tests.KillRun(strRoot)
+        End Try
+    End Sub
+
     ''' <summary>The shown dialog window of the process with the title (xdotool search cannot match Japanese titles).</summary>
     Friend Shared Function DialogId(ByVal p As Process, ByVal strTitle As String) As String
         Dim strFound As String = ""

@@ -382,9 +382,8 @@ GOTOHANTEI:
         ' DUCT部の描画
         ' ===========================================
         If frmRoomSyousai.mintZyouhou = 1 Then
-            ' frmPropD is shown modeless with this form as owner; f keeps the reference to it.
-            f = frmPropD
-            f.Show(Me)
+            ' The unit chosen there is selected: its information window opens as 情報表示 opens it (the dialog of its kind, shown active).
+            Call MenuProperty_Click(MenuProperty, New System.EventArgs())
         End If
 
         '******************************************

@@ -50,8 +50,9 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Connection limits of a unit from tbl_Hontai (RA_Max, SA_Max; each other port kind at most 1),
-    ''' and whether the unit may be turned (Flg_rotation). An unknown part number gives no limits.
+    ''' Connection limits of a unit from tbl_Hontai (RA_Max, SA_Max; each other port kind at most 1; the bathroom
+    ''' terminals BR_Min/BR_Max), whether the unit may be turned (Flg_rotation), and per kind whether a port may be
+    ''' set 未使用 (ConnectD 1: fewer ports than the unit has are enough). An unknown part number gives no limits.
     ''' </summary>
     Public Sub SetConectMinMax(ByVal strHinban As String)
         mintWC = New MIN_MAX
@@ -59,7 +60,9 @@ Partial Public Class frmMain
         mintSA = New MIN_MAX
         mintEA = New MIN_MAX
         mintOA = New MIN_MAX
+        mintBR = New MIN_MAX
         mintFanType = 0
+        mintRotation = 0
 
         gcmdMst.CommandText = "select * from tbl_Hontai WHERE MainPN=?"
         gcmdMst.Parameters.Clear()
@@ -73,9 +76,18 @@ Partial Public Class frmMain
             If CIntSafty(gdbRDMst("EA1_SizeP").ToString) > 0 Then mintEA.MinCnt = 1 : mintEA.MaxCnt = 1
             If CIntSafty(gdbRDMst("OA1_SizeP").ToString) > 0 Then mintOA.MinCnt = 1 : mintOA.MaxCnt = 1
             mintWC.MaxCnt = 1
+            mintBR.MinCnt = CIntSafty(gdbRDMst("BR_Min").ToString)
+            mintBR.MaxCnt = CIntSafty(gdbRDMst("BR_Max").ToString)
+            mintRotation = CIntSafty(gdbRDMst("Flg_rotation").ToString)
         End If
         gdbRDMst.Close()
         gcmdMst.Parameters.Clear()
+        mintWC.ConnectD = IIf(mintWC.MinCnt < mintWC.MaxCnt, 1, 0)
+        mintRA.ConnectD = IIf(mintRA.MinCnt < mintRA.MaxCnt, 1, 0)
+        mintSA.ConnectD = IIf(mintSA.MinCnt < mintSA.MaxCnt, 1, 0)
+        mintEA.ConnectD = IIf(mintEA.MinCnt < mintEA.MaxCnt, 1, 0)
+        mintOA.ConnectD = IIf(mintOA.MinCnt < mintOA.MaxCnt, 1, 0)
+        mintBR.ConnectD = IIf(mintBR.MinCnt < mintBR.MaxCnt, 1, 0)
     End Sub
 
     ''' <summary>
@@ -370,6 +382,11 @@ Partial Public Class frmMain
                 flexBuzaiKitchen.Item(intRow, 12) = "RA"
                 flexBuzaiKitchen.Item(intRow, 13) = sngZeta
                 flexBuzaiKitchen.Item(intRow, 14) = intF
+            Case Zukei.ZukeiType.zktSymbolYKan
+                ' A branch: its main port on the left and its branches on the right from tbl_branchY_V, as ReadZukeiDCon
+                ' builds them for a shape whose stored points (none yet) do not match its face count.
+                objZukei.intFaceCnt_L = 1
+                Call ReadZukeiDCon(0, objZukei)
             Case Zukei.ZukeiType.zktSymbolVentBox, Zukei.ZukeiType.zktSymbolAirOut To Zukei.ZukeiType.zktSymbolAirIn3
                 ' A grille or hood: one port of its duct size in its centre (the face L point Draw places there), RA on the
                 ' air-in kinds and SA on the air-out ones, as ReadZukeiDCon gives it from tbl_grille_V.

@@ -58,14 +58,15 @@ Partial Public Class frmPropD
     End Sub
 
     ' The louvre button and the unit's louvre (else the grille row's own, as frmPropA does) are shown only for a part
-    ' whose grille row names a louvre (tbl_grille_V).
+    ' whose grille row names a louvre (tbl_grille_V) and whose louvre OK keeps (tblBuzaiD.LVHinban: IsSizen_Ten units).
     Private Sub SetLouverDisp()
         Dim strLVMainPN As String = ""
+        Dim blnKept As Boolean = (IsSizen_Ten(GetKikiFlg_N(mstrHinban)) = 1)
         gcmdMst.CommandText = "select * from tbl_grille_V WHERE MainPN_GR=? Order by MainPN_GR"
         gcmdMst.Parameters.Clear()
         gcmdMst.Parameters.AddWithValue("@MainPN_GR", GetMainPN(mstrHinban))
         gdbRDMst = gcmdMst.ExecuteReader
-        If gdbRDMst.Read() Then strLVMainPN = Trim(gdbRDMst.Item("LVMainPN").ToString)
+        If gdbRDMst.Read() And blnKept Then strLVMainPN = Trim(gdbRDMst.Item("LVMainPN").ToString)
         gdbRDMst.Close()
         gcmdMst.Parameters.Clear()
         cmdLouver.Visible = (strLVMainPN <> "")

@@ -186,6 +186,9 @@ Partial Public Class frmUnitSet
         r = frmMain.flexBuzai.FindRow(CStr(mintNowBuzaiID), 1, BuzaiIndex.BuzaiID, False, True, False)
         If r > 0 Then cboFloor.Text = Trim(CStr(frmMain.flexBuzai.Item(r, BuzaiIndex.FloorName) & ""))
         cboFloor.Tag = cboFloor.Text
+        ' The unit's room ID, which 適用 (UpdateUnitData) writes back with its room whether or not the room was changed.
+        lbl6.Tag = 0
+        If r > 0 Then lbl6.Tag = CIntSafty(CStr(frmMain.flexBuzai.Item(r, BuzaiIndex.RoomID) & ""))
         Select Case Trim(CStr(frmMain.flexSystem.Item(intSysRow, HontaiIndex.Syu) & ""))
             Case "局所", "循環", "空調", "PAC"
                 cboKobetu.Enabled = False

@@ -151,6 +151,12 @@ Partial Public Class frmUnitSetKabe
             frmMain.mintHoodReadModeAll = 1
             intCol = KabeIndex.Hinban
             ZukeiSelectMode(CIntSafty(CStr(flexWork.Item(flexWork.Row, KabeIndex.HooID) & "")))
+            ' 品番決定 lists the hoods of the unit's side, E (in/out 1, 3) or F, as the unit's own dialog hands them (frmPropD).
+            Select Case GetInOut(GetKikiFlg_N(CStr(flexWork.Item(flexWork.Row, KabeIndex.HooPN) & "")))
+                Case 1, 3 : mstrGFKigou = "E"
+                Case Else : mstrGFKigou = "F"
+            End Select
+            mintGFKikiType = 999
         ElseIf flexWork Is flexKabeY Then
             intCol = KabeIndexY.Hinban
             ZukeiSelectMode(CIntSafty(CStr(flexWork.Item(flexWork.Row, KabeIndexY.HooID) & "")))
@@ -158,7 +164,10 @@ Partial Public Class frmUnitSetKabe
             intCol = KabeIndex.HooPN
             ZukeiSelectMode(CIntSafty(CStr(flexWork.Item(flexWork.Row, KabeIndex.ID) & "")))
         End If
-        If frmHinSelect.ShowDialog(Me) <> System.Windows.Forms.DialogResult.OK Then
+        Dim dlgResult As System.Windows.Forms.DialogResult = frmHinSelect.ShowDialog(Me)
+        mstrGFKigou = ""
+        mintGFKikiType = 0
+        If dlgResult <> System.Windows.Forms.DialogResult.OK Then
             frmHinSelect.Dispose()
             Exit Sub
         End If

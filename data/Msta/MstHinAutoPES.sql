@@ -367,6 +367,9 @@ INSERT INTO tblHinDisplayList (GroupNo, Node, MainPN, KikiFlg_N, KubunKigou, Rec
 -- 007: a VHS box (X) and a kitchen hood (h) in the palette of group 1; MainPN '' lists the parts of the kind (tbl_grille_VHS/KITCHEN KikiFlg_N 0).
 INSERT INTO tblHinDisplayList (GroupNo, Node, MainPN, KikiFlg_N, KubunKigou, RecNo, TypeFlg, MESC, NodeName, TypeName, SymbolName)
   VALUES (1, 4, '', 0, 'X', 1, 3, 0, 'ボックス', 'VHSボックス', 'AirInVHS'), (1, 5, '', 0, 'h', 1, 4, 0, 'フード', 'キッチンフード', 'AirInKitch');
+-- 007: a Y branch (B: tbl_branchY_V rows of KikiFlg_N 0) and the fan with a colour choice (VF-100A, type 2) at the palette's end.
+INSERT INTO tblHinDisplayList (GroupNo, Node, MainPN, KikiFlg_N, KubunKigou, RecNo, TypeFlg, MESC, NodeName, TypeName, SymbolName)
+  VALUES (1, 6, '', 0, 'B', 1, 1, 0, '分岐', 'Y分岐', 'YKan'), (1, 7, 'VF-100A', 10201, 'D', 1, 2, 0, 'カラー換気扇', '天井換気扇(色選択)', 'MainUnit');
 UPDATE tblHinGroupName_ACHRate SET IAQ_SW10 = '', IAQ_SW20 = '' WHERE IAQ_SW10 IS NULL;
 -- 006: plan パイプファン24 shows the outdoor hood conditions (switch settings as without the row); the exhaust-side
 -- 100φ hoods of the main grid (Wind 1), standard and stainless; the fan with a hood listed with 天井換気扇.

@@ -618,7 +618,9 @@ CREATE TABLE tbl_Hontai (
   Flg_Jouji INTEGER DEFAULT 0,
   OA1_rect_sizeH INTEGER DEFAULT 0,
   EA1_rect_sizeH INTEGER DEFAULT 0,
-  SWHinban TEXT(255)
+  SWHinban TEXT(255),
+  BR_Min INTEGER DEFAULT 0,
+  BR_Max INTEGER DEFAULT 0
 );
 
 CREATE TABLE tbl_Hontai_PAC (
@@ -909,6 +911,8 @@ INSERT INTO MstHinS20 (MAX_a_SA, MAX_a_RA) VALUES (10, 10);
 -- 007: a ceiling fan for constant ventilation (Flg_Jouji 1: the ones 描画 offers for symbol D), one RA port of 100φ; effect 100 % (GetEffect reads EffectK50/60 in percent).
 INSERT INTO tbl_Hontai (MainPN, KikiFlg_N, grille, notch, notchtype, SizeW, SizeD, Hinmei1, Hinmei2, EffectK50, EffectK60, Flg_Jouji, RA_Max, RA1_SizeP, DispQ_Jouji50, DispQ_Jouji60)
   VALUES ('VF-100J', 10201, 1, 2, '1', 250, 250, '天井換気扇', '100φ 常時換気', 100, 100, 1, 1, 100, 90, 100);
+-- 007: its RA port may serve a bathroom (浴室接続, SetConectMinMax: at most 1 bathroom terminal, none required).
+UPDATE tbl_Hontai SET BR_Max = 1 WHERE MainPN = 'VF-100J';
 -- 007: the ceiling fan's part row; MainPN_D names its P-Q curves in tbl_fan_pq (GetMainPN_D).
 INSERT INTO MstHin0New (Hinban, Hinban_P, MainPN, MainPN_D, Hinmei, Hinmei_L, Tanka1, TDate1, KikiFlg_N, ReleaseDate)
   VALUES ('VF-100J', 'VF-100J', 'VF-100J', 'VF-100J', '天井換気扇 100φ', '天井換気扇 100φ 常時換気', 20000, '2024/04/01', 10201, '2024/04/01');
@@ -922,6 +926,8 @@ INSERT INTO MstHinS1New (MainPN, Length_flg, Q1_RA50, Q1_EV50, Q2_RA50, Q2_EV50,
 INSERT INTO MstHinS1New (MainPN, Length_flg, Q1_RA50, Q1_EV50, Q2_RA50, Q2_EV50, Q1_RA60, Q1_EV60, Q2_RA60, Q2_EV60)
   VALUES ('VF-100A', 1, 130, 130, 100, 100, 130, 130, 100, 100);
 UPDATE MstHin0New SET MainPN_D = 'VF-100A' WHERE Hinban = 'VF-100A';
+-- 007: the fan with a colour choice (MstHinS0New CRType) is one 描画 offers for symbol D (Flg_Jouji 1), from its own palette row.
+UPDATE tbl_Hontai SET Flg_Jouji = 1 WHERE MainPN = 'VF-100A';
 -- 007: the palette's grilles (品番決定 lists tbl_grille_V), two VHS boxes and a kitchen hood of blocks A/B/C (width x length mm).
 INSERT INTO tbl_grille_V (Hinban_GR, zetaRA, zetaSA, duct, Shape, youto_Tenjo, MainPN_GR) VALUES ('GR-100W', 0, 0, 100, 1, 1, 'GR-100W'), ('GR-150W', 0, 0, 150, 1, 1, 'GR-150W');
 -- 007: the duct sizes 品番絞込み offers for grilles (Code2 = tbl_grille_V.duct).
@@ -930,7 +936,14 @@ INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (1, 'Grille_Dsiz
 INSERT INTO tbl_filterunit (PN_filterunit, duct, flg_filter, flg_Nox, DefoFlg, zeta, KikiFlg_N, Comment) VALUES ('FU-100', 0.1, 'F2', 'N0', 1, 0, 0, 'フィルターユニット 100');
 INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (1, 'filter', 0, 'F2', 'フィルター'), (1, 'NoxFilter', 0, 'N0', 'なし');
 INSERT INTO tbl_grille_VHS (Hinban, zetaSA, zetaRA, KikiFlg_N, width, length, f, Comment) VALUES ('VHS-150', 1.0, 1.2, 0, 150, 300, 50, 'VHS 150'), ('VHS-200', 1.3, 1.5, 0, 200, 400, 60, 'VHS 200');
-INSERT INTO tbl_grille_KITCHEN (Hinban, zetaRA, KikiFlg_N, width_A, width_B, width_C, GF_Pa, length_A, length_B, length_C, Comment, zetaSA) VALUES ('KH-600', 0.8, 0, 300, 300, 300, 20, 400, 300, 200, 'フード 600', 0);
+INSERT INTO tbl_grille_KITCHEN (Hinban, zetaRA, KikiFlg_N, width_A, width_B, width_C, GF_Pa, length_A, length_B, length_C, Comment, zetaSA) VALUES ('KH-600', 0.8, 0, 300, 300, 300, 20, 400, 300, 300, 'フード 600', 0);
+-- 007: the Y branches 品番決定 lists for symbol B (connect 2: two branches; Code 0: standard main duct), duct sizes in mm;
+-- duct3 NULL: no third branch port.
+INSERT INTO tbl_branchY_V (PN_branchY, duct, connect, Code, duct1, duct2, duct3, zetaRA, zetaSA, KikiFlg_N, Comment) VALUES
+  ('BY-100', 100, 2, 0, 100, 100, NULL, 0.5, 0.5, 0, 'Y分岐 100φ'), ('BY-150', 150, 2, 0, 100, 100, NULL, 0.6, 0.6, 0, 'Y分岐 150-100φ');
+-- 007: the outdoor hoods 品番決定 lists for 一括設定・壁's 室外端末 一括変更 (the 100φ hoods of tblHinHood, standard and stainless).
+INSERT INTO tbl_hood (Hinban_H, duct, zetaEA, zetaOA, Fuzoku_FD, Zaisitu, Comment) VALUES
+  ('FY-HD100', 100, 1.0, 1.0, 0, 0, '屋外フード 100φ'), ('FY-HD100S', 100, 1.0, 1.0, 0, 1, '屋外フード 100φ ステンレス');
 -- 007: λ and the bend's ζ (zeta3) of the planning screen's duct kinds (GetDuctMas: A0/A1 are read at duct=900, others at their size in mm).
 INSERT INTO tbl_duct (Syu, duct, lambda, zeta1, zeta2, zeta3) VALUES ('A0', 900, 0.02, 999, 999, 0.3), ('W0', 100, 0.03, 999, 999, 0.5), ('N1', 100, 0.02, 999, 999, 0.3);
 -- 007: the exhaust P-Q curves (5 points, Q m3/h and P Pa) of the seeded ceiling fans, both notches (強/弱), 50 and 60 Hz, one grille.
