@@ -951,7 +951,8 @@ INSERT INTO tbl_grille_KITCHEN (Hinban, zetaRA, KikiFlg_N, width_A, width_B, wid
 -- duct3 NULL: no third branch port.
 INSERT INTO tbl_branchY_V (PN_branchY, duct, connect, Code, duct1, duct2, duct3, zetaRA, zetaSA, KikiFlg_N, Comment) VALUES
   ('BY-100', 100, 2, 0, 100, 100, NULL, 0.5, 0.5, 0, 'Y分岐 100φ'), ('BY-150', 150, 2, 0, 100, 100, NULL, 0.6, 0.6, 0, 'Y分岐 150-100φ');
--- 007: the outdoor hoods 品番決定 lists for 一括設定・壁's 室外端末 一括変更 (the 100φ hoods of tblHinHood, standard and stainless).
+-- The outdoor hoods of hood type H1 (VF-100A, KF-100H: 100φ), standard and stainless: 006's 品番情報 hood choice (tbl_hood by
+-- duct, 材質, 形状, FD; FY品番: VB 0) and 007's 一括設定・壁 室外端末 一括変更 (品番決定) list them.
 INSERT INTO tbl_hood (Hinban_H, duct, zetaEA, zetaOA, Fuzoku_FD, Zaisitu, Comment) VALUES
   ('FY-HD100', 100, 1.0, 1.0, 0, 0, '屋外フード 100φ'), ('FY-HD100S', 100, 1.0, 1.0, 0, 1, '屋外フード 100φ ステンレス');
 -- 007: λ and the bend's ζ (zeta3) of the planning screen's duct kinds (GetDuctMas: A0/A1 are read at duct=900, others at their size in mm).
@@ -1064,10 +1065,6 @@ INSERT INTO MstHin0New (Hinban, Hinban_P, MainPN, Hinmei, Hinmei_L, Tanka1, TDat
   ('FY-HD100S', 'FY-HD100S', 'FY-HD100S', '屋外フード ステンレス', '屋外フード 100φ ステンレス', 4800, '2024/04/01', 0, '2024/04/01');
 INSERT INTO MstHinS0New (MainPN, KikiFlg_N, Kokei, HDType, CRType, LVType, CRName, LVMainPN, HDNum, SWType, SWNum, SWHinban, SWCHinban, Flg_Jouji, grille, T1, T2, T3, PName1)
   VALUES ('KF-100H', 20101, 100, 'H1', '', '', '', '', 1, '', 0, '', '', 1, 0, 1, 1, 1, '換気扇 フード付');
--- 006: the outdoor hoods of hood type H1 (VF-100A, KF-100H: 100φ) as 品番情報's hood choice lists them (tbl_hood by duct,
--- 材質, 形状, FD; FY品番: VB 0), standard and stainless.
-INSERT INTO tbl_hood (Hinban_H, duct, Fuzoku_FD, Zaisitu, Keijyou, Fuzoku_Musiami, Youto, Fuzoku_Garari, VB, Comment) VALUES
-  ('FY-HD100', 100, 0, 0, 0, 0, 0, 0, 0, '屋外フード 100φ'), ('FY-HD100S', 100, 0, 1, 0, 0, 0, 0, 0, '屋外フード 100φ ステンレス');
 UPDATE MstHin0New SET MainPN_D = Hinban WHERE Hinban = 'KF-100H';
 -- 010's 機器表 (Excel_VA): the order group each part is listed under (KikiSheetFlg 1-4, read by getVA_Kbn into
 -- tblVAData.Kbn; 0 is taken as 9, which the table leaves out): the seeded parts in group 1.
