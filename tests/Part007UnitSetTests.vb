@@ -93,10 +93,12 @@ Public Class Part007UnitSetTests
 
     ''' <summary>
     ''' 007-69: the planned unit as a pipe fan without a hood; 一括設定・壁's 室外端末 一括変更 opens 品番決定 on the shipped hoods
-    ''' (tbl_hood), whose list has its own 品番絞込み beside the dialog's (it listed nothing: 指定条件の機器がありません).
+    ''' (tbl_hood), whose list has its own 品番絞込み beside the dialog's (it listed nothing: 指定条件の機器がありません). The first,
+    ''' FY-HD100, taken, 適用 and 保存 write it as the unit's hood (F) with its duct (R) on the unit's drawing (tblBuzaiD), as the
+    ''' dialog reads it again; they were written with only their IDs (an empty drawing ID broke their UPDATE).
     ''' </summary>
     <Fact>
-    Public Sub UnitSetKabe_HoodAll_ListsTheHoods()
+    Public Sub UnitSetKabe_HoodAll_ListsTheHoods_ChosenOneSaved()
         Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=9")
         Sqlite(Path.Combine(strRoot, "Msta", "MstHinE.mdb"), "UPDATE MstHin0New SET KikiFlg_N=40201 WHERE Hinban='VF-100J'; UPDATE tbl_Hontai SET KikiFlg_N=40201 WHERE MainPN='VF-100J';")
         Try
@@ -107,6 +109,11 @@ Public Class Part007UnitSetTests
                 Xdotool("mousemove 395 180 click 1")   ' 室外端末: 一括変更
                 Assert.True(WaitWindow(p, "品番決定", 30), "the hood part choice did not open")
                 Assert.True(PumpUntil(Function() Xdotool("search --onlyvisible --name .").Split(ChrW(10)).Count(Function(s) s.Trim() <> "" AndAlso Xdotool("getwindowname " & s.Trim()).Trim() = "品番絞込み") = 2, 20), "no hood is listed")
+                Part007Tests.ClickButton("OK")
+                Assert.True(PumpUntil(Function() Not WaitWindow(p, "品番決定", 1), 30), "OK did not close the part choice")
+                Part007Tests.ClickButton("適用")
+                Assert.True(PumpUntil(Function() Not WaitWindow(p, "壁設置機器の一括設定", 1), 30), "適用 did not close the dialog")
+                SaveAndWait(strRoot, "select group_concat(Kigou||'|'||Hinban||'|'||ZumenID||'|'||HontID,';') from (select * from tblBuzaiD where BuzaiID>3 order by BuzaiID)", "F|FY-HD100|1|1;R|Z0|1|1")
             End Using
         Finally
             Part007Tests.KillRun(strRoot)

@@ -230,11 +230,13 @@ Partial Module basSetDuctA
         Gouki = 39
         AirCnt = 40
         SetAirCnt = 41
-        ShisakuID = 42
+        ' frmUnitSetKabe's UpdateUnitData copies ShisakuID from the unit's row onto the hood and duct rows it adds, with
+        ' their symbol (ZKBN: E/F/R) and port kind (ZSFKBN1: OA/EA), as the save (UpdateBuzaiData) and the reload read them.
+        ShisakuID = Floor
         Tani = 43
         Yuryo = 44
-        ZKBN = 45
-        ZSFKBN1 = 46
+        ZKBN = Kigou
+        ZSFKBN1 = Syu
         ZumenBc = 47
         ZumenBuzai1 = FloorName
         ZumenBuzai1Kbn = FloorID
