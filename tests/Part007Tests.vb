@@ -740,6 +740,32 @@ Public Class Part007Tests
     End Sub
 
     ''' <summary>
+    ''' 007-7 reopened: the planned unit with its RA port joined to the duct and kept for a bathroom (tblHinbanD.BR1 RA1). Its
+    ''' information window lists the port in the 接続先 grid's first row, whose 解除 releases the duct, and ticks RA1 again, so
+    ''' OK and 保存 keep it. The port stood below the designer's eight empty rows, and OK cleared the unticked bathroom.
+    ''' </summary>
+    <Fact>
+    Public Sub Property_Reopened_ListsItsPortAndKeepsTheBathroom()
+        Dim strRoot As String = MakePlannedProject("PhaseNo=9")
+        Sqlite(ProjectDb(strRoot), "UPDATE tblHinbanD SET BR1='RA1';")
+        Using p As Process = StartPlanning(strRoot)
+            Try
+                Xdotool("mousemove 800 119 click --repeat 2 --delay 80 1")   ' the unit's row of the system list
+                Assert.True(UnitInformationShown(p), "the unit's information window did not open")
+                Threading.Thread.Sleep(2000)
+                Xdotool("mousemove 370 325 click 1 sleep 1")   ' 接続先, first row: 解除
+                ClickButton("OK")
+                Assert.True(PumpUntil(Function() Not WaitWindow(p, "VF-100J の情報", 1), 30), "OK did not close the information window")
+                ClickButton("保存")
+                Assert.True(PumpUntil(Function() Sqlite(ProjectDb(strRoot), "select BR1||'|'||(select AiteBuzaiID from tblPointD where BuzaiID=1) from tblHinbanD") = "RA1|0", 60),
+                            "not kept: " & Sqlite(ProjectDb(strRoot), "select BR1||'|'||(select AiteBuzaiID from tblPointD where BuzaiID=1) from tblHinbanD"))
+            Finally
+                KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' 007-62 (frmColor): a part with colours (MstHinS0New.CRType 1: -W, -C) chosen again with 品番変更 asks 色選択; -C taken,
     ''' the information window's OK and 保存 keep it with the unit (tblHinbanD.Opt).
     ''' </summary>

@@ -6,6 +6,8 @@ Partial Public Class frmPropD
     ' Control arrays over the designer's numbered controls.
     Private Sub InitiailizeControl()
         Me.KeyPreview = True
+        ' 接続先: only its two caption rows (as its twins start theirs); Activated adds one row a port below them.
+        flexSetuzoku.Rows.Count = 2
         cmdBuzai(1) = cmdBuzai1
         cmdBuzai(2) = cmdBuzai2
         cmdBuzai(3) = cmdBuzai3
@@ -75,9 +77,14 @@ Partial Public Class frmPropD
         lblHinbanL.Text = IIf(strLVMainPN = "", "", " [ " & mstrLVHinban & " ]")
     End Sub
 
-    ' Connection limits of the unit (frmMain.mintRA/SA/... and mintFanType).
+    ' Connection limits of the unit (frmMain.mintRA/SA/... and mintFanType); 浴室接続 ticks the unit's bathroom ports as
+    ' kept (flexSystem BR1/BR2, read into mstrBR1/mstrBR2 before this), which OK writes back.
     Private Sub SetSetuzokuIni(ByVal strHinban As String)
+        Dim i As Short
         Call frmMain.SetConectMinMax(strHinban)
+        For i = 0 To lstBR.Items.Count - 1
+            lstBR.SetItemChecked(i, CStr(lstBR.Items(i)) = mstrBR1 Or CStr(lstBR.Items(i)) = mstrBR2)
+        Next i
     End Sub
 
     ' Parts whose pressure loss is typed in (the same codes as the grille dialog).
