@@ -369,7 +369,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' ｼﾝﾎﾞﾙｻｲｽﾞ変更 (_0) / ｼﾝﾎﾞﾙ一括移動 (_1): a range is dragged on the drawing (mode 63); the symbols in it are
     ''' rescaled (mcintRangeSW 1: basZumen.14 asks frmRatio) or selected to be moved (0). A second click ends the
-    ''' range mode. As phase 9's twin (008 frmMain.6.vb cmdMoveZukeiAll_Click).
+    ''' range mode. As phase 9's twin (008 frmMain.MoveZukeiAll.vb cmdMoveZukeiAll_Click).
     ''' </summary>
     Private Sub cmdMoveZukeiAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdMoveZukeiAll_0.Click, cmdMoveZukeiAll_1.Click
         Dim intCase As Short = IIf(sender Is cmdMoveZukeiAll_1, 1, 0)
