@@ -103,22 +103,33 @@ Namespace WinApi
             ' A printer's Graphics comes back as itself (the same native object), still held by the caller's
             ' GetHdc (libgdiplus answers "Object is busy"): let go while drawn on, held again after; not ours to free.
             ' A DC counts in device pixels whatever page unit the caller's Graphics has (010 prints in millimetres).
+            ' The caller's Graphics gets its own state back (page unit, transform, modes) when the DC has drawn.
             Dim blnSame As Boolean = mNative IsNot Nothing AndAlso CType(mNative.GetValue(g), IntPtr) = st.Hdc
             Dim hdcHeld As IntPtr = IntPtr.Zero
-            Dim unit As GraphicsUnit = GraphicsUnit.Pixel, sngScale As Single = 1
+            Dim gsCaller As GraphicsState = Nothing
             Try
-                If blnSame Then GdipReleaseDC(st.Hdc, st.Hdc) : unit = g.PageUnit : sngScale = g.PageScale : g.PageUnit = GraphicsUnit.Pixel : g.PageScale = 1
+                If blnSame Then GdipReleaseDC(st.Hdc, st.Hdc) : gsCaller = g.Save() : g.PageUnit = GraphicsUnit.Pixel : g.PageScale = 1
                 g.SmoothingMode = SmoothingMode.None
                 mPrinting = blnSame
                 body(g)
             Finally
                 mPrinting = False
-                If blnSame Then g.PageUnit = unit : g.PageScale = sngScale : GdipGetDC(st.Hdc, hdcHeld) : GC.SuppressFinalize(g) Else g.Dispose()
+                If blnSame Then g.Restore(gsCaller) : GdipGetDC(st.Hdc, hdcHeld) : GC.SuppressFinalize(g) Else g.Dispose()
             End Try
             Return 1
         End Function
 
         <ThreadStatic> Private mPrinting As Boolean   ' drawing on a printer's Graphics (OnGraphics)
+
+        ''' <summary>
+        ''' 1; on a print page, which then counts in points, the points of a device pixel: libgdiplus sets a printer's
+        ''' text and pictures in points whatever the page's units (a font's pixel size is the points it spans).
+        ''' </summary>
+        Private Function PrintScale(ByVal g As Graphics) As Single
+            If Not mPrinting Then Return 1
+            g.PageUnit = GraphicsUnit.Point
+            Return 72.0F / g.DpiX
+        End Function
 
         Private Declare Function GdipGetDC Lib "gdiplus" (ByVal graphics As IntPtr, ByRef hdc As IntPtr) As Integer
         Private Declare Function GdipReleaseDC Lib "gdiplus" (ByVal graphics As IntPtr, ByVal hdc As IntPtr) As Integer
@@ -162,7 +173,11 @@ Namespace WinApi
             If dc.Target Is Nothing Then
                 If st.Rop2 = 11 Then Return 0
                 Using pen As Pen = MakePen(st), brush As Brush = MakeBrush(st, st.Brush)
-                    Return OnGraphics(st, Sub(g) body(g, pen, brush))
+                    Return OnGraphics(st, Sub(g)
+                                              ' A print page takes a pen's width in points (libgdiplus): the device pixels it is.
+                                              If mPrinting AndAlso pen IsNot Nothing Then pen.Width *= 72.0F / g.DpiX
+                                              body(g, pen, brush)
+                                          End Sub)
                 End Using
             End If
             bounds.Inflate(PenWidth(st) + 2, PenWidth(st) + 2)
@@ -427,24 +442,17 @@ Namespace WinApi
             Dim reach As Integer = CInt(size.Width + size.Height) + 2
             Return Draw(hdc, New Drawing.Rectangle(X - reach, Y - reach, 2 * reach, 2 * reach),
                         Sub(g, pen, brush)
-                            g.TranslateTransform(X, Y)
+                            Dim k As Single = PrintScale(g)
+                            g.TranslateTransform(X * k, Y * k)
                             g.RotateTransform(-f.Escapement / 10.0F)
                             If st.BkMode = 2 Then
                                 Using b As New SolidBrush(WinColor(st.BkColor))
-                                    g.FillRectangle(b, 0, 0, size.Width, size.Height)
+                                    g.FillRectangle(b, 0, 0, size.Width * k, size.Height * k)
                                 End Using
                             End If
-                            Using b As New SolidBrush(WinColor(st.TextColor))
+                            Using b As New SolidBrush(WinColor(st.TextColor)), fnt As New Font(f.Font.FontFamily, f.Font.Size * k, f.Font.Style, GraphicsUnit.Pixel)
                                 g.TextRenderingHint = Drawing.Text.TextRenderingHint.SingleBitPerPixelGridFit
-                                If Not mPrinting Then
-                                    g.DrawString(s, f.Font, b, 0, 0, StringFormat.GenericTypographic)
-                                Else
-                                    ' On a print page as outlines: libgdiplus sets a printer's text in points, not in the page's units.
-                                    Using gp As New GraphicsPath()
-                                        gp.AddString(s, f.Font.FontFamily, CInt(f.Font.Style), f.Font.Size, PointF.Empty, StringFormat.GenericTypographic)
-                                        g.FillPath(b, gp)
-                                    End Using
-                                End If
+                                g.DrawString(s, fnt, b, 0, 0, StringFormat.GenericTypographic)
                             End Using
                         End Sub)
         End Function
@@ -465,7 +473,12 @@ Namespace WinApi
         Public Function BitBlt(ByVal hDestDC As Integer, ByVal X As Integer, ByVal Y As Integer, ByVal nWidth As Integer, ByVal nHeight As Integer, ByVal hSrcDC As Integer, ByVal xSrc As Integer, ByVal ySrc As Integer, ByVal dwRop As Integer) As Integer
             Dim d As DeviceContext = GetDC(hDestDC), s As DeviceContext = GetDC(hSrcDC)
             If d Is Nothing OrElse s Is Nothing OrElse s.Target Is Nothing Then Return 0
-            If d.Target Is Nothing Then Return OnGraphics(State(d), Sub(g) g.DrawImage(s.Target, New Drawing.Rectangle(X, Y, nWidth, nHeight), New Drawing.Rectangle(xSrc, ySrc, nWidth, nHeight), GraphicsUnit.Pixel))
+            If d.Target Is Nothing Then
+                Return OnGraphics(State(d), Sub(g)
+                                                Dim k As Single = PrintScale(g)
+                                                g.DrawImage(s.Target, New RectangleF(X * k, Y * k, nWidth * k, nHeight * k), New RectangleF(xSrc, ySrc, nWidth, nHeight), GraphicsUnit.Pixel)
+                                            End Sub)
+            End If
             Dim b As GdiBrush = TryCast(GdiHandles.Get(State(d).Brush), GdiBrush)
             Raster.Blt(d.Target, New Drawing.Rectangle(X, Y, nWidth, nHeight), s.Target, New Point(xSrc, ySrc), dwRop, If(b Is Nothing, Color.Black, b.Color))
             If d.Changed IsNot Nothing Then d.Changed.Invoke()
