@@ -183,6 +183,9 @@ ProcEnd:
 
         Else
             'プリントビュー
+            ' Mono's preview leaves its own print controller on the document (.NET's hands the document's back once the
+            ' pages are made): it is kept here and handed back after the preview, so a later print reaches the printer.
+            Dim ctlPrint As PrintController = PrintDocument1.PrintController
             PrintPreviewDialog1.Document = PrintDocument1
             ' The preview always starts at drawing 1.
             L_W.ZumenID = 1
@@ -193,6 +196,7 @@ ProcEnd:
             PrintPreviewDialog1.Height = gIni.lngHeight
 
             PrintPreviewDialog1.ShowDialog()
+            PrintDocument1.PrintController = ctlPrint
         End If
 
         ' Shared output state is reset for both targets, including a cancelled print dialog, which
