@@ -4,7 +4,8 @@ Option Explicit On
 ''' <summary>
 ''' プラン図出力指定: which drawings (図面1..ZumenCnt) a plan output takes. intZumenMode, set by the caller, picks the
 ''' plan: 1 申請用, 2 客先用, 3 一括出力; the choice is kept per drawing ("1"/"0") in tblZumenSitei OutPut_A/B/C, as 004
-''' keeps it, where the batch outputs read OutPut_C, and for 1/2 the print pages read it from frmMain.chkZumen.
+''' keeps it, where the batch outputs read OutPut_C; the print pages and the plan JPGs (one or a batch's) take it from
+' frmMain.chkZumen.
 ''' </summary>
 Public Class frmChkZumen
     Public intZumenMode As Short
@@ -44,7 +45,7 @@ Public Class frmChkZumen
 
         For i = 0 To 3
             strOut = strOut & IIf(chkZumen(i).Checked, "1", "0")
-            If intZumenMode = 1 Or intZumenMode = 2 Then frmMain.chkZumen(i).Checked = chkZumen(i).Checked
+            frmMain.chkZumen(i).Checked = chkZumen(i).Checked
         Next i
         gcmd.CommandText = "SELECT * FROM tblZumenSitei"
         gdbRD = gcmd.ExecuteReader

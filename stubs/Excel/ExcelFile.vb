@@ -2,9 +2,10 @@
 ' Office Open XML spreadsheet (.xlsx: a zip of XML parts, System.IO.Compression), whatever the file's
 ' extension, so the .XLS names the code uses hold that format too; Excel and LibreOffice open them by
 ' content. Saved: sheet names and order, the active sheet, cell values (text as inline strings,
-' numbers, booleans), merged areas, row heights, column widths and sheet protection. Format settings,
-' pictures and page setup live only in memory (used when printing). Read: the same, plus text from a
-' shared-string table, so a workbook saved by Excel as .xlsx opens too.
+' numbers, booleans), merged areas, row heights, column widths, sheet protection and the pictures (each
+' at its place and size on the sheet). Format settings and page setup live only in memory (used when
+' printing). Read: the same, plus text from a shared-string table, so a workbook saved by Excel as .xlsx
+' opens too.
 Namespace ExcelStandIn
 
     Friend Module XlsxFile
@@ -12,6 +13,9 @@ Namespace ExcelStandIn
         Private ReadOnly nsRel As XNamespace = "http://schemas.openxmlformats.org/officeDocument/2006/relationships"
         Private ReadOnly nsPkg As XNamespace = "http://schemas.openxmlformats.org/package/2006/relationships"
         Private ReadOnly nsTypes As XNamespace = "http://schemas.openxmlformats.org/package/2006/content-types"
+        Private ReadOnly nsXdr As XNamespace = "http://schemas.openxmlformats.org/drawingml/2006/spreadsheetDrawing"
+        Private ReadOnly nsA As XNamespace = "http://schemas.openxmlformats.org/drawingml/2006/main"
+        Private Const lngEmu As Long = 12700   ' drawing units (EMU) in a point
         Private Const strTypeBase As String = "application/vnd.openxmlformats-officedocument.spreadsheetml."
         Private ReadOnly Inv As Globalization.CultureInfo = Globalization.CultureInfo.InvariantCulture
 
@@ -35,15 +39,53 @@ Namespace ExcelStandIn
                 sheets)
 
             Using fs As New FileStream(strPath, FileMode.Create), zip As New ZipArchive(fs, ZipArchiveMode.Create)
+                For i As Integer = 1 To parts.Count
+                    Put(zip, "xl/worksheets/sheet" & i & ".xml", parts(i - 1))
+                    PutPictures(zip, types, book.Sheets.List(i - 1), i, parts(i - 1))
+                Next
                 Put(zip, "[Content_Types].xml", types)
                 Put(zip, "_rels/.rels", New XElement(nsPkg + "Relationships", RelEl("rId1", "officeDocument", "xl/workbook.xml")))
                 Put(zip, "xl/workbook.xml", workbook)
                 Put(zip, "xl/_rels/workbook.xml.rels", rels)
-                For i As Integer = 1 To parts.Count
-                    Put(zip, "xl/worksheets/sheet" & i & ".xml", parts(i - 1))
-                Next
             End Using
         End Sub
+
+        ' A sheet's pictures: one drawing part holding each picture where it lies (in points, as EMU), the image files beside it.
+        Private Sub PutPictures(ByVal zip As ZipArchive, ByVal types As XElement, ByVal sheet As XlWorksheet, ByVal i As Integer, ByVal sheetXml As XElement)
+            If sheet.ShapeList.List.Count = 0 Then Return
+            Dim drawing As New XElement(nsXdr + "wsDr", New XAttribute(XNamespace.Xmlns + "xdr", nsXdr.NamespaceName),
+                                        New XAttribute(XNamespace.Xmlns + "a", nsA.NamespaceName), New XAttribute(XNamespace.Xmlns + "r", nsRel.NamespaceName))
+            Dim rels As New XElement(nsPkg + "Relationships")
+            For n As Integer = 1 To sheet.ShapeList.List.Count
+                Dim shp As XlShape = sheet.ShapeList.List(n - 1)
+                Dim strExt As String = ImageExtension(shp.Picture)
+                Dim strMedia As String = "image" & i & "_" & n & "." & strExt
+                Using s As Stream = zip.CreateEntry("xl/media/" & strMedia).Open()
+                    s.Write(shp.Picture, 0, shp.Picture.Length)
+                End Using
+                If Not types.Elements(nsTypes + "Default").Any(Function(d) d.@Extension = strExt) Then types.AddFirst(TypeEl("Default", "Extension", strExt, "image/" & strExt))
+                rels.Add(RelEl("rId" & n, "image", "../media/" & strMedia))
+                drawing.Add(New XElement(nsXdr + "absoluteAnchor",
+                    New XElement(nsXdr + "pos", New XAttribute("x", CLng(shp.Left * lngEmu)), New XAttribute("y", CLng(shp.Top * lngEmu))),
+                    New XElement(nsXdr + "ext", New XAttribute("cx", CLng(shp.Width * lngEmu)), New XAttribute("cy", CLng(shp.Height * lngEmu))),
+                    New XElement(nsXdr + "pic",
+                        New XElement(nsXdr + "nvPicPr", New XElement(nsXdr + "cNvPr", New XAttribute("id", n + 1), New XAttribute("name", "Picture " & n)), New XElement(nsXdr + "cNvPicPr")),
+                        New XElement(nsXdr + "blipFill", New XElement(nsA + "blip", New XAttribute(nsRel + "embed", "rId" & n)), New XElement(nsA + "stretch", New XElement(nsA + "fillRect"))),
+                        New XElement(nsXdr + "spPr", New XElement(nsA + "prstGeom", New XAttribute("prst", "rect"), New XElement(nsA + "avLst")))),
+                    New XElement(nsXdr + "clientData")))
+            Next
+            types.Add(TypeEl("Override", "PartName", "/xl/drawings/drawing" & i & ".xml", "application/vnd.openxmlformats-officedocument.drawing+xml"))
+            Put(zip, "xl/drawings/drawing" & i & ".xml", drawing)
+            Put(zip, "xl/drawings/_rels/drawing" & i & ".xml.rels", rels)
+            Put(zip, "xl/worksheets/_rels/sheet" & i & ".xml.rels", New XElement(nsPkg + "Relationships", RelEl("rId1", "drawing", "../drawings/drawing" & i & ".xml")))
+        End Sub
+
+        Private Function ImageExtension(ByVal bytes As Byte()) As String
+            If bytes.Length > 3 AndAlso bytes(0) = &HFF AndAlso bytes(1) = &HD8 Then Return "jpeg"
+            If bytes.Length > 3 AndAlso bytes(0) = &H42 AndAlso bytes(1) = &H4D Then Return "bmp"
+            If bytes.Length > 3 AndAlso bytes(0) = &H47 AndAlso bytes(1) = &H49 Then Return "gif"
+            Return "png"
+        End Function
 
         Private Function SheetXml(ByVal sheet As XlWorksheet, ByVal bActive As Boolean) As XElement
             Dim xml As New XElement(nsMain + "worksheet",
@@ -85,6 +127,7 @@ Namespace ExcelStandIn
                     sheet.Merges.Select(Function(rc) New XElement(nsMain + "mergeCell", New XAttribute("ref",
                         XlRange.ColName(rc.Left) & rc.Top & ":" & XlRange.ColName(rc.Right - 1) & (rc.Bottom - 1))))))
             End If
+            If sheet.ShapeList.List.Count > 0 Then xml.Add(New XElement(nsMain + "drawing", New XAttribute(nsRel + "id", "rId1")))
             Return xml
         End Function
 
@@ -119,6 +162,7 @@ Namespace ExcelStandIn
                     strTarget = If(strTarget.StartsWith("/"), strTarget.Substring(1), "xl/" & strTarget)
                     Dim sheet As New XlWorksheet(book, s.@name)
                     LoadSheet(sheet, ReadXml(zip, strTarget), sst)
+                    LoadPictures(zip, sheet, strTarget)
                     book.Sheets.List.Add(sheet)
                 Next
                 Dim view As XElement = workbook.Descendants(nsMain + "workbookView").FirstOrDefault()
@@ -161,6 +205,48 @@ Namespace ExcelStandIn
                 sheet.Merges.Add(XlRange.Parse(sheet, m.@ref).Bounds)
             Next
         End Sub
+
+        ' The pictures of a sheet's drawing part, each placed by its absolute anchor (as Save writes them).
+        Private Sub LoadPictures(ByVal zip As ZipArchive, ByVal sheet As XlWorksheet, ByVal strSheetPart As String)
+            Dim strRels As String = PartPath(strSheetPart, "_rels/" & Path.GetFileName(strSheetPart) & ".rels")
+            If zip.GetEntry(strRels) Is Nothing Then Return
+            For Each rel As XElement In ReadXml(zip, strRels).Elements(nsPkg + "Relationship").Where(Function(r) r.@Type.EndsWith("/drawing"))
+                Dim strDrawing As String = PartPath(strSheetPart, rel.@Target)
+                Dim strDrawingRels As String = PartPath(strDrawing, "_rels/" & Path.GetFileName(strDrawing) & ".rels")
+                If zip.GetEntry(strDrawing) Is Nothing OrElse zip.GetEntry(strDrawingRels) Is Nothing Then Continue For
+                Dim media As New Dictionary(Of String, String)
+                For Each r As XElement In ReadXml(zip, strDrawingRels).Elements(nsPkg + "Relationship")
+                    media(r.@Id) = PartPath(strDrawing, r.@Target)
+                Next
+                For Each anchor As XElement In ReadXml(zip, strDrawing).Elements(nsXdr + "absoluteAnchor")
+                    Dim blip As XElement = anchor.Descendants(nsA + "blip").FirstOrDefault()
+                    If blip Is Nothing OrElse Not media.ContainsKey(blip.Attribute(nsRel + "embed").Value) Then Continue For
+                    Dim entry As ZipArchiveEntry = zip.GetEntry(media(blip.Attribute(nsRel + "embed").Value))
+                    If entry Is Nothing Then Continue For
+                    Dim shp As New XlShape()
+                    Using s As Stream = entry.Open(), m As New MemoryStream()
+                        s.CopyTo(m)
+                        shp.Picture = m.ToArray()
+                    End Using
+                    shp.Left = CLng(anchor.Element(nsXdr + "pos").@x) / lngEmu
+                    shp.Top = CLng(anchor.Element(nsXdr + "pos").@y) / lngEmu
+                    shp.Width = CLng(anchor.Element(nsXdr + "ext").@cx) / lngEmu
+                    shp.Height = CLng(anchor.Element(nsXdr + "ext").@cy) / lngEmu
+                    sheet.ShapeList.List.Add(shp)
+                Next
+            Next
+        End Sub
+
+        ' A part's name from the part it is named in and the target written there ("../media/x.png").
+        Private Function PartPath(ByVal strFrom As String, ByVal strTarget As String) As String
+            If strTarget.StartsWith("/") Then Return strTarget.Substring(1)
+            Dim lstParts As New List(Of String)(strFrom.Split("/"c))
+            lstParts.RemoveAt(lstParts.Count - 1)
+            For Each strPart As String In strTarget.Split("/"c)
+                If strPart = ".." Then lstParts.RemoveAt(lstParts.Count - 1) Else lstParts.Add(strPart)
+            Next
+            Return String.Join("/", lstParts)
+        End Function
 
         ' The text of a string item: its own <t>, or the <t> of its runs (phonetic runs left out).
         Private Function TextOf(ByVal si As XElement) As String
