@@ -11,6 +11,9 @@
 '   DELETE * FROM            -> DELETE FROM
 '   UPDATE t SET 2 = ...     -> SET "2" = ... (Jet reads a bare number left of = in a SET list as the
 '                               column of that name)
+'   a = b, a <> b            -> a = b COLLATE RTRIM: Jet's = and <> pass over trailing spaces in text (a value
+'                               stored as 'FY-GK01   ' equals 'FY-GK01'), Like does not; SQLite's RTRIM
+'                               collation compares the same way
 '   [;database=path].t       -> the file attached for the statement (jetdb0.t)
 '   SELECT * INTO t FROM s   -> t created with s's column definitions, then filled; other SELECT INTO
 '                               lists -> CREATE TABLE t AS SELECT
@@ -69,6 +72,7 @@ Namespace Global.System.Data.OleDb
                 End If
             Next
             ReplaceIIf(lstTok)
+            CompareTrimmed(lstTok)
 
             Dim intFirst As Integer = NextToken(lstTok, 0)
             Dim strVerb As String = If(intFirst < lstTok.Count, lstTok(intFirst).ToUpperInvariant(), "")
@@ -197,6 +201,47 @@ Namespace Global.System.Data.OleDb
                 End If
             Next
         End Sub
+
+        ''' <summary>The right-hand term of each = and &lt;&gt; compared in the RTRIM collation (trailing spaces passed over).</summary>
+        Private Shared Sub CompareTrimmed(ByVal lstTok As Global.System.Collections.Generic.List(Of String))
+            Dim i As Integer = 0
+            Do While i < lstTok.Count
+                If lstTok(i) = "=" OrElse lstTok(i) = "<>" Then
+                    Dim intEnd As Integer = TermEnd(lstTok, NextToken(lstTok, i + 1))
+                    If intEnd < lstTok.Count Then lstTok.Insert(intEnd + 1, " COLLATE RTRIM")
+                End If
+                i += 1
+            Loop
+        End Sub
+
+        ''' <summary>The last token of the term that starts at intStart: a signed term, a group in brackets, or a (dotted) name with its call's arguments.</summary>
+        Private Shared Function TermEnd(ByVal lstTok As Global.System.Collections.Generic.List(Of String), ByVal intStart As Integer) As Integer
+            If intStart >= lstTok.Count Then Return lstTok.Count
+            If lstTok(intStart) = "-" OrElse lstTok(intStart) = "+" Then Return TermEnd(lstTok, NextToken(lstTok, intStart + 1))
+            Dim i As Integer = intStart
+            Do
+                If lstTok(i) = "(" Then
+                    Dim intDepth As Integer = 0
+                    Do
+                        If lstTok(i) = "(" Then intDepth += 1
+                        If lstTok(i) = ")" Then intDepth -= 1
+                        If intDepth = 0 OrElse i = lstTok.Count - 1 Then Exit Do
+                        i += 1
+                    Loop
+                    Return i
+                End If
+                Dim intNext As Integer = NextToken(lstTok, i + 1)
+                If intNext >= lstTok.Count Then Return i
+                If lstTok(intNext) = "." Then
+                    i = NextToken(lstTok, intNext + 1)
+                    If i >= lstTok.Count Then Return lstTok.Count - 1
+                ElseIf lstTok(intNext) = "(" AndAlso (Char.IsLetter(lstTok(i)(0)) OrElse lstTok(i)(0) = "_"c) Then
+                    i = intNext
+                Else
+                    Return i
+                End If
+            Loop
+        End Function
 
         ''' <summary>Jet's IIf(a, b, c) as a CASE expression, innermost calls included.</summary>
         Private Shared Sub ReplaceIIf(ByVal lstTok As Global.System.Collections.Generic.List(Of String))
