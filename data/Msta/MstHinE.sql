@@ -134,6 +134,9 @@ CREATE TABLE MstHinS18 (
   KikiFlg_N INTEGER DEFAULT 0,
   EquivalentLength INTEGER DEFAULT 0
 );
+-- 011: the kinds whose 24h P-Q sheet is worked out on an equivalent length (m): the seeded ceiling fans (VF-100A's
+-- KikiFlg_N 1, VF-100J's 10201), at the 10 m the programs give a fan's duct.
+INSERT INTO MstHinS18 (KikiFlg_N, EquivalentLength) VALUES (1, 10), (10201, 10);
 
 CREATE TABLE MstHinS19 (
   Hinban TEXT(255),
