@@ -201,8 +201,8 @@ Public Class Part011Tests
     End Sub
 
     ''' <summary>
-    ''' 011-5: plan 1 with the 24h P-Q print chosen and a room fan without duct whose kind has an equivalent length in
-    ''' MstHinS18 (10 m) and an exhaust P-Q curve (tbl_fan_pq), its notch names from the seeded master (tbl_notch, notchtype):
+    ''' 011-5: plan 1 with the 24h P-Q print chosen and a room fan without duct whose kind has an equivalent length in the
+    ''' shipped MstHinS18 (10 m) and an exhaust P-Q curve (tbl_fan_pq), its notch names from the seeded master (tbl_notch, notchtype):
     ''' PrintPQPipe writes the sheet "(1)1F-居間(相当長)" from the shipped template's BP排気S: title with the length, the
     ''' fan's airflow 50, velocity 1.88 m/s in the 100φ pipe, 10 m and its loss 3.75 Pa; the curve is saved as
     ''' PQImage.jpg, placed and deleted; the second room (its notch read from the column the room reader writes) gets its
@@ -214,7 +214,6 @@ Public Class Part011Tests
         Sqlite(Path.Combine(strRoot, "Work", mcstrKanriNo, "EFanPlan.mdb"),
                "UPDATE tblHinban SET KikiFlg=0, SelectNotch=1; UPDATE tblRoom SET AreaNo=RoomID; INSERT INTO tblKankiSitei (Prt_2_1st,Prt_2_2nd,Prt_2_3rd,Prt_2_PQ24h) VALUES (1,1,1,1);")
         Sqlite(Path.Combine(strRoot, "Msta", "MstHinE.mdb"),
-               "INSERT INTO MstHinS18 (KikiFlg_N,EquivalentLength) VALUES (1,10);" &
                "INSERT INTO tbl_fan_pq (PN,SAEA,Hz,notch,grille,QPa,data,d1,d2) VALUES ('VF-100A','EA',0,1,0,'Q',2,0,200),('VF-100A','EA',0,1,0,'P',2,150,0),('VF-150B','EA',0,1,0,'Q',2,0,250),('VF-150B','EA',0,1,0,'P',2,180,0);")
         Using p As Process = StartExe(strRoot, "EFanPlanSub01.exe")
             Try
