@@ -135,7 +135,8 @@ Namespace ExcelStandIn
                 g.ScaleTransform(g.DpiX / 72, g.DpiY / 72)
             End If
             If CStr(setup.LeftHeader).Contains("&G") AndAlso File.Exists(setup.LeftHeaderPicture.Filename) Then
-                Using img As Image = Image.FromFile(setup.LeftHeaderPicture.Filename)
+                ' Through a stream: MONO_IOMAP maps the caller's backslash path for File, not for libgdiplus.
+                Using fs As Stream = File.OpenRead(setup.LeftHeaderPicture.Filename), img As Image = Image.FromStream(fs)
                     Dim size As SizeF = XlShape.PointSize(img)
                     g.DrawImage(img, CSng(setup.LeftMargin), CSng(setup.HeaderMargin), size.Width, size.Height)
                 End Using
