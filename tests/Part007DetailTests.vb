@@ -133,12 +133,15 @@ Public Class Part007DetailTests
                 Part007Tests.ClickButton("最終風量分配率入力")
                 Assert.True(Part007Tests.Shown("ｷｬﾝｾﾙ"), "the ratio dialog did not open")
                 Threading.Thread.Sleep(3000)   ' its grid is laid out after the window shows (later under load)
-                ClickFrom("OK", 108, -165, 2)   ' Living's 分配率(%) (50.0)
+                Dim intOK As Integer = CountShown("OK")   ' the dialog's, and any other program's still on the display
+                ClickFrom("OK", 108, -165)      ' Living's 分配率(%) (50.0): selected and focused first
+                Threading.Thread.Sleep(1000)
+                ClickFrom("OK", 108, -165, 2)
                 TypeInCell("70")
                 Part007Tests.ClickButton("OK")
-                Assert.True(PumpUntil(Function() CountShown("OK") = 2, 30), "no message on a total of 120 %")
+                Assert.True(PumpUntil(Function() CountShown("OK") = intOK + 1, 30), "no message on a total of 120 %")
                 Xdotool("key Return")          ' 分配率の合計が100%になるように入力して下さい。（合計：120%）
-                Assert.True(PumpUntil(Function() CountShown("OK") = 1, 30))
+                Assert.True(PumpUntil(Function() CountShown("OK") = intOK, 30))
                 Assert.True(Part007Tests.Shown("ｷｬﾝｾﾙ", 10), "a total of 120 % was taken")
                 Assert.Equal("", Sqlite(Part007Tests.ProjectDb(strRoot), strDevQ))
                 ClickFrom("OK", 108, -148, 2)   ' Bed's 分配率(%)
