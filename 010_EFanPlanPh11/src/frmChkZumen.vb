@@ -5,7 +5,7 @@ Option Explicit On
 ''' プラン図出力指定: which drawings (図面1..ZumenCnt) a plan output takes. intZumenMode, set by the caller, picks the
 ''' plan: 1 申請用, 2 客先用, 3 一括出力; the choice is kept per drawing ("1"/"0") in tblZumenSitei OutPut_A/B/C, as 004
 ''' keeps it, where the batch outputs read OutPut_C; the print pages and the plan JPGs (one or a batch's) take it from
-' frmMain.chkZumen.
+''' frmMain.chkZumen.
 ''' </summary>
 Public Class frmChkZumen
     Public intZumenMode As Short
