@@ -284,6 +284,51 @@ Public Class Part003Tests
         Assert.Equal("AiteY", Sqlite(strDb, "select Aite from tblMituAite where RecNo=1"))
     End Sub
 
+    ''' <summary>003-7 after 003-4: the design method chosen and saved with 保存 (which writes tblBukken only) is still chosen after 物件情報詳細 and 戻る.</summary>
+    <Fact>
+    Public Sub DetailBack_KeepsTheDesignMethod()
+        Dim strRoot As String = MakeRunFolder()
+        MakeProject(strRoot, mcstrBukken)
+        Dim blnFree As Boolean
+        OnUi(Sub()
+                 Dim f As Ph00.frmMain = ShowPage(strRoot)
+                 Try
+                     f.optSystem_1.Checked = True
+                     f.cmdSave.PerformClick()
+                     f.cmdSyousai.PerformClick()
+                     f.cmdExit70.PerformClick()
+                     blnFree = f.optSystem_1.Checked
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.True(blnFree)
+    End Sub
+
+    ''' <summary>003-7: after 戻る the status bar is still inside the window (the form does not grow to hold the undocked detail page), and a second visit lays the detail page out as the first.</summary>
+    <Fact>
+    Public Sub DetailBack_KeepsTheLayout()
+        Dim strRoot As String = MakeRunFolder()
+        MakeProject(strRoot, mcstrBukken)
+        Dim intStrip, intClient As Integer
+        Dim rcFirst, rcSecond As Rectangle
+        OnUi(Sub()
+                 Dim f As Ph00.frmMain = ShowPage(strRoot)
+                 Try
+                     f.cmdSyousai.PerformClick() : PumpUntil(Function() False, 1)
+                     rcFirst = f.picPageBukken70.Bounds
+                     f.cmdExit70.PerformClick() : PumpUntil(Function() False, 1)
+                     intStrip = f.stbMain.Bottom : intClient = f.ClientSize.Height
+                     f.cmdSyousai.PerformClick() : PumpUntil(Function() False, 1)
+                     rcSecond = f.picPageBukken70.Bounds
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.InRange(intStrip, 1, intClient)
+        Assert.Equal(rcFirst, rcSecond)
+    End Sub
+
     ''' <summary>003-8: 地域を都道府県から選択 → zone, prefecture, town (AreaDB) sets the page's region and frequency.</summary>
     <Fact>
     Public Sub Tiku_SetsRegionAndFrequencyFromTheTown()

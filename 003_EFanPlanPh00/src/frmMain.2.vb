@@ -823,11 +823,12 @@ line_Exit_Sub:
     Private Sub cmdExit70_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdExit70.Click
         Call UpdateBukkenData70()
 
-        ' Hiding the panel changes which save routine ProcessPageOutBukken and ChangePhase call.
+        ' Hiding the panel changes which save routine ProcessPageOutBukken and ChangePhase call. It is hidden
+        ' before it is undocked, or the AutoSize form grows to hold it at its designer place.
         With picPageBukken70
             .TabStop = False
-            .Dock = System.Windows.Forms.DockStyle.None
             .Visible = False
+            .Dock = System.Windows.Forms.DockStyle.None
         End With
 
         '基準法 - 建物用途入力に移動

@@ -60,8 +60,8 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Opens the work database (upgrading it once per run) and shows tblBukken, tblBukken3 and the
-    ''' design method of tblPlan on the main page. Returns False when the database cannot be read.
+    ''' Opens the work database (upgrading it on the first load) and shows tblBukken, tblBukken3 and, on the
+    ''' first load, the design method of tblPlan on the main page. Returns False when the database cannot be read.
     ''' </summary>
     Public Function ProcessPageInBukken() As Boolean
         Static blnDBChk As Boolean
@@ -76,7 +76,6 @@ Partial Public Class frmMain
 
         '物件DBを最新の状態に更新
         If blnDBChk = False Then
-            blnDBChk = True
             Call ChkDBTable()
         End If
 
@@ -142,6 +141,8 @@ Partial Public Class frmMain
         gdbRD.Close()
 
         '設計方法（PlanNo 80 = ダクトあり）
+        ' tblPlan is written only when the page is left, so only the first load shows it; a reload (戻る from
+        ' the detail page, CSV re-read) keeps the choice the page holds.
         L_W.PlanNo = 0
         gcmd.CommandText = "select * from tblPlan"
         gdbRD = gcmd.ExecuteReader
@@ -150,10 +151,13 @@ Partial Public Class frmMain
             Exit Do
         Loop
         gdbRD.Close()
-        If L_W.PlanNo = 80 Then
-            optSystem_1.Checked = True
-        Else
-            optSystem_0.Checked = True
+        If blnDBChk = False Then
+            blnDBChk = True
+            If L_W.PlanNo = 80 Then
+                optSystem_1.Checked = True
+            Else
+                optSystem_0.Checked = True
+            End If
         End If
 
         ProcessPageInBukken = True
@@ -223,9 +227,9 @@ Partial Public Class frmMain
 
         With picPageBukken70
             .TabStop = True
+            .BringToFront()
             .Dock = System.Windows.Forms.DockStyle.Fill
             .Visible = True
-            .BringToFront()
         End With
         txtInput70Array(1).Focus()
 
