@@ -2,10 +2,10 @@
 ' Office Open XML spreadsheet (.xlsx: a zip of XML parts, System.IO.Compression), whatever the file's
 ' extension, so the .XLS names the code uses hold that format too; Excel and LibreOffice open them by
 ' content. Saved: sheet names and order, the active sheet, cell values (text as inline strings,
-' numbers, booleans), merged areas, row heights, column widths, sheet protection and the pictures (each
-' at its place and size on the sheet). Format settings and page setup live only in memory (used when
-' printing). Read: the same, plus text from a shared-string table, so a workbook saved by Excel as .xlsx
-' opens too.
+' numbers, booleans), merged areas, row heights, column widths, sheet protection, the pictures (each
+' at its place and size on the sheet) and the page setup's paper, orientation and zoom or fit to pages.
+' Format settings, margins and headers live only in memory (used when printing). Read: the same, plus
+' text from a shared-string table, so a workbook saved by Excel as .xlsx opens too.
 Namespace ExcelStandIn
 
     Friend Module XlsxFile
@@ -127,6 +127,13 @@ Namespace ExcelStandIn
                     sheet.Merges.Select(Function(rc) New XElement(nsMain + "mergeCell", New XAttribute("ref",
                         XlRange.ColName(rc.Left) & rc.Top & ":" & XlRange.ColName(rc.Right - 1) & (rc.Bottom - 1))))))
             End If
+            Dim setup As XlPageSetup = sheet.Setup
+            Dim bFit As Boolean = TypeOf setup.Zoom Is Boolean AndAlso Not CBool(setup.Zoom)
+            xml.Add(New XElement(nsMain + "pageSetup", New XAttribute("paperSize", CInt(setup.PaperSize)),
+                New XAttribute("orientation", If(CInt(setup.Orientation) = 2, "landscape", "portrait")),
+                If(bFit, {New XAttribute("fitToWidth", CInt(setup.FitToPagesWide)), New XAttribute("fitToHeight", CInt(setup.FitToPagesTall))},
+                         {New XAttribute("scale", CInt(setup.Zoom))})))
+            If bFit Then xml.AddFirst(New XElement(nsMain + "sheetPr", New XElement(nsMain + "pageSetUpPr", New XAttribute("fitToPage", 1))))
             If sheet.ShapeList.List.Count > 0 Then xml.Add(New XElement(nsMain + "drawing", New XAttribute(nsRel + "id", "rId1")))
             Return xml
         End Function
@@ -204,6 +211,16 @@ Namespace ExcelStandIn
             For Each m As XElement In xml.Elements(nsMain + "mergeCells").Elements(nsMain + "mergeCell")
                 sheet.Merges.Add(XlRange.Parse(sheet, m.@ref).Bounds)
             Next
+            Dim ps As XElement = xml.Element(nsMain + "pageSetup")
+            If ps Is Nothing Then Return
+            If ps.@paperSize IsNot Nothing Then sheet.Setup.PaperSize = CInt(ps.@paperSize)
+            If ps.@orientation = "landscape" Then sheet.Setup.Orientation = 2
+            If ps.@scale IsNot Nothing Then sheet.Setup.Zoom = CInt(ps.@scale)
+            If xml.Elements(nsMain + "sheetPr").Elements(nsMain + "pageSetUpPr").Any(Function(e) e.@fitToPage = "1" OrElse e.@fitToPage = "true") Then
+                sheet.Setup.Zoom = False
+                sheet.Setup.FitToPagesWide = CInt(If(ps.@fitToWidth, "1"))
+                sheet.Setup.FitToPagesTall = CInt(If(ps.@fitToHeight, "1"))
+            End If
         End Sub
 
         ' The pictures of a sheet's drawing part, each placed by its absolute anchor (as Save writes them).

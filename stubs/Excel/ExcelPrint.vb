@@ -24,16 +24,18 @@ Namespace ExcelStandIn
             End If
             Dim intPage As Integer = 0
             Using doc As New PrintDocument()
+                ' Mono lays the whole job on the paper of the default page settings (it takes no orientation per
+                ' page): the job is turned as its first page; a page of the other orientation is drawn turned on it.
+                doc.DefaultPageSettings.Landscape = (CInt(pages(0).Sheet.Setup.Orientation) = 2)
                 AddHandler doc.BeginPrint, Sub(s, e) intPage = 0
                 AddHandler doc.QueryPageSettings,
                     Sub(s, e)
                         Dim setup As XlPageSetup = pages(intPage).Sheet.Setup
-                        e.PageSettings.Landscape = (CInt(setup.Orientation) = 2)
                         e.PageSettings.PaperSize = If(CInt(setup.PaperSize) = 8, New PaperSize("A3", 1169, 1654), New PaperSize("A4", 827, 1169))
                     End Sub
                 AddHandler doc.PrintPage,
                     Sub(s, e)
-                        DrawPage(e.Graphics, pages(intPage), True)
+                        DrawPage(e.Graphics, pages(intPage), True, (CInt(pages(intPage).Sheet.Setup.Orientation) = 2) <> doc.DefaultPageSettings.Landscape)
                         intPage += 1
                         e.HasMorePages = intPage < pages.Count
                     End Sub
@@ -122,14 +124,20 @@ Namespace ExcelStandIn
             Return pages
         End Function
 
-        Private Sub DrawPage(ByVal g As Graphics, ByVal page As PageJob, Optional ByVal bPrinter As Boolean = False)
+        Private Sub DrawPage(ByVal g As Graphics, ByVal page As PageJob, Optional ByVal bPrinter As Boolean = False, Optional ByVal bTurn As Boolean = False)
             Dim sheet As XlWorksheet = page.Sheet
             Dim setup As XlPageSetup = sheet.Setup
+            ' A printer's pages share one Graphics (Mono keeps its transform from page to page): each page starts from the state it was given.
+            Dim state As Drawing2D.GraphicsState = g.Save()
             ' Everything below is in points: on a printer by the page unit; on a picture through the world
             ' transform (libgdiplus lays a bitmap's text out in pixels when the page unit is Point, and a
             ' printer's text 300/72 too large under a pixel transform).
             If bPrinter Then
                 g.PageUnit = GraphicsUnit.Point
+                If bTurn Then
+                    g.TranslateTransform(PaperPoints(setup).Height, 0)
+                    g.RotateTransform(90)
+                End If
             Else
                 g.PageUnit = GraphicsUnit.Pixel
                 g.ScaleTransform(g.DpiX / 72, g.DpiY / 72)
@@ -168,6 +176,7 @@ Namespace ExcelStandIn
                     g.DrawImage(img, CSng(shp.Left), CSng(shp.Top), CSng(shp.Width), CSng(shp.Height))
                 End Using
             Next
+            g.Restore(state)
         End Sub
 
         Private Function Fmt(ByVal cell As XlCell, ByVal strKey As String) As Object
