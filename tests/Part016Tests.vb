@@ -332,6 +332,8 @@ Public Class Part016Tests
             Assert.Contains("管理No. " & mcstrKanriNo, strJob)
             Assert.Contains("見積テスト邸", strJob)
             Assert.Contains("VF-100A", strJob)
+            ' The cover's amount (column D) stays in its cell, left of the remark in column E.
+            Assert.Matches("19,500\s*　設置工事に関しては、工", strJob)
         Finally
             pCups.Kill()
         End Try

@@ -2,7 +2,8 @@
 ' System.Drawing.Printing on the default printer, or show them in a preview window. Each sheet is laid out
 ' from its page setup (paper, orientation, margins, zoom or fit to one page wide/tall, a left header
 ' picture), scaled to the page width at most and split into pages by rows; drawn are the cell values
-' (number formats, font, alignment, shrink to fit, merged areas), the cell borders and the pictures.
+' (number formats, font, alignment, shrink to fit, merged areas, text running on over empty neighbours),
+' the cell borders and the pictures.
 Namespace ExcelStandIn
 
     Friend Module XlPrinter
@@ -162,14 +163,16 @@ Namespace ExcelStandIn
                 DrawBorders(g, kv.Value, rc)
                 If kv.Value.Value Is Nothing Then Continue For
                 Dim bHidden As Boolean = False
+                Dim area As New Rectangle(p, New Size(1, 1))
                 For Each m As Rectangle In sheet.Merges
                     If m.Contains(p) Then
                         If m.Location <> p Then bHidden = True
+                        area = m
                         rc = New RectangleF(CSng(sheet.ColLeft(m.Left)), CSng(sheet.RowTop(m.Top)),
                                             CSng(sheet.ColLeft(m.Right) - sheet.ColLeft(m.Left)), CSng(sheet.RowTop(m.Bottom) - sheet.RowTop(m.Top)))
                     End If
                 Next
-                If Not bHidden AndAlso rc.Height > 0 Then DrawText(g, kv.Value, rc)
+                If Not bHidden AndAlso rc.Height > 0 Then DrawText(g, kv.Value, rc, sheet, area)
             Next
             For Each shp As XlShape In sheet.ShapeList.List
                 Using img As Image = Image.FromStream(New MemoryStream(shp.Picture))
@@ -185,7 +188,7 @@ Namespace ExcelStandIn
             Return v
         End Function
 
-        Private Sub DrawText(ByVal g As Graphics, ByVal cell As XlCell, ByVal rc As RectangleF)
+        Private Sub DrawText(ByVal g As Graphics, ByVal cell As XlCell, ByVal rc As RectangleF, ByVal sheet As XlWorksheet, ByVal area As Rectangle)
             Dim strText As String
             Dim strFormat As String = CStr(Fmt(cell, "NumberFormatLocal"))
             If TypeOf cell.Value Is Double AndAlso strFormat <> "" AndAlso strFormat <> "@" AndAlso strFormat <> "G/標準" AndAlso strFormat <> "General" Then
@@ -193,6 +196,11 @@ Namespace ExcelStandIn
             Else
                 strText = CStr(cell.Value)
             End If
+            ' A string that reads as a number is a number to Excel (unless the cell is formatted as text): it is shown
+            ' without its padding and right-aligned.
+            Dim blnNumber As Boolean = TypeOf cell.Value Is Double OrElse (TypeOf cell.Value Is String AndAlso strFormat <> "@" AndAlso
+                Double.TryParse(strText, Globalization.NumberStyles.Number Or Globalization.NumberStyles.AllowCurrencySymbol, Nothing, Nothing))
+            If blnNumber Then strText = strText.Trim()
             Dim style As FontStyle = FontStyle.Regular
             If CBool(If(Fmt(cell, "Font.Bold"), False)) Then style = style Or FontStyle.Bold
             If CBool(If(Fmt(cell, "Font.Italic"), False)) Then style = style Or FontStyle.Italic
@@ -212,7 +220,7 @@ Namespace ExcelStandIn
                 Case -4131
                     sf.Alignment = StringAlignment.Near
                 Case Else
-                    sf.Alignment = If(TypeOf cell.Value Is Double, StringAlignment.Far, StringAlignment.Near)
+                    sf.Alignment = If(blnNumber, StringAlignment.Far, StringAlignment.Near)
             End Select
             Dim font As New Font("IPAGothic", sngSize, style, GraphicsUnit.World)
             If CBool(If(Fmt(cell, "ShrinkToFit"), False)) Then
@@ -224,11 +232,24 @@ Namespace ExcelStandIn
             End If
             ' Set on the cell's bottom line, as Excel does by default.
             Dim sngHeight As Single = font.Size * 1.3F
+            ' Text runs on over the empty cells on its side (left-aligned to the right, right-aligned to the left,
+            ' centred both ways) and is cut at the first cell there that holds a value.
+            Dim sngText As Single = g.MeasureString(strText, font).Width
+            Dim intRight As Integer = area.Right
+            Do While sf.Alignment <> StringAlignment.Far AndAlso sheet.ColLeft(intRight) < rc.Left + sngText AndAlso sheet.GetCell(area.Top, intRight, False)?.Value Is Nothing
+                intRight += 1
+            Loop
+            Dim intLeft As Integer = area.Left - 1
+            Do While sf.Alignment <> StringAlignment.Near AndAlso intLeft >= 1 AndAlso sheet.ColLeft(intLeft + 1) > rc.Right - sngText AndAlso sheet.GetCell(area.Top, intLeft, False)?.Value Is Nothing
+                intLeft -= 1
+            Loop
+            Dim state As Drawing2D.GraphicsState = g.Save()
+            g.IntersectClip(RectangleF.FromLTRB(CSng(sheet.ColLeft(intLeft + 1)), rc.Top - sngHeight, CSng(sheet.ColLeft(intRight)), rc.Bottom + sngHeight))
             Using brush As New SolidBrush(color)
-                ' Left-aligned text runs on over the cells to its right.
                 Dim sngWidth As Single = If(sf.Alignment = StringAlignment.Near, 10000, rc.Width)
                 g.DrawString(strText, font, brush, New RectangleF(rc.X, rc.Bottom - sngHeight, sngWidth, sngHeight), sf)
             End Using
+            g.Restore(state)
             font.Dispose()
         End Sub
 
