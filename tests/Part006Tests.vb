@@ -365,6 +365,37 @@ Public Class Part006Tests
         Assert.Equal("21,Ｑ－ｈｉシステム,1", Sqlite(strDb, "select PlanNo||','||PlanName||','||PlanGroupNo from tblPlan"))
     End Sub
 
+    ''' <summary>issue 60 (006-3): プラン変更 to Ｑ－ｈｉシステム, the change confirmed, then いいえ in 再自動選定: the old plan stays on the page, in L_W (the hand-over) and in tblPlan.</summary>
+    <Fact>
+    Public Sub PlanChange_NoReselectionKeepsTheOldPlan()
+        Dim strRoot As String = MakeRunFolder()
+        Dim strDb As String = MakeProject(strRoot)
+        Dim strShown As String = ""
+        OnUi(Sub()
+                 Dim f As Ph04.frmMain = ShowPage(strRoot)
+                 Try
+                     Answer(Function(w)
+                                If CStr(w.Tag) = "Initialize" Then Return False
+                                Dim p As Ph04.frmPlanSet = TryCast(w, Ph04.frmPlanSet)
+                                If p IsNot Nothing Then
+                                    p.cmdPlan_21.PerformClick()
+                                    p.OK_Button.PerformClick()
+                                ElseIf TypeOf w Is Ph04.DiaHinAuto Then
+                                    FindButton(w, "いいえ(N)").PerformClick()
+                                Else
+                                    FindButton(w, "はい(Y)", "はい", "Yes").PerformClick()
+                                End If
+                                Return False
+                            End Function, Sub() f.cmdPlan.PerformClick())
+                     strShown = Ph04.basFanPlanning.L_W.PlanNo & ";" & f.lblStatic6_21.Text & "," & f.lblStatic6_10.Text
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Equal("22;パイプファン24,第三種", strShown)
+        Assert.Equal("22,パイプファン24,1", Sqlite(strDb, "select PlanNo||','||PlanName||','||PlanGroupNo from tblPlan"))
+    End Sub
+
     ''' <summary>006-5: 機器情報設定 with スイッチカバー あり and OK re-selects the parts with the cover switch SW-1C; 保存 keeps the condition (tblKikiBaseFlgNew_0.SwType 1).</summary>
     <Fact>
     Public Sub Conditions_CoverSwitchReselectsAndIsSaved()
@@ -1022,6 +1053,80 @@ Public Class Part006Tests
                  End Try
              End Sub)
         Assert.Equal("0;KF-100H,VF-100A,VF-150B,;VF-150B;;Living:VF-100A|Bed:VF-100A", strShown)
+    End Sub
+
+    ''' <summary>
+    ''' issue 60 (006-18 then 006-28, 局所換気): the visible 機器クリア (Yes) on 台所's saved part VF-150B leaves the row as the
+    ''' loader gives a local row without a part, so 保存 goes on and writes 台所 without a part ("#").
+    ''' </summary>
+    <Fact>
+    Public Sub LocalView_ClearThenSave()
+        Dim strRoot As String = MakeRunFolder()
+        Dim strDb As String = MakeProject(strRoot)
+        Sqlite(strDb, mcstrKitchen & " INSERT INTO tblHinban (ZumenID, RoomID, RoomIDSub, KikiType, Hinban, Daisu) VALUES (1, 3, 0, 1, 'VF-150B', 1);")
+        OnUi(Sub()
+                 Dim f As Ph04.frmMain = ShowPage(strRoot)
+                 Try
+                     f.optZyouji_1.Checked = True
+                     f.flexOther.Row = 1
+                     Answer(Press("Yes", "はい", "はい(Y)"), Sub() f.cmdKikiCls.PerformClick())
+                     Answer(Press("OK", "はい", "Yes"), Sub() f.cmdSave.PerformClick())
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Equal("#", Sqlite(strDb, "select group_concat(Hinban) from tblHinban where RoomID = 3"))
+    End Sub
+
+    ''' <summary>
+    ''' issue 60 (006-9, 局所換気): each unit 品番情報 offers 台所 (KF-100H, VF-100A, VF-150B) has its shipped flows: 選択
+    ''' lists its notches with their exhaust flow, and no 風量取得 message shows.
+    ''' </summary>
+    <Fact>
+    Public Sub LocalView_OfferedUnitsHaveFlows()
+        Dim strRoot As String = MakeRunFolder()
+        Sqlite(MakeProject(strRoot), mcstrKitchen)
+        Dim strShown As String = ""
+        OnUi(Sub()
+                 Dim f As Ph04.frmMain = ShowPage(strRoot)
+                 Try
+                     f.optZyouji_1.Checked = True
+                     f.flexOther.Row = 1
+                     Answer(Function(w)
+                                Dim h As Ph04.frmHinban = TryCast(w, Ph04.frmHinban)
+                                If h Is Nothing OrElse CStr(h.Tag) <> "START" Then Return False
+                                ' A message in between (no flows for the unit) is closed and noted.
+                                Dim tmr As New Timer With {.Interval = 300}
+                                AddHandler tmr.Tick, Sub()
+                                                         For Each m As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                                             If m IsNot h AndAlso m IsNot f AndAlso m.Modal AndAlso m.Visible Then strShown &= m.Text & "|" : m.Close()
+                                                         Next
+                                                     End Sub
+                                tmr.Start()
+                                h.cboKikiSyu.SelectedIndex = h.cboKikiSyu.FindStringExact("天井換気扇")
+                                For Each strUnit As String In {"KF-100H", "VF-100A", "VF-150B"}
+                                    h.cmdHontai_0.PerformClick()
+                                    For r As Integer = 1 To h.flexKiki.Rows.Count - 1
+                                        If CStr(h.flexKiki(r, 2)) = strUnit Then h.flexKiki.Row = r
+                                    Next
+                                    h.cmdSelect_0.PerformClick()
+                                    ' KF-100H takes an outdoor hood: its 選択 lists the hoods, and the first (FY-HD100) is chosen.
+                                    If strUnit = "KF-100H" Then h.flexKiki.Row = 1 : h.cmdSelect_0.PerformClick()
+                                    strShown &= strUnit & ":"
+                                    For r As Integer = 1 To h.flexHinban.Rows.Count - 1
+                                        If CStr(h.flexHinban(r, 5)) <> "" Then strShown &= CStr(h.flexHinban(r, 0)) & CStr(h.flexHinban(r, 2)) & ","
+                                    Next
+                                    strShown &= ";"
+                                Next
+                                tmr.Stop()
+                                h.cmdCancel.PerformClick()
+                                Return True
+                            End Function, Sub() f.cmdHinban_0.PerformClick())
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Equal("KF-100H:強110,;VF-100A:強130,弱100,;VF-150B:強200,弱150,;", strShown)
     End Sub
 
     ''' <summary>006-5: 機器の選定条件設定 names the series of the shipped outdoor hoods for each side it shows: 常時機器 and 局所機器, 給気 and 排気.</summary>

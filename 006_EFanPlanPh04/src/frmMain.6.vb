@@ -143,10 +143,14 @@ Partial Public Class frmMain
                         End If
                     Loop
                     gdbRD.Close()
-                    ' Cancel here leaves the handler at once, before tblPlan, the grids or the
-                    ' product data are touched.
+                    ' Cancel keeps the old plan: L_W and the page are put back and the handler is
+                    ' left before tblPlan, the grids or the product data are touched.
                     If DiaHinAuto.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then
                         DiaHinAuto.Dispose()
+                        L_W.PlanNo = intPlanNo1
+                        L_W.PlanName = strPlanName1
+                        L_W.PlanGroupNo = intGroupNo1
+                        DisplayPage()
                         Exit Sub
                     End If
                     ' A nonzero intKyoku_ClsNew later makes flexOther rows eligible for clearing

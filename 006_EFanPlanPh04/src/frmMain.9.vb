@@ -248,9 +248,13 @@ Partial Public Class frmMain
         For intCol = 4 To 14
             flexOther.SetData(intRow, intCol, "")
         Next intCol
-        For intCol = 16 To 19
+        For intCol = 17 To 18
             flexOther.SetData(intRow, intCol, "")
         Next intCol
+        ' Count, price and kind as the loader gives a local row without a part.
+        flexOther.SetData(intRow, 7, 0)
+        flexOther.SetData(intRow, 16, 0)
+        flexOther.SetData(intRow, 19, 0)
         flexOther.SetData(intRow, 23, "")
         flexOther.SetData(intRow, 29, 0)
         For intCol = 30 To 33

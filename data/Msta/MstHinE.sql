@@ -938,6 +938,13 @@ INSERT INTO MstHinS1New (MainPN, Length_flg, Q1_RA50, Q1_EV50, Q2_RA50, Q2_EV50,
 -- one, of KF-100H's hood type H1 (the hood FY-HD100 chosen with it; 品番情報 and 保存 ask for it).
 INSERT INTO MstHinS1New (MainPN, Length_flg, Q1_RA50, Q1_EV50, Q2_RA50, Q2_EV50, Q1_RA60, Q1_EV60, Q2_RA60, Q2_EV60)
   VALUES ('VF-100A', 1, 130, 130, 100, 100, 130, 130, 100, 100);
+-- 006: the other units 品番情報 offers a local row (tblHinDisplayList_ND Node 2), by MainPN_D, not narrowed by hood
+-- (Length_flg 1) and scaled from VF-100A by their power rows (MstHinSPEC): the 150φ VF-150B of notch type 1 (強 200,
+-- 弱 150 m3/h exhaust) and KF-100H, one notch and no tbl_Hontai row (its notch count is read from these flows: 110 m3/h).
+INSERT INTO MstHinS1New (MainPN, Length_flg, Q1_RA50, Q1_EV50, Q2_RA50, Q2_EV50, Q1_RA60, Q1_EV60, Q2_RA60, Q2_EV60)
+  VALUES ('VF-150B', 1, 200, 200, 150, 150, 200, 200, 150, 150);
+INSERT INTO MstHinS1New (MainPN, Length_flg, Q1_RA50, Q1_EV50, Q1_RA60, Q1_EV60)
+  VALUES ('KF-100H', 1, 110, 110, 110, 110);
 UPDATE MstHin0New SET MainPN_D = 'VF-100A' WHERE Hinban = 'VF-100A';
 -- 007: the fan with a colour choice (MstHinS0New CRType) is one 描画 offers for symbol D (Flg_Jouji 1), from its own palette row.
 UPDATE tbl_Hontai SET Flg_Jouji = 1 WHERE MainPN = 'VF-100A';
