@@ -882,7 +882,7 @@ Public Class Part008Tests
         Dim strRoot As String = MakeRoomProject()
         Sqlite(Path.Combine(strRoot, "Work", "K0008", "EFanPlan.mdb"),
                "INSERT INTO tblRoom (ZumenID,SeqNumber,FloorID,FloorNew,Floor,RoomName,RoomHeight,RoomType,RoomTypeID,RoomArea,RoomCapacity,RoomID,Ventilation,KikiType_0,ApplyKbn) VALUES (1,2,1,'1F','1F','Bath',2.4,'居室',1,4,10,2,0.5,1,51);" &
-               "INSERT INTO tblHinban (ZumenID,RoomID,RoomIDSub,KikiType,Hinban,HinName,Daisu) VALUES (1,2,0,0,'VF-150B','天井換気扇',1);" &
+               "INSERT INTO tblHinban (ZumenID,RoomID,RoomIDSub,KikiType,Hinban,HinName,Daisu,NotchType) VALUES (1,2,0,0,'VF-150B','天井換気扇',1,'強');" &
                "UPDATE tblZukei SET GroopNo=0;")
         Return strRoot
     End Function
