@@ -45,6 +45,25 @@ Public Class Part007DetailTests
     End Function
 
     ''' <summary>
+    ''' 007-31 with a bathroom joined (浴室接続 RA1, tblHinbanD.BR1): the detail sheet still calculates the unit on its 強 curve
+    ''' and 保存 writes its flow and loss. The bath column's minimum flow is read from tblBathToiletQ, which held no row for the
+    ''' unit: the sheet showed 0.00 m³/h, 0.00 Pa.
+    ''' </summary>
+    <Fact>
+    Public Sub Bathroom_Joined_DetailKeepsTheFlow()
+        Dim strRoot As String = PlannedProject("PhaseNo=10")
+        Sqlite(Part007Tests.ProjectDb(strRoot), "UPDATE tblHinbanD SET BR1='RA1';")
+        Using p As Process = Part007Tests.StartPlanning(strRoot)
+            Try
+                Assert.True(Part007Tests.Shown("強"), "the detail panel did not open")
+                Assert.Equal("129.5|0.18", SaveAndRead(strRoot, "select RAQ1||'|'||RAP1 from tblHinbanD", "129.5|0.18"))
+            Finally
+                Part007Tests.KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' 007-30: from the planning screen (PhaseNo 9) the toolbar's 換気計算詳細 opens the detail panel (the unit's notch
     ''' buttons, the drawing's tools hidden) and プランニング goes back to the drawing.
     ''' </summary>

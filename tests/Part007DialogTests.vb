@@ -580,7 +580,8 @@ Public Class Part007DialogTests
 
     ''' <summary>
     ''' 007-62 (frmColor from 描画(D)): the palette's 天井換気扇(色選択) (its last group, scrolled to) lists VF-100A, the fan with a
-    ''' colour choice (MstHinS0New CRType); 色選択 asks, -C taken, and 保存 keeps it with the placed unit (tblHinbanD.Opt).
+    ''' colour choice (MstHinS0New CRType); 色選択 asks, -C taken, and 保存 keeps it with the placed unit (tblHinbanD.Opt) and its
+    ''' RA port (tbl_Hontai RA_Max/RA1_SizeP; VF-100A's row had none: no tblPointD row, nothing a duct could join).
     ''' </summary>
     <Fact>
     Public Sub Palette_ColourFan_ColourKept()
@@ -596,7 +597,8 @@ Public Class Part007DialogTests
                 Xdotool("sleep 1 key Down sleep 0.5 key Return")   ' -W -> -C, OK
                 Part007Tests.AnswerNotch(p)
                 ClickButton("保存")
-                Assert.True(PumpUntil(Function() Sqlite(ProjectDb(strRoot), "select Hinban||'|'||Opt from tblHinbanD") = "VF-100A|-C", 60), "the colour was not kept: " & Sqlite(ProjectDb(strRoot), "select Hinban||'|'||Opt from tblHinbanD"))
+                Dim strSql As String = "select Hinban||'|'||Opt||'|'||(select group_concat(SR||Dsize) from tblPointD) from tblHinbanD"
+                Assert.True(PumpUntil(Function() Sqlite(ProjectDb(strRoot), strSql) = "VF-100A|-C|RA0.1", 60), "not kept: " & Sqlite(ProjectDb(strRoot), strSql))
             End Using
         Finally
             KillRun(strRoot)

@@ -112,6 +112,30 @@ Public Class Part007PropTests
     End Sub
 
     ''' <summary>
+    ''' 007-24 on a kitchen hood: the planned unit's duct (100φ) ends on KH-600 instead of the grille, its port stored as 描画(D)
+    ''' places it (0φ: tbl_grille_KITCHEN gives no duct size); 判定 passes and gives the port the joined duct's size, as the hood's
+    ''' 情報表示 OK does (保存: 0.1 m). It refused 「ダクトサイズが違います。品番：KH-600 (ﾀﾞｸﾄ径 0φ)」 and left the port 0φ.
+    ''' </summary>
+    <Fact>
+    Public Sub KitchenHood_JoinedDuct_PassesTheCheck()
+        Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=9")
+        Sqlite(Part007Tests.ProjectDb(strRoot),
+               "UPDATE tblBuzaiD SET Kigou='h', Hinban='KH-600', Name='キッチンフード', Dsize=0 WHERE BuzaiID=3; UPDATE tblPointD SET Kigou='h', Dsize=0, SR='RA' WHERE BuzaiID=3;" &
+               "UPDATE tblPointD SET AiteKigou='h' WHERE BuzaiID=2 AND SubNo=2; INSERT INTO tblBuzaiKitchen (BuzaiID,Width,Length,Width_A,Length_A,Width_B,Length_B,Width_C,Length_C,Syu,zeta,GF_Pa) VALUES (3,900,400,300,400,300,300,300,300,'RA',0.8,20);" &
+               "UPDATE tblZukeiD SET ZukeiType='zktSymbolAirInKitch', Strings='1,h,0,キッチンフード,,1,3,KH-600,,0,0,0,0', Kigou='h', Hinban='KH-600', Value5=120, Value7=80 WHERE ZukeiID=4;")
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                Part007Tests.ClickButton("判定")
+                Threading.Thread.Sleep(3000)
+                Part007Tests.ClickButton("OK")
+                SaveAndWait(strRoot, "select Dsize from tblPointD where BuzaiID=3", "0.1")   ' the port took the duct's size
+            End Using
+        Finally
+            Part007Tests.KillRun(strRoot)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' 007-58: a unit whose grille row names a louvre but whose louvre OK does not keep (VF-100J, not IsSizen_Ten: tblBuzaiD.LVHinban
     ''' is written for those only) shows no ﾙｰﾊﾞｰ品番変更.
     ''' </summary>
@@ -250,6 +274,35 @@ Public Class Part007PropTests
                 Part007Tests.ClickButton("OK")
                 Assert.True(PumpUntil(Function() Not WaitWindow(p, "VF-100J の情報", 1), 30), "OK did not close the dialog")
                 SaveAndWait(strRoot, "select RoomID||'|'||RoomName||'|'||FloorName||'|'||SWHinban from tblBuzaiD", "0|Hall|2F|SW-1C")
+            End Using
+        Finally
+            Part007Tests.KillRun(strRoot)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' 007-57 (frmPropD フィルタ): the planned unit, as one with a filter (tbl_Hontai.Filter1 1: 保存 gives a blank one F1), saved
+    ''' with F2 (tblHinbanD.Filter1) and a NOx code its master has none of (保存 clears it); its 情報表示 shows F2 chosen, so OK and
+    ''' 保存 keep it. The combo was left blank on opening: OK wrote the blank and 保存 F1 over F2.
+    ''' </summary>
+    <Fact>
+    Public Sub PropD_SavedFilter_IsKept()
+        Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=9")
+        Sqlite(Path.Combine(strRoot, "Msta", "MstHinE.mdb"), "UPDATE tbl_Hontai SET Filter1=1 WHERE MainPN='VF-100J';")
+        Sqlite(Part007Tests.ProjectDb(strRoot), "UPDATE tblHinbanD SET Filter1='F2', Filter2='N1';")
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                Xdotool("mousemove 800 119 click --repeat 2 --delay 80 1")   ' the unit's row of the system list
+                Assert.True(PumpUntil(Function()
+                                          For Each strId As String In Xdotool("search --onlyvisible --name frmPropD").Split(ChrW(10))
+                                              If strId.Trim() <> "" Then Xdotool("windowactivate " & strId.Trim())
+                                          Next
+                                          Return WaitWindow(p, "VF-100J の情報", 2)
+                                      End Function, 60), "frmPropD did not open on the unit")
+                Threading.Thread.Sleep(2000)
+                Part007Tests.ClickButton("OK")
+                Assert.True(PumpUntil(Function() Not WaitWindow(p, "VF-100J の情報", 1), 30), "OK did not close the dialog")
+                SaveAndWait(strRoot, "select Filter1||'|'||Filter2 from tblHinbanD", "F2|")
             End Using
         Finally
             Part007Tests.KillRun(strRoot)

@@ -70,12 +70,14 @@ Public Class Part007UnitSetTests
     ''' <summary>
     ''' 007-69/70 (frmUnitSetKabe grid edits): the planned unit VF-100J as a pipe fan (KikiFlg_N 40201) is listed in 一括設定・壁;
     ''' its floor (column 6) changed from 1F to 2F, 適用 and 保存 write it to tblBuzaiD (FloorName 2F, FloorID 2) and leave the
-    ''' unit on its drawing (tblHinbanD ZumenID 1).
+    ''' unit on its drawing (tblHinbanD ZumenID 1). The unit's HontID (2) is not its BuzaiID (1), as for a unit placed after
+    ''' other parts: 適用 looked the system row up by the HontID and wrote to row -1 (ArgumentOutOfRangeException).
     ''' </summary>
     <Fact>
     Public Sub UnitSetKabe_FloorEdited_WrittenBack()
         Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=9")
         Sqlite(Path.Combine(strRoot, "Msta", "MstHinE.mdb"), "UPDATE MstHin0New SET KikiFlg_N=40201 WHERE Hinban='VF-100J'; UPDATE tbl_Hontai SET KikiFlg_N=40201 WHERE MainPN='VF-100J';")
+        Sqlite(Part007Tests.ProjectDb(strRoot), "UPDATE tblHinbanD SET HontID=2; UPDATE tblBuzaiD SET HontID=2 WHERE HontID=1;")
         Try
             Using p As Process = Part007Tests.StartPlanning(strRoot)
                 Part007Tests.ClickButton("一括設定・壁")

@@ -1091,10 +1091,11 @@ chkFree_Dsize_Exit:
                 intMDsize_W = CIntSafty(frmMain.flexPoint.Item(i, basSetDuctA.PointIndex.DsizeW))
                 intMDsize_H = CIntSafty(frmMain.flexPoint.Item(i, basSetDuctA.PointIndex.DsizeH))
 
-                ' An eaves fan point (P/p) takes the connecting duct's sizes, which are also
+                ' An eaves fan point (P/p) and a kitchen hood's port (h, placed without a size: frmPropK's
+                ' OK gives it the joined duct's) take the connecting duct's sizes, which are also
                 ' written into flexPoint columns 6, 11 and 12. This call therefore changes the
                 ' grid, and the comparisons below see D, W and H equal to the duct's own.
-                If strMotoKigou = "P" Or strMotoKigou = "p" Then '軒先換気扇
+                If strMotoKigou = "P" Or strMotoKigou = "p" Or strMotoKigou = "h" Then '軒先換気扇
                     intMDsize_D = intDsize_D
                     intMDsize_W = intDsize_W
                     intMDsize_H = intDsize_H

@@ -8,7 +8,7 @@ Partial Module basSetDuctA
 	' the others are appended after HontaiIndex's last column, in first-use order.
 	Public Enum SystemIndex
 		BuzaiID = HontaiIndex.BuzaiID
-		KikiID = HontaiIndex.HontID
+		KikiID = HontaiIndex.BuzaiID   ' the unit's part ID, as frmUnitSetKabe's rows and flexBuzai (BuzaiIndex.ID) hold it
 		MainHinban = HontaiIndex.ProductNo
 		Floor = HontaiIndex.FloorID
 		KikiFlg_N = HontaiIndex.KikiFlg_N

@@ -15,7 +15,7 @@ Partial Module basSetDuctSheet
     ''' ratio branch reads: a route's flow follows only typed cells, a branch B sums its routes), +5 size (m), and for a duct +4 base
     ''' flow, +10 length, +11 λ (Mas), +12 ζ of a bend (P1; both from tbl_duct when the part has none), +13 bends;
     ''' for other parts +11 ζ (P1); column 2 captions each block's rows.
-    ''' Flows, pressures and losses are written by CalcDuct.
+    ''' Flows, pressures and losses are written by CalcDuct; gstrWC_BR marks the columns of WC and bathroom (BR) ports.
     ''' </summary>
     Public Sub SetDuctSheet(ByVal intBuzaiID As Integer, ByVal strKey As String)
         Dim strUp As String
@@ -30,6 +30,8 @@ Partial Module basSetDuctSheet
         Dim i As Integer
         Dim j As Integer
         Dim intMax As Integer
+        Dim intRA As Integer
+        Dim intSys As Integer = frmMain.flexSystem.FindRow(CStr(intBuzaiID), 1, HontaiIndex.BuzaiID, False, True, False)
 
         ' The room side goes above the unit and the outside side below it.
         If SelectRASA = 0 Then
@@ -52,6 +54,15 @@ Partial Module basSetDuctSheet
                         For j = j + 1 To colUp.Count
                             gstrWC_BR(j + 2) = "WC"
                         Next j
+                    End If
+                    ' The unit's bathroom ports (flexSystem BR1/BR2: "RA" and the port's number among its RA ports) mark theirs "BR".
+                    If strSR = "RA" Then
+                        intRA = intRA + 1
+                        If intSys > 0 AndAlso (CStr(frmMain.flexSystem.Item(intSys, 27) & "") = "RA" & intRA Or CStr(frmMain.flexSystem.Item(intSys, 28) & "") = "RA" & intRA) Then
+                            For j = j + 1 To colUp.Count
+                                gstrWC_BR(j + 2) = "BR"
+                            Next j
+                        End If
                     End If
                 ElseIf strSR <> "" And InStr(strDown, "," & strSR & ",") > 0 Then
                     AddRoutes(colDown, New List(Of Integer), intBuzaiID, CLngSafty(CStr(frmMain.flexPoint.Item(i, PointIndex.SubNo) & "")))

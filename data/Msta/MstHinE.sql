@@ -941,8 +941,12 @@ INSERT INTO MstHinS1New (MainPN, Length_flg, Q1_RA50, Q1_EV50, Q2_RA50, Q2_EV50,
 UPDATE MstHin0New SET MainPN_D = 'VF-100A' WHERE Hinban = 'VF-100A';
 -- 007: the fan with a colour choice (MstHinS0New CRType) is one 描画 offers for symbol D (Flg_Jouji 1), from its own palette row.
 UPDATE tbl_Hontai SET Flg_Jouji = 1 WHERE MainPN = 'VF-100A';
+-- Its RA port and its catalogue flow at 50/60 Hz (品番決定's 最大風量), as VF-100J's of the same curves: 描画 places the port, 一括設定・天井 lists it.
+UPDATE tbl_Hontai SET RA_Max = 1, RA1_SizeP = 100, DispQ_Jouji50 = 90, DispQ_Jouji60 = 100 WHERE MainPN = 'VF-100A';
 -- 007: the palette's grilles (品番決定 lists tbl_grille_V), two VHS boxes and a kitchen hood of blocks A/B/C (width x length mm).
 INSERT INTO tbl_grille_V (Hinban_GR, zetaRA, zetaSA, duct, Shape, youto_Tenjo, MainPN_GR) VALUES ('GR-100W', 0, 0, 100, 1, 1, 'GR-100W'), ('GR-150W', 0, 0, 150, 1, 1, 'GR-150W');
+-- 007: both may end a unit's bathroom port (浴室接続: 浴室端末ﾁｪｯｸ refuses a grille whose youto_Yokusitu is 0).
+UPDATE tbl_grille_V SET youto_Yokusitu = 1 WHERE Hinban_GR IN ('GR-100W', 'GR-150W');
 -- 007: the duct sizes 品番絞込み offers for grilles (Code2 = tbl_grille_V.duct).
 INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (1, 'Grille_Dsize', 0, '100', '100φ'), (2, 'Grille_Dsize', 0, '150', '150φ');
 -- 007: a filter unit (記号 J: frmPropJ lists its filter and NOx filter kinds from tbl_filterunit, named by the codes filter/NoxFilter; duct in m).
