@@ -866,7 +866,7 @@ Partial Public Class frmPropD
 
                 End If
                 mstrFilter = CStr(frmMain.flexSystem.Item(Fx, 25))           'フィルタ（計算・表示）
-                cboFilter.SelectedIndex = lstFilter.Items.IndexOf(mstrFilter)
+                cboFilter.SelectedIndex = lstFilter.Items.IndexOf(mstrFilter & "")
 
                 mstrNOxFilter = CStr(frmMain.flexSystem.Item(Fx, 26))            'フィルタ（計算・表示）
 
