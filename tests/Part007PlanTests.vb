@@ -354,4 +354,25 @@ Public Class Part007PlanTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' 007-32 on a 60 Hz project whose unit is the central fan FY-CF01 (tbl_Hontai; the masters held its P-Q curves at 50 Hz
+    ''' only): the detail opens on its notch 強 with the curve (cmdNoti_Click threw IndexOutOfRange on the empty curve and 007
+    ''' asked to save and close).
+    ''' </summary>
+    <Fact>
+    Public Sub Phase10_60Hz_UnitsCurveIsShipped()
+        Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=10")
+        Dim strLink As String = Path.Combine(strRoot, "EFanLink_10.ini")
+        File.WriteAllText(strLink, File.ReadAllText(strLink).Replace("Hz=50", "Hz=60"))
+        Sqlite(Part007Tests.ProjectDb(strRoot), "UPDATE tblHinbanD SET Hinban='FY-CF01'; UPDATE tblBuzaiD SET Hinban='FY-CF01' WHERE Kigou='D'; UPDATE tblZukeiD SET Hinban='FY-CF01', Strings=replace(Strings,'VF-100J','FY-CF01') WHERE Kigou='D';")
+        Using p As Process = Part007Tests.StartPlanning(strRoot)
+            Try
+                Assert.True(Part007Tests.Shown("強"), "the detail panel did not open")
+                Assert.False(Part007Tests.Shown("保存して終了", 5), "007 stopped on the unit's notch")
+            Finally
+                Part007Tests.KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
 End Class

@@ -374,6 +374,9 @@ INSERT INTO tblHinDisplayList (GroupNo, Node, MainPN, KikiFlg_N, KubunKigou, Rec
 -- 007: a Y branch (B: tbl_branchY_V rows of KikiFlg_N 0) and the fan with a colour choice (VF-100A, type 2) at the palette's end.
 INSERT INTO tblHinDisplayList (GroupNo, Node, MainPN, KikiFlg_N, KubunKigou, RecNo, TypeFlg, MESC, NodeName, TypeName, SymbolName)
   VALUES (1, 6, '', 0, 'B', 1, 1, 0, '分岐', 'Y分岐', 'YKan'), (1, 7, 'VF-100A', 10201, 'D', 1, 2, 0, 'カラー換気扇', '天井換気扇(色選択)', 'MainUnit');
+-- 007: the Q-hi FY-QH01 (type 23, the Q-hi kind: 品番決定 lists it from tbl_Hontai, its dialog is frmPropD_QC) at the palette's end.
+INSERT INTO tblHinDisplayList (GroupNo, Node, MainPN, KikiFlg_N, KubunKigou, RecNo, TypeFlg, MESC, NodeName, TypeName, SymbolName)
+  VALUES (1, 8, 'FY-QH01', 30001, 'D', 1, 23, 0, 'Ｑ－ｈｉ', 'Ｑ－ｈｉ', 'SymbolFanQC');
 UPDATE tblHinGroupName_ACHRate SET IAQ_SW10 = '', IAQ_SW20 = '' WHERE IAQ_SW10 IS NULL;
 -- 006: plan パイプファン24 shows the outdoor hood conditions (switch settings as without the row); the exhaust-side
 -- 100φ hoods of the main grid (Wind 1), standard and stainless; the fan with a hood listed with 天井換気扇.

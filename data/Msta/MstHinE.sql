@@ -1071,6 +1071,23 @@ INSERT INTO tbl_fan_pq (PN,SAEA,Hz,notch,grille,QPa,data,d1,d2,d3,d4,d5) VALUES
   ('FY-QH01','EA',50,1,0,'Q',5,0,40,80,110,130), ('FY-QH01','EA',50,1,0,'P',5,130,110,75,35,0),
   ('FY-QH01','EA',60,1,0,'Q',5,0,40,80,110,130), ('FY-QH01','EA',60,1,0,'P',5,130,110,75,35,0);
 UPDATE MstHin0New SET MainPN_D = Hinban WHERE Hinban IN ('AC-250', 'FY-QH01', 'VF-150B', 'FV-S301');
+-- 007: the Q-hi as 品番決定 lists it for the palette's Ｑ－ｈｉ (symbol D, type 23: its dialog is frmPropD_QC) and 描画 places
+-- it: constant ventilation (Flg_Jouji 1), one notch on the curves above (grille 0), its four 100φ ports (RA, SA, OA, EA), and
+-- its catalogue flow at 50/60 Hz (最大風量) as VF-100J's of the same 強 curve.
+INSERT INTO tbl_Hontai (MainPN, KikiFlg_N, grille, notch, notchtype, SizeW, SizeD, Hinmei1, Hinmei2, EffectK50, EffectK60, Flg_Jouji, RA_Max, RA1_SizeP, SA_Max, SA1_SizeP, OA1_SizeP, EA1_SizeP, DispQ_Jouji50, DispQ_Jouji60)
+  VALUES ('FY-QH01', 30001, 0, 1, '1', 400, 400, 'Ｑ－ｈｉ本体', '100φ', 100, 100, 1, 1, 100, 1, 100, 100, 100, 90, 100);
+-- It has no colour or louvre choice (品番決定 asks the colour of a unit whose MstHinS0New CRType is not null): none, as VF-150B's.
+UPDATE MstHinS0New SET CRType = NULL, LVType = NULL WHERE MainPN = 'FY-QH01';
+-- 007: the P-Q curves the offered units lacked (cmdNoti threw IndexOutOfRange on a unit with a curve of the side but not of
+-- the project's frequency): VF-150B's, from its catalogue flows (MstHinS1New: 強 200, 弱 150 m3/h at 50 and 60 Hz) on
+-- VF-100A's curve shapes scaled in flow, one grille; FY-CF01's at 60 Hz, as its 50 Hz ones.
+INSERT INTO tbl_fan_pq (PN,SAEA,Hz,notch,grille,QPa,data,d1,d2,d3,d4,d5) VALUES
+  ('VF-150B','EA',50,1,1,'Q',5,0,60,120,170,200), ('VF-150B','EA',50,1,1,'P',5,130,110,75,35,0),
+  ('VF-150B','EA',50,2,1,'Q',5,0,45,90,128,150), ('VF-150B','EA',50,2,1,'P',5,90,75,50,25,0),
+  ('VF-150B','EA',60,1,1,'Q',5,0,60,120,170,200), ('VF-150B','EA',60,1,1,'P',5,130,110,75,35,0),
+  ('VF-150B','EA',60,2,1,'Q',5,0,45,90,128,150), ('VF-150B','EA',60,2,1,'P',5,90,75,50,25,0),
+  ('FY-CF01','EA',60,1,0,'Q',5,0,40,80,110,130), ('FY-CF01','EA',60,1,0,'P',5,130,110,75,35,0),
+  ('FY-CF01','EA',60,2,0,'Q',5,0,30,60,85,100), ('FY-CF01','EA',60,2,0,'P',5,90,75,50,25,0);
 -- 006: a fan with one outdoor hood (HDNum 1, exhaust side) and its hoods, standard and stainless (tblHinHood in
 -- MstHinAutoPES picks them by the hood conditions; 屋外ﾌｰﾄﾞのみ変更).
 INSERT INTO MstHin0New (Hinban, Hinban_P, MainPN, Hinmei, Hinmei_L, Tanka1, TDate1, KikiFlg_N, ReleaseDate) VALUES
