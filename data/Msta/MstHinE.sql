@@ -989,6 +989,11 @@ INSERT INTO tbl_fan_pq (PN,SAEA,Hz,notch,grille,QPa,data,d1,d2,d3,d4,d5) VALUES
   ('VF-100A','EA',60,1,1,'P',5,130,110,75,35,0),
   ('VF-100A','EA',60,2,1,'Q',5,0,30,60,85,100),
   ('VF-100A','EA',60,2,1,'P',5,90,75,50,25,0);
+-- 007: the seeded fan VF-100J carries a filter, the kind フィルター (F2, CodeIndexD filter) its 情報表示 offers: tbl_Hontai
+-- Filter1 2 (保存 keeps the kind chosen, F2 when none) and its curves are those with it (the P-Q query asks Filter1 F2 of a
+-- unit with the filter, and finds them without one too).
+UPDATE tbl_Hontai SET Filter1 = 2 WHERE MainPN = 'VF-100J';
+UPDATE tbl_fan_pq SET Filter1 = 'F2' WHERE PN = 'VF-100J';
 -- 015: the local-ventilation kinds (tblKanki.CalcCode), the hood shapes (Name) and their factor N (KankiHood_D, V = N·K·Q).
 INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (1, 'KankiMethod_S', 0, 'C03', '火を使用する部屋');
 INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (2, 'KankiMethod_S', 0, 'C04', '駐車場');
