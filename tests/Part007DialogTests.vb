@@ -588,8 +588,8 @@ Public Class Part007DialogTests
         Dim strRoot As String = Part007Tests.MakeProject()
         Try
             Using p As Process = Part007Tests.StartPlanning(strRoot)
-                Xdotool("mousemove 941 447 click 1 sleep 0.5 click 1 sleep 1 mousemove 770 440 click 1 sleep 1")   ' scrolled, カラー換気扇 opened
-                Xdotool("mousemove 941 447 click 1 sleep 0.5 click 1 sleep 1 mousemove 830 440 click 1 sleep 1")   ' scrolled, 天井換気扇(色選択)
+                Xdotool("mousemove 941 447 click 1 sleep 0.5 click 1 sleep 1 mousemove 770 420 click 1 sleep 1")   ' scrolled, カラー換気扇 opened
+                Xdotool("mousemove 830 440 click 1 sleep 1")   ' 天井換気扇(色選択), below it
                 ClickButton("描画(D)")
                 Assert.True(WaitWindow(p, "品番決定", 60), "the part choice did not open")
                 ClickButton("OK")
