@@ -7,7 +7,7 @@ Public Class Part016Tests
     Private Const mcstrKanriNo As String = "K0016"
 
     ''' <summary>
-    ''' A run folder with a project of two rooms (a fan and a part each), the work folder's ESTCalc.mdb
+    ''' A run folder with a project of two rooms (a fan and a part each), the work folder's ESTCalc.mdb (built there as start.sh builds it)
     ''' and SUB06.DAT as given (the shipped template KankiMituE.xlsx in Msta).
     ''' </summary>
     Private Shared Function MakeRun(ByVal strSub06 As String) As String
@@ -17,7 +17,6 @@ Public Class Part016Tests
                "INSERT INTO tblRoom (RoomID,FloorID,ZumenID,SeqNumber,FloorNew,RoomName,KikiType_0,KikiType_1) VALUES (1,1,1,1,'1F','居間',1,0),(2,2,1,2,'2F','寝室',1,0); " &
                "INSERT INTO tblHinban (RoomID,RoomIDSub,KikiType,Hinban,HinName,Daisu,Tanka) VALUES (1,1,0,'VF-100A','天井換気扇 100φ',1,18000),(2,1,0,'VF-150B','天井換気扇 150φ',2,26000); " &
                "INSERT INTO tblBuzai (RoomID,RoomIDSub,KikiType,Syu,HinbanB,HinName,Daisu,Tanka) VALUES (1,1,0,2,'GR-100W','丸形グリル 100φ',1,1500),(2,1,0,2,'DU-100','塩ビダクト 100φ',3,2400);")
-        File.Copy(Path.Combine(strRoot, "Msta", "ESTCalc.mdb"), Path.Combine(strRoot, "Work", "ESTCalc.mdb"))
         File.WriteAllText(Path.Combine(strRoot, "EFanLink_10.ini"), "[Link]" & vbCrLf & "KanriNo=" & mcstrKanriNo & vbCrLf & "PlanNo=1" & vbCrLf &
                           "Floor_1=1F" & vbCrLf & "Floor_2=2F" & vbCrLf)
         File.WriteAllText(Path.Combine(strRoot, "User", "SUB06.DAT"), strSub06, System.Text.Encoding.GetEncoding(932))

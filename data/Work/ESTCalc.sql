@@ -1,4 +1,4 @@
--- Msta\ESTCalc.mdb: work tables for estimate totals (copied to Work).
+-- Work\ESTCalc.mdb: work tables for estimate totals, opened in the work folder by 013 and 016.
 -- Columns and types are those the parts' SQL and reads use (Jet INTEGER = SQLite INTEGER, Jet
 -- SINGLE = REAL, text = TEXT(n)); numbers default to 0 as Access number fields do.
 
