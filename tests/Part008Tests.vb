@@ -1064,6 +1064,35 @@ Public Class Part008Tests
         Assert.Contains("これ以上 上に移動できません。", strSeen)
     End Sub
 
+    ''' <summary>008-12 (room form): 並び順設定 with 機器ID orders the equipment rows by their part numbers (a text key).</summary>
+    <Fact>
+    Public Sub LegendRoom_SortByKikiIdOrdersRowsByPartNumber()
+        Dim strRoot As String = MakeLegendProject()
+        Sqlite(Path.Combine(strRoot, "Work", "K0008", "EFanPlan.mdb"), "UPDATE tblHinban SET Hinban=CASE RoomID WHEN 1 THEN 'VF-150B' ELSE 'VF-100A' END;")
+        Dim strOrder As String = ""
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh09.frmMain = Nothing
+                 AnswerEach(Global.EFanPlanPh09.My.MyProject.Forms.frmMain,
+                            {Sub(w)
+                                 Dim dlg As Global.EFanPlanPh09.frmSymbolLabel = DirectCast(w, Global.EFanPlanPh09.frmSymbolLabel)
+                                 AfterListBuilt(dlg, Sub()
+                                                         dlg.cmdSort.PerformClick()
+                                                         For r As Integer = 1 To dlg.flexKikiList.Rows.Count - 1
+                                                             strOrder &= CStr(dlg.flexKikiList.Item(r, 11)) & ","
+                                                         Next
+                                                         dlg.cmdCansel.PerformClick()
+                                                     End Sub)
+                             End Sub,
+                             Sub(m)
+                                 DirectCast(m, Global.EFanPlanPh09.frmSortSet).lstKoumoku.SetItemChecked(2, True)
+                                 DirectCast(m, Global.EFanPlanPh09.frmSortSet).cmdOK.PerformClick()
+                             End Sub},
+                            Sub() f = ShowEditor(strRoot))
+                 CloseEditor(f)
+             End Sub)
+        Assert.Equal("VF-100A,VF-150B,", strOrder)
+    End Sub
+
     ''' <summary>
     ''' 008-15 (duct form): all items picked, OK and Yes to carry the settings over to the customer plan: the legend goes on the
     ''' drawing (the unit's symbol drawn from its duct-plan shape) and the duct rows and legend settings are written to

@@ -226,17 +226,20 @@ Module basPlanZumenAdd
     '*******************************************************
     ' 機能：凡例の機器リストを並び順設定(SLevel_n のカンマ区切り)で並べ替える
     '       キー n 番目を列 n に、元データは列 26+n、最後の列に列26（専用キー）を写して、列0から順に並べる
+    '       （数値は 6 桁に揃え、品番のような文字のキーは文字のまま並べる）
     '*******************************************************
     Public Sub KikiList_SortBy(ByVal flex As C1.Win.C1FlexGrid.C1FlexGrid, ByVal strKoumokuID As String)
         Dim strKoumoku() As String = New String() {}
         Dim intKey, intRow As Integer
+        Dim strKey As String
 
         If Trim(strKoumokuID) <> "" Then strKoumoku = strKoumokuID.Split(","c)
         For intKey = 0 To strKoumoku.Length
             flex.Cols(intKey).DataType = GetType(String)
             For intRow = 1 To flex.Rows.Count - 1
                 If intKey < strKoumoku.Length Then
-                    flex.Item(intRow, intKey) = Format(CIntSafty(CStr(flex.Item(intRow, 26 + CIntSafty(Mid(Trim(strKoumoku(intKey)), 8))) & "")), "000000")
+                    strKey = CStr(flex.Item(intRow, 26 + CIntSafty(Mid(Trim(strKoumoku(intKey)), 8))) & "")
+                    flex.Item(intRow, intKey) = IIf(IsNumeric(strKey) Or Trim(strKey) = "", Format(CIntSafty(strKey), "000000"), strKey)
                 Else
                     flex.Item(intRow, intKey) = Format(CIntSafty(CStr(flex.Item(intRow, 26) & "")), "000000")
                 End If
