@@ -154,7 +154,10 @@ Namespace ExcelStandIn
             g.ScaleTransform(CSng(page.Scale), CSng(page.Scale))
             Dim dblTop As Double = sheet.RowTop(page.FirstRow)
             g.TranslateTransform(0, CSng(-dblTop))
-            g.SetClip(New RectangleF(-1000, CSng(dblTop) - 1000, 100000, CSng(sheet.RowTop(page.LastRow + 1) - dblTop) + 1000))
+            ' Clipped to the paper above the page's last row: libgdiplus holds the clip of a turned page as a bitmap and
+            ' fails (OutOfMemoryException) on one much larger than the paper.
+            Dim dblLeft As Double = CDbl(setup.LeftMargin) / page.Scale, dblAbove As Double = CDbl(setup.TopMargin) / page.Scale
+            g.SetClip(New RectangleF(CSng(-dblLeft), CSng(dblTop - dblAbove), CSng(PaperPoints(setup).Width / page.Scale), CSng(sheet.RowTop(page.LastRow + 1) - dblTop + dblAbove)))
 
             For Each kv As KeyValuePair(Of Point, XlCell) In sheet.CellMap
                 Dim p As Point = kv.Key
