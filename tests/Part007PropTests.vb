@@ -113,8 +113,9 @@ Public Class Part007PropTests
 
     ''' <summary>
     ''' 007-24 on a kitchen hood: the planned unit's duct (100φ) ends on KH-600 instead of the grille, its port stored as 描画(D)
-    ''' places it (0φ: tbl_grille_KITCHEN gives no duct size); 判定 passes and gives the port the joined duct's size, as the hood's
-    ''' 情報表示 OK does (保存: 0.1 m). It refused 「ダクトサイズが違います。品番：KH-600 (ﾀﾞｸﾄ径 0φ)」 and left the port 0φ.
+    ''' places it (0φ: tbl_grille_KITCHEN gives no duct size); 判定 passes and gives the port and the hood's part row the joined
+    ''' duct's size, as the hood's 情報表示 OK does (保存: 0.1 m). It refused 「ダクトサイズが違います。品番：KH-600 (ﾀﾞｸﾄ径 0φ)」
+    ''' and left the port 0φ; then it left the part row 0φ (phase 10's duct sheet showed 径 0 on the hood).
     ''' </summary>
     <Fact>
     Public Sub KitchenHood_JoinedDuct_PassesTheCheck()
@@ -128,7 +129,32 @@ Public Class Part007PropTests
                 Part007Tests.ClickButton("判定")
                 Threading.Thread.Sleep(3000)
                 Part007Tests.ClickButton("OK")
-                SaveAndWait(strRoot, "select Dsize from tblPointD where BuzaiID=3", "0.1")   ' the port took the duct's size
+                SaveAndWait(strRoot, "select p.Dsize||'|'||b.Dsize from tblPointD p join tblBuzaiD b on b.BuzaiID=p.BuzaiID where p.BuzaiID=3", "0.1|0.1")   ' port and part took the duct's size
+            End Using
+        Finally
+            Part007Tests.KillRun(strRoot)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' 007-24, the duct drawn from the hood: a 150φ duct from KH-600's port (its START) to VF-100J's 100φ RA port (its END);
+    ''' 判定 refuses the unit's port as it does the duct drawn the other way (「ダクトサイズが違います。」, the duct's end marked -1,
+    ''' written by 保存). It said 判定ＯＫです: the hood's end of the duct decided before the unit's end was checked.
+    ''' </summary>
+    <Fact>
+    Public Sub KitchenHood_DuctDrawnFromTheHood_UnitPortSizeIsChecked()
+        Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=9")
+        Sqlite(Part007Tests.ProjectDb(strRoot),
+               "UPDATE tblBuzaiD SET Kigou='h', Hinban='KH-600', Name='キッチンフード', Dsize=0 WHERE BuzaiID=3; UPDATE tblBuzaiD SET Dsize=0.15 WHERE BuzaiID=2; DELETE FROM tblPointD WHERE BuzaiID>1;" &
+               "UPDATE tblPointD SET AiteSubNo=2; INSERT INTO tblPointD (BuzaiID,SubNo,SR,AiteBuzaiID,Kigou,Dsize,AiteKigou,X,Y,AiteSubNo,ChkFlg) VALUES (2,1,'',3,'START',0.15,'h',99,165,1,0),(2,2,'',1,'END',0.15,'D',192,321,1,0),(3,1,'RA',2,'h',0,'R',99,165,1,0);" &
+               "UPDATE tblZukeiD SET Strings=replace(Strings,'100','150') WHERE ZukeiType='zktBezier';" &
+               "UPDATE tblZukeiD SET ZukeiType='zktSymbolAirInKitch', Strings='1,h,0,キッチンフード,,1,3,KH-600,,0,0,0,0', Kigou='h', Hinban='KH-600', Value5=120, Value7=80 WHERE ZukeiID=4;")
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                Part007Tests.ClickButton("判定")
+                Threading.Thread.Sleep(3000)
+                Part007Tests.ClickButton("OK")
+                SaveAndWait(strRoot, "select ChkFlg from tblPointD where BuzaiID=2 and SubNo=2", "-1")   ' the unit's end refused
             End Using
         Finally
             Part007Tests.KillRun(strRoot)

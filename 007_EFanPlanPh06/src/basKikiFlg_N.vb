@@ -1093,8 +1093,9 @@ chkFree_Dsize_Exit:
 
                 ' An eaves fan point (P/p) and a kitchen hood's port (h, placed without a size: frmPropK's
                 ' OK gives it the joined duct's) take the connecting duct's sizes, which are also
-                ' written into flexPoint columns 6, 11 and 12. This call therefore changes the
-                ' grid, and the comparisons below see D, W and H equal to the duct's own.
+                ' written into flexPoint columns 6, 11 and 12 (and, for the hood, into its part row's
+                ' size, as frmPropK's OK writes it). This call therefore changes the grids, and the
+                ' comparisons below see D, W and H equal to the duct's own.
                 If strMotoKigou = "P" Or strMotoKigou = "p" Or strMotoKigou = "h" Then '軒先換気扇
                     intMDsize_D = intDsize_D
                     intMDsize_W = intDsize_W
@@ -1102,6 +1103,7 @@ chkFree_Dsize_Exit:
                     frmMain.flexPoint.Item(i, 6) = intMDsize_D
                     frmMain.flexPoint.Item(i, 11) = intMDsize_W
                     frmMain.flexPoint.Item(i, 12) = intMDsize_H
+                    If strMotoKigou = "h" And intMDsize_D > 0 Then frmMain.flexBuzai.Item(intRowM, basSetDuctA.BuzaiIndex.Dsize) = intMDsize_D
                 End If
 
                 Exit For

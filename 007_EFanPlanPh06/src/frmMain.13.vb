@@ -70,12 +70,17 @@ Partial Public Class frmMain
         intSakiAiteSubNo = 0
         intSakiAiteDsize = 0
 
-        ' Row 0 is never examined. A row whose sub number equals intSubNo goes through the first
-        ' branch. That branch leaves the function only on an error, on a code that ends the run,
-        ' or on "P" or "p" in clngSyu; otherwise the scan goes on. The first row of the same part
-        ' with another sub number takes the Else branch, and every path there leaves the function,
-        ' so that row decides the result.
+        ' Row 0 is never examined. The row whose sub number equals intSubNo (the end the run comes
+        ' in at) is taken first, wherever it lies in the grid, and goes through the first branch.
+        ' That branch leaves the function only on an error, on a code that ends the run, or on "P"
+        ' or "p" in clngSyu; otherwise the scan goes on through the other rows in grid order. The
+        ' first row of the same part with another sub number takes the Else branch, and every path
+        ' there leaves the function, so that row decides the result.
+        Dim lstRows As New List(Of Short)
         For cnt = 1 To flexPoint.Rows.Count - 1
+            If flexPoint.Item(cnt, clngBuzaiNo) = intBuzaiID AndAlso flexPoint.Item(cnt, clngSubNo) = intSubNo Then lstRows.Insert(0, cnt) Else lstRows.Add(cnt)
+        Next cnt
+        For Each cnt In lstRows
 
             If flexPoint.Item(cnt, clngBuzaiNo) = intBuzaiID Then
 
