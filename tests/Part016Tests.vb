@@ -239,13 +239,14 @@ Public Class Part016Tests
     ''' 016-4: a packaged air conditioner of the master (PA-56R, KikiFlg_N in the PAC range) in a third room goes onto its
     ''' own sheet 空調機器明細 (floor, part, name, count, amount, total), not among the ventilation items, marked (空調) under
     ''' the room; below it the spec values the shipped output-spec switches select (the user's SpecDB.mdb, copied from the
-    ''' master on first use; rows 1 and 2 are skipped by position) with the power supply joined to the first line.
+    ''' master on first use; rows 1 and 2 are skipped by position) with the power supply joined to the first line. Three of
+    ''' them come to a seven-digit amount, which fits its column there and on the cover (the cover's line 1F 空調設備機器).
     ''' </summary>
     <Fact>
     Public Sub Mode2_AirConditionerOnItsOwnSheet()
         Dim strRoot As String = MakeRun(String.Join(vbCrLf, {mcstrKanriNo, "2", "1", " ", " ", " "}) & vbCrLf)
         Sqlite(Path.Combine(strRoot, "Work", mcstrKanriNo, "EFanPlan.mdb"), "INSERT INTO tblRoom (RoomID,FloorID,ZumenID,SeqNumber,FloorNew,RoomName,KikiType_0,KikiType_1) VALUES (3,1,1,3,'1F','食堂',1,0); " &
-               "INSERT INTO tblHinban (RoomID,RoomIDSub,KikiType,Hinban,HinName,Daisu,Tanka) VALUES (3,1,0,'PA-56R','パッケージエアコン 5.6kW',1,380000);")
+               "INSERT INTO tblHinban (RoomID,RoomIDSub,KikiType,Hinban,HinName,Daisu,Tanka) VALUES (3,1,0,'PA-56R','パッケージエアコン 5.6kW',3,380000);")
         RunToEnd(strRoot)
         Dim app As New ExcelStandIn.XlApplication()
         Dim book As ExcelStandIn.XlWorkbook = app.Workbooks.Open(Path.Combine(strRoot, "Work", mcstrKanriNo, "Doc", mcstrKanriNo & "見積書.XLSX"))
@@ -253,11 +254,23 @@ Public Class Part016Tests
         Dim strRead As String = String.Join(",", {pac.Cells(5, 1).Value, pac.Cells(5, 2).Value, pac.Cells(5, 3).Value, pac.Cells(5, 7).Value, pac.Cells(5, 9).Value, pac.Cells(7, 1).Value, pac.Cells(8, 9).Value}.Select(Function(v) Trim(CStr(v))))
         Dim strSpec As String = CStr(pac.Cells(7, 3).Value)
         Dim strVent As String = String.Join(",", Enumerable.Range(5, 10).Select(Function(r) Trim(CStr(book.WorkSheets("換気送風設備機器明細").Cells(r, 2).Value))).Where(Function(x) x <> ""))
+        Dim cover As ExcelStandIn.XlWorksheet = book.WorkSheets("表紙")
+        Dim strCover As String = Trim(CStr(cover.Cells(36, 1).Value)) & " " & Trim(CStr(cover.Cells(36, 4).Value))
+        Dim blnFit As Boolean = FitsItsColumn(cover, 36, 4) AndAlso FitsItsColumn(pac, 5, 9)
         book.Close()
-        Assert.Equal("1F,PA-56R,パッケージエアコン 5.6kW,1,380,000,(空調),380,000", strRead)
+        Assert.Equal("1F,PA-56R,パッケージエアコン 5.6kW,3,1,140,000,(空調),1,140,000", strRead)
+        Assert.Equal("1F 空調設備機器 1,140,000", strCover)
+        Assert.True(blnFit, "the amount is wider than its column")
         Assert.Equal("冷房能力 5.6 kW".PadRight(26) & "200V", strSpec)
         Assert.Equal("VF-100A,GR-100W,VF-150B,DU-100", strVent)
     End Sub
+
+    ''' <summary>Whether the cell's text, measured in the font the Excel stand-in prints it in (IPAGothic 11), fits its column.</summary>
+    Private Shared Function FitsItsColumn(ByVal sheet As ExcelStandIn.XlWorksheet, ByVal intRow As Integer, ByVal intCol As Integer) As Boolean
+        Using bmp As New Drawing.Bitmap(1, 1), g As Drawing.Graphics = Drawing.Graphics.FromImage(bmp), font As New Drawing.Font("IPAGothic", 11, Drawing.FontStyle.Regular, Drawing.GraphicsUnit.World)
+            Return g.MeasureString(Trim(CStr(sheet.Cells(intRow, intCol).Value)), font).Width <= sheet.Cells(intRow, intCol + 1).Left - sheet.Cells(intRow, intCol).Left
+        End Using
+    End Function
 
     ''' <summary>
     ''' A print queue of the run folder's own cupsd (Debian cups-daemon) as the default printer: each job's PostScript is
