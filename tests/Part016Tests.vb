@@ -265,10 +265,10 @@ Public Class Part016Tests
         Assert.Equal("VF-100A,GR-100W,VF-150B,DU-100", strVent)
     End Sub
 
-    ''' <summary>Whether the cell's text, measured in the font the Excel stand-in prints it in (IPAGothic 11), fits its column.</summary>
+    ''' <summary>Whether the cell's text, measured in the font the Excel stand-in prints it in (IPAGothic 11), fits its column beside the cell's inner margin (1.5 pt).</summary>
     Private Shared Function FitsItsColumn(ByVal sheet As ExcelStandIn.XlWorksheet, ByVal intRow As Integer, ByVal intCol As Integer) As Boolean
         Using bmp As New Drawing.Bitmap(1, 1), g As Drawing.Graphics = Drawing.Graphics.FromImage(bmp), font As New Drawing.Font("IPAGothic", 11, Drawing.FontStyle.Regular, Drawing.GraphicsUnit.World)
-            Return g.MeasureString(Trim(CStr(sheet.Cells(intRow, intCol).Value)), font).Width <= sheet.Cells(intRow, intCol + 1).Left - sheet.Cells(intRow, intCol).Left
+            Return g.MeasureString(Trim(CStr(sheet.Cells(intRow, intCol).Value)), font).Width + 1.5 <= sheet.Cells(intRow, intCol + 1).Left - sheet.Cells(intRow, intCol).Left
         End Using
     End Function
 

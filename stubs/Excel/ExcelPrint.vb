@@ -226,18 +226,20 @@ Namespace ExcelStandIn
                     sf.Alignment = If(blnNumber, StringAlignment.Far, StringAlignment.Near)
             End Select
             Dim font As New Font("IPAGothic", sngSize, style, GraphicsUnit.World)
+            ' Text keeps Excel's inner margin (2 px at 100 %) from the sides of its cell.
+            Dim sngPad As Single = 1.5F
             If CBool(If(Fmt(cell, "ShrinkToFit"), False)) Then
                 Dim sngWidth As Single = g.MeasureString(strText, font).Width
-                If sngWidth > rc.Width AndAlso sngWidth > 0 Then
+                If sngWidth > rc.Width - 2 * sngPad AndAlso sngWidth > 0 Then
                     font.Dispose()
-                    font = New Font("IPAGothic", Math.Max(1, sngSize * rc.Width / sngWidth), style, GraphicsUnit.World)
+                    font = New Font("IPAGothic", Math.Max(1, sngSize * (rc.Width - 2 * sngPad) / sngWidth), style, GraphicsUnit.World)
                 End If
             End If
             ' Set on the cell's bottom line, as Excel does by default.
             Dim sngHeight As Single = font.Size * 1.3F
             ' Text runs on over the empty cells on its side (left-aligned to the right, right-aligned to the left,
             ' centred both ways) and is cut at the first cell there that holds a value.
-            Dim sngText As Single = g.MeasureString(strText, font).Width
+            Dim sngText As Single = g.MeasureString(strText, font).Width + sngPad
             Dim intRight As Integer = area.Right
             Do While sf.Alignment <> StringAlignment.Far AndAlso sheet.ColLeft(intRight) < rc.Left + sngText AndAlso sheet.GetCell(area.Top, intRight, False)?.Value Is Nothing
                 intRight += 1
@@ -249,8 +251,8 @@ Namespace ExcelStandIn
             Dim state As Drawing2D.GraphicsState = g.Save()
             g.IntersectClip(RectangleF.FromLTRB(CSng(sheet.ColLeft(intLeft + 1)), rc.Top - sngHeight, CSng(sheet.ColLeft(intRight)), rc.Bottom + sngHeight))
             Using brush As New SolidBrush(color)
-                Dim sngWidth As Single = If(sf.Alignment = StringAlignment.Near, 10000, rc.Width)
-                g.DrawString(strText, font, brush, New RectangleF(rc.X, rc.Bottom - sngHeight, sngWidth, sngHeight), sf)
+                Dim sngWidth As Single = If(sf.Alignment = StringAlignment.Near, 10000, rc.Width - 2 * sngPad)
+                g.DrawString(strText, font, brush, New RectangleF(rc.X + sngPad, rc.Bottom - sngHeight, sngWidth, sngHeight), sf)
             End Using
             g.Restore(state)
             font.Dispose()
