@@ -54,7 +54,7 @@ Public Class Part019Tests
     ''' (5 m) and an OA duct (1 m). The shipped master sells N1 100φ in 1 m and 2 m lengths, joined by NJ-100 (tbl_Tugite,
     ''' under the plan group's flag column that tblHinGroupName_ACHRate.TugiteFlg names).
     ''' </summary>
-    Private Shared Sub SeedRoutes(ByVal strRoot As String, Optional ByVal strUnit As String = "PF100")
+    Friend Shared Sub SeedRoutes(ByVal strRoot As String, Optional ByVal strUnit As String = "PF100")
         Sqlite(Path.Combine(strRoot, "Work", "T1", "EFanPlan.mdb"), (
                "UPDATE tblPlan SET PlanNo=80; INSERT INTO tblHinbanD (BuzaiID,HontID,Hinban,KikiType,ZumenID,RAQ1,SAQ1) VALUES (1,1,'PF100',2,1,100,80);" &
                "INSERT INTO tblBuzaiD (Kigou,BuzaiID,HontID,Hinban,ZumenID,RoomName,FloorName,Dsyu,Dsize,Dlen,Mas,P1,Dpos) VALUES ('D',1,1,'PF100',1,'','1F','',0.1,0,0,0,0)," &

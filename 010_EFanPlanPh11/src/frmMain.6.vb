@@ -274,8 +274,10 @@ Partial Public Class frmMain
 
 
         ' Set only after the open check, so it holds whichever path actually opened: the work
-        ' folder or the temp copy.
+        ' folder or the temp copy. It is saved for the helpers below, which read it from the
+        ' hand-over file.
         L_W.BookName = gstrBookName
+        L_W.WriteSettings()
 
         If chkSyu(0).CheckState = System.Windows.Forms.CheckState.Checked Then
             Call ExcelMitu() 'V1.17
