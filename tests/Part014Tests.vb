@@ -132,23 +132,18 @@ Public Class Part014Tests
     End Sub
 
     ''' <summary>
-    ''' 014-5: 印刷ﾌﾟﾚﾋﾞｭｰ with two of three recipients checked, centred notes and 送信枚数 3 copies FAX送信表.XLS to the
-    ''' project's Work.XLS, fills one sheet per checked recipient from B送信案内-C (date, number, count, company,
+    ''' 014-5: 印刷ﾌﾟﾚﾋﾞｭｰ with two of three recipients checked, centred notes and 送信枚数 3 copies FAX送信表.XLS (the shipped
+    ''' template, B送信案内-C marked) to the project's Work.XLS, fills one sheet per checked recipient from B送信案内-C (date,
+    ''' number, count fitting its column K so that it prints whole, company,
     ''' person, FAX, project, 0.5回/h, plan, notes), drops the B sheets, previews each sheet and deletes the work book.
     ''' </summary>
     <Fact>
     Public Sub Preview_OneSheetPerCheckedRecipient()
         Dim strRoot As String = MakeRun("'A設備','田中','03-1111'", "'B商事','佐藤','03-2222'")
         Sqlite(Path.Combine(strRoot, "Work", mcstrKanriNo, "EFanPlan.mdb"), "INSERT INTO tblNots04 (RecNo,Bikou,Align) VALUES (1,'図面在中',1),(2,' ',1);")
-        Dim app As New ExcelStandIn.XlApplication()
-        Dim book As ExcelStandIn.XlWorkbook = app.Workbooks.Add()
-        book.WorkSheets(1).Name = "B送信案内"
-        For Each strName As String In {"B送信案内-C", "B送信案内-R"}
-            book.WorkSheets(1).Copy(After:=book.WorkSheets(book.WorkSheets.Count))
-            book.WorkSheets(book.WorkSheets.Count).Name = strName
-        Next
+        Dim book As ExcelStandIn.XlWorkbook = New ExcelStandIn.XlApplication().Workbooks.Open(Path.Combine(strRoot, "Msta", "FAX送信表.XLS"))
         book.WorkSheets("B送信案内-C").Cells(1, 1).Value = "中央"
-        book.SaveAs(Path.Combine(strRoot, "Msta", "FAX送信表.XLS"))
+        book.Save()
         book.Close()
         Dim strSheets As New List(Of String)
         Dim intPreviews As Integer
@@ -162,7 +157,7 @@ Public Class Part014Tests
                                         Dim b As Object = Global.EFanplanSub04.basExcel.xlsBook
                                         For i As Integer = 1 To b.WorkSheets.Count
                                             Dim s As Object = b.WorkSheets(i)
-                                            strSheets.Add(s.Name & ":" & s.Cells(1, 1).Value & "," & s.Cells(1, 11).Value & "," & s.Cells(2, 11).Value & "," & s.Cells(23, 11).Value & "," & s.Cells(4, 1).Value & "," &
+                                            strSheets.Add(s.Name & ":" & s.Cells(1, 1).Value & "," & s.Cells(1, 11).Value & "," & s.Cells(2, 11).Value & "," & s.Cells(23, 11).Value & "," & Part019Tests.FitsItsColumn(s, 23, 11) & "," & s.Cells(4, 1).Value & "," &
                                                           s.Cells(6, 2).Value & "," & s.Cells(8, 1).Value & "," & s.Cells(33, 1).Value & "," & s.Cells(42, 1).Value & "," & s.Cells(43, 1).Value & "," & s.Cells(54, 2).Value)
                                         Next
                                     End Sub
@@ -171,7 +166,7 @@ Public Class Part014Tests
                  End Using
                  CloseFax(f)
              End Sub)
-        Dim s0 As String = "中央," & Format(Now, "yyyy/MM/dd") & "," & mcstrKanriNo & ",送信枚数（本紙含む） 3 枚,"
+        Dim s0 As String = "中央," & Format(Now, "yyyy/MM/dd") & "," & mcstrKanriNo & ",送信枚数（本紙含む） 3 枚,True,"
         Dim sTail As String = ",　お客様ＦＡＸ：{0},件名　FAX邸　換気見積プラン資料送付の件,  換気システム:0.5回/h,    Aプランによる全体計画換気プラン,図面在中"
         Assert.Equal("送信案内0:" & s0 & "鈴木工務店,　様" & String.Format(sTail, "") & "|" &
                      "送信案内2:" & s0 & "B商事,佐藤　様" & String.Format(sTail, "03-2222"), String.Join("|", strSheets))

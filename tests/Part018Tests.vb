@@ -40,7 +40,7 @@ Public Class Part018Tests
 
     ''' <summary>
     ''' 018-1..018-3: mode 0 builds the energy list into Work\KanriNo\Doc\KanriNo一次エネルギー消費量入力値一覧表,
-    ''' sheets 省エネ表紙 (KanriNo in K2, project name in C6) and 省エネ内訳 (one row per fan with its airflow, 018-2),
+    ''' sheets 省エネ表紙 (KanriNo in K2, project name in C6) and 省エネ内訳 (one row per fan with its airflow, 018-2; no value a dash),
     ''' the B template sheets deleted; on Yes to the offer to open it the book goes to the desktop's opener (a fake xdg-open
     ''' first on PATH records it).
     ''' </summary>
@@ -75,9 +75,12 @@ Public Class Part018Tests
             strNames.Add(CStr(book.WorkSheets(i).Name))
         Next
         Dim strRead As String = String.Join(",", strNames) & "|" & CStr(book.WorkSheets("省エネ表紙").Cells(2, 11).Value) & "|" & CStr(book.WorkSheets("省エネ表紙").Cells(6, 3).Value) &
-            "|" & CStr(book.WorkSheets("省エネ内訳").Cells(12, 5).Value) & "," & CStr(book.WorkSheets("省エネ内訳").Cells(13, 5).Value)
+            "|" & CStr(book.WorkSheets("省エネ内訳").Cells(12, 5).Value) & "," & CStr(book.WorkSheets("省エネ内訳").Cells(13, 5).Value) & "|" & CStr(book.WorkSheets("省エネ（仕様基準）").Cells(19, 7).Value)
+        ' A dash ("no value", eight spaces and "-") fits its column, so it prints whole.
+        Dim blnFit As Boolean = Part019Tests.FitsItsColumn(book.WorkSheets("省エネ内訳"), 12, 6) AndAlso Part019Tests.FitsItsColumn(book.WorkSheets("省エネ（仕様基準）"), 19, 7)
         book.Close()
-        Assert.Equal("Sheet1,省エネ表紙,省エネ内訳,省エネ（仕様基準）|" & mcstrKanriNo & "|省エネテスト邸|50.00,80.00", strRead)
+        Assert.Equal("Sheet1,省エネ表紙,省エネ内訳,省エネ（仕様基準）|" & mcstrKanriNo & "|省エネテスト邸|50.00,80.00|        -", strRead)
+        Assert.True(blnFit, "a dash is wider than its column")
     End Sub
 
     ''' <summary>

@@ -164,6 +164,45 @@ Public Class Part019Tests
         Assert.Equal("-9", File.ReadAllText(Path.Combine(strRoot, "User", "SUB09.DAT")).Trim())
     End Sub
 
+    ''' <summary>
+    ''' 019-6 on a route of two duct pieces (居間's exhaust duct of SeedRoutes continued by a 2 m piece): the second piece is
+    ''' labelled with the first (3次ダクト（2次ダクト－）), and the label fits column A of the shipped template, so it prints whole.
+    ''' </summary>
+    <Fact>
+    Public Sub Mode0_TwoPieceRoute_LabelFitsItsColumn()
+        Dim strRoot As String = MakeDuctRun()
+        SeedRoutes(strRoot)
+        Sqlite(Path.Combine(strRoot, "Work", "T1", "EFanPlan.mdb"),
+               "INSERT INTO tblBuzaiD (Kigou,BuzaiID,HontID,Hinban,ZumenID,RoomName,FloorName,Dsyu,Dsize,Dlen,Mas,P1,Dpos) VALUES ('R',12,1,'N1',1,'居間','1F','N1',0.1,2,0.02,0.3,2);" &
+               "UPDATE tblPointD SET AiteBuzaiID=12,AiteSubNo=1 WHERE BuzaiID=2 AND SubNo=2; UPDATE tblPointD SET AiteBuzaiID=12,AiteSubNo=2 WHERE BuzaiID=4;" &
+               "INSERT INTO tblPointD (BuzaiID,SubNo,Kigou,SR,AiteBuzaiID,AiteSubNo,Dsize) VALUES (12,1,'START','',2,2,0.1),(12,2,'END','',4,1,0.1);")
+        WriteSubDat(strRoot, "SUB09.DAT", "T1", "0")
+        Using p As Process = StartExe(strRoot, "EFanPlanSub09.exe")
+            Try
+                Assert.True(PressEnterOn(p, "経路別ダクト組合せ表"), "no end-of-output message")
+                Assert.True(PressEnterOn(p, "経路別ダクト組合せ表"), "no offer to open the book")
+                Assert.True(p.WaitForExit(30000), "the program did not end")
+            Finally
+                If Not p.HasExited Then p.Kill()
+            End Try
+        End Using
+        Dim book As ExcelStandIn.XlWorkbook = New ExcelStandIn.XlApplication().Workbooks.Open(Path.Combine(strRoot, "Work", "T1", "Doc", "T1経路別ダクト組合せ表.XLSX"))
+        Dim sh As ExcelStandIn.XlWorksheet = book.WorkSheets("経路別ダクト組合せ表")
+        Dim intRow As Integer = Enumerable.Range(6, 20).First(Function(r) CStr(sh.Cells(r, 1).Value) Like "*ダクト－）")
+        Dim strLabel As String = CStr(sh.Cells(intRow, 1).Value)
+        Dim blnFit As Boolean = FitsItsColumn(sh, intRow, 1)
+        book.Close()
+        Assert.Equal("3次ダクト（2次ダクト－）", strLabel)
+        Assert.True(blnFit, "the route label is wider than its column")
+    End Sub
+
+    ''' <summary>Whether the cell's text as written, measured in the font the Excel stand-in prints it in (IPAGothic 11), fits its column beside the cell's inner margin (1.5 pt).</summary>
+    Friend Shared Function FitsItsColumn(ByVal sheet As ExcelStandIn.XlWorksheet, ByVal intRow As Integer, ByVal intCol As Integer) As Boolean
+        Using bmp As New Drawing.Bitmap(1, 1), g As Drawing.Graphics = Drawing.Graphics.FromImage(bmp), font As New Drawing.Font("IPAGothic", 11, Drawing.FontStyle.Regular, Drawing.GraphicsUnit.World)
+            Return g.MeasureString(CStr(sheet.Cells(intRow, intCol).Value), font).Width + 1.5 <= sheet.Cells(intRow, intCol + 1).Left - sheet.Cells(intRow, intCol).Left
+        End Using
+    End Function
+
     ''' <summary>019-1: a SUB09.DAT naming a project that is not in Work makes no book and replies -9.</summary>
     <Fact>
     Public Sub UnknownProject_RepliesMinus9WithoutBook()
