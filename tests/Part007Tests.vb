@@ -542,6 +542,35 @@ Public Class Part007Tests
     End Sub
 
     ''' <summary>
+    ''' 007-27 on a new free design (PlanNo 80, tblHinbanK empty) from phase 11: 次へ (frmDuctMitu OK) writes the unit list
+    ''' tblHinbanK, one row per unit (GroopNo its HontID, floor, kind, plan, list price); 016's estimate (SUB06.DAT, Excel)
+    ''' then carries VF-100J with its price, and the cover its total. The table stayed empty, so the estimate was ¥0.
+    ''' </summary>
+    <Fact>
+    Public Sub Phase11_Next_WritesTheUnitList_TheEstimateCarriesIt()
+        Dim strRoot As String = MakePlannedProject("PhaseNo=11")
+        Using p As Process = StartPlanning(strRoot)
+            Try
+                ClickButton("次へ")
+                Assert.True(WaitWindow(p, "ダクト品番組合せの確認・設定", 60), "the duct part check did not open")
+                ClickButton("OK")
+                Assert.True(HandedOver(strRoot, "PhaseNo=12"), "PhaseNo 12 was not handed over")
+            Finally
+                KillRun(strRoot)
+            End Try
+        End Using
+        Assert.Equal("1|VF-100J|1|1F|1|天井換気扇|80|20000", Sqlite(ProjectDb(strRoot), "select GroopNo||'|'||Hinban||'|'||FloorID||'|'||FloorNew||'|'||KikiType||'|'||KikiName||'|'||PlanNo||'|'||Tanka from tblHinbanK"))
+        File.WriteAllText(Path.Combine(strRoot, "User", "SUB06.DAT"), String.Join(vbCrLf, {mcstrKanriNo, "2", "80", " ", " ", " "}) & vbCrLf)
+        Using p As Process = StartExe(strRoot, "EFanPlanSub06.exe")
+            Assert.True(p.WaitForExit(90000), "016 did not end")
+        End Using
+        Dim book As ExcelStandIn.XlWorkbook = New ExcelStandIn.XlApplication().Workbooks.Open(Path.Combine(strRoot, "Work", mcstrKanriNo, "Doc", mcstrKanriNo & "見積書.XLSX"))
+        Dim strRead As String = CStr(book.WorkSheets("換気送風設備機器明細").Cells(5, 2).Value) & "|" & CStr(book.WorkSheets("表紙").Cells(11, 1).Value)
+        book.Close()
+        Assert.Equal("VF-100J|　金　￥20,000.-（税込）", strRead)
+    End Sub
+
+    ''' <summary>
     ''' 007-24, the mistake it checks: the planned unit's RA port marked unused (9999), 判定 refuses it (未接続ﾁｪｯｸ: VF-100J needs
     ''' one RA port) and the plan stays open.
     ''' </summary>

@@ -167,30 +167,31 @@ Partial Public Class frmMain
     End Function
 
     ''' <summary>
-    ''' Brings tblHinbanK (the unit list the estimate was made from) up to the units of the grid: when
-    ''' the table holds rows, they are rebuilt one per unit (part number, floor, kind, name); an empty
-    ''' table (no estimate yet) stays empty.
+    ''' Writes tblHinbanK (the unit list the estimate and the ventilation sheet read for a plan of 50 and over) from
+    ''' the units of the grid, one row per unit: GroopNo its HontID, part number, floor (ID and name from the unit's
+    ''' part row), kind, name, plan number and list price.
     ''' </summary>
     Private Sub UpdateHinbanK(ByRef objTarget As C1FlexGrid)
         Dim i As Short
-        Dim blnRows As Boolean
-        gcmd.CommandText = "select * from tblHinbanK"
-        gdbRD = gcmd.ExecuteReader()
-        blnRows = gdbRD.HasRows
-        gdbRD.Close()
-        If Not blnRows Then Exit Sub
+        Dim intRow As Integer
+        Dim strFloor As String
         gcmd.CommandText = "delete from tblHinbanK"
         gcmd.ExecuteNonQuery()
         For i = 1 To objTarget.Rows.Count - 1
             If Trim(CStr(objTarget.Item(i, HontaiIndex.ProductNo) & "")) = "" Then Continue For
-            gcmd.CommandText = "insert into tblHinbanK (GroopNo, Hinban, FloorID, Floor, KikiType, KikiName) values (?, ?, ?, ?, ?, ?)"
+            intRow = flexBuzai.FindRow(CStr(objTarget.Item(i, HontaiIndex.BuzaiID)), 1, BuzaiIndex.BuzaiID, False, True, False)
+            strFloor = IIf(intRow > 0, CStr(flexBuzai.Item(intRow, BuzaiIndex.FloorName) & ""), "")
+            gcmd.CommandText = "insert into tblHinbanK (GroopNo, Hinban, FloorID, FloorNew, Floor, KikiType, KikiName, PlanNo, Tanka) values (?, ?, ?, ?, ?, ?, ?, ?, ?)"
             gcmd.Parameters.Clear()
-            gcmd.Parameters.AddWithValue("@GroopNo", i)
+            gcmd.Parameters.AddWithValue("@GroopNo", CIntSafty(CStr(objTarget.Item(i, HontaiIndex.HontID) & "")))
             gcmd.Parameters.AddWithValue("@Hinban", Trim(CStr(objTarget.Item(i, HontaiIndex.ProductNo) & "")))
-            gcmd.Parameters.AddWithValue("@FloorID", CIntSafty(CStr(objTarget.Item(i, HontaiIndex.FloorID) & "")))
-            gcmd.Parameters.AddWithValue("@Floor", CStr(objTarget.Item(i, HontaiIndex.Floor) & ""))
+            gcmd.Parameters.AddWithValue("@FloorID", IIf(intRow > 0, CIntSafty(CStr(flexBuzai.Item(intRow, BuzaiIndex.FloorID) & "")), 0))
+            gcmd.Parameters.AddWithValue("@FloorNew", strFloor)
+            gcmd.Parameters.AddWithValue("@Floor", strFloor)
             gcmd.Parameters.AddWithValue("@KikiType", CIntSafty(CStr(objTarget.Item(i, HontaiIndex.KikiType) & "")))
             gcmd.Parameters.AddWithValue("@KikiName", CStr(objTarget.Item(i, HontaiIndex.TypeName) & ""))
+            gcmd.Parameters.AddWithValue("@PlanNo", L_W.PlanNo)
+            gcmd.Parameters.AddWithValue("@Tanka", GetTanka(Trim(CStr(objTarget.Item(i, HontaiIndex.ProductNo) & ""))))
             gcmd.ExecuteNonQuery()
             gcmd.Parameters.Clear()
         Next i
