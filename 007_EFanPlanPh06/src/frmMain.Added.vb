@@ -434,7 +434,7 @@ Partial Public Class frmMain
             flexSystem.Item(intRow, HontaiIndex.Syu) = "共用"
             flexSystem.Item(intRow, HontaiIndex.Dsize) = objZukei.lngDsize
             flexSystem.Item(intRow, HontaiIndex.AreaNo) = 1
-            flexSystem.Item(intRow, HontaiIndex.FloorID) = 1
+            flexSystem.Item(intRow, HontaiIndex.FloorID) = L_W.ZumenID
             flexSystem.Item(intRow, HontaiIndex.ApplyKbn) = 51
             flexSystem.Item(intRow, HontaiIndex.HontID) = intHontID
             flexSystem.Item(intRow, HontaiIndex.BuzaiID) = intBuzaiID
@@ -457,7 +457,7 @@ Partial Public Class frmMain
         flexBuzai.Item(intRow, BuzaiIndex.Kigou) = objZukei.strKigou
         flexBuzai.Item(intRow, BuzaiIndex.Name) = strName
         flexBuzai.Item(intRow, BuzaiIndex.Dsize) = objZukei.lngDsize
-        flexBuzai.Item(intRow, BuzaiIndex.FloorID) = 1
+        flexBuzai.Item(intRow, BuzaiIndex.FloorID) = L_W.ZumenID
         flexBuzai.Item(intRow, BuzaiIndex.AreaNo) = 1
         ' 共用1 (51), as a part placed with no package row gets it (basZumen.8): frmPropD and frmUnitSet read the unit's apply kind here.
         flexBuzai.Item(intRow, BuzaiIndex.ApplyKbn) = 51
