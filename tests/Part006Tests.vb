@@ -333,6 +333,23 @@ Public Class Part006Tests
         Assert.Equal("False,True;False,True;True,True;(未使用),False,適合適合,適合適合,260.00,True", strShown)
     End Sub
 
+    ''' <summary>issue 71: Bed split by 詳細計算 into 8 + 2 m² (its tblRoomCalc rows as 005 saves them) is counted once: the judgement panel shows the need and count of the project without the split.</summary>
+    <Fact>
+    Public Sub Judgement_CountsADetailCalcRoomOnce()
+        Dim strRoot As String = MakeRunFolder()
+        Sqlite(MakeProject(strRoot), "INSERT INTO tblRoomCalc (RoomID, SeqNumber, RoomName, ApplyKbn, FloorID, RoomArea, RoomHeight, RoomCapacity) VALUES (2, 3, '', 0, 1, 8, 2.4, 19.2), (2, 4, 'Loft', 0, 1, 2, 2.4, 4.8);")
+        Dim strShown As String = ""
+        OnUi(Sub()
+                 Dim f As Ph04.frmMain = ShowPage(strRoot)
+                 Try
+                     strShown = f.lblKanki_0.Text & "," & f.lblVC_0.Text
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Equal("55.00,1.96 回/h", strShown)
+    End Sub
+
     ''' <summary>006-3 with 006-4: プラン変更, plan 21 (Ｑ－ｈｉシステム) chosen in frmPlanSet, the change confirmed: tblPlan is rewritten, the parts re-selected by the new plan's rules (none here) and the page shows the new plan.</summary>
     <Fact>
     Public Sub PlanChange_WritesTheNewPlan()

@@ -204,6 +204,7 @@ Module basRoomList
                 ' and later passes take only rows of their own area.
                 If ModArea = CIntSafty(frmMain.flexRoom.Item(i, 0)) Or ModArea = 1 And CIntSafty(frmMain.flexRoom.Item(i, 2)) = 2 Then
                     Room_Type1 = CIntSafty(frmMain.flexRoom.Item(i, 2))
+                    intAreaSw = CIntSafty(frmMain.flexRoom.Item(i, 30))
 
                     If intAreaSw = 0 Then
                         strFloor = Trim(frmMain.flexRoom.Item(i, 4))
