@@ -347,7 +347,7 @@ Public Class Part006Tests
                      ClosePage(f)
                  End Try
              End Sub)
-        Assert.Equal("55.00,1.96 回/h", strShown)
+        Assert.Equal("28.00,0.51 回/h", strShown)
     End Sub
 
     ''' <summary>006-3 with 006-4: プラン変更, plan 21 (Ｑ－ｈｉシステム) chosen in frmPlanSet, the change confirmed: tblPlan is rewritten, the parts re-selected by the new plan's rules (none here) and the page shows the new plan.</summary>

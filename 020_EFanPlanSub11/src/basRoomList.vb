@@ -310,8 +310,8 @@ Module basRoomList
                 frmMain.flexAreaCalc.Item(4, i) = Kekka_4(i)
                 frmMain.flexAreaCalc.Item(5, i) = Kekka_5(i)
                 frmMain.flexAreaCalc.Item(6, i) = Kekka_6(i)
-                frmMain.flexAreaCalc.Item(8, i) = Kekka_A2_1(i)
-                frmMain.flexAreaCalc.Item(10, i) = Kekka_Need7(i)
+                frmMain.flexAreaCalc.Item(8, i) = Kekka_Need7(i)
+                frmMain.flexAreaCalc.Item(10, i) = Kekka_A2_1(i)
 
                 ' Column 10 totals only columns 1 to 9.
                 Kekka_1(10) = Kekka_1(10) + Kekka_1(i)
@@ -334,8 +334,8 @@ Module basRoomList
             frmMain.flexAreaCalc.Item(4, 10) = Kekka_4(10)
             frmMain.flexAreaCalc.Item(5, 10) = Kekka_5(10)
             frmMain.flexAreaCalc.Item(6, 10) = Kekka_6(10)
-            frmMain.flexAreaCalc.Item(8, 10) = Kekka_A2_1(10)
-            frmMain.flexAreaCalc.Item(10, 10) = Kekka_Need7(10)
+            frmMain.flexAreaCalc.Item(8, 10) = Kekka_Need4(10)
+            frmMain.flexAreaCalc.Item(10, 10) = Kekka_A2_1(10)
 
             'ワーク用に計算表を保存
             For intRow = 0 To frmMain.flexAreaCalc.Rows.Count - 1
