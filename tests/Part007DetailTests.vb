@@ -249,6 +249,28 @@ Public Class Part007DetailTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' issue 70: the planned unit's duct ends on the hood KH-600 (its part row as placing and 判定 leave it: 0.1 m, no ζ):
+    ''' the sheet takes the hood's ζ from its master (tbl_grille_KITCHEN zetaRA 0.8), so its loss moves the unit's point
+    ''' (保存: 121.0 m³/h at 15.38 Pa; 125.5|7.09 while the hood's ζ was 0).
+    ''' </summary>
+    <Fact>
+    Public Sub KitchenHood_SheetTakesTheMastersZeta()
+        Dim strRoot As String = PlannedProject("PhaseNo=10")
+        Sqlite(Part007Tests.ProjectDb(strRoot),
+               "UPDATE tblBuzaiD SET Kigou='h', Hinban='KH-600', Name='キッチンフード' WHERE BuzaiID=3; UPDATE tblPointD SET Kigou='h', SR='RA' WHERE BuzaiID=3; UPDATE tblPointD SET AiteKigou='h' WHERE BuzaiID=2 AND SubNo=2;" &
+               "INSERT INTO tblBuzaiKitchen (BuzaiID,Width,Length,Width_A,Length_A,Width_B,Length_B,Width_C,Length_C,Syu,zeta,GF_Pa) VALUES (3,900,400,300,400,300,300,300,300,'RA',0.8,20);" &
+               "UPDATE tblZukeiD SET ZukeiType='zktSymbolAirInKitch', Strings='1,h,0,キッチンフード,,1,3,KH-600,,0,0,0,0', Kigou='h', Hinban='KH-600', Value5=120, Value7=80 WHERE ZukeiID=4;")
+        Using p As Process = Part007Tests.StartPlanning(strRoot)
+            Try
+                Assert.True(Part007Tests.Shown("強"), "the detail panel is not shown")
+                Assert.Equal("121.0|15.38", SaveAndRead(strRoot, "select RAQ1||'|'||RAP1 from tblHinbanD", "121.0|15.38"))
+            Finally
+                Part007Tests.KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
     ''' <summary>The text of every part of a workbook the grid saved (an xlsx zip), "" while it is not there or being written.</summary>
     Private Shared Function SheetText(ByVal strFile As String) As String
         Try
