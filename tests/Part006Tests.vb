@@ -15,11 +15,11 @@ Public Class Part006Tests
     ''' <summary>The local-ventilation room 台所 (KikiType_1), no part chosen.</summary>
     Private Const mcstrKitchen As String = "INSERT INTO tblRoom (ZumenID, SeqNumber, FloorID, FloorNew, Floor, RoomName, RoomHeight, RoomType, RoomTypeID, RoomArea, RoomCapacity, RoomID, Ventilation, KikiType_1, ApplyKbn) VALUES (1, 3, 1, '1F', '1F', '台所', 2.4, '台所', 3, 8, 19.2, 3, 0.5, 1, 51);"
 
-    ''' <summary>A run folder holding project T006 handed over with PhaseNo 7 as LinkExe does; returns the work database path.</summary>
+    ''' <summary>A run folder holding project T006 handed over with PhaseNo 7 as LinkExe does, with tblMath_Method copied in from MethodDB as 003 does; returns the work database path.</summary>
     Private Shared Function MakeProject(ByVal strRoot As String) As String
         HandOver(strRoot, mcstrKanriNo, "JobNo=1", "PhaseNo=7", "PlanNo=22", "PlanGroupNo=1", "Hz=50", "Floor_1=1F", "Floor_2=2F")
         Dim strDb As String = Path.Combine(strRoot, "Work", mcstrKanriNo, "EFanPlan.mdb")
-        Sqlite(strDb, mcstrRooms)
+        Sqlite(strDb, "ATTACH '" & Path.Combine(strRoot, "Msta", "MethodDB.mdb") & "' AS m; CREATE TABLE tblMath_Method AS SELECT * FROM m.tblMath_Method; " & mcstrRooms)
         Return strDb
     End Function
 
@@ -333,7 +333,7 @@ Public Class Part006Tests
         Assert.Equal("False,True;False,True;True,True;(未使用),False,適合適合,適合適合,260.00,True", strShown)
     End Sub
 
-    ''' <summary>issue 71: Bed split by 詳細計算 into 8 + 2 m² (its tblRoomCalc rows as 005 saves them) is counted once: the judgement panel shows the need and count of the project without the split.</summary>
+    ''' <summary>issue 71: Bed split by 詳細計算 into 8 + 2 m² (its tblRoomCalc rows as 005 saves them) is counted once: the judgement panel shows the need and count of the project without the split, rounded by tblMath_Method as 005 rounds them (Living 31.25 m³ to 31.3: 0.5 × 55.3 = 27.7).</summary>
     <Fact>
     Public Sub Judgement_CountsADetailCalcRoomOnce()
         Dim strRoot As String = MakeRunFolder()
@@ -347,7 +347,7 @@ Public Class Part006Tests
                      ClosePage(f)
                  End Try
              End Sub)
-        Assert.Equal("28.00,0.51 回/h", strShown)
+        Assert.Equal("27.70,0.50 回/h", strShown)
     End Sub
 
     ''' <summary>006-3 with 006-4: プラン変更, plan 21 (Ｑ－ｈｉシステム) chosen in frmPlanSet, the change confirmed: tblPlan is rewritten, the parts re-selected by the new plan's rules (none here) and the page shows the new plan.</summary>
@@ -856,7 +856,7 @@ Public Class Part006Tests
     End Sub
 
     ''' <summary>
-    ''' 006-26: Living's area typed as 20 in the grid gives its volume 50 (× 2.5 m) and needed air 25 (× 0.5 times/h);
+    ''' 006-26: Living's area typed as 20 in the grid gives its volume 50.0 (× 2.5 m) and needed air 25.0 (× 0.5 times/h, one decimal by tblMath_Method);
     ''' its room name is not editable (BeforeEdit opens no editor).
     ''' </summary>
     <Fact>
@@ -879,7 +879,7 @@ Public Class Part006Tests
                      ClosePage(f)
                  End Try
              End Sub)
-        Assert.Equal("True;50,25", strShown)
+        Assert.Equal("True;50.0,25.0", strShown)
     End Sub
 
     ''' <summary>

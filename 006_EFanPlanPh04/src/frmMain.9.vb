@@ -96,6 +96,7 @@ Partial Public Class frmMain
         cboSWC.Items.Clear()
         cboSWC.Items.AddRange(New Object() {"なし", "あり"})
         ShowSwitchFlg()
+        SetMathMethod()
         ReadRoomData(flexRoom, 0)
         CalcFloor()
         InitHanteiLabels()
