@@ -162,6 +162,38 @@ Public Class Part011Tests
     End Sub
 
     ''' <summary>
+    ''' 011-2 plan 80: a 個別 unit (tblHinbanD Kobetu 1) whose part row lies in room 居間 (個別, ApplyKbn 2): the cover's
+    ''' unit rows from row 638 come from the duct table that ProcessPageInCalcDuct fills: the room, the unit's part number
+    ''' and its exhaust airflow.
+    ''' </summary>
+    <Fact>
+    Public Sub Plan80_CoverListsTheRoomsUnit()
+        Dim strRoot As String = MakeRun(Sub01("0", "80"))
+        Sqlite(Path.Combine(strRoot, "Work", mcstrKanriNo, "EFanPlan.mdb"),
+               "UPDATE tblPlan SET PlanNo=80; UPDATE tblRoom SET ApplyKbn=2; INSERT INTO tblHinbanK (GroopNo,Hinban,KikiType,PlanNo) VALUES (1,'PF100',2,80);" &
+               "INSERT INTO tblHinbanD (BuzaiID,HontID,Hinban,KikiType,ZumenID,RAQ1,SAQ1,Kobetu) VALUES (1,1,'PF100',2,1,100,0,1);" &
+               "INSERT INTO tblBuzaiD (Kigou,BuzaiID,HontID,Hinban,ZumenID,FloorID,RoomID,RoomName,FloorName) VALUES ('D',1,1,'PF100',1,1,1,'居間','1F');" &
+               "INSERT INTO tblKankiSitei (Prt_2_1st,Prt_2_2nd,Prt_2_3rd,Prt_2_PQ24h) VALUES (1,1,1,0);")
+        Sqlite(Path.Combine(strRoot, "Msta", "MstHinE.mdb"), "INSERT INTO MstHin0New (Hinban,Hinban_P,MainPN,MainPN_D,KikiFlg_N,Hinmei) VALUES ('PF100','PF100','PF100','PF100',5,'パイプファン');")
+        Using p As Process = StartExe(strRoot, "EFanPlanSub01.exe")
+            Try
+                Assert.True(EnterUntilExit(p), "the program did not end")
+            Finally
+                If Not p.HasExited Then p.Kill()
+            End Try
+        End Using
+        Dim app As New ExcelStandIn.XlApplication()
+        Dim book As ExcelStandIn.XlWorkbook = app.Workbooks.Open(Directory.GetFiles(Path.Combine(strRoot, "Work", mcstrKanriNo, "Doc"), mcstrKanriNo & "換気計算.*")(0))
+        Dim sh As Object = book.WorkSheets("換気計算書")
+        Dim strRows As New List(Of String)
+        For r As Integer = 638 To 639
+            strRows.Add(CStr(sh.Cells(r, 3).Value) & "," & CStr(sh.Cells(r, 6).Value) & "," & CStr(sh.Cells(r, 9).Value))
+        Next
+        book.Close()
+        Assert.Contains("  居間,PF100,100.00", strRows)
+    End Sub
+
+    ''' <summary>
     ''' 011-4: plan 80 with a shared (共用) duct fan that has an exhaust P-Q curve in the master and the 24h P-Q print chosen
     ''' (tblKankiSitei Prt_2_PQ24h 1): the route pass computes its exhaust side (cmdRA) and writes one route sheet "PF100排気1"
     ''' from B排気1 headed ■排気用計算シート; the airflows agree, so the book is kept in Doc and the reply is -9. With the 24h

@@ -271,7 +271,7 @@ Partial Module basExcel
 
             gdbRD.Close()
 
-            strHontai = frmMain.flexDuctC.Item(k, DuctCIndex.HontID)
+            strHontai = frmMain.flexDuctC.Item(k, DuctCIndex.Hinban)
 
             intBuzaiID = CIntSafty(frmMain.flexDuctC.Item(k, DuctCIndex.HontID))
 
@@ -307,7 +307,7 @@ Partial Module basExcel
                 intTATKikiFlg = 0
 
                 ' mauntID is used as a row index into flexSystem2, whose column 21 suffix is
-                ' appended to the body ID before the part number lookup.
+                ' appended to the unit's part number before the part number lookup.
                 intTATKikiFlg = frmMain.flexDuctC.Item(k, DuctCIndex.mauntID)
                 '耐食なしの場合
                 If Trim(frmMain.flexSystem2.Item(intTATKikiFlg, 21)) <> "" Then

@@ -103,6 +103,8 @@ Partial Class frmMain
         If ReadBuzaiData(flexBuzai) = False Then Call Cancel() : Exit Sub
         If ReadPointData(flexPoint) = False Then Call Cancel() : Exit Sub
         If ReadConnData(flexConn) = False Then Call Cancel() : Exit Sub
+        ' プラン 50 以上 : 表紙の機器の行が読むダクト表 (flexDuctB/C) を 018 と同じく作る
+        If mintPlanNo >= 50 Then Call ProcessPageInCalcDuct()
 
         ' 隠したまま計算に使う P-Q 画面 : コントロール配列とダクト種類を用意しておく (PrintPQPipe が使う)。
         ' ダクト種類のマスタが無くても配列は先に入るので、止めずに進む

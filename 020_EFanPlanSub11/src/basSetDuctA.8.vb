@@ -539,7 +539,7 @@ Partial Module basSetDuctA
 
     ''' <summary>
     ''' Each member's value is the column number in flexDuctC. The column count of 14 depends on
-    ''' this member count.
+    ''' the members up to HontID; the names after it are other names for columns among them.
     ''' </summary>
     Enum DuctCIndex
         Floor
@@ -556,11 +556,12 @@ Partial Module basSetDuctA
         RoomID
         LineNo
         HontID
-        ' Appended: 011 (換気計算書) uses these columns.
-        FanID
-        HontName
-        Tkiki
-        mauntID
+        ' 011 (換気計算書) reads these names: the room that groups the rows, the system (floor) name, the notch and
+        ' the unit's flexSystem2 row, as the fill writes them.
+        FanID = RoomID
+        HontName = Floor
+        Tkiki = Noti
+        mauntID = LineNo
     End Enum
 
     Enum HontaiIndex
