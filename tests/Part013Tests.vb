@@ -390,6 +390,35 @@ Public Class Part013Tests
                      Sqlite(strDb, "SELECT Syu,HinbanB,Daisu,Tanka,Dlen,DlenNeed FROM tblBuzaiK WHERE RoomID=310 ORDER BY Syu").Replace(vbCr, ""))
         Assert.Equal("1|2|0|2", Sqlite(strDb, "SELECT Tugite_FYVB,Tugite_Zai,Tugite_HoodSw,etcFYVB FROM tblMituSitei"))
     End Sub
+
+    ''' <summary>
+    ''' Issue 69: for a free design (plan 80) OK writes the drawn ducts under their units (Syu 1, code and size in mm,
+    ''' DlenNeed the length), the rows 010's ダクト総長 reads; a duct without a length and the old rows are left out.
+    ''' </summary>
+    <Fact>
+    Public Sub DuctDialog_OK_FreeDesign_WritesDrawnDuctsUnderTheirUnits()
+        Dim strRoot As String = MakeRun(True)
+        Dim strDb As String = Path.Combine(strRoot, "Work", mcstrKanriNo, "EFanPlan.mdb")
+        Sqlite(strDb, "INSERT INTO tblBuzaiK (RoomID,Syu,HinbanB,DlenNeed) VALUES (2,1,'A0-150',9); " &
+               "INSERT INTO tblBuzaiD (BuzaiID,HontID,Kigou,Dsyu,Dsize,DsizeW,DsizeH,Dlen) VALUES (3,1,'R','A0',0.1,0,0,3.5),(5,2,'R','A1',0.2,200,100,2.25),(6,2,'R','A0',0.1,0,0,0);")
+        OnUi(Sub()
+                 PointIni(Global.EFanplanSub03.basFanPlanning.gIni, strRoot)
+                 Global.EFanplanSub03.basFanPlanning.L_W.PlanNo = 80
+                 Global.EFanplanSub03.basCommon.OpenKenDB(mcstrKanriNo, Path.Combine(strRoot, "Work"))
+                 Global.EFanplanSub03.basCommon.OpenMstDB()
+                 Dim f As Global.EFanplanSub03.frmDuctMitu = Global.EFanplanSub03.My.MyProject.Forms.frmDuctMitu
+                 f.flexDuctList.Rows.Count = 2
+                 f.optFYVB_2.Checked = True
+                 f.optetcFYVB_2.Checked = True
+                 f.cmdOK_Click(f.cmdOK, EventArgs.Empty)
+                 Global.EFanplanSub03.basFanPlanning.L_W.PlanNo = 10
+                 Global.EFanplanSub03.My.MyProject.Forms.frmDuctMitu = Nothing
+                 Global.EFanplanSub03.basFanPlanning.gcnDatabase.Close()
+                 Global.EFanplanSub03.basFanPlanning.gcnMstDatabase.Close()
+             End Sub)
+        Assert.Equal("1|A0-100|3.5|3.5" & vbLf & "2|A1-200-100|2.25|2.25",
+                     Sqlite(strDb, "SELECT RoomID,HinbanB,Dlen,DlenNeed FROM tblBuzaiK WHERE RoomID<300 AND Syu=1 ORDER BY RoomID").Replace(vbCr, ""))
+    End Sub
 End Class
 
 ''' <summary>

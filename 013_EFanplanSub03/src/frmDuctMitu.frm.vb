@@ -4,8 +4,8 @@ Partial Friend Class frmDuctMitu
     ''' <summary>
     ''' Rebuilds the estimate parts in tblBuzaiK from the dialog. Counted duct rows go to RoomID 310
     ''' or 311, and separately ordered items go to 310. When PlanNo is 80, accessory parts are added
-    ''' per main part. The chosen options are then saved to tblMituSitei and the dialog closes with
-    ''' OK.
+    ''' per main part and the drawn ducts are written under their units (Syu 1). The chosen options are
+    ''' then saved to tblMituSitei and the dialog closes with OK.
     ''' </summary>
     Public Sub cmdOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOK.Click
         Dim intLoopCnt As Short
@@ -601,6 +601,27 @@ Partial Friend Class frmDuctMitu
         Else
         End If
         '-------------------------------------------------------------------------
+
+        ' A free design's drawn ducts (tblBuzaiD 'R' with a length), one row each under its unit (RoomID its HontID,
+        ' Syu 1 ﾀﾞｸﾄ) as 010's ダクト総長 and 016's special lines read them: HinbanB the code and size in mm, DlenNeed the length.
+        If L_W.PlanNo = 80 Then
+            gcmd.CommandText = "delete * from tblBuzaiK WHERE RoomID<300 AND Syu=1"
+            gcmd.ExecuteNonQuery()
+            Dim rdDuct As System.Data.OleDb.OleDbDataReader = New System.Data.OleDb.OleDbCommand("select * from tblBuzaiD WHERE Kigou='R' AND Dlen>0 ORDER BY BuzaiID", gcnDatabase).ExecuteReader()
+            Do While rdDuct.Read()
+                strCode = Trim(rdDuct("Dsyu").ToString()) & "-" & IIf(Trim(rdDuct("Dsyu").ToString()) = "A1", CIntSafty(rdDuct("DsizeW").ToString()) & "-" & CIntSafty(rdDuct("DsizeH").ToString()), CStr(CInt(CSngSafty(rdDuct("Dsize").ToString()) * 1000)))
+                gcmd.CommandText = "INSERT INTO tblBuzaiK (RoomID,Syu,HinbanB,HinName,Daisu,Dlen,DlenNeed) values(?,1,?,?,1,?,?)"
+                gcmd.Parameters.Clear()
+                gcmd.Parameters.AddWithValue("@RoomID", CIntSafty(rdDuct("HontID").ToString()))
+                gcmd.Parameters.AddWithValue("@HinbanB", strCode)
+                gcmd.Parameters.AddWithValue("@HinName", Trim(rdDuct("Name").ToString()))
+                gcmd.Parameters.AddWithValue("@Dlen", CSngSafty(rdDuct("Dlen").ToString()))
+                gcmd.Parameters.AddWithValue("@DlenNeed", CSngSafty(rdDuct("Dlen").ToString()))
+                gcmd.ExecuteNonQuery()
+                gcmd.Parameters.Clear()
+            Loop
+            rdDuct.Close()
+        End If
 
         'チェックボックスの続き
         '-------------------------------------------------------------------------
