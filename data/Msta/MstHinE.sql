@@ -946,6 +946,11 @@ INSERT INTO MstHinS1New (MainPN, Length_flg, Q1_RA50, Q1_EV50, Q2_RA50, Q2_EV50,
 INSERT INTO MstHinS1New (MainPN, Length_flg, Q1_RA50, Q1_EV50, Q1_RA60, Q1_EV60)
   VALUES ('KF-100H', 1, 110, 110, 110, 110);
 UPDATE MstHin0New SET MainPN_D = 'VF-100A' WHERE Hinban = 'VF-100A';
+-- Its colours (MstHinS7 suffixes of its CRType 1) are part numbers of their own, as 007 stores the unit and 011's P-Q
+-- pages and 016's prices look it up (GetMainPN_D, by Hinban).
+INSERT INTO MstHin0New (Hinban, Hinban_P, MainPN, MainPN_D, Hinmei, Hinmei_L, Tanka1, TDate1, KikiFlg_N, ReleaseDate) VALUES
+  ('VF-100A-W', 'VF-100A-W', 'VF-100A', 'VF-100A', '天井換気扇 100φ', '天井換気扇 100φ 24時間換気', 18000, '2024/04/01', 1, '2024/04/01'),
+  ('VF-100A-C', 'VF-100A-C', 'VF-100A', 'VF-100A', '天井換気扇 100φ', '天井換気扇 100φ 24時間換気', 18000, '2024/04/01', 1, '2024/04/01');
 -- 007: the fan with a colour choice (MstHinS0New CRType) is one 描画 offers for symbol D (Flg_Jouji 1), from its own palette row.
 UPDATE tbl_Hontai SET Flg_Jouji = 1 WHERE MainPN = 'VF-100A';
 -- Its RA port and its catalogue flow at 50/60 Hz (品番決定's 最大風量), as VF-100J's of the same curves: 描画 places the port, 一括設定・天井 lists it.
