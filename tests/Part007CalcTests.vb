@@ -67,6 +67,24 @@ Public Class Part007CalcTests
     End Sub
 
     ''' <summary>
+    ''' Issue 71: both rooms in 共用1, Bed split by 詳細計算 (tblRoomCalc, one row named Loft): the rows are read under Bed and
+    ''' counted once, 必要換気量 the rooms' own (48 and 24 m³ at 0.5 回/h). A named row stopped Activated (RoomNameSet).
+    ''' </summary>
+    <Fact>
+    Public Sub Phase11_DetailCalcRoom_IsCountedOnce()
+        Dim strRoot As String = MakeCalcProject("PhaseNo=11", 1)
+        Sqlite(Part007Tests.ProjectDb(strRoot), "UPDATE tblRoom SET AreaNo=1, ApplyKbn=51; INSERT INTO tblRoomCalc (RoomID,SeqNumber,RoomName,FloorID,RoomArea,RoomHeight,RoomCapacity) VALUES (2,3,'',1,8,2.5,20),(2,4,'Loft',1,2,2,4)")
+        Using p As Process = Part007Tests.StartPlanning(strRoot)
+            Try
+                Part007Tests.ClickButton("詳細表示")
+                Assert.True(Part007Tests.Shown("36.00"), "必要換気量 is not the two rooms' own")
+            Finally
+                Part007Tests.KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' 007-43: 次へ leaves the judgement: 共用2 has no unit, so 不適合 is asked (Cancel stays); answered OK, the duct part
     ''' check (frmDuctMitu) confirmed, the verdicts (不適合: air changes, flow) go to tblBukken, the unit's RA P-Q sheet to tblPQDuct, and phase 12 is
     ''' handed over.

@@ -15,7 +15,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Room lists per shared area (lstRoom0(n-1), lstRoomID0(n-1) for 共用n, ApplyKbnCode 50+n) and for
     ''' 個別 rooms (lstRoom1, lstRoomID1), taken from flexRoom as "階 部屋" (the property dialogs split
-    ''' them on the first space); the dialogs fill their room combos from them.
+    ''' them on the first space); the dialogs fill their room combos from them. A 詳細計算 row (Syousai 1) is no room.
     ''' </summary>
     Private Sub RoomNameSet()
         Dim i As Short
@@ -35,6 +35,7 @@ Partial Public Class frmMain
 
         For i = 1 To flexRoom.Rows.Count - 1
             If Trim(CStr(flexRoom.Item(i, flexRoomTextMatrixIndex.RoomName) & "")) = "" Then Continue For
+            If CIntSafty(CStr(flexRoom.Item(i, flexRoomTextMatrixIndex.Syousai) & "")) = 1 Then Continue For
             If CStr(flexRoom.Item(i, flexRoomTextMatrixIndex.ApplyKbn) & "") = "個別" Then
                 lstRoom1.Items.Add(flexRoom.Item(i, flexRoomTextMatrixIndex.Floor) & " " & flexRoom.Item(i, flexRoomTextMatrixIndex.RoomName))
                 lstFloor1.Items.Add(flexRoom.Item(i, flexRoomTextMatrixIndex.Floor))
