@@ -497,11 +497,11 @@ ErrorHandler_PrintRoomList:
         For intRoom = 1 To flxGrid.Rows.Count - 1
 
             intApply = 1
-            If CDecSafty(flxGrid.Item(intRoom, flexRoomTextMatrixIndex.RoomArea)) = 0 Then
+            If CDecSafty(flxGrid.Item(intRoom, 9)) = 0 Then
                 If flxGrid.Item(intRoom, 4) = "全体" Then
                     intApply = 0
                 Else
-                    If CIntSafty(flxGrid.Item(intRoom, flexRoomTextMatrixIndex.ApplyKbnCode)) = 3 Then
+                    If CIntSafty(flxGrid.Item(intRoom, 3)) = 3 Then
                         intApply = 0
                     Else
                         If L_W.PlanNo < 50 Then
