@@ -499,6 +499,23 @@ Public Class Part007DialogTests
     End Sub
 
     ''' <summary>
+    ''' Issue 69: a unit placed with 描画(D) takes its floor's name (Floor_1) on its part row; 保存 writes it to tblBuzaiD, and phase
+    ''' 11's unit list (tblHinbanK.FloorNew, which 016's estimate needs) takes it from that row.
+    ''' </summary>
+    <Fact>
+    Public Sub DrawnUnit_TakesItsFloorName()
+        Dim strRoot As String = Part007Tests.MakeProject()
+        File.AppendAllText(Path.Combine(strRoot, "EFanLink_10.ini"), "Floor_1=1F" & vbCrLf)
+        Try
+            Using p As Process = StartAndPlaceUnit(strRoot)
+                SaveAndWait(strRoot, "select FloorName from tblBuzaiD where Kigou='D'", "1F")
+            End Using
+        Finally
+            KillRun(strRoot)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' 007 frmPropD_PAC 室外機設定 (shown for a package air conditioner, here a kind-51 unit, KikiFlg_N 290200): 耐重塩害室外 chosen
     ''' from its menu is kept by OK in the unit's Rotation column and 保存 writes it to tblHinbanD.
     ''' </summary>
