@@ -206,8 +206,8 @@ Public Class Part013Tests
     End Sub
 
     ''' <summary>
-    ''' 013-3..013-5, 013-9: 明細データ 追加 under the last line opens frmEditAdd; 品番検索 "VF-1" lists the two master
-    ''' fans, 品番決定 takes the second one's name and price, 適用 adds a block numbered A2 (the next added-block number), the cover item
+    ''' 013-3..013-5, 013-9: 明細データ 追加 under the last line opens frmEditAdd; 品番検索 "VF-1" lists the master
+    ''' fans, 品番決定 takes the last one's name and price, 適用 adds a block numbered A2 (the next added-block number), the cover item
     ''' name and the added flag; 登録 (Yes) stores it in tblEstimateNew.
     ''' </summary>
     <Fact>
@@ -229,7 +229,7 @@ Public Class Part013Tests
                                            For r As Integer = 1 To e.flexHinban.Rows.Count - 1
                                                strFound &= e.flexHinban.Item(r, 0) & "," & e.flexHinban.Item(r, 1) & "," & e.flexHinban.Item(r, 2) & "|"
                                            Next
-                                           e.flexHinban.Row = 3
+                                           e.flexHinban.Row = 5
                                            Part014Tests.Press(e, "cmdHontai_Click", e.cmdHontai)
                                        End Sub, "cmdApply")
                      Part014Tests.Press(f, "cmdSyori_Click", f.cmdSyori_1)
@@ -239,7 +239,7 @@ Public Class Part013Tests
                  End Using
                  CloseMitu(f)
              End Sub)
-        Assert.Equal("VF-100A,天井換気扇 100φ,18000|VF-100J,天井換気扇 100φ,20000|VF-150B,天井換気扇 150φ,26000|", strFound)
+        Assert.Equal("VF-100A,天井換気扇 100φ,18000|VF-100A-C,天井換気扇 100φ,18000|VF-100A-W,天井換気扇 100φ,18000|VF-100J,天井換気扇 100φ,20000|VF-150B,天井換気扇 150φ,26000|", strFound)
         Assert.Equal("A2,2F 追加換気,VF-150B,1,26000|1", strLines.Replace("26,000", "26000"))
         Assert.Equal("2F 追加換気|VF-150B|1|26000", Sqlite(Path.Combine(strRoot, "Work", mcstrKanriNo, "EFanPlan.mdb"), "SELECT BaseName,Hinban,Daisu,Tanka FROM tblEstimateNew WHERE Hinban LIKE 'VF-150B%' AND BaseName LIKE '%追加%'"))
     End Sub
