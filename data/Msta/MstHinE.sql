@@ -912,6 +912,8 @@ INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (2, 'DuctSyu', 0
 INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (3, 'DuctSyu', 0, 'N1', '不燃(VB)');
 -- 007: the same kinds by the names the riser dialogs (ダクト種類) and the duct sheet show (DuctSyu_S).
 INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (1, 'DuctSyu_S', 0, 'A0', '塩ビ管'), (2, 'DuctSyu_S', 0, 'W0', 'フレキダクト'), (3, 'DuctSyu_S', 0, 'N1', '不燃(VB)');
+-- 010: the duct kinds by the names ダクト総長一覧表 prints, in its order (DuctSyu_PN; A1 is 007's 矩形ダクト).
+INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (1, 'DuctSyu_PN', 0, 'A0', '塩ビ管'), (2, 'DuctSyu_PN', 0, 'A1', '矩形ダクト'), (3, 'DuctSyu_PN', 0, 'W0', 'フレキダクト'), (4, 'DuctSyu_PN', 0, 'N1', '不燃(VB)');
 -- 007: the hood part choice's filters: FD (item n is the project's FD type n, cboFD; Code2 is tbl_hood.Fuzoku_FD) and duct size (Code2 = tbl_hood.duct).
 INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (1, 'Hood_Fuzoku_FD', 0, '0', 'FDなし'), (2, 'Hood_Fuzoku_FD', 0, '1', 'FDあり');
 INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (1, 'Hood_Dsize', 0, '100', '100'), (2, 'Hood_Dsize', 0, '150', '150');
