@@ -233,6 +233,37 @@ Public Class Part011Tests
     End Sub
 
     ''' <summary>
+    ''' 011-4 route rows: plan 80 (PlanNo in the Link settings, as 010 hands it over), a 共用 VF-100A (shipped masters, 50 Hz)
+    ''' joined by a 4 m 100φ duct (A0) to a grille in 居間: its route sheet holds the duct sheet built from the joined parts
+    ''' (the room and the grille on top) and the operating point, where the fan's curve meets the route's loss.
+    ''' </summary>
+    <Fact>
+    Public Sub Plan80_RouteSheet_HoldsTheRouteAndItsOperatingPoint()
+        Dim strRoot As String = MakeRun(Sub01("0", "80"))
+        File.WriteAllText(Path.Combine(strRoot, "EFanLink_10.ini"), "[Link]" & vbCrLf & "KanriNo=" & mcstrKanriNo & vbCrLf & "PlanNo=80" & vbCrLf)
+        Sqlite(Path.Combine(strRoot, "Work", mcstrKanriNo, "EFanPlan.mdb"),
+               "UPDATE tblPlan SET PlanNo=80; INSERT INTO tblHinbanK (GroopNo,Hinban,KikiType,PlanNo) VALUES (1,'VF-100A',2,80);" &
+               "INSERT INTO tblHinbanD (BuzaiID,HontID,Hinban,KikiType,ZumenID,RAQ1,SAQ1,RASelectNotch) VALUES (1,1,'VF-100A',2,1,100,0,1);" &
+               "INSERT INTO tblBuzaiD (Kigou,BuzaiID,HontID,Hinban,Dsyu,Dsize,Dlen,Dpos,ZumenID,FloorID,RoomID,RoomName) VALUES ('D',1,1,'VF-100A','',0,0,0,1,1,0,''),('R',2,1,'A0','A0',0.1,4,1,1,1,0,''),('A',3,1,'GR-100W','',0.1,0,0,1,1,1,'居間');" &
+               "INSERT INTO tblPointD (BuzaiID,SubNo,SR,AiteBuzaiID,Kigou,AiteKigou,AiteSubNo) VALUES (1,1,'RA',2,'D','R',1),(2,1,'RA',1,'START','D',1),(2,2,'RA',3,'END','A',1),(3,1,'RA',2,'A','R',2);" &
+               "INSERT INTO tblZukeiD (ZumenType,Strings) VALUES (0,'1,A,1,丸形グリル,,0,3,GR-100W,,0,0,1,3');" &
+               "INSERT INTO tblKankiSitei (Prt_2_1st,Prt_2_2nd,Prt_2_3rd,Prt_2_PQ24h) VALUES (1,1,1,1);")
+        Using p As Process = StartExe(strRoot, "EFanPlanSub01.exe")
+            Try
+                Assert.True(EnterUntilExit(p), "the program did not end")
+            Finally
+                If Not p.HasExited Then p.Kill()
+            End Try
+        End Using
+        Dim app As New ExcelStandIn.XlApplication()
+        Dim book As ExcelStandIn.XlWorkbook = app.Workbooks.Open(Directory.GetFiles(Path.Combine(strRoot, "Work", mcstrKanriNo, "Doc"), mcstrKanriNo & "換気計算.*")(0))
+        Dim sh As Object = book.WorkSheets("VF-100A排気1")
+        Dim strRead As String = CStr(sh.Cells(3, 2).Value) & "," & CStr(sh.Cells(3, 4).Value) & "|" & CStr(sh.Cells(6, 5).Value) & "," & CStr(sh.Cells(7, 5).Value)
+        book.Close()
+        Assert.Equal("122.50,12.39|居間,GR-100W", strRead)
+    End Sub
+
+    ''' <summary>
     ''' 011-5: plan 1 with the 24h P-Q print chosen and a room fan without duct whose kind has an equivalent length in the
     ''' shipped MstHinS18 (10 m) and an exhaust P-Q curve (tbl_fan_pq), its notch names from the seeded master (tbl_notch, notchtype):
     ''' PrintPQPipe writes the sheet "(1)1F-居間(相当長)" from the shipped template's BP排気S: title with the length, the

@@ -7,6 +7,8 @@ Partial Class frmMain
     Private mstrKanriNo As String   '管理No (SUB01.DAT 1行目)
     Private mintMode As Short       '処理区分 (2行目) 0:Excel 1:プレビュー 2:印刷 3:プレビュー(機器チェック無し)
     Private mintPlanNo As Short     'プランNo (3行目)
+    ' 007 の系統一覧 (SetDuctSheet が浴室の口 BR1/BR2 を読む)。011 は系統を flexSystem2 に読むので空のまま
+    Friend flexSystem As New C1.Win.C1FlexGrid.C1FlexGrid
 
     '/////////////////////////////////////////////////////////////////////////
     '//   フォームロード
@@ -163,21 +165,30 @@ Partial Class frmMain
                 cmdNoti(i).BackColor = System.Windows.Forms.Control.DefaultBackColor
             End If
         Next
+        ' 運転点 (007 の cmdNoti_Click と同じ) : このノッチの P-Q 曲線とダクト抵抗の交点の風量で系統を計算し直す
+        Dim sngQ(50), sngP(50), sngQmax, sngPmax, sngX, sngY As Single
+        Call GetPqPointSpline(SelectNoti, L_W.Hz, SelectRASA, sngQ, sngP, lblHinban.Text, sngQmax, sngPmax, 1)
+        Call mSpline(sngQ, sngP)
+        Call mPQ_Plot(sngQ, sngP, sngX, sngY)
+        Call CalcDuct(1, Trim(lblHinban.Text), SelectRASA, sngX, sngY)
+        lblQ1.Text = Format(sngX, "0.00")
     End Sub
 
-    '排気側 : 系統の P-Q を排気で計算し直す
+    '排気側 : 系統のダクトシート (flexRA) を排気で組み (007 の cmdRA_Click と同じ)、P-Q を計算し直す
     Public Sub cmdRA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRA.Click
         SelectRASA = 0
         cmdRA.BackColor = System.Drawing.Color.LightSalmon
         cmdSA.BackColor = System.Windows.Forms.Control.DefaultBackColor
+        Call SetDuctSheet(CIntSafty(flexSystem2.Item(flexSystem2.Row, HontaiIndex.BuzaiID)), flexSystem2.Item(flexSystem2.Row, 1))
         Call DisplayPQ(lblHinban.Text)
     End Sub
 
-    '給気側 : 系統の P-Q を給気で計算し直す
+    '給気側 : 系統のダクトシート (flexRA) を給気で組み (007 の cmdSA_Click と同じ)、P-Q を計算し直す
     Public Sub cmdSA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSA.Click
         SelectRASA = 1
         cmdSA.BackColor = System.Drawing.Color.LightSalmon
         cmdRA.BackColor = System.Windows.Forms.Control.DefaultBackColor
+        Call SetDuctSheet(CIntSafty(flexSystem2.Item(flexSystem2.Row, HontaiIndex.BuzaiID)), flexSystem2.Item(flexSystem2.Row, 1))
         Call DisplayPQ(lblHinban.Text)
     End Sub
 End Class
