@@ -419,6 +419,42 @@ Public Class Part013Tests
         Assert.Equal("1|A0-100|3.5|3.5" & vbLf & "2|A1-200-100|2.25|2.25",
                      Sqlite(strDb, "SELECT RoomID,HinbanB,Dlen,DlenNeed FROM tblBuzaiK WHERE RoomID<300 AND Syu=1 ORDER BY RoomID").Replace(vbCr, ""))
     End Sub
+
+    ''' <summary>
+    ''' Issue 69: leaving a free design's phase 11 (007: Get_HyousiData with mintDuctCalcSw 1, then the duct dialog's OK)
+    ''' on a new plan puts the drawn N1 100φ duct's 3.5 m in 必要ダクト長さ and prices its pieces from the masters, so
+    ''' OK stores the cheapest mix (two 2 m pieces) and the joint between them as the estimate's duct rows (RoomID 310).
+    ''' </summary>
+    <Fact>
+    Public Sub DuctDialog_FreeDesign_DrawnDuctsPricedIntoDuctRows()
+        Dim strRoot As String = MakeRun(True)
+        Dim strDb As String = Path.Combine(strRoot, "Work", mcstrKanriNo, "EFanPlan.mdb")
+        Sqlite(strDb, "UPDATE tblPlan SET PlanNo=80; INSERT INTO tblBuzaiD (BuzaiID,HontID,Kigou,Dsyu,Dsize,Dlen) VALUES (3,1,'R','N1',0.1,3.5);")
+        Dim strResult As String = ""
+        OnUi(Sub()
+                 PointIni(Global.EFanplanSub03.basFanPlanning.gIni, strRoot)
+                 Global.EFanplanSub03.basFanPlanning.L_W.PlanNo = 80
+                 Global.EFanplanSub03.basCommon.OpenKenDB(mcstrKanriNo, Path.Combine(strRoot, "Work"))
+                 Global.EFanplanSub03.basCommon.OpenMstDB()
+                 Global.EFanplanSub03.basFigure.OpenAutoPESDB()
+                 Global.EFanplanSub03.basMituTotal.mintDuctCalcSw = 1
+                 Global.EFanplanSub03.basMituTotal.Get_HyousiData(0)
+                 Global.EFanplanSub03.basMituTotal.mintDuctCalcSw = 0
+                 Dim f As Global.EFanplanSub03.frmDuctMitu = Global.EFanplanSub03.My.MyProject.Forms.frmDuctMitu
+                 strResult = CStr(f.flexNeedLen.Item(f.flexNeedLen.FindRow("N1", 1, 0, False, True, False), 7))
+                 f.optFYVB_2.Checked = True
+                 f.optetcFYVB_2.Checked = True
+                 f.cmdOK_Click(f.cmdOK, EventArgs.Empty)
+                 Global.EFanplanSub03.basFanPlanning.L_W.PlanNo = 10
+                 Global.EFanplanSub03.My.MyProject.Forms.frmDuctMitu = Nothing
+                 Global.EFanplanSub03.basFanPlanning.gcnDatabase.Close()
+                 Global.EFanplanSub03.basFanPlanning.gcnMstDatabase.Close()
+                 Global.EFanplanSub03.basFigure.gcnMstHinAutoPESDatabase.Close()
+             End Sub)
+        Assert.Equal("3.5", strResult)
+        Assert.Equal("1|NB-100-2|2|2800" & vbLf & "8|NJ-100|1|400",
+                     Sqlite(strDb, "SELECT Syu,HinbanB,Daisu,Tanka FROM tblBuzaiK WHERE RoomID=310 ORDER BY Syu").Replace(vbCr, ""))
+    End Sub
 End Class
 
 ''' <summary>

@@ -867,6 +867,7 @@ LabelNotEst1:    '2003/08/25 INSERT
 
             If blnFlg = False Then
                 '関数によりダクト部材を作成する為
+                If mintDuctCalcSw = 1 Then SetDuctMitu() : SetDuctNeedLen()
                 If gIni.intEcoMode = 1 And mintDuctCalcSw = 0 Then
                     mintOldData = 0
                 Else
@@ -883,6 +884,7 @@ LabelNotEst1:    '2003/08/25 INSERT
                     frmMain.Cursor = Cursors.WaitCursor
 
                     SetDuctMitu()
+                    SetDuctNeedLen()
 
                     frmMain.Cursor = Cursors.Default
 
