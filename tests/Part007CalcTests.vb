@@ -48,6 +48,22 @@ Public Class Part007CalcTests
         End Using
     End Sub
 
+    ''' <summary>Issue 69: the 換気計算詳細 tab from the judgement (phase 11) shows the detail panel in the judgement's place.</summary>
+    <Fact>
+    Public Sub Phase11_DetailTab_HidesTheJudgement()
+        Dim strRoot As String = MakeCalcProject("PhaseNo=11", 0)
+        Using p As Process = Part007Tests.StartPlanning(strRoot)
+            Try
+                Assert.True(Part007Tests.Shown("詳細表示"), "the judgement is not shown")
+                Xdotool("mousemove 561 49 click 1")   ' tlsMenuBtn52 [自由設計] 換気計算詳細
+                Assert.True(Part007Tests.Shown("強"), "the detail panel did not open")
+                Assert.True(PumpUntil(Function() Not Part007Tests.Shown("詳細表示", 1), 30), "the judgement stays over the detail")
+            Finally
+                Part007Tests.KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
     ''' <summary>007-39: 共用2 shows that area's judgement (no unit, no flow); 共用1 the unit's 130 m³/h again.</summary>
     <Fact>
     Public Sub Phase11_AreaChoice_ShowsThatAreasFlow()

@@ -36,6 +36,11 @@ Public Class Part007DialogTests
     ''' </summary>
     Private Shared Function StartAndPlaceUnit(ByVal strRoot As String) As Process
         Dim p As Process = Part007Tests.StartPlanning(strRoot)
+        PlaceUnit(p)
+        Return p
+    End Function
+
+    Private Shared Sub PlaceUnit(ByVal p As Process)
         Xdotool("mousemove 820 322 click 1")   ' the palette row 天井換気扇
         Threading.Thread.Sleep(1000)
         ClickButton("描画(D)")
@@ -43,8 +48,7 @@ Public Class Part007DialogTests
         ClickButton("OK")
         If WaitWindow(p, "ノッチ選択", 5) Then Xdotool("key Return")
         Threading.Thread.Sleep(2000)
-        Return p
-    End Function
+    End Sub
 
     ''' <summary>Double-clicks the unit's row of the system list and waits for the property dialog that fills itself when activated.</summary>
     Private Shared Sub OpenProperties(ByVal p As Process, ByVal strForm As String)
@@ -509,6 +513,52 @@ Public Class Part007DialogTests
         Try
             Using p As Process = StartAndPlaceUnit(strRoot)
                 SaveAndWait(strRoot, "select FloorName from tblBuzaiD where Kigou='D'", "1F")
+            End Using
+        Finally
+            KillRun(strRoot)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Issue 69: a unit placed with 描画(D) beside the planned one, then the toolbar's 換気計算詳細: the outlets' split (tblDevD)
+    ''' names both units. It was taken from the plan as last saved, so a unit placed or replaced since was missing or stale.
+    ''' </summary>
+    <Fact>
+    Public Sub Phase10_DrawnUnit_IsInTheOutletSplit()
+        Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=9")
+        Try
+            Using p As Process = StartAndPlaceUnit(strRoot)
+                Xdotool("mousemove 561 49 click 1")   ' tlsMenuBtn52 [自由設計] 換気計算詳細
+                Assert.True(PumpUntil(Function() Sqlite(ProjectDb(strRoot), "select group_concat(BuzaiID) from tblDevD") = "1,4", 60), "tblDevD: " & Sqlite(ProjectDb(strRoot), "select group_concat(BuzaiID) from tblDevD"))
+            End Using
+        Finally
+            KillRun(strRoot)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Issue 69: a unit placed on the plan after a visit to 換気計算詳細 is in what 次へ writes (tblHinbanK, the estimate's
+    ''' unit list); the detail's copy of the list, taken before, was written instead.
+    ''' </summary>
+    <Fact>
+    Public Sub Phase9_UnitPlacedAfterTheDetail_IsInTheUnitList()
+        Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=9")
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                Xdotool("mousemove 561 49 click 1")   ' tlsMenuBtn52 [自由設計] 換気計算詳細
+                Assert.True(Part007Tests.Shown("強"), "the detail panel did not open")
+                Xdotool("mousemove 473 49 click 1")   ' tlsMenuBtn51 [自由設計] プランニング
+                Assert.True(Part007Tests.Shown("描画(D)"), "the planning panel did not come back")
+                Threading.Thread.Sleep(3000)
+                PlaceUnit(p)
+                ClickButton("次へ")
+                While WaitWindow(p, "ﾃﾞｰﾀ登録", 5)
+                    ClickButton("OK")
+                End While
+                Assert.True(Part007Tests.Shown("ダクト品番組合せの確認・設定"), "the duct part check is not shown")
+                ClickButton("OK")
+                Assert.True(Part007Tests.HandedOver(strRoot, "PhaseNo=12"), "phase 12 was not handed over")
+                Assert.Equal("1,2", Sqlite(ProjectDb(strRoot), "select group_concat(GroopNo) from tblHinbanK"))
             End Using
         Finally
             KillRun(strRoot)

@@ -43,6 +43,7 @@ Partial Public Class frmMain
             TabControl.Visible = False
             tlbMain.Visible = False
             Panel_1.Visible = True
+            PanelKanki.Visible = False
             PanelSyousai.Visible = True
             PanelSyousai.Dock = DockStyle.Left
             L_W.PhaseNo = 10
@@ -51,6 +52,8 @@ Partial Public Class frmMain
             If flexSystem.Rows.Count > 1 Then
                 ' The ducts' lengths and bends as the drawing gives them (kept where entered by hand).
                 DuctLen_2()
+                ' The plan is written first, as leaving for phase 11 or 12 does: the outlets' split (SetBunpai) and the P-Q read the saved parts and points.
+                UpdateData()
                 SetBunpai(flexDev)
                 flexSystem2.Cols.Count = flexSystem.Cols.Count
                 flexSystem2.Rows.Count = flexSystem.Rows.Count
@@ -73,6 +76,9 @@ Partial Public Class frmMain
             TabControl.Visible = True
             tlbMain.Visible = True
             L_W.PhaseNo = 9
+            ' Back on the plan the detail's copy of the unit list is given up, as at a phase-9 start: 次へ's page-out
+            ' (ProcessPageOutPlanning) takes it again from the units then on the plan.
+            flexSystem2.Rows.Count = 1
             AutoSaveTimer.Start()
         End If
     End Sub

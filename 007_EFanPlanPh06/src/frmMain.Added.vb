@@ -181,12 +181,12 @@ Partial Public Class frmMain
         For i = 1 To objTarget.Rows.Count - 1
             If Trim(CStr(objTarget.Item(i, HontaiIndex.ProductNo) & "")) = "" Then Continue For
             intRow = flexBuzai.FindRow(CStr(objTarget.Item(i, HontaiIndex.BuzaiID)), 1, BuzaiIndex.BuzaiID, False, True, False)
-            strFloor = IIf(intRow > 0, CStr(flexBuzai.Item(intRow, BuzaiIndex.FloorName) & ""), "")
+            strFloor = If(intRow > 0, CStr(flexBuzai.Item(intRow, BuzaiIndex.FloorName) & ""), "")
             gcmd.CommandText = "insert into tblHinbanK (GroopNo, Hinban, FloorID, FloorNew, Floor, KikiType, KikiName, PlanNo, Tanka) values (?, ?, ?, ?, ?, ?, ?, ?, ?)"
             gcmd.Parameters.Clear()
             gcmd.Parameters.AddWithValue("@GroopNo", CIntSafty(CStr(objTarget.Item(i, HontaiIndex.HontID) & "")))
             gcmd.Parameters.AddWithValue("@Hinban", Trim(CStr(objTarget.Item(i, HontaiIndex.ProductNo) & "")))
-            gcmd.Parameters.AddWithValue("@FloorID", IIf(intRow > 0, CIntSafty(CStr(flexBuzai.Item(intRow, BuzaiIndex.FloorID) & "")), 0))
+            gcmd.Parameters.AddWithValue("@FloorID", If(intRow > 0, CIntSafty(CStr(flexBuzai.Item(intRow, BuzaiIndex.FloorID) & "")), 0))
             gcmd.Parameters.AddWithValue("@FloorNew", strFloor)
             gcmd.Parameters.AddWithValue("@Floor", strFloor)
             gcmd.Parameters.AddWithValue("@KikiType", CIntSafty(CStr(objTarget.Item(i, HontaiIndex.KikiType) & "")))
