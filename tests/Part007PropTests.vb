@@ -483,6 +483,29 @@ Public Class Part007PropTests
     End Sub
 
     ''' <summary>
+    ''' issue 69 (007-49 情報表示 on a duct): 形状 矩形ダクト with 200 × 100 and OK make the duct A1 (its kind 矩形ダクト, as
+    ''' optKei_1 finds it in the master) and 保存 writes it with its sides in metres; the master had no A1, so it stayed A0.
+    ''' </summary>
+    <Fact>
+    Public Sub PropDuct_RectangleChosen_IsWrittenAsA1()
+        Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=9")
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                Xdotool("mousemove 109 384 click 1 sleep 1.5 key i")
+                Assert.True(WaitWindow(p, "ﾀﾞｸﾄ の情報", 30), "frmPropDuct did not open on the duct")
+                Threading.Thread.Sleep(2000)
+                Xdotool("mousemove 540 355 click 1 sleep 1.5 mousemove 540 398 click 1 key ctrl+a BackSpace BackSpace BackSpace type 200")
+                Xdotool("mousemove 608 398 click 1 key ctrl+a BackSpace BackSpace BackSpace type 100")
+                Part007Tests.ClickButton("OK")
+                Assert.True(PumpUntil(Function() Not WaitWindow(p, "ﾀﾞｸﾄ の情報", 1), 30), "OK did not close the dialog")
+                SaveAndWait(strRoot, "select Dsyu||'|'||DsizeW||'|'||DsizeH from tblBuzaiD WHERE BuzaiID=2", "A1|0.2|0.1")
+            End Using
+        Finally
+            Part007Tests.KillRun(strRoot)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' issue 45 (007-54 情報表示 on a filter unit J): the master's filter unit FU-100 (tbl_filterunit: filter F2, NOx N0) placed
     ''' with its two ports opens frmPropJ with its filter kinds (フィルター, なし) and OK closes it; the master had no filter
     ''' unit nor filter codes, so Activated threw on the empty lists (cboFilter.SelectedIndex = 0) and 物件ファイル保存の確認 followed.

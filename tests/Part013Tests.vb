@@ -400,7 +400,7 @@ Public Class Part013Tests
         Dim strRoot As String = MakeRun(True)
         Dim strDb As String = Path.Combine(strRoot, "Work", mcstrKanriNo, "EFanPlan.mdb")
         Sqlite(strDb, "INSERT INTO tblBuzaiK (RoomID,Syu,HinbanB,DlenNeed) VALUES (2,1,'A0-150',9); " &
-               "INSERT INTO tblBuzaiD (BuzaiID,HontID,Kigou,Dsyu,Dsize,DsizeW,DsizeH,Dlen) VALUES (3,1,'R','A0',0.1,0,0,3.5),(5,2,'R','A1',0.2,200,100,2.25),(6,2,'R','A0',0.1,0,0,0);")
+               "INSERT INTO tblBuzaiD (BuzaiID,HontID,Kigou,Dsyu,Dsize,DsizeW,DsizeH,Dlen) VALUES (3,1,'R','A0',0.1,0,0,3.5),(5,2,'R','A1',0.2,0.2,0.1,2.25),(6,2,'R','A0',0.1,0,0,0);")
         OnUi(Sub()
                  PointIni(Global.EFanplanSub03.basFanPlanning.gIni, strRoot)
                  Global.EFanplanSub03.basFanPlanning.L_W.PlanNo = 80

@@ -609,7 +609,7 @@ Partial Friend Class frmDuctMitu
             gcmd.ExecuteNonQuery()
             Dim rdDuct As System.Data.OleDb.OleDbDataReader = New System.Data.OleDb.OleDbCommand("select * from tblBuzaiD WHERE Kigou='R' AND Dlen>0 ORDER BY BuzaiID", gcnDatabase).ExecuteReader()
             Do While rdDuct.Read()
-                strCode = Trim(rdDuct("Dsyu").ToString()) & "-" & IIf(Trim(rdDuct("Dsyu").ToString()) = "A1", CIntSafty(rdDuct("DsizeW").ToString()) & "-" & CIntSafty(rdDuct("DsizeH").ToString()), CStr(CInt(CSngSafty(rdDuct("Dsize").ToString()) * 1000)))
+                strCode = Trim(rdDuct("Dsyu").ToString()) & "-" & IIf(Trim(rdDuct("Dsyu").ToString()) = "A1", CInt(CSngSafty(rdDuct("DsizeW").ToString()) * 1000) & "-" & CInt(CSngSafty(rdDuct("DsizeH").ToString()) * 1000), CStr(CInt(CSngSafty(rdDuct("Dsize").ToString()) * 1000)))
                 gcmd.CommandText = "INSERT INTO tblBuzaiK (RoomID,Syu,HinbanB,HinName,Daisu,Dlen,DlenNeed) values(?,1,?,?,1,?,?)"
                 gcmd.Parameters.Clear()
                 gcmd.Parameters.AddWithValue("@RoomID", CIntSafty(rdDuct("HontID").ToString()))

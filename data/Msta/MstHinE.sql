@@ -910,8 +910,10 @@ INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (3, 'RoomType3',
 INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (1, 'DuctSyu', 0, 'A0', '塩ビ管');
 INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (2, 'DuctSyu', 0, 'W0', 'フレキダクト');
 INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (3, 'DuctSyu', 0, 'N1', '不燃(VB)');
+-- A1 is frmPropDuct's 角 (rectangular, その他 sizes W×H; optKei_1 looks it up here), named as DuctSyu_PN names it.
+INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (4, 'DuctSyu', 0, 'A1', '矩形ダクト');
 -- 007: the same kinds by the names the riser dialogs (ダクト種類) and the duct sheet show (DuctSyu_S).
-INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (1, 'DuctSyu_S', 0, 'A0', '塩ビ管'), (2, 'DuctSyu_S', 0, 'W0', 'フレキダクト'), (3, 'DuctSyu_S', 0, 'N1', '不燃(VB)');
+INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (1, 'DuctSyu_S', 0, 'A0', '塩ビ管'), (2, 'DuctSyu_S', 0, 'W0', 'フレキダクト'), (3, 'DuctSyu_S', 0, 'N1', '不燃(VB)'), (4, 'DuctSyu_S', 0, 'A1', '矩形ダクト');
 -- 010: the duct kinds by the names ダクト総長一覧表 prints, in its order (DuctSyu_PN; A1 is 007's 矩形ダクト).
 INSERT INTO CodeIndexD (RecNo, Code1, MESC, Code2, Name) VALUES (1, 'DuctSyu_PN', 0, 'A0', '塩ビ管'), (2, 'DuctSyu_PN', 0, 'A1', '矩形ダクト'), (3, 'DuctSyu_PN', 0, 'W0', 'フレキダクト'), (4, 'DuctSyu_PN', 0, 'N1', '不燃(VB)');
 -- 007: the hood part choice's filters: FD (item n is the project's FD type n, cboFD; Code2 is tbl_hood.Fuzoku_FD) and duct size (Code2 = tbl_hood.duct).
