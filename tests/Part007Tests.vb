@@ -525,6 +525,24 @@ Public Class Part007Tests
     End Sub
 
     ''' <summary>
+    ''' Issue 69: with 不燃(VB) as the set duct kind (設定ダクト種類), the detail's first P-Q plot sets up the duct form without
+    ''' checking that kind against a size not yet read (no 「φ0 の 不燃(VB) はありません」), so the unit's operating point is shown.
+    ''' </summary>
+    <Fact>
+    Public Sub Phase10_SetKindNonFlammable_NoKindMessage()
+        Dim strRoot As String = MakePlannedProject("PhaseNo=10")
+        File.AppendAllText(Path.Combine(strRoot, "EFanPlan_10.ini"), "strDuctSyurui=N1" & vbCrLf)
+        Using p As Process = StartPlanning(strRoot)
+            Try
+                Assert.True(Shown("強"), "the notch buttons of the P-Q curve are not shown")
+                Assert.False(Shown("ﾀﾞｸﾄ種類選択", 10), "the duct kind message was shown")
+            Finally
+                KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' 007-37 from the start (PhaseNo 11): the whole building is calculated (ProcessPageInCalcDuct, then addDuctKisyu's
     ''' judgement) and the shared area's verdict is shown (適合).
     ''' </summary>

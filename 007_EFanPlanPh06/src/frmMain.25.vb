@@ -82,8 +82,9 @@ Partial Public Class frmMain
 		' The flag is cleared on every path, so it applies to a single click.
 		mintNoti_On = 0
 		' The linked plot's pipe-fan path (PlanNo < 80) reads the P-Q duct form's inputs (set up once) and its unit. Set up
-		' before the calculation: the set-up runs the hidden form's own P-Q calculation on the shared curve and spline.
-		If frmHinPQDuct.txtInput(0) Is Nothing Then frmHinPQDuct.InitilizeControls()
+		' before the calculation: the set-up runs the hidden form's own P-Q calculation on the shared curve and spline. As its
+		' Load does, Tag "Initialize" keeps filling the duct kinds from checking a kind against a size not yet read.
+		If frmHinPQDuct.txtInput(0) Is Nothing Then frmHinPQDuct.Tag = "Initialize" : frmHinPQDuct.InitilizeControls()
 		frmHinPQDuct.lblHinban.Text = Trim(lblHinban.Text)
 
 		ctl = CStr(sender.name) '呼んだコントロールへの参照を得る
