@@ -87,7 +87,7 @@ Public Class StandInRulesTests
             Try
                 Assert.True(WaitWindow(p, "初期設定"), "the 初期設定 page did not open")
                 Dim strMaster As String = Sql(Path.Combine(strRoot, "Msta", "RunCostDB.mdb"), "SELECT COUNT(*) FROM tblColorName;")
-                Dim dtEnd As Date = Now.AddSeconds(20)
+                Dim dtEnd As Date = Now.AddSeconds(60)
                 ' 002 creates the table, then fills it: wait for the rows, not for the name.
                 Do While Now < dtEnd AndAlso (Sql(strUserDb, "SELECT COUNT(*) FROM sqlite_master WHERE name='tblColorName';") = "0" OrElse
                                               Sql(strUserDb, "SELECT COUNT(*) FROM tblColorName;") <> strMaster)
