@@ -545,7 +545,6 @@ Public Class Part007DialogTests
         Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=9")
         Try
             Using p As Process = Part007Tests.StartPlanning(strRoot)
-                Threading.Thread.Sleep(3000)   ' the plan fully loaded before the tab is taken
                 Xdotool("mousemove 561 49 click 1")   ' tlsMenuBtn52 [自由設計] 換気計算詳細
                 Assert.True(Part007Tests.Shown("強"), "the detail panel did not open")
                 Xdotool("mousemove 473 49 click 1")   ' tlsMenuBtn51 [自由設計] プランニング
