@@ -566,6 +566,24 @@ Public Class Part007DialogTests
     End Sub
 
     ''' <summary>
+    ''' 007 換気計算詳細 left for プランニング at once, while the detail's calculation shows 計算書作成中: the plan comes back
+    ''' without an error (cmdNoti_Click threw when the return emptied the detail's unit list) and without the wait box.
+    ''' </summary>
+    <Fact>
+    Public Sub Phase9_PlanTakenDuringTheDetail_NoErrorNoWaitBox()
+        Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=9")
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                Xdotool("mousemove 561 49 click 1 sleep 0.4 mousemove 473 49 click 1")   ' 換気計算詳細, then プランニング
+                Assert.False(WaitWindow(p, "物件ファイル保存の確認", 15), "the detail's calculation threw")
+                Assert.False(WaitWindow(p, "計算書作成中", 1), "the wait box stayed on the plan")
+            End Using
+        Finally
+            KillRun(strRoot)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' 007 frmPropD_PAC 室外機設定 (shown for a package air conditioner, here a kind-51 unit, KikiFlg_N 290200): 耐重塩害室外 chosen
     ''' from its menu is kept by OK in the unit's Rotation column and 保存 writes it to tblHinbanD.
     ''' </summary>

@@ -76,9 +76,9 @@ Partial Public Class frmMain
             TabControl.Visible = True
             tlbMain.Visible = True
             L_W.PhaseNo = 9
-            ' Back on the plan the detail's copy of the unit list is given up, as at a phase-9 start: 次へ's page-out
-            ' (ProcessPageOutPlanning) takes it again from the units then on the plan.
-            flexSystem2.Rows.Count = 1
+            ' A detail calculation still running (its wait box, shown in phase 10 only) ends on the plan without its box.
+            fraMess.Visible = False
+            Me.Cursor = System.Windows.Forms.Cursors.Default
             AutoSaveTimer.Start()
         End If
     End Sub
