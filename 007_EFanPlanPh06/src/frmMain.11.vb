@@ -96,8 +96,9 @@ Partial Public Class frmMain
         End If
 
         ' The grid is filled only when it holds just its header row. Otherwise its existing rows
-        ' are kept. From the plan (phase 9) a detail's copy (換気計算詳細) is given up, as at a phase-9 start: the list is
-        ' taken again from the units then on the plan.
+        ' are kept.
+        ' From the plan (phase 9) a detail's copy (換気計算詳細) is given up, as at a phase-9 start: the list is taken again
+        ' from the units then on the plan.
         If L_W.PhaseNo = 9 Then flexSystem2.Rows.Count = 1
         If flexSystem2.Rows.Count = 1 Then
 
