@@ -607,6 +607,26 @@ Public Class Part004Tests
         Assert.Equal(strDown, strUp)
     End Sub
 
+    ''' <summary>004-7: a click on the drawing area before a drawing is read (選択 mode, as the page opens) ends nothing and selects nothing.</summary>
+    <Fact>
+    Public Sub Click_BeforeDrawingIsRead_NoRubberBand()
+        Dim strRoot As String = MakeRunFolder()
+        MakeK0004(strRoot)
+        Dim strSel As String = Nothing
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh01.frmMain = ShowPage(strRoot)
+                 Try
+                     Dim e As New MouseEventArgs(MouseButtons.Left, 1, 120, 90, 0)
+                     f.leadMain_0.GetType().GetMethod("OnMouseDown", mcFlags).Invoke(f.leadMain_0, New Object() {e})
+                     f.leadMain_0.GetType().GetMethod("OnMouseUp", mcFlags).Invoke(f.leadMain_0, New Object() {e})
+                     strSel = f.txtSelectWidth_0.Text & "," & CStr(f.flexZumen(5, 0).Value)
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Equal(",", strSel)
+    End Sub
+
     ''' <summary>004-8: a wheel notch on the focused drawing zooms in ×1.2, one back zooms out again; without focus the wheel does nothing.</summary>
     <Fact>
     Public Sub Wheel_ZoomsFocusedDrawing()

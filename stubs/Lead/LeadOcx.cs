@@ -633,11 +633,11 @@ namespace LeadStandIn
             return (short)(((m & Keys.Shift) != 0 ? 1 : 0) | ((m & Keys.Control) != 0 ? 2 : 0) | ((m & Keys.Alt) != 0 ? 4 : 0));
         }
 
-        /// <summary>kind 0 down, 1 move, 2 up. The rubber band and region marking run before the event.</summary>
+        /// <summary>kind 0 down, 1 move, 2 up. The rubber band and region marking run before the event, on a bitmap only.</summary>
         internal void OnMouse(int kind, MouseEventArgs e)
         {
             bool left = e.Button == MouseButtons.Left;
-            if (kind == 0 && left && (AutoRubberBand || rgnMarkingMode != 0))
+            if (kind == 0 && left && bmp != null && (AutoRubberBand || rgnMarkingMode != 0))
             {
                 banding = AutoRubberBand;
                 marking = !banding;
