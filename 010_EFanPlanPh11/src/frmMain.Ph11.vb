@@ -113,7 +113,7 @@ Partial Public Class frmMain
     End Sub
 
     '********************************************************************************
-    '機器一覧 (flexKiki) を tblHinban / tblHinbanK から作る: 品番ごとの台数と単価
+    '機器一覧 (flexKiki) を tblHinban / tblHinbanK (一台一行、名は KikiName) から作る: 品番ごとの台数と単価
     '	VB品番は VIKbn 1 (２枚目のシート)
     '********************************************************************************
     Sub ReadKikiData()
@@ -126,7 +126,7 @@ Partial Public Class frmMain
             If L_W.PlanNo < 50 Then
                 gcmd.CommandText = "SELECT Hinban, HinName, KikiType, Tanka, Daisu FROM tblHinban ORDER BY Hinban"
             Else
-                gcmd.CommandText = "SELECT Hinban, HinName, KikiType, Tanka, Daisu FROM tblHinbanK ORDER BY Hinban"
+                gcmd.CommandText = "SELECT Hinban, KikiName AS HinName, KikiType, Tanka, 1 AS Daisu FROM tblHinbanK ORDER BY Hinban"
             End If
             gdbRD = gcmd.ExecuteReader
             Do While gdbRD.Read()
