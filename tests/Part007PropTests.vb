@@ -506,6 +506,26 @@ Public Class Part007PropTests
     End Sub
 
     ''' <summary>
+    ''' issue 69 (007-49): 形状 矩形ダクト shows the rectangle's λ and ζ (tbl_duct A1 at 900); the master had no A1 row, so both went blank.
+    ''' </summary>
+    <Fact>
+    Public Sub PropDuct_RectangleChosen_ShowsItsLambdaAndZeta()
+        Dim strRoot As String = Part007Tests.MakePlannedProject("PhaseNo=9")
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                Xdotool("mousemove 109 384 click 1 sleep 1.5 key i")
+                Assert.True(WaitWindow(p, "ﾀﾞｸﾄ の情報", 30), "frmPropDuct did not open on the duct")
+                Threading.Thread.Sleep(2000)
+                Xdotool("mousemove 540 355 click 1")
+                Assert.True(Part007Tests.Shown("0.025", 10), "no λ for the rectangle")
+                Assert.True(Part007Tests.Shown("0.4", 3), "no ζ for the rectangle")
+            End Using
+        Finally
+            Part007Tests.KillRun(strRoot)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' issue 45 (007-54 情報表示 on a filter unit J): the master's filter unit FU-100 (tbl_filterunit: filter F2, NOx N0) placed
     ''' with its two ports opens frmPropJ with its filter kinds (フィルター, なし) and OK closes it; the master had no filter
     ''' unit nor filter codes, so Activated threw on the empty lists (cboFilter.SelectedIndex = 0) and 物件ファイル保存の確認 followed.

@@ -979,7 +979,7 @@ INSERT INTO tbl_branchY_V (PN_branchY, duct, connect, Code, duct1, duct2, duct3,
 INSERT INTO tbl_hood (Hinban_H, duct, zetaEA, zetaOA, Fuzoku_FD, Zaisitu, Comment) VALUES
   ('FY-HD100', 100, 1.0, 1.0, 0, 0, '屋外フード 100φ'), ('FY-HD100S', 100, 1.0, 1.0, 0, 1, '屋外フード 100φ ステンレス');
 -- 007: λ and the bend's ζ (zeta3) of the planning screen's duct kinds (GetDuctMas: A0/A1 are read at duct=900, others at their size in mm).
-INSERT INTO tbl_duct (Syu, duct, lambda, zeta1, zeta2, zeta3) VALUES ('A0', 900, 0.02, 999, 999, 0.3), ('W0', 100, 0.03, 999, 999, 0.5), ('N1', 100, 0.02, 999, 999, 0.3);
+INSERT INTO tbl_duct (Syu, duct, lambda, zeta1, zeta2, zeta3) VALUES ('A0', 900, 0.02, 999, 999, 0.3), ('A1', 900, 0.025, 999, 999, 0.4), ('W0', 100, 0.03, 999, 999, 0.5), ('N1', 100, 0.02, 999, 999, 0.3);
 -- 007: the exhaust P-Q curves (5 points, Q m3/h and P Pa) of the seeded ceiling fans, both notches (強/弱), 50 and 60 Hz, one grille.
 INSERT INTO tbl_fan_pq (PN,SAEA,Hz,notch,grille,QPa,data,d1,d2,d3,d4,d5) VALUES
   ('VF-100J','EA',50,1,1,'Q',5,0,40,80,110,130),
