@@ -271,6 +271,42 @@ Public Class Part007DetailTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' issue 79 on the branched duct, its branch a BY-100 (ζ 0.5): 最終風量分配率 60/40 stores the unit's mark (RAQdev 1)
+    ''' with its rows, so the detail's next start applies them (it split 62/62 until OK was pressed again); there the branch
+    ''' keeps its loss (its base flow came only to duct columns: 0 Pa, 127.0 m³/h at 4.94 Pa): 123.5 m³/h at 10.39 Pa.
+    ''' </summary>
+    <Fact>
+    Public Sub DevQ_Ratios_AppliedOnReopenWithTheBranchsLoss()
+        Dim strRoot As String = MakeBranchedProject()
+        Sqlite(Part007Tests.ProjectDb(strRoot), "UPDATE tblBuzaiD SET Hinban='BY-100' WHERE BuzaiID=4;")
+        Using p As Process = Part007Tests.StartPlanning(strRoot)
+            Try
+                Part007Tests.ClickButton("最終風量分配率入力")
+                Assert.True(Part007Tests.Shown("ｷｬﾝｾﾙ"), "the ratio dialog did not open")
+                Threading.Thread.Sleep(3000)
+                ClickFrom("OK", 108, -165)
+                Threading.Thread.Sleep(1000)
+                ClickFrom("OK", 108, -165, 2)
+                TypeInCell("60")
+                ClickFrom("OK", 108, -148, 2)
+                TypeInCell("40")
+                Part007Tests.ClickButton("OK")
+                Assert.True(PumpUntil(Function() Sqlite(Part007Tests.ProjectDb(strRoot), "select RAQdev from tblHinbanD") = "1", 30), "the unit's mark was not stored with its ratios")
+            Finally
+                Part007Tests.KillRun(strRoot)
+            End Try
+        End Using
+        Using p As Process = Part007Tests.StartPlanning(strRoot)
+            Try
+                Assert.True(Part007Tests.Shown("強"), "the detail panel is not shown")
+                Assert.Equal("123.5|10.39", SaveAndRead(strRoot, "select RAQ1||'|'||RAP1 from tblHinbanD", "123.5|10.39"))
+            Finally
+                Part007Tests.KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
     ''' <summary>The text of every part of a workbook the grid saved (an xlsx zip), "" while it is not there or being written.</summary>
     Private Shared Function SheetText(ByVal strFile As String) As String
         Try

@@ -14,7 +14,7 @@ Partial Module basSetDuctSheet
     ''' column 1 and the part number per column (a duct with none: its kind), then +1 part ID, +2 the kind again (the column's type, which CalcDuct's
     ''' ratio branch reads: a route's flow follows only typed cells, a branch B sums its routes), +5 size (m), and for a duct +4 base
     ''' flow, +10 length, +11 λ (Mas), +12 ζ of a bend (P1; both from tbl_duct when the part has none), +13 bends;
-    ''' for other parts +11 ζ (P1, else a part's master ζ by GetBuzaiMas); column 2 captions each block's rows.
+    ''' for other parts +8 base flow (as a duct's, from its size), +11 ζ (P1, else a part's master ζ by GetBuzaiMas); column 2 captions each block's rows.
     ''' Flows, pressures and losses are written by CalcDuct; gstrWC_BR marks the columns of WC and bathroom (BR) ports.
     ''' </summary>
     Public Sub SetDuctSheet(ByVal intBuzaiID As Integer, ByVal strKey As String)
@@ -268,6 +268,7 @@ Partial Module basSetDuctSheet
                     End If
                     .Item(intRow + 13, intCols(i)) = CIntSafty(BuzaiItem(intIDs(i), BuzaiIndex.Dpos))
                 Else
+                    If sngSize > 0 Then .Item(intRow + 8, intCols(i)) = SetBaseQ(sngSize)
                     .Item(intRow + 11, intCols(i)) = CSngSafty(BuzaiItem(intIDs(i), BuzaiIndex.P1))
                     ' A part whose row holds no ζ (a hood, a branch) takes its master's, as the sheet's type pick gives it
                     ' (not the unit: its rows take no pick).

@@ -71,6 +71,11 @@ Friend Class frmDevQ
             gcmd.ExecuteNonQuery()
         Next i
         gcmd.Parameters.Clear()
+        ' The unit's mark goes with its rows, as the detail's next start takes the rows only for a marked unit.
+        gcmd.CommandText = "UPDATE tblHinbanD SET " & IIf(SelectRASA = 0, "RAQdev", "SAQdev") & "=1 WHERE HontID=?"
+        gcmd.Parameters.AddWithValue("@HontID", CIntSafty(CStr(frmMain.flexSystem2.Item(frmMain.flexSystem2.Row, HontaiIndex.HontID) & "")))
+        gcmd.ExecuteNonQuery()
+        gcmd.Parameters.Clear()
         intCol = IIf(SelectRASA = 0, HontaiIndex.RAQdev, HontaiIndex.SAQdev)
         frmMain.flexSystem2.Item(frmMain.flexSystem2.Row, intCol) = 1
         frmMain.flexSystem.Item(frmMain.flexSystem2.Row, intCol) = 1

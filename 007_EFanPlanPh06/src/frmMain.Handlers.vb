@@ -166,13 +166,17 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' 風量分配率指定解除: the chosen unit's ratio rows (tblDevQ, this side) are deleted and it is recalculated.
+    ''' 風量分配率指定解除: the chosen unit's ratio rows (tblDevQ, this side) are deleted, its mark (tblHinbanD) cleared, and it is recalculated.
     ''' </summary>
     Private Sub cmdReset_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdReset.Click
         gcmd.CommandText = "DELETE from tblDevQ WHERE HontaiID=? AND RASA=?"
         gcmd.Parameters.Clear()
         gcmd.Parameters.AddWithValue("@HontaiID", CIntSafty(CStr(flexSystem2.Item(flexSystem2.Row, HontaiIndex.HontID) & "")))
         gcmd.Parameters.AddWithValue("@RASA", SelectRASA)
+        gcmd.ExecuteNonQuery()
+        gcmd.CommandText = "UPDATE tblHinbanD SET " & IIf(SelectRASA = 0, "RAQdev", "SAQdev") & "=0 WHERE HontID=?"
+        gcmd.Parameters.Clear()
+        gcmd.Parameters.AddWithValue("@HontID", CIntSafty(CStr(flexSystem2.Item(flexSystem2.Row, HontaiIndex.HontID) & "")))
         gcmd.ExecuteNonQuery()
         gcmd.Parameters.Clear()
         flexSystem2.Item(flexSystem2.Row, IIf(SelectRASA = 0, HontaiIndex.RAQdev, HontaiIndex.SAQdev)) = 0
