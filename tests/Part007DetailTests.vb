@@ -272,6 +272,24 @@ Public Class Part007DetailTests
     End Sub
 
     ''' <summary>
+    ''' 007-49's rectangle (A1, 200×100: equivalent diameter 0.153 m, λ 0.025 and a bend's ζ 0.4 from tbl_duct): the sheet works
+    ''' its loss at the base flow of the master's nearest size, as no size of tblKizyun is 0.153 (it counted 0 Pa: 130.0|0.0).
+    ''' </summary>
+    <Fact>
+    Public Sub RectangleDuct_SheetCountsItsLoss()
+        Dim strRoot As String = PlannedProject("PhaseNo=10")
+        Sqlite(Part007Tests.ProjectDb(strRoot), "UPDATE tblBuzaiD SET Hinban='A1', Dsyu='A1', Dsize=0.153, DsizeW=0.2, DsizeH=0.1, Mas=0, P1=0 WHERE BuzaiID=2;UPDATE tblPointD SET DSizeW=0.2, DSizeH=0.1;")
+        Using p As Process = Part007Tests.StartPlanning(strRoot)
+            Try
+                Assert.True(Part007Tests.Shown("強"), "the detail panel is not shown")
+                Assert.Equal("129.0|1.47", SaveAndRead(strRoot, "select RAQ1||'|'||RAP1 from tblHinbanD", "129.0|1.47"))
+            Finally
+                Part007Tests.KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' issue 79 on the branched duct, its branch a BY-100 (ζ 0.5): 最終風量分配率 60/40 stores the unit's mark (RAQdev 1)
     ''' with its rows, so the detail's next start applies them (it split 62/62 until OK was pressed again); there the branch
     ''' keeps its loss (its base flow came only to duct columns: 0 Pa, 127.0 m³/h at 4.94 Pa): 123.5 m³/h at 10.39 Pa.

@@ -257,6 +257,9 @@ Partial Module basSetDuctSheet
                 .Item(intRow + 5, intCols(i)) = sngSize
                 If BlockRows(strKind) = 15 Then
                     If sngSize > 0 Then .Item(intRow + 4, intCols(i)) = SetBaseQ(sngSize)
+                    ' A rectangle's equivalent diameter is no size of the base-flow master: it takes the nearest size's base flow
+                    ' (its loss, (λL/D+ζn)·Ps·(Q/Qs)² with Ps from Qs and D, is the same at any base flow).
+                    If sngSize > 0 And .Item(intRow + 4, intCols(i)) = 0 Then .Item(intRow + 4, intCols(i)) = NearestBaseQ(sngSize)
                     .Item(intRow + 10, intCols(i)) = CSngSafty(BuzaiItem(intIDs(i), BuzaiIndex.Dlen))
                     .Item(intRow + 11, intCols(i)) = CSngSafty(BuzaiItem(intIDs(i), BuzaiIndex.Mas))
                     .Item(intRow + 12, intCols(i)) = CSngSafty(BuzaiItem(intIDs(i), BuzaiIndex.P1))
@@ -277,6 +280,18 @@ Partial Module basSetDuctSheet
             Next i
         End With
     End Sub
+
+    ''' <summary>The base flow (tblKizyun) of the master's size nearest to sngSize (m).</summary>
+    Private Function NearestBaseQ(ByVal sngSize As Single) As Single
+        Call OpenMstDB()
+        gcmdMst.CommandText = "SELECT BaseFu FROM tblKizyun ORDER BY ABS(Dsize - ?)"
+        gcmdMst.Parameters.Clear()
+        gcmdMst.Parameters.AddWithValue("@Dsize", sngSize)
+        gdbRDMst = gcmdMst.ExecuteReader
+        If gdbRDMst.Read Then NearestBaseQ = gdbRDMst("BaseFu")
+        gdbRDMst.Close()
+        gcmdMst.Parameters.Clear()
+    End Function
 
     ' A cell of the part's flexBuzai row as text ("" when the part is not there).
     Private Function BuzaiItem(ByVal intBuzaiID As Integer, ByVal intCol As Integer) As String
