@@ -61,6 +61,8 @@ Partial Public Class frmMain
         ' This must run after the comparisons above, or a change of plan group would never set
         ' L_CHK.
         L_W.PlanGroupNoPre = L_W.PlanGroupNo
+        ' The ducts' lengths and bends as the drawing gives them (kept where entered by hand), as the detail's entry takes them.
+        DuctLen_2()
         UpdateData()
 
         '-----------------------------------------------------------------------------
