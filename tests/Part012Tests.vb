@@ -269,6 +269,25 @@ Public Class Part012Tests
         Assert.True(intUndone < 128, "undo did not bring the line back: " & intUndone)
     End Sub
 
+    ''' <summary>012-15: 白色塗つぶし dragged on the empty canvas (no image read) ends nothing; the canvas stays empty.</summary>
+    <Fact>
+    Public Sub Erase_OnEmptyCanvas_EndsNothing()
+        Dim strRoot As String = MakeRunFolder()
+        Dim intBitmap As Integer = -1
+        OnUi(Sub()
+                 PointIni(Global.CaltaLia.basFanPlanning.gIni, strRoot)
+                 Using f As New Global.CaltaLia.frmImage2JPG()
+                     Dim h As IntPtr = f.Handle
+                     Click(f, "cmdErase_Click", f.cmdErase)
+                     Mouse(f, "OnMouseDown", 10, 30)
+                     Mouse(f, "OnMouseMove", 40, 60)
+                     Mouse(f, "OnMouseUp", 40, 60)
+                     intBitmap = f.leadMain.Bitmap
+                 End Using
+             End Sub)
+        Assert.Equal(0, intBitmap)
+    End Sub
+
     ''' <summary>
     ''' 012-17: on the re-edit job's image (started as 004 starts it), 実寸 shows the 400-pixel image at 400, ぴったり fits
     ''' it to the view, and the toolbar's zoom mode enlarges it by 20 % on a click.

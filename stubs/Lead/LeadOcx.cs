@@ -758,10 +758,10 @@ namespace LeadStandIn
 
         public bool IsPtInFloater(float fx, float fy) { return floater != null && floaterDst.Contains(fx, fy); }
 
-        // ---- Draw* shapes: with DrawPersistence into the bitmap (window position mapped), else on the window only
+        // ---- Draw* shapes: with DrawPersistence into the bitmap (window position mapped; nothing without a bitmap), else on the window only
         private short DrawShape(RectangleF bounds, Action<Graphics, Pen, Brush> draw)
         {
-            if (bmp == null) return Fail(20002, "no bitmap");
+            if (bmp == null && DrawPersistence) return 0;
             Color pc = ColorTranslator.FromOle((int)DrawPenColor), fc = ColorTranslator.FromOle((int)DrawFillColor);
             Bitmap target = DrawPersistence ? bmp : Screen;
             if (DrawPersistence) bounds = ToBitmap(bounds);
