@@ -325,6 +325,41 @@ Public Class Part007DetailTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' issue 82: the branched duct's ends of two kinds, Living's the hood KH-600 (h, ζ 0.8) and Bed's the grille GR-100W
+    ''' (A, ζ 0), Bed's duct 20 m: the ends stand in one block, so each route is followed to the unit. With no ratios Bed's
+    ''' route decides the point, 119.0 m³/h at 19.13 Pa (0 + 10.63 + 5.31 + 3.19 at 59.5 per route; it stayed at the hood's
+    ''' 122.5|12.1, Bed's column empty below the ends); with 60/40 stored Bed takes its 40 %, 120.5 at 15.69 (0 + 6.97 +
+    ''' 5.45 + 3.27 at 48.2; its ID was read as 0: flow 0, 125.0|8.02).
+    ''' </summary>
+    <Fact>
+    Public Sub HoodAndGrille_EachRouteReachesTheUnit()
+        Dim strRoot As String = MakeBranchedProject()
+        Sqlite(Part007Tests.ProjectDb(strRoot),
+               "UPDATE tblBuzaiD SET Hinban='BY-100' WHERE BuzaiID=4; UPDATE tblBuzaiD SET Dlen=20 WHERE BuzaiID=6;" &
+               "UPDATE tblBuzaiD SET Kigou='h', Hinban='KH-600', Name='キッチンフード' WHERE BuzaiID=3; UPDATE tblPointD SET Kigou='h', SR='RA' WHERE BuzaiID=3; UPDATE tblPointD SET AiteKigou='h' WHERE BuzaiID=5 AND SubNo=2;" &
+               "INSERT INTO tblBuzaiKitchen (BuzaiID,Width,Length,Width_A,Length_A,Width_B,Length_B,Width_C,Length_C,Syu,zeta,GF_Pa) VALUES (3,900,400,300,400,300,300,300,300,'RA',0.8,20);" &
+               "UPDATE tblZukeiD SET ZukeiType='zktSymbolAirInKitch', Strings='1,h,0,キッチンフード,,1,3,KH-600,,0,0,0,0', Kigou='h', Hinban='KH-600', Value5=120, Value7=80 WHERE ZukeiID=5;")
+        Dim strSql As String = "select RAQ1||'|'||RAP1 from tblHinbanD"
+        Using p As Process = Part007Tests.StartPlanning(strRoot)
+            Try
+                Assert.True(Part007Tests.Shown("強"), "the detail panel is not shown")
+                Assert.Equal("119.0|19.13", SaveAndRead(strRoot, strSql, "119.0|19.13"))
+            Finally
+                Part007Tests.KillRun(strRoot)
+            End Try
+        End Using
+        Sqlite(Part007Tests.ProjectDb(strRoot), "INSERT INTO tblDevQ (HontaiID,RASA,BuzaiID,DevR,DevRTY) VALUES (1,0,3,0.6,0),(1,0,7,0.4,0); UPDATE tblHinbanD SET RAQdev=1;")
+        Using p As Process = Part007Tests.StartPlanning(strRoot)
+            Try
+                Assert.True(Part007Tests.Shown("強"), "the detail panel is not shown")
+                Assert.Equal("120.5|15.69", SaveAndRead(strRoot, strSql, "120.5|15.69"))
+            Finally
+                Part007Tests.KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
     ''' <summary>The text of every part of a workbook the grid saved (an xlsx zip), "" while it is not there or being written.</summary>
     Private Shared Function SheetText(ByVal strFile As String) As String
         Try

@@ -177,7 +177,9 @@ Partial Module basSetDuctSheet
     End Sub
 
     ' The blocks of one level: the part at index intLevel of each route (-1: the route's end;
-    ' a level skips the end), one block per kind, the columns in route order.
+    ' a level skips the end), one block per kind, the columns in route order. The ends of all kinds
+    ' that take a block of one size share one (its kind the first's), as the readers take every
+    ' end's part ID from the row under the first end block.
     Private Sub AddLevel(ByVal colBlocks As Collection, ByVal colRoutes As Collection, ByVal intLevel As Integer)
         Dim colKinds As New Collection
         Dim strKind As String
@@ -192,7 +194,7 @@ Partial Module basSetDuctSheet
             intCol = 3
             For Each lstRoute As List(Of Integer) In colRoutes
                 intID = PartOfLevel(lstRoute, intLevel)
-                If intID <> 0 AndAlso BuzaiItem(intID, BuzaiIndex.Kigou) = strKind Then
+                If intID <> 0 AndAlso SameBlock(BuzaiItem(intID, BuzaiIndex.Kigou), strKind, intLevel) Then
                     lstCols.Add(intCol)
                     lstIDs.Add(intID)
                 End If
@@ -207,9 +209,13 @@ Partial Module basSetDuctSheet
         Dim intID As Integer
         For Each lstRoute As List(Of Integer) In colRoutes
             intID = PartOfLevel(lstRoute, intLevel)
-            If intID <> 0 AndAlso Not lstKinds.Contains(BuzaiItem(intID, BuzaiIndex.Kigou)) Then lstKinds.Add(BuzaiItem(intID, BuzaiIndex.Kigou))
+            If intID <> 0 AndAlso Not lstKinds.Exists(Function(k) SameBlock(BuzaiItem(intID, BuzaiIndex.Kigou), k, intLevel)) Then lstKinds.Add(BuzaiItem(intID, BuzaiIndex.Kigou))
         Next
         Return lstKinds
+    End Function
+
+    Private Function SameBlock(ByVal strKind As String, ByVal strBlock As String, ByVal intLevel As Integer) As Boolean
+        Return strKind = strBlock OrElse (intLevel = -1 AndAlso BlockRows(strKind) = BlockRows(strBlock))
     End Function
 
     Private Function PartOfLevel(ByVal lstRoute As List(Of Integer), ByVal intLevel As Integer) As Integer
@@ -253,7 +259,8 @@ Partial Module basSetDuctSheet
                 If strHinban = "" And BlockRows(strKind) = 15 Then strHinban = BuzaiItem(intIDs(i), BuzaiIndex.Dsyu)
                 .Item(intRow, intCols(i)) = strHinban
                 .Item(intRow + 1, intCols(i)) = intIDs(i)
-                .Item(intRow + 2, intCols(i)) = strKind
+                ' Each column its own kind (a block of ends holds ends of several).
+                .Item(intRow + 2, intCols(i)) = If(strKind = "D", strKind, BuzaiItem(intIDs(i), BuzaiIndex.Kigou))
                 .Item(intRow + 5, intCols(i)) = sngSize
                 If BlockRows(strKind) = 15 Then
                     If sngSize > 0 Then .Item(intRow + 4, intCols(i)) = SetBaseQ(sngSize)
@@ -275,7 +282,7 @@ Partial Module basSetDuctSheet
                     .Item(intRow + 11, intCols(i)) = CSngSafty(BuzaiItem(intIDs(i), BuzaiIndex.P1))
                     ' A part whose row holds no ζ (a hood, a branch) takes its master's, as the sheet's type pick gives it
                     ' (not the unit: its rows take no pick).
-                    If strKind <> "D" And .Item(intRow + 11, intCols(i)) = 0 Then .Item(intRow + 11, intCols(i)) = GetBuzaiMas(strHinban, strKind, 0, intIDs(i))
+                    If strKind <> "D" And .Item(intRow + 11, intCols(i)) = 0 Then .Item(intRow + 11, intCols(i)) = GetBuzaiMas(strHinban, .Item(intRow + 2, intCols(i)), 0, intIDs(i))
                 End If
             Next i
         End With
