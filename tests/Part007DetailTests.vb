@@ -203,9 +203,9 @@ Public Class Part007DetailTests
     End Sub
 
     ''' <summary>
-    ''' 007-36: ﾀﾞｸﾄ長取得計算時の余裕率 opens 021's margin dialog on the user's MethodDB; 塩ビ管 100φ's added length set to
+    ''' 007-36: ﾀﾞｸﾄ長取得計算時の余裕率 opens 021's margin dialog on the user's MethodDB; 塩ビ管's added length set to
     ''' 2 m and 登録 stores it there (the defaults new projects copy; this project keeps its own tblDuct_Method), and the
-    ''' lengths are taken again (the duct keeps 1.5 m).
+    ''' lengths are taken again (the duct keeps 1.0 m: 0.25 m drawn, up to 0.5 plus the project's 0.5).
     ''' </summary>
     <Fact>
     Public Sub DuctLenSet_MarginIsStored()
@@ -213,12 +213,32 @@ Public Class Part007DetailTests
         Using p As Process = Part007Tests.StartPlanning(strRoot)
             Try
                 Part007Tests.ClickButton("ﾀﾞｸﾄ長取得計算時の余裕率")
-                ClickFrom("登録", 50, -279, 2)   ' 塩ビ管 100φ's 加算長さ (0.5)
+                ClickFrom("登録", 50, -279, 2)   ' 塩ビ管's 加算長さ (0.5)
                 TypeInCell("2")
                 Part007Tests.ClickButton("登録")
-                Assert.True(PumpUntil(Function() Sqlite(Path.Combine(strRoot, "User", "MethodDB.mdb"), "select AddLen from tblDuct_Method where Syu='A0' and Code=100") = "2.0", 30), "the margin was not stored")
+                Assert.True(PumpUntil(Function() Sqlite(Path.Combine(strRoot, "User", "MethodDB.mdb"), "select AddLen from tblDuct_Method where Syu='A0' and Code=900") = "2.0", 30), "the margin was not stored")
                 Assert.True(PumpUntil(Function() Not Part007Tests.Shown("登録", 1), 30), "登録 did not close the dialog")
-                Assert.Equal("1.5", SaveAndRead(strRoot, "select Dlen from tblBuzaiD where Kigou='R'", "1.5"))
+                Assert.Equal("1.0", SaveAndRead(strRoot, "select Dlen from tblBuzaiD where Kigou='R'", "1.0"))
+            Finally
+                Part007Tests.KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' issue 82, item 2: the branched 塩ビ管 (A0) duct drawn at 1/19.5 (0.82, 3.20 and 7.47 m): 保存 writes each length
+    ''' rounded up to the half metre plus the masters' 0.5 m. The masters held A0 at 100 and 150, not at the 900 that
+    ''' getDuctMethod looks A0 and A1 up at, so each took 1 m (2.0, 4.5, 8.5).
+    ''' </summary>
+    <Fact>
+    Public Sub DuctLen_Pvc_TakesTheMastersAllowance()
+        Dim strRoot As String = MakeBranchedProject()
+        Dim strSql As String = "select group_concat(Dsyu||':'||Dlen) from (select Dsyu,Dlen from tblBuzaiD where Kigou='R' order by BuzaiID)"
+        Sqlite(Part007Tests.ProjectDb(strRoot), "UPDATE tblZumen SET ScaleFactor=19.5;")
+        Using p As Process = Part007Tests.StartPlanning(strRoot)
+            Try
+                Assert.True(Part007Tests.Shown("強"), "the detail panel is not shown")
+                Assert.Equal("A0:1.5,A0:4.0,A0:8.0", SaveAndRead(strRoot, strSql, "A0:1.5,A0:4.0,A0:8.0"))
             Finally
                 Part007Tests.KillRun(strRoot)
             End Try

@@ -13,7 +13,7 @@ INSERT INTO tblMath_Method (ID, Method, PositionS) VALUES (2, 2, 2);
 INSERT INTO tblMath_Method (ID, Method, PositionS) VALUES (3, 2, 3);
 INSERT INTO tblMath_Method (ID, Method, PositionS) VALUES (4, 2, 3);
 
--- Method: 1 rounds up to 0.5 m, 2 to 1 m; AddLen: length added (m).
+-- Method: 1 rounds up to 0.5 m, 2 to 1 m; AddLen: length added (m). A0 and A1 stand at Code 900, where getDuctMethod looks them up.
 CREATE TABLE tblDuct_Method (
   ID INTEGER DEFAULT 0,
   GroupNo INTEGER DEFAULT 0,
@@ -24,7 +24,7 @@ CREATE TABLE tblDuct_Method (
   Method INTEGER DEFAULT 0,
   AddLen REAL DEFAULT 0
 );
-INSERT INTO tblDuct_Method VALUES (1, 1, 'PES標準', 'A0', '塩ビ管', 100, 1, 0.5);
-INSERT INTO tblDuct_Method VALUES (2, 1, 'PES標準', 'A0', '塩ビ管', 150, 1, 0.5);
+INSERT INTO tblDuct_Method VALUES (1, 1, 'PES標準', 'A0', '塩ビ管', 900, 1, 0.5);
+INSERT INTO tblDuct_Method VALUES (2, 1, 'PES標準', 'A1', '矩形ダクト', 900, 1, 0.5);
 INSERT INTO tblDuct_Method VALUES (3, 1, 'PES標準', 'W0', 'フレキダクト', 100, 2, 1);
 INSERT INTO tblDuct_Method VALUES (4, 1, 'PES標準', 'X2', 'スパイラルダクト', 100, 2, 1);

@@ -330,7 +330,7 @@ INSERT INTO tblDispVer (Ver, yymmdd) VALUES ('3.10', '2024/04/01');
 INSERT INTO tblHinGroupName_ACHRate (GroupNo, RecNo, GroupName, SetFlg, UpdateDate, Important, DuctFlg, TugiteFlg, Revision_flg, Revision_ini, Revision_id, ACHRate)
   VALUES (1, 1, 'PES標準', 0, '2024/04/01', '', 1, 'Flg_PES', 0, 1, 1, 1);
 
--- Duct length rules of the plan groups (021 lists group 1 from here).
+-- Duct length rules of the plan groups (021 lists group 1 from here; A0 and A1 at Code 900, where getDuctMethod looks them up).
 CREATE TABLE tblDuct_Method (
   ID INTEGER DEFAULT 0,
   GroupNo INTEGER DEFAULT 0,
@@ -341,8 +341,8 @@ CREATE TABLE tblDuct_Method (
   Method INTEGER DEFAULT 0,
   AddLen REAL DEFAULT 0
 );
-INSERT INTO tblDuct_Method VALUES (1, 1, 'PES標準', 'A0', '塩ビ管', 100, 1, 0.5);
-INSERT INTO tblDuct_Method VALUES (2, 1, 'PES標準', 'A0', '塩ビ管', 150, 1, 0.5);
+INSERT INTO tblDuct_Method VALUES (1, 1, 'PES標準', 'A0', '塩ビ管', 900, 1, 0.5);
+INSERT INTO tblDuct_Method VALUES (2, 1, 'PES標準', 'A1', '矩形ダクト', 900, 1, 0.5);
 INSERT INTO tblDuct_Method VALUES (3, 1, 'PES標準', 'W0', 'フレキダクト', 100, 2, 1);
 INSERT INTO tblDuct_Method VALUES (4, 1, 'PES標準', 'X2', 'スパイラルダクト', 100, 2, 1);
 -- 006: plan パイプファン24 (GroupNo 1, ButtonNo 22) selects VF-100A for every living room (RoomTypeID 1) of the area;

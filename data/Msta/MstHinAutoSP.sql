@@ -313,7 +313,7 @@ INSERT INTO tblDispVer (Ver, yymmdd) VALUES ('3.10', '2024/04/01');
 INSERT INTO tblHinGroupName_ACHRate (GroupNo, RecNo, GroupName, SetFlg, UpdateDate, Important, DuctFlg, TugiteFlg, Revision_flg, Revision_ini, Revision_id, ACHRate)
   VALUES (2, 1, 'SP標準', 0, '2024/04/01', '', 1, 'Flg_SP', 0, 1, 1, 5);
 
--- Duct length rules of the plan groups (021 lists group 1 from here).
+-- Duct length rules of the plan groups (021 lists group 1 from here; A0 and A1 at Code 900, where getDuctMethod looks them up).
 CREATE TABLE tblDuct_Method (
   ID INTEGER DEFAULT 0,
   GroupNo INTEGER DEFAULT 0,
@@ -324,7 +324,7 @@ CREATE TABLE tblDuct_Method (
   Method INTEGER DEFAULT 0,
   AddLen REAL DEFAULT 0
 );
-INSERT INTO tblDuct_Method VALUES (1, 1, 'PES標準', 'A0', '塩ビ管', 100, 1, 0.5);
-INSERT INTO tblDuct_Method VALUES (2, 1, 'PES標準', 'A0', '塩ビ管', 150, 1, 0.5);
+INSERT INTO tblDuct_Method VALUES (1, 1, 'PES標準', 'A0', '塩ビ管', 900, 1, 0.5);
+INSERT INTO tblDuct_Method VALUES (2, 1, 'PES標準', 'A1', '矩形ダクト', 900, 1, 0.5);
 INSERT INTO tblDuct_Method VALUES (3, 1, 'PES標準', 'W0', 'フレキダクト', 100, 2, 1);
 INSERT INTO tblDuct_Method VALUES (4, 1, 'PES標準', 'X2', 'スパイラルダクト', 100, 2, 1);
