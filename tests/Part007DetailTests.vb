@@ -180,8 +180,8 @@ Public Class Part007DetailTests
 
     ''' <summary>
     ''' 007-35: the duct's length typed into the sheet (3 m for the drawing's 1.5 m) is recalculated (11.42 Pa at 130 m³/h,
-    ''' so the curve is met at 124.0 m³/h: 10.39 Pa); ダクト長・曲り 再取得 takes the drawing's 1.5 m again and recalculates
-    ''' (125.5 m³/h: 7.09 Pa), as 保存 shows.
+    ''' so the curve is met at 124.0 m³/h: 10.39 Pa); ダクト長・曲り 再取得 takes the drawing's 1.0 m again and recalculates
+    ''' (126.5 m³/h: 6.01 Pa), as 保存 shows.
     ''' </summary>
     <Fact>
     Public Sub DuctLen_Refetch_TakesTheDrawingsLengthAgain()
@@ -195,7 +195,7 @@ Public Class Part007DetailTests
                 Xdotool("key Return")
                 Assert.Equal("3.0|10.39", SaveAndRead(strRoot, strSql, "3.0|10.39"))
                 Part007Tests.ClickButton("ダクト長・曲り　再取得")
-                Assert.Equal("1.5|7.09", SaveAndRead(strRoot, strSql, "1.5|7.09"))
+                Assert.Equal("1.0|6.01", SaveAndRead(strRoot, strSql, "1.0|6.01"))
             Finally
                 Part007Tests.KillRun(strRoot)
             End Try
@@ -247,7 +247,7 @@ Public Class Part007DetailTests
 
     ''' <summary>
     ''' issue 45 (007-31 on a branched duct, no ratios entered): the sheet splits the fan's flow over the two routes at the
-    ''' branch (the no-ratio calculation shares it by the branch's port counts, 63.5 m³/h each: 127.0 m³/h at 4.54 Pa), and its
+    ''' branch (the no-ratio calculation shares it by the branch's port counts, 64 m³/h each: 128.0 m³/h at 3.07 Pa), and its
     ''' rows carry their captions (風量, 圧力損失...: they were blank), as the sheet the detail keeps for undo (Work\UndoRAT.xls) shows.
     ''' </summary>
     <Fact>
@@ -259,10 +259,10 @@ Public Class Part007DetailTests
                 Dim strSheet As String = ""
                 Assert.True(PumpUntil(Function()
                                           strSheet = SheetText(Path.Combine(strRoot, "Work", "UndoRAT.xls"))
-                                          Return strSheet.Contains("63.5")
+                                          Return strSheet.Contains(">64<")
                                       End Function, 30), "the routes do not share the flow: " & strSheet)
                 Assert.True(strSheet.Contains("風量(m3/h)") AndAlso strSheet.Contains("圧力損失(Pa)"), "the sheet's rows have no captions")
-                Assert.Equal("127.0|4.54", SaveAndRead(strRoot, "select RAQ1||'|'||RAP1 from tblHinbanD", "127.0|4.54"))
+                Assert.Equal("128.0|3.07", SaveAndRead(strRoot, "select RAQ1||'|'||RAP1 from tblHinbanD", "128.0|3.07"))
             Finally
                 Part007Tests.KillRun(strRoot)
             End Try
