@@ -348,9 +348,9 @@ Public Class Part007DetailTests
     ''' <summary>
     ''' issue 82: the branched duct's ends of two kinds, Living's the hood KH-600 (h, ζ 0.8) and Bed's the grille GR-100W
     ''' (A, ζ 0), Bed's duct 20 m: the ends stand in one block, so each route is followed to the unit. With no ratios Bed's
-    ''' route decides the point, 119.0 m³/h at 19.13 Pa (0 + 10.63 + 5.31 + 3.19 at 59.5 per route; it stayed at the hood's
-    ''' 122.5|12.1, Bed's column empty below the ends); with 60/40 stored Bed takes its 40 %, 120.5 at 15.69 (0 + 6.97 +
-    ''' 5.45 + 3.27 at 48.2; its ID was read as 0: flow 0, 125.0|8.02).
+    ''' route decides the point, 119.5 m³/h at 18.22 Pa (0 + 10.73 + 5.36 + 2.15 at 59.75 per route; it stayed at the hood's
+    ''' 122.5|12.1, Bed's column empty below the ends); with 60/40 stored Bed takes its 40 %, 121.0 at 14.72 (0 + 7.04 +
+    ''' 5.50 + 2.20 at 48.4; its ID was read as 0: flow 0, 125.0|8.02).
     ''' </summary>
     <Fact>
     Public Sub HoodAndGrille_EachRouteReachesTheUnit()
@@ -364,7 +364,7 @@ Public Class Part007DetailTests
         Using p As Process = Part007Tests.StartPlanning(strRoot)
             Try
                 Assert.True(Part007Tests.Shown("強"), "the detail panel is not shown")
-                Assert.Equal("119.0|19.13", SaveAndRead(strRoot, strSql, "119.0|19.13"))
+                Assert.Equal("119.5|18.22", SaveAndRead(strRoot, strSql, "119.5|18.22"))
             Finally
                 Part007Tests.KillRun(strRoot)
             End Try
@@ -373,7 +373,7 @@ Public Class Part007DetailTests
         Using p As Process = Part007Tests.StartPlanning(strRoot)
             Try
                 Assert.True(Part007Tests.Shown("強"), "the detail panel is not shown")
-                Assert.Equal("120.5|15.69", SaveAndRead(strRoot, strSql, "120.5|15.69"))
+                Assert.Equal("121.0|14.72", SaveAndRead(strRoot, strSql, "121.0|14.72"))
             Finally
                 Part007Tests.KillRun(strRoot)
             End Try
