@@ -56,7 +56,7 @@ Public Class Part007DetailTests
         Using p As Process = Part007Tests.StartPlanning(strRoot)
             Try
                 Assert.True(Part007Tests.Shown("強"), "the detail panel did not open")
-                Assert.Equal("129.5|0.18", SaveAndRead(strRoot, "select RAQ1||'|'||RAP1 from tblHinbanD", "129.5|0.18"))
+                Assert.Equal("129.5|0.15", SaveAndRead(strRoot, "select RAQ1||'|'||RAP1 from tblHinbanD", "129.5|0.15"))
             Finally
                 Part007Tests.KillRun(strRoot)
             End Try
@@ -103,7 +103,7 @@ Public Class Part007DetailTests
                 Assert.True(Part007Tests.Shown("130.00", 10), "the unit's flow on 強 is not shown")
                 Assert.False(Part007Tests.Shown("保存して終了", 2), "007 closed on the pipe-fan P-Q plot")
                 Part007Tests.ClickButton("弱")
-                Assert.Equal("100.0|4.5|2", SaveAndRead(strRoot, "select RAQ1||'|'||RAP1||'|'||RASelectNotch from tblHinbanD", "100.0|4.5|2"))
+                Assert.Equal("100.0|3.75|2", SaveAndRead(strRoot, "select RAQ1||'|'||RAP1||'|'||RASelectNotch from tblHinbanD", "100.0|3.75|2"))
             Finally
                 Part007Tests.KillRun(strRoot)
             End Try
@@ -302,7 +302,7 @@ Public Class Part007DetailTests
         Using p As Process = Part007Tests.StartPlanning(strRoot)
             Try
                 Assert.True(Part007Tests.Shown("強"), "the detail panel is not shown")
-                Assert.Equal("129.0|1.47", SaveAndRead(strRoot, "select RAQ1||'|'||RAP1 from tblHinbanD", "129.0|1.47"))
+                Assert.Equal("129.0|1.28", SaveAndRead(strRoot, "select RAQ1||'|'||RAP1 from tblHinbanD", "129.0|1.28"))
             Finally
                 Part007Tests.KillRun(strRoot)
             End Try
@@ -312,7 +312,8 @@ Public Class Part007DetailTests
     ''' <summary>
     ''' issue 79 on the branched duct, its branch a BY-100 (ζ 0.5): 最終風量分配率 60/40 stores the unit's mark (RAQdev 1)
     ''' with its rows, so the detail's next start applies them (it split 62/62 until OK was pressed again); there the branch
-    ''' keeps its loss (its base flow came only to duct columns: 0 Pa, 127.0 m³/h at 4.94 Pa): 123.5 m³/h at 10.39 Pa.
+    ''' keeps its loss (its base flow came only to duct columns: 0 Pa, 127.0 m³/h at 4.94 Pa): 124.5 m³/h at 8.98 Pa
+    ''' (the branch 0.5·Pd at the whole flow, 5.82, the trunk 2.33, Living's duct 0.84 at its 60 %).
     ''' </summary>
     <Fact>
     Public Sub DevQ_Ratios_AppliedOnReopenWithTheBranchsLoss()
@@ -338,7 +339,7 @@ Public Class Part007DetailTests
         Using p As Process = Part007Tests.StartPlanning(strRoot)
             Try
                 Assert.True(Part007Tests.Shown("強"), "the detail panel is not shown")
-                Assert.Equal("123.5|10.39", SaveAndRead(strRoot, "select RAQ1||'|'||RAP1 from tblHinbanD", "123.5|10.39"))
+                Assert.Equal("124.5|8.98", SaveAndRead(strRoot, "select RAQ1||'|'||RAP1 from tblHinbanD", "124.5|8.98"))
             Finally
                 Part007Tests.KillRun(strRoot)
             End Try

@@ -377,7 +377,7 @@ Public Class Part007PlanTests
 
     ''' <summary>
     ''' Issue 78: 次へ from the plan (ChangePhase 2, no visit to the detail) writes the drawn duct's length and bend as the
-    ''' detail's entry takes them (1.5 m, one bend); it wrote 0, so 013, ダクト総長 and 換気計算書 had none.
+    ''' detail's entry takes them (1.0 m, one bend); it wrote 0, so 013, ダクト総長 and 換気計算書 had none.
     ''' </summary>
     <Fact>
     Public Sub Next_FromThePlan_WritesTheDuctsLength()
@@ -391,7 +391,7 @@ Public Class Part007PlanTests
                 End While
                 If Part007Tests.Shown("ダクト品番組合せの確認・設定", 10) Then Part007Tests.ClickButton("OK")
                 Assert.True(Part007Tests.HandedOver(strRoot, "PhaseNo=12"), "phase 12 was not handed over")
-                Assert.Equal("1.5|1", Sqlite(Part007Tests.ProjectDb(strRoot), "select Dlen||'|'||Dpos from tblBuzaiD where Kigou='R'"))
+                Assert.Equal("1.0|1", Sqlite(Part007Tests.ProjectDb(strRoot), "select Dlen||'|'||Dpos from tblBuzaiD where Kigou='R'"))
             Finally
                 Part007Tests.KillRun(strRoot)
             End Try

@@ -503,11 +503,11 @@ Public Class Part007Tests
 
     ''' <summary>
     ''' 007-31 from the start (PhaseNo 10, as LinkExe hands over): the detail opens on the unit's RA sheet, the duct's length
-    ''' taken from the drawing (DuctLen_2: 1.5 m, one bend), its loss against VF-100J's 強 P-Q curve (tbl_fan_pq); 保存 writes
+    ''' taken from the drawing (DuctLen_2: 1.0 m, one bend), its loss against VF-100J's 強 P-Q curve (tbl_fan_pq); 保存 writes
     ''' the unit's flow, the duct loss at it and the notch (tblHinbanD), and the duct's length and bends (tblBuzaiD).
-    ''' The flow is where the curve meets the duct loss (7.61 Pa at 130 m³/h, ∝ Q²): the plot's spline between 110/35 and
-    ''' 130/0 Pa meets it at 125.9 m³/h, kept on the half step below (125.5), the loss recalculated there (7.09 Pa). It was
-    ''' the curve's end (130.0|7.61) while 007's linked mPQ_Plot ran no duct calculation on a duct plan (PlanNo >= 80).
+    ''' The flow is where the curve meets the duct loss ((0.2 + 0.3)·Pd, 6.35 Pa at 130 m³/h, ∝ Q²), kept on the half step
+    ''' below (126.5), the loss recalculated there (6.01 Pa). It was the curve's end while 007's linked mPQ_Plot ran no duct
+    ''' calculation on a duct plan (PlanNo >= 80).
     ''' </summary>
     <Fact>
     Public Sub Phase10_PQCurve_SaveWritesTheUnitsFlowAndLoss()
@@ -516,8 +516,8 @@ Public Class Part007Tests
             Try
                 Assert.True(Shown("強"), "the notch buttons of the P-Q curve are not shown")
                 ClickButton("保存")
-                Assert.True(PumpUntil(Function() Sqlite(ProjectDb(strRoot), "select RAQ1||'|'||RAP1||'|'||RASelectNotch from tblHinbanD") = "125.5|7.09|1", 60), "the unit's flow and loss were not saved")
-                Assert.True(PumpUntil(Function() Sqlite(ProjectDb(strRoot), "select Dlen||'|'||DlenZ||'|'||Dpos from tblBuzaiD where Kigou='R'") = "1.5|1.5|1", 30), "the duct's length was not saved")
+                Assert.True(PumpUntil(Function() Sqlite(ProjectDb(strRoot), "select RAQ1||'|'||RAP1||'|'||RASelectNotch from tblHinbanD") = "126.5|6.01|1", 60), "the unit's flow and loss were not saved")
+                Assert.True(PumpUntil(Function() Sqlite(ProjectDb(strRoot), "select Dlen||'|'||DlenZ||'|'||Dpos from tblBuzaiD where Kigou='R'") = "1.0|1.0|1", 30), "the duct's length was not saved")
             Finally
                 KillRun(strRoot)
             End Try
