@@ -272,7 +272,7 @@ Public Class Part007DetailTests
     ''' <summary>
     ''' issue 70: the planned unit's duct ends on the hood KH-600 (its part row as placing and 判定 leave it: 0.1 m, no ζ):
     ''' the sheet takes the hood's ζ from its master (tbl_grille_KITCHEN zetaRA 0.8), so its loss moves the unit's point
-    ''' (保存: 121.0 m³/h at 15.38 Pa; 125.5|7.09 while the hood's ζ was 0).
+    ''' (保存: 121.5 m³/h at 14.4 Pa, (0.8 + 0.2 + 0.3)·Pd; 126.5|6.01 while the hood's ζ was 0).
     ''' </summary>
     <Fact>
     Public Sub KitchenHood_SheetTakesTheMastersZeta()
@@ -284,7 +284,7 @@ Public Class Part007DetailTests
         Using p As Process = Part007Tests.StartPlanning(strRoot)
             Try
                 Assert.True(Part007Tests.Shown("強"), "the detail panel is not shown")
-                Assert.Equal("121.0|15.38", SaveAndRead(strRoot, "select RAQ1||'|'||RAP1 from tblHinbanD", "121.0|15.38"))
+                Assert.Equal("121.5|14.4", SaveAndRead(strRoot, "select RAQ1||'|'||RAP1 from tblHinbanD", "121.5|14.4"))
             Finally
                 Part007Tests.KillRun(strRoot)
             End Try
