@@ -248,6 +248,8 @@ Partial Module basNotes
             If Trim$(frmMain.dgView(1, 0).Value) <> "" Then
                 gcmd.CommandText = "UPDATE " & strtxt & " SET " & _
                 "KanriNo  = '" & SqlEsc(Trim$(frmMain.dgView(1, 0).Value)) & "'"
+            Else
+                gcmd.CommandText = "UPDATE " & strtxt & " SET KanriNo = KanriNo"
             End If
             If Trim$(frmMain.dgView(58, 0).Value) <> "" Then
                 gcmd.CommandText = gcmd.CommandText & _
