@@ -192,6 +192,8 @@ Partial Module basNotes
                     ' later clause starts with a comma and is appended to this statement.
                     gcmd.CommandText = "UPDATE " & strNotsTable & " SET KanriNo  = ?"
                     gcmd.Parameters.AddWithValue("?", Trim(frmMain.dgView(1, 0).Value))
+                Else
+                    gcmd.CommandText = "UPDATE " & strNotsTable & " SET KanriNo  = KanriNo"
                 End If
 
                 ' An empty value is written as a single-space literal rather than skipped, so a
@@ -568,6 +570,7 @@ Partial Module basNotes
                                     strTel = AnsiLeftB(strTel, 20)
                                 End If
                             End If
+                            strTel = AnsiLeftB(strTel, 20)
                         End If      'end of 1611269
 
                         gcmd.CommandText = gcmd.CommandText & " ,Tel  = ?"
