@@ -311,6 +311,8 @@ Partial Module basNotes
 
                 If Trim(CStr(.Item(1, 0).Value)) <> "" Then
                     gcmd.CommandText = "UPDATE " & strTableNM & " SET KanriNo  = '" & SqlQuote(Trim(CStr(.Item(1, 0).Value))) & "'"
+                Else
+                    gcmd.CommandText = "UPDATE " & strTableNM & " SET KanriNo  = KanriNo"
                 End If
 
                 If Trim(CStr(.Item(58, 0).Value)) <> "" Then
@@ -321,12 +323,12 @@ Partial Module basNotes
                     ' index 3 or later. For example, "ABCD(x)" becomes "ABCD". With no such
                     ' half-width or full-width bracket, AnsiLeftB with a limit of 20 is applied.
                     ' Unlike Tel and Fax below, this trimming happens whatever the length.
-                    intN = strItems.IndexOf("(", 2)
+                    intN = InStr(3, strItems, "(") - 1
 
                     If intN > 2 Then
                         strItems = strItems.Substring(0, intN)
                     Else
-                        intN = strItems.IndexOf("（", 2)
+                        intN = InStr(3, strItems, "（") - 1
                         If intN > 2 Then
                             strItems = strItems.Substring(0, intN)
                         Else
