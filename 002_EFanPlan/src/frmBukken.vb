@@ -380,6 +380,7 @@ end_do:
         dgView.Rows.Clear()
         dgView.Columns.Add("Column1", "KanriNo")
         Do While gdbRD.Read()
+            If Err.Number <> 0 Then Exit Do
             ' The path uses the trimmed number, but the untrimmed stored text is kept in dgView so
             ' the delete below matches the index row exactly.
             strFNmDB = gIni.strDataFolder & "\" & Trim(gdbRD("KanriNo").ToString) & "\EFanPlan.mdb"
@@ -405,6 +406,9 @@ end_do:
         If flexBukken.Rows.Count = 1 Then
             MsgBox("データは一件も有りません。", MsgBoxStyle.Exclamation, My.Application.Info.Title)
             Me.Cursor = Cursors.Default
+            If gcnKenmeiDatabase.State = ConnectionState.Open Then
+                gcnKenmeiDatabase.Close()
+            End If
             Exit Function
         Else
             flexBukken.Row = 1
@@ -466,6 +470,7 @@ end_do:
         End If
 
         If strDataFolder <> gIni.strDataFolder Then
+            lblDataFolder.Text = "件名ﾃﾞｰﾀ保存先：" & gIni.strDataFolder
             If chkItiran.CheckState = CheckState.Checked Then
                 If flexBukken.Rows.Count > 1 Then
                     flexBukken.Rows.Count = 1
@@ -485,7 +490,6 @@ end_do:
                     End If
                 End If
             End If
-            lblDataFolder.Text = "件名ﾃﾞｰﾀ保存先：" & gIni.strDataFolder
         End If
 
         Me.txtKanriNo.Focus()
@@ -1014,6 +1018,7 @@ end_do:
                         GoTo end_do
                     End If
                     intOK = 0
+                    intRow = 0
                     SetKenCommand("select * from tblKenmei WHERE KanriNo=?", strDir)
                     On Error Resume Next
                     gdbRD = gcmdKen.ExecuteReader
@@ -1169,7 +1174,7 @@ end_do:
                     End If
                     ' tblVer is read only when the row's version cell is still blank, for example
                     ' when the index had no Ver value.
-                    If Trim(flexBukken.Item(intRow, ItiranCol.VerNo)) = "" Then
+                    If intRow > 0 AndAlso Trim(flexBukken.Item(intRow, ItiranCol.VerNo)) = "" Then
                         Dim temptxtVer As String
                         On Error Resume Next
                         OpenKenDB(strDir, gIni.strDataFolder)
@@ -1207,6 +1212,9 @@ end_do:
             MsgBox("該当のデータはありません。", MsgBoxStyle.Exclamation, My.Application.Info.Title)
             txtKanriNo.Focus()
             Me.Cursor = Cursors.Default
+            If gcnKenmeiDatabase.State = ConnectionState.Open Then
+                gcnKenmeiDatabase.Close()
+            End If
             Exit Function
         Else
             flexBukken.Row = 1
