@@ -98,7 +98,7 @@ ERR_cmdData_Click:
             ' Only a leading part of the entered number (AnsiLeftB with 10) is searched for,
             ' starting at character 6 so the "kenki_" prefix is skipped. A match at position 0 is
             ' never accepted.
-            If strLowName.Length >= 6 AndAlso strLowName.IndexOf(Trim(AnsiLeftB(txtKanriNo.Text, 10)), 6) > 0 Then
+            If strLowName.Length >= 6 AndAlso strLowName.IndexOf(Trim(AnsiLeftB(txtKanriNo.Text, 10)).ToLower, 6) > 0 Then
                 If AnsiLeftB(strLowName, 7) = "kenki2_" Then
                     'Salesforce
                     flexNotes.Rows.Count = flexNotes.Rows.Count + 1
