@@ -145,6 +145,7 @@ Public Class frmEULA
                             ' Link detection is switched back on after loading so links in the
                             ' text raise LinkClicked.
                             txtInfo.DetectUrls = True
+                            txtInfo_VScroll(txtInfo, EventArgs.Empty)
                         Else
                             txtInfo.Clear()
                         End If
@@ -211,6 +212,7 @@ Public Class frmEULA
                 m_Zip.Entries.Extract(strRtfName, strPath & "\" & strRtfName)
                 intReadSW = 1
             Catch
+                m_Zip.Close()
                 My.Computer.FileSystem.DeleteFile(strF_Name)
                 GoTo Exit_Proc
             End Try
@@ -242,7 +244,8 @@ Exit_Proc:
             HiddenLine = 0
             intLineCount = SendMessage(txtInfo.Handle, EM_GETLINECOUNT, 0, 0)
             intLine = SendMessage(txtInfo.Handle, EM_GETFIRSTVISIBLELINE, 0, 0)
-            If intLineCount - intLine <= 20 Then
+            Vis = txtInfo.GetLineFromCharIndex(txtInfo.GetCharIndexFromPosition(New System.Drawing.Point(0, txtInfo.ClientSize.Height - 1)))
+            If intLineCount - intLine <= 20 OrElse Vis >= intLineCount - 1 Then
                 OK_Button.Enabled = True
                 Cancel_Button.Enabled = True
             End If
