@@ -331,8 +331,13 @@ DownloadCheck:
         shtFileReadNo = FreeFile()
         FileOpen(shtFileReadNo, strPath_Destination, OpenMode.Input, OpenAccess.Read, OpenShare.LockReadWrite, 256)
         ' Only the first line is read. It must be a date that CDate accepts.
-        strVerLast = LineInput(shtFileReadNo)
-        FileClose(shtFileReadNo)
+        Try
+            strVerLast = LineInput(shtFileReadNo)
+        Catch ex As Exception
+            strVerLast = ""
+        Finally
+            FileClose(shtFileReadNo)
+        End Try
         '______________________________________________________
         If Trim(strVerLast) <> "" Then
             OpenAutoPESDB()
