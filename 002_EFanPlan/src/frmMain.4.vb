@@ -374,36 +374,7 @@ Partial Public Class frmMain
                          gIni.strUserFolder & strDocName
 
                 cnnOleDb.ConnectionString = strDSN
-                cnnOleDb.Open()
-                cmdOleDb.Connection = cnnOleDb
-                cmdOleDb.CommandText = "select * from " & strTableName
-
-                'デフォルトデータにRecordがある場合
-                Dim LukOleDbDr1 As OleDbDataReader = cmdOleDb.ExecuteReader
-
-                'すべてのレコードをロードする
-                If LukOleDbDr1.HasRows = False Then
-                    '新規(データが１件もない場合)
-
-                    gIni.sngRunCost = 31                  '電気料金
-                    ' Defaults used when tblCost has no rows: running cost 31, tax 10, TaxDispFlg
-                    ' 0.
-                    gIni.intTax = 10                      '消費税率（未登録）= 10%
-                    gIni.intTaxDispFlg = 0                '消費税率計算方法（未登録）-> 内 税 
-                Else
-
-                    ' Only the first row is used.
-                    While LukOleDbDr1.Read()
-                        gIni.sngRunCost = CSngSafty(LukOleDbDr1("RunCost").ToString)
-                        gIni.intTax = CIntSafty(LukOleDbDr1("ConsTax").ToString)
-                        gIni.intTaxDispFlg = CIntSafty(LukOleDbDr1("TaxDispFlg").ToString)
-                        Exit While
-                    End While
-                End If
-                LukOleDbDr1.Close()
-
-
-                cnnOleDb.Close()
+                Call ReadRunCostTable(cnnOleDb, cmdOleDb, strTableName)
 
                 '台帳フォルダーを開く
                 strDSN = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & _
@@ -466,7 +437,9 @@ Partial Public Class frmMain
                 'JobNo,PhaseNo,【KanriNo】（物件情報で登録した管理Ｎｏを設定する場合、省略可）
 
                 L_W.JobNo = CIntSafty(Environment.GetCommandLineArgs()(1).ToString)
-                L_W.PhaseNo = CIntSafty(Environment.GetCommandLineArgs()(2).ToString)
+                If Environment.GetCommandLineArgs().Length > 2 Then
+                    L_W.PhaseNo = CIntSafty(Environment.GetCommandLineArgs()(2).ToString)
+                End If
 
                 ' Arguments are JobNo, PhaseNo and an optional KanriNo. KanriNo is taken only when
                 ' there are exactly three user arguments.
@@ -483,6 +456,7 @@ Partial Public Class frmMain
                         '1:初期起動（ロック情報なし）
                         '物件情報の「管理番号/物件名/設計者/保存世代数」の初期表示
                         If ProcessPageInStart() = False Then
+                            Me.Cursor = Cursors.Default
                             Exit Sub
                         End If
                 End Select
@@ -496,6 +470,52 @@ Partial Public Class frmMain
             Me.Cursor = Cursors.Default
             Me.Tag = ""
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Reads the first row of the cost table into gIni. The defaults are used when the table has
+    ''' no rows or cannot be read.
+    ''' </summary>
+    Private Sub ReadRunCostTable(ByVal cnnOleDb As OleDbConnection, ByVal cmdOleDb As OleDbCommand, ByVal strTableName As String)
+        Dim LukOleDbDr1 As OleDbDataReader = Nothing
+
+        Try
+            cnnOleDb.Open()
+            cmdOleDb.Connection = cnnOleDb
+            cmdOleDb.CommandText = "select * from " & strTableName
+
+            'デフォルトデータにRecordがある場合
+            LukOleDbDr1 = cmdOleDb.ExecuteReader
+
+            'すべてのレコードをロードする
+            If LukOleDbDr1.HasRows = False Then
+                '新規(データが１件もない場合)
+
+                gIni.sngRunCost = 31                  '電気料金
+                ' Defaults used when tblCost has no rows: running cost 31, tax 10, TaxDispFlg
+                ' 0.
+                gIni.intTax = 10                      '消費税率（未登録）= 10%
+                gIni.intTaxDispFlg = 0                '消費税率計算方法（未登録）-> 内 税
+            Else
+
+                ' Only the first row is used.
+                While LukOleDbDr1.Read()
+                    gIni.sngRunCost = CSngSafty(LukOleDbDr1("RunCost").ToString)
+                    gIni.intTax = CIntSafty(LukOleDbDr1("ConsTax").ToString)
+                    gIni.intTaxDispFlg = CIntSafty(LukOleDbDr1("TaxDispFlg").ToString)
+                    Exit While
+                End While
+            End If
+        Catch ex As Exception
+            gIni.sngRunCost = 31
+            gIni.intTax = 10
+            gIni.intTaxDispFlg = 0
+        Finally
+            If LukOleDbDr1 IsNot Nothing Then
+                LukOleDbDr1.Close()
+            End If
+            cnnOleDb.Close()
+        End Try
     End Sub
 
     Private Sub frmMain_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
@@ -562,7 +582,9 @@ L_post_process:
 L_END:
         ' Errors during cleanup are ignored, so every later close is still attempted.
         On Error Resume Next
-        For Each rep In My.Application.OpenForms
+        Dim arrForms(My.Application.OpenForms.Count - 1) As Form
+        Call DirectCast(My.Application.OpenForms, System.Collections.ICollection).CopyTo(arrForms, 0)
+        For Each rep In arrForms
             'OpenFormsのすべてのフォームのNameをテストする
             '他に開いているフォームでのName値がメインフォームと一致しないものならば閉じる
             If rep.Name <> Me.Name Then
