@@ -366,7 +366,12 @@ Partial Public Class frmMain
         ' and the method closes the connection and leaves. So the copy below runs at most once per
         ' database.
         If Err.Number = 5 Then '呼び出し、プロシージャ引数が不正です
-            TblImportKaisya("tblKaisyaNew")
+            If TblImportKaisya("tblKaisyaNew") = False Then
+                If gcnMstKaisyaDatabase.State = ConnectionState.Open Then
+                    gcnMstKaisyaDatabase.Close()
+                End If
+                Exit Sub
+            End If
         Else
             If gcnMstKaisyaDatabase.State = ConnectionState.Open Then
                 gcnMstKaisyaDatabase.Close()
@@ -441,12 +446,13 @@ DB_ERR:
         obcmd.Connection = gcnMstKaisyaDatabase
         obcmd.CommandText = "select * into " & strTableName & " from " & strImportDB & strTableName
 
-        ' Resume Next before the query means the function returns True even when the SELECT INTO
-        ' fails.
+        ' Resume Next before the query; the function returns True only when the SELECT INTO
+        ' succeeds.
         On Error Resume Next
+        Err.Clear()
         obcmd.ExecuteNonQuery()
 
-        TblImportKaisya = True
+        TblImportKaisya = (Err.Number = 0)
         On Error GoTo 0
 
         Exit Function
@@ -729,6 +735,7 @@ errSub:
 
             Dim strCode As String
             Dim strOldPlanName_0 As String
+            Dim lstPlanName As New System.Collections.Generic.List(Of String)
             strCode = ""
             strOldPlanName_0 = ""
             obcmd.CommandText = "SELECT * FROM tblKaisyaNew ORDER BY Code"
@@ -737,15 +744,15 @@ errSub:
             If gdbRD.HasRows = False Then
             Else
                 Do While gdbRD.Read()
-                    ' Codes and names are gathered into two comma lists and split again, so
-                    ' neither may contain a comma. One comma shifts every later name onto the
-                    ' wrong code.
+                    ' Codes are gathered into a comma list and split again, so a code may not
+                    ' contain a comma. Names are kept in a list in the same row order.
                     If strCode <> "" Then
                         strCode = strCode & ","
                         strOldPlanName_0 = strOldPlanName_0 & ","
                     End If
                     strCode = strCode & Trim(gdbRD("Code").ToString)
                     strOldPlanName_0 = strOldPlanName_0 & RTrim(gdbRD("PlanName_0").ToString)
+                    lstPlanName.Add(RTrim(gdbRD("PlanName_0").ToString))
                 Loop
 
             End If
@@ -758,7 +765,8 @@ errSub:
             Dim shtPQName_RecCnt As Short
             If strCode <> "" Then
                 shtPQ_RecCnt = SplitStringByDelimiter(strCode, strRet, ",")
-                shtPQName_RecCnt = SplitStringByDelimiter(strOldPlanName_0, strPQName, ",")
+                strPQName = lstPlanName.ToArray()
+                shtPQName_RecCnt = strPQName.Length
 
                 ' The loop runs to the code count and indexes the name array with the same number,
                 ' so the name split must yield at least as many entries.
