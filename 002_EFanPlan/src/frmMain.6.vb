@@ -141,6 +141,9 @@ Partial Public Class frmMain
 
             End If
             gdbRD.Close()
+        Else
+            On Error GoTo 0
+            Exit Function
         End If
         On Error GoTo 0
 
