@@ -461,7 +461,10 @@ line9999:
             End If
 
             blnRet = ProcessPageInBukken()
-            If blnRet = False Then Exit Sub
+            If blnRet = False Then
+                Me.Cursor = System.Windows.Forms.Cursors.Default
+                Exit Sub
+            End If
 
             Dim i As Short
             Dim c1, c2 As String
@@ -802,7 +805,7 @@ line_Exit_Sub:
                     Else
                         optKenzai70_1.Focus()
                     End If
-                ElseIf Ind <> 1 Then
+                ElseIf Ind > 1 Then
                     Ind = Ind - 1
                     txtInput70Array(Ind).Focus()
                 End If
