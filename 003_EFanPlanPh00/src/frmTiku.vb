@@ -304,7 +304,7 @@ Friend Class frmTiku
 				'選択された都道府県番号を保存
 				mstrArea1 = CStr(lstArea_0_itemData.Items.Item(lstArea_0.SelectedIndex))
 				
-				lblSelect_1.Text = CStr(lstArea_0_itemData.Items.Item(lstArea_0.SelectedIndex))
+				lblSelect_1.Text = CStr(lstArea_0.Items.Item(lstArea_0.SelectedIndex))
 				
 				'選択結果確認へ
 				Call SetTiku(1)
