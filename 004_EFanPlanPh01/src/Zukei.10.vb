@@ -109,6 +109,8 @@ Friend Partial Class Zukei
         Dim zPoint1(10) As POINTAPI                 '計算用頂点（座標用）
         Dim intFace1 As Short                       'ループ用
 
+        ReDim dblR(intFaceCnt_L), dblAx(intFaceCnt_L)
+
         ' Only index 0 gets a position, offset (0,0), which stays at the symbol centre after
         ' rotation.
         If intFaceCnt_L > 0 Then
@@ -486,6 +488,8 @@ Friend Partial Class Zukei
             zPoint1(intFace1).X = RAPoint1(intFace1).X
             zPoint1(intFace1).Y = RAPoint1(intFace1).Y
         End If
+
+        ReDim dblR(intFaceCnt_L), dblAx(intFaceCnt_L)
 
         For intFace1 = 0 To intFaceCnt_L - 1
 
