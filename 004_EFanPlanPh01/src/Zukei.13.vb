@@ -786,7 +786,11 @@ Partial Friend Class Zukei
                 lnghOldPen = SelectObject(hdc, lnghPen)
                 If intMachineCal_Sel = 1 Then
                     '//ZIAの場合
-                    lnghBrush = CreateSolidBrush(System.Drawing.ColorTranslator.ToOle(System.Drawing.Color.Lime))
+                    If intMachineCal_Sel_SonotaKiki = 1 Then
+                        lnghBrush = CreateSolidBrush(RGB(204, 153, 255)) '//スミレ色
+                    Else
+                        lnghBrush = CreateSolidBrush(System.Drawing.ColorTranslator.ToOle(System.Drawing.Color.Lime))
+                    End If
                 ElseIf strStrings(1) = "J" Then
                     '//<水色＞に変更  C1SUB-01BDに合せる
                     lnghBrush = CreateSolidBrush(RGB(139, 255, 255)) '//195.11.27 change C1SUB01BDに合せる (前 C1SUB01BD編集前)
