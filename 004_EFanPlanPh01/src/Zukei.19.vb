@@ -68,7 +68,7 @@ Partial Friend Class Zukei
 		End If
 		
 		'■ ダンパ設定時の種類取得（無し、ダンパ、ダンパユニットに対応）
-		If SplitCnt = 12 Then
+		If SplitCnt <= 12 Then
 			'インデックスを指定しない場合
 			intDampaType = 0
 		Else
