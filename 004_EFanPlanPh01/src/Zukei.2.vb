@@ -36,6 +36,7 @@ Partial Friend Class Zukei
         tGraphics = frmMain.leadMain(j).CreateGraphics()
         tGraphics.FillRectangle(hatchBrush, m2tX(lngValue1), m2tY(lngValue2), m2tW(lngValue5), m2tH(lngValue6))
         hatchBrush.Dispose()
+        tGraphics.Dispose()
 
         ' The old pen is selected back before DeleteObject, because a GDI object still selected
         ' into a DC should not be deleted.
