@@ -147,9 +147,9 @@ Partial Friend Class Zukei
 
 			'グリルラインありのフラグを判断する
 			If Cnt > 3 Then
-				' IndexOf must be greater than 0, so text that starts with ﾗｲﾝ形 does not set
-				' the flag.
-				If Code(3).IndexOf("ﾗｲﾝ形") > 0 Then
+				' IndexOf must be 0 or greater, so text that contains ﾗｲﾝ形 anywhere, including
+				' at the start, sets the flag.
+				If Code(3).IndexOf("ﾗｲﾝ形") >= 0 Then
 					AirGrillLineF = 1
 
 				End If
