@@ -64,7 +64,7 @@ Partial Friend Class Zukei
         ' The intCnt > 3 check guarantees that StrA(3) exists before it is read.
         intCnt = SplitStringByDelimiter(strStrings, StrA, ",")
         If intCnt > 3 Then
-            If StrA(3).IndexOf("ﾗｲﾝ形") > 0 Then
+            If StrA(3).IndexOf("ﾗｲﾝ形") >= 0 Then
                 intRet = 1
             End If
             If StrA(1) = "a" Then  'ラインタイプ
@@ -266,7 +266,7 @@ Partial Friend Class Zukei
             intRet = 0
             intCnt = SplitStringByDelimiter(strStrings, StrA, ",")
             If intCnt > 3 Then
-                If StrA(3).IndexOf("ﾗｲﾝ形") > 0 Then
+                If StrA(3).IndexOf("ﾗｲﾝ形") >= 0 Then
                     intRet = 1
                 End If
                 If StrA(1) = "a" Then  'ラインタイプ
