@@ -15,6 +15,7 @@ Partial Friend Class Zukei
 		
 		Dim hPen As Integer
 		Dim hPenOld As Integer
+		Dim hPenWhite As Integer
 		Dim hBrush As Integer
 		Dim hBrushOld As Integer
 		
@@ -221,11 +222,11 @@ Partial Friend Class Zukei
         'UPGRADE_WARNING: オブジェクト ArrowLen の既定プロパティを解決できませんでした。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"' をクリックしてください。
         ArrowLen = lngValue3 / 0.8
 
-        hPen = basZumen.CreatePen(0, 1, System.Drawing.ColorTranslator.ToOle(System.Drawing.Color.White))
+        hPenWhite = basZumen.CreatePen(0, 1, System.Drawing.ColorTranslator.ToOle(System.Drawing.Color.White))
 
-        ' hPenOld here receives the thick trap3 pen, not the device's original pen. Restoring it
-        ' after the triangle puts the thick pen back for the shaft.
-        hPenOld = basZumen.SelectObject(hdc, hPen)
+        ' The thick trap3 pen stays in hPen and is selected back after the triangle for the
+        ' shaft; hPenOld keeps the device's original pen.
+        basZumen.SelectObject(hdc, hPenWhite)
 
         ' A black fill with a white one-pixel outline for the arrow head.
         hBrush = basZumen.CreateSolidBrush(System.Drawing.ColorTranslator.ToOle(System.Drawing.Color.Black)) '黒
@@ -298,9 +299,9 @@ Partial Friend Class Zukei
         basZumen.DeleteObject(hBrush)
 
         'Pen を元に戻す
-        basZumen.SelectObject(hdc, hPenOld)
+        basZumen.SelectObject(hdc, hPen)
         'Pen の削除
-        basZumen.DeleteObject(hPen)
+        basZumen.DeleteObject(hPenWhite)
 
         '矢印
         ' 表示座標の取得
