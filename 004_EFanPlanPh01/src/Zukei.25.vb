@@ -440,9 +440,9 @@ Partial Friend Class Zukei
                     AP(1).X = intTextPosXKS1 + TextWidth * MojiNumber
                     AP(1).Y = intTextPosYKS2
                     AP(2).X = intTextPosXKS1 + TextWidth * MojiNumber
-                    AP(2).Y = intTextPosYKS2
+                    AP(2).Y = intTextPosYKS2 + TextHeight
                     AP(3).X = intTextPosXKS1
-                    AP(3).Y = intTextPosYKS2
+                    AP(3).Y = intTextPosYKS2 + TextHeight
                 Case Else
                     intTextPosXKS1 = Xmin - (TextWidth * MojiNumber / 2 - (Xmax - Xmin) / 2)
                     intTextPosYKS2 = Ymax + basZumen.m2tH(1)
