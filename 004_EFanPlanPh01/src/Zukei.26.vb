@@ -142,12 +142,12 @@ Partial Friend Class Zukei
 			Dim lngMinX As Integer
 			Dim lngMaxY As Integer
 			Dim lngMinY As Integer
-			lngMaxX = 0
-			' The bounding box starts from 0 and 9999, so it only comes out right when the corner
-			' coordinates lie in that range.
-			lngMinX = 9999
-			lngMaxY = 0
-			lngMinY = 9999
+			lngMaxX = vpPoint(0).X
+			' The bounding box starts from the first corner, so it comes out right for any corner
+			' coordinates.
+			lngMinX = vpPoint(0).X
+			lngMaxY = vpPoint(0).Y
+			lngMinY = vpPoint(0).Y
 			
 			
 			For nLineCount = 0 To 3
@@ -196,9 +196,9 @@ Partial Friend Class Zukei
 					vpTextPoint(1).X = lngTextWidDist + (nCharWid * nCount)
 					vpTextPoint(1).Y = lngTextHeiDist
 					vpTextPoint(2).X = lngTextWidDist + (nCharWid * nCount)
-					vpTextPoint(2).Y = lngTextHeiDist
+					vpTextPoint(2).Y = lngTextHeiDist + nCharHei
 					vpTextPoint(3).X = lngTextWidDist
-					vpTextPoint(3).Y = lngTextHeiDist
+					vpTextPoint(3).Y = lngTextHeiDist + nCharHei
 					
 				Case -90
 					
