@@ -1202,7 +1202,7 @@ Partial Friend Class Zukei
 
                 'L
                 If (intFaceCnt_L > 0) Then
-                    dx = lngValue5 / (intFaceCnt_L + 1)
+                    dx = lngValue7 / (intFaceCnt_L + 1)
 
                     For i = 0 To intFaceCnt_L - 1
                         tmpz(i).X = -lngValue5 / 2
@@ -1227,8 +1227,8 @@ Partial Friend Class Zukei
                             tmpL_r(1).Y = tmpL(1).Y
 
                         Case 45, 46, 47
-                            tmpL(0).X = tmpz(1).X
-                            tmpL(0).Y = tmpz(1).Y
+                            tmpL(0).X = tmpz(Min(intFaceCnt_L - 1, 1)).X
+                            tmpL(0).Y = tmpz(Min(intFaceCnt_L - 1, 1)).Y
 
                             tmpL_r(0).X = tmpL(0).X
                             tmpL_r(0).Y = tmpL(0).Y
@@ -1298,8 +1298,8 @@ Partial Friend Class Zukei
                             tmpR_r(1).Y = tmpR(1).Y
 
                         Case 45, 46, 47
-                            tmpR(0).X = tmpz(1).X
-                            tmpR(0).Y = tmpz(1).Y
+                            tmpR(0).X = tmpz(Min(intFaceCnt_R - 1, 1)).X
+                            tmpR(0).Y = tmpz(Min(intFaceCnt_R - 1, 1)).Y
 
                             tmpR_r(0).X = tmpR(0).X
                             tmpR_r(0).Y = tmpR(0).Y
@@ -1367,8 +1367,8 @@ Partial Friend Class Zukei
                             tmpU_r(1).Y = tmpU(1).Y
 
                         Case 45, 46, 47
-                            tmpU(0).X = tmpz(1).X
-                            tmpU(0).Y = tmpz(1).Y
+                            tmpU(0).X = tmpz(Min(intFaceCnt_U - 1, 1)).X
+                            tmpU(0).Y = tmpz(Min(intFaceCnt_U - 1, 1)).Y
 
                             tmpU_r(0).X = tmpU(0).X
                             tmpU_r(0).Y = tmpU(0).Y
@@ -1434,8 +1434,8 @@ Partial Friend Class Zukei
                             tmpD_r(1).Y = tmpD(1).Y
 
                         Case 45, 46, 47
-                            tmpD(0).X = tmpz(1).X
-                            tmpD(0).Y = tmpz(1).Y
+                            tmpD(0).X = tmpz(Min(intFaceCnt_D - 1, 1)).X
+                            tmpD(0).Y = tmpz(Min(intFaceCnt_D - 1, 1)).Y
 
                             tmpD_r(0).X = tmpD(0).X
                             tmpD_r(0).Y = tmpD(0).Y
