@@ -471,7 +471,7 @@ Partial Friend Class Zukei
 			Select Case intType
 				Case Is = 51
 				Case Is = 61
-					Select Case basSetData.GetKikiFlg_N(strM_1(7))
+					Select Case If(UBound(strM_1) >= 7, basSetData.GetKikiFlg_N(strM_1(7)), 0)
 						Case 190000 To 190099
 
 						Case 190100 To 190199
