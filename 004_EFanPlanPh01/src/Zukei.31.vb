@@ -489,7 +489,7 @@ Partial Friend Class Zukei
                 lngTextColor = SetTextColor(hdc, System.Drawing.ColorTranslator.ToOle(System.Drawing.Color.Black))
         End Select
 
-        Dim lngOldTextColor As Integer = SelectObject(hdc, lngTextColor)
+        Dim lngOldTextColor As Integer = lngTextColor
 
         ' 400 and 700 are the GDI normal and bold weights.
         lf_Bold = 400   'Fontstyle Regular　ノーマル　初期値
@@ -528,14 +528,7 @@ Partial Friend Class Zukei
         SelectObject(hdc, nHFont)
         DeleteObject(hFont)
 
-        SelectObject(hdc, lngOldTextColor)
-        Call DeleteObject(lngTextColor)
-
-        lngTextColor = SetTextColor(hdc, System.Drawing.ColorTranslator.ToOle(System.Drawing.Color.Black))
-        lngOldTextColor = SelectObject(hdc, lngTextColor)
-
-        SelectObject(hdc, lngOldTextColor)
-        Call DeleteObject(lngTextColor)
+        Call SetTextColor(hdc, lngOldTextColor)
 
         lngValue7 = lngValueSAVE 'Scale掛け前の値に戻す
 
