@@ -230,7 +230,7 @@ Partial Friend Class Zukei
             Case 11, 20
                 longNumber = (1.5 + (4 * DefaultWidth))
                 intPenSize = ((basZumen.gintDuctPenSize100 * 3.5) * basFanPlanning.L_W.Ratio)
-                intPenSize = ((basZumen.gintDuctPenSize100 * 3) * basFanPlanning.L_W.Ratio)
+                intPenSize = ((basZumen.gintDuctPenSize100 * 3.5) * basFanPlanning.L_W.Ratio)
             Case 12, 21
                 longNumber = (1.5 + (4 * DefaultWidth))
                 intPenSize = ((basZumen.gintDuctPenSize100 * 3) * basFanPlanning.L_W.Ratio)
@@ -349,6 +349,7 @@ Partial Friend Class Zukei
         '---------------------------------
 
         'グループNo.範囲内ならグループ色を
+        Dim PenFromData As Integer = PenBorder
         If strStrings = "" Or (lngGroopNo > 0 And lngGroopNo < 400) Then
             Select Case lngValue7
                 Case 5, 14
@@ -398,6 +399,7 @@ Partial Friend Class Zukei
         End If
 
 
+        If PenBorder <> PenFromData Then basZumen.DeleteObject(PenFromData)
         OldPenBorder = basZumen.SelectObject(hdc, PenBorder)
 
         ' Both control points sit on the point between, so the curve bends toward it but does not
