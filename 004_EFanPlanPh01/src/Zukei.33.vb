@@ -185,6 +185,7 @@ Partial Friend Class Zukei
         ' Only an exactly empty strStrings reaches this branch. A string of spaces fails the
         ' Trim test above, so strCode stays empty and the black pen is kept.
         If strStrings = "" Then
+            hOldPen = hPen
             Select Case lngValue7
                 Case 5, 14
                     lngWidth = CInt(1.5 * (1 * intScale))
@@ -213,6 +214,7 @@ Partial Friend Class Zukei
             Else
                 hPen = basZumen.CreatePen(0, lngWidth, ColorTranslator.ToOle(Color.DarkBlue))
             End If
+            If hPen <> hOldPen Then basZumen.DeleteObject(hOldPen)
         End If
 
         hOldPen = basZumen.SelectObject(hdc, hPen)
@@ -369,13 +371,13 @@ Partial Friend Class Zukei
         Select Case lngColor
             Case ColorTranslator.ToOle(Color.White)
                 hBrush = basZumen.CreateSolidBrush(ColorTranslator.ToOle(Color.White))
-                hOldObj = basZumen.SelectObject(hdc, hPen)
+                hOldObj = basZumen.SelectObject(hdc, hBrush)
             Case ColorTranslator.ToOle(Color.Black)
                 hBrush = basZumen.CreateSolidBrush(ColorTranslator.ToOle(Color.Black))
-                hOldObj = basZumen.SelectObject(hdc, hPen)
+                hOldObj = basZumen.SelectObject(hdc, hBrush)
             Case ColorTranslator.ToOle(Color.Red)
                 hBrush = basZumen.CreateSolidBrush(ColorTranslator.ToOle(Color.Red))
-                hOldObj = basZumen.SelectObject(hdc, hPen)
+                hOldObj = basZumen.SelectObject(hdc, hBrush)
         End Select
 
         ' FillRect leaves out the right and bottom edges, so the fill sits inside the outline.
