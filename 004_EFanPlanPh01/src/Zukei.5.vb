@@ -482,7 +482,10 @@ Partial Friend Class Zukei
 
         ' Field 10 chooses the arrows: 1 draws slot 0, 2 draws slots 0 and 2, and 4 draws all
         ' four. 0, 3 and any other value draw none.
-        shtL12 = CIntSafty(arrString(10))
+        shtL12 = 0
+        If shtMojiCnt >= 11 Then
+            shtL12 = CIntSafty(arrString(10))
+        End If
         ' The pen width follows the screen DPI. At 96 dpi the factor is 1 and 2.25 rounds to a
         ' width of 2. At 192 dpi the factor is 2 and 4.5 rounds to 4.
         lngL13 = GetDeviceCaps(hdc, LOGPIXELSX) / 96
