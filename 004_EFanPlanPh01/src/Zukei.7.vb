@@ -61,9 +61,10 @@ Partial Friend Class Zukei
 
         '識別子をチェック
         ReDim strWk(-1)
-        ' strWk(1) and strWk(2) are read further down, so the identifier string is expected to
-        ' carry at least three comma-separated fields.
+        ' strWk(1) and strWk(2) are read further down, so an identifier string with fewer than
+        ' three comma-separated fields is padded to three.
         intRtn = SplitStringByDelimiter(strStrings, strWk, ",")
+        If strWk Is Nothing OrElse UBound(strWk) < 2 Then ReDim Preserve strWk(2)
         '・2008/06/23
         If strWk(1) = "J" Then
             If sngValue9 <> 0 Or Scale_S > 1 Then
