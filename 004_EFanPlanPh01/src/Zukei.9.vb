@@ -187,6 +187,8 @@ Partial Friend Class Zukei
             Dim zxPoint(10) As POINTAPI
             Dim zzPoint(10) As POINTAPI
             Dim zNo As Short
+            ReDim lngRr(10)
+            ReDim lngTt(10)
 
             ' The first face point starts at the symbol centre. zxPoint stays in model units
             ' around lngValue1/lngValue2, while zzPoint is converted to device units.
