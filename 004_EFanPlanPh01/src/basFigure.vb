@@ -29,7 +29,7 @@ Module basFigure
                     strNotch = AnsiRightB(strNotch, AnsiLenB(strNotch) - 4)
                 End If
                 If InStr(strNotch, "(50Hz)") > 0 Then
-                    strNotch = AnsiLeftB(strNotch, InStr(strNotch, "(50Hz)") - 1)
+                    strNotch = Left(strNotch, InStr(strNotch, "(50Hz)") - 1)
                 End If
                 cboNotch.Items.Add(strNotch)
                 i += 1
@@ -43,7 +43,7 @@ Module basFigure
                     strNotch = AnsiRightB(strNotch, AnsiLenB(strNotch) - 4)
                 End If
                 If InStr(strNotch, "(50Hz)") > 0 Then
-                    strNotch = AnsiLeftB(strNotch, InStr(strNotch, "(50Hz)") - 1)
+                    strNotch = Left(strNotch, InStr(strNotch, "(50Hz)") - 1)
                 End If
                 cboNotch.Items.Add(strNotch)
                 i += 1
@@ -57,7 +57,7 @@ Module basFigure
                     strNotch = AnsiRightB(strNotch, AnsiLenB(strNotch) - 4)
                 End If
                 If InStr(strNotch, "(50Hz)") > 0 Then
-                    strNotch = AnsiLeftB(strNotch, InStr(strNotch, "(50Hz)") - 1)
+                    strNotch = Left(strNotch, InStr(strNotch, "(50Hz)") - 1)
                 End If
                 cboNotch.Items.Add(strNotch)
                 i += 1
@@ -70,7 +70,7 @@ Module basFigure
                     strNotch = AnsiRightB(strNotch, AnsiLenB(strNotch) - 4)
                 End If
                 If InStr(strNotch, "(50Hz)") > 0 Then
-                    strNotch = AnsiLeftB(strNotch, InStr(strNotch, "(50Hz)") - 1)
+                    strNotch = Left(strNotch, InStr(strNotch, "(50Hz)") - 1)
                 End If
                 cboNotch.Items.Add(strNotch)
                 i += 1
@@ -84,7 +84,7 @@ Module basFigure
                     strNotch = AnsiRightB(strNotch, AnsiLenB(strNotch) - 4)
                 End If
                 If InStr(strNotch, "(50Hz)") > 0 Then
-                    strNotch = AnsiLeftB(strNotch, InStr(strNotch, "(50Hz)") - 1)
+                    strNotch = Left(strNotch, InStr(strNotch, "(50Hz)") - 1)
                 End If
                 cboNotch.Items.Add(strNotch)
                 i += 1
@@ -98,7 +98,7 @@ Module basFigure
                     strNotch = AnsiRightB(strNotch, AnsiLenB(strNotch) - 4)
                 End If
                 If InStr(strNotch, "(50Hz)") > 0 Then
-                    strNotch = AnsiLeftB(strNotch, InStr(strNotch, "(50Hz)") - 1)
+                    strNotch = Left(strNotch, InStr(strNotch, "(50Hz)") - 1)
                 End If
                 cboNotch.Items.Add(strNotch)
                 i += 1
@@ -111,7 +111,7 @@ Module basFigure
                     strNotch = AnsiRightB(strNotch, AnsiLenB(strNotch) - 4)
                 End If
                 If InStr(strNotch, "(50Hz)") > 0 Then
-                    strNotch = AnsiLeftB(strNotch, InStr(strNotch, "(50Hz)") - 1)
+                    strNotch = Left(strNotch, InStr(strNotch, "(50Hz)") - 1)
                 End If
                 cboNotch.Items.Add(strNotch)
                 i += 1
@@ -125,7 +125,7 @@ Module basFigure
                     strNotch = AnsiRightB(strNotch, AnsiLenB(strNotch) - 4)
                 End If
                 If InStr(strNotch, "(50Hz)") > 0 Then
-                    strNotch = AnsiLeftB(strNotch, InStr(strNotch, "(50Hz)") - 1)
+                    strNotch = Left(strNotch, InStr(strNotch, "(50Hz)") - 1)
                 End If
                 cboNotch.Items.Add(strNotch)
                 i += 1
@@ -139,7 +139,7 @@ Module basFigure
                     strNotch = AnsiRightB(strNotch, AnsiLenB(strNotch) - 4)
                 End If
                 If InStr(strNotch, "(50Hz)") > 0 Then
-                    strNotch = AnsiLeftB(strNotch, InStr(strNotch, "(50Hz)") - 1)
+                    strNotch = Left(strNotch, InStr(strNotch, "(50Hz)") - 1)
                 End If
                 cboNotch.Items.Add(strNotch)
                 i += 1
@@ -153,7 +153,7 @@ Module basFigure
                     strNotch = AnsiRightB(strNotch, AnsiLenB(strNotch) - 4)
                 End If
                 If InStr(strNotch, "(50Hz)") > 0 Then
-                    strNotch = AnsiLeftB(strNotch, InStr(strNotch, "(50Hz)") - 1)
+                    strNotch = Left(strNotch, InStr(strNotch, "(50Hz)") - 1)
                 End If
                 cboNotch.Items.Add(strNotch)
                 i += 1
@@ -167,7 +167,7 @@ Module basFigure
                     strNotch = AnsiRightB(strNotch, AnsiLenB(strNotch) - 4)
                 End If
                 If InStr(strNotch, "(50Hz)") > 0 Then
-                    strNotch = AnsiLeftB(strNotch, InStr(strNotch, "(50Hz)") - 1)
+                    strNotch = Left(strNotch, InStr(strNotch, "(50Hz)") - 1)
                 End If
                 cboNotch.Items.Add(strNotch)
                 i += 1
@@ -181,7 +181,7 @@ Module basFigure
                     strNotch = AnsiRightB(strNotch, AnsiLenB(strNotch) - 4)
                 End If
                 If InStr(strNotch, "(50Hz)") > 0 Then
-                    strNotch = AnsiLeftB(strNotch, InStr(strNotch, "(50Hz)") - 1)
+                    strNotch = Left(strNotch, InStr(strNotch, "(50Hz)") - 1)
                 End If
                 cboNotch.Items.Add(strNotch)
                 i += 1
@@ -196,7 +196,7 @@ Module basFigure
                     strNotch = AnsiRightB(strNotch, AnsiLenB(strNotch) - 4)
                 End If
                 If InStr(strNotch, "(50Hz)") > 0 Then
-                    strNotch = AnsiLeftB(strNotch, InStr(strNotch, "(50Hz)") - 1)
+                    strNotch = Left(strNotch, InStr(strNotch, "(50Hz)") - 1)
                 End If
                 cboNotch.Items.Add(strNotch)
                 i += 1
@@ -210,7 +210,7 @@ Module basFigure
                     strNotch = AnsiRightB(strNotch, AnsiLenB(strNotch) - 4)
                 End If
                 If InStr(strNotch, "(50Hz)") > 0 Then
-                    strNotch = AnsiLeftB(strNotch, InStr(strNotch, "(50Hz)") - 1)
+                    strNotch = Left(strNotch, InStr(strNotch, "(50Hz)") - 1)
                 End If
                 cboNotch.Items.Add(strNotch)
                 i += 1
@@ -224,7 +224,7 @@ Module basFigure
                     strNotch = AnsiRightB(strNotch, AnsiLenB(strNotch) - 4)
                 End If
                 If InStr(strNotch, "(50Hz)") > 0 Then
-                    strNotch = AnsiLeftB(strNotch, InStr(strNotch, "(50Hz)") - 1)
+                    strNotch = Left(strNotch, InStr(strNotch, "(50Hz)") - 1)
                 End If
                 cboNotch.Items.Add(strNotch)
                 i += 1
@@ -238,7 +238,7 @@ Module basFigure
                     strNotch = AnsiRightB(strNotch, AnsiLenB(strNotch) - 4)
                 End If
                 If InStr(strNotch, "(50Hz)") > 0 Then
-                    strNotch = AnsiLeftB(strNotch, InStr(strNotch, "(50Hz)") - 1)
+                    strNotch = Left(strNotch, InStr(strNotch, "(50Hz)") - 1)
                 End If
                 cboNotch.Items.Add(strNotch)
                 i += 1
@@ -986,7 +986,7 @@ Module basFigure
         If dbRd.HasRows Then
             While dbRd.Read
 
-                strFloorHinban = Trim(dbRd("FloorName"))
+                strFloorHinban = Trim(dbRd("FloorName").ToString)
                 intBuzaiID = CIntSafty(dbRd("BuzaiID").ToString)
                 intHontID = CIntSafty(dbRd("HontID").ToString)
                 intZumenID = CIntSafty(dbRd("ZumenID").ToString)
