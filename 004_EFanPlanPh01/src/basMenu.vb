@@ -197,6 +197,10 @@ Module basMenu
                 End If
             Catch ex As Exception
 
+            Finally
+                If gdbRD IsNot Nothing AndAlso Not gdbRD.IsClosed Then
+                    gdbRD.Close() ' データリーダーオブジェクトをクロース
+                End If
             End Try
             '最終作業No抽出-------------------------------------------------------------------------end
 
