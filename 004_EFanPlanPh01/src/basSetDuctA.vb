@@ -355,6 +355,7 @@ Module basSetDuctA
 
         gcmd.CommandText = "select * from tblHinbanD order by HontID"
         gdbRD = gcmd.ExecuteReader()
+        On Error GoTo ReadHontaiData_Err
         Do While gdbRD.Read = True
             Dim lngKikiFlg_N As Integer
 
@@ -463,7 +464,7 @@ Module basSetDuctA
             ' Column 25 is TypeFlg. When the stored TypeFlg is 0, it is derived from KikiType: 16
             ' and 17 become 5, 18 becomes 6, 3 becomes 4 and 19 becomes 10. Other KikiTypes pass
             ' through, and a nonzero TypeFlg is kept as stored.
-            If gdbRD.Item("TypeFlg").ToString = 0 Then
+            If CIntSafty(gdbRD.Item("TypeFlg").ToString) = 0 Then
                 Select Case gdbRD.Item("KikiType")
                     Case 5, 16, 17
                         objTarget.Item(inti, 25) = 5
@@ -535,6 +536,12 @@ Module basSetDuctA
 
         ReadHontaiData = True
         On Error GoTo 0
+        Exit Function
+
+ReadHontaiData_Err:
+        Dim exRead As Exception = Err.GetException()
+        If Not gdbRD.IsClosed Then gdbRD.Close()
+        Throw exRead
 
     End Function
 
@@ -1043,6 +1050,7 @@ Module basSetDuctA
         Dim intSubNo As Short
         Dim strTblName As String
         Dim blnDataEx As Boolean
+        Dim blnUpdateOK As Boolean = True
 
         strTblName = "tblPointD"
 
@@ -1100,11 +1108,12 @@ Module basSetDuctA
 
             gcmd.CommandText = gcmd.CommandText & " WHERE BuzaiID=" & intBuzaiID & " AND SubNo=" & intSubNo
 
-            ' An UPDATE failure is discarded. The record then holds only the BuzaiID and SubNo
-            ' from the INSERT, and the loop goes on with the next grid row.
+            ' An UPDATE failure is recorded, the loop goes on with the next grid row, and the
+            ' function returns False.
             Try
                 gcmd.ExecuteNonQuery()
             Catch ex As Exception
+                blnUpdateOK = False
             End Try
             ' Clearing here keeps this row's three values from being bound to the next row's
             ' SELECT, INSERT and UPDATE.
@@ -1112,7 +1121,7 @@ Module basSetDuctA
 
         Next
 
-        UpdatePointData = True
+        UpdatePointData = blnUpdateOK
 
     End Function
 
