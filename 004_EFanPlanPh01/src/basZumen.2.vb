@@ -21,9 +21,9 @@ Partial Module basZumen
 
             intPntZ = 1
             intCount = CShort(mcolZukeis.Count)
-            For intNo = 1 To intCount
+            For intNo = intCount To 1 Step -1
 
-                If intNo < mcolZukeis.Count Then
+                If intNo <= mcolZukeis.Count Then
                 Else
                     Exit For
                 End If
