@@ -52,6 +52,7 @@ Partial Module basZumen
             cmdZukeiDCon.CommandText = "select * from tblZukeDCon WHERE ZukeiID = " & intPos & " ORDER BY SubNo"
             intSubNoCnt = -1
             drZukeiDCon = cmdZukeiDCon.ExecuteReader
+            Try
             Do While drZukeiDCon.Read
                 If intConFlg = 1 Then
                     intSubNoCnt = intSubNoCnt + 1
@@ -66,7 +67,9 @@ Partial Module basZumen
                 zukeiWork.ConPointWork(intSubNoCnt).Dsize = drZukeiDCon.Item("Dsize") '寸法
                 intConCnt = intConCnt + 1
             Loop
+            Finally
             drZukeiDCon.Close()
+            End Try
         End If
 
 
@@ -90,7 +93,7 @@ Partial Module basZumen
                 '品番の読込
                 lngHinCnt = basCommon.SplitStringByDelimiter(zukeiWork.strStrings, strKouji, ",")
 
-                If lngHinCnt > 1 Then
+                If lngHinCnt > 1 AndAlso strKouji.Length > 7 Then
                     ' The product number is the eighth comma-separated field; an empty strHinban
                     ' stays empty and only a differing one is replaced.
                     strHin = strKouji(7)
