@@ -52,6 +52,7 @@ Partial Module basZumen
         Do While True
 
             For c = 1 To mcolZukeis.Count
+                If c > mcolZukeis.Count Then Exit For
                 ' In range mode 1 the scan stops once c reaches the live count, so the shape in
                 ' the last position is never examined in that mode.
                 If mcintRangeMode = 1 Then
@@ -76,6 +77,7 @@ Partial Module basZumen
 
                     lngPoint1 = 0 : lngPoint2 = 0
                     lngPoint1Row = 0 : lngPoint2Row = 0
+                    PAC_Kousei.SW = 0
                     lngPoint = 0
 
                     'コネクタの始端と終端の削除依頼旨を設定する
@@ -386,7 +388,8 @@ Partial Module basZumen
                     End If
                     ' Type 44 stays in the collection after its rows are cleared. Group 1000 ends
                     ' the pass before removal and before the connector cleanup below.
-                    If objZukei.intType = 44 Then
+                    If objZukei Is Nothing Then
+                    ElseIf objZukei.intType = 44 Then
                     ElseIf objZukei.lngGroopNo = 1000 Then
                         objZukei = Nothing
                         Exit For
@@ -407,7 +410,7 @@ Partial Module basZumen
                         For c2 = 1 To mcolZukeis.Count
                             objZukei = mcolZukeis.Item(c2)
                             i = basCommon.SplitStringByDelimiter(objZukei.strStrings, strValues, ",")
-                            If lngPoint2Row = strValues(6) Then
+                            If i > 6 AndAlso lngPoint2Row = strValues(6) Then
                                 Call mcolZukeis.Remove(c2)
                                 Exit For
                             End If
