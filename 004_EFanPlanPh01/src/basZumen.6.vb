@@ -55,6 +55,7 @@ Partial Module basZumen
 						Else
 							.SetDstRect(0, 0, .Width, .Width * .BitmapHeight / .BitmapWidth)
 						End If
+						.SetDstClipRect(.DstLeft, .DstTop, .DstWidth, .DstHeight)
 					End If
 					.PaintSizeMode = 2
 				End With
