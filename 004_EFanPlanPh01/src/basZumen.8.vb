@@ -342,11 +342,11 @@ Partial Module basZumen
                             objZukei.lngValue5 = objZukei.lngValue5 - lngMovingX
                             objZukei.lngValue6 = objZukei.lngValue6 - lngMovingY
                             If objZukei.lngValue5 < 10 Then
-                                objZukei.lngValue1 = objSelectZukei.lngValue1 + objSelectZukei.lngValue5 - 10
+                                objZukei.lngValue1 = objSelectZukei.lngValue1 + (objSelectZukei.lngValue5 / 2) - 10
                                 objZukei.lngValue5 = 10
                             End If
                             If objZukei.lngValue6 < 10 Then
-                                objZukei.lngValue2 = objSelectZukei.lngValue2 + objSelectZukei.lngValue6 - 10
+                                objZukei.lngValue2 = objSelectZukei.lngValue2 + (objSelectZukei.lngValue5 / 2) - 10
                                 objZukei.lngValue6 = 10
                             End If
                         Case 60 ' 右上隅の移動
@@ -1427,7 +1427,7 @@ Partial Module basZumen
 
                     If L_W.PhaseNo = 9 Then
 
-                        If mintCurrentMode = 57 Then ' 左矢印の移動
+                        If mintCurrentMode = 67 Then ' 左矢印の移動
                             ' 同じ図形を選択
                             For Each objSelectZukei2 In mcolZukeis
                                 If objSelectZukei2.intType = 46 And objSelectZukei2.strStrings = objSelectZukei.strStrings And _
