@@ -281,6 +281,7 @@ Partial Module basZumen
         ' Rows are written from mcolZukeisEdit2Area, not from mcolZukeis, which the steps above
         ' changed.
         For Each objZukei In mcolZukeisEdit2Area
+            strMembarName = ""
 
             Select Case objZukei.intType
                 Case ZKT_BACKGROUND    'ZKT_BACKGROUND
@@ -404,6 +405,10 @@ Partial Module basZumen
                     strMembarName = "zktSymbolDamper"
                 Case ZKT_SYMBOLSBOX
                     strMembarName = "zktSymbolSBox"
+                Case ZKT_SYMBOLSENSOR
+                    strMembarName = "zktSymbolSensor"
+                Case ZKT_OUTDOORUNIT
+                    strMembarName = "zktSymbolOutdoorUnit"
 
                 Case ZKT_ROOFUNIT
                     strMembarName = "zktSymbolRoofUnit"
