@@ -151,13 +151,14 @@ Partial Public Class frmMain
         lngImageHeight = 0
 
         ' From here to the end of the method, a statement that fails is skipped and the next
-        ' one runs. A missing or unreadable answer file therefore leaves every value below at
-        ' the zero just set, and intRow at its default of 0.
+        ' one runs. An answer file that cannot be opened ends the method before anything is
+        ' changed.
         On Error Resume Next
 
         '130 取り込みファイルをオープンする
         fno = FreeFile()
         FileOpen(fno, strSubFileName, OpenMode.Input, OpenAccess.Read, OpenShare.LockReadWrite, 256)
+        If Err.Number <> 0 Then Exit Sub
 
         '170 取り込みファイルから結果ファイル名を読み込む
         For i = 0 To 22
@@ -314,6 +315,7 @@ Partial Public Class frmMain
             For Each objZukei In mcolZukeis
                 ' Only items of the current drawing are shifted and flagged.
                 If objZukei.intZumenID = L_W.ZumenID Then
+                    strZukeiType = ""
                     Select Case objZukei.intType
                         Case 0
                             strZukeiType = "zktBox"
@@ -513,15 +515,17 @@ Partial Public Class frmMain
                 ' Column 0 holds the 1-based drawing id, matching L_W.ZumenID, and column 2
                 ' holds the point id.
                 If flexBuzai.Item(intCnt, 0) = intZumenIDB Then
-                    intPointID(i) = flexBuzai.Item(intCnt, 2)
-                    i = i + 1
+                    If Array.IndexOf(intPointID, CShort(flexBuzai.Item(intCnt, 2)), 0, i) < 0 Then
+                        intPointID(i) = flexBuzai.Item(intCnt, 2)
+                        i = i + 1
+                    End If
                 End If
             Next
 
             Dim intIndex3 As Short
             intIndex3 = 0
             ' Every point row whose id was collected takes the same scaled move in columns 3
-            ' and 4. An id collected twice is moved twice.
+            ' and 4. Each id is collected only once.
             For intCnt = 0 To i - 1
                 For intIndex3 = 1 To flexPoint.Rows.Count - 1
                     If flexPoint.Item(intIndex3, 0) = intPointID(intCnt) Then
