@@ -338,10 +338,14 @@ Partial Public Class frmMain
         ' レコード登録データクリア
         gcmd.Parameters.Clear()
 
+        Dim tmp_Tran As OleDbTransaction = gcmd.Connection.BeginTransaction()
+        gcmd.Transaction = tmp_Tran
+        Try
+
         ' テーブル <tblBuzaiVHS>をクリア
         gcmd.CommandText = "DELETE from " & tmp_TableName
         ' A BuzaiID cell outside the Short range, e.g. 40000, makes CShort throw out of the
-        ' function after this delete has already run.
+        ' function, and this delete is then rolled back.
         gcmd.ExecuteNonQuery()
 
         ' 行数分、処理を繰り返す **********************************************
@@ -386,10 +390,12 @@ Partial Public Class frmMain
             gcmd.Parameters.AddWithValue("@Syu", Convert.ToString(objTarget.Item(tmp_Index, 5)))
             gcmd.Parameters.AddWithValue("@BuzaiID", objTarget.Item(tmp_Index, 1))
 
-            ' A failing update affects only this row; the loop goes on and True is still returned.
+            ' A failing update rolls back the whole rewrite and False is returned.
             Try
                 gcmd.ExecuteNonQuery()
             Catch ex As Exception
+                tmp_Tran.Rollback()
+                Exit Function
             End Try
             ' gcmd is shared, so clearing here keeps this row's three parameters from being sent
             ' with the next row's command.
@@ -397,8 +403,17 @@ Partial Public Class frmMain
 
         Next
 
+        tmp_Tran.Commit()
         ' 成功
         UpdateBuzaiDataVHS = True
+
+        Catch
+            tmp_Tran.Rollback()
+            Throw
+        Finally
+            gcmd.Transaction = Nothing
+            gcmd.Parameters.Clear()
+        End Try
 
     End Function
 
@@ -421,6 +436,10 @@ Partial Public Class frmMain
 
         ' レコード登録データクリア
         gcmd.Parameters.Clear()
+
+        Dim tmp_Tran As OleDbTransaction = gcmd.Connection.BeginTransaction()
+        gcmd.Transaction = tmp_Tran
+        Try
 
         ' テーブル <tblBuzaiKitchen>をクリア
         gcmd.CommandText = "DELETE from " & tmp_TableName
@@ -472,13 +491,24 @@ Partial Public Class frmMain
             Try
                 gcmd.ExecuteNonQuery()
             Catch ex As Exception
+                tmp_Tran.Rollback()
+                Exit Function
             End Try
             gcmd.Parameters.Clear()
 
         Next
 
+        tmp_Tran.Commit()
         ' 成功
         UpdateBuzaiDataKitchen = True
+
+        Catch
+            tmp_Tran.Rollback()
+            Throw
+        Finally
+            gcmd.Transaction = Nothing
+            gcmd.Parameters.Clear()
+        End Try
 
     End Function
 
