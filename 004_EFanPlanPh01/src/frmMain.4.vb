@@ -325,13 +325,14 @@ Continue_Do:
                 If gcnDatabase.State = ConnectionState.Open Then
                     gcnDatabase.Close()
                 End If
+                Cursor = Cursors.Default
                 Exit Sub
             End If
             mintResizeCnt = 1
             L_W.PhaseNo = 4
-            If Not ProcessPageInImport() Then Exit Sub
+            If Not ProcessPageInImport() Then Cursor = Cursors.Default : Exit Sub
             ' '2005/04/21 ----
-            If Not ProcessPageInScale() Then Exit Sub
+            If Not ProcessPageInScale() Then Cursor = Cursors.Default : Exit Sub
             If L_W.ZumenCnt = 0 Then
                 lblLead(0).Visible = True
             Else
@@ -468,7 +469,9 @@ gdbRDClose:
         ' Errors are suppressed from here on, so a form or connection that fails to close does not
         ' stop the shutdown.
         On Error Resume Next
-        For Each frmA In My.Application.OpenForms 'CloseForms
+        Dim arrForms(My.Application.OpenForms.Count - 1) As Form
+        CType(My.Application.OpenForms, System.Collections.ICollection).CopyTo(arrForms, 0)
+        For Each frmA In arrForms 'CloseForms
             If frmA.Name <> Me.Name Then frmA.Close()
         Next frmA
         frmA = Nothing
