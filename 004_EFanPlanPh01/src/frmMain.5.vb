@@ -341,6 +341,7 @@ Partial Public Class frmMain
         For i = 0 To 4
             If Not EOF(fn) Then
                 SUB02Line(i) = LineInput(fn)
+                If Err.Number <> 0 Then Exit For
                 Select Case i
                     Case 0
                         ' A first line of "-9" stops reading. The reply file is then kept, and the
