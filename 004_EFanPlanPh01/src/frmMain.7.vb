@@ -17,6 +17,7 @@ Partial Public Class frmMain
         Dim xHontID As Short
         Dim TableName As String
         Dim RecCount As Boolean
+        Dim blnUpdateOK As Boolean = True
 
         TableName = "tblHinbanD"
 
@@ -179,16 +180,16 @@ Partial Public Class frmMain
             gcmd.Parameters.AddWithValue("@HontID", objTarget.Item(xRow, 4))
 
             Try
-                ' A failed UPDATE is ignored and the loop moves on to the next row.
+                ' A failed UPDATE is recorded and the loop moves on to the next row.
                 gcmd.ExecuteNonQuery()
             Catch ex As Exception
-
+                blnUpdateOK = False
             End Try
             ' Cleared so the next row's SELECT runs with no leftover parameters.
             gcmd.Parameters.Clear()
         Next
 
-        UpdateHontaiData = True
+        UpdateHontaiData = blnUpdateOK
 
     End Function
 #End Region
