@@ -13,6 +13,7 @@ Partial Public Class frmMain
         Dim r, bzID As Short
 
         Dim trcall As Boolean
+        Dim bFailed As Boolean = False
         UpdateBuzaiData = False
         Dim TmpRing As String = ""
 
@@ -86,7 +87,7 @@ Partial Public Class frmMain
             basFanPlanning.gcmd.CommandText += " ,P1=" & CSngSafty(objTarget(r, 7))
             ' Column 8 is divided by 1000, e.g. 150 is written as 0.15; columns 32 and 33 are
             ' scaled the same way.
-            basFanPlanning.gcmd.CommandText += " ,Dsize=" & objTarget(r, 8) / 1000
+            basFanPlanning.gcmd.CommandText += " ,Dsize=" & CSngSafty(objTarget(r, 8)) / 1000
             basFanPlanning.gcmd.CommandText += " ,Dlen=" & CSngSafty(objTarget(r, 9))
             basFanPlanning.gcmd.CommandText += " ,Dpos=" & CIntSafty(objTarget(r, 10))
             basFanPlanning.gcmd.CommandText += " ,Mas=" & CSngSafty(objTarget(r, 11))
@@ -134,20 +135,21 @@ Partial Public Class frmMain
             basFanPlanning.gcmd.CommandText += " WHERE BuzaiID=?"
             basFanPlanning.gcmd.Parameters.AddWithValue("@BuzaiID", objTarget(r, 2))
 
-            ' A failed row only prints its part number, and the loop goes on; an inserted row then
+            ' A failed row prints its part number and is marked as failed, and the loop goes on; an inserted row then
             ' keeps only its BuzaiID.
             Try
                 basFanPlanning.gcmd.ExecuteNonQuery()
             Catch exp As Exception
                 Debug.Print(objTarget(r, 3))
+                bFailed = True
             End Try
             ' Clearing here lets the next row's parameters start at the first position.
             basFanPlanning.gcmd.Parameters.Clear()
 
         Next
 
-        ' True is returned even when some row updates failed.
-        UpdateBuzaiData = True
+        ' False is returned when some row updates failed.
+        UpdateBuzaiData = Not bFailed
 
     End Function
 
