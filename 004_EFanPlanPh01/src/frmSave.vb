@@ -75,7 +75,7 @@ Public Class frmSave
                 Exit Sub
             End If
 
-            gstrNewKanriNo = TxtKanriNo.Text
+            gstrNewKanriNo = Trim(TxtKanriNo.Text)
             DialogResult = System.Windows.Forms.DialogResult.OK
             intTmpJobNo = 2
         End If
@@ -335,7 +335,7 @@ Public Class frmSave
     '----------------------------------------------------------------------
     Private Sub TxtKanriNo_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtKanriNo.GotFocus
         '別管理No をチェックする
-        If optSyori_1.Checked = False Then
+        If optSyori_1.Checked = False AndAlso optSyori_1.Enabled = True Then
             ' Typing a new number implies the new-number option, and chkRev is enabled only with
             ' that option.
             optSyori_1.Checked = True
