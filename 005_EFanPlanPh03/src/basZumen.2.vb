@@ -26,7 +26,7 @@ Partial Module basZumen
             If mcintRangeMode = 1 Then
                 ' A For bound is evaluated once, so after removals the live Count is checked here
                 ' to keep Item(i) inside the shrunken collection.
-                If i >= mcolZukeis.Count Then
+                If i > mcolZukeis.Count Then
                     Exit For
                 End If
             End If
@@ -163,14 +163,25 @@ Partial Module basZumen
         ' below.
         If objZukei.intType = 4 Then
             lngStart = lngStart + 1
+            If lngStart > mcolZukeis.Count Then
+                lngStart = 1
+            End If
             objZukei = mcolZukeis.Item(lngStart)
         End If
         Do
             '部品表と要素は選択ならず
             If objZukei.lngGroopNo = 800 Or objZukei.lngGroopNo = 900 Or objZukei.lngGroopNo = 950 Then
-                ' Groups 800, 900 and 950 are never selected; the search moves forward without
-                ' wrapping.
+                ' Groups 800, 900 and 950 are never selected; the search moves forward and
+                ' wraps from the last item back to the first.
                 lngStart = lngStart + 1
+                If lngStart > mcolZukeis.Count Then
+                    lngStart = 1
+                End If
+                j = j + 1
+                If j > mcolZukeis.Count Then
+                    objLead.ForceRepaint()
+                    Exit Sub
+                End If
                 objZukei = mcolZukeis.Item(lngStart)
             Else
                 Exit Do
