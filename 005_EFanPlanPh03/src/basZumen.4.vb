@@ -915,7 +915,7 @@ Partial Module basZumen
                     ' lngValue8 is outlined as well, so the shared point is shown moving on both
                     ' segments. In other phases objZukei9 is cleared and no neighbour is drawn.
                     If L_W.PhaseNo = 9 Then
-                        If mintCurrentMode = 57 Then
+                        If mintCurrentMode = 67 Then
                             For Each objZukei9 In mcolZukeis
                                 If objZukei9.intType = 46 And objZukei9.strStrings = objZukei.strStrings And objZukei9.lngValue8 = objZukei.lngValue8 - 1 Then
                                     Exit For
