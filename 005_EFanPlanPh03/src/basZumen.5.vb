@@ -293,7 +293,7 @@ Partial Module basZumen
                     ' longer referenced. Every shape handled in this loop clears and refills the
                     ' handles, so the handles that remain belong to the last one.
                     For Each wkZukei In mcolZukeis
-                        If wkZukei.intType = 44 Then
+                        If wkZukei.intType = 44 And wkZukei.blnSelect = True Then
                             '領域ハンドルの再設定
                             With mcolSizeHandles
                                 For intMode = 1 To mcolSizeHandles.Count
@@ -642,18 +642,19 @@ Partial Module basZumen
                     wkZukei.intType = 19
                 End If
 
-                ' Dragging right keeps the press point as the origin. Otherwise the release point
-                ' becomes the origin and the size is press minus release.
+                ' Dragging right keeps the press point's x as the origin. Otherwise the release
+                ' point's x becomes the origin and the width is press minus release. The top is
+                ' the smaller y of the two points.
                 If c2bX((X)) - mlngStartX > 0 Then
                     wkZukei.lngValue1 = mlngStartX
-                    wkZukei.lngValue2 = mlngStartY
+                    wkZukei.lngValue2 = Math.Min(mlngStartY, c2bY((Y)))
                     wkZukei.lngValue5 = c2bX((X)) - mlngStartX
-                    wkZukei.lngValue6 = c2bY((Y)) - mlngStartY
+                    wkZukei.lngValue6 = Math.Abs(c2bY((Y)) - mlngStartY)
                 Else
                     wkZukei.lngValue1 = c2bX((X))
-                    wkZukei.lngValue2 = c2bY((Y))
+                    wkZukei.lngValue2 = Math.Min(mlngStartY, c2bY((Y)))
                     wkZukei.lngValue5 = mlngStartX - c2bX((X))
-                    wkZukei.lngValue6 = mlngStartY - c2bY((Y))
+                    wkZukei.lngValue6 = Math.Abs(mlngStartY - c2bY((Y)))
                 End If
 
                 mcolZukeis.Add(wkZukei)
@@ -1178,6 +1179,9 @@ Partial Module basZumen
                     For Each wkZukei2 In mcolZukeis
                         If wkZukei2.intType = 53 And wkZukei2.lngValue8 = wkZukei.lngValue8 - 1 Then Exit For
                     Next
+                    If Not (wkZukei2.intType = 53 And wkZukei2.lngValue8 = wkZukei.lngValue8 - 1) Then
+                        wkZukei2 = wkZukei
+                    End If
                 Else
                     lngX2 = wkZukei.lngValue3
                     lngY2 = wkZukei.lngValue4
@@ -1255,6 +1259,9 @@ Partial Module basZumen
                     For Each wkZukei2 In mcolZukeis
                         If wkZukei2.intType = 46 And wkZukei2.strStrings = wkZukei.strStrings And wkZukei2.lngValue8 = wkZukei.lngValue8 - 1 Then Exit For
                     Next
+                    If Not (wkZukei2.intType = 46 And wkZukei2.strStrings = wkZukei.strStrings And wkZukei2.lngValue8 = wkZukei.lngValue8 - 1) Then
+                        wkZukei2 = Nothing
+                    End If
                 Else
                     lngX2 = wkZukei.lngValue3
                     lngY2 = wkZukei.lngValue4
@@ -1262,6 +1269,9 @@ Partial Module basZumen
                     For Each wkZukei2 In mcolZukeis
                         If wkZukei2.intType = 46 And wkZukei2.strStrings = wkZukei.strStrings And wkZukei2.lngValue8 = wkZukei.lngValue8 + 1 Then Exit For
                     Next
+                    If Not (wkZukei2.intType = 46 And wkZukei2.strStrings = wkZukei.strStrings And wkZukei2.lngValue8 = wkZukei.lngValue8 + 1) Then
+                        wkZukei2 = Nothing
+                    End If
                 End If
 
                 lngSX = c2bX(X) - mlngStartX
