@@ -275,7 +275,11 @@ Public Class diaRoomSelect
             .Open()
         End With
 
+        Dim tran As OleDbTransaction = Nothing
+        Try
         cmd.Connection = con
+        tran = con.BeginTransaction()
+        cmd.Transaction = tran
         cmd.Parameters.Clear()
 
         ' The table is rewritten wholesale. All rows are deleted and every list item is inserted
@@ -316,8 +320,14 @@ Public Class diaRoomSelect
             Next
         Next
 
-        cmd.Dispose()
-        con.Close()
+        tran.Commit()
+        Catch
+            If tran IsNot Nothing Then tran.Rollback()
+            Throw
+        Finally
+            cmd.Dispose()
+            con.Close()
+        End Try
 
         lstSyu(0).Focus()
 
