@@ -211,13 +211,22 @@ Public Class diaSyousaiCalc
             .flexRoom.Item(intHenkoumae_Row, 10) = flexRoomS.Item(1, flexRoomSIndex.RoomHeight)
             .flexRoom.Item(intHenkoumae_Row, 17) = flexRoomS.Item(1, flexRoomSIndex.NeedQ)
 
-            stl = .flexRoom.Styles.Add("Blue")
             ' Bold blue marks a room whose total area differs from row 1's, meaning one split into
             ' sub-areas.
             If basCommon.CDecSafty(flexCalcRoom.Item(1, flexCalcRoomIndex.RoomArea)) = basCommon.CDecSafty(flexRoomS.Item(1, flexRoomSIndex.RoomArea)) Then
+                If .flexRoom.Styles.Contains("SyousaiBlack") Then
+                    stl = .flexRoom.Styles("SyousaiBlack")
+                Else
+                    stl = .flexRoom.Styles.Add("SyousaiBlack")
+                End If
                 stl.ForeColor = Color.Black
                 stl.Font = New Font("MS UI Gothic", 10, FontStyle.Regular)
             Else
+                If .flexRoom.Styles.Contains("Blue") Then
+                    stl = .flexRoom.Styles("Blue")
+                Else
+                    stl = .flexRoom.Styles.Add("Blue")
+                End If
                 stl.ForeColor = Color.Blue
                 stl.Font = New Font("MS UI Gothic", 10, FontStyle.Bold)
             End If
