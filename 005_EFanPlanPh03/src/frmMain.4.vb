@@ -262,7 +262,7 @@ Partial Public Class frmMain
 
                         strRoomID = strRoomID & lngRoomID
 
-                        If strRoomName <> "" Then strRoomName = strRoomName & ","
+                        If strRoomName <> "" Then strRoomName = strRoomName & vbNullChar
 
                         strRoomName = strRoomName & Trim(rd("RoomName").ToString)
 
@@ -286,11 +286,11 @@ Partial Public Class frmMain
 
             If strBuzaiID <> "" Then
 
-                ' Both lists are split on commas and paired by index, which holds only while no
-                ' room name contains a comma.
+                ' Both lists are split and paired by index. Room names use a null-character
+                ' separator so that commas in a name do not break the pairing.
                 intCnt = SplitStringByDelimiter(strBuzaiID, astrBuzaiID, ",")
 
-                intRoomNameCnt = SplitStringByDelimiter(strRoomName, astrRoomName, ",")
+                intRoomNameCnt = SplitStringByDelimiter(strRoomName, astrRoomName, vbNullChar)
 
                 For i = 0 To intCnt - 1
 
@@ -646,7 +646,7 @@ Partial Public Class frmMain
             For intDel = intRowS To intRow Step -1
                 If CLngSafty(flexRoom.GetData(intDel, 23)) <> 0 Then
 
-                    If CIntSafty(flexRoom(flexRoom.Row, flexRoomTextMatrixIndex.Syousai)) = 1 Then
+                    If CIntSafty(flexRoom(intDel, flexRoomTextMatrixIndex.Syousai)) = 1 Then
 
                         ' 項目の更新
                     Else
