@@ -525,7 +525,7 @@ Partial Friend Class frmMain2
 		i = TabControl.SelectedIndex
 		' A click on a tab with no drawing snaps back to the last loaded one.
 		If i + 1 > L_W.ZumenCnt Then
-			TabControl.SelectedIndex = L_W.ZumenCnt - 1
+			TabControl.SelectedIndex = Math.Max(L_W.ZumenCnt - 1, 0)
 		End If
 	End Sub
 	
