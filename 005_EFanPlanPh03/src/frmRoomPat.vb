@@ -49,10 +49,10 @@ Public Class frmRoomPat
             ' 部屋パターン名
             GetRoomPatName()
             ' Index 0 is the placeholder that GetRoomPatName adds, so the first entry is selected
-            ' in both cases.
+            ' in both cases. The list is empty only when GetRoomPatName failed before adding it.
             If lstPat.Items.Count > 1 Then
                 lstPat.SelectedIndex = 0
-            Else
+            ElseIf lstPat.Items.Count = 1 Then
                 lstPat.SelectedIndex = 0
             End If
             ' Save mode shows the name box and hides the area option; load mode does the reverse.
@@ -102,9 +102,9 @@ Public Class frmRoomPat
         ' Errors from Dir or MkDir are ignored here; a folder that still does not exist surfaces
         ' as a failure in the copy or open below.
         If Dir(gIni.strUserFolder, vbDirectory) = "" Then MkDir(gIni.strUserFolder)
-        ' From here on the ERROR_GetDatabaseName handler is off, so errors from the copy, open or
-        ' read propagate to the caller instead of showing the message box.
-        On Error GoTo 0
+        ' From here on the ERROR_GetDatabaseName handler is back on, so errors from the copy, open
+        ' or read show the message box.
+        On Error GoTo ERROR_GetDatabaseName
 
         '部屋パターンデータベースコピー
         If Dir(gIni.strUserFolder & "\RoomDB.mdb", vbNormal) = "" Then
@@ -530,9 +530,9 @@ ERROR_GetDatabaseName:
         ' Main rows without a RoomID take the next frmMain.mlngRoomID, and detail rows (Syousai 1)
         ' without one take the ID of the last main row above. Example: mlngRoomID 7 and two main
         ' rows without IDs give 8 and 9, and a detail under the second row gets 9. lngId starts at
-        ' 0, so a detail row above every main row gets 0. The loop stops at Rows.Count - 2, so the
-        ' last grid row is not visited.
-        For sns = 1 To frmMain.flexRoom.Rows.Count - 2
+        ' 0, so a detail row above every main row gets 0. The loop runs to Rows.Count - 1, so every
+        ' grid row is visited.
+        For sns = 1 To frmMain.flexRoom.Rows.Count - 1
             If CIntSafty(frmMain.flexRoom.Item(sns, flexRoomTextMatrixIndex.Syousai)) = 0 Then
                 lngId = CLngSafty(frmMain.flexRoom.Item(sns, flexRoomTextMatrixIndex.RoomID))
                 If lngId = 0 Then
@@ -563,6 +563,8 @@ ERROR_GetDatabaseName:
         Exit Function
 ERROR_GetDatabaseName:
         MsgBox(ErrorToString(Err.Number), MsgBoxStyle.Exclamation, My.Application.Info.Title)
+        If Not reader Is Nothing Then reader.Close()
+        cn.Close()
 
         Exit Function
     End Function
@@ -842,7 +844,7 @@ ERROR_GetDatabaseName:
         Next
 
         strFolderPath = "tblPatCalc"
-        cm.CommandText = "DELETE FROM " & strFolderPath
+        cm.CommandText = "DELETE FROM " & strFolderPath & " WHERE PatNo=" & lngPatNo
         cm.ExecuteNonQuery()
 
         intKeyNum = 0
@@ -914,6 +916,8 @@ ERROR_GetDatabaseName:
         Exit Function
 ERROR_UpdateRoomPat:
         MsgBox(ErrorToString(Err.Number), MsgBoxStyle.Exclamation, My.Application.Info.Title)
+        If Not reader Is Nothing Then reader.Close()
+        cn.Close()
 
         Exit Function
     End Function
@@ -990,6 +994,8 @@ ERROR_UpdateRoomPat:
                 Exit Sub
             End If
             intIndex = 1
+        Else
+            Exit Sub
         End If
 
         If strPatName = "" Then
@@ -1026,6 +1032,7 @@ ERROR_UpdateRoomPat:
 
         ' The list is reloaded so the deleted pattern disappears from it.
         GetRoomPatName()
+        lstPat.SelectedIndex = 0
 
         If frmMain.mintRoomPatSyori = 1 Then
             txtPatName.Text = ""
