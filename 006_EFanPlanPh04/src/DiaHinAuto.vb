@@ -37,10 +37,12 @@ Public Class DiaHinAuto
         ' 32x32 matches PictureBox1's size, so the icon drawn at 0,0 fills it.
         bmp1 = New Bitmap(32, 32)       '描画先とするImageオブジェクトを作成
 
+        g1.Dispose()
         g1 = System.Drawing.Graphics.FromImage(bmp1)    ''ImageオブジェクトのGraphicsオブジェクトを作成
 
         'アイコンとして表示
         g1.DrawIcon(System.Drawing.SystemIcons.Question, 0, 0)
+        g1.Dispose()
 
         PictureBox1.Image = bmp1
 
