@@ -910,9 +910,11 @@ Line120:
         ' whose column 41 marker is above 50. The scan stops at the first row with a different
         ' column 10 value.
         For intCntRow2 = intRow + 1 To FlexArray.Rows.Count - 1
+            If intCntRow2 > FlexArray.Rows.Count - 1 Then Exit For
             If CIntSafty(FlexArray.Item(intRow, 10)) = CIntSafty(FlexArray.Item(intCntRow2, 10)) Then
                 If CIntSafty(FlexArray.Item(intCntRow2, 41)) > 50 Then
                     FlexArray.Rows.Remove(intCntRow2)
+                    intCntRow2 = intCntRow2 - 1
                 End If
             Else
                 If CIntSafty(FlexArray.Item(intRow, 10)) <> CIntSafty(FlexArray.Item(intCntRow2, 10)) Then Exit For
@@ -964,7 +966,7 @@ Line120:
             cs1.ForeColor = System.Drawing.Color.Cyan
             Dim rg1 As C1.Win.C1FlexGrid.CellRange = FlexArray.GetCellRange(intRow, 4, intRow, 15)
             rg1.Style = cs1
-            If intVB = 1 Then
+            If intVB = 51 Then
                 Dim cs1_2 As C1.Win.C1FlexGrid.CellStyle = FlexArray.Styles.Add("Blue")
                 cs1_2.ForeColor = System.Drawing.Color.Blue
                 Dim rg1_2 As C1.Win.C1FlexGrid.CellRange = FlexArray.GetCellRange(intRow - 1, 4, intRow - 1, 15)
