@@ -988,7 +988,7 @@ Module basKikiBaseSet
             ' When option 2 is unavailable, 1 wins over 0 because it is tested last. For example,
             ' AirInType 2 with options 0 and 1 both enabled becomes 1.
             If mTarKikiBaseFlg.AirInType = 2 Then
-                If diaKiki.optAirInType_2.Enabled = True Then
+                If intSlitDisp = 1 Then
                     '処理しない
                 Else
                     If diaKiki.optAirInType_0.Enabled = True Then
