@@ -1554,9 +1554,8 @@ Module basKikiFlg_N
                 IsPAC = 1
                 gintKisyuNo = 41
 
-            ' This range starts at 290100, so codes 290000 to 290099 return 0 and leave
-            ' gintKisyuNo at 1.
-            Case 290100 To 299999
+            ' This range starts at 290000, the same as in GetInOut and IsPAC_Set.
+            Case 290000 To 299999
                 IsPAC = 1
                 gintKisyuNo = 51
 
