@@ -118,9 +118,9 @@ Module basKikiList
             Exit Sub
         End If
 
-        ' Opens the book at most twice. On the first failure the template is copied into tmp_up2
-        ' and opened from there with intCall = 1. A second failure leaves the loop and shows the
-        ' error message.
+        ' Opens the book at most twice. On the first failure the template (in mode 2 the existing
+        ' book) is copied into tmp_up2 and opened from there with intCall = 1. A second failure
+        ' leaves the loop and shows the error message.
         Do
             On Error Resume Next
 
@@ -143,8 +143,12 @@ Module basKikiList
                     End If
                     On Error GoTo 0
                     gstrBookName = strTmpUpDir & "\" & Trim(L_W.KanriNo) & "機器設定一覧.XLS"
-                    Call My.Computer.FileSystem.CopyFile( _
-                         strNowFilePath & "\" & strPinName, gstrBookName, True)
+                    If L_W.AllPrintSw = 2 Then
+                        Call My.Computer.FileSystem.CopyFile(L_W.BookName, gstrBookName, True)
+                    Else
+                        Call My.Computer.FileSystem.CopyFile( _
+                             strNowFilePath & "\" & strPinName, gstrBookName, True)
+                    End If
                     ' Clears the error left by the failed open or the copy, so the next pass tests
                     ' only the new Open.
                     Err.Number = 0
@@ -195,6 +199,9 @@ L0:
             '---EXCEL Book復帰
             xlsBook.Close()
             xlsBook = Nothing
+            If intCall = 1 Then
+                Call My.Computer.FileSystem.CopyFile(gstrBookName, L_W.BookName, True)
+            End If
             '============================================================
             xlsApp.Quit()
             xlsApp = Nothing
@@ -327,8 +334,15 @@ PrintErr:
         strMsg = "PrintKikiList ERR=" & Format(Err.Number) & Chr(13) & Chr(10) _
             & ErrorToString(Err.Number)
         MsgBox(strMsg, MsgBoxStyle.Exclamation, My.Application.Info.Title)
+        frmMain.Cursor = System.Windows.Forms.Cursors.Default
+        xlsSheet = Nothing
+        If xlsBook Is Nothing = False Then
+            xlsBook.Close(False)
+            xlsBook = Nothing
+        End If
         If xlsApp Is Nothing = False Then
             xlsApp.Quit()
+            xlsApp = Nothing
         End If
         On Error GoTo 0
     End Sub
