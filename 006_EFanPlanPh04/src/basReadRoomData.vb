@@ -252,9 +252,9 @@ Module basReadRoomData
 
         If flexRoom.Rows.Count > 1 Then
             intMax = flexRoom.Rows.Count - 1
-            ' The loop's end bound is read only once, so it allows 50 rows beyond the original
-            ' count and the next line stops at intMax, which grows with each row inserted.
-            For intRow = 1 To intMax + 50
+            ' The loop's end bound is read only once, so it is left open and the next line stops
+            ' at intMax, which grows with each row inserted.
+            For intRow = 1 To Short.MaxValue
                 If intRow > intMax Then Exit For
                 intSubRow = 0
                 lngFlenoteID = CLng(flexRoom.GetData(intRow, 22))
@@ -329,7 +329,7 @@ Module basReadRoomData
 
                 '●対応行データを探す
                 If kk = -1 Then
-                    Exit While
+                    Continue While
                 End If
                 intFlexNewRoomNo = kk + 1
                 intFlexNewRow = frmMain.flexRoom.Rows.Count - 1
@@ -405,7 +405,7 @@ Module basReadRoomData
             ' A room row with no RoomID gets the next frmMain.mlngRoomID, and a saved row below it
             ' with RoomID 0 takes the same ID. For example, if mlngRoomID is 40, both rows get 41.
             Dim lngFNew As Int64 = 0
-            For intRow = 1 To frmMain.flexRoom.Rows.Count - 2
+            For intRow = 1 To frmMain.flexRoom.Rows.Count - 1
                 If CIntSafty(frmMain.flexRoom(intRow, 30)) = 0 Then
                     lngFNew = CLngSafty(frmMain.flexRoom(intRow, 22))
                     If lngFNew = 0 Then
