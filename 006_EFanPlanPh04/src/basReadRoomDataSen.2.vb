@@ -633,7 +633,7 @@ Partial Module basReadRoomDataSen
 
                                     '送風機は採用しない（出力エリア）
                                     For intCnt = 0 To listMesc.Count - 1
-                                        strHinban = frmMain.flexSelect.Item(intLoop, 23)
+                                        strHinban = frmMain.flexOther.Item(intLoop, 6)
                                         strEng = strMesc.Substring(4)
                                         intCntMesc2 = CInt(strEng)
                                         strMesc2 = listMesc.Item(intCnt).strMescNo(intCntMesc2 - 1)
