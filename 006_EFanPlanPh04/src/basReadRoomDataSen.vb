@@ -428,7 +428,7 @@ Partial Module basReadRoomDataSen
                 ' cells show as one.
                 flexSelect.AllowMerging = C1.Win.C1FlexGrid.AllowMergingEnum.Free
                 If i > 0 Then
-                    For c0 = c To c - i
+                    For c0 = c - i To c - 1
                         flexSelect.Rows(c0).AllowMerging = True
                     Next
 
@@ -671,7 +671,7 @@ Partial Module basReadRoomDataSen
                         If m_Cnt = 1 Then
                             Dim oRange2 As C1.Win.C1FlexGrid.CellRange
                             Dim oStyle2 As C1.Win.C1FlexGrid.CellStyle
-                            oStyle2 = flexSelect.Styles.Add("Blue")
+                            oStyle2 = frmMain.flexOther.Styles.Add("Blue")
                             oStyle2.ForeColor = Color.Blue
                             oRange2 = frmMain.flexOther.GetCellRange(c - 1, 5, c - 1, 14)
                             oRange2.Style = oStyle2
@@ -714,7 +714,7 @@ Partial Module basReadRoomDataSen
                 If m_Cnt > 0 Then
                     Dim LMCnt1 As Short
                     Dim LMCnt2 As Short
-                    For LMCnt1 = c To c - m_Cnt
+                    For LMCnt1 = c - m_Cnt To c - 1
                         frmMain.flexOther.Rows(LMCnt1).AllowMerging = True
                     Next
 
