@@ -374,6 +374,11 @@ Module basZumen_Duct04
                             Else
                                 colZukeis.Add(Zukei)
                                 If intSyu = 3 Or intSyu = 4 Then
+                                    If lngCnt > UBound(intRoomID) Then
+                                        ReDim Preserve intRoomID(lngCnt + 300)
+                                        ReDim Preserve intRoomIDSub(lngCnt + 300)
+                                        ReDim Preserve ZumenType(lngCnt + 300)
+                                    End If
                                     intRoomID(lngCnt) = CLngSafty(gdbRD.Item("RoomID").ToString)
                                     intRoomIDSub(lngCnt) = CLngSafty(gdbRD.Item("RoomIDSub").ToString)
                                     ZumenType(lngCnt) = CLngSafty(gdbRD.Item("ZumenType").ToString)
