@@ -51,12 +51,14 @@ Public Class diaGHinban
 		Dim b As System.Drawing.Bitmap
 		
 		g = PictureBox1.CreateGraphics()
+		g.Dispose()
 		
 		' The 32x32 bitmap matches PictureBox1's size, so the system information icon fills it
 		' exactly.
 		b = New System.Drawing.Bitmap(32, 32)
 		g = System.Drawing.Graphics.FromImage(CType(b, System.Drawing.Image))
 		g.DrawIcon(System.Drawing.SystemIcons.Information, 0, 0)
+		g.Dispose()
 		
 		PictureBox1.Image = b
 		
