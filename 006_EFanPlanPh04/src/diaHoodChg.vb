@@ -37,10 +37,12 @@ Public Class diaHoodChg
 		Dim b As System.Drawing.Bitmap
 		
 		g = PictureBox1.CreateGraphics()
+		g.Dispose()
 		
 		b = New System.Drawing.Bitmap(32, 32)
         g = System.Drawing.Graphics.FromImage(CType(b, System.Drawing.Image))
         g.DrawIcon(System.Drawing.SystemIcons.Question, 0, 0)
+        g.Dispose()
 
         PictureBox1.Image = b
 		
