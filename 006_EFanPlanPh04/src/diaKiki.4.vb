@@ -45,7 +45,8 @@ Partial Public Class diaKiki
                                                                 cboQhiShape_0.SelectionChangeCommitted, _
                                                                 cboQhiZai_0.SelectionChangeCommitted, _
                                                                 cboQhiFD_0.SelectionChangeCommitted, _
-                                                                cboQhiHilo_0.SelectionChangeCommitted
+                                                                cboQhiHilo_0.SelectionChangeCommitted, _
+                                                                cboQhiType_0.SelectionChangeCommitted
 
         Dim intSetState_ As Short
         Dim sName As String
