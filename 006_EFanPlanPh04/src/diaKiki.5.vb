@@ -429,21 +429,22 @@ Partial Public Class diaKiki
                 End If
             End If
         Else
+            ' With no control row, both flags count as empty.
             If cboQhiFD_0.SelectedIndex = 0 Then
-                If gdbRDMstHinAuto("HoodDisp").ToString <> "1" Then
+                If String.Empty <> "1" Then
                     pan_HoodOA_0.Enabled = False
                     pan_HoodEA_0.Enabled = False
                 End If
-                If gdbRDMstHinAuto("HoodDisp_V").ToString <> "1" Then
+                If String.Empty <> "1" Then
                     pan_HoodOA_1.Enabled = False
                     pan_HoodEA_1.Enabled = False
                 End If
             Else
-                If gdbRDMstHinAuto("HoodDisp").ToString = "1" Then
+                If String.Empty = "1" Then
                     pan_HoodOA_0.Enabled = True
                     pan_HoodEA_0.Enabled = True
                 End If
-                If gdbRDMstHinAuto("HoodDisp_V").ToString = "1" Then
+                If String.Empty = "1" Then
                     pan_HoodOA_1.Enabled = True
                     pan_HoodEA_1.Enabled = True
                 End If
