@@ -104,8 +104,10 @@ Public Class diaSymbolKill
         Dim myGraphics As Graphics = PictureBox1.CreateGraphics()
         ' 32x32 matches PictureBox1 and the system icon size.
         Dim Bmp1ico As New Bitmap(32, 32)
+        myGraphics.Dispose()
         myGraphics = Graphics.FromImage(Bmp1ico)
         myGraphics.DrawIcon(SystemIcons.Question, 0, 0)
+        myGraphics.Dispose()
         PictureBox1.Image = Bmp1ico
 
         '題修正整理-(15)
