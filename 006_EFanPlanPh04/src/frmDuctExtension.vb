@@ -9,7 +9,7 @@ Public Class frmDuctExtension
     Dim optExtension(1) As System.Windows.Forms.RadioButton
 
     Private Sub OK_Button_Click(sender As Object, e As EventArgs) Handles OK_Button.Click
-        If txtDuctLen.Enabled = True Then
+        If txtDuctLen.Enabled = True AndAlso optExtension(1).Checked = True Then
             mdecDuctLen = basCommon.CDecSafty(txtDuctLen.Text)
             ' Mod binds looser than *, so this tests (length × 10) Mod 1. For example, 2.5 gives
             ' 25 Mod 1 = 0 and passes, but 2.55 gives 25.5 Mod 1 = 0.5 and is rejected.
@@ -23,7 +23,7 @@ Public Class frmDuctExtension
                 Exit Sub
             End If
         Else
-            ' When the length box is disabled, the stored length is always 0.
+            ' When the length box is disabled or no extension is chosen, the length is always 0.
             txtDuctLen.Text = ""
             mdecDuctLen = 0
         End If
