@@ -307,12 +307,12 @@ Friend Class frmHinPQDuct
 			End If
 
 			' gintNoch is 1-based and cmdNoti is 0-based. When the stored notch's button is
-			' disabled, the next button is used.
+			' disabled, the next button is used, if there is one.
 			If gintNoch = 0 Then
 				gintNoch = 1
 			End If
 
-			If cmdNoti(gintNoch - 1).Enabled = False Then
+			If cmdNoti(gintNoch - 1).Enabled = False AndAlso gintNoch < cmdNoti.Length Then
 				gintNoch = gintNoch + 1
 			End If
 			Call cmdCalc_Click(cmdNoti(gintNoch - 1), New System.EventArgs())
@@ -407,8 +407,8 @@ Friend Class frmHinPQDuct
 			.Rows.Count = 2
 		End With
 
-		frmHinban.lblDuctSelectNotch.Text = CStr(mintLH(0) + 1)
-		frmHinban.lblDuctNotchType.Text = cmdNoti(mintLH(0)).Text
+		frmHinban.lblDuctSelectNotch.Text = CStr(mintLH(mintMode) + 1)
+		frmHinban.lblDuctNotchType.Text = cmdNoti(mintLH(mintMode)).Text
 
 		frmHinban.lblQOut.ForeColor = System.Drawing.Color.Blue
 		frmHinban.lblQ.ForeColor = System.Drawing.Color.Blue
@@ -994,7 +994,6 @@ Friend Class frmHinPQDuct
 							End Select
 
 							cboSyu.Text = CStr(gdbRD("Syu_1").ToString)
-							mstrDuctSyu = CStr(gdbRD("DuctCode_1").ToString)
 							txtInput(0).Text = CStr(gdbRD("Mas_1"))
 							txtInput(1).Text = CStr(gdbRD("P1_1"))
 							txtInput(2).Text = CStr(gdbRD("Dlen_1"))
@@ -1045,7 +1044,7 @@ Friend Class frmHinPQDuct
 						txtInput(3).Text = CStr(gdbRD("Dpos"))
 						txtInput(4).Text = Format(CSngSafty(gdbRD("EffectQ").ToString), "0.00")
 						lblQ1.Text = Format(CSngSafty(gdbRD("EffectQ").ToString), "0.00")
-						If IsDBNull(gdbRD("LH").ToString) = False Then
+						If IsDBNull(gdbRD("LH")) = False Then
 							mintLH(mintMode) = CIntSafty(gdbRD("LH").ToString)
 						Else
 							mintLH(mintMode) = -1
