@@ -410,12 +410,12 @@ Partial Public Class frmHinPQDuctMulti
 				' 4 to 7 and 8 to 11 belong to duct types 0, 1 and 2.
 				txtInput(Index).Text = CSngSafty(txtInput(Index).Text)
 				' At the end of each group, focus goes to the next duct-type combo, or after box
-				' 11 to the first cmdNoti button.
+				' 11 or 12 to the first cmdNoti button.
 				If Index = 3 Then
 					cboSyu_1.Focus()
 				ElseIf Index = 7 Then
 					cboSyu_2.Focus()
-				ElseIf Index = 11 Then
+				ElseIf Index = 11 Or Index = 12 Then
 					cmdNoti(0).Focus()
 				Else
 					txtInput(Index + 1).Focus()
