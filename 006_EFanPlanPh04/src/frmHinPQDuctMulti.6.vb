@@ -472,7 +472,9 @@ Partial Public Class frmHinPQDuctMulti
             ' 計算処理
             mCalcSw = 1
 
-            Call cmdCalc_Click(cmdNoti(mintLH(mintMode)), New System.EventArgs())
+            If mintLH(mintMode) <> -1 Then
+                Call cmdCalc_Click(cmdNoti(mintLH(mintMode)), New System.EventArgs())
+            End If
 
             mCalcSw = 0
 
