@@ -186,6 +186,7 @@ Partial Friend Class frmHinban
                         If cmdDuctExten.Visible And CIntSafty(cmdDuctExten.Tag) = 1 Then
                             intDelFlg = 0
                         End If
+                        On Error GoTo 0
                     Loop
                 End If
                 gdbRD.Close()
