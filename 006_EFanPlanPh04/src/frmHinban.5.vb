@@ -216,7 +216,10 @@ Partial Friend Class frmHinban
         '機器の現在のフラグ配列番号を取得する
         mintNowKikiFlg_N = lstKikiFlg_N.Items(cboKikiSyu.SelectedIndex)
         mintNowInoutFlg = basKikiFlg_N.GetInOut(mintNowKikiFlg_N)
-        If mintNowInoutFlg = 3 Then mintNowInoutFlg = 0
+        If mintNowInoutFlg = 2 Then mintNowInoutFlg = 0
+        If mintNowHoodCtrl <> 1 Then
+            If mintNowInoutFlg = 3 Then mintNowInoutFlg = 1
+        End If
 
     End Sub
 
