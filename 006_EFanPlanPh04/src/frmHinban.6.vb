@@ -317,14 +317,16 @@ Partial Friend Class frmHinban
 
                 ' Entries from the display list are ORed inside one bracket. An entry with a
                 ' MainPN matches that number; otherwise a nonzero KikiFlg_N matches that kind; an
-                ' entry with neither adds nothing. Entry 0 opens the bracket, so it must carry one
-                ' of the two. With gintHinbanSw 0, entry 0 MainPN 'A' and entry 1 KikiFlg_N 5, the
+                ' entry with neither adds nothing. The first entry that carries one of the two opens
+                ' the bracket. With gintHinbanSw 0, entry 0 MainPN 'A' and entry 1 KikiFlg_N 5, the
                 ' text is: select * from MstHinS0New WHERE Flg_Jouji=1 AND ( ( MainPN='A' ) OR (
                 ' KikiFlg_N=5 ) ) ORDER BY MainPN
                 If intHikiHitotu > 0 Then
+                    Dim bHinOpen As Boolean = False
                     For I = 0 To intHikiHitotu - 1
                         If Trim(strHin(I)) <> "" Then
-                            If I = 0 Then
+                            If Not bHinOpen Then
+                                bHinOpen = True
                                 If gintHinbanSw = 1 Then
                                     gcmdMst.CommandText = gcmdMst.CommandText & " WHERE ( ( MainPN='" & Replace(strHin(I), "'", "''") & "'"
                                 Else
@@ -337,7 +339,8 @@ Partial Friend Class frmHinban
                         Else
                             If strSyurui(I) <> 0 Then
 
-                                If I = 0 Then
+                                If Not bHinOpen Then
+                                    bHinOpen = True
                                     If gintHinbanSw = 1 Then
                                         gcmdMst.CommandText = gcmdMst.CommandText & " WHERE ( ( KikiFlg_N=" & strSyurui(I)
                                     Else
@@ -350,7 +353,9 @@ Partial Friend Class frmHinban
                             End If
                         End If
                     Next I
-                    gcmdMst.CommandText = gcmdMst.CommandText & " )"
+                    If bHinOpen Then
+                        gcmdMst.CommandText = gcmdMst.CommandText & " )"
+                    End If
                 End If
 
                 gcmdMst.CommandText = gcmdMst.CommandText & " ORDER BY MainPN"
