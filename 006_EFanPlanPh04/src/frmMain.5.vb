@@ -221,7 +221,7 @@ Loop01a:
                     ' number.
                     mintBuzaiAddNo = intBuzaiAddNo
 
-                    strHinmei = gdbRDMstHinAuto.Item("Hinban_Slave")
+                    strHinmei = gdbRDMstHinAuto.Item("Hinban_Slave").ToString
 
                     '品目があれば
                     If strHinmei <> "" Then
