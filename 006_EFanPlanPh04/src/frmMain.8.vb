@@ -352,7 +352,7 @@ NextRoop:
                         intEffect = GetEffect(hin, 0)
                         '2009/07/01追加
 
-                        PQFlg = Format(CSngSafty(flexSelect.Item(intRow, 16)) * fq * intEffect, "0.00")
+                        PQFlg = Format(CSngSafty(flexSelect.Item(intRow, 16)) * intEffect, "0.00")
                         flexSelect.Item(intRow, 17) = Format(PQFlg, "0.00")
                     End If
                 End If
