@@ -190,8 +190,8 @@ Module basAddDuctKisyu
                         ' The diagnosis key is column 3 followed by the system grid's column 22
                         ' value, which is used for GetQ9.
                         KikuYoukiKaiki = CStr(frmMain.flexDuctB.Item(F2, 3))              '空調機診断
-                        ' CShort throws if column 20 holds text that is not a number.
-                        lngFanNumber = CShort(frmMain.flexDuctB.Item(F2, 20))         '空調機診断
+                        ' CIntSafty reads column 20 as the fan number.
+                        lngFanNumber = CIntSafty(frmMain.flexDuctB.Item(F2, 20))         '空調機診断
                         ' Searches column 8 from row 1 for an exact, case-insensitive match
                         ' without wrapping. -1 means no system row was found and no suffix is
                         ' appended.
@@ -469,7 +469,7 @@ Module basAddDuctKisyu
                 If lngRoom = CIntSafty(frmMain.flexDuctB.Item(F2, basSetDuctA.DuctBIndex.mcintDuctB_AreaNo)) Or _
                         (lngRoom = 1 And CIntSafty(frmMain.flexDuctB.Item(F2, basSetDuctA.DuctBIndex.mcintDuctB_AreaNo)) = 0) Then
                     KikuYoukiKaiki = CStr(frmMain.flexDuctB.Item(F2, 3))              '空調機診断
-                    lngFanNumber = CShort(frmMain.flexDuctB.Item(F2, 20))         '空調機診断
+                    lngFanNumber = CIntSafty(frmMain.flexDuctB.Item(F2, 20))         '空調機診断
                     intFindRow = frmMain.flexSystem.FindRow(CStr(lngFanNumber), 1, 8, False, True, False)
                     If intFindRow <> -1 Then
                         strKaikiKaisu = frmMain.flexSystem.Item(intFindRow, 22)
