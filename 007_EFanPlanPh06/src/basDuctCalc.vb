@@ -563,7 +563,7 @@ WC_Retry:
                     End If
                     sngPr1Case = 0
 
-                    gcmdMst.CommandText = "select * from tbl_Hontai WHERE MainPN='" & Replace(strHinban, "'", "''") &
+                    gcmdMst.CommandText = "select * from tbl_Hontai WHERE MainPN='" & Replace(GetMainPN(strHinban), "'", "''") &
                             "'"
                     gdbRDMst = gcmdMst.ExecuteReader
 
@@ -1032,8 +1032,8 @@ JUMP_DUCT:
 
         ' Clipboard errors are ignored so that a busy clipboard does not abort loading the curve.
         If (gIni.intTASKMode = 1) Then
-            My.Computer.Clipboard.Clear()
             On Error Resume Next
+            My.Computer.Clipboard.Clear()
             My.Computer.Clipboard.SetText(gstrPQ_SQL)
             On Error GoTo 0
         End If
