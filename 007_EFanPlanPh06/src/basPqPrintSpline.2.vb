@@ -1614,7 +1614,7 @@ NEXTSTSET:
                 ReDim intOldCol(2)
                 ' Per-column running flow, indexed by grid column (not column - 3). It is
                 ' carried from row to row and cleared at the start of each pass.
-                ReDim sngDevF1(gintTanmatuMax)
+                ReDim sngDevF1(gintTanmatuMax + 3)
                 intDevColS = 0
                 intDevColE = 0
                 intUpRow = 0
@@ -1769,7 +1769,7 @@ NEXTSTSET:
                 End If
 
                 Do
-                    For i = 0 To gintTanmatuMax
+                    For i = 0 To gintTanmatuMax + 3
                         sngDevF1(i) = 0
                     Next
 
@@ -1901,8 +1901,8 @@ NEXTSTSET:
                                     strTPType = ""
                                     ' A snapshot of the running flows, so span sums read the
                                     ' values from before this row changed them.
-                                    ReDim sngDevF2(gintTanmatuMax)
-                                    For i = 0 To gintTanmatuMax
+                                    ReDim sngDevF2(gintTanmatuMax + 3)
+                                    For i = 0 To gintTanmatuMax + 3
                                         sngDevF2(i) = sngDevF1(i)
                                     Next
 
@@ -1960,6 +1960,7 @@ NEXTSTSET:
                                                                 If intSWRow1 = 0 Then
                                                                     intSWRow1 = intCol3
                                                                     intDevColS = intCol3
+                                                                    intDevColE = intCol3
                                                                 Else
                                                                     intSWRow2 = intCol3
                                                                     intDevColE = intCol3
@@ -2362,6 +2363,7 @@ NEXTSET:
                                                     If frmMain.flexRA(intSW1 + 1, intCol3) = intSW1Box Then
                                                         If intSWRow1 = 0 Then
                                                             intSWRow1 = intCol3
+                                                            intSWRow2 = intCol3
                                                         Else
                                                             intSWRow2 = intCol3
                                                         End If
@@ -2386,7 +2388,7 @@ NEXTSET:
                                     If gintQs_Out = 1 Then
                                         sngQ = Cal_Fusoku(sngY1, sngS1)
                                         sngQ1Sum = Cal_Pv(sngQ)
-                                        sngP23 = Cal_AtuDu(sngSspd1, sngSspd, sngS1, sngDia, sngF1, sngQ1Sum)
+                                        sngP23 = Cal_AtuBu(sngF1, sngQ1Sum)
                                         sngPs = 0
                                     Else
                                         sngPs = Cal_Ps(sngHs, sngS1)
