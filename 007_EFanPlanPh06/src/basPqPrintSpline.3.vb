@@ -119,7 +119,9 @@ Partial Module basPqPrintSpline
 
         bgr1 = New System.Drawing.Bitmap(objTarget.Width, objTarget.Height)
         'グラフコントロールのソース(Bitmap)をbgrに設定
+        Dim imgOld As System.Drawing.Image = objTarget.Image
         objTarget.Image = bgr1
+        If imgOld IsNot Nothing Then imgOld.Dispose()
 
         'ドローイングオブジェクトの取得
         g1 = System.Drawing.Graphics.FromImage(objTarget.Image)
@@ -356,10 +358,12 @@ Partial Module basPqPrintSpline
         intPos = 0
         ' Argument positions differ from the names: intDrawStyle fills PlotPipeSpline's width
         ' parameter and intPos fills its dash-style parameter.
-        Call PlotPipeSpline(objTarget, sngMaxFuryoH_MSP, _
-                            PQ_FlgX, PQ_FlgY, PQ_StepX, _
-                            PQ_StepY, PQ_Qw, PQ_Pw, intDrawStyle, 0, _
-                            strHinban, intRASA, sngQ0, intCalcTei, intPos)
+        If intNoData = 0 Then
+            Call PlotPipeSpline(objTarget, sngMaxFuryoH_MSP, _
+                                PQ_FlgX, PQ_FlgY, PQ_StepX, _
+                                PQ_StepY, PQ_Qw, PQ_Pw, intDrawStyle, 0, _
+                                strHinban, intRASA, sngQ0, intCalcTei, intPos)
+        End If
 
         penBlack.Width = 3
 
@@ -772,14 +776,14 @@ SkipUnsouPQ:
             ' 実線
             Case 0
                 penBLUE.DashStyle = System.Drawing.Drawing2D.DashStyle.Solid
-                penBLUE = New System.Drawing.Pen(System.Drawing.Color.Blue)
+                penBLUE.Color = System.Drawing.Color.Blue
             ' １段鎖線
             Case 1
                 penBLUE.DashStyle = System.Drawing.Drawing2D.DashStyle.DashDot
-                penBLUE = New System.Drawing.Pen(System.Drawing.Color.Green)
+                penBLUE.Color = System.Drawing.Color.Green
             Case 2
                 penBLUE.DashStyle = System.Drawing.Drawing2D.DashStyle.Dash
-                penBLUE = New System.Drawing.Pen(System.Drawing.Color.Chocolate)
+                penBLUE.Color = System.Drawing.Color.Chocolate
         End Select
 
         penL = New System.Drawing.Pen(System.Drawing.Color.Black)
@@ -867,5 +871,6 @@ PrintPqPl2:
         wkP = 0.0
         G.Dispose()
         penBLUE.Dispose()
+        penL.Dispose()
     End Sub
 End Module
