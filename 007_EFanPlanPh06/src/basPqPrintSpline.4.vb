@@ -397,14 +397,13 @@ Partial Module basPqPrintSpline
         sngWCQ2 = 0
         j = 0
         ' Row 0 is used when the pressure is at or below its Pr_30, and row 1 when the pressure is
-        ' below the third row's Pr_30. Row 2 is used when it is at or above the fourth row's
-        ' Pr_30, which is 0 when fewer than four rows came back. If no branch matches, j stays 0.
+        ' below the third row's Pr_30. Row 2 is used otherwise.
         If i = 1 Then
             If gsngPr1Max_52New <= sngPr_30(0) Then
                 j = 0
             ElseIf gsngPr1Max_52New < sngPr_30(2) Then
                 j = 1
-            ElseIf gsngPr1Max_52New >= sngPr_30(3) Then
+            Else
                 j = 2
             End If
             sngTempQT1 = sngQT1(j) / sngQ_Total(j)
