@@ -189,6 +189,7 @@ Partial Module basPqPrintSpline
         grfTarget.Dispose()
 
         mcolorGraph.Dispose()
+        mcolorZako.Dispose()
 
     End Sub
 
