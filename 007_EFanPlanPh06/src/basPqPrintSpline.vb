@@ -151,8 +151,7 @@ Partial Module basPqPrintSpline
                                 sngMaxSeiatu = sngMstP(intFound)
                             End If
                         Next intFound
-                        ' Only the filtered pass sets gsngDC_MIN. The unfiltered pass leaves it as
-                        ' it was.
+                        ' Both passes set gsngDC_MIN from the P row.
                         gsngDC_MIN = 0#
                         gsngDC_MIN = CSngSafty(frmMain.flexPQPoint(60, intCol).Value)
                     End If
@@ -188,6 +187,7 @@ Partial Module basPqPrintSpline
                                 sngMaxSeiatu = sngMstP(intFound)
                             End If
                         Next intFound
+                        gsngDC_MIN = CSngSafty(frmMain.flexPQPoint(60, intCol).Value)
                     End If
                 End If
             Next intCol
