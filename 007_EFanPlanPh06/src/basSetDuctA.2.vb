@@ -10,7 +10,7 @@ Partial Module basSetDuctA
         Dim sngTotalArea As Decimal
         Dim sngQ As Decimal
         Dim sngFukuin As Decimal
-        Dim sngRoomArea_sum(5), sngnumFixedArea_sum(5) As Decimal
+        Dim sngRoomArea_sum(9), sngnumFixedArea_sum(9) As Decimal
         Dim intFcount As Short
         Dim introw, intFloor, i As Short
         Dim intBuzaiRow As Short
@@ -297,13 +297,13 @@ Partial Module basSetDuctA
             Exit Sub
         End If
 
-        For i = 0 To 5
+        For i = 0 To 9
             sngnumFixedArea_sum(i) = 0
         Next i
 
         For introw = 3 To frmMain.flexDuctA.Rows.Count - 1
-            ' A row whose floor name matches none of the strFloor entries is summed under index 5.
-            intFloorIdx = 5
+            ' A row whose floor name matches none of the strFloor entries is summed under index 9.
+            intFloorIdx = 9
 
             For intFloorNo = 0 To 8
                 If frmMain.flexDuctA(introw, 0) = strFloor(intFloorNo) Then
