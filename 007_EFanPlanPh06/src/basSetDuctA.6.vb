@@ -12,6 +12,7 @@ Partial Module basSetDuctA
 	Public Function UpdatePointData(ByRef objTarget As C1.Win.C1FlexGrid.C1FlexGrid) As Boolean
 		
 		Dim swExitFlg As Boolean
+		Dim swErr As Boolean
 		Dim strTableName As String
 		Dim i As Short
         Dim intBuzaiID As Short
@@ -78,19 +79,19 @@ Partial Module basSetDuctA
                 gcmd.CommandText = gcmd.CommandText & " ,DsizeH=" & CSngSafty(objTarget(i, PointIndex.DsizeH)) / 1000
                 gcmd.CommandText = gcmd.CommandText & " WHERE BuzaiID=" & intBuzaiID & " AND SubNo=" & intSubNo
                 ' An error on one row's UPDATE is caught, the loop moves on, and the function
-                ' still returns True.
+                ' returns False.
                 Try
                     gcmd.ExecuteNonQuery()
 
                 Catch tmpE As System.Exception
-
+                    swErr = True
                 End Try
                 ' This clears this row's parameters so they do not add to the next row's markers.
                 gcmd.Parameters.Clear()
             Next
         End With
 
-        UpdatePointData = True
+        UpdatePointData = Not swErr
 
     End Function
 
