@@ -204,6 +204,9 @@ Partial Module basSetDuctA
         Exit Function
 
 error_Renamed:
+        If Not gdbRD Is Nothing Then
+            If Not gdbRD.IsClosed Then gdbRD.Close()
+        End If
         MsgBox("データのインポートに失敗しました.")
     End Function
 
