@@ -153,7 +153,7 @@ Partial Module basSetDuctA
             .Cols(0).WidthDisplay = frmMain.lblDummy.Width * 3.5
 
             .Cols(1).WidthDisplay = frmMain.lblDummy.Width * 4
-            .Cols(11).WidthDisplay = frmMain.lblDummy.Width * 6
+            .Cols(2).WidthDisplay = frmMain.lblDummy.Width * 6
 
             .Cols(3).WidthDisplay = frmMain.lblDummy.Width * 8
             .Cols(7).WidthDisplay = frmMain.lblDummy.Width * 5
