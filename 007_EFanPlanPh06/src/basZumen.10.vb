@@ -185,7 +185,7 @@ Partial Module basZumen
 			End If
 			objZukei = mcolZukeis.Item(lngSelectedIndex)
 			If (objZukei.intType = 4) Then
-				lngSelectedIndex = lngSelectedIndex + 1
+				lngSelectedIndex = lngSelectedIndex Mod mcolZukeis.Count + 1
 				objZukei = mcolZukeis.Item(lngSelectedIndex)
             End If
             Call SplitStringByDelimiter(objZukei.strStrings, SplitString, ",")
