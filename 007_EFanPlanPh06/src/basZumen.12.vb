@@ -924,6 +924,12 @@ Partial Module basZumen
 						gblnLineSw = False
 					End If
 					
+					If mlngBezierSeqNumber = 1 Then
+						ChangeMode(0)
+						lead.ForceRepaint()
+						Exit Sub
+					End If
+					
 					' This leaves u on the last shape in the collection, the newest segment. Its
 					' strStrings identifies every segment of the chain being finished.
 					For rw = 1 To mcolZukeis.Count
