@@ -362,11 +362,11 @@ To_œ2:
                             clsSX4.lngValue5 = clsSX4.lngValue5 - X2_1
                             clsSX4.lngValue6 = clsSX4.lngValue6 - Y2_1
                             If clsSX4.lngValue5 < 10 Then
-                                clsSX4.lngValue1 = cZukei.lngValue1 + cZukei.lngValue5 - 10
+                                clsSX4.lngValue1 = CInt(cZukei.lngValue1 - cZukei.lngValue5 / 2) + cZukei.lngValue5 - 10
                                 clsSX4.lngValue5 = 10
                             End If
                             If clsSX4.lngValue6 < 10 Then
-                                clsSX4.lngValue2 = cZukei.lngValue2 + cZukei.lngValue6 - 10
+                                clsSX4.lngValue2 = CInt(cZukei.lngValue2 - cZukei.lngValue5 / 2) + cZukei.lngValue5 - 10
                                 clsSX4.lngValue6 = 10
                             End If
 
@@ -1358,7 +1358,7 @@ To_13:
 
 To_14:
                     If L_W.PhaseNo = 9 Then
-                        If mintCurrentMode = 57 Then
+                        If mintCurrentMode = 67 Then
                             For Each cZukei2 In mcolZukeis
                                 If cZukei2.intType = 46 And cZukei2.strStrings = cZukei.strStrings And cZukei2.lngValue8 = cZukei.lngValue8 - 1 Then
                                     Exit For
