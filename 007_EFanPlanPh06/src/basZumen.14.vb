@@ -88,7 +88,7 @@ Partial Module basZumen
                             ' The pitch divided by the scale shown on the label gives the step in
                             ' bitmap units. For example, a pitch of 910 at scale 10 gives 91,
                             ' rounded by CInt.
-                            SibaTempX = CInt(HozyoLineSngX / HozyoLineSngLblX)                 '補助縦線ピッチ
+                            If HozyoLineSngLblX <> 0 Then SibaTempX = CInt(HozyoLineSngX / HozyoLineSngLblX)                 '補助縦線ピッチ
                             Dim PenColor2 As Integer, hPen2 As Integer
                             PenColor2 = System.Drawing.ColorTranslator.ToOle(Color.Gray)
                             hPen2 = CreatePen(PS_DOT, 1, PenColor2)         'フォーカスの無い履歴データのペン
@@ -97,6 +97,7 @@ Partial Module basZumen
                             ' Helper lines start one step away from the base line and run outward
                             ' in both directions, so the red base line is not overdrawn. Both axes
                             ' use the same step.
+                            If SibaTempX <> 0 Then
                             For HozyoP = (BaseLine.Base_X + SibaTempX) To (XBASE) Step SibaTempX    '縦の補助線
                                 MoveToEx(NewDC, m2tX(HozyoP), m2tY(0), lpPoint)   'X線(横)引き出し線
                                 LineTo(NewDC, m2tX(HozyoP), m2tY(YBASE))             '
@@ -117,6 +118,7 @@ Partial Module basZumen
                                 LineTo(NewDC, m2tX(XBASE), m2tY(HozyoP))              '
                             Next
 
+                            End If
                             SelectObject(NewDC, PrevObject)
                             DeleteObject(hPen2)
                         End If                                 'If (BaseLine.HozyoSW = 1 ){
@@ -510,7 +512,7 @@ Partial Module basZumen
                         frmMain.cmdMoveZukeiAll_1.BackColor = System.Drawing.ColorTranslator.FromOle(&HE0E0E0)
                         'こちら　LEADコントロール　　（ LEADコントロール） 
                         .ForceRepaint()
-                        If intRes = -1 Then
+                        If intRes <> System.Windows.Forms.DialogResult.Cancel Then
                             If MsgBox("設定した拡大・縮小率を以降の新規ｼﾝﾎﾞﾙの縮尺率として適用しますか？", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "シンボルの拡大・縮小") = MsgBoxResult.Yes Then
                                 ' The ratio is stored with three decimals, so 0.5 becomes "0.500".
                                 frmMain.txtRatio.Text = VB.Format(sngRatio, "0.000")
