@@ -395,8 +395,8 @@ Partial Module basZumen
             strWork = strWork & CStr(MobjZukei.KigouY) & vbCrLf  '機器記号の移動量
             strWork = strWork & CStr(MobjZukei.Scale_S) & vbCrLf '尺八第２引き出し幅
 
-            ' Skipped elements are still formatted above, and UndoCon below writes a block for
-            ' every element, so UndoCon can hold more blocks than this file has records.
+            ' Skipped elements are still formatted above, and UndoCon below skips the same
+            ' elements, so both files hold the same number of records.
             If MobjZukei.intType = EFZKT_BEZIERMAIN Then GoTo NEXTSTEP            'ベジェメイン
 
             If MobjZukei.intType = EFZKT_BOX And MobjZukei.lngGROOPNo = 8888 Then GoTo NEXTSTEP 'グループNo8888は除く　仕掛中のユニットUNDO化対応
@@ -415,6 +415,8 @@ NEXTSTEP:
         ' Each element gets one line of five face counts (R, L, D, U, C) followed by 20
         ' connection-point lines, 21 lines in all.
         For Each MobjZukei In mcolZukeis
+            If MobjZukei.intType = EFZKT_BEZIERMAIN Then Continue For
+            If MobjZukei.intType = EFZKT_BOX And MobjZukei.lngGROOPNo = 8888 Then Continue For
             strWork = ""
             strWork = strWork _
                             & CStr(MobjZukei.intFaceCnt_R) & "," _
