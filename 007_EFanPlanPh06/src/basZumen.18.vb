@@ -444,7 +444,7 @@ Partial Module basZumen
             intArrayCount = SplitStringByDelimiter(clsT_Zukei.strStrings, strArray, ",")
 
             ' Field 6 of the comma list in strStrings is the part ID.
-            If strArray(6) = intTargetBuzaiID Then
+            If intArrayCount > 6 AndAlso strArray(6) = intTargetBuzaiID Then
 
                 shtPDsizeFlg = clsT_Zukei.intZumenID
 
@@ -619,6 +619,7 @@ Partial Module basZumen
         '部材データ行分にSIZEをセットする
         shtPointRowIndex = CShort(frmMain.flexPoint.FindRow(CStr(intTargetBuzaiID), 1, 0, False, True, False))
 
+        If shtPointRowIndex <> -1 Then
         For i = shtPointRowIndex To frmMain.flexPoint.Rows.Count - 1
 
             '部材データ行の部材ＩＤが対象部材ＩＤの場合
@@ -641,6 +642,7 @@ Partial Module basZumen
             End If
 
         Next i
+        End If
 
         shtBuzaiRowIndex = CShort(frmMain.flexBuzai.FindRow(CStr(intTargetBuzaiID), 1, 2, False, True, False))
 
