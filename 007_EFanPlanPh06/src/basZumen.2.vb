@@ -25,8 +25,8 @@ Partial Module basZumen
         If blnBackgroundSkip = True Then
             'Main/Lifeグル-プの削除
             j = 1
-            For i = 1 To mcolZukeis.Count
-                If i >= mcolZukeis.Count Then Exit For
+            For i = mcolZukeis.Count To 1 Step -1
+                If i > mcolZukeis.Count Then Exit For
                 j = i
                 z = mcolZukeis.Item(j)
                 If z.intType = 4 Then
@@ -57,6 +57,7 @@ Partial Module basZumen
         End If
 
         gdbRD = gcmd.ExecuteReader
+        Try
         Do While (gdbRD.Read())
 
             strHinban = gdbRD.Item("ZukeiType").ToString()
@@ -399,8 +400,10 @@ Partial Module basZumen
             End Select
 
         Loop
+        Finally
         ' The shared reader must be closed before gcmd runs another query on the same connection.
         gdbRD.Close()
+        End Try
 
     End Sub
 
