@@ -28,6 +28,9 @@ Partial Module basZumen
         '------------------------------------------------------------------------------
         If (Len(Trim(strBuHinban)) > 2) And (Len(Trim(strBuHinban)) <= 7) Then
             str = strBuHinban.Substring(0, 2)
+            If Char.IsDigit(strBuHinban.Chars(2)) Then
+                str = strBuHinban.Substring(0, 3)
+            End If
 
             Select Case (str)
             '旧方式：＊竪樋区分**コード(2／4／7桁)を取得する
