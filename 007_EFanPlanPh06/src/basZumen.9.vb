@@ -37,6 +37,8 @@ Partial Module basZumen
         Dim lngKizuAgBuzaiCode As Short
         Dim lngKizuVsBuzaiCode As Short
         Dim objZukei As Zukei
+        Dim objPac As Zukei
+        Dim objSel As Zukei
         Dim TCntr As Short
         Dim i As Short
         Dim j As Short
@@ -63,9 +65,11 @@ Partial Module basZumen
                         ' collection.
                         If i >= mcolZukeis.Count Then Exit For
                     End If
+                    If i > mcolZukeis.Count Then Exit For
                     objZukei = mcolZukeis.Item(i)
                     '---< 選択されているシンボルだったら >---
                     If objZukei.blnSelect = True Then
+                        objSel = objZukei
 
                         If objZukei.intType = 27 Or objZukei.intType = 28 Or objZukei.intType = 42 Or objZukei.intType = 29 Or objZukei.intType = 30 Or objZukei.intType = 31 Or objZukei.intType = 32 Or objZukei.intType = 54 Or objZukei.intType = 48 Or objZukei.intType = 34 Or objZukei.intType = 35 Or objZukei.intType = 36 Or objZukei.intType = 37 Or objZukei.intType = 38 Or objZukei.intType = 39 Or objZukei.intType = 40 Or objZukei.intType = 41 Or objZukei.intType = 55 Or objZukei.intType = 56 Or objZukei.intType = 57 Or objZukei.intType = 58 Or objZukei.intType = 33 Or objZukei.intType = 49 Or objZukei.intType = 50 Or objZukei.intType = 51 Or objZukei.intType = 59 Or objZukei.intType = 60 Or objZukei.intType = 61 Or objZukei.intType = 63 Or objZukei.intType = 62 Then
                         ElseIf objZukei.intType = 43 And L_W.PhaseNo = 9 Then
@@ -379,13 +383,13 @@ Partial Module basZumen
                                             If CIntSafty(frmMain.flexKouseiPAC(intPacARow, KouseiPACIndex.HontID)) = SystemBuzaiCode Then
                                                 intPacBRow = CIntSafty(frmMain.flexKouseiPAC(intPacARow, KouseiPACIndex.BuzaiID))
                                                 For j = 1 To mcolZukeis.Count
-                                                    objZukei = mcolZukeis.Item(j)
-                                                    intOp = SplitStringByDelimiter(objZukei.strStrings, strAnser, ",")
-                                                    If CDbl(strAnser(6)) = intPacBRow Then
+                                                    objPac = mcolZukeis.Item(j)
+                                                    intOp = SplitStringByDelimiter(objPac.strStrings, strAnser, ",")
+                                                    If intOp > 6 AndAlso CDbl(strAnser(6)) = intPacBRow Then
                                                         mcolZukeis.Remove(j)
                                                         Exit For
                                                     Else
-                                                        objZukei = Nothing
+                                                        objPac = Nothing
                                                     End If
                                                 Next
 
@@ -447,10 +451,10 @@ Partial Module basZumen
                             objZukei = Nothing
                             Exit For
                         Else
-                            ' PAC_Kousei is refreshed only for D, V and v symbols, so for other
-                            ' symbols this test uses the value left by the last Get_KouseiPAC_Data
-                            ' call. When SW = 1 the symbol is not removed here.
-                            If PAC_Kousei.SW <> 1 Then
+                            ' PAC_Kousei is refreshed only for D, V and v symbols, so the PAC
+                            ' switch is applied to those symbols only. When SW = 1 such a symbol
+                            ' is not removed here.
+                            If PAC_Kousei.SW <> 1 Or Not ((objZukei.strKigou = "D") Or (objZukei.strKigou = "V") Or (objZukei.strKigou = "v")) Then
                                 'for 見栄え
                                 mcolZukeis.Remove(i)
                             End If
@@ -465,7 +469,7 @@ Partial Module basZumen
                             For j = 1 To mcolZukeis.Count
                                 objZukei = mcolZukeis.Item(j)
                                 intOp = SplitStringByDelimiter(objZukei.strStrings, strAnser, ",")
-                                If intBuzaiJ = CDbl(strAnser(6)) Then
+                                If intOp > 6 AndAlso intBuzaiJ = CDbl(strAnser(6)) Then
                                     mcolZukeis.Remove(j)
                                     Exit For
                                 Else
@@ -527,9 +531,9 @@ Partial Module basZumen
                         If mcintRangeMode = 1 And mcintRangeSW = 0 Then
                             ' Remove(i) shifted the next symbol into slot i, so stepping back
                             ' makes the loop examine it instead of skipping it.
-                            i = i - 1       '2016/05/26add
+                            If i > mcolZukeis.Count OrElse mcolZukeis.Item(i) IsNot objSel Then i = i - 1       '2016/05/26add
                         ElseIf mcintRangeMode = 2 And mcintRangeSW = 0 Then
-                            i = i - 1       '2016/05/26add
+                            If i > mcolZukeis.Count OrElse mcolZukeis.Item(i) IsNot objSel Then i = i - 1       '2016/05/26add
                         Else
                             ' In any other range state only one selected symbol is handled per
                             ' pass of the For loop.
