@@ -1216,7 +1216,7 @@ Partial Module basZumen
 												frmMain.flexPoint.Item(ii, 11) = 0
 												frmMain.flexPoint.Item(ii, 12) = 0
 											ElseIf sTEXT(7) = "A1" Then
-												frmMain.flexPoint.Item(ii, 6) = sTEXT(2)
+												frmMain.flexPoint.Item(ii, 6) = sTEXT(8)
 												frmMain.flexPoint.Item(ii, 11) = sTEXT(9)
 												frmMain.flexPoint.Item(ii, 12) = sTEXT(10)
 											Else
@@ -1698,6 +1698,9 @@ Partial Module basZumen
 							End If
 						End With
 					Next
+					If Not (iobjZukei_S.intType = 46 And iobjZukei_S.strStrings = iobjZukei.strStrings And iobjZukei_S.lngValue8 = iobjZukei.lngValue8 - 1) Then
+						iobjZukei_S = Nothing
+					End If
 				Else
 					'伸縮時
 					lngXPre = iobjZukei.lngValue3
@@ -1711,6 +1714,9 @@ Partial Module basZumen
 							End If
 						End With
 					Next
+					If Not (iobjZukei_S.intType = 46 And iobjZukei_S.strStrings = iobjZukei.strStrings And iobjZukei_S.lngValue8 = iobjZukei.lngValue8 + 1) Then
+						iobjZukei_S = Nothing
+					End If
 				End If
 
 				'移動量ＷＨをセット
@@ -1721,8 +1727,6 @@ Partial Module basZumen
 					iobjZukei.lngValue1 = lngXPre + lngX
 					iobjZukei.lngValue2 = lngYPre + lngY
 					If Not (iobjZukei_S Is Nothing) Then
-						' Type-46 neighbours are shifted with no check that the partner differs
-						' from the shape itself.
 						iobjZukei_S.lngValue3 = iobjZukei_S.lngValue3 + lngX
 						iobjZukei_S.lngValue4 = iobjZukei_S.lngValue4 + lngY
 					End If
