@@ -359,9 +359,13 @@ Partial Public Class frmHinSelect
                             GoTo Raw_Continue7
                         End If
                     End If
-                    ' The KikiFlg_N text is converted to Integer implicitly. A null becomes an
-                    ' empty string, which cannot convert.
-                    int_kikiflg_n(intPNCnt) = gdbRDMstHinAuto("KikiFlg_N").ToString
+                    ' The KikiFlg_N text is converted to Integer implicitly. A null stores the -1
+                    ' marker instead.
+                    If IsDBNull(gdbRDMstHinAuto("KikiFlg_N")) = False Then
+                        int_kikiflg_n(intPNCnt) = gdbRDMstHinAuto("KikiFlg_N").ToString
+                    Else
+                        int_kikiflg_n(intPNCnt) = -1
+                    End If
                     str_PN(intPNCnt) = gdbRDMstHinAuto("MainPN").ToString
                     str_addPN(intPNCnt) = gdbRDMstHinAuto("addPN").ToString
                     intPNCnt = intPNCnt + 1
@@ -777,8 +781,8 @@ Raw_Continue7:
                                     Do While gdbRDMst.Read
                                         If IsDBNull(gdbRDMst("Kokei")) = False Then
                                             Widh1 = CInt(gdbRDMst("Kokei"))
+                                            flexHinban.SetData(i, 6, Widh1)
                                         End If
-                                        flexHinban.SetData(i, 6, Widh1)
                                         Exit Do
                                     Loop
                                 End If
@@ -1298,7 +1302,7 @@ Raw_Continue7:
                     gdbRDMst = gcmdMst.ExecuteReader
                     Do While gdbRDMst.Read
                         sHinbanNo = gdbRDMst("PN_chamber")
-                        strHinmei = gdbRDMst("Comment")
+                        strHinmei = gdbRDMst("Comment").ToString
                         ' duct is multiplied by 1000 for display, so 0.15 shows as 150. The shape
                         ' goes into column 4, which is hidden in this branch.
                         Widh1 = gdbRDMst("duct") * 1000
@@ -1948,7 +1952,7 @@ Raw_Continue14:
                     gdbRDMst = gcmdMst.ExecuteReader
                     Do While gdbRDMst.Read
                         sHinbanNo = gdbRDMst("SW_Hinban")          '品番
-                        wComment = gdbRDMst("Comment")          '備考
+                        wComment = gdbRDMst("Comment").ToString          '備考
                         Hight1 = Hight1 + 1
                         With flexHinban
                             .Rows.Count = Hight1 + 1
@@ -2061,7 +2065,7 @@ Raw_Continue14:
                     gdbRDMst = gcmdMst.ExecuteReader
                     Do While gdbRDMst.Read
                         sHinbanNo = gdbRDMst("ODU_Hinban")          '品番
-                        wComment = gdbRDMst("Comment")          '備考
+                        wComment = gdbRDMst("Comment").ToString          '備考
                         Hight1 = Hight1 + 1
                         With flexHinban
                             .Rows.Count = Hight1 + 1
