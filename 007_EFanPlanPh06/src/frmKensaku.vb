@@ -149,7 +149,7 @@ Public Class frmKensaku
                 strHoodHinban = strSymbolFlg
             End If
             If intTempKikiType = 1 And shrDefaultKikiType <> 0 Then
-                shrTemp = shrDefaultKikiType
+                shrKikiType = shrDefaultKikiType
             End If
 
             ' When mstrGFKigou is set, it overrides both the grid and the shape symbol and
