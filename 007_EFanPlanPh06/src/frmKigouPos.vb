@@ -895,16 +895,16 @@ Public Class frmKigouPos
                             Case 52
                             Select Case sizehand.strType
                                 Case "LeftTop"
-                                ChangeMode(59)
+                                ChangeMode(30)
 
                                 Case "RightTop"
-                                ChangeMode(60)
+                                ChangeMode(30)
 
                                 Case "RightBottom"
-                                ChangeMode(61)
+                                ChangeMode(30)
 
                                 Case "LeftBottom"
-                                ChangeMode(62)
+                                ChangeMode(30)
 
                             End Select
 
@@ -1018,7 +1018,7 @@ Public Class frmKigouPos
                     ' リサイズ枠の調査
                     .MousePointer = 0
 
-                    For Each objSizeHandles In mcolSizeHandles
+                    For Each objSizeHandles In mcolSizeHandlesKigou
                         If Math.Sqrt((m2tX(objSizeHandles.lngX) - e.x) ^ 2 + (m2tY(objSizeHandles.lngY) - e.y) ^ 2) <= 3 Then
                             .MousePointer = objSizeHandles.intMousePointer
 
@@ -1292,6 +1292,10 @@ Public Class frmKigouPos
         ' This returns the marker to where it stood on the plan when the dialog opened.
         Kigou.lngValue1 = CInt(mintKigouX)
         Kigou.lngValue2 = CInt(mintKigouY)
+        For i = 1 To mcolSizeHandlesKigou.Count
+            mcolSizeHandlesKigou.Remove(1)
+        Next i
+        Call Kigou.GetSizeHandles(mcolSizeHandlesKigou)
         Kigou = Nothing
         Call ChangeMode(2)
         LEADMain.ForceRepaint()
@@ -1312,6 +1316,10 @@ Public Class frmKigouPos
         ' = 0.
         Kigou.lngValue1 = mintKigouX_0
         Kigou.lngValue2 = mintKigouY_0
+        For i = 1 To mcolSizeHandlesKigou.Count
+            mcolSizeHandlesKigou.Remove(1)
+        Next i
+        Call Kigou.GetSizeHandles(mcolSizeHandlesKigou)
         Kigou = Nothing
         Call ChangeMode(2)
         LEADMain.ForceRepaint()
