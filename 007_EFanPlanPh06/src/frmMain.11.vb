@@ -366,7 +366,7 @@ Partial Public Class frmMain
         If L_Chk = 1 Then
 
         Else
-            ' This holds at most 201 room IDs. J_Cnt is not bounded by the read loop.
+            ' This starts with room for 201 room IDs and grows in the read loop as needed.
             Dim M_Cnt() As Short
             ReDim M_Cnt(200)
 
@@ -387,6 +387,9 @@ Partial Public Class frmMain
                 Do Until gdbRD.Read = False
                     ' Room IDs of 300 and above are left out of the cleanup below.
                     If CIntSafty(gdbRD("RoomID").ToString) < 300 Then
+                        If J_Cnt > UBound(M_Cnt) Then
+                            ReDim Preserve M_Cnt(J_Cnt * 2)
+                        End If
                         M_Cnt(J_Cnt) = CIntSafty(gdbRD("RoomID").ToString)
                         J_Cnt = J_Cnt + 1
                     End If
