@@ -995,6 +995,7 @@ Partial Public Class frmMain
 
                         ' flexConn holds pairs of part IDs in columns 0 and 1. The first row
                         ' holding intSakiAiteID in either column gives the part at the other end.
+                        buzaiNo = 0
                         For i = 1 To flexConn.Rows.Count - 1
                             If flexConn.Item(i, 0) = intSakiAiteID Then
                                 buzaiNo = flexConn.Item(i, 1)
