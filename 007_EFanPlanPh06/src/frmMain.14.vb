@@ -496,9 +496,9 @@ Partial Public Class frmMain
 
                                             ' The tab index is the drawing ID minus one.
                                             TabControl.SelectedIndex = intSend - 1
-                                            intSend = L_W.ZumenID - 1
 
                                         End If
+                                        intSend = L_W.ZumenID - 1
                                     End If
 
                                     Call basZumen.ChangeMode(2)
