@@ -42,6 +42,7 @@ Partial Public Class frmMain
         Dim shtNewPointC As String
 
         Dim shtSubID As Short = 0
+        Dim intHop As Integer = 0
 
         'チェック結果
         chkSBoxConect = False
@@ -153,6 +154,7 @@ Partial Public Class frmMain
 
                     strPointC = strPointC & shtPointC
 
+                    intHop = 0
                     Do
                         ' Finds the row for the current point and end, then takes that row's link
                         ' (columns 7 to 9) as the next hop. Column 5 is kept for the final
@@ -280,6 +282,10 @@ Partial Public Class frmMain
                             Case "A", "H", "G", "E", "F", "X", "Y", "h", "a"
                                 Exit Do
                         End Select
+
+                        ' More hops than rows (a loop in the links) also ends the walk.
+                        intHop = intHop + 1
+                        If intHop >= flexPoint.Rows.Count Then Exit Do
                     Loop
 
                     ' The pass rules are read from the last point reached. D, V and v pass only
