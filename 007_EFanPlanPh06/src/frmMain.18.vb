@@ -127,7 +127,7 @@ Partial Public Class frmMain
         ' From here on, errors are skipped so that one failed close or delete does not stop the
         ' rest.
         On Error Resume Next
-        For Each frm In My.Application.OpenForms
+        For Each frm In New System.Collections.ArrayList(My.Application.OpenForms)
             ' Forms are told apart only by Name, so any other form with this name stays open.
             If frm.Name <> Me.Name Then
                 frm.Close()
