@@ -260,15 +260,16 @@ Partial Public Class frmMain
                                         End If
                                     End If
                                 End If
-                                ' The lead shape's type is kept so the loop below moves the other
-                                ' selected shapes once. Every selected shape with the same type as
-                                ' the lead, the lead included, is left out of that loop.
+                                ' The lead shape is kept so the loop below moves the other
+                                ' selected shapes once. Only the lead itself is left out of that
+                                ' loop.
                                 LenPos = MyZuken.intType
+                                ZK = MyZuken
                                 MyZuken = Nothing
                                 '選択された図形すべてを移動
                                 For Each MyZuken In mcolZukeis
                                     If MyZuken.blnSelect = True Then
-                                        If MyZuken.intType <> LenPos Then
+                                        If Not MyZuken Is ZK Then
                                             ' For type 43 the paired values move with the
                                             ' position: X moves shift lngValue1, 3 and 5, and Y
                                             ' moves shift lngValue2, 4 and 6.
