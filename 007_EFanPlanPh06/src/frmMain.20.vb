@@ -634,9 +634,15 @@ NEXT_SHIRABE:
 
         ' The right button configures the context menu from the first selected figure.
         If eventArgs.button = 2 Then
+            Dim objSel As Zukei = Nothing
             For Each objZukei In mcolZukeis
-                If objZukei.blnSelect Then Exit For
+                If objZukei.blnSelect Then
+                    objSel = objZukei
+                    Exit For
+                End If
             Next
+            objZukei = objSel
+            If objZukei IsNot Nothing Then
             If objZukei.intType = 43 Then
                 MenuLotate.Enabled = False
             ElseIf objZukei.intType = 35 Or objZukei.intType = 34 Then
@@ -682,6 +688,7 @@ NEXT_SHIRABE:
                 MenuMove.Enabled = False
             Else
                 MenuMove.Enabled = True
+            End If
             End If
 
             objZukei = Nothing
