@@ -60,11 +60,13 @@ Partial Public Class frmMain
 
                 ' Field 1 is a type code. Only "D", "V" and "v" carry a unit ID in field 6; for
                 ' other types intl0 stays 0 and the connection check is skipped.
-                intl1 = SplitStringByDelimiter(Zk.strStrings, strT, ",")
-                Select Case strT(1)
-                    Case "D", "V", "v"
-                        intl0 = CShort(strT(6))
-                End Select
+                If Zk IsNot Nothing AndAlso Zk.blnSelect = True Then
+                    intl1 = SplitStringByDelimiter(Zk.strStrings, strT, ",")
+                    Select Case strT(1)
+                        Case "D", "V", "v"
+                            intl0 = CShort(strT(6))
+                    End Select
+                End If
 
                 Zk = Nothing
                 If intl0 > 0 Then
