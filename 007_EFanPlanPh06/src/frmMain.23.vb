@@ -252,7 +252,7 @@ Partial Public Class frmMain
             ToggleNodeState()
             ' Only a left press on a symbol row arms dragging; MouseMove turns this into the drag
             ' state.
-            If flexSymbol.Item(flexSymbol.Row, 4) <> "" Then
+            If flexSymbol.Row >= 0 AndAlso flexSymbol.Item(flexSymbol.Row, 4) <> "" Then
                 mblnSymbolSelect = True
             Else
                 mblnSymbolSelect = False
@@ -279,10 +279,10 @@ Partial Public Class frmMain
         End If
 
         ' MouseRow is -1 once the pointer is past the grid's rows. The drag cursor is set on
-        ' leadMain(0) whatever tab is shown.
+        ' the drawing of the tab that is shown.
         If flexSymbol.MouseRow = -1 Then
             If mblnSymbolSelectMove = True Then
-                leadMain(0).MousePointer = 14
+                leadMain(TabControl.SelectedIndex).MousePointer = 14
             End If
         End If
     End Sub
@@ -328,6 +328,7 @@ Partial Public Class frmMain
                 Exit For
             End If
         Next
+        If objZukei Is Nothing OrElse objZukei.blnSelect = False Then Exit Sub
 
 
         mstrGFHinban = ""
@@ -369,17 +370,22 @@ Partial Public Class frmMain
                                         ' From here strBuffer and intLoop are overwritten by each
                                         ' scanned element, so the dialog choice below uses the
                                         ' fields of the element that matched, not the one first
-                                        ' selected. The first selected element stays deselected
-                                        ' even when nothing matches.
+                                        ' selected. When nothing matches, the first selected
+                                        ' element is selected again.
+                                        Dim objSel As Zukei = objZukei
                                         objZukei.blnSelect = False
                                         For Each objZukei In mcolZukeis
                                             intLoop = SplitStringByDelimiter(objZukei.strStrings, strBuffer, ",")
-                                            If strBuffer(6) = intSysKikiFlg Then
+                                            If intLoop > 6 AndAlso strBuffer(6) = intSysKikiFlg Then
                                                 objZukei.blnSelect = True
                                                 intKikiFlg = 1
                                                 Exit For
                                             End If
                                         Next
+                                        If intKikiFlg = 0 Then
+                                            objZukei = objSel
+                                            objZukei.blnSelect = True
+                                        End If
                                     End If
                                 End If
                             End If
