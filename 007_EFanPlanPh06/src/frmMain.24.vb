@@ -21,6 +21,7 @@ Partial Public Class frmMain
             ' shapes are ignored.
             If Zmn.blnSelect Then Exit For
         Next Zmn
+        If Zmn Is Nothing OrElse Not Zmn.blnSelect Then Exit Sub
         '
         i = SplitStringByDelimiter(Zmn.strStrings, sTmp, ",")
         ' The type code is the second comma-separated field. With fewer than two fields
