@@ -343,9 +343,9 @@ Partial Public Class frmMain
 			If sngW <> CSngSafty(Format(sngW2, "0.00")) Then
 				' Each part pressure is rounded to 0.00 on its own, so their sum can miss the
 				' rounded total. The gap goes onto one nonzero part, found by scanning down from
-				' index ii-1. Example: total 25.01 with parts 12.50 and 12.50 sums to 25.00, so
+				' index 4. Example: total 25.01 with parts 12.50 and 12.50 sums to 25.00, so
 				' part 1 becomes 12.51 and gsngCalcP1 is updated to match.
-				For k = ii - 1 To 0 Step -1
+				For k = 4 To 0 Step -1
 					If sngBuzaiP(k) <> 0 Then
 						sngBuzaiP(k) = sngBuzaiP(k) + (sngW - CSngSafty(Format(sngW2, "0.00")))
 						gsngCalcP1(k) = sngBuzaiP(k)
@@ -747,9 +747,9 @@ Partial Public Class frmMain
 
 		If L_W.PhaseNo = 10 Then
 			fraMess.Visible = False
-			'UPGRADE_WARNING: オブジェクト Cursor を変更すると、パフォーマンスが低下することがあります。
-			Me.Cursor = System.Windows.Forms.Cursors.Default
 		End If
+		'UPGRADE_WARNING: オブジェクト Cursor を変更すると、パフォーマンスが低下することがあります。
+		Me.Cursor = System.Windows.Forms.Cursors.Default
 		If mintPQRetry = 1 Then
 			Debug.Print(CStr(flexSystem2.Row))
 			Debug.Print(hinban)
