@@ -161,13 +161,14 @@ Partial Public Class frmMain
                             End If
                         End If
                     End If
-                    ' The row 13 below an R or RT row is a position row. It is reached only when
-                    ' the row 10 above is also R or RT, and POS then replaces LEN. For example,
-                    ' row 23 is tested when rows 13 and 10 are both R or RT.
+                End If
+                    ' The row 13 below an R or RT row is a position row. It is checked whatever
+                    ' the row 10 above is, and POS replaces LEN when both apply. For example,
+                    ' row 23 is tested when row 13 is R or RT.
                     If e.Row > 15 Then
                         If flexRA(e.Row - 13, 1) = "R" Or flexRA(e.Row - 13, 1) = "RT" Then
                             lenQuery = "POS"
-                            If flexRA(e.Row - 10, 1) = "R" Then
+                            If flexRA(e.Row - 13, 1) = "R" Then
                                 If e.Col > 2 Then
                                     BuzaiCode = CIntSafty(flexRA(e.Row - 13 + 1, e.Col))
                                     If BuzaiCode = 0 Then
@@ -226,7 +227,7 @@ Partial Public Class frmMain
                             End If
                         End If
                     End If
-                Else
+                If lenQuery = "" Then
                     ' Rows.Count - 6 is the room row; with 40 rows that is row 34. It is always
                     ' locked.
                     If e.Row = flexRA.Rows.Count - 6 Then
