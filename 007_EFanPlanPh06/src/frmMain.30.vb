@@ -25,6 +25,7 @@ Partial Public Class frmMain
         Select Case (e.Row)
             Case 0, 1
                 e.Cancel = True
+                Exit Sub
         End Select
 
         ' Editing is off by default. Only a non-blank cell in column 6 turns it back on.
@@ -75,9 +76,9 @@ Partial Public Class frmMain
                 mintFanType = 0
 
                 ' The speed lists are rebuilt only when the kind cached in cboNotchK.Tag changes,
-                ' or, for IsGyoumu10 products, when the product number cached in flexDuctC.Tag
+                ' or when the product number cached in flexDuctC.Tag
                 ' changes. Otherwise the ComboList from the previous edit is reused.
-                If CIntSafty(cboNotchK.Tag) <> intJioukenNotch Or (basKikiFlg_N.IsGyoumu10(intGyoumu) = 1 And flexDuctC.Tag <> strHinban) Then
+                If CIntSafty(cboNotchK.Tag) <> intJioukenNotch Or flexDuctC.Tag <> strHinban Then
                     mintNotchTypeC = intJioukenNotch
                     cboNotchK.Items.Clear()
                     cboNotchKAll.Items.Clear()
