@@ -416,6 +416,7 @@ Partial Public Class frmMain
                                 End If
                             Next
                         End If
+                        Exit For
                     End If
                 Next
             End If
@@ -487,6 +488,7 @@ Partial Public Class frmMain
                         ' before they are read again.
                         intAiteIDW = CShort(strZStrings(intLoop))
                         intAiteSubW = CShort(strZStrings2(intLoop))
+                        intConnFlg = 0
 
                         intBaseBuzaiW = 0
                         intBaseSubW = 0
