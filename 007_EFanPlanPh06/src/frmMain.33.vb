@@ -313,7 +313,7 @@ Step_21:
                                     ' K requires side 1 to be smaller than side 2. In the A1 case
                                     ' it fails only when both height and width are not smaller.
                                     ' For example, 300x200 to 400x200 passes.
-                                    If ductD_1 >= ductD_2 Then
+                                    If ductD_1 >= ductD_2 And Not ((ductD_1 = 0 Or ductD_1 = 999) And (ductD_2 = 0 Or ductD_2 = 999)) Then
                                         strErrMes = "上底の接続ダクトサイズ ≧ 下底の接続ダクトサイズ になっています。"
                                         KUS_SizeSET = ii
                                         Exit Function
