@@ -515,7 +515,7 @@ Partial Public Class frmMain
                 CopyNo = flexBuzai.Rows.Count - 1
                 SRow = 0
                 EFRow = 0
-                RRow = 0
+                RRow = -1
                 EFRow = -1
                 SRow = flexBuzai.FindRow(CStr(intcnt), 1, 1, False, True, False)
                 If SRow <> -1 Then
@@ -1223,21 +1223,21 @@ LoopEnd:
                 Temp_Max_Y += lngY
             End If
 
-            If mTop < 0 Then
+            If mTop < 0 And Not mLeft < 0 Then
                 Temp_Min_X += lngX
                 Temp_Max_X += lngX
                 Temp_Min_Y += lngY
                 Temp_Max_Y += lngY
             End If
 
-            If mRight > objLead.BitmapWidth Then
+            If mRight > objLead.BitmapWidth And Not (mLeft < 0 Or mTop < 0) Then
                 Temp_Min_X += lngX
                 Temp_Max_X += lngX
                 Temp_Min_Y += lngY
                 Temp_Max_Y += lngY
             End If
 
-            If mBottom > objLead.BitmapHeight Then
+            If mBottom > objLead.BitmapHeight And Not (mLeft < 0 Or mTop < 0 Or mRight > objLead.BitmapWidth) Then
                 Temp_Min_X += lngX
                 Temp_Max_X += lngX
                 Temp_Min_Y += lngY
