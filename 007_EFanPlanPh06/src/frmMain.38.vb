@@ -165,7 +165,7 @@ Partial Public Class frmMain
 
         Select Case wZukei.intType
             Case 0, 2, 3, 4, 5, 6, 7, 8, 9, 10, 11, 12, 14, 15, 16, 18, 19, 20, 21, 22 _
-                , 26, 27, 28, 29, 30, 31, 32, 33, 34, 35, 36, 37, 38, 39, 40, 41, 42 _
+                , 26, 27, 28, 29, 30, 31, 32, 33, 34, 35, 36, 37, 38, 39, 40, 41, 42, 44 _
                 , 47, 48, 49, 50, 51, 54, 55, 56, 57
 
                 wZukei.lngValue1 += lngX
@@ -240,6 +240,9 @@ Partial Public Class frmMain
                                                     ' connecting lines can be found by it afterward.
                                                     If flexPoint.Item(intCol, 2) = "t" Then
 
+                                                        If wCnt > UBound(wRet) Then
+                                                            ReDim Preserve wRet(wCnt), wRetY(wCnt), wRetV(wCnt), wRetW(wCnt), RetPoint(wCnt), RetPoint2(wCnt)
+                                                        End If
                                                         wRet(wCnt) = wRefNo
                                                         wRetY(wCnt) = wRefSub
                                                         wRetV(wCnt) = wPrevX
