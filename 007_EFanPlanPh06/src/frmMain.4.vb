@@ -855,7 +855,7 @@ Partial Public Class frmMain
             .Cols(5).WidthDisplay = lblDummy.Width * 4.5  '部屋名
             .Cols(8).WidthDisplay = lblDummy.Width * 3  '面積
 
-            For i = 10 To 7
+            For i = 7 To 7
                 .Cols(i).WidthDisplay = 0
             Next
 
@@ -1412,6 +1412,7 @@ Partial Public Class frmMain
             .Cols(8).WidthDisplay = 0
             .Cols(9).WidthDisplay = 0
             .Cols(10).WidthDisplay = 0
+            .Cols(11).WidthDisplay = 0
             .Cols(12).WidthDisplay = 0
             .Cols(13).WidthDisplay = 0
 
