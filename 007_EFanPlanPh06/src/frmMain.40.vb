@@ -63,6 +63,7 @@ Partial Public Class frmMain
                 Exit For
             End If
         Next
+        If zukeiWork Is Nothing OrElse zukeiWork.blnSelect = False Then Exit Sub
         cntValue = SplitStringByDelimiter(zukeiWork.strStrings, strRange, ",")
         ' Fewer than two fields, or an "R" second field, leaves the base line unchanged.
         If cntValue > 1 Then
