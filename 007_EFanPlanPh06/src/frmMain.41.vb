@@ -64,6 +64,7 @@ Partial Public Class frmMain
                 intFlexRow = flexPoint.FindRow(intMae, 1, 0, False, True, False)
                 strGouryu = ""
                 strMae = ""
+                intDef = 0
                 'メインの行数分を返します 20141010
                 For intFlexRow2 = intFlexRow To flexPoint.Rows.Count - 1
                     'ダクトに繋がったFを検索 20141010
@@ -186,8 +187,7 @@ Partial Public Class frmMain
                 Next intFlexRow2
                 ' Every element on the merging side, the duct included, gets column 1 set to the
                 ' value read from the first D, V or v on the other side. intDef is set only when
-                ' that element has a row, so otherwise the value from an earlier duct, or 0, is
-                ' written.
+                ' that element has a row, so otherwise 0 is written.
                 intMaeb = SplitStringByDelimiter(strGouryu, vntMaeb, ",")
                 '行数分返します 20141010
                 For intCnt2 = 0 To intMaeb - 1
