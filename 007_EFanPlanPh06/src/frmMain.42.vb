@@ -76,7 +76,6 @@ Partial Public Class frmMain
         For Each Zumen In mcolZukeis
             If Zumen.blnSelect = True Then
                 Zumen.blnSelect = False
-                Exit For
             End If
             Zumen = Nothing
         Next
@@ -297,12 +296,10 @@ NextPoint:
                                         shtRow_Conn = flexConn.FindRow(CStr(shtBuzaiID_2), 1, 1, False, True, False)
 
                                         If shtRow_Conn <> -1 Then
-                                            shtBuzaiID_1 = CIntSafty(flexConn.Item(shtRow_Conn, ConnIndex.BuzaiID_2))
+                                            shtBuzaiID_1 = CIntSafty(flexConn.Item(shtRow_Conn, ConnIndex.BuzaiID_1))
                                         End If
 
                                     End If
-
-                                    shtBuzaiID_1 = 0
 
                                     'マップを検索する
 
