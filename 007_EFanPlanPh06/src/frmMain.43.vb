@@ -143,21 +143,18 @@ Partial Public Class frmMain
                 lngMiTop = lngMiTop + YY
                 lngMiButtom = lngMiButtom + YY
 
-            End If
-            If goal < 0 Then
+            ElseIf goal < 0 Then
                 lngMiLeft = lngMiLeft + XX
                 lngMiRight = lngMiRight + XX
                 lngMiTop = lngMiTop + YY
                 lngMiButtom = lngMiButtom + YY
-            End If
 
-            If EndID > LEAD.BitmapWidth Then
+            ElseIf EndID > LEAD.BitmapWidth Then
                 lngMiLeft = lngMiLeft + XX
                 lngMiRight = lngMiRight + XX
                 lngMiTop = lngMiTop + YY
                 lngMiButtom = lngMiButtom + YY
-            End If
-            If StartID > LEAD.BitmapHeight Then
+            ElseIf StartID > LEAD.BitmapHeight Then
                 lngMiLeft = lngMiLeft + XX
                 lngMiRight = lngMiRight + XX
                 lngMiTop = lngMiTop + YY
@@ -196,7 +193,7 @@ Partial Public Class frmMain
     Private Sub cmdSiyou_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSiyou.Click
         Dim i As Int32 = 0
         Dim intRet As Short
-        Dim Pnl As Short = 0
+        Dim Pnl As Short = -1
         Dim StShort As Short = 0
 
         '選択部品がある場合-----
@@ -211,9 +208,8 @@ Partial Public Class frmMain
                     Exit For
                 End If
             Next
-            ' A match at index 0 looks the same as no match, so the combo box changes only for
-            ' index 1 or above.
-            If Pnl > 0 Then
+            ' The combo box changes only when the group is found in the list.
+            If Pnl >= 0 Then
                 cboSiyou.SelectedIndex = Pnl
             End If
         End If
