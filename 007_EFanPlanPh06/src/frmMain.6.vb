@@ -45,8 +45,8 @@ Partial Public Class frmMain
 		
 		Dim intAreaNo As Short
 		Dim intApplyKbn As Short
-        ' Declared Short, so a room ID above 32,767 overflows on assignment.
-        Dim lngRoomID As Short
+        ' Declared Integer so that room IDs above 32,767 fit.
+        Dim lngRoomID As Integer
 		Dim intPos As Short
 		Dim strKikiFlg As String
 		Dim strSystemName As String
@@ -392,5 +392,6 @@ Partial Public Class frmMain
 		System.Windows.Forms.Application.DoEvents()
 
 		If ReadLocalData(flexLocal) = False Then Exit Function
+		ReadData = True
 	End Function
 End Class
