@@ -51,6 +51,7 @@ Partial Public Class frmMain
 		' loop used the same one, and the later row overwrites it.
 		gcmd.CommandText = "DELETE from " & dbTableName
 		gcmd.ExecuteNonQuery()
+		rtn = True
 		For rowpos = 1 To objTarget.Rows.Count - 1
 			
 			' The ID must fit a Short; a value above 32767 raises an overflow.
@@ -111,18 +112,18 @@ Partial Public Class frmMain
 			
 			gcmd.CommandText = gcmd.CommandText & " WHERE BuzaiID=" & objTarget(rowpos, 2)
 			
-			' A failed UPDATE is ignored, leaving that record with only its BuzaiID, and the loop
-			' goes on to the next row.
+			' A failed UPDATE leaves that record with only its BuzaiID; the loop goes on to the
+			' next row and the function returns False.
 			Try 
 				gcmd.ExecuteNonQuery()
 			Catch e As Exception
+				rtn = False
 			End Try
 			
 		Next 
 		
-		' Always True; errors from the DELETE or INSERT are not caught and reach the caller
-		' instead.
-		rtn = True
+		' True when every row is updated; errors from the DELETE or INSERT are not caught and
+		' reach the caller instead.
 		UpdateBuzaiData = rtn
 		
 	End Function
