@@ -368,7 +368,7 @@ INext:
         End If
 
         ' Takes floor column 9 from the START row and from the other row for this point. The loop
-        ' exits only after two matching rows have been read.
+        ' exits after two matching rows have been read or when no further row matches.
         Do
             intPointRow = flexPoint.FindRow(intPoint, intPointRow + 1, 0, False, True, False)
             If intPointRow <> -1 Then
@@ -381,6 +381,8 @@ INext:
                 If i > 1 Then
                     Exit Do
                 End If
+            Else
+                Exit Do
             End If
         Loop
 
