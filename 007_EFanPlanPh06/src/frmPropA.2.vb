@@ -333,8 +333,8 @@ Partial Public Class frmPropA
             ' 0 to gintMaxAreaNo - 1, then from the shared lstRoom1 lists.
             intCnt = 1
             '追加処理
-            If lstRoom0.Items.Count = 0 Then
-                lstRoom0.Items.Add(" （直接入力）")
+            If cboRoom.Items.Count = 0 Then
+                cboRoom.Items.Add(" （直接入力）")
                 lstRoomIDNew.Items.Add(0)
             End If
 
