@@ -35,7 +35,8 @@ Partial Public Class frmPropA
         Else
 
             ' Right edge meets Panel_0's left edge, and the bottoms align.
-            Me.Location = New Point((frmMain.Panel_0.Location.X - Me.Width), (frmMain.Panel_0.Location.Y + frmMain.Panel_0.Height) - Me.Height)
+            Dim ptPanel As Point = frmMain.Panel_0.PointToScreen(Point.Empty)
+            Me.Location = New Point((ptPanel.X - Me.Width), (ptPanel.Y + frmMain.Panel_0.Height) - Me.Height)
 
         End If
 
