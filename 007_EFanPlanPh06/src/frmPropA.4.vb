@@ -1361,6 +1361,7 @@ Partial Public Class frmPropA
                 If MyBunriRow <> -1 Then
                     NewID = (frmMain.flexConn.Item(MyBunriRow, 1))
                     If chkBunriDown.Checked Or chkBunriKabe.Checked Then
+                        frmMain.flexConn.Item(MyBunriRow, 1) = lngStrBuzaiID
                     Else
                         frmMain.flexConn.Rows.Remove(MyBunriRow)
                     End If
