@@ -498,7 +498,7 @@ Partial Public Class frmPropA
 
             ' For connected systems the elbow's coefficient is added to the product's. For
             ' example, 1.2 plus an elbow of 0.3 shows 1.5.
-            If cboElbow.Text <> "なし" Then
+            If cboElbow.Text <> "なし" And j <> 999 Then
                 '系統連結の場合、エルボの圧損を加算
                 Dim sngE_Zeta As Single
                 sngE_Zeta = getElbowZeta(cboElbow.Text, intInOut)
