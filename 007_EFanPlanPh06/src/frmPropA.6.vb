@@ -406,7 +406,7 @@ Partial Public Class frmPropA
 
         ' The shown value is base plus elbow, e.g. 1.2 + 0.8 shows 2. With mintZetaHand 1 it goes
         ' to txtZeta, otherwise to lblP.
-        If cboElbow.Text <> "なし" Then
+        If cboElbow.Text <> "なし" AndAlso intBuf <> 999 Then
 
             intElbow = getElbowZeta(cboElbow.Text, intHand)
             If mintZetaHand = 1 Then
@@ -654,6 +654,7 @@ Partial Public Class frmPropA
                 lstRoom0.Items.Add(" （直接入力）")
                 lstRoomID0.Items.Add(0)
                 lstRoomIDNew.Items.Add(0)
+                cboRoom.Items.Add(" （直接入力）")
 
             End If
 
