@@ -146,7 +146,7 @@ Public Class frmPropB
                 MintKikiType = strPart(2)
                 MstrKigou = strPart(1)
 
-                If MstrKigou = "C" Or MstrKigou = "c" Then
+                If (MstrKigou = "C" Or MstrKigou = "c") And intCnt > 10 Then
                     mintShapeType = strPart(10)
                 End If
 
@@ -889,7 +889,7 @@ Public Class frmPropB
             frmHinSelect.Dispose()
             Exit Sub
         Else
-            If lblHinban.Tag = strHinban Then
+            If mstrHinban = frmHinSelect.MstrHinban Then
                 frmHinSelect.Dispose()
                 Exit Sub
             End If
@@ -1454,7 +1454,9 @@ Public Class frmPropB
 
         ReDim strPart(-1)
         'ｺﾝﾄﾛｰﾙからグラフィックス オブジェクトを作成します。 
+        Dim imgOld As Image = picZukei.Image
         picZukei.Image = New Bitmap(picZukei.Width, picZukei.Height)
+        If imgOld IsNot Nothing Then imgOld.Dispose()
         objMyGraphics = Graphics.FromImage(picZukei.Image)
         'デバイスで使用されるメモリ DC へのハンドルを取得します。 
         intHDC = objMyGraphics.GetHdc().ToInt32
@@ -1499,6 +1501,10 @@ Public Class frmPropB
             strPart(3) = mstrHinmei
 
             If strPart(1) = "C" Or strPart(1) = "c" Then
+                If intCntP = 10 Then
+                    ReDim Preserve strPart(10)
+                    intCntP = 11
+                End If
                 strWork = mintShapeType
                 If CIntSafty(strWork) = 0 Then
                     mintShapeType = 5
@@ -1561,7 +1567,7 @@ Public Class frmPropB
         ' size to the picture. For example, a width of 6 gives 12, and 75 / 12 = 6.25.
         If strPart(1) = "C" And i = 4 Then
             lngWidth = tWork.lngValue5 * 2
-        ElseIf strPart(1) = "C" And i = 41 Then
+        ElseIf (strPart(1) = "C" Or strPart(1) = "c") And i = 41 Then
             lngWidth = tWork.lngValue7 * 2
         Else
             lngWidth = tWork.lngValue5 * 2
@@ -1649,7 +1655,7 @@ Public Class frmPropB
                     lbl_R.Text = "先1　2"
 
                 Case 42, 43, 44
-                    If i = 42 Then lbl_U.Text = "元　先7" Else lbl_U.Text = "元"
+                    If i = 45 Then lbl_U.Text = "元　先7" Else lbl_U.Text = "元"
                     lbl_D.Text = "先3　4"
                     lbl_L.Text = "先1　2"
                     If i = 47 Then lbl_R.Text = "先5" Else lbl_R.Text = "先6　5"
@@ -1671,10 +1677,10 @@ Public Class frmPropB
                 Case 71, 72, 73
                     lbl_U.Text = "元"
                     lbl_D.Text = "先4"
-                    If i = 71 Then
+                    If i = 74 Then
                         lbl_L.Text = "先1　2　3"
                         lbl_R.Text = "先7　6　5"
-                    ElseIf i = 72 Then
+                    ElseIf i = 75 Then
                         lbl_L.Text = "先2　3"
                         lbl_R.Text = "先7　6　5"
                     Else
