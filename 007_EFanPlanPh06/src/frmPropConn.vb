@@ -397,11 +397,11 @@ Public Class frmPropConn
                 '関連する寸法線
                 If (strRecords(1) = "P" Or strRecords(1) = "p") Then
                     If CDbl(strRecords(6)) = mP2ID Then
+                        objZ.strHinban = strZWk
                         Exit For
                     End If
                 End If
             Next
-            objZ.strHinban = strZWk
             objZ = Nothing
 
         End If
