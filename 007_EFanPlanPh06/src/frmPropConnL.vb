@@ -371,7 +371,7 @@ Public Class frmPropConnL
                 strDsyurui = "不燃"
             Case "H0", "H1", "H2"
                 strDsyurui = "高断熱"
-            Case "F0", "F1", "F2"
+            Case "F0", "F1"
                 strDsyurui = "フレキ"
             Case "S0", "S1"
                 strDsyurui = "消音"
