@@ -1245,6 +1245,9 @@ Partial Public Class frmPropD
                             If intChk = 1 Then
                                 'OAまたはEAを追加する
                                 j = 2
+                                If flexSetuzoku.Rows.Count = 2 Then
+                                    flexSetuzoku.Rows.Count = 3
+                                End If
 
                                 intKuuatuKbn = GetInOut(CInt(frmMain.flexSystem.Item(Fx, 30)))
                                 Select Case intKuuatuKbn
