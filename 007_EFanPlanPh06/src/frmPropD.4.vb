@@ -1100,7 +1100,7 @@ Partial Public Class frmPropD
             hDC2 = frmMain.leadMain(frmMain.TabControl.SelectedIndex).GetClientDC()
             ObjAryC.Draw(hDC2)
             frmMain.leadMain(frmMain.TabControl.SelectedIndex).ReleaseClientDC()
-            lngCnt = 1
+            lngCnt = 2
             For lngRow3 = 0 To 19
                 If ObjAryC.RAPointWork(lngRow3).X > 0 Then
                     flexSetuzoku.Item(lngCnt, 15) = ObjAryC.RAPointWork(lngRow3).X
@@ -1217,7 +1217,7 @@ Partial Public Class frmPropD
                 ' sits below the E/F row, so removing it first keeps intBuzaiSRow pointing at the
                 ' right row.
                 If Trim(lblHoodHinban.Text) = "" Then
-                    If frmMain.flexBuzai.Item(intBuzaiKRow, 4) = "R" Then
+                    If intBuzaiKRow <> -1 AndAlso frmMain.flexBuzai.Item(intBuzaiKRow, 4) = "R" Then
                         frmMain.flexBuzai.Rows.Remove(intBuzaiKRow)
                     End If
                     If frmMain.flexBuzai.Item(intBuzaiSRow, 4) = "E" Or frmMain.flexBuzai.Item(intBuzaiSRow, 4) = "F" Then
@@ -1587,7 +1587,6 @@ Partial Public Class frmPropD
                     End Select
                     ObjAryC.strStrings = ObjAryC.strStrings & CStr(basSetDuctA.mintHontaiID) & "," & CStr(intBuzaiSID) & "," & Trim(CStr(frmMain.flexBuzai.Item(intBuzaiSRow, 3))) & "," & CStr(0) & "," & CStr(0) & ","
                     ObjAryC.strStrings = ObjAryC.strStrings & CStr(1) & "," & CStr(0) & "," & CStr(0)
-                    ObjAryC.strStrings = ObjAryC.strStrings & CStr(1) & "," & CStr(0) & "," & CStr(0)
                     i = 0
                     ObjAryC.ConPointWork(i).Face = "L"
                     Select Case ObjAryC.intType
@@ -1730,14 +1729,17 @@ Partial Public Class frmPropD
                             End If
                         End If
                         If intBuzaiEID <> 0 Then '排気
+                            intFound2 = 0
                             ObjAryC = Nothing
                             For i = 1 To mcolZukeis.Count
                                 ObjAryC = CType(mcolZukeis.Item(i), Zukei)
                                 j = SplitStringByDelimiter(ObjAryC.strStrings, strRes, ",")
                                 If strRes(6) = intBuzaiEID Then
+                                    intFound2 = 1
                                     Exit For
                                 End If
                             Next
+                            If intFound2 = 1 Then
                             With ObjAryC
                                 .sngValue9 = 1
                             End With
@@ -1761,6 +1763,7 @@ Partial Public Class frmPropD
                                     ObjAryC.strStrings = ObjAryC.strStrings & ","
                                 End If
                             Next
+                            End If
                         End If
                     End If
                 Else '(panZumenMove.Visible = False)
