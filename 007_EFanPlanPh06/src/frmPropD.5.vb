@@ -430,7 +430,7 @@ Partial Public Class frmPropD
                 If flexSetuzokuBak(intRowCnt2, 0) = strSyurui And flexSetuzokuBak(intRowCnt2, 1) = strCount Then
                     flexSetuzoku(intRowCnt, 5) = flexSetuzokuBak(intRowCnt2, 5)
                     If CIntSafty(flexSetuzokuBak(intRowCnt2, SetuzokuIndex.AiteDsize)) > 0 Then
-                        flexSetuzoku(intRowCnt, 6) = flexSetuzokuBak(intRowCnt2, 5)
+                        flexSetuzoku(intRowCnt, 6) = flexSetuzokuBak(intRowCnt2, 6)
                         flexSetuzoku(intRowCnt, 7) = flexSetuzokuBak(intRowCnt2, 7)
                     End If
                     flexSetuzoku(intRowCnt, 12) = flexSetuzokuBak(intRowCnt2, 12)
@@ -446,7 +446,7 @@ Partial Public Class frmPropD
                             If flexSetuzokuBak(intRowCnt2, 1) = 1 Then
                                 flexSetuzoku(intRowCnt, 5) = flexSetuzokuBak(intRowCnt2, 5)
                                 If CIntSafty(flexSetuzokuBak(intRowCnt2, SetuzokuIndex.AiteDsize)) > 0 Then
-                                    flexSetuzoku(intRowCnt, 6) = flexSetuzokuBak(intRowCnt2, 5)
+                                    flexSetuzoku(intRowCnt, 6) = flexSetuzokuBak(intRowCnt2, 6)
                                     flexSetuzoku(intRowCnt, 7) = flexSetuzokuBak(intRowCnt2, 7)
                                 End If
                                 flexSetuzoku(intRowCnt, 12) = flexSetuzokuBak(intRowCnt2, 12)
@@ -461,7 +461,7 @@ Partial Public Class frmPropD
                                 If flexSetuzokuBak(intRowCnt2, 1) = Nothing Then
                                     flexSetuzoku(intRowCnt, 5) = flexSetuzokuBak(intRowCnt2, 5)
                                     If CIntSafty(flexSetuzokuBak(intRowCnt2, SetuzokuIndex.AiteDsize)) > 0 Then
-                                        flexSetuzoku(intRowCnt, 6) = flexSetuzokuBak(intRowCnt2, 5)
+                                        flexSetuzoku(intRowCnt, 6) = flexSetuzokuBak(intRowCnt2, 6)
                                         flexSetuzoku(intRowCnt, 7) = flexSetuzokuBak(intRowCnt2, 7)
                                     End If
                                     flexSetuzoku(intRowCnt, 12) = flexSetuzokuBak(intRowCnt2, 12)
