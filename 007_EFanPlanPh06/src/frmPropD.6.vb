@@ -30,7 +30,11 @@ Partial Public Class frmPropD
 		intScrOX = L_W.OffsetX
 		intScrOY = L_W.OffsetY
 
+		Dim oldImage As System.Drawing.Image = picZukei.Image
 		picZukei.Image = New System.Drawing.Bitmap(picZukei.Width, picZukei.Height)
+		If Not oldImage Is Nothing Then
+			oldImage.Dispose()
+		End If
 
         g = System.Drawing.Graphics.FromImage(picZukei.Image)
         hDC = g.GetHdc.ToInt32
@@ -506,7 +510,7 @@ Partial Public Class frmPropD
 
 
         ' Center slots 1-9 form three rows of three, written right to left. Empty slots add four
-        ' spaces so columns stay aligned. Every slot adds text, so each row is always appended.
+        ' spaces so columns stay aligned. All three rows are appended only when center points exist.
         For intCnt = 3 To 1 Step -1
             If Not Point_C(intCnt) = "" Then
                 strMsg1 = strMsg1 & " " & Point_C(intCnt)
@@ -515,7 +519,7 @@ Partial Public Class frmPropD
             End If
         Next
 
-        If Not strMsg1 = "" Then
+        If NewZukei.intFaceCnt_C > 0 And Not strMsg1 = "" Then
             If Not lbl_D.Text = "" Then
                 lbl_D.Text = lbl_D.Text & vbCrLf
             End If
@@ -530,7 +534,7 @@ Partial Public Class frmPropD
                 strMsg2 = strMsg2 & "    "
             End If
         Next
-        If Not strMsg2 = "" Then
+        If NewZukei.intFaceCnt_C > 0 And Not strMsg2 = "" Then
             If Not lbl_D.Text = "" Then
                 lbl_D.Text = lbl_D.Text & vbCrLf
             End If
@@ -545,7 +549,7 @@ Partial Public Class frmPropD
                 strMsg3 = strMsg3 & "    "
             End If
         Next
-        If Not strMsg3 = "" Then
+        If NewZukei.intFaceCnt_C > 0 And Not strMsg3 = "" Then
             If Not lbl_D.Text = "" Then
                 lbl_D.Text = lbl_D.Text & vbCrLf
             End If
@@ -595,19 +599,23 @@ Partial Public Class frmPropD
         Dim intSACnt As Short
         Dim intRACnt As Short
         Dim intWCCnt As Short
-        ' Grid rows 0 and 1 are skipped, and data starts at row 2. Only rows converted by this
-        ' click are counted. The opposite-kind counters are reset on every row, and intWCCnt stays
+        ' Grid rows 0 and 1 are skipped, and data starts at row 2. Rows of the selected kind are
+        ' counted, converted or not. The opposite-kind counters are reset on every row, and intWCCnt stays
         ' 0, so WC labels are never numbered here.
         For intRoop = 2 To flexSetuzoku.Rows.Count - 1
             If intInOut = 1 Then
                 intEACnt = 0
                 If flexSetuzoku.Item(intRoop, 0) = "EA" Then
                     flexSetuzoku.Item(intRoop, 0) = "OA"
+                End If
+                If flexSetuzoku.Item(intRoop, 0) = "OA" Then
                     intOACnt = intOACnt + 1
                 End If
                 intRACnt = 0
                 If flexSetuzoku.Item(intRoop, 0) = "RA" Then
                     flexSetuzoku.Item(intRoop, 0) = "SA"
+                End If
+                If flexSetuzoku.Item(intRoop, 0) = "SA" Then
                     intSACnt = intSACnt + 1
                 End If
             End If
@@ -615,11 +623,15 @@ Partial Public Class frmPropD
                 intOACnt = 0
                 If flexSetuzoku.Item(intRoop, 0) = "OA" Then
                     flexSetuzoku.Item(intRoop, 0) = "EA"
+                End If
+                If flexSetuzoku.Item(intRoop, 0) = "EA" Then
                     intEACnt = intEACnt + 1
                 End If
                 intSACnt = 0
                 If flexSetuzoku.Item(intRoop, 0) = "SA" Then
                     flexSetuzoku.Item(intRoop, 0) = "RA"
+                End If
+                If flexSetuzoku.Item(intRoop, 0) = "RA" Then
                     intRACnt = intRACnt + 1
                 End If
             End If
@@ -645,7 +657,7 @@ Partial Public Class frmPropD
             Exit Sub
         End If
 
-        ' Only RA and EA are counted. SA, OA and WC are passed as 0, so those labels are not
+        ' RA, SA, EA, OA and WC rows are counted, so repeated labels of each kind are
         ' numbered.
         For intRoop = 2 To flexSetuzoku.Rows.Count - 1
 
@@ -655,6 +667,18 @@ Partial Public Class frmPropD
 
             If flexSetuzoku.Item(intRoop, 0) = "EA" Then
                 intEACnt = intEACnt + 1
+            End If
+
+            If flexSetuzoku.Item(intRoop, 0) = "SA" Then
+                intSACnt = intSACnt + 1
+            End If
+
+            If flexSetuzoku.Item(intRoop, 0) = "OA" Then
+                intOACnt = intOACnt + 1
+            End If
+
+            If flexSetuzoku.Item(intRoop, 0) = "WC" Then
+                intWCCnt = intWCCnt + 1
             End If
 
         Next
