@@ -51,7 +51,7 @@ Partial Public Class frmPropD_PAC
         Next Zukei
 
         'フランチャイズ対応
-        If 2 <= SplitStringByDelimiter(Zukei.strStrings, st, ",") Then
+        If 5 <= SplitStringByDelimiter(Zukei.strStrings, st, ",") Then
 
             For r = 1 To frmMain.flexSymbol.Rows.Count - 1
                 ' Selects the symbol row that matches the current symbol code and fields 4 and 2
@@ -71,7 +71,8 @@ Partial Public Class frmPropD_PAC
         ' changes.
         If Ret = 2 Then frmHinSelect.Dispose() : Exit Sub
 
-        If lblHinban.Tag = r1 Then frmHinSelect.Dispose() : Exit Sub
+        r1 = frmHinSelect.MstrHinban
+        If mstrHinban = r1 Then frmHinSelect.Dispose() : Exit Sub
 
         MintKikiType = frmHinSelect.MintKikiType
         MintDsize = frmHinSelect.MintDsize
