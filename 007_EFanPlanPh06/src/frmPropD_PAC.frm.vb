@@ -573,7 +573,7 @@ Partial Public Class frmPropD_PAC
                             Me.lblKouseiNo.Visible = False
                             Me.lblKouseiNo.Text = ""
 
-                            If CIntSafty(flexKousei.Item(intKouseiSA, KouseiIndex.Kubun)) = 1 Then
+                            If CIntSafty(flexKousei.Item(intKouseiSA, KouseiIndex.Kubun)) = 1 AndAlso intKouseiRow <= 3 Then
 
                                 ' More than one row means the unit has at least one connection
                                 ' point besides the header.
