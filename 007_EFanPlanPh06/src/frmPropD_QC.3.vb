@@ -34,6 +34,7 @@ Partial Public Class frmPropD_QC
         Dim mMain As Short
         Dim idx As Short
         Dim flexR As Short
+        Dim intMatchRow As Short
         Dim intBuzaiRow As Short
         Dim intDuctCnt As Integer
         Dim strKikiNo As String
@@ -73,7 +74,7 @@ Partial Public Class frmPropD_QC
                 mMain = 1
                 ' The direct-entry item is added only when this list is empty.
                 If lstRoom0.Items.Count = 0 Then
-                    lstRoom0.Items.Add(" （直接入力）")
+                    cboRoom.Items.Add(" （直接入力）")
                     lstRoomIDNew.Items().Add(0)
                 End If
                 For mMain = 1 To gintMaxAreaNo
@@ -582,6 +583,7 @@ Partial Public Class frmPropD_QC
                                 flexSetuzoku(SetuzokuCnt, 10) = frmMain.flexPoint(flexR, 3)  '枝番
                                 flexSetuzoku(SetuzokuCnt, 11) = frmMain.flexPoint(flexR, 4)  '枝番対象
                                 intSetuzokuSw = 1
+                                intMatchRow = flexR
                                 Exit For
                             End If
                         Next
@@ -607,10 +609,9 @@ Partial Public Class frmPropD_QC
                 End If
 
                 If intSetuzokuSw = 1 Then
-                    ' flexR still holds the flexPoint row where the last match in the loop above
-                    ' exited. The point ID is taken from that row, so no loop over flexR may run
-                    ' between that loop and this line.
-                    intPointID = CShort(frmMain.flexPoint(flexR, 0))
+                    ' intMatchRow holds the flexPoint row of the last match in the loop above.
+                    ' The point ID is taken from that row.
+                    intPointID = CShort(frmMain.flexPoint(intMatchRow, 0))
                     intPointRow = frmMain.flexBuzai.FindRow(intPointID, 1, 2, False, True, False)
                     ' A connected point without a part-grid row is shown as not connected.
                     If intPointRow = -1 Then
