@@ -712,6 +712,9 @@ Partial Public Class frmPropD_QC
                 End If
             End If
             '上端末
+            If shtFanRow1 = -1 Then
+                shtEastTotal = 0
+            End If
             UaV = CShort(frmMain.flexPoint.FindRow(CStr(shtDuctKubun1), 1, 0, False, True, False))
             If UaV = -1 Then
                 If shtEastTotal = 1 Then
@@ -926,8 +929,12 @@ Partial Public Class frmPropD_QC
         shtSearch = 0
         ' The first connection row names the element whose columns 9, 10 and 16 are set. For
         ' example, Du_1=1 and Du_2=2 store 5.
-        shtBuzaiID = CShort(flexSetuzoku.Item(1, 7))  '追加 06/09/28
-        shtSearch = CShort(frmMain.flexBuzai.FindRow(CStr(shtBuzaiID), 1, 2, False, True, False))
+        If flexSetuzoku.Rows.Count > 1 Then
+            shtBuzaiID = CShort(flexSetuzoku.Item(1, 7))  '追加 06/09/28
+            shtSearch = CShort(frmMain.flexBuzai.FindRow(CStr(shtBuzaiID), 1, 2, False, True, False))
+        Else
+            shtSearch = -1
+        End If
         If shtSearch <> -1 Then
             frmMain.flexBuzai.Item(shtSearch, 9) = Du_1 + (Du_2 * 2)
             frmMain.flexBuzai.Item(shtSearch, 10) = shtEl_1 + shtEl_2
