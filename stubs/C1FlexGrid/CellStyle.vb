@@ -217,6 +217,10 @@ Namespace C1.Win.C1FlexGrid
             Return style
         End Function
 
+        Public Function Contains(ByVal name As String) As Boolean
+            Return mStyles.ContainsKey(name)
+        End Function
+
         ' Nothing when no style has that name.
         Default Public ReadOnly Property Item(ByVal name As String) As CellStyle
             Get

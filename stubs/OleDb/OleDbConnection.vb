@@ -60,6 +60,10 @@ Namespace Global.System.Data.OleDb
             mcnSqlite = cnSqlite
         End Sub
 
+        Public Function BeginTransaction() As OleDbTransaction
+            Return New OleDbTransaction(Me)
+        End Function
+
         Public Sub Close()
             If mcnSqlite Is Nothing Then Exit Sub
             Dim rdItem As OleDbDataReader
@@ -128,8 +132,29 @@ Namespace Global.System.Data.OleDb
         Public Shared ReadOnly Tables As Guid = New Guid("c8b52229-5cf3-11ce-ade5-00aa0044773d")
     End Class
 
-    ''' <summary>Stand-in for OleDbTransaction: the parts only pass a command's (empty) Transaction on.</summary>
+    ''' <summary>Stand-in for OleDbTransaction: BEGIN on the connection's SQLite file, ended by Commit or Rollback.</summary>
     Friend NotInheritable Class OleDbTransaction
+        Private ReadOnly mcnConnection As OleDbConnection
+
+        Friend Sub New(ByVal cnConnection As OleDbConnection)
+            mcnConnection = cnConnection
+            Run("BEGIN")
+        End Sub
+
+        Public Sub Commit()
+            Run("COMMIT")
+        End Sub
+
+        Public Sub Rollback()
+            Run("ROLLBACK")
+        End Sub
+
+        Private Sub Run(ByVal strSql As String)
+            Using cmdSqlite As Global.Mono.Data.Sqlite.SqliteCommand = mcnConnection.SqliteConnection.CreateCommand()
+                cmdSqlite.CommandText = strSql
+                cmdSqlite.ExecuteNonQuery()
+            End Using
+        End Sub
     End Class
 
 End Namespace
