@@ -1000,7 +1000,7 @@ Friend Class frmHinPQDuct
 							txtInput(3).Text = CStr(gdbRD("Dpos_1"))
 							txtInput(4).Text = Format(CSngSafty(gdbRD("EffectQ").ToString), "0.00")
 							lblQ1.Text = Format(CSngSafty(gdbRD("EffectQ").ToString), "0.00")
-							If IsDBNull(gdbRD("LH_1").ToString) = False Then
+							If IsDBNull(gdbRD("LH_1")) = False Then
 								mintLH(mintMode) = CIntSafty(gdbRD("LH_1"))
 							Else
 								mintLH(mintMode) = -1
