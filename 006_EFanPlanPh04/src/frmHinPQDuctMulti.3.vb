@@ -408,13 +408,13 @@ Partial Public Class frmHinPQDuctMulti
         frmHinban.flexHinban.Rows.Count = 2
         '
         ' 適用後、ノッチ数をラベルに表示
-        frmHinban.lblDuctSelectNotch.Text = mintLH(0) + 1
+        frmHinban.lblDuctSelectNotch.Text = mintLH(mintMode) + 1
         '
         ' 2010.07.18 Start
         ' 適用後、ノッチの状態をラベルに表示　表示色も変更
-        frmHinban.lblDuctNotchType.Text = cmdNoti(mintLH(0)).Text
-        ' The notch shown is mintLH(0) + 1, the one-based step of side 0, whichever side was
-        ' applied last.
+        frmHinban.lblDuctNotchType.Text = cmdNoti(mintLH(mintMode)).Text
+        ' The notch shown is mintLH(mintMode) + 1, the one-based step of the side applied last,
+        ' so a supply-only unit shows its supply notch.
         frmHinban.lblQOut.ForeColor = Color.Blue
         frmHinban.lblQ.ForeColor = Color.Blue
         frmHinban.lblQIn.ForeColor = Color.Blue
