@@ -673,6 +673,41 @@ Public Class Part006Tests
         Assert.Equal("1|FV-S301|9|W0|フレキダクト", Sqlite(Path.Combine(strRoot, "Work", mcstrKanriNo, "EFanPlan.mdb"), "select RoomID||'|'||Hinban||'|'||cast(KikiFlg as integer)||'|'||DuctCode||'|'||Syu from tblDuctPipe"))
     End Sub
 
+    ''' <summary>006-15 (issue 86): on a fan with no stored extension, a duct type that takes a length tried and なし chosen again, OK closes at once (no length asked).</summary>
+    <Fact>
+    Public Sub DuctExtension_NoExtensionClosesOnOk()
+        Dim strShown As String = OnHinban(MakeRunFolder(), Function(h)
+                                                               Dim strMsg As String = ""
+                                                               Dim tmr As New Timer With {.Interval = 300}
+                                                               Dim tmrMsg As New Timer With {.Interval = 300}
+                                                               AddHandler tmrMsg.Tick, Sub()
+                                                                                           For Each m As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                                                                               If m.Modal AndAlso m.Visible AndAlso Not TypeOf m Is Ph04.frmDuctExtension AndAlso m IsNot h Then strMsg &= m.Text & "|" : m.Close()
+                                                                                           Next
+                                                                                       End Sub
+                                                               AddHandler tmr.Tick, Sub()
+                                                                                        Dim d As Ph04.frmDuctExtension = Application.OpenForms.OfType(Of Ph04.frmDuctExtension)().FirstOrDefault()
+                                                                                        If d Is Nothing OrElse Not d.Visible OrElse CStr(d.Tag) = "Initialize" Then Exit Sub
+                                                                                        tmr.Stop()
+                                                                                        d.optExtension_1.Checked = True
+                                                                                        For i As Integer = 0 To d.cboSyu.Items.Count - 1
+                                                                                            d.cboSyu.SelectedIndex = i
+                                                                                            If d.txtDuctLen.Enabled Then Exit For
+                                                                                        Next
+                                                                                        d.optExtension_0.Checked = True
+                                                                                        d.OK_Button.PerformClick()
+                                                                                        If d.Visible Then d.Close()
+                                                                                    End Sub
+                                                               tmr.Start()
+                                                               tmrMsg.Start()
+                                                               h.cmdDuctExten.PerformClick()
+                                                               tmr.Stop()
+                                                               tmrMsg.Stop()
+                                                               Return CStr(h.cmdDuctExten.Tag) & "," & strMsg
+                                                           End Function, "INSERT INTO tblHinban (ZumenID, RoomID, RoomIDSub, KikiType, Hinban, Daisu) VALUES (1, 1, 0, 0, 'FV-S301', 1), (1, 2, 0, 0, 'VF-100A', 1);", False)
+        Assert.Equal("0,::FV-S301;FV-S301", strShown)
+    End Sub
+
     ''' <summary>
     ''' 006-14: on Living's saved central fan FY-CF01, 本体品番変更 and 選択 take it again (the master has no air-flow rows
     ''' for it: 風量取得 says so); ダクト計算開始 opens the P-Q duct screen, where フレキダクト, 2 m and the notch 強 give the
@@ -915,6 +950,35 @@ Public Class Part006Tests
              End Sub)
         Assert.Equal("zktBackground|zktLabel", Sqlite(strDb, "select group_concat(ZukeiType,'|') from (select ZukeiType from tblZukei order by ZukeiType)"))
         Assert.Equal("0", Sqlite(strDb, "select count(*) from tblHinban"))
+    End Sub
+
+    ''' <summary>006-32 (issue 86): プラン変更 with diaSymbolKill's default keeps the local equipment symbols, also when there are more than 301 of them.</summary>
+    <Fact>
+    Public Sub PlanChange_KeepsManyLocalSymbols()
+        Dim strRoot As String = MakeRunFolder()
+        Dim strDb As String = MakeProject(strRoot)
+        Sqlite(strDb, "INSERT INTO tblPhase (mcintPhaseSelect, mcintPhaseEdit1) VALUES (1, 1);" &
+               " INSERT INTO tblZukei (ZumenID, ZukeiType, Strings, RoomID, KikiType, Value1, Hinban) WITH RECURSIVE n(i) AS (SELECT 1 UNION ALL SELECT i + 1 FROM n WHERE i < 302) SELECT 1, 'zktSymbolFan', '', 1, 2, i, 'VF-100A' FROM n;")
+        OnUi(Sub()
+                 Dim f As Ph04.frmMain = ShowPage(strRoot)
+                 Try
+                     Answer(Function(w)
+                                If CStr(w.Tag) = "Initialize" Then Return False
+                                Dim p As Ph04.frmPlanSet = TryCast(w, Ph04.frmPlanSet)
+                                If p IsNot Nothing Then
+                                    p.cmdPlan_21.PerformClick()
+                                    p.OK_Button.PerformClick()
+                                Else
+                                    Dim b As Button = FindButton(w, "OK", "はい(Y)", "はい", "Yes")
+                                    If b IsNot Nothing Then b.PerformClick()
+                                End If
+                                Return False
+                            End Function, Sub() f.cmdPlan.PerformClick())
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Equal("302", Sqlite(strDb, "select count(*) from tblZukei where KikiType = 2"))
     End Sub
 
     ''' <summary>006-25 judges the side chosen at once: 給気側 hands DuctRASA 0 to what CalcEffect reads, so the exhaust fans' 260 m3/h no longer count (設計換気量 0.00, 不適合); 排気側 judges them again.</summary>
