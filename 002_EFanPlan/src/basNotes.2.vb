@@ -700,6 +700,7 @@ Partial Module basNotes
                                 strSikiti = AnsiLeftB(strSikiti, 20)
                             End If
                         End If
+                        strSikiti = AnsiLeftB(strSikiti, 20)
                     End If
 
                     gcmd.CommandText = gcmd.CommandText & _
@@ -728,6 +729,7 @@ Partial Module basNotes
                                 strSeq = AnsiLeftB(strSeq, 20)
                             End If
                         End If
+                        strSeq = AnsiLeftB(strSeq, 20)
                     End If
 
                     gcmd.CommandText = gcmd.CommandText & _
