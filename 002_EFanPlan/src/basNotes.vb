@@ -721,6 +721,7 @@ Partial Module basNotes
                                     strItems = AnsiLeftB(strItems, 20)
                                 End If
                             End If
+                            strItems = AnsiLeftB(strItems, 20)
                         End If
 
                         gcmd.CommandText = gcmd.CommandText & " ,Tel  = '" & SqlQuote(Trim(strItems)) & "'"
@@ -743,6 +744,7 @@ Partial Module basNotes
                                     strItems = AnsiLeftB(strItems, 20)
                                 End If
                             End If
+                            strItems = AnsiLeftB(strItems, 20)
                         End If
 
                         gcmd.CommandText = gcmd.CommandText & " ,Fax  = '" & SqlQuote(Trim(strItems)) & "'"
