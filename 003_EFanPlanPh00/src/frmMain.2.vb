@@ -625,7 +625,9 @@ line_Exit_Sub:
         ' Errors are ignored so that one failing close does not skip the remaining forms and
         ' connections.
         On Error Resume Next
-        For Each f In My.Application.OpenForms
+        Dim arrForms(My.Application.OpenForms.Count - 1) As Form
+        Call DirectCast(My.Application.OpenForms, System.Collections.ICollection).CopyTo(arrForms, 0)
+        For Each f In arrForms
             If f.Name <> Me.Name Then
                 f.Close()
             End If
