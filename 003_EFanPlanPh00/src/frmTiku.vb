@@ -397,7 +397,7 @@ Friend Class frmTiku
 				'選択された市町村番号を保存
 				mintArea2 = lstArea_1_itemData.Items.Item(lstArea_1.SelectedIndex)
 				
-				lblSelect_2.Text = lstArea_1_itemData.Items.Item(lstArea_1.SelectedIndex)
+				lblSelect_2.Text = lstArea_1.Items.Item(lstArea_1.SelectedIndex)
 				
 				Call SetTiku(2)
 				fraTiku_3.Visible = True
