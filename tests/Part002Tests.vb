@@ -86,6 +86,43 @@ Public Class Part002Tests
         Assert.Equal("CSV House|1", Sqlite(strDb, "select Kenmei||'|'||PowerSourceCode from tblBukken"))
     End Sub
 
+    ''' <summary>002-11 (issue 86): a project CSV whose first field is blank is still read into tblBukken.</summary>
+    <Fact>
+    Public Sub NewPlan_EcoMode_ReadsACsvWithBlankFirstField()
+        Dim strRoot As String = MakeRunFolder()
+        Dim strNotes As String = Path.Combine(strRoot, "Notes")
+        Directory.CreateDirectory(strNotes)
+        Dim strField As String() = Enumerable.Repeat("", 125).ToArray()
+        strField(1) = "山田" : strField(28) = "CSV House" : strField(30) = "60Hz"
+        File.WriteAllText(Path.Combine(strNotes, "kenki_2501002.csv"), String.Join(",", strField) & vbCrLf &
+                          String.Concat(Enumerable.Repeat(New String(","c, 124) & vbCrLf, 7)), Text.Encoding.Default)
+        OnUi(Sub()
+                 PointIni(EFanPlan.basFanPlanning.gIni, strRoot)
+                 EFanPlan.basFanPlanning.gIni.intEcoMode = 1
+                 EFanPlan.basFanPlanning.gIni.intCustomer = 0
+                 EFanPlan.basFanPlanning.gIni.intEigyou = 0
+                 EFanPlan.basFanPlanning.gMesc.strEcoIn = strNotes
+                 EFanPlan.basFanPlanning.L_W.JobNo = EFanPlan.basCommon.SetKenmei
+                 Dim tmr As New Timer With {.Interval = 100}
+                 AddHandler tmr.Tick, Sub()
+                                          Dim dlg As EFanPlan.frmBukkenNew = EFanPlan.My.MyProject.Forms.frmBukkenNew
+                                          If Not dlg.Visible OrElse CStr(dlg.Tag) <> "" Then Exit Sub
+                                          tmr.Stop()
+                                          dlg.txtKanriNo.Text = "2501002"
+                                          dlg.cmdNots.PerformClick()
+                                          dlg.cmdOK.PerformClick()
+                                      End Sub
+                 tmr.Start()
+                 Try
+                     EFanPlan.My.MyProject.Forms.frmMain.ProcessPageOutStart()
+                 Finally
+                     EFanPlan.basFanPlanning.gIni.intEcoMode = 0
+                     EFanPlan.basFanPlanning.gMesc.strEcoIn = ""
+                 End Try
+             End Sub)
+        Assert.Equal("CSV House|1", Sqlite(Path.Combine(strRoot, "Work", "2501002", "EFanPlan.mdb"), "select Kenmei||'|'||PowerSourceCode from tblBukken"))
+    End Sub
+
     ''' <summary>Shown as Mono keeps it (Control.Visible also asks the parents, and these forms are not shown).</summary>
     Private Shared Function Shown(ByVal c As Control) As Boolean
         Return CBool(GetType(Control).GetField("is_visible", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(c))
