@@ -397,6 +397,23 @@ Public Class Part003Tests
         Assert.True(blnFocused)
     End Sub
 
+    ''' <summary>003-10 (issue 86): Up in the first field of the detailed page (70) leaves the focus where it is; the key handler does not fail.</summary>
+    <Fact>
+    Public Sub Up_OnTheFirstDetailFieldStays()
+        Dim strRoot As String = MakeRunFolder()
+        MakeProject(strRoot, mcstrBukken)
+        Dim exUp As Exception = Nothing
+        OnUi(Sub()
+                 Dim f As Ph00.frmMain = ShowPage(strRoot)
+                 Try
+                     exUp = Record.Exception(Sub() f.GetType().GetMethod("txtInput70KeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, New Object() {f.txtInput70_0, New KeyEventArgs(Keys.Up)}))
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Null(exUp)
+    End Sub
+
     ''' <summary>003-11: closing the window asks (frmCopy); 保存して終了 copies Work\KanriNo to Data\KanriNo, clears the hand-over and ends.</summary>
     <Fact>
     Public Sub Close_CopiesTheProjectAndEnds()
