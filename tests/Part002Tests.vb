@@ -24,6 +24,21 @@ Public Class Part002Tests
             End Try
         End Using
     End Sub
+    ''' <summary>002-2 (issue 86): a user RunCostDB.mdb without tblCost still starts to the 初期設定 page, and tblColorName is still added.</summary>
+    <Fact>
+    Public Sub Start_WithoutTheCostTableStillSeedsTheColorTable()
+        Dim strRoot As String = MakeRunFolderWithExes()
+        Dim strDb As String = Path.Combine(strRoot, "User", "RunCostDB.mdb")
+        Sqlite(strDb, "DROP TABLE tblCost")
+        Using p As Process = StartExe(strRoot, "EFanPlan.exe")
+            Try
+                Assert.True(WaitWindow(p, "初期設定"), "the 初期設定 page did not open")
+                Assert.True(PumpUntil(Function() Sqlite(strDb, "select count(*) from sqlite_master where name='tblColorName'") = "1"), "tblColorName was not added")
+            Finally
+                If Not p.HasExited Then p.Kill()
+            End Try
+        End Using
+    End Sub
     ''' <summary>002-10: behind the expiry check, the new-plan job takes a KanriNo in frmBukkenNew and makes its work database.</summary>
     <Fact>
     Public Sub NewPlan_CopiesTheTemplateIntoWork()
