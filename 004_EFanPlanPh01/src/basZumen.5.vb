@@ -346,7 +346,7 @@ Partial Module basZumen
                                                 ' the pass.
                                                 objZukei = mcolZukeis.Item(j1)
                                                 i = basCommon.SplitStringByDelimiter(objZukei.strStrings, strValues, ",")
-                                                If strValues(6) = intBuzaiID Then
+                                                If i > 6 AndAlso strValues(6) = intBuzaiID Then
                                                     Call mcolZukeis.Remove(j1)
                                                     Exit For
                                                 End If
@@ -432,7 +432,7 @@ Partial Module basZumen
                         For c2 = 1 To mcolZukeis.Count
                             objZukei = mcolZukeis.Item(c2)
                             i = basCommon.SplitStringByDelimiter(objZukei.strStrings, strValues, ",")
-                            If i > 5 Then
+                            If i > 6 Then
                                 If lngPoint2 = strValues(6) Then
                                     objZukei.lngValue7 = 0
                                     Exit For
