@@ -357,7 +357,7 @@ Partial Module basZumen
                                 objZukei.lngValue5 = 10
                             End If
                             If objZukei.lngValue6 < 10 Then
-                                objZukei.lngValue2 = objSelectZukei.lngValue2 + objSelectZukei.lngValue6 - 10
+                                objZukei.lngValue2 = objSelectZukei.lngValue2 + (objSelectZukei.lngValue5 / 2) - 10
                                 objZukei.lngValue6 = 10
                             End If
 
@@ -375,7 +375,7 @@ Partial Module basZumen
                             objZukei.lngValue5 = objZukei.lngValue5 - lngMovingX
                             objZukei.lngValue6 = objZukei.lngValue6 + lngMovingY
                             If objZukei.lngValue5 < 10 Then
-                                objZukei.lngValue1 = objSelectZukei.lngValue1 + objSelectZukei.lngValue5 - 10
+                                objZukei.lngValue1 = objSelectZukei.lngValue1 + (objSelectZukei.lngValue5 / 2) - 10
                                 objZukei.lngValue5 = 10
                             End If
                             If objZukei.lngValue6 < 10 Then
