@@ -106,8 +106,8 @@ Partial Public Class frmMain
         For Each objTmp In mcolZukeis
             ' A paste's range frame (type 44) and its shadow box (type 0 in group 8888), shown until the paste ends, are not stored.
             If objTmp.intType = Zukei.ZukeiType.zktRangeArea Or (objTmp.intType = zktBox And objTmp.lngGroopNo = 8888) Then Continue For
-            ' strTmp is not reset per shape. A type matching no Case is saved with the previous
-            ' shape's name, or "" for the first shape.
+            ' strTmp is reset per shape, so a type matching no Case is saved with the name "".
+            strTmp = ""
             Select Case objTmp.intType
                 Case zktBackground
                     strTmp = "zktBackground"
