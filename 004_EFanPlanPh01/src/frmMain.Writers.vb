@@ -24,6 +24,10 @@ Partial Public Class frmMain
 
         gcmd.Parameters.Clear()
 
+        Dim tmp_Tran As OleDbTransaction = gcmd.Connection.BeginTransaction()
+        gcmd.Transaction = tmp_Tran
+        Try
+
         '----- DBの初期化 -----
         gcmd.CommandText = "DELETE from " & strTblName
         gcmd.ExecuteNonQuery()
@@ -64,11 +68,21 @@ Partial Public Class frmMain
                 Try
                     .ExecuteNonQuery()
                 Catch ex As Exception
+                    tmp_Tran.Rollback()
+                    Exit Function
                 End Try
             End With
         Next intRow
 
+        tmp_Tran.Commit()
         UpdateConnData = True
+
+        Catch
+            tmp_Tran.Rollback()
+            Throw
+        Finally
+            gcmd.Transaction = Nothing
+        End Try
 
     End Function
     ''' <summary>
