@@ -390,6 +390,8 @@ Partial Friend Class Zukei
             Dim zxPoint(10) As POINTAPI
             Dim zzPoint(10) As POINTAPI
             Dim zNo As Short
+            ReDim lngRr(10)
+            ReDim lngTt(10)
 
             If intFaceCnt_L > 0 Then
                 i = 0
