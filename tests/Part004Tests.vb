@@ -574,6 +574,32 @@ Public Class Part004Tests
     End Sub
 
     ''' <summary>
+    ''' 004-3 (issue 86): CaltaLia ends without leaving a reply (no SUB02.DAT): 図面読込 keeps the drawing's file name and
+    ''' counts no drawing.
+    ''' </summary>
+    <Fact>
+    Public Sub Browse_NoReply_KeepsDrawing()
+        Dim strRoot As String = MakeRunFolder()
+        MakeK0004WithDrawing(strRoot)
+        Dim strResult As String = Nothing
+        Dim noReply As Action(Of Form) = Sub(w)
+                                             File.Delete(Path.Combine(strRoot, "User", "SUB02.DAT"))
+                                             PressFirstButton(w)
+                                         End Sub
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh01.frmMain = ShowPage(strRoot)
+                 Try
+                     Dim intCnt As Integer = Global.EFanPlanPh01.basFanPlanning.L_W.ZumenCnt
+                     AnswerEach(f, {noReply}, Sub() f.cmdBrowse_0.PerformClick())
+                     strResult = f.txtFileName_0.Text & "|" & CStr(Global.EFanPlanPh01.basFanPlanning.L_W.ZumenCnt - intCnt)
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Equal("図面1.png|0", strResult)
+    End Sub
+
+    ''' <summary>
     ''' 004-7: in 選択 mode a rubber band on the drawing (as the control reports it) sets the selection boxes and flexZumen
     ''' columns 3-6; a band dragged up-left gives the same selection as the same band dragged down-right.
     ''' </summary>
