@@ -574,11 +574,11 @@ Public Class Part004Tests
     End Sub
 
     ''' <summary>
-    ''' 004-3 (issue 86): CaltaLia ends without leaving a reply (no SUB02.DAT): 図面読込 keeps the drawing's file name and
-    ''' counts no drawing.
+    ''' 004-3/004-4 (issue 86): CaltaLia ends without leaving a reply (no SUB02.DAT): 図面読込 keeps the drawing's file name
+    ''' and counts no drawing; 図面差替 keeps the drawing, its selection and its scale.
     ''' </summary>
     <Fact>
-    Public Sub Browse_NoReply_KeepsDrawing()
+    Public Sub BrowseAndReplace_NoReply_KeepDrawing()
         Dim strRoot As String = MakeRunFolder()
         MakeK0004WithDrawing(strRoot)
         Dim strResult As String = Nothing
@@ -592,11 +592,13 @@ Public Class Part004Tests
                      Dim intCnt As Integer = Global.EFanPlanPh01.basFanPlanning.L_W.ZumenCnt
                      AnswerEach(f, {noReply}, Sub() f.cmdBrowse_0.PerformClick())
                      strResult = f.txtFileName_0.Text & "|" & CStr(Global.EFanPlanPh01.basFanPlanning.L_W.ZumenCnt - intCnt)
+                     AnswerEach(f, {noReply}, Sub() f.cmdRev_0.PerformClick())
+                     strResult &= String.Join(",", "", f.txtFileName_0.Text, f.txtSelectWidth_0.Text, f.txtSelectHeight_0.Text, f.txtScaleFactor_0.Text)
                  Finally
                      ClosePage(f)
                  End Try
              End Sub)
-        Assert.Equal("図面1.png|0", strResult)
+        Assert.Equal("図面1.png|0,図面1.png,100,80,100", strResult)
     End Sub
 
     ''' <summary>
