@@ -1002,6 +1002,7 @@ ReadHontaiData_Err:
 
         gcmd.CommandText = "select * from tblPointD order by BuzaiID,SubNo"
         gdbRD = gcmd.ExecuteReader()
+        On Error GoTo ReadPointData_Err
         Do While gdbRD.Read = True
 
             ' Points with BuzaiID 0 are skipped and get no grid row, so they are also dropped by
@@ -1036,6 +1037,12 @@ ReadHontaiData_Err:
 
         ReadPointData = True
         On Error GoTo 0
+        Exit Function
+
+ReadPointData_Err:
+        Dim exRead As Exception = Err.GetException()
+        If Not gdbRD.IsClosed Then gdbRD.Close()
+        Throw exRead
 
     End Function
 
