@@ -921,12 +921,14 @@ Partial Module basZumen
                                     Exit For
                                 End If
                             Next
+                            If Not (objZukei9.intType = 46 And objZukei9.strStrings = objZukei.strStrings And objZukei9.lngValue8 = objZukei.lngValue8 - 1) Then objZukei9 = Nothing
                         Else
                             For Each objZukei9 In mcolZukeis
                                 If objZukei9.intType = 43 And objZukei9.strStrings = objZukei.strStrings And objZukei9.lngValue8 = objZukei.lngValue8 + 1 Then
                                     Exit For
                                 End If
                             Next
+                            If Not (objZukei9.intType = 43 And objZukei9.strStrings = objZukei.strStrings And objZukei9.lngValue8 = objZukei.lngValue8 + 1) Then objZukei9 = Nothing
                         End If
                     Else
                         objZukei9 = Nothing
@@ -1019,6 +1021,7 @@ Partial Module basZumen
                                 Exit For
                             End If
                         Next
+                        If Not (objZukei9.intType = 53 And objZukei9.lngValue8 = objZukei.lngValue8 - 1) Then objZukei9 = Nothing
                     Else
                         shtFound = 0
                         For Each objZukei9 In mcolZukeis
