@@ -119,8 +119,9 @@ Partial Module basRoomList
         '-------------------------------------------------------------------------
         If Excel_App_Open(frmMain, "部屋設定一覧表") = False Then Exit Sub
 
-' If the book cannot be opened, the template is copied once into tmp_up2 and opened there.
-' intStatus 1 stops a second retry and later sends the saved copy back to gstrBookNameSave.
+' If the book cannot be opened, the template (in batch mode L_W.BookName) is copied once into
+' tmp_up2 and opened there. intStatus 1 stops a second retry and later sends the saved copy
+' back to gstrBookNameSave (in batch mode to L_W.BookName).
 ReTry:
         On Error Resume Next
         xlsBook = xlsApp.Workbooks.Open(FileName:=gstrBookName)
@@ -141,7 +142,11 @@ ReTry:
                 Else
                     gstrBookName = strClip & "\" & Trim(L_W.KanriNo) & "部屋設定一覧.XLS"
                 End If
-                My.Computer.FileSystem.CopyFile((strFolder & "\" & strBook), gstrBookName, True)
+                If L_W.AllPrintSw = 2 Or L_W.AllPrintSw = 1 Then
+                    My.Computer.FileSystem.CopyFile(L_W.BookName, gstrBookName, True)
+                Else
+                    My.Computer.FileSystem.CopyFile((strFolder & "\" & strBook), gstrBookName, True)
+                End If
                 ' Clears the error so the retry starts clean.
                 Err.Number = 0
                 GoTo ReTry
@@ -179,6 +184,9 @@ ReTry:
 
             xlsBook.Close()                         ' EXCEL出力ファイルClose()
             xlsBook = Nothing
+            If intStatus = 1 Then
+                My.Computer.FileSystem.CopyFile(gstrBookName, L_W.BookName, True)
+            End If
             xlsApp.Quit()                           ' EXCELオブジェクト Quit()
             xlsApp = Nothing
 
