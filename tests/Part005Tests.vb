@@ -592,6 +592,37 @@ Public Class Part005Tests
         Assert.Equal("/10.5,Loft/2.0", Sqlite(strDb, "select group_concat(RoomName||'/'||printf('%.1f',RoomArea)) from (select * from tblRoomCalc order by SeqNumber)"))
     End Sub
 
+    ''' <summary>005-15: a room split by the detail calculation keeps its blue figures when another room is then confirmed unsplit.</summary>
+    <Fact>
+    Public Sub SyousaiCalc_SplitRoomStaysBlue()
+        Dim strRoot As String = MakeRunFolder()
+        MakeProject(strRoot, mcstrRooms)
+        Dim strShown As String = ""
+        OnUi(Sub()
+                 Dim f As Ph03.frmMain = ShowPage(strRoot)
+                 Try
+                     f.flexRoom.Row = f.flexRoom.FindRow("Living", 1, 6, False, True, False)
+                     Steps(Sub() f.cmdSyousaiCalc.PerformClick(),
+                           Function(w)
+                               Dim d As Ph03.diaSyousaiCalc = DirectCast(w, Ph03.diaSyousaiCalc)
+                               d.cmdAdd.PerformClick()
+                               EditGridCell(d.flexCalcRoom, 2, 1, "Loft")
+                               EditGridCell(d.flexCalcRoom, 2, 2, "2")
+                               EditGridCell(d.flexCalcRoom, 2, 3, "1.4")
+                               Return Later(w, d.OK_Button)
+                           End Function)
+                     f.flexRoom.Row = f.flexRoom.FindRow("Bed", 1, 6, False, True, False)
+                     Steps(Sub() f.cmdSyousaiCalc.PerformClick(),
+                           Function(w) Later(w, DirectCast(w, Ph03.diaSyousaiCalc).OK_Button))
+                     strShown = f.flexRoom.GetCellStyle(f.flexRoom.FindRow("Living", 1, 6, False, True, False), 9).ForeColor.Name & "," &
+                                f.flexRoom.GetCellStyle(f.flexRoom.FindRow("Bed", 1, 6, False, True, False), 9).ForeColor.Name
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Equal("Blue,Black", strShown)
+    End Sub
+
     ''' <summary>005-15, the mistake checked: a room without floor area is not split; the page says to enter the area first.</summary>
     <Fact>
     Public Sub SyousaiCalc_WithoutArea_Asks()
@@ -662,6 +693,29 @@ Public Class Part005Tests
         Assert.Contains("追加登録しました", strSeen)
         Dim strUserDb As String = Path.Combine(strRoot, "User", "RoomDB.mdb")
         Assert.Equal("Bed,Living", Sqlite(strUserDb, "select group_concat(RoomName) from (select d.RoomName from tblPatDataNew d join tblPatNameNew n on n.PatNo = d.PatNo where n.PatName = 'Two rooms' order by d.RoomName)"))
+    End Sub
+
+    ''' <summary>005-17: registering a pattern keeps the detail rows (tblPatCalc) of the other saved patterns.</summary>
+    <Fact>
+    Public Sub Pat_KeepsOtherPatternsDetailRows()
+        Dim strRoot As String = MakeRunFolder()
+        MakeProject(strRoot, mcstrRooms)
+        Sqlite(Path.Combine(strRoot, "Msta", "RoomDB.mdb"), "INSERT INTO tblPatNameNew (PatNo, PatName) VALUES (7, 'Other'); INSERT INTO tblPatCalc (SeqNumber, PatNo, RoomName) VALUES (2, 7, 'Closet');")
+        OnUi(Sub()
+                 Dim f As Ph03.frmMain = ShowPage(strRoot)
+                 Try
+                     Steps(Sub() f.cmdPat.PerformClick(),
+                           Function(w)
+                               Dim d As Ph03.frmRoomPat = DirectCast(w, Ph03.frmRoomPat)
+                               d.txtPatName.Text = "Two rooms"
+                               Return Later(w, d.OK_Button)
+                           End Function,
+                           Press("OK"))
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Equal("Closet", Sqlite(Path.Combine(strRoot, "User", "RoomDB.mdb"), "select group_concat(RoomName) from tblPatCalc where PatNo = 7"))
     End Sub
 
     ''' <summary>005-18: 部屋パターン再読込 of the pattern registered before the rooms were cleared brings them back, deletes the placed equipment and resets the later phases.</summary>
