@@ -718,6 +718,28 @@ Public Class Part005Tests
         Assert.Equal("Closet", Sqlite(Path.Combine(strRoot, "User", "RoomDB.mdb"), "select group_concat(RoomName) from tblPatCalc where PatNo = 7"))
     End Sub
 
+    ''' <summary>005-17 without Msta\RoomDB.mdb (never copied to the user folder): the dialog says why instead of the page crashing.</summary>
+    <Fact>
+    Public Sub Pat_WithoutRoomDb_SaysWhy()
+        Dim strRoot As String = MakeRunFolder()
+        MakeProject(strRoot, mcstrRooms)
+        File.Delete(Path.Combine(strRoot, "Msta", "RoomDB.mdb"))
+        File.Delete(Path.Combine(strRoot, "User", "RoomDB.mdb"))
+        Dim strSeen As String = ""
+        OnUi(Sub()
+                 Dim f As Ph03.frmMain = ShowPage(strRoot)
+                 Try
+                     strSeen = Steps(Sub() f.cmdPat.PerformClick(),
+                                     Press("OK"),
+                                     Function(w) Later(w, DirectCast(w, Ph03.frmRoomPat).Cancel_Button))
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.StartsWith("EFanPlanPh03|", strSeen)
+        Assert.EndsWith(";部屋パターン選択;", strSeen)
+    End Sub
+
     ''' <summary>005-18: 部屋パターン再読込 of the pattern registered before the rooms were cleared brings them back, deletes the placed equipment and resets the later phases.</summary>
     <Fact>
     Public Sub PatRead_ReplacesTheRooms()
