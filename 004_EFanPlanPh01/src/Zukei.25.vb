@@ -412,12 +412,12 @@ Partial Friend Class Zukei
             Dim Xmin As Integer
             Dim Ymax As Integer
             Dim Ymin As Integer
-            Xmax = 0
-            Xmin = 9999
-            Ymax = 0
-            Ymin = 9999
-            ' The bounding box starts from 0 and 9999, so it is correct only for screen
-            ' coordinates in that range.
+            Xmax = WorkPointAPI(0).X
+            Xmin = WorkPointAPI(0).X
+            Ymax = WorkPointAPI(0).Y
+            Ymin = WorkPointAPI(0).Y
+            ' The bounding box starts from the first corner, so it is correct for any screen
+            ' coordinates.
             For i = 0 To 2
                 If Xmax < WorkPointAPI(i).X Then Xmax = WorkPointAPI(i).X
                 If Xmin > WorkPointAPI(i).X Then Xmin = WorkPointAPI(i).X
