@@ -266,7 +266,6 @@ Partial Friend Class Zukei
             Case Else
                 lngColor = SetTextColor(hdc, ColorTranslator.ToOle(Color.Black))
         End Select
-        oldPen = SelectObject(hdc, lngColor)
 
         Dim lngWeight As Integer
         lngWeight = 400
@@ -323,14 +322,7 @@ Partial Friend Class Zukei
         DeleteObject(hFont)
 
         ' 元に戻す
-        SelectObject(hdc, oldPen)
-        DeleteObject(lngColor)
-
-        '後始末
-        lngColor = SetTextColor(hdc, ColorTranslator.ToOle(Color.Black))
-        oldPen = SelectObject(hdc, lngColor)
-        SelectObject(hdc, oldPen)
-        DeleteObject(lngColor)
+        Call SetTextColor(hdc, lngColor)
 
         lngValue3 = lngBackup_lngValue3
         lngValue4 = lngBackup_lngValue4
