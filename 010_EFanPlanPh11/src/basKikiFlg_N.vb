@@ -1474,9 +1474,7 @@ Module basKikiFlg_N
             Case 280000 To 289999 'PACUP
                 IsPAC = 1
                 gintKisyuNo = 41
-            ' This range starts at 290100, while IsPAC_Set starts it at 290000. Codes
-            ' 290000–290099 therefore return 0 here with gintKisyuNo left at 1.
-            Case 290100 To 299999 'PACTN-P2023
+            Case 290000 To 299999 'PACTN-P2023
                 IsPAC = 1
                 gintKisyuNo = 51
             Case 300000 To 309999 'PACTU

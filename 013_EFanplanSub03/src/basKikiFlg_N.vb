@@ -1259,7 +1259,7 @@ Module basKikiFlg_N
             Case 280000 To 289999
                 IsPAC = 1
                 gintKisyuNo = 41
-            Case 290100 To 299999
+            Case 290000 To 299999
                 IsPAC = 1
                 gintKisyuNo = 51
             Case 300000 To 309999
