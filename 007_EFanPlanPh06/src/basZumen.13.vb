@@ -378,7 +378,7 @@ To_œ2:
                                 clsSX4.lngValue5 = 10
                             End If
                             If clsSX4.lngValue6 < 10 Then
-                                clsSX4.lngValue2 = cZukei.lngValue2 + cZukei.lngValue6 - 10
+                                clsSX4.lngValue2 = CInt(cZukei.lngValue2 - cZukei.lngValue5 / 2) + cZukei.lngValue5 - 10
                                 clsSX4.lngValue6 = 10
                             End If
 
@@ -398,7 +398,7 @@ To_œ2:
                             clsSX4.lngValue5 = clsSX4.lngValue5 - X2_1
                             clsSX4.lngValue6 = clsSX4.lngValue6 + Y2_1
                             If clsSX4.lngValue5 < 10 Then
-                                clsSX4.lngValue1 = cZukei.lngValue1 + cZukei.lngValue5 - 10
+                                clsSX4.lngValue1 = CInt(cZukei.lngValue1 - cZukei.lngValue5 / 2) + cZukei.lngValue5 - 10
                                 clsSX4.lngValue5 = 10
                             End If
                             If clsSX4.lngValue6 < 10 Then
