@@ -1364,12 +1364,14 @@ To_14:
                                     Exit For
                                 End If
                             Next
+                            If Not (cZukei2.intType = 46 And cZukei2.strStrings = cZukei.strStrings And cZukei2.lngValue8 = cZukei.lngValue8 - 1) Then cZukei2 = Nothing
                         Else
                             For Each cZukei2 In mcolZukeis
                                 If cZukei2.intType = 43 And cZukei2.strStrings = cZukei.strStrings And cZukei2.lngValue8 = cZukei.lngValue8 + 1 Then
                                     Exit For
                                 End If
                             Next
+                            If Not (cZukei2.intType = 43 And cZukei2.strStrings = cZukei.strStrings And cZukei2.lngValue8 = cZukei.lngValue8 + 1) Then cZukei2 = Nothing
                         End If
                     Else
                         cZukei2 = Nothing
