@@ -520,7 +520,7 @@ Partial Module basZumen
 
                             intArrayCount3 = SplitStringByDelimiter(clsT_Zukei_Temp.strStrings, strArray3, ",")
 
-                            If intArrayCount3 > 1 Then
+                            If intArrayCount3 > 6 Then
                                 If strArray3(6) = intTempSuctionX Then
                                     ' Only one end of one figure of the linked part is moved: the
                                     ' first whose coordinates equal the old point.
@@ -565,7 +565,7 @@ Partial Module basZumen
 
                             intArrayCount3 = SplitStringByDelimiter(clsT_Zukei_Temp.strStrings, strArray3, ",")
 
-                            If intArrayCount3 > 1 Then
+                            If intArrayCount3 > 6 Then
                                 If strArray3(6) = intTempDischX Then
                                     If shtX = clsT_Zukei_Temp.lngValue1 And shtY = clsT_Zukei_Temp.lngValue2 Then
                                         clsT_Zukei_Temp.lngValue1 = intG_Sucsionx
@@ -655,7 +655,7 @@ Partial Module basZumen
 
             intArrayCount3 = SplitStringByDelimiter(clsT_Zukei_Temp.strStrings, strArray3, ",")
 
-            If intArrayCount3 > 1 Then
+            If intArrayCount3 > 6 Then
                 ' Every figure of the part gets the discharge size, not just the first one.
                 If strArray3(6) = intTargetBuzaiID Then clsT_Zukei_Temp.lngDsize = lngDsize4
             End If
