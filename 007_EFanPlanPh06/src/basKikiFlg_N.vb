@@ -1483,8 +1483,7 @@ getDuctFanRotation_Exit:
         End If
     End Function
     ''' <summary>
-    ''' Returns 1 for 260000-289999 and 290100-339999. 290000-290099 is not a package here, although
-    ''' IsPAC_Set counts it. 400000-419999 returns 0 but still sets gintKisyuNo.
+    ''' Returns 1 for 260000-339999. 400000-419999 returns 0 but still sets gintKisyuNo.
     ''' </summary>
     Public Function IsPAC(ByVal intKikiFlg_N As Integer) As Short
 
@@ -1504,7 +1503,7 @@ getDuctFanRotation_Exit:
             IsPAC = 1 'パッケージ
             gintKisyuNo = 41 '機種選定時のwichi_iという操作
 
-        ElseIf intKikiFlg_N >= 290100 And intKikiFlg_N <= 299999 Then
+        ElseIf intKikiFlg_N >= 290000 And intKikiFlg_N <= 299999 Then
             IsPAC = 1 'パッケージ
             gintKisyuNo = 51 '機種選定時のwichi_iという操作
         ElseIf intKikiFlg_N >= 300000 And intKikiFlg_N <= 309999 Then
