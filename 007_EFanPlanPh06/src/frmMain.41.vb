@@ -223,6 +223,7 @@ Partial Public Class frmMain
             '図形選択されていたならば
             If Zukei1.blnSelect = True Then Exit For
         Next
+        If Zukei1 Is Nothing OrElse Zukei1.blnSelect = False Then Exit Sub
 
         ' The first selected shape is used; field 1 of its strStrings is the kind and field 6 the
         ' element ID.
