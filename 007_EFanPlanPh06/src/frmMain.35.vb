@@ -65,6 +65,7 @@ Partial Public Class frmMain
                 Exit For
             End If
         Next
+        If zukeiWork Is Nothing OrElse zukeiWork.blnSelect = False Then Exit Sub
         '↑↑↑↑↑↑2017/12/06
 
         'コピースタート位置の入っているCrectGridの項目を調べる
