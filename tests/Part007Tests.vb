@@ -138,6 +138,21 @@ Public Class Part007Tests
         End Using
     End Sub
 
+    ''' <summary>007-3 (issue 86): a right click on a drawing with no shape on it opens no error; 保存 still writes the plan.</summary>
+    <Fact>
+    Public Sub RightClick_OnAnEmptyDrawing_Save()
+        Dim strRoot As String = MakeProject()
+        Using p As Process = StartPlanning(strRoot)
+            Try
+                Xdotool("mousemove 600 500 click 3 sleep 1.5 key Escape sleep 1")
+                ClickButton("保存")
+                Assert.True(PumpUntil(Function() Sqlite(ProjectDb(strRoot), "select count(*) from tblZukei where ZukeiType='zktKigouRatio' and ZumenID=1") = "2", 60), "the plan was not saved")
+            Finally
+                KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
     ''' <summary>007-27: 次へ pages the plan out (the duct part check of 013's frmDuctMitu, OK) and hands over to the application plan (PhaseNo 12, EFanPlanPh09), closing 007.</summary>
     <Fact>
     Public Sub Next_HandsOverToTheApplicationPlan()
