@@ -1493,7 +1493,7 @@ Raw_Continue7:
                     gdbRDMst = gcmdMst.ExecuteReader
                     Do While gdbRDMst.Read
                         sHinbanNo = gdbRDMst("PN_reducer")          '品番
-                        strHinmei = gdbRDMst("Comment")          '備考
+                        strHinmei = gdbRDMst("Comment").ToString          '備考
                         Widh1 = gdbRDMst("duct1") * 1000          'duct1
                         Widh2 = gdbRDMst("duct2") * 1000          'duct2
                         Hight1 = Hight1 + 1
