@@ -603,6 +603,24 @@ Public Class Part007Tests
         Assert.Equal("VF-100J|　金　￥20,000.-（税込）", strRead)
     End Sub
 
+    ''' <summary>007-27 (issue 86): 202 hand-entered room items (tblBuzaiK kind 101) of rooms no longer planned; 次へ removes them and hands over.</summary>
+    <Fact>
+    Public Sub Phase11_Next_WithManyRoomItems_HandsOver()
+        Dim strRoot As String = MakePlannedProject("PhaseNo=11")
+        Sqlite(ProjectDb(strRoot), "WITH RECURSIVE c(n) AS (SELECT 90 UNION ALL SELECT n+1 FROM c WHERE n<291) INSERT INTO tblBuzaiK (RoomID,Syu) SELECT n,101 FROM c;")
+        Using p As Process = StartPlanning(strRoot)
+            Try
+                ClickButton("次へ")
+                Assert.True(WaitWindow(p, "ダクト品番組合せの確認・設定", 60), "the duct part check did not open")
+                ClickButton("OK")
+                Assert.True(HandedOver(strRoot, "PhaseNo=12"), "PhaseNo 12 was not handed over")
+            Finally
+                KillRun(strRoot)
+            End Try
+        End Using
+        Assert.Equal("0", Sqlite(ProjectDb(strRoot), "select count(*) from tblBuzaiK where Syu=101"))
+    End Sub
+
     ''' <summary>
     ''' 007-24, the mistake it checks: the planned unit's RA port marked unused (9999), 判定 refuses it (未接続ﾁｪｯｸ: VF-100J needs
     ''' one RA port) and the plan stays open.
