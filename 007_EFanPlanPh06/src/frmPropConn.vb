@@ -642,7 +642,7 @@ Public Class frmPropConn
                 wkHeike = "不燃"
             Case "H0", "H1", "H2"
                 wkHeike = "高断熱"
-            Case "F0", "F1", "F2"
+            Case "F0", "F1"
                 wkHeike = "フレキ"
             Case "S0", "S1"
                 wkHeike = "消音"
