@@ -931,8 +931,6 @@ Partial Public Class frmPropD_QD
 						z.strStrings = z.strStrings & CStr(mintHontaiID) & "," & CStr(intRow_Fan) & "," & Trim(CStr(frmMain.flexBuzai(intQthro, 3))) & "," & CStr(0) & "," & CStr(0) & ","
 						
 						z.strStrings = z.strStrings & CStr(1) & "," & CStr(0) & "," & CStr(0)
-						
-						z.strStrings = z.strStrings & CStr(1) & "," & CStr(0) & "," & CStr(0)
 						'--- 自動カット追加
 						i = 0
 						z.ConPointWork(i).Face = "L" 'R 2013/07/09
