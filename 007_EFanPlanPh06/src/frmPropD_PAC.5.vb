@@ -209,7 +209,9 @@ Partial Public Class frmPropD_PAC
 		picZukei.Visible = True
 		
 		'データを書き込むためのイメージを生成
+		Dim imgOld As System.Drawing.Image = picZukei.Image
 		picZukei.Image = New System.Drawing.Bitmap(picZukei.Width, picZukei.Height)
+		If imgOld IsNot Nothing Then imgOld.Dispose()
 		
 		'描画先とするImageオブジェクトを作成する
 		a = System.Drawing.Graphics.FromImage(picZukei.Image)
