@@ -321,7 +321,9 @@ Partial Public Class frmPropD_QC
         lngOffsetY = CInt(L_W.OffsetY)
 
         '描画クリア
+        Dim imgOld As System.Drawing.Image = Me.picZukei.Image
         Me.picZukei.Image = New Bitmap(Me.picZukei.Width, Me.picZukei.Height)
+        If imgOld IsNot Nothing Then imgOld.Dispose()
         Graph = Graphics.FromImage(Me.picZukei.Image)
         hDC = Graph.GetHdc()
         L_W.OffsetX = 0
