@@ -282,7 +282,9 @@ Partial Public Class frmPropD_QD
         sngratio = L_W.Ratio
         lngorgOffsetX = L_W.OffsetX
         lngorgOffsetY = L_W.OffsetY
+        Dim imgOld As System.Drawing.Image = picZukei.Image
         picZukei.Image = New Bitmap(picZukei.Width, picZukei.Height)                                     '描画先とするImageオブジェクトを作成する
+        If imgOld IsNot Nothing Then imgOld.Dispose()
         g1 = Graphics.FromImage(picZukei.Image)                                                        'ImageオブジェクトのGraphicsオブジェクトを作成する        
         OBJECT_HANDLE = g1.GetHdc.ToInt32
 
