@@ -1197,7 +1197,9 @@ Public Class frmPropKKan
         Dim StrRet As String
 
 
+        Dim imgOld As System.Drawing.Image = picZukei.Image
         picZukei.Image = New System.Drawing.Bitmap(picZukei.Width, picZukei.Height)
+        If imgOld IsNot Nothing Then imgOld.Dispose()
         g = System.Drawing.Graphics.FromImage(picZukei.Image)
         hDC = g.GetHdc.ToInt32
 
