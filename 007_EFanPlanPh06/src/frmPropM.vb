@@ -832,7 +832,9 @@ Public Class frmPropM
         ReDim strZukei(-1)
 
         With picZukei
+            Dim imgOld As System.Drawing.Image = .Image
             .Image = New System.Drawing.Bitmap(.Width, .Height)
+            If imgOld IsNot Nothing Then imgOld.Dispose()
             cobjGrap = System.Drawing.Graphics.FromImage(picZukei.Image)
             cobjCDC = cobjGrap.GetHdc
         End With
