@@ -1096,7 +1096,9 @@ Public Class frmPropT
         lngOffsetY = L_W.OffsetY
 
         ' A new bitmap on each call replaces the previous preview.
+        Dim imgOld As System.Drawing.Image = picZukei.Image
         picZukei.Image = New Bitmap(picZukei.Width, picZukei.Height)
+        If imgOld IsNot Nothing Then imgOld.Dispose()
         Dim g As Graphics = Graphics.FromImage(picZukei.Image)
 
         DC = g.GetHdc
