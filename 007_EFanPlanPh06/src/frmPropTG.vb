@@ -1124,7 +1124,9 @@ Public Class frmPropTG
         intOffsetY = L_W.OffsetY
 
         '描画領域を設定
+        Dim imgOld As System.Drawing.Image = picZukei.Image
         picZukei.Image = New Bitmap(picZukei.Width, picZukei.Height)
+        If imgOld IsNot Nothing Then imgOld.Dispose()
         '書込み用のデバイス・コンテキストを設定
         grfDraw = Graphics.FromImage(picZukei.Image)
         DirectGrf = grfDraw.GetHdc
