@@ -312,8 +312,8 @@ Public Class frmPropConn
         If L_W.InfoLeft > 0 Or L_W.InfoTop > 0 Then
             basConPointSet.SetSubWindowPos(Me, 0)
         Else
-            Me.Location = New System.Drawing.Point(frmMain.Panel_0.Location.X - Me.Width,
-                                                    frmMain.Panel_0.Location.Y + frmMain.Panel_0.Height - Me.Height)
+            Me.Location = New System.Drawing.Point(frmMain.Panel_0.PointToScreen(Point.Empty).X - Me.Width,
+                                                    frmMain.Panel_0.PointToScreen(Point.Empty).Y + frmMain.Panel_0.Height - Me.Height)
         End If
         Me.Tag = "Initialize"
     End Sub
