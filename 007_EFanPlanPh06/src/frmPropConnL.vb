@@ -212,7 +212,7 @@ Public Class frmPropConnL
         If L_W.InfoLeft > 0 Or L_W.InfoTop > 0 Then
             SetSubWindowPos(Me, 0)
         Else
-            Me.Location = New Point(frmMain.Panel_0.Location.X - Me.Width, frmMain.Panel_0.Location.Y + frmMain.Panel_0.Height - Me.Height)
+            Me.Location = New Point(frmMain.Panel_0.PointToScreen(Point.Empty).X - Me.Width, frmMain.Panel_0.PointToScreen(Point.Empty).Y + frmMain.Panel_0.Height - Me.Height)
         End If
         Me.Tag = "Initialize"
     End Sub
