@@ -385,10 +385,10 @@ Public Class Part007Tests
                                           Return WaitWindow(p, "VF-100J の情報", 2)
                                       End Function, 60), "the property dialog did not open on the unit")
                 Xdotool("mousemove 232 525 click 1 sleep 1 key Up sleep 0.5 key Return sleep 1")   ' 換気対応区分: 個別
-                Xdotool("mousemove 815 579 click 1")                                             ' OK
+                Xdotool("mousemove 742 579 click 1")                                             ' OK
                 Assert.True(WaitWindow(p, "部屋設定", 30), "個別 without a room was not refused")
                 Xdotool("key Return sleep 1 mousemove 232 525 click 1 sleep 1 key Down sleep 0.5 key Return sleep 1")   ' 共用1
-                Xdotool("mousemove 390 534 click 1 sleep 1 mousemove 815 579 click 1")         ' the room Living, OK
+                Xdotool("mousemove 390 534 click 1 sleep 1 mousemove 742 579 click 1")         ' the room Living, OK
                 Assert.True(PumpUntil(Function() Not WaitWindow(p, "VF-100J の情報", 1), 30), "OK did not close the dialog")
                 ClickButton("保存")
                 Assert.True(PumpUntil(Function() Sqlite(ProjectDb(strRoot), "select RoomName||'|'||RoomID from tblBuzaiD") = "Living|1", 60), "the room was not written back")
@@ -809,7 +809,7 @@ Public Class Part007Tests
                 Xdotool("mousemove 800 119 click --repeat 2 --delay 80 1")   ' the unit's row of the system list
                 Assert.True(UnitInformationShown(p), "the unit's information window did not open")
                 Threading.Thread.Sleep(2000)
-                Xdotool("mousemove 733 477 click 1 sleep 1 mousemove 815 579 click 1")   ' 浴室接続: RA1, OK
+                Xdotool("mousemove 733 477 click 1 sleep 1 mousemove 742 579 click 1")   ' 浴室接続: RA1, OK
                 Assert.True(PumpUntil(Function() Not WaitWindow(p, "VF-100J の情報", 1), 30), "OK refused the bathroom")
                 ClickButton("保存")
                 Assert.True(PumpUntil(Function() Sqlite(ProjectDb(strRoot), "select BR1 from tblHinbanD") = "RA1", 60), "the bathroom was not kept")
