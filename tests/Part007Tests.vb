@@ -614,6 +614,7 @@ Public Class Part007Tests
                 Assert.True(WaitWindow(p, "ダクト品番組合せの確認・設定", 60), "the duct part check did not open")
                 ClickButton("OK")
                 Assert.True(HandedOver(strRoot, "PhaseNo=12"), "PhaseNo 12 was not handed over")
+                Assert.True(p.WaitForExit(30000), "007 did not close after the hand-over")
             Finally
                 KillRun(strRoot)
             End Try
