@@ -509,7 +509,7 @@ Partial Public Class frmPropD_QC
                             Me.flexSetuzoku.Rows.Count = 1
                         End If
                         If intEco = 1 Then
-                            i = 1
+                            i = flexSetuzoku.Rows.Count
                             With flexSetuzoku.Rows
                                 .Count = .Count + 1
                             End With
