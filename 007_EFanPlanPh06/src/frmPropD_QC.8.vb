@@ -37,8 +37,9 @@ Partial Public Class frmPropD_QC
             S2 = CIntSafty(cmbDU(3).Text)  'MAJ
             cmbDU(1).Items.Clear()
             ' For example, capacity 10 with DU(0)=2 and DU(3)=1 gives Int((10-2-4)/2)=2. This
-            ' branch does not clamp at 0, so a negative result leaves the list empty.
+            ' branch clamps a negative result at 0, so the list always offers 0.
             nMax = Int(((nStokCase - CIntSafty(cmbDU(0).Text)) - S2 * 4) / 2)
+            If nMax < 0 Then nMax = 0
             For i = 0 To nMax Step 1
                 cmbDU(1).Items.Add(CStr(i))
             Next
@@ -63,7 +64,7 @@ Partial Public Class frmPropD_QC
                 cmbDU(3).Items.Add(CStr(i))
             Next
             Tag = "Edit"
-            If CIntSafty(cmbDU(1).Text) > nMax Or S1 > nMax Or S2 > nMax Then
+            If S2 > nMax Then
                 cmbDU(1).Text = 0
                 cmbDU(2).Text = 0
                 cmbDU(3).Text = 0
