@@ -27,6 +27,11 @@ Partial Public Class frmPropD_QD
         Dim bytWC As Short
         Dim bytSA As Short
         Dim bytOA As Short
+        Dim shtFirstRA As Short
+        Dim shtFirstSA As Short
+        Dim shtFirstWC As Short
+        Dim shtFirstEA As Short
+        Dim shtFirstOA As Short
         Dim shtPointD As Short
         Dim bytFlg As Short
         Dim bytRows As Short
@@ -86,6 +91,7 @@ Partial Public Class frmPropD_QD
             a = 1
             If lstRoom0.Items.Count = 0 Then
                 lstRoom0.Items.Add(" （直接入力）")
+                cboRoom.Items.Add(" （直接入力）")
                 lstRoomIDNew.Items.Add(0)
             End If
             With frmMain
@@ -270,46 +276,51 @@ Partial Public Class frmPropD_QD
                     ' passed to DispImage.
                     If frmMain.flexPoint.Item(intRowZ, 5) = "RA" Then
                         bytRA = bytRA + 1
+                        If bytRA = 1 Then shtFirstRA = bytRows
                         If bytRA > 1 Then
                             Me.flexSetuzoku.Item(bytRows, 1) = bytRA
                             If bytRA = 2 Then
-                                Me.flexSetuzoku.Item(bytRows - 1, 1) = bytRA - 1
+                                Me.flexSetuzoku.Item(shtFirstRA, 1) = bytRA - 1
                             End If
                         End If
                     End If
                     If frmMain.flexPoint.Item(intRowZ, 5) = "SA" Then
                         bytSA = bytSA + 1
+                        If bytSA = 1 Then shtFirstSA = bytRows
                         If bytSA > 1 Then
                             Me.flexSetuzoku.Item(bytRows, 1) = bytSA
                             If bytSA = 2 Then
-                                Me.flexSetuzoku.Item(bytRows - 1, 1) = bytSA - 1
+                                Me.flexSetuzoku.Item(shtFirstSA, 1) = bytSA - 1
                             End If
                         End If
                     End If
                     If frmMain.flexPoint.Item(intRowZ, 5) = "WC" Then
                         bytWC = bytWC + 1
+                        If bytWC = 1 Then shtFirstWC = bytRows
                         If bytWC > 1 Then
                             Me.flexSetuzoku.Item(bytRows, 1) = bytWC
                             If bytWC = 2 Then
-                                Me.flexSetuzoku.Item(bytRows - 1, 1) = bytWC - 1
+                                Me.flexSetuzoku.Item(shtFirstWC, 1) = bytWC - 1
                             End If
                         End If
                     End If
                     If frmMain.flexPoint.Item(intRowZ, 5) = "EA" Then
                         bytEA = bytEA + 1
+                        If bytEA = 1 Then shtFirstEA = bytRows
                         If bytEA > 1 Then
                             Me.flexSetuzoku.Item(bytRows, 1) = bytEA
                             If bytEA = 2 Then
-                                Me.flexSetuzoku.Item(bytRows - 1, 1) = bytEA - 1
+                                Me.flexSetuzoku.Item(shtFirstEA, 1) = bytEA - 1
                             End If
                         End If
                     End If
                     If frmMain.flexPoint.Item(intRowZ, 5) = "OA" Then
                         bytOA = bytOA + 1
+                        If bytOA = 1 Then shtFirstOA = bytRows
                         If bytOA > 1 Then
                             Me.flexSetuzoku.Item(bytRows, 1) = bytOA
                             If bytOA = 2 Then
-                                Me.flexSetuzoku.Item(bytRows - 1, 1) = bytOA - 1
+                                Me.flexSetuzoku.Item(shtFirstOA, 1) = bytOA - 1
                             End If
                         End If
                     End If
