@@ -655,7 +655,7 @@ Partial Public Class frmPropD_QD
 				End If
 			Else
 				If Trim(lblHoodHinban.Text) = "" Then
-					If frmMain.flexBuzai(intQsup, 4) = "R" Then frmMain.flexBuzai.Rows.Remove(intQsup)
+					If intQsup <> -1 AndAlso frmMain.flexBuzai(intQsup, 4) = "R" Then frmMain.flexBuzai.Rows.Remove(intQsup)
 					'2013/03/15
 					If (frmMain.flexBuzai(intQthro, 4) = "E") Or (frmMain.flexBuzai(intQthro, 4) = "F") Then
 						frmMain.flexBuzai.Rows.Remove(intQthro)
@@ -704,9 +704,11 @@ Partial Public Class frmPropD_QD
 			'接続されているﾌｧﾝである
 			z.intFaceCnt_L = z.intFaceCnt_L + 1
 			
-			' intRow_F24 is 1 from here on, so the fan symbol is created or updated below rather
-			' than removed.
-			intRow_F24 = 1
+			' intRow_F24 is 1 from here on when a fan row exists, so the fan symbol is created or
+			' updated below rather than removed.
+			If intQthro <> -1 Then
+				intRow_F24 = 1
+			End If
 			'グスリを含む接続線検索 ************************************************
 			intRow_Point = CShort(frmMain.flexPoint.FindRow(CStr(dintBuzaiID), 1, 0, False, True, False))
 			' *****************<2013/01/18-2
@@ -1039,10 +1041,12 @@ Partial Public Class frmPropD_QD
 		intSetuzoku = 0
 		j = 0
 		' *****************<2013/01/18-2
-		intSetuzoku = CShort(flexSetuzoku(1, 7))
-		j = CShort(frmMain.flexBuzai.FindRow(CStr(intSetuzoku), 1, 2, False, True, False))
-		If j <> -1 Then
-			frmMain.flexBuzai(j, 16) = 1
+		If flexSetuzoku.Rows.Count > 1 Then
+			intSetuzoku = CShort(flexSetuzoku(1, 7))
+			j = CShort(frmMain.flexBuzai.FindRow(CStr(intSetuzoku), 1, 2, False, True, False))
+			If j <> -1 Then
+				frmMain.flexBuzai(j, 16) = 1
+			End If
 		End If
 		' 2013/01/30
 		If cboSW.Visible = True Then
