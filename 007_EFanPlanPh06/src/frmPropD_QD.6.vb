@@ -59,9 +59,9 @@ Partial Public Class frmPropD_QD
 
         Next
         intVrows = SplitStringByDelimiter(ZukeiA.strStrings, strDim, ",")
-        If intVrows > 1 Then
+        If intVrows > 1 AndAlso UBound(strDim) >= 4 Then
             ' Before the dialog opens, this moves frmMain.flexSymbol to the row that matches
-            ' fields 4 and 2 of the selected figure's string. With one field or fewer, nothing
+            ' fields 4 and 2 of the selected figure's string. With fewer than five fields, nothing
             ' moves.
             For intRow = 1 To frmMain.flexSymbol.Rows.Count - 1
 
@@ -526,8 +526,8 @@ Partial Public Class frmPropD_QD
                             Dim intInOut As Short
                             Dim intNaigai As Short
 
-                            intCntWC = 1
                             flexSetuzoku.Rows.Count = flexSetuzoku.Rows.Count + 1
+                            intCntWC = flexSetuzoku.Rows.Count - 1
 
                             intInOut = GetInOut(Me.mintKikiFlg_N)
 
