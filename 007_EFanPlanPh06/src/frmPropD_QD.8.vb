@@ -70,6 +70,7 @@ Partial Public Class frmPropD_QD
                     lstRoom0.Items.Add(" （直接入力）")
                     lstRoomID0.Items.Add(0)
                     lstRoomIDNew.Items.Add(0)
+                    cboRoom.Items.Add(" （直接入力）")
                 End If
 
                 ' Area comes from mintAreaNo and is used as Area - 1, so mintAreaNo must be 1 or
