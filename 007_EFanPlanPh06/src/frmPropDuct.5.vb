@@ -28,7 +28,7 @@ Partial Public NotInheritable Class frmPropDuct
                     Exit For '30160219
                 End If '30160219
             Next i
-            If cboSyurui.SelectedIndex = 0 Then
+            If i = lstDuctSyu.Items.Count Then
                 strDuctSyuKey = "A0"
                 '//組み込みのフラグ
                 Ret = 0
@@ -73,6 +73,11 @@ NEXT_PROCCESS:
                     cboSyurui.SelectedIndex = cboSyurui.Items.Count - 1
                     Me.Tag = ""
                 End If
+            Else
+                '//既存の組み込みダクトを選択する
+                Me.Tag = "InitStart2"
+                cboSyurui.SelectedIndex = i
+                Me.Tag = ""
             End If
         Else
             mstrDuctSyu = ""
