@@ -75,6 +75,7 @@ Partial Public NotInheritable Class frmPropDuct
         cboSyurui.SelectedIndex = 0
         For ii = 0 To lstDuctSyu.Items.Count - 1
             If lstDuctSyu.Items(ii).ToString = mstrDuctSyuruiCode Then
+                cboSyurui.SelectedIndex = ii
                 Exit For
             End If
         Next ii
