@@ -749,7 +749,7 @@ Public Class frmPropJ
             Exit Sub
         End If
 
-        If lblHinban.Tag = strHinban Then
+        If mstrHinban = frmHinSelect.MstrHinban Then
             frmHinSelect.Dispose()
             Exit Sub
         End If
@@ -916,6 +916,7 @@ Public Class frmPropJ
             If intCalc < flexSetuzokuBak.Rows.Count Then
                 intCalc2 = intCalc
                 flexSetuzoku(intCalc, 3) = flexSetuzokuBak(intCalc2, 3)
+                flexSetuzoku(intCalc, 6) = flexSetuzokuBak(intCalc2, 6)
                 flexSetuzoku(intCalc, 7) = flexSetuzokuBak(intCalc2, 7)
                 flexSetuzoku(intCalc, 8) = flexSetuzokuBak(intCalc2, 8)
                 flexSetuzoku(intCalc, 10) = flexSetuzokuBak(intCalc2, 10)
