@@ -271,7 +271,7 @@ Partial Public Class frmPropK
             Next k
 
             ' 部材ポイントコレクションへの書き込み
-            For i = 0 To 20
+            For i = 0 To 19
                 ' Point i goes to flexSetuzoku row i+1, and the point number stored in the table
                 ' is 1-based.
                 k = i + 1
