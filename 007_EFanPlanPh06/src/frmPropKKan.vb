@@ -409,9 +409,9 @@ Public Class frmPropKKan
                             .Cols(SetuzokuIndex.AiteDsize).WidthDisplay = 45
 
                             ' The W/H partner columns stay hidden only when row 1's W and row 2's
-                            ' H are both zero.
-                            If CIntSafty(flexSetuzoku.Item(1, SetuzokuIndex.AiteDsizeW)) = 0 And _
-                               CIntSafty(flexSetuzoku.Item(2, SetuzokuIndex.AiteDsizeH)) = 0 Then
+                            ' H are both zero or absent.
+                            If (.Rows.Count < 2 OrElse CIntSafty(flexSetuzoku.Item(1, SetuzokuIndex.AiteDsizeW)) = 0) And _
+                               (.Rows.Count < 3 OrElse CIntSafty(flexSetuzoku.Item(2, SetuzokuIndex.AiteDsizeH)) = 0) Then
                                 .Cols(SetuzokuIndex.AiteDsizeW).WidthDisplay = 0
                                 .Cols(SetuzokuIndex.AiteDsizeH).WidthDisplay = 0
                             Else
@@ -819,8 +819,7 @@ Public Class frmPropKKan
             Next i
         End If
 
-        ' The Tag check below compares against strHinban while it is still the empty string set at
-        ' declaration.
+        ' The check below compares the chosen part number with the current one.
         Dim r As Short = frmHinSelect.ShowDialog()
 
         If r = System.Windows.Forms.DialogResult.Cancel Then
@@ -828,7 +827,7 @@ Public Class frmPropKKan
             Exit Sub
         End If
 
-        If lblHinban.Tag = strHinban Then
+        If mstrHinban = frmHinSelect.MstrHinban Then
             frmHinSelect.Dispose()
             Exit Sub
         End If
@@ -862,7 +861,7 @@ Public Class frmPropKKan
         End If
 
         strHinmei = ""
-        If i <> 0 Then
+        If i <> 0 And i < frmMain.flexSymbol.Rows.Count Then
             strHinmei = frmMain.flexSymbol.Item(i, 6)
         Else
             strHinmei = tmpStr(3)
@@ -1129,8 +1128,8 @@ Public Class frmPropKKan
                     .Cols(SetuzokuIndex.AiteDsizeH).WidthDisplay = 45
                 Case Else
                     .Cols(SetuzokuIndex.AiteDsize).WidthDisplay = 45
-                    If CIntSafty(flexSetuzoku.Item(1, SetuzokuIndex.AiteDsizeW)) = 0 And _
-                       CIntSafty(flexSetuzoku.Item(2, SetuzokuIndex.AiteDsizeH)) = 0 Then
+                    If (.Rows.Count < 2 OrElse CIntSafty(flexSetuzoku.Item(1, SetuzokuIndex.AiteDsizeW)) = 0) And _
+                       (.Rows.Count < 3 OrElse CIntSafty(flexSetuzoku.Item(2, SetuzokuIndex.AiteDsizeH)) = 0) Then
                         .Cols(SetuzokuIndex.AiteDsizeW).WidthDisplay = 0
                         .Cols(SetuzokuIndex.AiteDsizeH).WidthDisplay = 0
                     Else
