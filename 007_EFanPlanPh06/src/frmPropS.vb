@@ -545,6 +545,10 @@ Public Class frmPropS
                     If basCommon.CIntSafty(CStr(mintShapeType)) = 0 Then
                         mintShapeType = 1
                     End If
+                    If SindexTugite = 10 Then
+                        ReDim Preserve StrSubStrings(10)
+                        SindexTugite = 11
+                    End If
                     StrSubStrings(10) = mintShapeType
                 End If
 
@@ -653,7 +657,7 @@ Public Class frmPropS
             Exit Sub
         End If
 
-        If lblHinban.Tag = strKigou Then
+        If mstrHinban = frmHinSelect.MstrHinban Then
             '20170126 start
             frmHinSelect.Dispose()
             Exit Sub
