@@ -122,8 +122,8 @@ Partial Public Class frmPropX
 
             i = 1
             '0番目は空白なのでNULL処理する。
-            If lstRoom0.Items.Count = 0 Then
-                lstRoom0.Items.Add(" （直接入力）")
+            If cboRoom.Items.Count = 0 Then
+                cboRoom.Items.Add(" （直接入力）")
                 lstRoomIDNew.Items.Add(0)
             End If
 
