@@ -28,7 +28,8 @@ Partial Public Class frmPropX
 			
 			With Me
 				' The window's right edge meets the panel's left edge, and their bottoms align.
-				.Location = New System.Drawing.Point(frmMain.Panel_0.Location.X - Me.Width, frmMain.Panel_0.Location.Y + frmMain.Panel_0.Height - Me.Height)
+				Dim panelScreenPos As System.Drawing.Point = frmMain.Panel_0.PointToScreen(System.Drawing.Point.Empty)
+				.Location = New System.Drawing.Point(panelScreenPos.X - Me.Width, panelScreenPos.Y + frmMain.Panel_0.Height - Me.Height)
 			End With
 			
 		End If
