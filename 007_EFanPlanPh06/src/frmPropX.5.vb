@@ -585,7 +585,7 @@ Partial Public Class frmPropX
                         Else
                             .Item(i_RowIdx, 5) = "RA"
                         End If
-                        .Item(i_RowIdx, 4) = dblOrgScale
+                        .Item(i_RowIdx, 6) = dblOrgScale
                         .Item(i_RowIdx, 7) = 0  '寸法自動設定(フラグ)-1:設定済み
                         .Item(i_RowIdx, 11) = 0 '0107
                     End With
