@@ -216,6 +216,10 @@ Partial Public Class frmUnitSet
                     ' appears on the next switch.
                     If cboSW.Text = "" Or cboSW.SelectedIndex < 0 Then
                         MsgBox("スイッチが未選択です。", MsgBoxStyle.Information, "確認")
+                        cboKisyu.SelectedIndex = mintNowIndex
+                        flexHood.Enabled = True
+                        flexGril.Enabled = True
+                        flexDuct.Enabled = True
                         Exit Sub
                     End If
                 End If
@@ -228,6 +232,10 @@ Partial Public Class frmUnitSet
                                & "リストより選択してください。" & vbCrLf _
                                & "　※ 換気計算の判定が正しく出来なくなります。"
                         MsgBox(strMsg, MsgBoxStyle.Information, "「個別」部屋設定ﾁｪｯｸ")
+                        cboKisyu.SelectedIndex = mintNowIndex
+                        flexHood.Enabled = True
+                        flexGril.Enabled = True
+                        flexDuct.Enabled = True
                         Exit Sub
                     End If
                 End If
