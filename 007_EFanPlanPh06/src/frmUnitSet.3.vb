@@ -104,7 +104,7 @@ Partial Public Class frmUnitSet
                     e.Cancel = True
                 Else
 
-                    e.Cancel = True
+                    e.Cancel = False
                     sender.Tag = sender(e.Row, e.Col)
                     '--- START 2011/08/31 VER146 -------------------------------------------------------
                     If CIntSafty(flexDuct(e.Row, DuctIndex.SyuruiChk)) = 1 And chkDuctListPes.Checked = False Then
