@@ -817,7 +817,7 @@ Partial Public Class frmUnitSet
                             For k = 1 To mcolZukeis.Count
                                 objZukei = mcolZukeis.Item(k)
                                 intPointID = SplitStringByDelimiter(objZukei.strStrings, arrStrData, ",")
-                                If arrStrData(6) = intFan Then
+                                If intPointID > 6 AndAlso arrStrData(6) = intFan Then
                                     mcolZukeis.Remove(k)
                                     Exit For
                                 End If
