@@ -76,9 +76,11 @@ Partial Public Class frmUnitSetKabe
                 ' A wall name with no product code removes the unit part, its duct part and its
                 ' flexPoint row. The opposite case below adds them. When both are set or both are
                 ' empty, nothing is added or removed.
-                If strKabe <> "" And strHooMD = "" Then
+                If strKabe <> "" And strHooMD = "" And lngMyFlgRow <> -1 Then
 
                     lngBuzaiID = flexKabe.Item(intRow, KabeIndex.HooID)
+                    lngKikiRow = -1
+                    lngDuctRow = -1
 
                     For intBuzaiRow = 1 To frmMain.flexBuzai.Rows.Count - 1
 
@@ -439,7 +441,7 @@ Partial Public Class frmUnitSetKabe
                     If lngFloorKbn > 0 Then
                         frmMain.flexBuzai.Item(lngBuzaiRow, BuzaiIndex.ZumenBuzai1Kbn) = lngFloorKbn
 
-                        frmMain.flexSystem.Item(lngMyFlgRow, SystemIndex.Floor) = lngFloorKbn
+                        If lngMyFlgRow <> -1 Then frmMain.flexSystem.Item(lngMyFlgRow, SystemIndex.Floor) = lngFloorKbn
                         If lngHoodSW = 1 Then
                             frmMain.flexSystem.Item(lngMyFlgRow + 1, SystemIndex.Floor) = lngFloorKbn
                         End If
@@ -449,14 +451,14 @@ Partial Public Class frmUnitSetKabe
 
                     frmMain.flexBuzai.Item(lngBuzaiRow, BuzaiIndex.ZumenBuzai2) = flexKabe.Item(intRow, KabeIndex.Buzai)
 
-                    frmMain.flexSystem.Item(lngMyFlgRow, SystemIndex.SystemHin) = LTrim(flexKabe.Item(intRow, KabeIndex.YoyakuID))
+                    If lngMyFlgRow <> -1 Then frmMain.flexSystem.Item(lngMyFlgRow, SystemIndex.SystemHin) = LTrim(flexKabe.Item(intRow, KabeIndex.YoyakuID))
                     frmMain.flexBuzai.Item(lngBuzaiRow, BuzaiIndex.ZumenStartX) = flexKabe.Item(intRow, KabeIndex.StartX)
                     frmMain.flexBuzai.Item(lngBuzaiRow, BuzaiIndex.ZumenStartY) = flexKabe.Item(intRow, KabeIndex.StartY)
 
                     ' The start coordinates are stored in two places: on the part row, and in the
                     ' HoodMD and HoodPN columns of the system row.
-                    frmMain.flexSystem.Item(lngMyFlgRow, SystemIndex.HoodMD) = flexKabe.Item(intRow, KabeIndex.StartX)
-                    frmMain.flexSystem.Item(lngMyFlgRow, SystemIndex.HoodPN) = flexKabe.Item(intRow, KabeIndex.StartY)
+                    If lngMyFlgRow <> -1 Then frmMain.flexSystem.Item(lngMyFlgRow, SystemIndex.HoodMD) = flexKabe.Item(intRow, KabeIndex.StartX)
+                    If lngMyFlgRow <> -1 Then frmMain.flexSystem.Item(lngMyFlgRow, SystemIndex.HoodPN) = flexKabe.Item(intRow, KabeIndex.StartY)
 
                     If lngHoodSW = 1 Then
                         frmMain.flexSystem.Item(lngMyFlgRow + 1, SystemIndex.SystemHin) = frmMain.flexSystem.Item(lngMyFlgRow, SystemIndex.SystemHin)
@@ -700,6 +702,11 @@ Partial Public Class frmUnitSetKabe
                 ' A unit with no pressure-fan row yet gets a new row appended, keyed by its
                 ' KikiID.
                 If lngBuzaiRow = -1 Then
+                    lngBuzaiKikiID = 0
+                    lngHikiRow = frmMain.flexBuzai.FindRow(lngKikiID, 1, BuzaiIndex.ID, False, True, False)
+                    If lngHikiRow <> -1 Then
+                        lngBuzaiKikiID = frmMain.flexBuzai.Item(lngHikiRow, BuzaiIndex.KikiID)
+                    End If
                     With frmMain.flexBuzaiYuatu.Rows
                         .Count += 1
                         lngBuzaiRow = frmMain.flexBuzaiYuatu.Rows.Count - 1
