@@ -94,6 +94,7 @@ Partial Public Class frmMain
                         For Each Zukei In mcolZukeis
                             If Zukei.blnSelect Then Exit For
                         Next
+                        If Zukei Is Nothing OrElse Not Zukei.blnSelect Then Exit Sub
 
                         ' The step is m2b(1) times Kazu. With any modifier held, a key press moves
                         ' the symbol 20 times farther than without one: 10 against 0.5.
@@ -431,7 +432,7 @@ Partial Public Class frmMain
                 ' The context menu is rebuilt on every move, so a right click always shows the
                 ' menu for the selected symbol's type. Types 14 and 15 get the vent labels, 16 the
                 ' no-vent labels, and 53 hides the copy item. Any other type gets an empty menu.
-                Select Case Zukei.intType
+                Select Case If(Zukei.blnSelect, Zukei.intType, -1)
                     Case 14, 15, 16
                         If Zukei.intType = 16 Then
                             MenuAreaBox.Text = "「通気なし」シンボル　色変更"
