@@ -85,7 +85,7 @@ Partial Friend Class frmSymbolLabelDuct
         '既に上／下に移動できない場合、終了
         Select Case lintMode
             Case 0
-                If lobjFLX.Row = 1 Then
+                If lobjFLX.Row = 1 Or lobjFLX.RowSel = 1 Then
                     Call MsgBox("これ以上 上に移動できません。", MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "データ入れ替え")
                     Exit Sub
                 End If
