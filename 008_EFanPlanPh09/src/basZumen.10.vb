@@ -1226,18 +1226,24 @@ Partial Module basZumen
 
                     'つながっている図形を探す
                     If basFanPlanning.L_W.PhaseNo = 9 Then
+                        intFound = 0
                         If mintCurrentMode = 57 Then
                             For Each zuPairZ In mcolZukeis
                                 If zuPairZ.intType = 43 And zuPairZ.strStrings = zuCurrentZ.strStrings And zuPairZ.lngValue8 = zuCurrentZ.lngValue8 - 1 Then
+                                    intFound = 1
                                     Exit For
                                 End If
                             Next
                         Else
                             For Each zuPairZ In mcolZukeis
                                 If zuPairZ.intType = 43 And zuPairZ.strStrings = zuCurrentZ.strStrings And zuPairZ.lngValue8 = zuCurrentZ.lngValue8 + 1 Then
+                                    intFound = 1
                                     Exit For
                                 End If
                             Next
+                        End If
+                        If intFound = 0 Then
+                            zuPairZ = Nothing
                         End If
                     Else
                         zuPairZ = Nothing
@@ -1358,11 +1364,11 @@ Partial Module basZumen
                                 .lngValue5 = .lngValue5 - dx
                                 .lngValue6 = .lngValue6 - dy
                                 If .lngValue5 < 10 Then
-                                    .lngValue1 = zuCurrentZ.lngValue1 + zuCurrentZ.lngValue5 - 10
+                                    .lngValue1 = zuCurrentZ.lngValue1 - zuCurrentZ.lngValue5 / 2 + zuCurrentZ.lngValue5 - 10
                                     .lngValue5 = 10
                                 End If
                                 If .lngValue6 < 10 Then
-                                    .lngValue2 = zuCurrentZ.lngValue2 + zuCurrentZ.lngValue6 - 10
+                                    .lngValue2 = zuCurrentZ.lngValue2 - zuCurrentZ.lngValue5 / 2 + zuCurrentZ.lngValue5 - 10
                                     .lngValue6 = 10
                                 End If
 
@@ -1375,7 +1381,7 @@ Partial Module basZumen
                                     .lngValue5 = 10
                                 End If
                                 If .lngValue6 < 10 Then
-                                    .lngValue2 = zuCurrentZ.lngValue2 + zuCurrentZ.lngValue6 - 10
+                                    .lngValue2 = zuCurrentZ.lngValue2 - zuCurrentZ.lngValue5 / 2 + zuCurrentZ.lngValue5 - 10
                                     .lngValue6 = 10
                                 End If
                             Case 61
@@ -1394,7 +1400,7 @@ Partial Module basZumen
                                 .lngValue5 = .lngValue5 - dx
                                 .lngValue6 = .lngValue6 + dy
                                 If .lngValue5 < 10 Then
-                                    .lngValue1 = zuCurrentZ.lngValue1 + zuCurrentZ.lngValue5 - 10
+                                    .lngValue1 = zuCurrentZ.lngValue1 - zuCurrentZ.lngValue5 / 2 + zuCurrentZ.lngValue5 - 10
                                     .lngValue5 = 10
                                 End If
                                 If .lngValue6 < 10 Then
@@ -1439,7 +1445,7 @@ Partial Module basZumen
 
                     'つながっている図形を探す
                     If basFanPlanning.L_W.PhaseNo = 9 Then
-                        If mintCurrentMode = 57 Then
+                        If mintCurrentMode = 67 Then
                             For Each zuPairZ In mcolZukeis
                                 If zuPairZ.intType = 46 And zuPairZ.strStrings = zuCurrentZ.strStrings And zuPairZ.lngValue8 = zuCurrentZ.lngValue8 - 1 Then
                                     Exit For
@@ -1599,8 +1605,10 @@ Partial Module basZumen
 
                     'つながっている図形を探す
                     If mintCurrentMode = 72 Then
+                        intFound = 0
                         For Each zuPairZ In mcolZukeis
                             If zuPairZ.intType = 53 And zuPairZ.lngValue8 = zuCurrentZ.lngValue8 - 1 Then
+                                intFound = 1
                                 Exit For
                             End If
                         Next
@@ -1625,6 +1633,9 @@ Partial Module basZumen
                                 End If
                             Next
                         End If
+                    End If
+                    If intFound = 0 Then
+                        zuPairZ = Nothing
                     End If
 
                     zuSelectZ = New Zukei
