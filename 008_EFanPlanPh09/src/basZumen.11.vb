@@ -1443,6 +1443,7 @@ End_ReduceArea:
 							Exit For
 						End If
 					Next
+					If Not (objT.intType = 46 And objT.strStrings = obj.strStrings And objT.lngValue8 = obj.lngValue8 - 1) Then objT = Nothing
 				Else
 					lng_X_Pre = obj.lngValue3
 					lng_Y_Pre = obj.lngValue4
@@ -1451,6 +1452,7 @@ End_ReduceArea:
 							Exit For
 						End If
 					Next
+					If Not (objT.intType = 46 And objT.strStrings = obj.strStrings And objT.lngValue8 = obj.lngValue8 + 1) Then objT = Nothing
 				End If
 
 				'X移動量
@@ -1558,6 +1560,7 @@ End_ReduceArea:
 							Exit For
 						End If
 					Next
+					If Not (objT.intType = 53 And objT.lngValue8 = obj.lngValue8 - 1) Then objT = obj
 				Else
 					lng_X_Pre = obj.lngValue3
 					lng_Y_Pre = obj.lngValue4
@@ -1567,6 +1570,7 @@ End_ReduceArea:
 							Exit For
 						End If
 					Next
+					If Not (objT.intType = 53 And objT.lngValue8 = obj.lngValue8 + 1) Then objT = obj
 				End If
 
 				If objT.lngValue8 = obj.lngValue8 Then
