@@ -570,6 +570,7 @@ Partial Module basZumen
                 Exit For
             End If
         Next objZukei
+        If objZukei Is Nothing OrElse objZukei.intType <> 4 Then Exit Sub
 
         ' If reading the image file of the shape found above fails, the whole overlay is skipped
         ' and L_W stays unchanged.
