@@ -427,6 +427,7 @@ Partial Module basZumen
             Dim xxx As Short = 0
             Dim yyy As Short = 0
             Dim ZNo As Short = 0
+            Dim blnFree As Boolean = False
             ZNo = L_W.ZumenID
             Dim ZukeiType As String
             ZukeiType = ""
@@ -435,8 +436,8 @@ Partial Module basZumen
             If Not gdbRD.HasRows Then
             Else
                 ' Every figure except zktBezier and zktRatio must share one Scale_S. A zero or
-                ' unparsable scale counts as 1. The first mismatch sets xxx to 9 and stops the
-                ' loop, which prints Free, so a uniform scale of 9 also prints Free.
+                ' unparsable scale counts as 1. The first mismatch sets blnFree and stops the
+                ' loop, which prints Free.
                 Do While gdbRD.Read() = True
                     ZukeiType = Trim(gdbRD.Item("ZukeiType").ToString)
                     If ZukeiType = "zktBezier" OrElse ZukeiType = "zktRatio" Then
@@ -451,7 +452,7 @@ Partial Module basZumen
                         Else
                             If xxx = yyy Then
                             Else
-                                xxx = 9
+                                blnFree = True
                                 Exit Do
                             End If
                         End If
@@ -462,6 +463,8 @@ Partial Module basZumen
             ' xxx stays 0 only when no qualifying figure exists, and then no scale box is drawn.
             If xxx = 0 Then
             Else
+                Pen1 = CreatePen(PS_SOLID, 1, RGB(0, 0, 0))
+                hPenOld = SelectObject(hdc, Pen1)
                 '区切線
                 RC = MoveToEx(hdc, m2tX((m2b(290))), m2tY((m2b(10))), pt)
                 RC = LineTo(hdc, m2tX((m2b(330))), m2tY((m2b(10))))
@@ -481,7 +484,7 @@ Partial Module basZumen
                 Kanma = CreateFont(CInt(m2b(3) * L_W.Ratio), CInt(m2b(3) / 2 * L_W.Ratio), 0, 0, 0, 0, 0, 0, 1, 0, 0, 0, 0, "ＭＳ ゴシック")
                 hPenOld = SelectObject(hdc, Kanma)
                 Dim b As String = ""
-                If xxx = 9 Then
+                If blnFree Then
                     b = "シンボル描画倍率：Free"
                     RC = TextOut(hdc, m2tX((m2b(293))), m2tY((m2b(13))), b, 22)
                 Else
