@@ -365,7 +365,7 @@ Partial Module basZumen
 
 						' Only figures with at least seven fields whose second field is D, V or v
 						' are matched, comparing the seventh field against BuzaiID.
-						If strZukei.Length > 5 Then
+						If strZukei.Length > 6 Then
 							Select Case strZukei(1)
 								Case "D", "V", "v"
 								Case Else
