@@ -35,10 +35,10 @@ Partial Module basZumen
             '背景図面原図("な‚ "スト用)を残して削除する
             i = 1
             intBase_W = mcolZukeis.Count
-            For ii = 1 To intBase_W
-                ' The exit test is against the live count, so the item in the final position is
-                ' never examined by this pass.
-                If ii >= mcolZukeis.Count Then Exit For
+            For ii = intBase_W To 1 Step -1
+                ' Runs from the end so a removal never shifts an index not yet visited. The exit
+                ' test is against the live count, so no index past the end is read.
+                If ii > mcolZukeis.Count Then Exit For
                 i = ii
                 ObjZukei = mcolZukeis(i)
                 If ObjZukei.intType = 4 Then
