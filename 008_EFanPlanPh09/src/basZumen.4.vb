@@ -27,7 +27,7 @@ Partial Module basZumen
         '品番種類の判定（頭2桁）
         If Len(Trim(strBuHinban)) > 2 And Len(Trim(strBuHinban)) <= 7 Then
             ' The match uses the first two raw characters, so a number such as "D10" or "N45" is
-            ' caught by "D1" or "N4" and cut to two characters.
+            ' caught by "D1" or "N4" here; the three-character check below then keeps the longer code.
             Select Case strBuHinban.Substring(0, 2)
                 Case "D0", "D1", "D2", "D3", "D4",
                      "F0", "F1", "F2", "F3",
@@ -100,7 +100,8 @@ Partial Module basZumen
                     strBuHinban = strBuHinban.Substring(0, 2)
             End Select
 
-            If Len(Trim(strBuHinban)) = 3 Then
+            If intTrueflg = 1 Then
+                strBuHinban = strHinban_P.Substring(0, 3)
                 Select Case strBuHinban.Substring(0, 3)
                     Case "D10", "D11", "D12", "D13", "D14", "D15"
                         intTrueflg = 1
@@ -171,6 +172,8 @@ Partial Module basZumen
                          "Z30"
                         intTrueflg = 1
                         strBuHinban = strBuHinban.Substring(0, 3)
+                    Case Else
+                        strBuHinban = strBuHinban.Substring(0, 2)
                 End Select
             End If
         End If
