@@ -561,7 +561,7 @@ Partial Module basZumen
             If zuk.blnSelect Then Exit For
         Next zuk
 
-        If zuk Is Nothing Then Exit Sub '図面要素がなければ終了
+        If zuk Is Nothing OrElse Not zuk.blnSelect Then Exit Sub '図面要素がなければ終了
 
         'コピー
         mzukeiClipboard = New Zukei
