@@ -21,6 +21,7 @@ Partial Module basZumen
         Dim lead As AxTalsaZa.AxLEAD
         Dim sngVal As Short = 0
         Dim sngVal2 As Short = 0
+        Dim blnRemoved As Boolean
         Dim intI As Short
         Dim intTabNO As Short
 
@@ -42,6 +43,7 @@ Partial Module basZumen
 
                 objA = CType(mcolZukeis.Item(intI), Zukei)
                 If objA.blnSelect = True Then
+                    blnRemoved = False
                     ' This condition has an empty body, so these type numbers get no special
                     ' handling here.
                     If objA.intType = 27 Or objA.intType = 28 Or objA.intType = 42 Or objA.intType = 29 Or objA.intType = 30 Or objA.intType = 31 Or objA.intType = 32 Or objA.intType = 54 Or objA.intType = 48 Or _
@@ -66,6 +68,7 @@ Partial Module basZumen
                         Else
                             'コレクションから削除
                             mcolZukeis.Remove(intI)
+                            blnRemoved = True
                         End If
                     End If
                     objA = Nothing
@@ -73,9 +76,9 @@ Partial Module basZumen
                     ' after a removed one has moved. This only happens in range mode with
                     ' mcintRangeSW at 0.
                     If mcintRangeMode = 1 And mcintRangeSW = 0 Then
-                        intI = intI - 1
+                        If blnRemoved Then intI = intI - 1
                     ElseIf mcintRangeMode = 2 And mcintRangeSW = 0 Then
-                        intI = intI - 1
+                        If blnRemoved Then intI = intI - 1
                     Else
                         ' Outside range mode, or when mcintRangeSW is not 0, only the first
                         ' selected shape is handled.
@@ -308,7 +311,7 @@ Partial Module basZumen
             objA = CType(.Item(intSWNo), Zukei)
             '階段の場合、線を選択しないように
             If objA.intType = 4 Then
-                intSWNo = intSWNo + 1
+                If intSWNo >= .Count Then intSWNo = 1 Else intSWNo = intSWNo + 1
                 If intSWNo > .Count Then intSWNo = 1
                 objA = CType(.Item(intSWNo), Zukei)
             End If
@@ -316,7 +319,7 @@ Partial Module basZumen
                 '配管や文字等は対象外としている
                 If objA.lngGroopNo = 800 Or _
                    objA.lngGroopNo = 900 Or objA.lngGroopNo = 950 Then
-                    intSWNo = intSWNo + 1
+                    If intSWNo >= .Count Then intSWNo = 1 Else intSWNo = intSWNo + 1
                     If intSWNo > .Count Then intSWNo = 1
                     objA = CType(.Item(intSWNo), Zukei)
                 Else
@@ -414,8 +417,10 @@ Partial Module basZumen
                         End If
                     Next
 
-                    lead.PaintSizeMode() = 4
-                    lead.PaintZoomFactor() = intZoomRate
+                    If intZoomRate > 0 Then
+                        lead.PaintSizeMode() = 4
+                        lead.PaintZoomFactor() = intZoomRate
+                    End If
                 End If
                 gIni.intScaleType = 3
 
