@@ -413,6 +413,7 @@ Partial Module basZumen
                 ' deselected.
                 If mcintRangeMode = 2 Then
                     If blnFind = True Then
+                        Dim objHit As Zukei = objZukei
                         For Each objZukei In mcolZukeis
                             If objZukei.blnSelect = True Then
                                 If objZukei.HitTest(bX, bY) Then
@@ -425,6 +426,7 @@ Partial Module basZumen
                                 End If
                             End If
                         Next
+                        objZukei = objHit
                     Else
                         For Each objZukei In mcolZukeis
                             If objZukei.blnSelect = True Then
