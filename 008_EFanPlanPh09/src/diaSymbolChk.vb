@@ -35,9 +35,11 @@ Public Class diaSymbolChk
     Private Sub diaSymbolChk_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim gr As Graphics = PictureBox1.CreateGraphics()
         Dim bm As Bitmap = New Bitmap(32, 32)
+        gr.Dispose()
         gr = Graphics.FromImage(bm)
         '（i）をデフォルトアイコンで出力する
         gr.DrawIcon(SystemIcons.Information, 0, 0)
+        gr.Dispose()
         '作成したイメージを表示する
         PictureBox1.Image = bm
 
