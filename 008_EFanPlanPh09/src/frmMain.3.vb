@@ -160,7 +160,7 @@ Partial Public Class frmMain
                 .Dock = DockStyle.None
                 ' Keep the 741:551 width-to-height proportion at the current height. Example: a
                 ' height of 400 gives a width of 538.
-                .Width = CInt(741 * (551 / .Height))
+                .Width = CInt(.Height * 741 / 551)
 
             End With
         Next
@@ -402,7 +402,7 @@ Partial Public Class frmMain
         CType(tlbMain.Items(intFreeHandIndex), ToolStripButton).Checked = False
         CType(tlbMain.Items(intFreeHandIndex - 1), ToolStripButton).Checked = True
 
-        If L_W.PlanNo > 50 Then
+        If L_W.PlanNo >= 50 Then
             flexDuctBuzaiEdit1.Visible = True
             flexDuctBuzaiEdit1.Focus()
         Else
