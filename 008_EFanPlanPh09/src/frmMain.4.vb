@@ -606,6 +606,15 @@ Partial Public Class frmMain
             End If
         Else
             '品番が無かった図面が無かったのでスルーする(2002/05/21)
+            L_W.ZumenID = lngTemp2
+            intRoomRowColChg = 1
+            Call ReadRoomData(flexRoomEdit1, 1)
+            For i = flexRoomEdit1.Rows.Count - 1 To 1 Step -1
+                If flexRoomEdit1.Item(i, 29) = "#" Or Trim(CStr(flexRoomEdit1.Item(i, 29))) = "" Then
+                    flexRoomEdit1.RemoveItem(i)
+                End If
+            Next i
+            intRoomRowColChg = 0
             ProcessPageOutPh09 = True
         End If
     End Function
