@@ -366,7 +366,7 @@ Partial Public Class frmMain
 		' In range mode, this button cancels the range selection instead of deleting shapes.
 		If mcintRangeMode = 1 Then
             mcintRangeMode = 0
-            For I = 1 To mcolZukeis.Count
+            For I = mcolZukeis.Count To 1 Step -1
                 J = CType(mcolZukeis.Item(I), Zukei)
                 If J.intType = 44 Then
                     mcolZukeis.Remove(I)
