@@ -54,7 +54,7 @@ Partial Public Class frmMain
             '範囲選択をキャンセル（ズーム解除）
             mcintRangeMode = 0
 
-            For i = 1 To mcolZukeis.Count
+            For i = mcolZukeis.Count To 1 Step -1
                 objZukei = mcolZukeis.Item(i)
                 If objZukei.intType <> 44 Then
                     If objZukei.blnSelect Then
