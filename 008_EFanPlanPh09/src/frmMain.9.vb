@@ -515,7 +515,7 @@ Partial Public Class frmMain
 		lngIndex = L_W.ZumenID - 1
 		
 		ZoomAlign(tlbMain.Items(1))
-		blnRtn = frmComment.ShowDialog
+		blnRtn = (frmComment.ShowDialog <> System.Windows.Forms.DialogResult.Cancel)
 		
 		If blnRtn = False Then
 			frmComment.Dispose()
@@ -853,7 +853,7 @@ Partial Public Class frmMain
         On Error Resume Next
 
         Dim j As Short
-        For j = 1 To mcolZukeis.Count
+        For j = mcolZukeis.Count To 1 Step -1
             objZukei = mcolZukeis.Item(j)
             If (gintHanreiDisp = 1) Then
                 If objZukei.intType = 44 Then
