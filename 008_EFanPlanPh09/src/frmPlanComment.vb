@@ -156,7 +156,7 @@ Public Class frmPlanComment
         Dim cnMDBAccess As New OleDbConnection
         Dim strProviderString As String
         Dim cmdMDBAccess As New OleDbCommand
-        Dim rstDAta As OleDb.OleDbDataReader
+        Dim rstDAta As OleDb.OleDbDataReader = Nothing
 
         Dim bytFixedRow As Byte
         Dim bytFixedCol As Byte
@@ -182,6 +182,7 @@ Public Class frmPlanComment
         strMDBName = basFanPlanning.gIni.strUserFolder & "\" & strMDBName
         'OLEDB オブジェクトの設定
         strProviderString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & basFanPlanning.gIni.strUserFolder & "\" & "PlanComment.mdb"
+        Try
         With cnMDBAccess
             .ConnectionString = strProviderString
             .Open()
@@ -230,8 +231,10 @@ Public Class frmPlanComment
 
 ExitReadPlanComment:
         '//終了処理
-        rstDAta.Close()
-        cnMDBAccess.Close()
+        Finally
+            If rstDAta IsNot Nothing Then rstDAta.Close()
+            cnMDBAccess.Close()
+        End Try
     End Sub
 
     Private Sub SavePlanComment()
@@ -244,16 +247,20 @@ ExitReadPlanComment:
         Dim strTBLName As String
         Dim iID As Short = 0
         Dim i, j As Short
+        Dim trnMDB As OleDbTransaction = Nothing
 
         strDBName = "PlanComment.mdb"
         strDBName = basFanPlanning.gIni.strUserFolder & "\" & strDBName
         'OLEDB オブジェクトの設定
         strProviderString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & basFanPlanning.gIni.strUserFolder & "\" & "PlanComment.mdb"
+        Try
         With cnMDBAccess
             .ConnectionString = strProviderString
             .Open()
         End With
         cmdMDBAccess.Connection = cnMDBAccess
+        trnMDB = cnMDBAccess.BeginTransaction()
+        cmdMDBAccess.Transaction = trnMDB
         strTBLName = "tblPlanComment"
 
         '削除処理をここで実行
@@ -291,7 +298,13 @@ ExitReadPlanComment:
             End If
         Next
         cmdMDBAccess.Parameters.Clear()
-        cnMDBAccess.Close()
+        trnMDB.Commit()
+        Catch
+            If trnMDB IsNot Nothing Then trnMDB.Rollback()
+            Throw
+        Finally
+            cnMDBAccess.Close()
+        End Try
     End Sub
 
     ''' <summary>
