@@ -573,7 +573,7 @@ Partial Friend Class frmSymbolLabel
 							PaperLeft = m2b((25))
 							PaperHeight = PaperHeight + Item.lngValue6 + PaperTextSize
 							
-							If PaperLeft + PaperHeight_1 > c2bX(frmMain.leadMain(shtST_WL).Height) Then
+							If PaperHeight + PaperHeight_1 > c2bX(frmMain.leadMain(shtST_WL).Height) Then
 								If LayIni.Hanrei1 = 0 Then
 									PaperHeight = m2b((30))
 								Else
@@ -808,7 +808,7 @@ Partial Friend Class frmSymbolLabel
 										bytkigou_kabe = IsKityou_Kabe_New(GetKikiFlg_N(strkigou_1))
 										If bytkigou_kabe = 1 Then
 											
-											strTmp = getHoodCLR(strkigou_1, Room_, Room_SUB, intNotch_2Saved)
+											strTmp = getHoodCLR(strkigou_1, Room_, Room_SUB, intNotch_2Saved - 1)
 											
 										Else
 											strTmp = ""
