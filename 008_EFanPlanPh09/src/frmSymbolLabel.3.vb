@@ -82,7 +82,7 @@ Partial Friend Class frmSymbolLabel
                         strHFBCon = flexKikiList.Item(intJ, 11)
                         flexKikiList.Item(intJ, 8) = strMoji
                         intEQPPCHFBCon = flexKikiList.Item(intJ, 18)
-                        intSum = flexKikiList.Item(intJ, 33)
+                        intSum = CIntSafty(flexKikiList.Item(intJ, 33))
                         strSKIJ1 = Trim(flexKikiList.Item(intJ, 36))
                         For intK = intJ + 1 To flexKikiList.Rows.Count - 1
                             If flexKikiList.Item(intK, 11) = strHFBCon Then
@@ -220,7 +220,12 @@ NEXT_intK:
                     End If
                     If flexKikiList.Item(intK, 11) = strHFBCon Then
                         If flexKikiList.Item(intK, 18) = intEQPPCHFBCon Then
-                            flexKikiList.Item(intK, 8) = strKigou
+                            Select Case flexKikiList.Item(intK, 22)
+                                Case "D", "E", "F", "A"
+                                    If (gintLegend_Notch_D <> 1 OrElse CIntSafty(flexKikiList.Item(intK, 33)) = CIntSafty(flexKikiList.Item(e.Row, 33))) AndAlso (gintLegend_HoodCLR_D <> 1 OrElse Trim(flexKikiList.Item(intK, 36)) = Trim(flexKikiList.Item(e.Row, 36))) Then
+                                        flexKikiList.Item(intK, 8) = strKigou
+                                    End If
+                            End Select
                         End If
                     End If
 
