@@ -516,7 +516,7 @@ Kiki_Next2:
             gcmd.CommandText = "select * from tblHinban WHERE RoomID=" & shtRoomID(i) & " AND RoomIDSub=" & shtRoomIDSub_Buzai(i) & " AND KikiType=" & shtKikiType_Buzai(i) & " ORDER BY RoomID,RoomIDSub"
             gdbRD = gcmd.ExecuteReader
             Do While gdbRD.Read
-                intDuctSw2 = CInt(gdbRD.Item("DuctSw2").ToString)
+                intDuctSw2 = CIntSafty(gdbRD.Item("DuctSw2").ToString)
                 Exit Do
             Loop
             gdbRD.Close()
@@ -958,7 +958,7 @@ GET_KIKI_NEXT:
                     Case "D", "E", "F", "A"
                         If Trim(flexKikiList(i, 8)) = "" Then
                             shtCnt3 = 0
-                            For shtFree = 0 To 52
+                            For shtFree = 0 To 51
                                 If blnMemoFree(shtFree) = 0 Then
                                     shtCnt3 = shtFree + 1
                                     blnMemoFree(shtFree) = 1
