@@ -62,6 +62,7 @@ Partial Friend Class frmSymbolLabel
 			.Cols.Item(20).WidthDisplay = 0
 			.Cols.Item(21).WidthDisplay = 0
 			.Cols.Item(22).WidthDisplay = 0
+			.Cols.Item(23).WidthDisplay = 0
 			.Cols.Item(24).WidthDisplay = 0
 			.Cols.Item(0).WidthDisplay = 0
 			.Cols.Item(1).WidthDisplay = 0
