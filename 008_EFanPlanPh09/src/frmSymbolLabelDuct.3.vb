@@ -1235,7 +1235,7 @@ NextDelKey2:
                         wG = Trim(lblKikiType.Text)
                     End If
 
-                    ' PriceCount holds the width of the name label. It is used below as the
+                    ' PriceCount holds the height of the name label. It is used below as the
                     ' vertical offset of the second kind label.
                     PriceCount = 0
                     '品名
@@ -1250,7 +1250,7 @@ NextDelKey2:
                     f.lngValue2 = e + c2bY(6)
 
                     f.lngValue5 = GetTextWidth(wG, LabelFontSizeW)
-                    PriceCount = f.lngValue5
+                    PriceCount = GetTextHeight(wG, LabelFontSizeW)
                     Dh = f.lngValue5
                     f.lngValue6 = GetTextHeight(wG, LabelFontSizeW)
                     f.lngValue7 = LabelFontSizeW
@@ -1270,7 +1270,7 @@ NextDelKey2:
                         LabelFontSizeW = 3 '++2014.07.30 CUT
                         f.intType = 26
                         f.lngValue1 = d + c2bX(2)
-                        ' y = e + c2bY(6) + the width of the name label - c2bY(3).
+                        ' y = e + c2bY(6) + the height of the name label - c2bY(3).
                         f.lngValue2 = e + c2bY(6) + PriceCount - c2bY(3)
                         f.lngValue5 = GetTextWidth(wG, LabelFontSizeW)
                         Dh = f.lngValue5
@@ -1312,7 +1312,7 @@ NextDelKey2:
                         If colX > c2bX(frmMain.leadMain(shtZumenIndex).Width) Then
                             d = m2b(25)
                             e = e + f.lngValue6 + LabelFontSizeW
-                            colY = d + i
+                            colY = e + i
                             If colY > c2bX(frmMain.leadMain(shtZumenIndex).Height) Then
                                 If LayIni.Hanrei1 = 0 Then
                                     ' When Hanrei1 is 0, the restart y is m2b(30); otherwise it is
@@ -1325,12 +1325,12 @@ NextDelKey2:
                             refG = refG + 1
                         Else
                         End If
-                    ' Direction 1 steps downward. The wrap test adds the frame width j rather than
-                    ' its height, and keeps m2b(20) free at the bottom. On wrap, y returns to
+                    ' Direction 1 steps downward. The wrap test adds the frame height i, and
+                    ' keeps m2b(20) free at the bottom. On wrap, y returns to
                     ' m2b(20) and x moves right by the frame width plus the gap.
                     Case 1 '左から右
                         e = f.lngValue2 + f.lngValue6 + LabelFontSizeW
-                        colY = e + j
+                        colY = e + i
                         If colY > c2bX(frmMain.leadMain(shtZumenIndex).Height) - m2b(20) Then
                             e = m2b(20)
                             d = d + f.lngValue5 + LabelFontSizeW
