@@ -1090,7 +1090,7 @@ JUMP:
                                 Dim intB As Short
                                 intDetail = SplitStringByDelimiter(Zukei1.strStrings, arstrColorName, ",") '配列Ｘは色名称
                                 intB = 0
-                                If intDetail <> 10 Then
+                                If intDetail > 10 Then
                                     intB = arstrColorName(10)
 
                                 Else
@@ -1169,6 +1169,7 @@ JUMP:
 
             Zukei1.Draw(wPict)
         End If
+        leadPicturePaste.ReleaseClientDC()
     End Sub
 
 End Class
