@@ -762,6 +762,9 @@ NextLoop21:
         '機器リスト⑪用（スイッチ）
         '-------------------------------------------------------------------------------------
         For i = 0 To RoomCount - 1
+            If Array.IndexOf(RoomFirstID, RoomFirstID(i), 0, i) >= 0 Then
+                Continue For
+            End If
             gcmd.CommandText = "select * from tblBuzaiK WHERE RoomID=" & RoomFirstID(i) & " AND Syu>1 ORDER BY RoomID,Syu"
             gdbRD = gcmd.ExecuteReader
 
@@ -931,6 +934,7 @@ NextLoop22:
                         symbolType = 5           '3=KTV-KVE以外の7段ファン
                         Hinban = flexKikiList.Item(i, 11)
                         strHin = ""
+                        RAC_nFlg = 0
                         If Hinban <> "" Then
                             strHin = Hinban
                             gcmdMst.CommandText = "select * from MstHin0New  WHERE Hinban='" & Hinban & "'"
@@ -1009,11 +1013,12 @@ NextLoop22:
                         Do Until gdbRD.Read = False
                             ' Hoods above kind 340 and all A/a/G/H grilles are matched on
                             ' NotchType against column 35. For these rows column 35 holds the
-                            ' length text such as 2.5m, or nothing. There is no Exit Do, so
-                            ' the last tblZukeiKigou row decides the letter.
+                            ' length text such as 2.5m, or nothing. The first matching
+                            ' tblZukeiKigou row decides the letter.
                             If (flexKikiList.Item(i, 23) = "E" Or flexKikiList.Item(i, 23) = "F") And CIntSafty(flexKikiList.Item(i, 18)) > 340 Then
                                 If Trim(gdbRD("NotchType").ToString) = Trim(flexKikiList.Item(i, 35)) Then
                                     flexKikiList.Item(i, 8) = Trim(gdbRD("Kigou").ToString)
+                                    Exit Do
                                 Else
                                     flexKikiList.Item(i, 8) = ""
                                 End If
@@ -1024,6 +1029,7 @@ NextLoop22:
 
                                 If Trim(gdbRD("NotchType").ToString) = Trim(flexKikiList.Item(i, 35)) Then
                                     flexKikiList.Item(i, 8) = Trim(gdbRD("Kigou").ToString)
+                                    Exit Do
                                 Else
                                     flexKikiList.Item(i, 8) = ""
                                 End If
@@ -1366,6 +1372,7 @@ NEXT_SYMBOL_ROOP1:
                             ZumenType = flexKikiList.Item(i, 18)
                             ductLen = CSngSafty(flexKikiList.Item(i, 36))
                             tempNotchStr = CIntSafty(flexKikiList.Item(i, 34))
+                            strFanType = Trim(flexKikiList.Item(i, 37))
                             For i2 = i + 1 To flexKikiList.Rows.Count - 1
                                 If flexKikiList.Item(i2, 25) = strSymbol Then
                                     If flexKikiList.Item(i2, 18) = ZumenType Then
@@ -1395,14 +1402,26 @@ NEXT_SYMBOL_ROOP1:
                                             End Select
                                         End If
 
-                                        ' Unlike the branch above, the hood CLR is not
+                                        ' As in the branch above, the hood CLR is
                                         ' compared when the letter is spread here.
                                         If gintLegend_Notch_D = 1 Then
                                             If CIntSafty(flexKikiList.Item(i2, 34)) = tempNotchStr Then
-                                                flexKikiList.Item(i2, 8) = msg
+                                                If gintLegend_HoodCLR_D = 1 Then
+                                                    If Trim(flexKikiList.Item(i2, 37)) = strFanType Then
+                                                        flexKikiList.Item(i2, 8) = msg
+                                                    End If
+                                                Else
+                                                    flexKikiList.Item(i2, 8) = msg
+                                                End If
                                             End If
                                         Else
-                                            flexKikiList.Item(i2, 8) = msg
+                                            If gintLegend_HoodCLR_D = 1 Then
+                                                If Trim(flexKikiList.Item(i2, 37)) = strFanType Then
+                                                    flexKikiList.Item(i2, 8) = msg
+                                                End If
+                                            Else
+                                                flexKikiList.Item(i2, 8) = msg
+                                            End If
                                         End If
                                     End If
                                 End If
@@ -1454,13 +1473,13 @@ NEXT_SYMBOL_ROOP2:
             Select Case CIntSafty(flexKikiList.Item(CtlIndex, 18))
                 Case 1, 2, 11, 21
                     flexKikiList.Item(CtlIndex, 29) = 0
-                Case 3, 330 To 339, 31, 34, 3401
+                Case 3, 330 To 339, 31, 32, 34, 3401
                     If InStr(flexKikiList.Item(CtlIndex, 24), "ｸﾞﾘﾙ") > 0 Then
                         flexKikiList.Item(CtlIndex, 29) = 1
                     Else
                         flexKikiList.Item(CtlIndex, 29) = 3
                     End If
-                Case 4, 430 To 439, 41, 44, 4401
+                Case 4, 430 To 439, 41, 42, 44, 4401
                     If flexKikiList.Item(CtlIndex, 23) = "J" Then
                         flexKikiList.Item(CtlIndex, 29) = 5
                     Else
