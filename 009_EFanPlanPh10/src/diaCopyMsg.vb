@@ -29,9 +29,11 @@ Public Class diaCopyMsg
         'ビットマップの作成
         bmp = New Bitmap(32, 32)
         ' The icon is drawn into a bitmap set as Image so it stays visible after repaints.
+        g.Dispose()
         g = Graphics.FromImage(bmp)
         'Graphicsオブジェクト描画
         g.DrawIcon(System.Drawing.SystemIcons.Question, 0, 0)
+        g.Dispose()
         'PictureBoxに表示する
         PictureBox1.Image = bmp
     End Sub
