@@ -188,7 +188,7 @@ Partial Public Class frmMain
             .Items.Add("一時、非表示にする")
         End With
 
-        If L_W.ZumenCnt > 1 Then
+        If L_W.ZumenCnt >= 1 Then
             With Me.TabControl
                 If L_W.ZumenCnt = 1 Then
                     .TabPages(1).Text = ""
@@ -428,8 +428,8 @@ Partial Public Class frmMain
         CType(tlbMain.Items(intOffset), ToolStripButton).Checked = False
         CType(tlbMain.Items(intOffset - 1), ToolStripButton).Checked = True
 
-        ' Plans above 50 return here, leaving the room grid hidden and without focus.
-        If L_W.PlanNo > 50 Then Exit Sub
+        ' Plans of 50 and above return here, leaving the room grid hidden and without focus.
+        If L_W.PlanNo >= 50 Then Exit Sub
 
         flexRoomEdit2.Visible = True
         '---- 初期表示No変更　2004/01/06 End(Eco) ----
