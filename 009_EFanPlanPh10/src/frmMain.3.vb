@@ -87,6 +87,8 @@ Partial Public Class frmMain
             mcolZukeis.Add(Z)
         End If
 
+        ProcessPageInEditCommon = True
+
     End Function
 #End Region
 
