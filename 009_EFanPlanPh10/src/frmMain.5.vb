@@ -197,7 +197,7 @@ Partial Public Class frmMain
         '----図面範囲選択後は解除
         If basZumen.mcintRangeMode = 1 Then
             basZumen.mcintRangeMode = 0
-            For i = 1 To basZumen.mcolZukeis.Count
+            For i = basZumen.mcolZukeis.Count To 1 Step -1
                 m_zukeiTmp = basZumen.mcolZukeis(i)
                 If m_zukeiTmp.intType = 44 Then    '範囲選択枠追加データは削除
                     basZumen.mcolZukeis.Remove(i)
@@ -308,7 +308,7 @@ Partial Public Class frmMain
         '----図面範囲選択後は解除
         If basZumen.mcintRangeMode = 1 Then
             basZumen.mcintRangeMode = 0
-            For i = 1 To basZumen.mcolZukeis.Count
+            For i = basZumen.mcolZukeis.Count To 1 Step -1
                 m_zukeiTmp = basZumen.mcolZukeis(i)
                 If m_zukeiTmp.intType = 44 Then    '範囲選択枠追加データは削除
                     basZumen.mcolZukeis.Remove(i)
@@ -512,7 +512,7 @@ Partial Public Class frmMain
         '----図面範囲選択後は解除
         If basZumen.mcintRangeMode = 1 Then
             basZumen.mcintRangeMode = 0
-            For j = 1 To basZumen.mcolZukeis.Count
+            For j = basZumen.mcolZukeis.Count To 1 Step -1
                 m_zukeiTmp = basZumen.mcolZukeis(j)
                 If m_zukeiTmp.intType = 44 Then    '範囲選択枠追加データは削除
                     basZumen.mcolZukeis.Remove(j)
