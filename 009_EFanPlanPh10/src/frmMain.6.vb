@@ -130,7 +130,7 @@ Partial Public Class frmMain
         ' its close attempt.
         On Error Resume Next
         '開いているフォーム全てを閉じる
-        For Each frmEco_01 In My.Application.OpenForms
+        For Each frmEco_01 In New System.Collections.ArrayList(My.Application.OpenForms)
             ' This form is skipped because it is already in the middle of closing.
             If frmEco_01.Name <> Me.Name Then
                 frmEco_01.Close()
@@ -268,6 +268,7 @@ Partial Public Class frmMain
                             '選択図チェック
                             If udtZukei.blnSelect = True Then Exit For
                         Next
+                        If udtZukei Is Nothing OrElse udtZukei.blnSelect = False Then Exit Sub
 
                         ' Any modifier, Alt included, selects the large step. The step is m2b(1)
                         ' times 10 rather than times 0.5, so it is 20 times larger.
