@@ -64,7 +64,7 @@ Partial Public Class frmMain
 				Next W_Zukei
 				' The menu texts and whether copy is offered depend only on the type of the first
 				' selected shape in collection order.
-				If W_Zukei.intType = FanPlanMainEnum.AreaBox Then 
+				If W_Zukei.blnSelect AndAlso W_Zukei.intType = FanPlanMainEnum.AreaBox Then 
 					MenuAreaBox.Text = "共用エリア枠色変更"
 					MenuVentCopy.Visible = False
 					''UPGRADE_NOTE: オブジェクト W_Zukei をクリーンアップしています。 ヘルプ 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6E35BFF6-CD74-4B09-9689-3E1A43DF8969"' をクリックしてください。
@@ -72,7 +72,7 @@ Partial Public Class frmMain
 					' The menu is attached on mouse move, before any right click, so the menu that
 					' opens already matches the first selected shape.
 					Me.ContextMenuStrip = SubMenu1
-				ElseIf W_Zukei.intType = FanPlanMainEnum.VentNone Or W_Zukei.intType = FanPlanMainEnum.VentDefault Or W_Zukei.intType = FanPlanMainEnum.VentInput Then 
+				ElseIf W_Zukei.blnSelect AndAlso (W_Zukei.intType = FanPlanMainEnum.VentNone Or W_Zukei.intType = FanPlanMainEnum.VentDefault Or W_Zukei.intType = FanPlanMainEnum.VentInput) Then 
 					If W_Zukei.intType = FanPlanMainEnum.VentInput Then
 						MenuAreaBox.Text = "「通気なし」シンボル　色変更"
 					Else
