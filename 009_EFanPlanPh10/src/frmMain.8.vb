@@ -51,7 +51,7 @@ Private Sub cmdSymbolPaste_Click(ByVal eventSender As System.Object, ByVal event
 
         basZumen.mcintRangeMode = 0
 
-        For i = 1 To basZumen.mcolZukeis.Count
+        For i = basZumen.mcolZukeis.Count To 1 Step -1
 
             objZukei = basZumen.mcolZukeis.Item(i)
 
@@ -212,7 +212,7 @@ Private Sub cmdSymbolPaste_Click(ByVal eventSender As System.Object, ByVal event
 
             Case "T1"
                 n2 = 7 '長方形ダクト用
-            Case "T2", "T21", "T22", "T23", "T3", "T32", "T33", "T5"
+            Case "T2", "T21", "T22", "T23", "T3", "T32", "T33", "T4"
                 n2 = 6
             Case "Q3"
                 n2 = 95
