@@ -232,7 +232,7 @@ Proc_Exit:
         intZumen = L_W.ZumenID - 1
 
         ZoomAlign(tlbMain.Items(1))
-        blnResult = frmComment.ShowDialog()
+        blnResult = (frmComment.ShowDialog() <> System.Windows.Forms.DialogResult.Cancel)
         If blnResult = False Then
             ' The dialog is disposed on both paths, so the next ShowDialog opens a new default
             ' instance.
@@ -436,7 +436,7 @@ Proc_Exit:
 
         intIdx1 = 0
         On Error Resume Next
-        For intIdx1 = 1 To mcolZukeis.Count
+        For intIdx1 = mcolZukeis.Count To 1 Step -1
             With CType(mcolZukeis.Item(intIdx1), Zukei)
                 If .intType = 44 Then
                     ' Shapes of type 44 are removed from the collection. All other shapes are only
