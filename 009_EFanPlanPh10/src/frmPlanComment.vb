@@ -158,7 +158,7 @@ Public Class frmPlanComment
         Dim cn As New OleDb.OleDbConnection
         Dim cm As New OleDb.OleDbCommand
         Dim blnCountRead As Boolean
-        Dim dr As OleDb.OleDbDataReader
+        Dim dr As OleDb.OleDbDataReader = Nothing
         Dim strDBPath As String, strConnection As String
 
         Dim strTable As String
@@ -190,6 +190,7 @@ Public Class frmPlanComment
             .Open()
         End With
 
+        Try
         cm.Connection = cn
 
         'フレックスすべてクリア
@@ -232,8 +233,10 @@ Public Class frmPlanComment
                 End With
             End While
         End If
-        dr.Close()
-        cn.Close()
+        Finally
+            If dr IsNot Nothing Then dr.Close()
+            cn.Close()
+        End Try
 
 
     End Sub
@@ -255,6 +258,7 @@ Public Class frmPlanComment
             .ConnectionString = strConnection
             .Open()
         End With
+        Try
         cm.Connection = cn
         'データ・セットにする。
         strTable = "tblPlanComment"
@@ -298,8 +302,9 @@ Public Class frmPlanComment
             End If
         Next
 
-
-        cn.Close()
+        Finally
+            cn.Close()
+        End Try
 
     End Sub
 
