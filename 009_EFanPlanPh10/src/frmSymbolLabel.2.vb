@@ -103,7 +103,7 @@ Partial Friend Class frmSymbolLabel
         ' 21/07/02
         OrgPict = LayIni.Pict
         ' Picture sizes below use LayIni.Pict, forced to 24 here. OrgPict keeps the earlier value,
-        ' which is put back at the end of the first-drawing branch.
+        ' which is put back before the method ends.
         LayIni.Pict = 24
 
         ' ゾーングループNo
@@ -633,7 +633,7 @@ Partial Friend Class frmSymbolLabel
                             lngTempX = m2b(25)
                             lngTempY1 = lngTempY1 + pzmObj.lngValue6 + lngFontSize
 
-                            If lngTempX + lngMaxY > c2bX(frmMain.leadMain(intActiveIndex).Height) Then
+                            If lngTempY1 + lngMaxY > c2bX(frmMain.leadMain(intActiveIndex).Height) Then
                                 If LayIni.Hanrei1 = 0 Then
                                     lngTempY1 = m2b(30)
                                 Else
@@ -913,7 +913,7 @@ Partial Friend Class frmSymbolLabel
                                             ' 20080530
 
                                             If IsKityou_Kabe_New(GetKikiFlg_N(strCode)) = 1 Then
-                                                strSQLHoodCLR = getHoodCLR(strCode, intSQLRoomID, intSQLRoomIDSub, intSQLKikiType)
+                                                strSQLHoodCLR = getHoodCLR(strCode, intSQLRoomID, intSQLRoomIDSub, intSQLKikiType - 1)
                                             Else
                                                 strSQLHoodCLR = ""
                                             End If
@@ -1484,6 +1484,8 @@ Partial Friend Class frmSymbolLabel
             gcmd.ExecuteNonQuery()
 
         End If
+
+        LayIni.Pict = OrgPict
 
 		' The main window goes back to its maximized state only when this method un-maximized it.
 		If intTmp = 1 Then
