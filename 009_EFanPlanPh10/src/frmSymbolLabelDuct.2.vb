@@ -1277,7 +1277,7 @@ Partial Friend Class frmSymbolLabelDuct
                             Label_PosX = m2b(25)
 
                             Label_PosY = Label_PosY + Zukei1.lngValue6 + SmFontSz
-                            If Label_PosX + Sym_PictH > c2bX(frmMain.leadMain(intNo).Height) Then
+                            If Label_PosY + Sym_PictH > c2bX(frmMain.leadMain(intNo).Height) Then
                                 If LayIni.Hanrei1 = 0 Then
                                     Label_PosY = m2b(30)
                                 Else
@@ -1683,7 +1683,9 @@ Partial Friend Class frmSymbolLabelDuct
                                                         If Zukei1.strHinban = SymHinban Then
                                                             If DP1 = 4 Then
                                                                 If LenP2 = 1 Then
-                                                                    Zukei1.strKigou = SymKubun
+                                                                    If LengthP = dblLenP Then
+                                                                        Zukei1.strKigou = SymKubun
+                                                                    End If
                                                                 End If
                                                             End If
                                                         End If
@@ -2651,6 +2653,8 @@ Partial Friend Class frmSymbolLabelDuct
             End If
             gcmd.ExecuteNonQuery()
         End If
+
+        LayIni.Pict = KeepPict
 
         '範囲記号
         'tblZukeiKigouに範囲出力区分の情報を追加する
