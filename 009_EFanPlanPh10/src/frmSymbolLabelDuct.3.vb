@@ -1222,6 +1222,7 @@ Partial Friend Class frmSymbolLabelDuct
             SymbolFigure.Draw(h)
         End If
 SymbolLabelDuct_Exit:
+        Call leadPicturePaste.ReleaseClientDC()
 
         If mintPictStatus = 1 Then
             If strPictFile = "" Then
