@@ -1148,12 +1148,14 @@ NotLen:
                             If (flexKikiList.Item(i, 23) = "E" Or flexKikiList.Item(i, 23) = "F") And CIntSafty(flexKikiList.Item(i, ListTextMatrixIndex.mcintListIdx_KikiType)) > 340 Then
                                 If Trim(gdbRD("NotchType").ToString) = Trim(CStr(flexKikiList.Item(i, 35))) Then
                                     flexKikiList.Item(i, 8) = Trim(gdbRD("Kigou").ToString)
+                                    Exit Do
                                 Else
                                     flexKikiList.Item(i, 8) = ""
                                 End If
                             ElseIf flexKikiList.Item(i, 23) = "A" Or flexKikiList.Item(i, 23) = "a" Or flexKikiList.Item(i, 23) = "G" Or flexKikiList.Item(i, 23) = "H" Then
                                 If Trim(gdbRD("NotchType").ToString) = Trim(CStr(flexKikiList.Item(i, 35))) Then
                                     flexKikiList.Item(i, 8) = Trim(gdbRD("Kigou").ToString)
+                                    Exit Do
                                 Else
                                     flexKikiList.Item(i, 8) = ""
                                 End If
@@ -1214,9 +1216,10 @@ NotLen:
                         ElseIf gintLegend_Notch_D = 1 Then
                             If Trim(gdbRD("SelectNotch").ToString) = intNotch Then
                                 If gintLegend_HoodCLR_D = 1 Then
-                                    If Trim(gdbRD("HoodCLR").ToString) = sHoodClr Then flexKikiList.Item(i, 8) = Trim(gdbRD("Kigou").ToString)
+                                    If Trim(gdbRD("HoodCLR").ToString) = sHoodClr Then flexKikiList.Item(i, 8) = Trim(gdbRD("Kigou").ToString) : Exit Do
                                 Else
                                     flexKikiList.Item(i, 8) = Trim(gdbRD("Kigou").ToString)
+                                    Exit Do
                                 End If
                             Else
                                 flexKikiList.Item(i, 8) = ""
@@ -1225,6 +1228,7 @@ NotLen:
                             If gintLegend_HoodCLR_D = 1 Then
                                 If Trim(gdbRD("HoodCLR").ToString) = sHoodClr Then
                                     flexKikiList.Item(i, 8) = Trim(gdbRD("Kigou").ToString)
+                                    Exit Do
                                 Else
                                     flexKikiList.Item(i, 8) = ""
                                 End If
@@ -1412,13 +1416,13 @@ NotLen3:
             Select Case CIntSafty(flexKikiList.Item(i, ListTextMatrixIndex.mcintListIdx_KikiType))
                 Case 1, 2, 11, 21
                     flexKikiList.Item(i, 29) = 0
-                Case 3, 330 To 339, 34, 31, 3401
+                Case 3, 330 To 339, 34, 31, 3401, 32, 341, 342
                     If InStr(CStr(flexKikiList.Item(i, 24)), "ｸﾞﾘﾙ") > 0 Then
                         flexKikiList.Item(i, 29) = 1
                     Else
                         flexKikiList.Item(i, 29) = 3
                     End If
-                Case 4, 430 To 439, 44, 41, 4401
+                Case 4, 430 To 439, 44, 41, 4401, 42, 441, 442
                     If flexKikiList.Item(i, 23) = "J" Then
                         flexKikiList.Item(i, 29) = 5
                     ElseIf InStr(CStr(flexKikiList.Item(i, 24)), "ｸﾞﾘﾙ") > 0 Then
@@ -1434,9 +1438,9 @@ NotLen3:
                     End If
                 Case 6
                     flexKikiList.Item(i, 29) = 7
-                Case 7
+                Case 7, 70 To 74
                     flexKikiList.Item(i, 29) = 8
-                Case 9
+                Case 9, 90 To 94
                     flexKikiList.Item(i, 29) = 9
                 Case Else
                     flexKikiList.Item(i, 29) = 11
