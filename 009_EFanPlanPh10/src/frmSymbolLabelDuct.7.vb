@@ -147,6 +147,10 @@ Partial Friend Class frmSymbolLabelDuct
                     ' Moving up, the row just above the block goes to the block's bottom index.
                     ' With rows 3 to 5 selected, row 2 moves to 5 and the block lands on 2 to 4.
                     intUpMoveTo = intSelUpRow - 1
+                    If intUpMoveTo < 1 Then
+                        Call MsgBox("これ以上 上に移動できません。", MsgBoxStyle.Information, "データ入れ替え")
+                        Exit Sub
+                    End If
                     intDnMoveTo = intSelDnRow + 0
                 Case 1
 
