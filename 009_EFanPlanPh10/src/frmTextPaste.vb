@@ -175,6 +175,7 @@ Friend Class frmTextPaste
             '初期表示
             optColor_0_CheckedChanged(optColor(i), New System.EventArgs())
             optStyle_0_CheckedChanged(optStyle(intFontStyle), New System.EventArgs())
+            txtFontHeight.Enabled = optHeight(4).Checked
         End If
     End Sub
 
