@@ -150,8 +150,8 @@ Friend Class LayoutIni
         Ini.GetPrivateProfileString("Layout", "Pict", "30", strBuf, strBuf.Capacity, strFileDir)
         Pict = CShort(strBuf.ToString())
         Ini.GetPrivateProfileString("Layout", "CostPow", "1", strBuf, strBuf.Capacity, strFileDir)
-        ' CShort limits this value to -32768..32767 even though the field is an Integer.
-        CostPow = CShort(strBuf.ToString())
+        ' CInt reads the full range of this Integer field.
+        CostPow = CInt(strBuf.ToString())
         Ini.GetPrivateProfileString("Layout", "Direction1", "0", strBuf, strBuf.Capacity, strFileDir)
         Direction1 = CShort(strBuf.ToString())
     End Sub
