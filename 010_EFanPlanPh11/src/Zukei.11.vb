@@ -21,7 +21,7 @@ Partial Friend Class Zukei
         ' return before any GDI object is created, so there is nothing to release. Any other
         ' value, or fewer fields, draws this fan.
         If CommaCount > 10 Then
-            Select Case (pDelimStr(10))
+            Select Case Val(pDelimStr(10))
                 Case 0
 
                 Case 1
