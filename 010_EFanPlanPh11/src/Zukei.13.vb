@@ -858,12 +858,18 @@ Partial Friend Class Zukei
 
                 'ポリゴンの色を決定
                 If AryCnt = 1 Then
-                    hBrush = CreateSolidBrush(ColorTranslator.ToOle(Color.Lime)) '緑
+                    If sw_No_Kiki = 1 Then
+                        hBrush = CreateSolidBrush(RGB(204, 153, 255))  '明るい紫
+                    Else
+                        hBrush = CreateSolidBrush(ColorTranslator.ToOle(Color.Lime)) '緑
+                    End If
                 Else
                     If strName(1) = "J" Then    '244-15  2015.07.29 追加
                         hBrush = CreateSolidBrush(RGB(139, 255, 255)) '水色
                     ElseIf strName(1) = "D2" Then
                         hBrush = CreateSolidBrush(ColorTranslator.ToOle(Color.Cyan)) '水色
+                    ElseIf sw_AirRAC = 1 Then
+                        hBrush = CreateSolidBrush(RGB(255, 200, 150))
                     ElseIf strName(1) = "V" Or strName(1) = "v" Then    'MSSから取り込んだ場合(無くても良いはず)
                         If sw_No_Kiki = 1 Then
                             hBrush = CreateSolidBrush(RGB(204, 153, 255))  '明るい紫
