@@ -58,7 +58,7 @@ Partial Friend Class Zukei
             flgSign = CIntSafty(StrSpritValue(11))
         End If
 
-        If Lngcnt = 12 Then
+        If Lngcnt = 11 Or Lngcnt = 12 Then
             intDoorType = 0
         Else
             intDoorType = CIntSafty(StrSpritValue(12))
