@@ -12,6 +12,7 @@ Private Sub DrawSymbolAirVHS(ByRef hdc As Integer, ByRef strType As String)
     Dim Angle(7) As Double, R(7) As Double
     
     Dim hpen As Integer, hpen_P As Integer
+    Dim hpenW As Integer, hpenW_P As Integer
     Dim hbrush As Integer, hbrush_P As Integer
     
     Dim intPenSize As Integer
@@ -159,8 +160,8 @@ GoSeizuCheck:
     ' Short variable: a lngValue3 above about 26200 overflows here. Example: 80 / 0.8 gives 100.
     karinesa = lngValue3 / 0.8
 
-    hpen = CreatePen(0, 1, System.Drawing.ColorTranslator.ToOle(System.Drawing.Color.White))
-    hpen_P = SelectObject(hdc, hpen)
+    hpenW = CreatePen(0, 1, System.Drawing.ColorTranslator.ToOle(System.Drawing.Color.White))
+    hpenW_P = SelectObject(hdc, hpenW)
 
     hbrush = CreateSolidBrush(System.Drawing.ColorTranslator.ToOle(System.Drawing.Color.Black))
     hbrush_P = SelectObject(hdc, hbrush)
@@ -213,8 +214,8 @@ GoSeizuCheck:
     Call SelectObject(hdc, hbrush_P)
     Call DeleteObject(hbrush)
 
-    Call SelectObject(hdc, hpen_P)
-    Call DeleteObject(hpen)
+    Call SelectObject(hdc, hpenW_P)
+    Call DeleteObject(hpenW)
 
     'Ν ³ΌμΑ°Α ±    
     If strType = "Out" Then
