@@ -427,10 +427,10 @@ Partial Friend Class Zukei
 			strH = m2tH(Fsize_Renamed)
 			strSize = m2tW(Fsize_Renamed / 2)
 
-			MaxX = 0
-			MinX = 9999
-			MaxY = 0
-			MinY = 9999
+			MaxX = POINTAPI(0).X
+			MinX = POINTAPI(0).X
+			MaxY = POINTAPI(0).Y
+			MinY = POINTAPI(0).Y
 			For i = 0 To 2
 				'中心点保存変数の最大・最小値を探す
 				If MaxX < POINTAPI(i).X Then MaxX = POINTAPI(i).X
@@ -457,9 +457,9 @@ Partial Friend Class Zukei
 					POINTAPI2(1).X = sX + (strSize * sLen)
 					POINTAPI2(1).Y = sY
 					POINTAPI2(2).X = sX + (strSize * sLen)
-					POINTAPI2(2).Y = sY
+					POINTAPI2(2).Y = sY + strH
 					POINTAPI2(3).X = sX
-					POINTAPI2(3).Y = sY
+					POINTAPI2(3).Y = sY + strH
 
 				Case Else
 
