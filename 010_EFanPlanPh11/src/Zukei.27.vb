@@ -184,10 +184,10 @@ Partial Friend Class Zukei
                     drs2(1).Y = intPosV
 
                     drs2(2).X = intPosH + a * intRowCount
-                    drs2(2).Y = intPosV
+                    drs2(2).Y = intPosV + c
 
                     drs2(3).X = intPosH
-                    drs2(3).Y = intPosV
+                    drs2(3).Y = intPosV + c
                 Case 90
                     intPosH = intX2 + a + m2tW(1)
                     intPosV = intY2 - ((intY2 - intYC) / 2) - (c / 2)
