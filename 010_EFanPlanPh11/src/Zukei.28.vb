@@ -1128,7 +1128,7 @@ Partial Friend Class Zukei
                 Dim wPointS(10) As basZumen.POINTAPI
 
                 If intFaceCnt_L > 0 Then
-                    rad_1 = CInt(lngValue5 / (intFaceCnt_L + 1))
+                    rad_1 = CInt(lngValue7 / (intFaceCnt_L + 1))
 
                     For K = 0 To intFaceCnt_L - 1
                         wPointS(K).X = (-lngValue5) / 2
