@@ -543,7 +543,11 @@ Partial Friend Class Zukei
                 Case 51
                 Case 61
 
-                    intName = GetKikiFlg_N(strBuf(7))
+                    rslt = SplitStringByDelimiter(strStrings, strBuf, ",") 'カンマで分割
+
+                    If rslt > 7 Then
+                        intName = GetKikiFlg_N(strBuf(7))
+                    End If
 
                     Select Case intName
 
