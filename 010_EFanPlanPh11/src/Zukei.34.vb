@@ -282,7 +282,6 @@ Partial Friend Class Zukei
                     i = 1.5 + (4 * dpicmn2)
                     '    曲線
                     penW = basZumen.gintDuctPenSize100 * 3.5 * L_W.Ratio
-                    penW = basZumen.gintDuctPenSize100 * 3 * L_W.Ratio
                 Case 12, 21  '天井吹き出し口
                     '    小さい円
                     i = 1.5 + (4 * dpicmn2)
@@ -644,16 +643,22 @@ JIKO:
 
                     Select Case strColorCodeName
                         Case "Purple", ""
+                            Call basZumen.DeleteObject(pen)
                             pen = basZumen.CreatePen(basZumen.PS_SOLID, i, System.Drawing.ColorTranslator.ToOle(System.Drawing.Color.Purple))
                         Case "Plum"
+                            Call basZumen.DeleteObject(pen)
                             pen = basZumen.CreatePen(basZumen.PS_SOLID, i, System.Drawing.ColorTranslator.ToOle(System.Drawing.Color.Plum))
                         Case "DarkOrange"
+                            Call basZumen.DeleteObject(pen)
                             pen = basZumen.CreatePen(basZumen.PS_SOLID, i, System.Drawing.ColorTranslator.ToOle(System.Drawing.Color.DarkOrange))
                         Case "Pink"
+                            Call basZumen.DeleteObject(pen)
                             pen = basZumen.CreatePen(basZumen.PS_SOLID, i, System.Drawing.ColorTranslator.ToOle(System.Drawing.Color.Pink))
                         Case "Gold"
+                            Call basZumen.DeleteObject(pen)
                             pen = basZumen.CreatePen(basZumen.PS_SOLID, i, System.Drawing.ColorTranslator.ToOle(System.Drawing.Color.Gold))
                         Case "YellowGreen"
+                            Call basZumen.DeleteObject(pen)
                             pen = basZumen.CreatePen(basZumen.PS_SOLID, i, System.Drawing.ColorTranslator.ToOle(System.Drawing.Color.YellowGreen))
                     End Select
                 Else
@@ -661,9 +666,11 @@ JIKO:
                     ' Below 50 they are dark blue.
                     If (lngGroopNo > 0 And lngGroopNo < 400) Then
                         If L_W.PlanNo < 50 Then
+                            Call basZumen.DeleteObject(pen)
                             pen = basZumen.CreatePen(basZumen.PS_SOLID, i, RGB(0, 39, 180))
                         End If
                     Else
+                        Call basZumen.DeleteObject(pen)
                         pen = basZumen.CreatePen(basZumen.PS_SOLID, i, RGB(0, 39, 180))
                     End If
                 End If
