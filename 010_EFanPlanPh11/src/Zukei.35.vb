@@ -239,6 +239,7 @@ Partial Friend Class Zukei
                         lngPenWidth = 1.5 + (1.5 * lngDpi)
                 End Select
 
+                lngOldPen = lngPen
                 If lngValue7 = 24 Or lngValue7 = 25 Then
 
                     ' A colour name not listed here keeps the black pen chosen above for an empty
@@ -261,6 +262,7 @@ Partial Friend Class Zukei
                 Else
                     lngPen = CreatePen(PS_SOLID, lngPenWidth, ColorTranslator.ToOle(Color.DarkBlue)) 'Dark Blue
                 End If
+                If lngPen <> lngOldPen Then lngResult = DeleteObject(lngOldPen)
 
             End If
 
