@@ -772,9 +772,9 @@ Partial Friend Class Zukei
 				kigou = strHinban
 			End If
 			
-			' The box width is counted in characters, with each character taken as half the font
+			' The box width is counted in ANSI bytes, with each byte taken as half the font
 			' height wide. This matches the width given to CreateFont below.
-			KLen = kigou.Length
+			KLen = basCommon.AnsiLenB(kigou)
 			
 			MojiSize = 12
 			
