@@ -103,7 +103,7 @@ Partial Class Zukei
                     PB(1) = PT(0) + (PT(1) - PT(0)) / 2 - m2tH(Msize) * 1 / 2
                 Case 135
                     PR(1) = PL(0) - m2tW(lngValue5 / 2)
-                    PB(1) = PT(0) + (PT(1) - PT(0)) / 2 - m2b(Msize) * 1 / 2
+                    PB(1) = PT(0) + (PT(1) - PT(0)) / 2 - m2tH(Msize) * 1 / 2
                 Case 45
                     PR(1) = PL(0) - m2tW(lngValue5 / 2)
                     PB(1) = PT(0) + (PT(1) - PT(0)) / 2 - m2tH(Msize) * 1 / 2
