@@ -66,7 +66,7 @@ Partial Friend Class Zukei
 		'文字列の高さ係数
 		sngMojiHeight = 240
 		'倍率
-		dblMojisize = basCommon.CDblSafty(sngMojiHeight) / basCommon.CDblSafty(basZumen.ZumenArea.Zoom) * sngValue9
+		dblMojisize = basCommon.CDblSafty(sngMojiHeight) / basCommon.CDblSafty(basZumen.ZumenArea.Zoom) * IIf(sngValue9 = 0, 1, sngValue9)
 		' Ratio is applied before the plan check below, so for plans numbered 50 or below it is
 		' replaced along with the zoom based size.
 		If basZumen.gsngKigouRatio <> 0 Then
@@ -546,7 +546,7 @@ Partial Friend Class Zukei
 			objFont = basZumen.CreateFont(basZumen.m2tH(dblMojisize), basZumen.m2tW(dblMojisize / 2), 0, 0, 700, 0, 0, 0, 1, 0, 0, 0, 0, "ＭＳ ゴシック")
 			OldObjFont = basZumen.SelectObject(hdc, objFont)
 			
-			KigouStr = strKigou
+			If intType <> 34 And intType <> 35 Then KigouStr = strKigou
 			' Opaque mode with a white background paints each character cell white, over the green
 			' fill too in test mode.
 			Call basZumen.SetBkMode((hdc), 2)
