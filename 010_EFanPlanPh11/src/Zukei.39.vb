@@ -111,7 +111,7 @@ Partial Friend Class Zukei
             If intType = 34 Or intType = 35 Then strToolLabel = strHinban
 
             ' The box width allows half the text size for each character of strToolLabel. For
-            ' types 34 and 35 that is strHinban, while the text drawn below is always strKigou.
+            ' types 34 and 35 that is strHinban, which is also the text drawn below.
             Index = strToolLabel.Length
             sngMojiSize = 12
             Dim stw As Integer = 240
@@ -227,7 +227,7 @@ Partial Friend Class Zukei
 
             hFont = basZumen.CreateFont(lngFontHeight, lngFontWidth, 0, 0, 700, 0, 0, 0, 1, 0, 0, 0, 0, "ＭＳ ゴシック")
             hFontPrev = basZumen.SelectObject(hdc, hFont)
-            Box = strKigou
+            Box = strToolLabel
             ' The opaque white background lets the text cover the box outline. Mode 1 restores
             ' transparent drawing for later output.
             basZumen.SetBkMode(hdc, 2) 'OPAQUE
