@@ -225,13 +225,13 @@ Partial Friend Class Zukei
             ' Only points 2 to 4 make the triangle.
             Polygon(hdc, PointArrow(2), 3)
 
-        Next Wi_Cr_ang
-        '塗色を元に戻しておく
-        SelectObject(hdc, hColor_sv)
-        DeleteObject(hColor)
+            '塗色を元に戻しておく
+            SelectObject(hdc, hColor_sv)
+            DeleteObject(hColor)
 
-        SelectObject(hdc, pict)
-        DeleteObject(lngPen1)
+            SelectObject(hdc, pict)
+            DeleteObject(lngPen1)
+        Next Wi_Cr_ang
         ' Restored before DrawKigouBox so the label box gets the unscaled sizes. An early exit
         ' before this point would leave both fields scaled.
         lngValue5 = Wi_tani_sv
