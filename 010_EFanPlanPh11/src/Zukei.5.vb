@@ -440,7 +440,7 @@ Partial Friend Class Zukei
 
 		' The eleventh field picks the arrow set: 1 draws left, 2 draws left and right, 4 draws
 		' all four, and any other value draws none.
-		N7 = CIntSafty(strArray(10))
+		If n >= 11 Then N7 = CIntSafty(strArray(10))
 
 		' 88 is LOGPIXELSX, so intVal1 is the whole-number ratio of DPI to 96. At 96 dpi the shaft
 		' width is 2. At 600 dpi intVal1 is 6 and N2 rounds to 14, which exceeds 8, so both the
@@ -496,7 +496,7 @@ Partial Friend Class Zukei
 			End If
 
 			For i = 0 To 3
-				arrOption(i) = AnsiMidB(OldString, i + 1, 1)
+				arrOption(i) = CIntSafty(AnsiMidB(OldString, i + 1, 1))
 			Next
 
 			'矢印向き()
