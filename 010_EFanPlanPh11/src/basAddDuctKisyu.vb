@@ -212,7 +212,7 @@ Module basAddDuctKisyu
 		For shtNo = 1 To gintMaxAreaNo
 			'    必要量計
 			'   ※１．領域区分・必要換気量計（換気量表より）
-			curWork(0) = CDecSafty(frmMain.flexAreaCalcArea(shtNo - 1).Item(flexAreaCalcRow.Area_Kyouyou, flexAreaCalcCol.Area_Calc))
+			curWork(0) = CDecSafty(frmMain.flexAreaCalcArea(shtNo).Item(flexAreaCalcRow.Area_Kyouyou, flexAreaCalcCol.Area_Calc))
 			curANeedVDunsuuTotal = curANeedVDunsuuTotal + CDec(curWork(0))
 			'    有効換気量計
 			'   ※２．有効換気量計（並び換気量計）
