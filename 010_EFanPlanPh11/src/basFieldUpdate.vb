@@ -96,7 +96,7 @@ Module basFieldUpdate
                 ' Only rows still at the fill value 0 from the FieldsAdd above are converted. Rows
                 ' done on an earlier open are not touched again.
                 If gdbRD("FloorID") = 0 Then
-                    strFloor = gdbRD("Floor")
+                    strFloor = gdbRD("Floor").ToString
                     intRecNo = gdbRD("SeqNumber")
 
                     ' Floor labels map to ids 1 to 9. The mezzanine labels accept both half-width
@@ -169,7 +169,7 @@ Module basFieldUpdate
                 ' intRoofMin to RoomBlockID. For example, トイレ gives RoomTypeID 2 and RoomBlockID
                 ' 1.
                 If gdbRD("RoomTypeID") = 0 Then
-                    strFloorName = gdbRD("RoomType")
+                    strFloorName = gdbRD("RoomType").ToString
                     intRecNo = gdbRD("SeqNumber")
                     intRoofMin = 0
 
