@@ -172,6 +172,8 @@ Module basMenu
 
             Catch ex As Exception
 
+            Finally
+                If gdbRD IsNot Nothing AndAlso Not gdbRD.IsClosed Then gdbRD.Close()
             End Try
 
         End If
