@@ -88,9 +88,9 @@ Module basMituHead
         If My.Computer.FileSystem.FileExists(strFileName) = True Then
             intFF = FreeFile()
             FileOpen(intFF, strFileName, OpenMode.Input, OpenAccess.Read, OpenShare.LockReadWrite, 256)
-            ' Only the first line is read. No error handler is active yet, so an empty file raises
-            ' an error out of this procedure.
-            strBufData = LineInput(intFF)
+            ' Only the first line is read. An empty file leaves strBufData blank, so the defaults
+            ' below are kept.
+            If EOF(intFF) = 0 Then strBufData = LineInput(intFF)
             vAry = strBufData.Split(",")
             FileClose(intFF)
             Dim intNouki As Short = 0
@@ -130,6 +130,7 @@ Module basMituHead
             ' on with the next statement. This covers the rename and every later block too.
             On Error Resume Next
             cmd.ExecuteNonQuery()
+            Dim blnUpdated As Boolean = (Err.Number = 0)
             gcnMstHeadDatabase.Close()
 
             strFileName = gIni.strUserFolder & "\" & "SYO_FORM.DAT"
@@ -137,7 +138,7 @@ Module basMituHead
             ' RenameFile takes a bare name, so the backup stays in the same folder. If a backup of
             ' that name already exists, the rename raises an error. That error is skipped, the DAT
             ' file stays in place, and it is imported again on the next run.
-            My.Computer.FileSystem.RenameFile(strFileName, strChgFileName)
+            If blnUpdated Then My.Computer.FileSystem.RenameFile(strFileName, strChgFileName)
         End If
 
         '-------------------
@@ -528,11 +529,12 @@ Module basMituHead
             cmd.CommandText += " WHERE RecNo=1"
             On Error Resume Next
             cmd.ExecuteNonQuery()
+            Dim blnUpdated As Boolean = (Err.Number = 0)
             gcnMstHeadDatabase.Close()
 
             strFileName = gIni.strWorkFolder & "\" & L_W.KanriNo & "\" & "MSTHEAD.DAT"
             strChgFileName = "MSTHEAD_Bak.DAT"
-            My.Computer.FileSystem.RenameFile(strFileName, strChgFileName)
+            If blnUpdated Then My.Computer.FileSystem.RenameFile(strFileName, strChgFileName)
 
         End If
 
