@@ -344,10 +344,10 @@ Module basReadRoomData
                 intZikuSeq = gdbRD.Item("SeqNumber")
                 intRoomID = gdbRD.Item("RoomID")
                 ' The first row whose column 22 matches the RoomID as a whole string; if none
-                ' matches, this and all later records are left unread.
+                ' matches, this record is skipped.
                 intRSeq = frmMain.flexRoom.FindRow(CStr(intRoomID), 1, 22, False, True, False)
                 If intRSeq = -1 Then
-                    Exit While
+                    Continue While
                 End If
 
                 ' Moves to the last consecutive row with the same RoomID, so the sub-row follows
@@ -423,7 +423,7 @@ fff:
             ' A parent row with no RoomID takes the next frmMain.mlngRoomID, and each following
             ' sub-row (Syousai 1) without an ID inherits it. With mlngRoomID at 40, both get 41. A
             ' sub-row before any parent gets 0.
-            For i = 1 To frmMain.flexRoom.Rows.Count - 2
+            For i = 1 To frmMain.flexRoom.Rows.Count - 1
                 If CIntSafty(frmMain.flexRoom(i, flexRoomTextMatrixIndex.Syousai)) = 0 Then
                     idSort2 = CLngSafty(frmMain.flexRoom(i, flexRoomTextMatrixIndex.RoomID))
                     If idSort2 = 0 Then
