@@ -413,7 +413,7 @@ Module basReadRoomDataSen
 
                         If L_j > 0 Then
 
-                            For L_r = L_i To L_i - L_j
+                            For L_r = L_i - L_j To L_i - 1
                                 flexSelect.Rows(L_r).AllowMerging = True
                             Next
 
@@ -606,7 +606,7 @@ Module basReadRoomDataSen
                             .flexOther.GetCellRange(L_i, 4, L_i, 12).Style = CellStyleDef
 
                             If L_j = 1 Then
-                                CellStyleDef = flexSelect.Styles.Add("Blue")
+                                CellStyleDef = .flexOther.Styles.Add("Blue")
                                 CellStyleDef.ForeColor = Color.Blue
                                 .flexOther.GetCellRange(L_i - 1, 4, L_i - 1, 12).Style = CellStyleDef
                             End If
@@ -636,7 +636,7 @@ Module basReadRoomDataSen
 
                     .flexOther.AllowMerging = C1.Win.C1FlexGrid.AllowMergingEnum.Free
                     If L_j > 0 Then
-                        For L_r = L_i To L_i - L_j
+                        For L_r = L_i - L_j To L_i - 1
                             .flexOther.Rows(L_r).AllowMerging = True
                         Next
 
