@@ -174,6 +174,7 @@ Module basSetData
             .ConnectionString = strCon
             .Open()
         End With
+        Try
 
         cmdRoom.Connection = cnnRoom
         cmdRoom.CommandText = "select * from tblRoomNew3 ORDER BY SeqNumber"
@@ -190,9 +191,11 @@ Module basSetData
             Loop
         End If
 
-        dbRDRoom.Close()
-        cmdRoom.Dispose()
-        cnnRoom.Close()
+        Finally
+            If dbRDRoom IsNot Nothing Then dbRDRoom.Close()
+            cmdRoom.Dispose()
+            cnnRoom.Close()
+        End Try
     End Sub
 
 
