@@ -14,8 +14,8 @@ Partial Module basSetDuctA
         Dim dbData3 As Decimal
         Dim dbData4 As Decimal
         Dim dblData As Decimal
-        Dim dblTotalArea(5) As Decimal
-        Dim dblTotalQo(5) As Decimal
+        Dim dblTotalArea(8) As Decimal
+        Dim dblTotalQo(8) As Decimal
         Dim strFloorName(9) As String
         Dim intFloorIndex As Short
         Dim intSubRow As Short
@@ -359,6 +359,7 @@ ErrorHandler:    ' Error-handling routine.
             Resume Next
         End If
         On Error GoTo 0
+        If gdbRD IsNot Nothing AndAlso Not gdbRD.IsClosed Then gdbRD.Close()
 
     End Sub
 
