@@ -12,6 +12,7 @@ Partial Module basSetDuctA
         Dim target As String
         ' Returns 0 unless the whole read finishes.
         ReadHontaiData = 0
+        On Error GoTo ReadHontaiData_Err
 
         With objTarget
             ' Keeps only the header row, so data rows start at r = 1.
@@ -185,5 +186,11 @@ Partial Module basSetDuctA
 
         ReadHontaiData = 1
         On Error GoTo 0
+        Exit Function
+ReadHontaiData_Err:
+        Dim ex As Exception = Err.GetException()
+        If gdbRDMst IsNot Nothing AndAlso Not gdbRDMst.IsClosed Then gdbRDMst.Close()
+        If gdbRD IsNot Nothing AndAlso Not gdbRD.IsClosed Then gdbRD.Close()
+        Throw ex
     End Function
 End Module
