@@ -12,6 +12,7 @@ Partial Module basSetDuctA
         Dim i, j, YYYY As Short, strDBName As String
 
         Dim UpFlg As Boolean
+        Dim blnUpErr As Boolean
         Dim strSQL As String
 
         strDBName = "tblPointD"
@@ -74,16 +75,17 @@ Partial Module basSetDuctA
             gcmd.CommandText = gcmd.CommandText & " ,DsizeH=" & CSngSafty(objTarget.Item(i, PointIndex.DsizeH)) / 1000
             'WHERE­Â
             gcmd.CommandText = gcmd.CommandText & " WHERE BuzaiID=" & CStr(YYYY) & " AND SubNo=" & CStr(j)
-            ' A failed update is ignored and the loop goes on; that row then holds only BuzaiID
-            ' and SubNo.
+            ' A failed update does not stop the loop, but the function returns False; that row then
+            ' holds only BuzaiID and SubNo.
             Try
                 gcmd.ExecuteNonQuery()
             Catch ex As Exception
+                blnUpErr = True
             End Try
             gcmd.Parameters.Clear()
 
         Next
-        UpFlg = True
+        UpFlg = Not blnUpErr
 
         Return UpFlg
 
