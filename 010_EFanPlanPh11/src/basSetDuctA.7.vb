@@ -438,6 +438,8 @@ Partial Module basSetDuctA
                         floorNO = 60
                     Case "ロフト"
                         floorNO = 70
+                    Case Else
+                        floorNO = 0
                 End Select
 
                 frmMain.flexDuctB.Item(BfoundRow, DuctBIndex.mcintDuctB_FloorID) = floorNO
