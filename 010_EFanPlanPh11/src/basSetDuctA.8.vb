@@ -156,6 +156,7 @@ Partial Module basSetDuctA
         gdbRD.Close()
 
         decNeedQuser = frmMain.flexDuctA.Item(intRow, DuctAIndex.mcintDuctA_VentCnt)
+        decNeedQ = decNeedQuser
 
         If intAKDFlg = 1 Then
             decHeight = frmMain.flexDuctA.Item(intRow, DuctAIndex.mcintDuctA_Height)
@@ -324,6 +325,7 @@ Partial Module basSetDuctA
         strHinbanP = strHinban
         strHinbanM = strHinbanH
         ' Notch type 2 swaps notch 1 and notch 2, and notch type 1 always uses notch 1.
+        intNotch = intSelectNotch
         If intNotchType = 2 Then
 
             If intSelectNotch = 1 Then
@@ -360,14 +362,14 @@ Partial Module basSetDuctA
 
         ' A notch of 0 means the first entry. The arrays hold 16 entries (0 to 15), so the notch
         ' must be between 1 and 16.
-        If intSelectNotch = 0 Then
+        If intNotch = 0 Then
 
-            intSelectNotch = 1
+            intNotch = 1
         End If
 
-        sngQ0 = sngQ0_24(intSelectNotch - 1)
-        sngQ = sngQ_1(intSelectNotch - 1)
-        sngQ1 = sngQ1_24(intSelectNotch - 1)
+        sngQ0 = sngQ0_24(intNotch - 1)
+        sngQ = sngQ_1(intNotch - 1)
+        sngQ1 = sngQ1_24(intNotch - 1)
 
         GetNonDuctQ = True
 
