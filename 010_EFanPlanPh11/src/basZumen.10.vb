@@ -24,6 +24,7 @@ Public Sub DrawZumenBackground2(ByRef hdc As Integer)
     Dim hwfnt As Integer
     Dim hBrushOld As Integer
     Dim hPenWaku As Integer
+    Dim hPenOld As Integer
     Dim i As Short
     Dim intX1 As Short
     Dim intX2 As Short
@@ -39,7 +40,7 @@ Public Sub DrawZumenBackground2(ByRef hdc As Integer)
         hPenWaku = CreatePen(0, 3, RGB(0, 0, 255))
     End If
 
-    hBrushOld = SelectObject(hdc, hPenWaku)
+    hPenOld = SelectObject(hdc, hPenWaku)
     '新しい色でブラシを生成して、選択
     hBrush = CreateSolidBrush(RGB(0, 0, 255))
     hBrushOld = SelectObject(hdc, hBrush)
@@ -58,7 +59,7 @@ Public Sub DrawZumenBackground2(ByRef hdc As Integer)
     SelectObject(hdc, hBrushOld)
     DeleteObject(hBrush)
 
-    SelectObject(hdc, hBrushOld)
+    SelectObject(hdc, hPenOld)
     DeleteObject(hPenWaku)
 
     ' Size rescales the loaded image to the blit size before BitBlt, so the copy is 1:1. Each
@@ -69,7 +70,7 @@ Public Sub DrawZumenBackground2(ByRef hdc As Integer)
     If gcintPrnSw = 2 Then
         Call BitBlt(hdc, m2tX(m2b(360)), m2tY(m2b(8)), m2tW(m2b(50)), m2tH(m2b(10)), hBmpMemDC, -0, -0, &HCC0020)
     Else
-        Call BitBlt(hdc, m2tX(m2b(360)), m2tY(m2b(8)), m2tW(m2b(100)), m2tH(m2b(10)), hBmpMemDC, -0, -0, &HCC0020)
+        Call BitBlt(hdc, m2tX(m2b(360)), m2tY(m2b(8)), m2tW(m2b(50)), m2tH(m2b(10)), hBmpMemDC, -0, -0, &HCC0020)
     End If
     EFanPlanPh11.frmMain.leadSub.ReleaseBitmapDC()
 
@@ -195,7 +196,7 @@ Public Sub DrawZumenBackground2(ByRef hdc As Integer)
     DeleteObject(hwfnt)
 
     hPenWaku = CreatePen(0, 3, RGB(0, 0, 255))
-    hBrushOld = SelectObject(hdc, hPenWaku)
+    hPenOld = SelectObject(hdc, hPenWaku)
     '新しい色でブラシを生成して、選択
     hBrush = CreateSolidBrush(RGB(0, 0, 255))
     hBrushOld = SelectObject(hdc, hBrush)
@@ -207,7 +208,7 @@ Public Sub DrawZumenBackground2(ByRef hdc As Integer)
     SelectObject(hdc, hBrushOld)
     DeleteObject(hBrush)
 
-    SelectObject(hdc, hBrushOld)
+    SelectObject(hdc, hPenOld)
     DeleteObject(hPenWaku)
 
 
