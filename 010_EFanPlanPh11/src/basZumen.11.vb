@@ -101,6 +101,8 @@ Partial Module basZumen
             If Scale_Sajimax = 0 Then               '縮尺の定義されてる図面なし
 
             Else
+                PenA = CreatePen(0, 1, RGB(0, 0, 0))
+                cPen = SelectObject(hdc, PenA)
                 With Shapex
                     MoveToEx(hdc, m2tX(m2b(290)), m2tY(m2b(22)), Shapex) 'TL
                     LineTo(hdc, m2tX(m2b(330)), m2tY(m2b(22)))          'TR
