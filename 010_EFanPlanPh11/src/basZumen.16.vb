@@ -146,9 +146,8 @@ Partial Module basZumen
                             arrHanrei(7) = 1
                     End Select
                 End If
-                ' Every type 43 shape is counted, even one with an unlisted size. A plan may pass
-                ' the empty check with intGetCount still 0, which gives a caption and a frame with
-                ' no rows.
+                ' Every type 43 shape is counted, even one with an unlisted size. The empty check
+                ' below counts the filled slots instead.
                 intCount2 = intCount2 + 1
             End If
         Next
@@ -161,18 +160,17 @@ Partial Module basZumen
             End If
         Next
 
-        '品番データが１件もない時はその品種を描画しない
-        If intCount2 = 0 Then
-            Exit Sub
-        End If
-
-
         intGetCount = 0
         For intCount = 0 To 8
             If arrHanrei(intCount) = 1 Then
                 intGetCount = intGetCount + 1
             End If
         Next intCount
+
+        '品番データが１件もない時はその品種を描画しない
+        If intGetCount = 0 Then
+            Exit Sub
+        End If
 
         '-------------------------------------
         '凡例一覧表描画 20101202
