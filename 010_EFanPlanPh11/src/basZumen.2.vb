@@ -24,8 +24,8 @@ Partial Module basZumen
             '背景ならば、背景をスキップ
             'colZukeisが全てクリアされたものでない場合は、ゴミが残るかも
             k = 1
-            For j = 1 To CShort(mcolZukeis.Count)
-                If j >= mcolZukeis.Count Then
+            For j = CShort(mcolZukeis.Count) To 1 Step -1
+                If j > mcolZukeis.Count Then
                     Exit For
                 End If
                 k = j
