@@ -149,10 +149,10 @@ Partial Module basZumen
 
             End Select   'strBuHinban.Substring(0, 2)
 
-            ' After any two-character match the value is only two long, so this block runs only
-            ' when no two-character prefix matched and the trimmed value is three characters.
-            If Len(Trim(strBuHinban)) = 3 Then
-
+            ' A three-character family takes precedence over a two-character match, so the
+            ' original value is checked again here by its first three characters.
+            If Len(strTmpHinban) >= 3 Then
+                strBuHinban = strTmpHinban
                 Select Case strBuHinban.Substring(0, 3)
                     'D000000-0000
                     Case "D10", "D11", "D12", "D13", "D14", "D15"
@@ -263,6 +263,9 @@ Partial Module basZumen
 
                         Flg_HinbanWrite = 1
                         strBuHinban = strBuHinban.Substring(0, 3)
+
+                    Case Else
+                        If Flg_HinbanWrite = 1 Then strBuHinban = strBuHinban.Substring(0, 2)
 
                 End Select   'strBuHinban.Substring(0, 3)
             End If
