@@ -654,6 +654,7 @@ Partial Module basZumen
                     Call SelectObject(hdc, OldBrush)
                     'キャンバスデバイスに作成したオブジェクトを開放する
                     Call DeleteObject(Retval)
+                    hatch.Dispose()
 
                 End If
             End If
