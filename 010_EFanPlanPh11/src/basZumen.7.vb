@@ -142,13 +142,15 @@ Partial Module basZumen
         If ZUKEI_MINRATIO = 0 Then Exit Sub
 
         ' This box sits left of the management number box and shares its edge at x=330.
+        MyPen = CreatePen(0, 1, RGB(0, 0, 0))
+        OldPen = SelectObject(hdc, MyPen)
         MoveToEx(hdc, m2tX(m2b(290)), m2tY(m2b(10)), MyPoint)
         LineTo(hdc, m2tX(m2b(330)), m2tY(m2b(10)))
         LineTo(hdc, m2tX(m2b(330)), m2tY(m2b(18)))
         LineTo(hdc, m2tX(m2b(290)), m2tY(m2b(18)))
         LineTo(hdc, m2tX(m2b(290)), m2tY(m2b(10)))
 
-        Call SelectObject(hdc, hFontOld)
+        Call SelectObject(hdc, OldPen)
         Call DeleteObject(MyPen)
 
         hFont = CreateFont(m2b(3) * L_W.Ratio, m2b(3) / 2 * L_W.Ratio,
