@@ -25,6 +25,7 @@ Partial Public Class frmMain
         If Excel_App_Open(Me, "Excel変換") = False Then
             Exit Sub
         End If
+        objExcel = xlsApp
 
         '       ---------<<  最初のExcelをopen         >>-----------
         objWorkSheet = objExcel.Workbooks.Open(FileName:=strPath)
