@@ -99,6 +99,7 @@ Partial Public Class frmMain
             If Excel_App_Open(Me, "Excel変換") = False Then
                 Me.fraMess.Visible = False
                 Me.Cursor = System.Windows.Forms.Cursors.Default
+                Me.Enabled = True
                 Exit Sub
             End If
             xlsBook = xlsApp.Workbooks.Open(FileName:=gstrBookName)
@@ -110,6 +111,7 @@ Partial Public Class frmMain
                 Excel_App_Close()
                 Me.fraMess.Visible = False
                 Me.Cursor = System.Windows.Forms.Cursors.Default
+                Me.Enabled = True
                 Exit Sub
             End If
             On Error GoTo 0
@@ -121,6 +123,7 @@ Partial Public Class frmMain
             If Excel_App_Open(Me, "一括印刷") = False Then
                 Me.fraMess.Visible = False
                 Me.Cursor = System.Windows.Forms.Cursors.Default
+                Me.Enabled = True
                 Exit Sub
             End If
             xlsBook = xlsApp.Workbooks.Open(FileName:=gstrBookName)
@@ -132,6 +135,7 @@ Partial Public Class frmMain
                 Excel_App_Close()
                 Me.fraMess.Visible = False
                 Me.Cursor = System.Windows.Forms.Cursors.Default
+                Me.Enabled = True
                 Exit Sub
             End If
             On Error GoTo 0
@@ -312,8 +316,15 @@ JPEG_START:
                         End If
                     End If
                     If ExSheetOpen2(PageSetName, strSql, PageSetName) = False Then
+                        rsAns.Close()
+                        On Error Resume Next
+                        xlsBook.Close(SaveChanges:=False)
+                        xlsBook = Nothing
+                        Excel_App_Close()
+                        On Error GoTo 0
                         Me.fraMess.Visible = False
                         Me.Cursor = System.Windows.Forms.Cursors.Default
+                        Me.Enabled = True
                         Exit Sub
                     End If
                     strPng = gIni.strWorkFolder & "\" & L_W.KanriNo & "\VupTmp1.jpg"   ' X1.JPG → VupTmp1.JPG に変更 2011/11/29
