@@ -368,6 +368,7 @@ Partial Public Class frmMain
 
                 ch = False
                 e.HasMorePages = True
+                rcdZumen.Close()
                 GoTo Page_exit
 
             Loop
@@ -563,13 +564,22 @@ Page_exit:
             My.Computer.FileSystem.CopyFile(strSrcFile, _
                                            gIni.strDataCopyFolder & "\" & strZipFileName, True)
 
-            My.Computer.FileSystem.DeleteFile(strSrcFile)
+            Dim blnCopyOK As Boolean = (Err.Number = 0)
+            If blnCopyOK Then
+                My.Computer.FileSystem.DeleteFile(strSrcFile)
+                mstrMsg = "物件データ出力処理が終了しました。"
+            Else
+                mstrMsg = "物件データ出力処理に失敗しました。" & vbCrLf & Err.Description
+            End If
             My.Computer.FileSystem.DeleteDirectory(strWork1, FileIO.DeleteDirectoryOption.DeleteAllContents)
 
             On Error GoTo 0
 
-            mstrMsg = "物件データ出力処理が終了しました。"
-            MsgBox(mstrMsg, MsgBoxStyle.Information, "物件データ出力")
+            If blnCopyOK Then
+                MsgBox(mstrMsg, MsgBoxStyle.Information, "物件データ出力")
+            Else
+                MsgBox(mstrMsg, MsgBoxStyle.Exclamation, "物件データ出力")
+            End If
 
             ' This reopens the project database that was closed before copying.
             Call OpenKenDB(L_W.KanriNo, gIni.strWorkFolder)
