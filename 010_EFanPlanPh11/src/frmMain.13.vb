@@ -28,6 +28,7 @@ Partial Public Class frmMain
         Dim strShell As StringBuilder
         Dim temp As String
         Dim i1 As Short
+        Dim blnExcelOpen As Boolean
         Cursor = Cursors.WaitCursor
 
         'ヘッダファイル設定の有無を判定
@@ -118,6 +119,7 @@ Partial Public Class frmMain
         ' Resume Next stays active through the open so a failed open is caught by the Err check
         ' below.
         If Not Excel_App_Open(Me, "機器一覧表") Then Exit Sub
+        blnExcelOpen = True
 
 ReTryBookOpen:
         xlsBook = xlsApp.Workbooks.Open(FileName:=gstrBookName)
@@ -138,7 +140,7 @@ ReTryBookOpen:
                 If My.Computer.FileSystem.DirectoryExists(tmp_path) = False Then
                     My.Computer.FileSystem.CreateDirectory(tmp_path)
                 End If
-                On Error GoTo 0
+                On Error Resume Next
                 If mintExcelVer >= 12 Then '2007
                     gstrBookName = tmp_path & "\" & Trim(L_W.KanriNo) & "機器一覧.XLSX"
                 Else
@@ -226,6 +228,7 @@ ReTryBookOpen:
         xlsBook.Close()
         xlsBook = Nothing
         Call Excel_App_Close()
+        blnExcelOpen = False
         Cursor = Cursors.Default
         If strTarget = "Excel" Then
             MsgBox("Excel出力が終了しました", MsgBoxStyle.OkOnly, "機器一覧表")
@@ -279,6 +282,14 @@ ReTryBookOpen:
         Exit Sub
 PrintItiran_Err:
         strMsg = "PrintItiran ERR=" & Format(Err.Number, "") & ControlChars.CrLf & ErrorToString(Err.Number)
+        Cursor = Cursors.Default
+        On Error GoTo -1
+        On Error Resume Next
+        If blnExcelOpen Then
+            If xlsBook IsNot Nothing Then xlsBook.Close(False)
+            xlsBook = Nothing
+            Call Excel_App_Close()
+        End If
         MsgBox(strMsg, MsgBoxStyle.Exclamation, My.Application.Info.Title)
         On Error GoTo 0
     End Sub
