@@ -42,7 +42,7 @@ Partial Public Class frmMain
 		End Select
 		
 		'表題、器具一覧（上段）
-		If ExSheetOpen2("B-1", "換気機器一覧（FY）", "B-1") = False Then Exit Function
+		If ExSheetOpen2("B-1", "換気機器一覧（FY）", "B-1") = False Then KikiItiran_Print = False : Exit Function
 		
 		xlsSheet.cells(1, 2) = Trim(L_W.VerNo)
 		If gintRevision_CommentSW = 1 Then
@@ -127,7 +127,9 @@ Partial Public Class frmMain
 			'表題、器具一覧（下段）
 			If ExSheetOpen2("B-1", "換気機器一覧（VB）", "B-1") = False Then Exit Function
 			xlsSheet.cells(1, 2) = Trim(L_W.VerNo)
-			xlsSheet.cells(1, 1) = Sha
+			If gintRevision_CommentSW = 1 Then
+				xlsSheet.cells(1, 1) = Sha
+			End If
 			xlsSheet.cells(2, 5) = Format(Now, "yyyy年MM月dd日")
 			xlsSheet.cells(2, 1) = "機　器　一　覧　表（VB品番）"
 			xlsSheet.cells(3, 1) = "管理No：" & Trim(L_W.KanriNo)
@@ -199,6 +201,7 @@ KikiItiran_Print_Exit:
 ErrorHandler: 
 		' When ErrMsg returns True, the failing statement is skipped and printing goes on.
 		If (ErrMsg(Err.Number, "KikiItiran_Print")) Then Resume Next
+		KikiItiran_Print = False
 		Exit Function
 	End Function
 End Class
