@@ -84,6 +84,7 @@ Partial Public Class frmMain
 
         Dim sWebHouseN1 As String
         Dim sWebHouseN2 As String
+        Dim bXlsOpen As Boolean = False
 
         xlsBook = xlsApp.Workbooks.Open(FileName:=gstrBookName)
         If Err.Number Then
@@ -97,9 +98,9 @@ Partial Public Class frmMain
             Excel_App_Close() 'Excel終了処理
             Exit Sub
         End If
-        ' From here on no handler is active, so errors while filling the sheet go to the caller
-        ' and not to Excel_VA_Err.
-        On Error GoTo 0 '<<<<<<<<<<<<<<<<<<<<<<<<
+        ' From here on errors while filling the sheet go to Excel_VA_Err, which closes Excel.
+        bXlsOpen = True
+        On Error GoTo Excel_VA_Err '<<<<<<<<<<<<<<<<<<<<<<<<
 
         'シート数の取得
         gintSheetCnt = xlsBook.WorkSheets.Count
@@ -393,6 +394,17 @@ Partial Public Class frmMain
 Excel_VA_Err:
         Msg = "Excel_VA ERR=" & Format$(Err.Number) & vbCrLf & ErrorToString(Err.Number)
         MsgBox(Msg, MsgBoxStyle.Exclamation, My.Application.Info.Title)
+        On Error GoTo 0
+        Resume Excel_VA_Cleanup
+Excel_VA_Cleanup:
+        On Error Resume Next
+        If bXlsOpen Then
+            If Not gdbRD Is Nothing Then gdbRD.Close()
+            xlsBook.Close(SaveChanges:=False)
+            xlsBook = Nothing
+            Excel_App_Close()
+        End If
+        Cursor = System.Windows.Forms.Cursors.Default
         On Error GoTo 0
     End Sub
 
