@@ -287,6 +287,7 @@ RENZOKU:
                     gstrBookName = klrDir & "\" & Trim(L_W.KanriNo) & "_種類別ダクト総長一覧表.XLS"
                 End If
 
+                On Error Resume Next
                 My.Computer.FileSystem.CopyFile(strMstaPath & "\" & strFileName, gstrBookName, True)
 
                 'ｴﾗｰ発生時のNoをクリアしてからもう一度
@@ -475,6 +476,15 @@ RENZOKU:
 
 PrintDuctSyuList_Err:
         strMsg = "PrintDuctSyuList ERR=" & Format(Err.Number) & vbCrLf & ErrorToString(Err.Number)
+        On Error GoTo -1
+        On Error Resume Next
+        Cursor = Cursors.Default
+        If Not xlsBook Is Nothing Then
+            xlsBook.Close(False)
+            xlsBook = Nothing
+        End If
+        If Not xlsApp Is Nothing Then Excel_App_Close()
+        On Error GoTo 0
         MsgBox(strMsg, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, My.Application.Info.Title)
         On Error GoTo 0
 
