@@ -153,7 +153,7 @@ Partial Public Class frmMain
 
         On Error Resume Next
         Call flexDuctSyuList.SaveExcel(saveFilename, "DuctSyuList", 1 + 2)
-        On Error GoTo 0
+        On Error GoTo STM_ERR
 
         '----------------------------------------
         With flexDuctSyuList.Cols
@@ -174,7 +174,7 @@ Partial Public Class frmMain
 
         On Error Resume Next
         Call flexDuctSyuList.SaveExcel(saveFilename, "DuctSyuList", 1 + 2)
-        On Error GoTo 0
+        On Error GoTo STM_ERR
 
         strSheetName = "B種類別ダクト総長一覧表"
 
