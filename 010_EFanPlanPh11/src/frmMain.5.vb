@@ -378,6 +378,7 @@ Partial Public Class frmMain
             End If
 
 EXCEL_OPEN_AGAIN01:
+            On Error Resume Next
             xlsBook = xlsApp.Workbooks.Open(FileName:=gstrBookName)
             If Err.Number <> 0 Then
                 ' Only the first failed open switches to the temp folder tmp_up2 and sets
@@ -884,6 +885,7 @@ LOOP_END01:
                 End If
 
 EXCEL_OPEN_AGAIN02:
+                On Error Resume Next
                 xlsBook = xlsApp.Workbooks.Open(FileName:=gstrBookName)
                 If Err.Number <> 0 Then
                     ' The fallback path is tried only if no earlier section has already set
@@ -1652,8 +1654,8 @@ EXCEL_OPEN_AGAIN04:
                 Dim Delimeter As String = "\"
                 Dim Num As Short
 
-                ' The path is quoted so that spaces in folder names survive both the lookup and
-                ' the Shell command line.
+                ' The path is quoted so that spaces in folder names survive the Shell command
+                ' line.
                 fpath = Chr(34) & fpath & Chr(34)
 
                 Num = SplitStringByDelimiter(fpath, pArray, Delimeter)
@@ -1670,7 +1672,7 @@ EXCEL_OPEN_AGAIN04:
                 '   ADD START  2013/06/26
                 binf = New StringBuilder(255)
                 '旧Office時に新形式を開く為に関連付けられたExcelを起動する
-                If FindExecutable(fpath, Nothing, binf) > 32 Then
+                If FindExecutable(gstrBookName, Nothing, binf) > 32 Then
                     ' This branch is reached only when FindExecutable returns a value above 32,
                     ' which means success. Otherwise nothing is launched and no message is shown.
                     ' Starting the associated program lets an older Office open the new format.
@@ -1688,6 +1690,17 @@ EXCEL_OPEN_AGAIN04:
 EXCEL_ERROR01:
         strMsg = "cmdAllExcel ERR=" & Format(Err.Number) & vbCrLf & ErrorToString(Err.Number)
         Call MsgBox(strMsg, MsgBoxStyle.Exclamation, My.Application.Info.Title)
+        On Error GoTo -1
+        On Error Resume Next
+        xlsBook.Close(False)
+        xlsBook = Nothing
+        Call Excel_App_Close()
+        L_W.AllPrintSw = 0
+        L_W.VA_OutSW = 0
+        L_W.WriteSettings()
+        fraMess.Visible = False
+        Me.Enabled = True
+        Me.Cursor = System.Windows.Forms.Cursors.Default
         On Error GoTo 0
 
     End Sub
