@@ -220,11 +220,16 @@ Partial Public Class frmMain
         On Error GoTo 0
 
 
-        If Excel_App_Open(Me, "一括印刷") = False Then Exit Sub
+        If Excel_App_Open(Me, "一括印刷") = False Then
+            L_W.AllPrintSw = 0
+            L_W.WriteSettings()
+            Exit Sub
+        End If
 
         ' If the first open reports an error, the template is copied into the "tmp_up2" folder
         ' under the V3 temp folder and opened from there. A second error ends the loop with a
         ' message. gstrBookName then points at the temp copy for the rest of the run.
+        On Error Resume Next
         Do
             xlsBook = xlsApp.Workbooks.Open(FileName:=gstrBookName)
             If Err.Number <> 0 Then
@@ -248,6 +253,7 @@ Partial Public Class frmMain
                     My.Computer.FileSystem.CopyFile(strJpgSrc & "\" & fFile_Name, gstrBookName, True)
 
                     Err.Number = 0
+                    On Error Resume Next
                 Else
                     strMessage = "ExcelﾌｧｲﾙがOpenできません。" & vbCrLf & "  （" & gstrBookName & "）" & vbCrLf & "  処理を終了します。"
                     MsgBox(strMessage, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "一括印刷")
@@ -428,7 +434,13 @@ Partial Public Class frmMain
 
         On Error Resume Next
 
-        If Excel_App_Open(Me, "一括印刷") = False Then Exit Sub
+        If Excel_App_Open(Me, "一括印刷") = False Then
+            fraMess.Visible = False
+            Me.Enabled = True
+            L_W.AllPrintSw = 0
+            L_W.WriteSettings()
+            Exit Sub
+        End If
         xlsBook = xlsApp.Workbooks.Open(FileName:=gstrBookName)
         If Err.Number <> 0 Then
             strMessage = "ExcelﾌｧｲﾙがOpenできません。" & vbCrLf & "  （" & gstrBookName & "）" & vbCrLf & "  処理を終了します。"
@@ -436,6 +448,10 @@ Partial Public Class frmMain
             Me.Cursor = System.Windows.Forms.Cursors.Default
             On Error GoTo 0
             Excel_App_Close()
+            fraMess.Visible = False
+            Me.Enabled = True
+            L_W.AllPrintSw = 0
+            L_W.WriteSettings()
             Exit Sub
         End If
         On Error GoTo 0
@@ -543,10 +559,22 @@ Partial Public Class frmMain
         L_W.WriteSettings()
 
         Exit Sub
-' Reports the error number and text. Nothing is reset here.
+' Reports the error number and text, then closes Excel, enables the form and resets the flag.
 PROC_ERR:
         strMessage = "cmdAllPrint ERR=" & Format(Err.Number, "") & vbCrLf & ErrorToString(Err.Number)
         MsgBox(strMessage, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, My.Application.Info.Title)
+        Resume PROC_CLEANUP
+PROC_CLEANUP:
+        On Error Resume Next
+        xlsBook.Close(False)
+        xlsBook = Nothing
+        Excel_App_Close()
+        fraMess.Visible = False
+        Me.Cursor = System.Windows.Forms.Cursors.Default
+        Me.TopMost = False
+        Me.Enabled = True
+        L_W.AllPrintSw = 0
+        L_W.WriteSettings()
 
         On Error GoTo 0
 
