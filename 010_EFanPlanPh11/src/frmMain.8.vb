@@ -53,6 +53,7 @@ Partial Public Class frmMain
                 If gcnDatabase.State = ConnectionState.Open Then
                     gcnDatabase.Close()
                 End If
+                Me.Cursor = Cursors.Default
                 Exit Sub
             End If
 
