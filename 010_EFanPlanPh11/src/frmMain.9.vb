@@ -34,7 +34,7 @@ Partial Public Class frmMain
 		' last saved normal position and size as they were.
 		If WindowState = System.Windows.Forms.FormWindowState.Maximized Then
 			gIni.intWindowState = 2
-		Else
+		ElseIf WindowState = System.Windows.Forms.FormWindowState.Normal Then
 			gIni.intWindowState = 0
 			gIni.lngLeft = Left
 			gIni.lngTop = Top
