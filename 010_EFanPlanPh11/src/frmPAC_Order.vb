@@ -159,7 +159,7 @@ Public Class frmPAC_Order
             '選択されているのが先頭なら上へは移動しない
             Select Case intUpDwnFlg
                 Case 0
-                    If .Row = 1 Then
+                    If .Row = 1 OrElse .RowSel = 1 Then
                         '移動できない
                         MsgBox("これ以上 上に移動できません。", MsgBoxStyle.Information, "データ入れ替え")
                         Exit Sub
