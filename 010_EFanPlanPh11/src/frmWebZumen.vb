@@ -154,11 +154,10 @@ Public Class frmWebZumen
             k = flexKiki.Rows.Count - 1
             Dim rID As Long
             Dim SerchKikiType As Short
-            ' For evaluates k + 50 only once, and k grows as rows are inserted, so the i > k test
-            ' is what actually ends the loop. Once more than 50 rows have been inserted, trailing
-            ' rows are left unprocessed.
-            For i = 1 To (k + 50)
-                If i > k Then Exit For
+            ' The i <= k test is made on every pass, and k grows as rows are inserted, so every
+            ' row is processed.
+            i = 1
+            Do While i <= k
                 cnt = 0 '0=機器を追加していない 1=追加した
                 rID = flexKiki.GetData(i, KikiIndex.RoomID)
                 gcmd.CommandText = "SELECT * FROM tblHinban WHERE RoomID=" & rID _
@@ -206,11 +205,12 @@ Public Class frmWebZumen
                     Loop
                 End If
                 gdbRD.Close()
-            Next
+                i = i + 1
+            Loop
 
             k = flexKiki.Rows.Count - 1
-            For i = 1 To (k + 50)
-                If i > k Then Exit For
+            i = 1
+            Do While i <= k
                 cnt = 0 '0=機器を追加していない 1=追加した
                 rID = flexKiki.GetData(i, KikiIndex.RoomID)
                 Dim srID As Long = flexKiki.GetData(i, KikiIndex.RoomIDSub)
@@ -244,7 +244,8 @@ Public Class frmWebZumen
                     Loop
                 End If
                 gdbRD.Close()
-            Next
+                i = i + 1
+            Loop
 
 
         Else
@@ -407,6 +408,7 @@ Public Class frmWebZumen
         Select Case flexKiki.Col
             Case KikiIndex.Chk
                 Row = flexKiki.MouseRow
+                If Row < flexKiki.Rows.Fixed Then Exit Select
                 Hin = Trim(flexKiki(Row, KikiIndex.Hinban))
                 ' The value read here is the state before the click, and it is inverted for every
                 ' row with the same product number, so merged rows stay in agreement.
