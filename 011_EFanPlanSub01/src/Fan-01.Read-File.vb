@@ -21,6 +21,7 @@ Module basReadRoomData
             Case 0
                 strsql = "select * from tblRoom where ZumenID<9 order by SeqNumber"
             Case 1, 2
+                strsql = "select * from tblRoom where ZumenID<9 order by SeqNumber"
             Case 8
                 strsql = "select * from tblRoom where ZumenID=8 order by SeqNumber"
             Case 99
