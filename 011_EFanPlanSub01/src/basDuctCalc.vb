@@ -432,7 +432,7 @@ Module basDuctCalc
                         ' 0 and any positive maximum forces the retry. With several rows, the
                         ' last one read wins.
                         Dim sngMaxPr As Single = 0
-                        gcmdMst.CommandText = "select * from tbl_Hontai WHERE MainPN='" & Replace(strHinban, "'", "''") & "'"
+                        gcmdMst.CommandText = "select * from tbl_Hontai WHERE MainPN='" & Replace(GetMainPN(strHinban), "'", "''") & "'"
                         gdbRDMst = gcmdMst.ExecuteReader
                         If gdbRDMst.HasRows = False Then
                         Else
