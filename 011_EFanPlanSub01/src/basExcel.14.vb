@@ -125,8 +125,9 @@ Partial Module basExcel
             '該当なし
         Else
             ' If several rows match, the last one read wins. RA values are taken first and
-            ' replaced by SA values only when the grille size is 0. mintRASizeP is not reset
-            ' before the loop, so a null RA1_SizeP keeps the value left by an earlier call.
+            ' replaced by SA values only when the grille size is 0. mintRASizeP is reset
+            ' before the loop, so a null RA1_SizeP is read as 0.
+            mintRASizeP = 0
             Do While gdbRDMst.Read
                 If IsDBNull(gdbRDMst("RA_Max")) = False Then j = gdbRDMst("RA_Max") 'グリル数
                 If IsDBNull(gdbRDMst("RA1_SizeP")) = False Then
@@ -1034,6 +1035,7 @@ Partial Module basExcel
             ' Zoom must be False for FitToPagesTall and FitToPagesWide to apply. The sheet then
             ' prints on one page.
             With xlsSheet.PageSetup
+                .PrintArea = strExcelRange
                 .Zoom = False
                 .FitToPagesTall = 1
                 .FitToPagesWide = 1

@@ -380,6 +380,7 @@ Namespace ExcelStandIn
         Public Property Zoom As Object = 100
         Public Property FitToPagesTall As Object = 1
         Public Property FitToPagesWide As Object = 1
+        Public Property PrintArea As Object = ""
         Public Property LeftMargin As Object = 50.4
         Public Property RightMargin As Object = 50.4
         Public Property TopMargin As Object = 54.0
