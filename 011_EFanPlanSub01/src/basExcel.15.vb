@@ -384,7 +384,7 @@ Partial Module basExcel
                     Case 21, 22, 23, 24, 25, 26     '第3種換気方式
                         intKankiHousiki = 3
                     Case 31, 32, 33, 34, 35, 36     '第1種全熱換気方式
-                        intKankiHousiki = 13
+                        intKankiHousiki = 12
                 End Select
             Else
                 If intKankiHousiki = 0 Then
