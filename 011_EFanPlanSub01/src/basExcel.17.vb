@@ -59,12 +59,12 @@ Partial Module basExcel
             intKikiIDSub = CIntSafty(frmMain.flexRoomK.Item(intLoopCnt, flexRoomKIndex.IDSub))
             intHoodID = CIntSafty(frmMain.flexRoomK.Item(intLoopCnt, flexRoomKIndex.HoodID))
 
-            ' Reset once per room row, not per fan row. After any fan row matches, slots 2 to 5
-            ' are no longer tested for later fan rows, while slot 1 still is, so one room row can
-            ' still match several fan rows through slot 1.
+            ' Reset once per fan row, so slots 2 to 5 are tested for every fan row and one room
+            ' row can match several fan rows through any slot.
             intFanID_B = 0
             intFanRow_B = 0
             For intFanRow = 1 To frmMain.flexLocalKiki.Rows.Count - 1
+                intFanID_B = 0
 
                 If intKikiID = CIntSafty(frmMain.flexLocalKiki.Item(intFanRow, LocalKikiIndex.ID)) Then
                     If intKikiIDSub = CIntSafty(frmMain.flexLocalKiki.Item(intFanRow, LocalKikiIndex.IDSub)) Then
