@@ -229,7 +229,7 @@ Partial Module basExcel
                     If My.Computer.FileSystem.DirectoryExists(strTmpDir) = False Then
                         My.Computer.FileSystem.CreateDirectory(strTmpDir)
                     End If
-                    On Error GoTo 0
+                    On Error Resume Next
 
                     If mintExcelVer < 12 Then
                         gstrBookName = strTmpDir + "\" + Trim(L_W.KanriNo) + "換気計算.XLS"
