@@ -186,6 +186,7 @@ Partial Module basExcel
 					dblQSum = dblQSum + CDecSafty(flx.Item(intPos + sCnt, SelectTextMatrixIndex.gcintSelectIdx_NeedQ))
 					dblEffectQSum = dblEffectQSum + CDecSafty(flx.Item(intPos + sCnt, SelectTextMatrixIndex.gcintSelectIdx_EffectQ))
 				Next
+				On Error GoTo 0
 				
 				' The room complies when the summed required airflow of the main row and its
 				' sub-rows does not exceed their summed effective airflow.
