@@ -245,6 +245,8 @@ Partial Module basExcel
             Case 1
                 strBuf(8) = L_W.Floor_1 & "小屋裏"
                 xlsSheet.cells(9, 2) = strBuf(8)
+                strBuf(8) = L_W.Floor_1 & "床裏"
+                xlsSheet.cells(10, 2) = strBuf(8)
             Case 2
                 strBuf(8) = L_W.Floor_2 & "小屋裏"
                 xlsSheet.cells(8, 2) = strBuf(8)
