@@ -221,11 +221,9 @@ Get12345HakidasiSimple8_9_Recalc:
 
                     Do While gdbRD.Read
 
-                        ' Until On Error GoTo 0 below, a missing, null or unconvertible column
-                        ' leaves that variable with its previous value (possibly from an earlier
-                        ' room) and the row carries on. If several rows match, the last row read
-                        ' wins.
-                        On Error Resume Next
+                        ' A missing, null or unconvertible column is passed to ERR_PrintPQPipe.
+                        ' If several rows match, the last row read wins.
+                        On Error GoTo ERR_PrintPQPipe
 
                         curMas = CType(gdbRD.Item("Mas"), Single)
                         curP1 = CType(gdbRD.Item("P1"), Single)
@@ -416,7 +414,7 @@ Get12345HakidasiSimple8_9_Recalc:
 
                         End If
 
-                        On Error GoTo 0
+                        On Error GoTo ERR_PrintPQPipe
 
                     Loop
 
@@ -542,10 +540,10 @@ Get12345HakidasiSimple8_9_Recalc:
 
                         Loop
 
-                        ' On failure the sub returns at once, and the remaining rows are not
+                        ' On failure the form is closed and the sub returns; the remaining rows are not
                         ' processed.
                         If Not ExSheetOpen2(strNotiPipe, strSheetName, "BP排気") Then
-                            Exit Sub
+                            GoTo PrintPQPipe_Close
                         End If
 
                         ' DisplayULine selects the supply caption instead of the exhaust one.
@@ -1235,7 +1233,9 @@ SheetNameOK1:
 get12345HakidasiSimple8_9_getnext2:
         Next SelRow
 
-        ' The form is closed and disposed once, after all rows. Any error from this is ignored.
+        ' The form is closed and disposed once, after all rows or when a sheet cannot be opened.
+        ' Any error from this is ignored.
+PrintPQPipe_Close:
         On Error Resume Next
         frmHinPQDuct.Close()
         frmHinPQDuct.Dispose()
