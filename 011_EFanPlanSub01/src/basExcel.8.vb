@@ -91,10 +91,10 @@ Partial Module basExcel
 
         Dim u_MSTFILENAME As String = gIni.strUserFolder & "\" & "MstKanki_E.DAT"
         If My.Computer.FileSystem.FileExists(u_MSTFILENAME) = False Then
-            ' From here, errors are skipped until On Error GoTo 0 runs inside the tblBukken loop,
-            ' not just for this copy.
+            ' Errors are skipped for this copy only.
             On Error Resume Next
             My.Computer.FileSystem.CopyFile(gIni.strMstaFolder & "\" & "MstKanki_E.DAT", u_MSTFILENAME, True)
+            On Error GoTo 0
         End If
 
         fs = FreeFile()
