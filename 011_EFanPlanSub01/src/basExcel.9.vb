@@ -256,7 +256,7 @@ Partial Module basExcel
             xlsSheet.range(strFname).Delete()
             ' Redraws hairlines from the last data row through the kept padding rows.
             If intSw >= 1 Then
-                For lngRow = lngEndRow_1 To lngDelRow - 1
+                For lngRow = If(lngEndRow_1 = 0, intVentiQ_N, lngEndRow_1) To lngDelRow - 1
                     strFname = "K" & Trim(Str(lngRow)) & ":" & _
                             "K" & Trim(Str(lngRow))
                     With xlsSheet.range(strFname).borders(4)
