@@ -105,6 +105,7 @@ Module basExcel
 			End If
 		Next ii
 		
+		gintSheetCnt = xlsBook.WorkSheets.Count
 		For ii = 1 To gintSheetCnt Step 1
 			xlsSheet = xlsBook.WorkSheets(ii)
 			If xlsSheet.Name = strName & " (2)" Then
