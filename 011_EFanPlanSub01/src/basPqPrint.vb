@@ -732,7 +732,7 @@ ErrorHandle:
         If IsPaipe_All_In(frmHinPQDuctMulti.mintKikiFlg_N) = 1 Then
             intRASA = 1
         Else
-            If frmHinPQDuct.mintKikiType = 13 Then
+            If frmHinPQDuctMulti.mintKikiType = 13 Then
                 intRASA = frmHinPQDuctMulti.mintMode
             ElseIf IsTen_In(frmHinPQDuctMulti.mintKikiFlg_N) = 1 Then
                 intRASA = frmHinPQDuctMulti.mintMode
