@@ -400,7 +400,9 @@ DisplayPQPipeContinue0:
             objTarget.Width = 750
         End If
         objBmp = New System.Drawing.Bitmap(objTarget.Width, objTarget.Height)
+        Dim objOldImage As System.Drawing.Image = objTarget.Image
         objTarget.Image = objBmp
+        If objOldImage IsNot Nothing Then objOldImage.Dispose()
         objG = System.Drawing.Graphics.FromImage(objTarget.Image)
 
         If objTarget.Name = "picPQ_1" Then
@@ -800,6 +802,7 @@ DisplayPQPipeSplineContinue1:
                         sngLegendY = 32 + (sngLegendXadd * 16) * (intNum - 1)
                     End If
                     typPen.Color = System.Drawing.Color.Magenta
+                    intBaseLetfX = intBaseLetfX0
                     objG.DrawLine(typPen, New Point(intBaseLetfX, CInt(sngLegendY + 8)), New Point(intBaseLetfX + 30, CInt(sngLegendY + 8)))
                     sngGx = 320
                     sngGy = sngLegendY
