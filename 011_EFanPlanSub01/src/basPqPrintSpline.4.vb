@@ -80,13 +80,13 @@ Partial Module basPqPrintSpline
         Select Case intDrawStyle
             Case 0
                 PenNetu.DashStyle = DashStyle.Solid
-                PenNetu = New System.Drawing.Pen(System.Drawing.Color.Blue)
+                PenNetu.Color = System.Drawing.Color.Blue
             Case 1
                 PenNetu.DashStyle = DashStyle.DashDot
-                PenNetu = New System.Drawing.Pen(System.Drawing.Color.Green)
+                PenNetu.Color = System.Drawing.Color.Green
             Case 2
                 PenNetu.DashStyle = DashStyle.Dash
-                PenNetu = New System.Drawing.Pen(System.Drawing.Color.Chocolate)
+                PenNetu.Color = System.Drawing.Color.Chocolate
         End Select
         PenSyori = New System.Drawing.Pen(System.Drawing.Color.Black)
         PenSyori.Width = intDrawWidth
@@ -183,6 +183,7 @@ Partial Module basPqPrintSpline
         PreY = 0
         g.Dispose()
         PenNetu.Dispose()
+        PenSyori.Dispose()
     End Sub
 
     'DevD分岐数選択 V1.5.2.1 111003
@@ -274,7 +275,7 @@ Partial Module basPqPrintSpline
                     WC_SR = ""
                 Case "EA"
                     WC_SR = ""
-                Case "RA", "WC"
+                Case "RA"
                     WC_SR = "WC"
                 Case "WC"
                     WC_SR = "RA"
