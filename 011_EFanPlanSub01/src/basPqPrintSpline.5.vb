@@ -118,6 +118,7 @@ Partial Module basPqPrintSpline
         ' The duct column holds thousandths of the size, e.g. 0.9 is looked up as 900.
         gcmdMst.Parameters.AddWithValue("@duct", sngDsize * 1000)
         gdbRDMst = gcmdMst.ExecuteReader
+        Try
         If gdbRDMst.HasRows = False Then
         Else
             ' When several rows match, the last row read supplies the values.
@@ -131,16 +132,18 @@ Partial Module basPqPrintSpline
                     '上限値と下限値のある場合、上限値を採用
                     If gdbRDMst("zeta3") <> 999 Then
                         sngP = gdbRDMst("zeta3")
-                    ElseIf gdbRDMst("zeta1") <> 999 Then
+                    ElseIf IsDBNull(gdbRDMst("zeta1")) = False AndAlso gdbRDMst("zeta1") <> 999 Then
                         sngP = gdbRDMst("zeta1")
-                    ElseIf gdbRDMst("zeta2") <> 999 Then
+                    ElseIf IsDBNull(gdbRDMst("zeta2")) = False AndAlso gdbRDMst("zeta2") <> 999 Then
                         sngP = gdbRDMst("zeta2")
                     End If
                 End If
             Loop
         End If
-        ' Closing the reader frees the shared command's connection for the next query.
-        gdbRDMst.Close()
+        Finally
+            ' Closing the reader frees the shared command's connection for the next query.
+            gdbRDMst.Close()
+        End Try
         gcmdMst.Parameters.Clear()
 
     End Sub
