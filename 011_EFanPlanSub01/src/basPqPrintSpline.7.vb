@@ -182,13 +182,13 @@ Partial Module basPqPrintSpline
         Select Case intDrawStyle
             Case 0
                 p.DashStyle = Drawing2D.DashStyle.Solid
-                p = New Pen(Color.Blue)
+                p.Color = Color.Blue
             Case 1
                 p.DashStyle = Drawing2D.DashStyle.DashDot
-                p = New Pen(Color.Magenta)
+                p.Color = Color.Magenta
             Case 2
                 p.DashStyle = Drawing2D.DashStyle.Dash
-                p = New Pen(Color.Magenta)
+                p.Color = Color.Magenta
         End Select
 
         dp = New Pen(Color.Black)
@@ -251,6 +251,7 @@ Partial Module basPqPrintSpline
         gr.Dispose()
 
         p.Dispose()
+        dp.Dispose()
 
     End Sub
 
