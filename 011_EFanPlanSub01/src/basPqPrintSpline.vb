@@ -156,7 +156,7 @@ Partial Module basPqPrintSpline
         gsngMaxFuryo = sngMaxFuryo
         gsngMaxSeiatu = sngMaxSeiatu
 
-        GetPqPointSpline = True
+        If mintPQ_CNT > 0 Then GetPqPointSpline = True
 
 
     End Function
