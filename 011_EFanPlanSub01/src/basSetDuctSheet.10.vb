@@ -170,6 +170,8 @@ JiriSize_Connect:
 							'標準計上で抜けている。
 							intAite2 = 1
 							frmMain.flexRA1.Item(0, col_3) = "E"
+						Else
+							frmMain.flexRA1.Item(0, col_3) = "E"
 						End If
 
 					ElseIf AnsiLeftB(str1, 1) = "T" Then
@@ -235,6 +237,10 @@ JiriSize_Connect:
 							End If
 
 						Next
+
+						If intAite3 = 0 Then
+							frmMain.flexRA1.Item(0, col_3) = "E"
+						End If
 
 					Else
 						'Add 2011/11/26 フロート計上処理追加
