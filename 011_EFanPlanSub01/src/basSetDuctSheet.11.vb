@@ -63,7 +63,7 @@ Partial Module basSetDuctSheet
 
                 While gdbRD.Read = True
                     intConNum = SplitStringByDelimiter(gdbRD("Strings"), strNishi, ",")
-                    If intConNum > 1 Then
+                    If intConNum > 6 Then
                         ' Only the first shape whose seventh field equals the member ID is used.
                         ' KigouPos = 1 can only raise intSetti to 1, never lower it, and the
                         ' change stays local because intSetti is ByVal.
