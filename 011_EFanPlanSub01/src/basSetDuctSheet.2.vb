@@ -130,6 +130,7 @@ Partial Module basSetDuctSheet
                                     intSakiAiteSubNo = 1
                                 End If
                                 intMainMax = frmMain.flexPoint.FindRow(intSakiAiteID, 1, 0, False, True, False)
+                                If intMainMax < 0 Then intMainMax = frmMain.flexPoint.Rows.Count
                                 For j = intMainMax To frmMain.flexPoint.Rows.Count - 1
                                     If intSakiAiteSubNo = frmMain.flexPoint.Item(j, 1) Then
                                         intSakiAiteID = frmMain.flexPoint.Item(j, 7)
@@ -196,6 +197,7 @@ Partial Module basSetDuctSheet
                                         intSakiAiteSubNo = 1
                                     End If
                                     intMainMax = frmMain.flexPoint.FindRow(intSakiAiteID, 1, 0, False, True, False)
+                                    If intMainMax < 0 Then intMainMax = frmMain.flexPoint.Rows.Count
                                     For j = intMainMax To frmMain.flexPoint.Rows.Count - 1
                                         If intSakiAiteSubNo = frmMain.flexPoint.Item(j, 1) Then
                                             intSakiAiteID = frmMain.flexPoint.Item(j, 7)
