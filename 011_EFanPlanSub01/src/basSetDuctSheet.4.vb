@@ -105,8 +105,8 @@ Partial Module basSetDuctSheet
                 Do While gdbRD.Read
                     strSyurui = gdbRD("Strings")
                     lRet = SplitStringByDelimiter(strSyurui, vntArr, ",")
-                    ' Entries with one field or none are skipped.
-                    If lRet > 1 Then
+                    ' Entries with six fields or fewer are skipped.
+                    If lRet > 6 Then
                         ' Under Option Strict Off the text field and the Short ID are compared as
                         ' numbers, so "012" matches ID 12.
                         If vntArr(6) = intBuzaiID Then
@@ -179,7 +179,7 @@ Partial Module basSetDuctSheet
                 gdbRDMst.Close()
 
                 'KPダクト
-                If Trim(vntArr(10)) <> "" And sinBuzaiRAID = 0 Then
+                If UBound(vntArr) >= 10 AndAlso Trim(vntArr(10)) <> "" AndAlso sinBuzaiRAID = 0 Then
                     ' Second try, when the first found nothing or a zero: keep only the volume
                     ' flag and ignore the filter and elbow flags.
                     gcmdMst.CommandText = "select * from tbl_grille_V WHERE Hinban_GR=" & "'" & Replace(strHinban, "'", "''") & "' AND Volume_Flg=" & shtCon2 & " Order by duct,Hinban_GR,zetaRA,zetaSA"
@@ -212,7 +212,7 @@ Partial Module basSetDuctSheet
                 End If
 
 
-                If Trim(vntArr(10)) <> "" And sinBuzaiRAID = 0 Then
+                If UBound(vntArr) >= 10 AndAlso Trim(vntArr(10)) <> "" AndAlso sinBuzaiRAID = 0 Then
                     strHINB = strHinban
                     ' Third try: map the part number through MstHin0New and retry the volume-flag
                     ' query with the mapped number; with no matching row strHinban stays as
