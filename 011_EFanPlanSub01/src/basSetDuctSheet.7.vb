@@ -184,8 +184,8 @@ Partial Module basSetDuctSheet
             Do
                 '同じ最接近部材IDを取得する
                 intFugu = 1
-                ' Avoids reading row 1 when only the header exists. intV then equals intVnow, so
-                ' the group is skipped and the exit check ends the loop.
+                ' Avoids reading row 1 when only the header exists. The group is then skipped
+                ' and the exit check ends the loop.
                 If .Rows.Count > 1 Then
                     intFuguNow = .Item(intV, 0)      '同じGID数
                     ' Rows sharing one stage value in column 0 form a group. intFugu counts the
@@ -202,12 +202,13 @@ Partial Module basSetDuctSheet
                     Next inti
                 End If
 
-                ' intV equals intVnow only when no row follows intV, so no group is left to fill.
-                If intV <> intVnow Then 'DevIDに分配されていない
+                ' intV is the first row of a group whenever a data row exists.
+                If .Rows.Count > 1 Then 'DevIDに分配されていない
 
                     intFuguNow = .Item(intV, 0)      '同じGID数
 
                     '部材シートのDサイズ数と最大タンマツ数を取得'Dサイズの数を取得
+                    strDev = ""
                     intB = My.Forms.frmMain.flexBuzai.FindRow(CStr(intFuguNow), 1, 2, False, True, False)
                     If intB <> -1 Then
                         strDev = My.Forms.frmMain.flexBuzai.Item(intB, 3) 'Dサイズの数
@@ -341,7 +342,7 @@ Partial Module basSetDuctSheet
                     intB = 0
                     ' Row k of the group gets slot k's terminal count in column 5, along with the
                     ' shared device name, row count and terminal total.
-                    For intj = intV To intVnow
+                    For intj = intV To intV + intFugu - 1
 
                         .Item(intj, 1) = strDev
                         .Item(intj, 2) = intFugu
@@ -353,10 +354,10 @@ Partial Module basSetDuctSheet
 
                 End If
 
-                intV = intVnow
+                intV = intV + intFugu
 
-                ' Stops once no row remains after intV.
-                If intV + 1 > .Rows.Count - 1 Then
+                ' Stops once intV is past the last row.
+                If intV > .Rows.Count - 1 Then
                     Exit Do
                 End If
 
