@@ -170,6 +170,7 @@ NextLabel:
                 If strKigou = "L" Then
                     '分岐は相手までの距離
                     intPointRow = frmMain.flexPoint.FindRow(CStr(intAiteBuzaiID), 1, 0, False, True, False)
+                    If intPointRow = -1 Then intPointRow = frmMain.flexPoint.Rows.Count
                     For intK = intPointRow To frmMain.flexPoint.Rows.Count - 1
                         If intAiteSubNo = frmMain.flexPoint.Item(intK, 1) Then
                             intAiteBuzaiID = frmMain.flexPoint.Item(intK, 7)
@@ -192,6 +193,7 @@ NextLabel:
                     Next
                     intAiteSubNo = 1
                     intPointRow = frmMain.flexPoint.FindRow(CStr(intAiteBuzaiID), 1, 0, False, True, False)
+                    If intPointRow = -1 Then intPointRow = frmMain.flexPoint.Rows.Count
                     For intK = intPointRow To frmMain.flexPoint.Rows.Count - 1
                         If intAiteSubNo = frmMain.flexPoint.Item(intK, 1) Then
                             intAiteBuzaiID = frmMain.flexPoint.Item(intK, 7)
@@ -229,9 +231,11 @@ NextLabel:
                 strTemp = ""
                 intApex2 = 0
 
-                strTemp = Trim(frmMain.flexBuzai.Item(intBuzaiRow, 15))
-                intApex2 = CIntSafty(frmMain.flexBuzai.Item(intBuzaiRow, BuzaiIndex.Dsize))
-                Call getDuctMethod(strTemp, intApex2, intApex1, sngTeiLen)
+                If intBuzaiRow <> -1 Then
+                    strTemp = Trim(frmMain.flexBuzai.Item(intBuzaiRow, 15))
+                    intApex2 = CIntSafty(frmMain.flexBuzai.Item(intBuzaiRow, BuzaiIndex.Dsize))
+                    Call getDuctMethod(strTemp, intApex2, intApex1, sngTeiLen)
+                End If
 
                 ' Each pass adds the connection offset and the reached part's own offset, less the
                 ' standard length from getDuctMethod. For example, 120 + 30 - 50 adds 100 to
