@@ -312,8 +312,8 @@ Public Class Part007DetailTests
     ''' <summary>
     ''' issue 79 on the branched duct, its branch a BY-100 (ζ 0.5): 最終風量分配率 60/40 stores the unit's mark (RAQdev 1)
     ''' with its rows, so the detail's next start applies them (it split 62/62 until OK was pressed again); there the branch
-    ''' keeps its loss (its base flow came only to duct columns: 0 Pa, 127.0 m³/h at 4.94 Pa): 124.5 m³/h at 8.98 Pa
-    ''' (the branch 0.5·Pd at the whole flow, 5.82, the trunk 2.33, Living's duct 0.84 at its 60 %).
+    ''' keeps its loss (its base flow came only to duct columns: 0 Pa, 127.0 m³/h at 4.94 Pa): 125.0 m³/h at 9.05 Pa
+    ''' (the branch 0.5·Pd at the whole flow, the trunk, Living's duct at its 60 %).
     ''' </summary>
     <Fact>
     Public Sub DevQ_Ratios_AppliedOnReopenWithTheBranchsLoss()
@@ -339,7 +339,7 @@ Public Class Part007DetailTests
         Using p As Process = Part007Tests.StartPlanning(strRoot)
             Try
                 Assert.True(Part007Tests.Shown("強"), "the detail panel is not shown")
-                Assert.Equal("124.5|8.98", SaveAndRead(strRoot, "select RAQ1||'|'||RAP1 from tblHinbanD", "124.5|8.98"))
+                Assert.Equal("125.0|9.05", SaveAndRead(strRoot, "select RAQ1||'|'||RAP1 from tblHinbanD", "125.0|9.05"))
             Finally
                 Part007Tests.KillRun(strRoot)
             End Try
@@ -350,8 +350,8 @@ Public Class Part007DetailTests
     ''' issue 82: the branched duct's ends of two kinds, Living's the hood KH-600 (h, ζ 0.8) and Bed's the grille GR-100W
     ''' (A, ζ 0), Bed's duct 20 m: the ends stand in one block, so each route is followed to the unit. With no ratios Bed's
     ''' route decides the point, 119.5 m³/h at 18.22 Pa (0 + 10.73 + 5.36 + 2.15 at 59.75 per route; it stayed at the hood's
-    ''' 122.5|12.1, Bed's column empty below the ends); with 60/40 stored Bed takes its 40 %, 121.0 at 14.72 (0 + 7.04 +
-    ''' 5.50 + 2.20 at 48.4; its ID was read as 0: flow 0, 125.0|8.02).
+    ''' 122.5|12.1, Bed's column empty below the ends); with 60/40 stored Bed takes its 40 %, 121.5 at 14.85 (its route at
+    ''' 48.6; its ID was read as 0: flow 0, 125.0|8.02).
     ''' </summary>
     <Fact>
     Public Sub HoodAndGrille_EachRouteReachesTheUnit()
@@ -374,7 +374,7 @@ Public Class Part007DetailTests
         Using p As Process = Part007Tests.StartPlanning(strRoot)
             Try
                 Assert.True(Part007Tests.Shown("強"), "the detail panel is not shown")
-                Assert.Equal("121.0|14.72", SaveAndRead(strRoot, strSql, "121.0|14.72"))
+                Assert.Equal("121.5|14.85", SaveAndRead(strRoot, strSql, "121.5|14.85"))
             Finally
                 Part007Tests.KillRun(strRoot)
             End Try

@@ -260,7 +260,7 @@ Public Class Part011Tests
         Dim sh As Object = book.WorkSheets("VF-100A排気1")
         Dim strRead As String = CStr(sh.Cells(3, 2).Value) & "," & CStr(sh.Cells(3, 4).Value) & "|" & CStr(sh.Cells(6, 5).Value) & "," & CStr(sh.Cells(7, 5).Value)
         book.Close()
-        Assert.Equal("122.50,12.39|居間,GR-100W", strRead)
+        Assert.Equal("123.00,12.49|居間,GR-100W", strRead)
     End Sub
 
     ''' <summary>

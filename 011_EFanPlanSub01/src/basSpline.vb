@@ -101,6 +101,10 @@ Module basSpline
             basPqPrintSpline.mintDC = -1    '0データは無視する（圧力0データ無し）
             StartDC = basPqPrintSpline.mintDC     '圧力0データ有
             cnt = basPqPrintSpline.mintPQ_CNT - 1 + StartDC
+            If (cnt < 2) Then
+                MsgBox("PQｸﾞﾗﾌ描画用ﾃﾞｰﾀに問題があります。" & vbLf & "処理を中止します。", MsgBoxStyle.Information)
+                Exit Sub
+            End If
         End If
         If (StartDC = -1) Then
             Hx = sngMstQ(0)
@@ -151,7 +155,7 @@ Module basSpline
         B2(1) = B2(1) / X2(1, 1)
 
         ' (ウ)
-        For i = 2 To cnt - 1
+        For i = 2 To cnt - 2
             X2(i, i) = X2(i, i) - (X2(i - 1, i) * X2(i, i - 1))
             B2(i) = B2(i) - (B2(i - 1) * X2(i, i - 1))
             X2(i, i + 1) = X2(i, i + 1) / X2(i, i)
@@ -164,7 +168,7 @@ Module basSpline
 
         ' (オ)
         U2(0) = 0
-        U2(cnt - 1) = B2(cnt - 1) / X2(cnt - 1, cnt - 1)
+        U2(cnt - 1) = B2(cnt - 1) / CDbl(IIf(cnt > 2, X2(cnt - 1, cnt - 1), 1))
 
         ' (カ)
         For i = cnt - 2 To 1 Step -1
