@@ -39,7 +39,7 @@ Partial Module basSub05
 				If LngP1 <> LngP2 Then
 					LngBI = 0
 				Else
-					LngBI = LngBI + 0
+					LngBI = LngBI + 1
 				End If
 
 				' A zero IDSub is replaced by LngBI before the key is written.
