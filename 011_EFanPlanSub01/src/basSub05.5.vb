@@ -44,9 +44,9 @@ Partial Module basSub05
             If objTarget.Item(lngRow, 15) = "SA" And CIntSafty(objTarget.Item(lngRow, LocalKikiIndex.TanNo)) = 0 Then
                 If iHontID = iBeforeHontID Then
                     lngTraget = lngRow
-                    ' An SA in row 1 has no RA before it and pairs with itself, so its cells stay
+                    ' An SA with no pending RA before it pairs with itself, so its cells stay
                     ' the same and it stays visible.
-                    If lngRow = 1 And lngBefore = 0 Then
+                    If lngBefore = 0 Then
                         lngBefore = lngRow
                         objTarget.Item(lngBefore, 7) = objTarget.Item(lngTraget, 7)
                         objTarget.Item(lngTraget, 8) = objTarget.Item(lngBefore, 8)
