@@ -1445,18 +1445,24 @@ Partial Module basZumen
 
                     'つながっている図形を探す
                     If basFanPlanning.L_W.PhaseNo = 9 Then
+                        intFound = 0
                         If mintCurrentMode = 67 Then
                             For Each zuPairZ In mcolZukeis
                                 If zuPairZ.intType = 46 And zuPairZ.strStrings = zuCurrentZ.strStrings And zuPairZ.lngValue8 = zuCurrentZ.lngValue8 - 1 Then
+                                    intFound = 1
                                     Exit For
                                 End If
                             Next
                         Else
                             For Each zuPairZ In mcolZukeis
                                 If zuPairZ.intType = 43 And zuPairZ.strStrings = zuCurrentZ.strStrings And zuPairZ.lngValue8 = zuCurrentZ.lngValue8 + 1 Then
+                                    intFound = 1
                                     Exit For
                                 End If
                             Next
+                        End If
+                        If intFound = 0 Then
+                            zuPairZ = Nothing
                         End If
                     Else
                         zuPairZ = Nothing
