@@ -1276,6 +1276,7 @@ End_ReduceArea:
 							Exit For
 						End If
 					Next
+					If Not (objT.intType = 43 And objT.strStrings = obj.strStrings And objT.lngValue8 = obj.lngValue8 + 1) Then objT = obj
 				End If
 
 				If objT.lngValue8 = obj.lngValue8 Then
