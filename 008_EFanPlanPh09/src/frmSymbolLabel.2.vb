@@ -586,7 +586,7 @@ Partial Friend Class frmSymbolLabel
 					Case 1
 						PaperHeight = Item.lngValue2 + Item.lngValue6 + PaperTextSize
 						
-						If PaperHeight + PaperLeft2 > c2bX(frmMain.leadMain(shtST_WL).Height) - m2b((20)) Then
+						If PaperHeight + PaperHeight_1 > c2bX(frmMain.leadMain(shtST_WL).Height) - m2b((20)) Then
 							PaperHeight = m2b((20))
 							PaperLeft = PaperLeft + Item.lngValue5 + PaperTextSize
 							
