@@ -1280,4 +1280,77 @@ Public Class Part008Tests
              End Sub)
         Assert.Contains("ﾀﾞｸﾄ:/ダクト(φ100) 一式//", lstLabels)
     End Sub
+
+    ''' <summary>008-6: a move key in select mode with no shape selected moves nothing (not the last shape of the drawing).</summary>
+    <Fact>
+    Public Sub Keys_MoveKeyWithoutSelection_MovesNothing()
+        Dim strRoot As String = MakePlannedProject()
+        Dim strBefore As String = "", strAfter As String = ""
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh09.frmMain = ShowEditor(strRoot)
+                 Try
+                     Dim keyDown As Action(Of Keys) = Sub(k) f.GetType().GetMethod("frmMain_KeyDown", mcFlags).Invoke(f, {f, New KeyEventArgs(k)})
+                     Dim place As Func(Of String) = Function()
+                                                        Dim str As String = ""
+                                                        For Each z As Global.EFanPlanPh09.Zukei In Global.EFanPlanPh09.basZumen.mcolZukeis
+                                                            str &= z.intType & ":" & z.lngValue1 & "," & z.lngValue2 & "|"
+                                                        Next
+                                                        Return str
+                                                    End Function
+                     For Each z As Global.EFanPlanPh09.Zukei In Global.EFanPlanPh09.basZumen.mcolZukeis
+                         z.blnSelect = False
+                     Next
+                     Global.EFanPlanPh09.basZumen.ChangeMode(2)
+                     strBefore = place()
+                     keyDown(Keys.S)
+                     keyDown(Keys.Z Or Keys.Shift)
+                     strAfter = place()
+                 Finally
+                     CloseEditor(f)
+                 End Try
+             End Sub)
+        Assert.NotEqual("", strBefore)
+        Assert.Equal(strBefore, strAfter)
+    End Sub
+
+    ''' <summary>
+    ''' 008-12 (duct form): ↑上へ移動 on rows chosen upward from row 2 to the first row says it can't move further and leaves
+    ''' the header row and the order as they were.
+    ''' </summary>
+    <Fact>
+    Public Sub LegendDuct_UpOnBlockEndingAtFirstRow_StopsAtTop()
+        Dim strRoot As String = MakePlannedProject()
+        Sqlite(Path.Combine(strRoot, "Work", "K0008", "EFanPlan.mdb"), "UPDATE tblPlan SET PlanNo=80;" &
+               "INSERT INTO tblBuzaiD (Kigou,BuzaiID,HontID,Hinban,ZumenID,Dp1,Syu) VALUES ('D',1,1,'FAN-A',1,0,0),('G',2,1,'GRILLE-A',1,3,0);" &
+               "INSERT INTO tblConnD (BuzaiID_1,BuzaiID_2,Dlen,Dsize,Dsyu) VALUES (1,2,2,100,'B1'),(2,0,3,150,'B1');")
+        Dim strOrder As String = "", strSeen As String = ""
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh09.frmMain = Nothing
+                 Dim order As Func(Of Global.EFanPlanPh09.frmSymbolLabelDuct, String) =
+                     Function(dlg)
+                         Dim str As String = ""
+                         For r As Integer = 0 To dlg.flexKikiList.Rows.Count - 1
+                             str &= CStr(dlg.flexKikiList.Item(r, 11)) & ","
+                         Next
+                         Return str & "|"
+                     End Function
+                 strSeen = AnswerEach(Global.EFanPlanPh09.My.MyProject.Forms.frmMain,
+                            {Sub(w)
+                                 Dim dlg As Global.EFanPlanPh09.frmSymbolLabelDuct = DirectCast(w, Global.EFanPlanPh09.frmSymbolLabelDuct)
+                                 AfterListBuilt(dlg, Sub()
+                                                         strOrder &= order(dlg)
+                                                         dlg.flexKikiList.Row = 2 : dlg.flexKikiList.RowSel = 1
+                                                         dlg.cmdUp.PerformClick()
+                                                         strOrder &= order(dlg)
+                                                         dlg.cmdCansel.PerformClick()
+                                                     End Sub)
+                             End Sub},
+                            Sub() f = ShowEditor(strRoot, 80))
+                 CloseEditor(f)
+             End Sub)
+        Dim strRows() As String = strOrder.Split("|"c)
+        Assert.True(strRows(0).Split(","c).Length > 3, "fewer than two rows: " & strRows(0))
+        Assert.Equal(strRows(0), strRows(1))
+        Assert.Contains("これ以上 上に移動できません。", strSeen)
+    End Sub
 End Class
