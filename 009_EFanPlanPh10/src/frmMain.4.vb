@@ -79,9 +79,8 @@ Partial Public Class frmMain
 			flexDuctBuzaiEdit2.Row = 1
 		End If
 		
-		' A plan number of exactly 50 shows the room grid, but the blank-caption check below then
-		' uses the duct grid.
-		If L_W.PlanNo <= 50 Then
+		' Only plans below 50 show the room grid, as at initialisation.
+		If L_W.PlanNo < 50 Then
 			flexRoomEdit2.Visible = True 'ｽﾌﾟﾚｯﾄﾞ表示
 		End If
 		
