@@ -1204,12 +1204,14 @@ NotLen:
                         If (flexKikiList.Item(i, 23) = "E" Or flexKikiList.Item(i, 23) = "F") And CIntSafty(flexKikiList.Item(i, ListTextMatrixIndex.mcintListIdx_KikiType)) > 340 Then
                             If Trim(gdbRD("NotchType").ToString) = Trim(CStr(flexKikiList.Item(i, 35))) Then
                                 flexKikiList.Item(i, 8) = Trim(gdbRD("Kigou").ToString)
+                                Exit Do
                             Else
                                 flexKikiList.Item(i, 8) = ""
                             End If
                         ElseIf flexKikiList.Item(i, 23) = "A" Or flexKikiList.Item(i, 23) = "a" Or flexKikiList.Item(i, 23) = "G" Or flexKikiList.Item(i, 23) = "H" Then
                             If Trim(gdbRD("NotchType").ToString) = Trim(CStr(flexKikiList.Item(i, 35))) Then
                                 flexKikiList.Item(i, 8) = Trim(gdbRD("Kigou").ToString)
+                                Exit Do
                             Else
                                 flexKikiList.Item(i, 8) = ""
                             End If
