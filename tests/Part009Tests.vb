@@ -143,6 +143,33 @@ Public Class Part009Tests
         Assert.Equal({1, 0, 1}, intCount)
     End Sub
 
+    ''' <summary>シンボル全削除 while a range is chosen (two range frames, type 44, at the end of the drawing) only ends the range mode: both frames go, nothing else.</summary>
+    <Fact>
+    Public Sub DeleteAll_InRangeMode_RemovesRangeFramesOnly()
+        Dim strRoot As String = MakeCustomerProject()
+        Dim intCount(3) As Integer
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh10.frmMain = ShowEditor(strRoot)
+                 Try
+                     intCount(0) = Global.EFanPlanPh10.basZumen.mcolZukeis.Count
+                     For i As Integer = 0 To 1
+                         Dim z As New Global.EFanPlanPh10.Zukei
+                         z.intType = 44 : z.lngValue1 = 1000 + i * 500 : z.lngValue2 = 1000 : z.lngValue5 = 400 : z.lngValue6 = 400
+                         Global.EFanPlanPh10.basZumen.mcolZukeis.Add(z)
+                     Next
+                     Global.EFanPlanPh10.basZumen.mcintRangeMode = 1
+                     f.cmdDeleteZukeiAll_1.PerformClick()
+                     intCount(1) = Global.EFanPlanPh10.basZumen.mcolZukeis.Count
+                     intCount(2) = CountShapes(44)
+                     intCount(3) = Global.EFanPlanPh10.basZumen.mcintRangeMode
+                 Finally
+                     Global.EFanPlanPh10.basZumen.mcintRangeMode = 0
+                     CloseEditor(f)
+                 End Try
+             End Sub)
+        Assert.Equal({intCount(0), intCount(0), 0, 0}, intCount)
+    End Sub
+
     ''' <summary>
     ''' 009-15/16: ｼﾝﾎﾞﾙｻｲｽﾞ変更 (shown here: the start hides it, frmMain.2.vb:232), answered No, changes nothing; answered Yes,
     ''' starts the range mode (63) for scaling with the button lit; a second click ends it.
@@ -366,6 +393,50 @@ Public Class Part009Tests
     End Sub
 
     ''' <summary>
+    ''' 009-9: in the duct legend dialog, rows 1 to 3 chosen by dragging upwards (current row 3) and ↑ are refused with a
+    ''' message, and the rows stay as they were (the heading row is not moved into the list).
+    ''' </summary>
+    <Fact>
+    Public Sub DuctLegend_UpOnDraggedSelectionFromTop_Refused()
+        Dim strRoot As String = MakeCustomerProject()
+        Dim strDb As String = Path.Combine(strRoot, "Work", "K0008", "EFanPlan.mdb")
+        Sqlite(strDb, "UPDATE tblPlan SET PlanNo=80;" &
+                      "INSERT INTO tblBuzaiD (Kigou,BuzaiID,HontID,Hinban,ZumenID,Dp1,Syu) VALUES ('D',1,1,'VF-100A',1,0,0),('G',2,1,'GR-100W',1,3,0);" &
+                      "INSERT INTO tblConnD (BuzaiID_1,BuzaiID_2,Dlen,Dsize,Dsyu) VALUES (1,2,2,100,'B1'),(1,0,1,100,'B1'),(2,0,3,150,'B1');" &
+                      "INSERT INTO tblZukeiD (ZumenID,ZumenType,ZukeiType,Strings,Value1,Value2,Value5,Value6,Value9) VALUES (1,0,'zktSymbolAirOut','0,0,0,0,0,0,2,0,0,2',3000,3000,500,500,1),(1,0,'zktSymbolFan','0,0,0,0,0,0,1,VF-100A,0,0',1000,1000,500,500,1);")
+        Dim strRows(1) As String
+        Dim strSeen As String = ""
+        OnUi(Sub()
+                 Dim rows = Function(dlg As Global.EFanPlanPh10.frmSymbolLabelDuct) As String
+                                Dim s As String = ""
+                                For r As Integer = 0 To dlg.flexKikiList.Rows.Count - 1
+                                    s &= CStr(dlg.flexKikiList.Item(r, 11)) & ";"
+                                Next
+                                Return s
+                            End Function
+                 Dim f As Global.EFanPlanPh10.frmMain = ShowEditor(strRoot,
+                     {Sub(w)
+                          Dim dlg As Global.EFanPlanPh10.frmSymbolLabelDuct = DirectCast(w, Global.EFanPlanPh10.frmSymbolLabelDuct)
+                          PumpUntil(Function() CStr(dlg.Tag) = "", 30)
+                          strRows(0) = rows(dlg)
+                          dlg.flexKikiList.Row = 3
+                          dlg.flexKikiList.RowSel = 1
+                          dlg.cmdUp.PerformClick()
+                          strRows(1) = rows(dlg)
+                          dlg.cmdCansel.PerformClick()
+                      End Sub,
+                      Sub(m)
+                          strSeen = m.Text
+                          Part008Tests.PressButton(m)
+                      End Sub,
+                      Sub(w) Part008Tests.PressButton(w, "いいえ")}, 80)
+                 CloseEditor(f)
+             End Sub)
+        Assert.Equal("データ入れ替え", strSeen)
+        Assert.Equal(strRows(0), strRows(1))
+    End Sub
+
+    ''' <summary>
     ''' 009-13: with the room Bed chosen, 吹出しラベル turns the balloon mode on, and a click on the drawing places a balloon
     ''' label with its fan (VF-150B).
     ''' </summary>
@@ -433,6 +504,29 @@ Public Class Part009Tests
              End Sub)
         Assert.Matches(";給気口を開ける\r\n;[1-9][0-9]*;$", strPasted)
         Assert.Equal({3000, 3000, 4000}, lngLeft)
+    End Sub
+
+    ''' <summary>009-18: コメント追加（一覧選択） cancelled pastes nothing and leaves the drawing mode as it was (no select mode).</summary>
+    <Fact>
+    Public Sub Comments_CancelKeepsModeAndPastesNothing()
+        Dim strRoot As String = MakeCustomerProject()
+        Sqlite(Path.Combine(strRoot, "Msta", "PlanComment.mdb"), "INSERT INTO tblPlanComment (RecNo,ID,PlanComment) VALUES (1,1,'換気扇は常時運転');")
+        Dim intMode(1) As Integer
+        Dim intCount(1) As Integer
+        OnUi(Sub()
+                 Dim f As Global.EFanPlanPh10.frmMain = ShowEditor(strRoot)
+                 Try
+                     intMode(0) = Global.EFanPlanPh10.basZumen.mintCurrentMode
+                     intCount(0) = CountShapes(26)
+                     Part008Tests.AnswerEach(f, {Sub(w) DirectCast(w, Global.EFanPlanPh10.frmComment).cmdCansel.PerformClick()}, Sub() f.cmdComment.PerformClick())
+                     intMode(1) = Global.EFanPlanPh10.basZumen.mintCurrentMode
+                     intCount(1) = CountShapes(26)
+                 Finally
+                     CloseEditor(f)
+                 End Try
+             End Sub)
+        Assert.Equal(intMode(0), intMode(1))
+        Assert.Equal(intCount(0), intCount(1))
     End Sub
 
     ''' <summary>
