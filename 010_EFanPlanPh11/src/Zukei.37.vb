@@ -143,7 +143,7 @@ Partial Class Zukei
                 LLen = strHinban
             End If
 
-            lngLen = LLen.Length()
+            lngLen = AnsiLenB(LLen)
 
             Msize = 12  '文字サイズ
             Dim sckls As Int32
@@ -185,7 +185,7 @@ Partial Class Zukei
             pt6(0).X = PR(1) - OffX
             pt6(0).Y = PB(1) - OffY
 
-            ' The width assumes each character is Msize/2 wide, matching the font width lw.
+            ' The width assumes each ANSI byte is Msize/2 wide, matching the font width lw.
             pt6(1).X = PR(1) + m2tW(Msize / 2) * (lngLen) + OffX
             pt6(1).Y = PB(1) - OffY
 
