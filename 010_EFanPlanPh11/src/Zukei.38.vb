@@ -445,9 +445,9 @@ Partial Friend Class Zukei
 			If intType = 34 Or intType = 35 Then
 				KigouStr = strHinban
 			End If
-			' Character count drives the frame width. Each character is taken as half the text
+			' ANSI byte count drives the frame width. Each byte is taken as half the text
 			' size wide, matching the font width set below.
-			intM = KigouStr.Length
+			intM = basCommon.AnsiLenB(KigouStr)
 			
 			'文字列の高さ係数
 			dblMojisize = 12
