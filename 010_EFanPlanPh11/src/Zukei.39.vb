@@ -110,9 +110,9 @@ Partial Friend Class Zukei
 
             If intType = 34 Or intType = 35 Then strToolLabel = strHinban
 
-            ' The box width allows half the text size for each character of strToolLabel. For
+            ' The box width allows half the text size for each ANSI byte of strToolLabel. For
             ' types 34 and 35 that is strHinban, which is also the text drawn below.
-            Index = strToolLabel.Length
+            Index = basCommon.AnsiLenB(strToolLabel)
             sngMojiSize = 12
             Dim stw As Integer = 240
             ' Text size shrinks as zoom grows: 240 / Zoom * sngValue9, so Zoom 4 with sngValue9 1
