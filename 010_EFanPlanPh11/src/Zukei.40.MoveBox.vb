@@ -281,7 +281,7 @@ Partial Friend Class Zukei
 			intMarginY = 0
 			strText = strKigou
 			If intType = 34 Or intType = 35 Then strText = strHinban
-			intLen = strText.Length
+			intLen = basCommon.AnsiLenB(strText)
 			sngMoji = 12
 			lngMoji = 240
 			sngMoji = CSng(basCommon.CDblSafty(lngMoji) / basCommon.CDblSafty(basZumen.ZumenArea.Zoom) * sngValue9)
@@ -301,8 +301,8 @@ Partial Friend Class Zukei
 			intMarginX = CShort(basZumen.m2b(1) * basFanPlanning.L_W.Ratio)
 			intMarginY = CShort(basZumen.m2b(1) * basFanPlanning.L_W.Ratio)
 
-			' The box is not rotated. It is half a character wide per text character and one
-			' character high, plus the margin all round. Example: half width 6, 5 characters and
+			' The box is not rotated. It is half a character wide per ANSI byte of the text and one
+			' character high, plus the margin all round. Example: half width 6, 5 bytes and
 			' margin 2 give x from −2 to +32.
 			ptBox(0).X = lngBoxX(1) - intMarginX
 			ptBox(0).Y = lngBoxY(1) - intMarginY
