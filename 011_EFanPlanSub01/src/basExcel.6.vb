@@ -865,10 +865,10 @@ Get12345HakidasiSimple8_SPECIAL_Recalc:
 
 SheetNameOK_SPECIAL:
 
-                    ' On failure the sub returns at once, and the remaining rows are not
+                    ' On failure the form is closed and the sub returns; the remaining rows are not
                     ' processed.
                     If Not ExSheetOpen2(strNotiPipe, strSheetName, "BP排気") Then
-                        Exit Sub
+                        GoTo PrintPQPipe_Close
                     End If
 
                     shtHeikin = basKikiFlg_N.GetInOut(KikiFlg_N)
@@ -1048,7 +1048,7 @@ get12345HakidasiSimple8_9_recalc_Recalc1:
                         GoTo get12345HakidasiSimple8_9_recalc_Recalc1
 SheetNameOK1:
                         If Not ExSheetOpen2(strNotiPipe, strSheetName, "BP排気") Then
-                            Exit Sub
+                            GoTo PrintPQPipe_Close
                         End If
 
                         shtHeikin = 0
