@@ -1194,13 +1194,13 @@ FOOTER2:
         ' Any other intDrawStyle keeps the blue solid pen created above.
         Select Case intDrawStyle
             Case 0
-                PenPipe = New Pen(Color.Blue)
+                PenPipe.Color = Color.Blue
                 PenPipe.DashStyle = System.Drawing.Drawing2D.DashStyle.Solid
             Case 1
-                PenPipe = New Pen(Color.Magenta)
+                PenPipe.Color = Color.Magenta
                 PenPipe.DashStyle = System.Drawing.Drawing2D.DashStyle.DashDot
             Case 2
-                PenPipe = New Pen(Color.Magenta)
+                PenPipe.Color = Color.Magenta
                 PenPipe.DashStyle = System.Drawing.Drawing2D.DashStyle.Dash
 
         End Select
@@ -1301,6 +1301,7 @@ EXTSPH:
 
         BaseG.Dispose()
         PenPipe.Dispose()
+        Pen13.Dispose()
 
     End Sub
 
