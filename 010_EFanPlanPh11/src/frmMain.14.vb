@@ -125,7 +125,7 @@ Partial Public Class frmMain
 		
 		If i_flg = 1 Then
 			'表題、器具一覧（下段）
-			If ExSheetOpen2("B-1", "換気機器一覧（VB）", "B-1") = False Then Exit Function
+			If ExSheetOpen2("B-1", "換気機器一覧（VB）", "B-1") = False Then KikiItiran_Print = False : Exit Function
 			xlsSheet.cells(1, 2) = Trim(L_W.VerNo)
 			If gintRevision_CommentSW = 1 Then
 				xlsSheet.cells(1, 1) = Sha
