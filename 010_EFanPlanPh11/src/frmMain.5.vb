@@ -1268,6 +1268,7 @@ EXCEL_OPEN_AGAIN02:
                 End If
 
 EXCEL_OPEN_AGAIN03:
+                On Error Resume Next
                 xlsBook = xlsApp.Workbooks.Open(FileName:=gstrBookName)
                 If Err.Number <> 0 Then
                     If int54Mode = 0 Then
@@ -1472,6 +1473,7 @@ EXCEL_OPEN_AGAIN03:
                 End If
 
 EXCEL_OPEN_AGAIN04:
+                On Error Resume Next
                 xlsBook = xlsApp.Workbooks.Open(FileName:=gstrBookName)
                 If Err.Number <> 0 Then
                     If int54Mode = 0 Then
