@@ -616,7 +616,7 @@ Public Class frmPropM
 
             frmHinSelect.Dispose()
 
-        ElseIf lblHinban.Tag = strHinban Then
+        ElseIf mstrHinban = frmHinSelect.MstrHinban Then
 
             frmHinSelect.Dispose()
 
