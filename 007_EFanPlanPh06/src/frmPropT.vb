@@ -184,7 +184,7 @@ Public Class frmPropT
                 Else
                     Me.mintRotation = CIntSafty(strAry(11))
                 End If
-                If intCnt = 12 Then
+                If intCnt <= 12 Then
                     Me.mintTokusyu = 0
                 Else
                     Me.mintTokusyu = CIntSafty(strAry(12))
@@ -442,7 +442,7 @@ Public Class frmPropT
                 If intAiteSubNo >= 1 Then
                     '相手を有する場合
                     '不使用が指定されていない場合、使用有り
-                    If Me.flexSetuzoku.GetCellStyle(intCnt, setuzokuIndex.NonUse).Name <> "emp" And Me.flexSetuzoku.Item(intCnt, setuzokuIndex.NonUse) = True Then
+                    If Me.flexSetuzoku.GetCellStyle(intCnt, setuzokuIndex.NonUse).Name <> "emp" AndAlso Me.flexSetuzoku.Item(intCnt, setuzokuIndex.NonUse) = True Then
                         intOtherRACnt = intOtherRACnt + 1
                     End If
                     intRACnt = intRACnt + 1
@@ -572,6 +572,11 @@ Public Class frmPropT
 
                     CP.ConPointWork(i) = Me.ConPointWork(i)
                 Next
+                If Me.mintTokusyu = 1 Then
+                    CP.ConPointWork(0).Dsize = Me.mintSize(2)
+                    CP.ConPointWork(1).Dsize = Me.mintSize(0)
+                    CP.ConPointWork(2).Dsize = Me.mintSize(1)
+                End If
 
                 CP.intFaceCnt_R = Me.mintFaceCnt_R
                 CP.intFaceCnt_L = Me.mintFaceCnt_L
@@ -821,7 +826,7 @@ Public Class frmPropT
             Exit Sub
         End If
         '選択品番が当品番と同じ
-        If Me.lblHinban.Tag = strHinbanBackUp Then
+        If frmHinSelect.MstrHinban = Me.mstrHinban Then
             frmHinSelect.Dispose()
             Exit Sub
         End If
@@ -836,9 +841,9 @@ Public Class frmPropT
 
         'シンボル名称
         strMach = ""
-        ' intCnt2 is 0 only when the field list was too short to search flexSymbol, and the name
-        ' then comes from field 3.
-        If intCnt2 <> 0 Then
+        ' intCnt2 is 0 when the field list was too short to search flexSymbol, and past the last
+        ' row when no row matched; the name then comes from field 3.
+        If intCnt2 <> 0 AndAlso intCnt2 < frmMain.flexSymbol.Rows.Count Then
             strMach = frmMain.flexSymbol.Item(intCnt2, setSymbol.Sub_Kiki)
         Else
             strMach = strStr(3)
@@ -1013,7 +1018,12 @@ Public Class frmPropT
 
             End If
 
-            If Me.flexSetuzoku.Item(intCnt, setuzokuIndex.AiteID) = 0 Then
+            If Me.flexSetuzoku.Item(intCnt, setuzokuIndex.AiteID) = 9999 Then
+                Me.flexSetuzoku.Item(intCnt, setuzokuIndex.NonUse) = True
+            End If
+
+            If Me.flexSetuzoku.Item(intCnt, setuzokuIndex.AiteID) = 0 Or
+                Me.flexSetuzoku.Item(intCnt, setuzokuIndex.AiteID) = 9999 Then
                 Me.flexSetuzoku.SetCellStyle(intCnt, setuzokuIndex.Kaizyo, "emp")
             Else
                 Me.flexSetuzoku.SetCellStyle(intCnt, setuzokuIndex.Kaizyo, "bool")
@@ -1187,7 +1197,7 @@ Public Class frmPropT
             intSPKSHC = CIntSafty(strAry(11))
         End If
 
-        If intCnt = 12 Then
+        If intCnt <= 12 Then
             intFDSVCT = 0
         Else
             intFDSVCT = CIntSafty(strAry(12))
