@@ -777,8 +777,8 @@ Public Class frmPropTG
             Next bytSym
 
             ' The colour is written only when it changed. If no button is checked, DuctSyu stays
-            ' empty.
-            If mstrColorCodeName <> DuctSyu Then
+            ' empty and the colour is kept.
+            If DuctSyu <> "" AndAlso mstrColorCodeName <> DuctSyu Then
                 objZukei2.strColorCodeName = DuctSyu
             End If
 
@@ -850,7 +850,7 @@ Public Class frmPropTG
         End If
 
         '前と同じ値なら何もしない
-        If lblHinban.Tag = strTemp Then
+        If mstrHinban = frmHinSelect.MstrHinban Then
             frmHinSelect.Dispose()
             Exit Sub            '引数を変更せずに終了
         End If
@@ -923,6 +923,7 @@ Public Class frmPropTG
         "select * from tbl_branchY_V" & " WHERE PN_branchY='" & Replace(mstrHinban, "'", "''") & "' Order by PN_branchY"
         gdbRDMst = gcmdMst.ExecuteReader()
 
+        bytSym = 0
         While gdbRDMst.Read
             If IsDBNull(gdbRDMst.Item("duct")) = False Then
                 bytSym = 0
