@@ -632,8 +632,9 @@ Public Class frmPropM
             '
             strHinmei = ""
             ' j still holds the flexSymbol row matched before the selection dialog opened. It is 0
-            ' only when the record had one field or fewer and the search loop never ran.
-            If j <> 0 Then
+            ' when the record had one field or fewer and the search loop never ran, and past the
+            ' last row when no row matched.
+            If j <> 0 AndAlso j < frmMain.flexSymbol.Rows.Count Then
                 strHinmei = frmMain.flexSymbol.Item(j, 6)
             Else
                 strHinmei = strWorkValue(DuctzumenIndex.HinmeiType)
