@@ -88,6 +88,25 @@ Public Class Part007PropTests
     End Sub
 
     ''' <summary>
+    ''' issue 88 (frmPropX OK on a box with no box row yet): the row OK adds takes f and ζ of tbl_grille_VHS (VHS-150: 50, 1.2)
+    ''' and 保存 writes them to tblBuzaiVHS; the scale went into column 4 over f, so f was 1 and ζ 0.
+    ''' </summary>
+    <Fact>
+    Public Sub PropX_NewBoxRow_KeepsFAndZeta()
+        Dim strRoot As String = MakeBoxAndHood()
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                OpenSymbol(p, "209 319", "frmPropX", "VHS-150 の情報")
+                Part007Tests.ClickButton("OK")
+                Assert.True(PumpUntil(Function() Not WaitWindow(p, "VHS-150 の情報", 1), 30), "OK did not close the dialog")
+                SaveAndWait(strRoot, "select f||'|'||round(zeta,2) from tblBuzaiVHS", "50|1.2")
+            End Using
+        Finally
+            Part007Tests.KillRun(strRoot)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' 007-50 (描画(D) of a kitchen hood): the palette's キッチンフード placed with its shipped part KH-600; its 情報表示 OK takes
     ''' the master's blocks (it refused 「Ｃブロック 縦サイズの最小値は 300mm」: length_C 200) and 保存 writes them (tblBuzaiKitchen).
     ''' </summary>
