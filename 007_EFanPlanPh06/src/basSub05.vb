@@ -347,7 +347,7 @@ Module basSub05
             If intID <> StrPrevID Then
                 intNewIDSub = 0
             Else
-                intNewIDSub = intNewIDSub + 0
+                intNewIDSub = intNewIDSub + 1
             End If
             If intIDSub = 0 Then
                 intIDSub = intNewIDSub
