@@ -711,7 +711,7 @@ Public Class Part006Tests
     ''' <summary>
     ''' 006-14: on Living's saved central fan FY-CF01, 本体品番変更 and 選択 take it again (the master has no air-flow rows
     ''' for it: 風量取得 says so); ダクト計算開始 opens the P-Q duct screen, where フレキダクト, 2 m and the notch 強 give the
-    ''' operating point 125.5 m³/h on its P-Q curve, and 適用 writes tblDuctPipe and shows the duct result (lblDuct) (Bed's
+    ''' operating point 126.0 m³/h on its P-Q curve, and 適用 writes tblDuctPipe and shows the duct result (lblDuct) (Bed's
     ''' VF-100A saved with its outdoor hood).
     ''' </summary>
     <Fact>
@@ -746,7 +746,7 @@ Public Class Part006Tests
                                                        tmr.Stop()
                                                        Return h.lblDuct.Visible & "," & strMsg
                                                    End Function, "INSERT INTO tblHinban (ZumenID, RoomID, RoomIDSub, KikiType, Hinban, Daisu) VALUES (1, 1, 0, 0, 'FY-CF01', 1), (1, 2, 0, 0, 'VF-100A', 1); INSERT INTO tblBuzai VALUES (2, 1, 'FY-HD100', '屋外フード', 1, 2500, 0, 0, 0);", False)
-        Assert.Equal("True,風量取得|125.50|::FY-CF01;FY-CF01", strShown)
+        Assert.Equal("True,風量取得|126.00|::FY-CF01;FY-CF01", strShown)
         Assert.Equal("1|FY-CF01|8|W0|2", Sqlite(Path.Combine(strRoot, "Work", mcstrKanriNo, "EFanPlan.mdb"), "select RoomID||'|'||Hinban||'|'||cast(KikiFlg as integer)||'|'||DuctCode||'|'||cast(Dlen as integer) from tblDuctPipe"))
     End Sub
 

@@ -73,6 +73,10 @@ Module basSpline
             mintDC = -1
             intDC = mintDC
             Ct = mintPQ_CNT - 1 + intDC
+            If Ct < 2 Then
+                MsgBox("PQｸﾞﾗﾌ描画用ﾃﾞｰﾀに問題があります。" & vbLf & "処理を中止します。", MsgBoxStyle.Information)
+                Exit Sub
+            End If
         End If
 
         Dim Qdata_0, Pdata_0 As Double
@@ -106,7 +110,7 @@ Module basSpline
 
         M(1, 2) = M(1, 2) / M(1, 1)
         H(1) = H(1) / M(1, 1)
-        For i = 2 To Ct - 1
+        For i = 2 To Ct - 2
             M(i, i) = M(i, i) - (M(i - 1, i) * M(i, i - 1))
             H(i) = H(i) - (H(i - 1) * M(i, i - 1))
             M(i, i + 1) = M(i, i + 1) / M(i, i)
@@ -116,7 +120,7 @@ Module basSpline
         H(Ct - 1) = H(Ct - 1) - (H(Ct - 2) * M(Ct - 1, Ct - 2))
 
         U(0) = 0
-        U(Ct - 1) = H(Ct - 1) / M(Ct - 1, Ct - 1)
+        U(Ct - 1) = H(Ct - 1) / CDbl(IIf(Ct > 2, M(Ct - 1, Ct - 1), 1))
         For i = Ct - 2 To 1 Step -1
             U(i) = H(i) - (M(i, i + 1) * U(i + 1))
         Next i
