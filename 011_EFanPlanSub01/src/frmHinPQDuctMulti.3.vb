@@ -93,7 +93,7 @@ Partial Public Class frmHinPQDuctMulti
 					' fallback below derives it from Syu_0.
 					On Error Resume Next
 					mstrDuctSyu_0 = gdbRD.Item("DuctCode_0").ToString
-					On Error GoTo 0
+					On Error GoTo ErrorHandler
 					'ダクトサイズ未登録時NoneにセットするSgl
 					If mstrDuctSyu_0 = "" Then
 						Syu1_Computed = gdbRD.Item("Syu_0").ToString
@@ -120,7 +120,7 @@ Partial Public Class frmHinPQDuctMulti
 					mstrDuctSyu_1 = ""
 					On Error Resume Next
 					mstrDuctSyu_1 = gdbRD.Item("DuctCode_1").ToString
-					On Error GoTo 0
+					On Error GoTo ErrorHandler
 					'ダクトサイズ未登録時NoneにセットするSgl
 					If mstrDuctSyu_1 = "" Then
 						Syu1_Computed = gdbRD.Item("Syu_1").ToString
@@ -139,7 +139,7 @@ Partial Public Class frmHinPQDuctMulti
 					mstrDuctSyu_2 = ""
 					On Error Resume Next
 					mstrDuctSyu_2 = gdbRD.Item("DuctCode_2").ToString
-					On Error GoTo 0
+					On Error GoTo ErrorHandler
 					'ダクトサイズ未登録時NoneにセットするSgl
 					If mstrDuctSyu_2 = "" Then
 						Syu1_Computed = gdbRD.Item("Syu_2").ToString
@@ -200,6 +200,7 @@ ErrorHandler:
 			Resume Next
 		End If
 		On Error GoTo 0
+		gdbRD.Close()
 		
 	End Sub
 End Class
