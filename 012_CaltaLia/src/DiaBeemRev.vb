@@ -287,7 +287,7 @@ Public Class DiaBeemRev
             End If
 
             '前回の選択状況の描画
-            If lngAreaLeft(intIDX) <> 0 And lngAreaTop(intIDX) <> 0 And lngAreaWidth(intIDX) <> 0 And lngAreaHeight(intIDX) <> 0 Then
+            If lngAreaWidth(intIDX) <> 0 And lngAreaHeight(intIDX) <> 0 Then
                 Zukei = New ZukeiComp
                 Zukei.intType = 1
                 Zukei.lngValue1 = lngAreaLeft(intIDX)
@@ -696,11 +696,11 @@ Public Class DiaBeemRev
     Private mintPanelWidth As Short = 193
 
     Private Sub DiaBeemRev_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.SizeChanged
-        If SplitContainer1.Width = 0 Then
+        If SplitContainer1.Width < mintPanelWidth + SplitContainer1.Panel1MinSize Then
         Else
             SplitContainer1.SplitterDistance = SplitContainer1.Width - mintPanelWidth
         End If
-        If SplitContainer2.Width = 0 Then
+        If SplitContainer2.Width < mintPanelWidth + SplitContainer2.Panel1MinSize Then
         Else
             SplitContainer2.SplitterDistance = SplitContainer2.Width - mintPanelWidth
         End If
