@@ -354,9 +354,9 @@ Module basZumenComp
         End If
 
         ' Modes 3 to 23 are the create and drag tools. The move modes (24, 33, 34, 40, 43, 48) get
-        ' 15. Mode 57 (Bezier3Start), 2 (Select), 52 to 55 and 59 fall to Case Else and get 0.
+        ' 15. Mode 2 (Select), 52 to 55 and 59 fall to Case Else and get 0.
         Select Case intMode
-            Case 3 To 23, 56, 58
+            Case 3 To 23, 56, 57, 58
                 objZenmen.MousePointer = 2
             Case 24, 33, 34, 40, 43, 48
                 objZenmen.MousePointer = 15
