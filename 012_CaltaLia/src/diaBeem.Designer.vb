@@ -677,6 +677,7 @@ Partial Class diaBeem
 		Me.txtSelectHeight_1.Location = New System.Drawing.Point(108, 189)
 		Me.txtSelectHeight_1.MaxLength = 0
 		Me.txtSelectHeight_1.Name = "txtSelectHeight_1"
+		Me.txtSelectHeight_1.ReadOnly = True
 		Me.txtSelectHeight_1.RightToLeft = System.Windows.Forms.RightToLeft.No
 		Me.txtSelectHeight_1.Size = New System.Drawing.Size(65, 19)
 		Me.txtSelectHeight_1.TabIndex = 85
@@ -691,6 +692,7 @@ Partial Class diaBeem
 		Me.txtSelectWidth_1.Location = New System.Drawing.Point(10, 189)
 		Me.txtSelectWidth_1.MaxLength = 0
 		Me.txtSelectWidth_1.Name = "txtSelectWidth_1"
+		Me.txtSelectWidth_1.ReadOnly = True
 		Me.txtSelectWidth_1.RightToLeft = System.Windows.Forms.RightToLeft.No
 		Me.txtSelectWidth_1.Size = New System.Drawing.Size(65, 19)
 		Me.txtSelectWidth_1.TabIndex = 83
