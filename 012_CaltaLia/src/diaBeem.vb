@@ -287,8 +287,7 @@ Public Class diaBeem
             End If
             '--- Display Area
 
-            If lngAreaLeft(intIndex) <> 0 And lngAreaTop(intIndex) <> 0 And _
-                lngAreaWidth(intIndex) <> 0 And lngAreaHeight(intIndex) <> 0 Then
+            If lngAreaWidth(intIndex) <> 0 And lngAreaHeight(intIndex) <> 0 Then
                 ' Redraws the lime box stored for this tab by RubberBand, so returning to a tab
                 ' shows its earlier selection.
                 Dim Zukeif As New ZukeiComp
@@ -664,8 +663,9 @@ Public Class diaBeem
         If pntLead.Focused = False Then Exit Sub
         gstrLeadCary = "DiaBeem"
 
-        lngX = e.X
-        lngY = e.Y
+        Dim ptLead As System.Drawing.Point = pntLead.PointToClient(Me.PointToScreen(e.Location))
+        lngX = ptLead.X
+        lngY = ptLead.Y
 
         lngX = c2bX(lngX)
         lngY = c2bY(lngY)
@@ -687,8 +687,8 @@ Public Class diaBeem
             lngWidth = pntLead.DstWidth / 1.2
             lngHeight = pntLead.DstHeight / 1.2
         End If
-        lngX = lngX * lngWidth / pntLead.SrcWidth - e.X
-        lngY = lngY * lngHeight / pntLead.SrcHeight - e.Y
+        lngX = lngX * lngWidth / pntLead.SrcWidth - ptLead.X
+        lngY = lngY * lngHeight / pntLead.SrcHeight - ptLead.Y
         If lngX > 0 Then
             lngLeft = -lngX
         Else
@@ -721,14 +721,14 @@ Public Class diaBeem
     Private Sub DiaBeemRev_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
 
         'SplitContainer1
-        If SplitContainer1.Width = 0 Then
+        If SplitContainer1.Width < mintPanelWidth + SplitContainer1.Panel1MinSize Then
         Else
 
             SplitContainer1.SplitterDistance = SplitContainer1.Width - mintPanelWidth
         End If
 
         'SplitContainer2
-        If SplitContainer2.Width = 0 Then
+        If SplitContainer2.Width < mintPanelWidth + SplitContainer2.Panel1MinSize Then
             Exit Sub
         End If
 
