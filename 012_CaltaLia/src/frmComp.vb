@@ -895,8 +895,9 @@ Public Class frmComp
             Dim SrcTop As Integer
             Dim Px As Integer
             Dim Py As Integer
-            Dim LFX As Integer = e.X
-            Dim LFY As Integer = e.Y
+            Dim ptCanvas As System.Drawing.Point = .PointToClient(Me.PointToScreen(e.Location))
+            Dim LFX As Integer = ptCanvas.X
+            Dim LFY As Integer = ptCanvas.Y
 
             Px = c2bX(LFX)
             Py = c2bY(LFY)
@@ -1095,7 +1096,7 @@ Public Class frmComp
         leadSave.ReleaseBitmapDC()
         ' The name is built from the current time down to the second. The full path is handed back
         ' in gFileNameCmp.
-        wSaveFile = gIni.strWorkFolder & "\CMP" & Format(Now(), "yyMMddhhmmss") & ".jpg"
+        wSaveFile = gIni.strWorkFolder & "\CMP" & Format(Now(), "yyMMddHHmmss") & ".jpg"
         leadSave.Save(wSaveFile, 10, 24, 2, 0)
 
         System.Windows.Forms.Application.DoEvents()
@@ -1113,9 +1114,9 @@ Public Class frmComp
     End Sub
 
     Private Sub DiaBeemRev_SizeChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.SizeChanged
-        ' Skipped when the container has no width. Otherwise the right panel keeps its 238 pixels,
+        ' Skipped when the container is too narrow for the panel. Otherwise the right panel keeps its 238 pixels,
         ' so a width of 886 puts the splitter at 648.
-        If SplitContainer1.Width = 0 Then Exit Sub
+        If SplitContainer1.Width - mintPanelWidth < SplitContainer1.Panel1MinSize Then Exit Sub
         SplitContainer1.SplitterDistance = SplitContainer1.Width - mintPanelWidth
     End Sub
     Private Sub tlbMain_ButtonClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles AlignSource.Click, AlignAll.Click, SelectNow.Click, Zoom.Click
