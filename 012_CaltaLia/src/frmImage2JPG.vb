@@ -395,6 +395,11 @@ Friend Class frmImage2JPG
             strOut = strPath & "\" & strFbody
         End If
 
+        strZoomDown = gIni.strWorkFolder & "\ZoomDown.jpg"
+        If My.Computer.FileSystem.FileExists(strZoomDown) = True Then
+            My.Computer.FileSystem.DeleteFile(strZoomDown)
+        End If
+
         '保存ルーチン
         If SaveJpeg(strOut, 24, 2) = False Then
             ' SaveJpeg returns False only when a save error occurred and the user chose not to go
@@ -1225,6 +1230,7 @@ Friend Class frmImage2JPG
         ' not cover keep the brush colour.
         FillRect(leadMain.GetBitmapDC, tRect, hBrush)
         Call leadMain.ReleaseBitmapDC() 'これが無いと消えるぅ～
+        DeleteObject(hBrush)
 
         If gintColorMode = 2 Then
             If gblnMojiFlg = True Then
@@ -1300,6 +1306,7 @@ Friend Class frmImage2JPG
             txtFileName.Text = strFileName
             FileDisp()
             txtFileName.Text = strTxtFileName
+            leadMain.GetFileInfo(strFileName, 0)
         End If
 
         Dim lngWidth As Single = leadMain.InfoWidth
@@ -1345,6 +1352,7 @@ Friend Class frmImage2JPG
 
             '倍率変更
             picScaleDown.Image = CreateImage(strFileName)
+            If picScaleDown.Image Is Nothing Then Return True
             Dim lngImgX As Long
             Dim lngImgY As Long
             Dim objImg2 As System.Drawing.Bitmap = New System.Drawing.Bitmap(picScaleDown.Image)
@@ -1706,9 +1714,12 @@ ErrHandler:
 
         Dim xStream As System.IO.FileStream
         Dim iRtn As System.Drawing.Image
+        Dim xImg As System.Drawing.Image
 
         xStream = New System.IO.FileStream(filename, System.IO.FileMode.Open, System.IO.FileAccess.Read)
-        iRtn = System.Drawing.Image.FromStream(xStream)
+        xImg = System.Drawing.Image.FromStream(xStream)
+        iRtn = New System.Drawing.Bitmap(xImg)
+        xImg.Dispose()
         xStream.Close()
 
         System.GC.Collect()
@@ -1813,6 +1824,11 @@ ERR_PROC:
         End If
         If My.Computer.FileSystem.FileExists(strTmp1) = True Then
             My.Computer.FileSystem.DeleteFile(strTmp1)
+        End If
+
+        If Result <> System.Windows.Forms.DialogResult.OK Then
+            Me.Cursor = Cursors.Default
+            Exit Sub
         End If
 
         mintTiltCnt = mintTiltCnt + 1
