@@ -246,6 +246,7 @@ Public Class frmImage2Rev
     Private Function SaveJpeg(ByRef strFileName As String, ByRef intColorDepth As Short, ByRef intQuality As Short) As Boolean
         Dim intErr As Short
         Dim intOriginal As Short
+        Dim strErrDesc As String
         intOriginal = gintMode
         ' Forcing mode 1 makes the branch after the save always run. The original mode is put back
         ' at the end.
@@ -260,13 +261,15 @@ Public Class frmImage2Rev
         leadMain.Save(strFileName, 10, intColorDepth, intQuality, 0)
         ' The error number is taken while the Resume Next handler is still active.
         intErr = Err.Number
+        strErrDesc = Err.Description
         On Error GoTo 0
 
         If intErr <> 0 Then
             ' No is the default button. Answering Yes carries on as if the save had worked.
-            Select Case MsgBox(Err.Description & "(" & intErr & ")" & vbNewLine & "エラーが発生しました。処理を続行しますか？", vbYesNo Or vbDefaultButton2 Or vbQuestion, My.Application.Info.Title)
+            Select Case MsgBox(strErrDesc & "(" & intErr & ")" & vbNewLine & "エラーが発生しました。処理を続行しますか？", vbYesNo Or vbDefaultButton2 Or vbQuestion, My.Application.Info.Title)
                 Case MsgBoxResult.No
                     '処理中断
+                    gintMode = intOriginal
                     Return False
             End Select
         End If
@@ -466,6 +469,10 @@ Public Class frmImage2Rev
         End If
         If My.Computer.FileSystem.FileExists(strOrgFileName) Then My.Computer.FileSystem.DeleteFile(strOrgFileName)
         If My.Computer.FileSystem.FileExists(strTiltFileName) Then My.Computer.FileSystem.DeleteFile(strTiltFileName)
+        If dlgret <> System.Windows.Forms.DialogResult.OK Then
+            Me.Cursor = Cursors.Default
+            Exit Sub
+        End If
 
         mintTiltCnt = mintTiltCnt + 1 '傾き補正回数
         ' The total is kept within one turn. Above 180 it is shown as a left correction: 357.5
@@ -900,8 +907,9 @@ Public Class frmImage2Rev
 
             gstrLeadCary = "frmImage2Rev"
             '現在のマップ座標取得
-            wukX = e.X
-            wukY = e.Y
+            Dim ptLead As System.Drawing.Point = leadMain.PointToClient(Me.PointToScreen(e.Location))
+            wukX = ptLead.X
+            wukY = ptLead.Y
             mlngPosX = C2bX(wukX)
             mlngPosY = C2bY(wukY)
 
