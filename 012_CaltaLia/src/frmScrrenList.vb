@@ -68,6 +68,7 @@ Friend Class frmScrrenList
 
             Dim lRet As Integer
             hwnd = FindWindow(vbNullString, Trim(lstScreen.Text))
+            If hwnd = 0 Then Exit Sub
 
             lRet = IsIconic(hwnd)
             If lRet = 1 Then Exit Sub
@@ -80,7 +81,9 @@ Friend Class frmScrrenList
             GetWindowRect(hwnd, mwR)
             ' Size comes from the window rectangle, e.g. Left 100 and Right 900 give width 800;
             ' the window DC starts at the frame corner, hence origin 0,0.
-            frmImage2JPG.leadMain.Capture(GetWindowDC(hwnd), 0!, 0!, mwR.Right_Renamed - mwR.Left_Renamed, mwR.Bottom - mwR.Top)
+            Dim hdc As Integer = GetWindowDC(hwnd)
+            frmImage2JPG.leadMain.Capture(hdc, 0!, 0!, mwR.Right_Renamed - mwR.Left_Renamed, mwR.Bottom - mwR.Top)
+            ReleaseDC(hwnd, hdc)
             frmImage2JPG.leadMain.ScaleMode = 3
 
             AppActivate("図面読込Tool")

@@ -51,6 +51,14 @@ Namespace WinApi
             Return GdiHandles.Add(New DeviceContext(b, Nothing))
         End Function
 
+        ''' <summary>Gives back a DC from GetWindowDC: its picture is freed.</summary>
+        Public Function ReleaseDC(ByVal hWnd As Integer, ByVal hDC As Integer) As Integer
+            Dim dc As DeviceContext = TryCast(GdiHandles.Get(hDC), DeviceContext)
+            If dc Is Nothing Then Return 0
+            dc.Target.Dispose() : GdiHandles.Remove(hDC)
+            Return 1
+        End Function
+
         Public Function GetWindowTextLength(ByVal hWnd As Integer) As Integer
             Dim c As Control = Window(hWnd)
             Return If(c Is Nothing, 0, c.Text.Length)
