@@ -143,8 +143,8 @@ Public Class frmTiltWork
         Else
         End If
 
-        g.RotateTransform(angle, Drawing2D.MatrixOrder.Append)
-        ' Append applies the rotation about the top-left corner first and the shift after it. A
+        g.RotateTransform(angle, Drawing2D.MatrixOrder.Prepend)
+        ' The rotation about the top-left corner is applied first and the shifts after it. A
         ' positive angle swings the bottom-left corner to x = -Height*sin, and the shift by x
         ' moves it back to 0.
         g.TranslateTransform(x, y, Drawing2D.MatrixOrder.Append)
