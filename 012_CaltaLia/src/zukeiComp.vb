@@ -210,6 +210,7 @@ Friend Class ZukeiComp
             gra.FillRectangle(hBrushStyle, m2tX(lngValue1), m2tY(lngValue2), m2tW(lngValue5), m2tH(lngValue6))
         End If
         hBrushStyle.Dispose()
+        gra.Dispose()
 
         SelectObject(hdc, hPenOld)
         DeleteObject(hPenNew)
@@ -559,13 +560,13 @@ Friend Class ZukeiComp
 		Select Case lngColor
 			Case ColorTranslator.ToOle(Drawing.Color.White)
 				hBrushNew = CreateSolidBrush(ColorTranslator.ToOle(Drawing.Color.White))
-				hBrushOld = SelectObject(hdc, hPenNew)
+				hBrushOld = SelectObject(hdc, hBrushNew)
 			Case ColorTranslator.ToOle(Drawing.Color.Black)
 				hBrushNew = CreateSolidBrush(ColorTranslator.ToOle(Drawing.Color.Black))
-				hBrushOld = SelectObject(hdc, hPenNew)
+				hBrushOld = SelectObject(hdc, hBrushNew)
 			Case ColorTranslator.ToOle(Drawing.Color.Red)
 				hBrushNew = CreateSolidBrush(ColorTranslator.ToOle(Drawing.Color.Red))
-				hBrushOld = SelectObject(hdc, hPenNew)
+				hBrushOld = SelectObject(hdc, hBrushNew)
 		End Select
 		' FillRect excludes the right and bottom edges, so -2..+3 fills the 5x5 inside of the
 		' outline.
