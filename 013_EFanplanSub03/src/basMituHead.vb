@@ -80,7 +80,7 @@ Module basMituHead
             ' LockReadWrite keeps other processes from reading or writing the file while it is
             ' open. Only the first line is read.
             FileOpen(nf, strPath, OpenMode.Input, OpenAccess.Read, OpenShare.LockReadWrite, 256)
-            stReadLine = LineInput(nf)
+            If (EOF(nf) = False) Then stReadLine = LineInput(nf)
             strValue = stReadLine.Split(CChar(","))
             FileClose(nf)
 
@@ -512,7 +512,7 @@ Module basMituHead
             '------------------------------
             nf = FreeFile()
             FileOpen(nf, strPath, OpenMode.Input, OpenAccess.Read, OpenShare.LockReadWrite, 256)
-            stReadline = LineInput(nf)
+            If (EOF(nf) = False) Then stReadline = LineInput(nf) Else stReadline = ""
             strValue = stReadline.Split(CChar(","))
             FileClose(nf)
             Dim OldNouki_Sw As Short    'æ—§ ç´æœŸåŒºåˆ†ã‚¹ã‚¤ãƒƒãƒ
