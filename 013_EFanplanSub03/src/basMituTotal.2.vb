@@ -1151,6 +1151,11 @@ ErrorHandler:
         End If
         '*********************************************************
 
+        If gdbRDMst IsNot Nothing AndAlso Not gdbRDMst.IsClosed Then gdbRDMst.Close()
+        If gdbRD IsNot Nothing AndAlso Not gdbRD.IsClosed Then gdbRD.Close()
+        If gdbRDHead IsNot Nothing AndAlso Not gdbRDHead.IsClosed Then gdbRDHead.Close()
+        If gcnKenmeiDatabase IsNot Nothing AndAlso gcnKenmeiDatabase.State = ConnectionState.Open Then gcnKenmeiDatabase.Close()
+
         Exit Function
 
     End Function
