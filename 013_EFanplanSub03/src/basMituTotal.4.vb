@@ -82,6 +82,7 @@ Partial Module basMituTotal
         gdbRD = gcmd.ExecuteReader
         If gdbRD.HasRows Then
             Do While gdbRD.Read
+                If intI > 100 Then Exit Do
                 intRoomIDS(intI) = gdbRD("RoomID")
                 If Trim(gdbRD("HinbanB").ToString) <> "" Then
                     strHinbanB(intI) = gdbRD("HinbanB").ToString
@@ -233,7 +234,7 @@ RETEXE:
                             intResult = intSHNo
                         End If
 
-                        strHinban_Slave = gdbRDMstHinAuto("Hinban_Slave")
+                        strHinban_Slave = gdbRDMstHinAuto("Hinban_Slave").ToString
                         If strHinban_Slave <> "" Then
                             strHinmei = ""
                             SetHinmeiTanka(strHinban_Slave, lngTankaAdd, strHinmei)
