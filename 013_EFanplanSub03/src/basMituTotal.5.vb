@@ -183,10 +183,10 @@ Partial Module basMituTotal
 				
 			Case 3
 				' With switch 1, the count of size 0 is fixed rather than searched. It uses the
-				' full maximum when that maximum is 1, and one less than the maximum otherwise.
+				' full maximum when that maximum is 1 or less, and one less than the maximum otherwise.
 				' The search then covers only the rest of the length with sizes 1 and 2.
 				If intBJSw = 1 Then
-					If tblDaiMax(0) = 1 Then
+					If tblDaiMax(0) <= 1 Then
 						' Kept aside and written into slot 1 after the search, because the search
 						' itself only tries 0 pieces of size 0.
 						intTmp = CInt(tblDaiMax(0))
