@@ -16,7 +16,10 @@ Partial Module basMituTotal
         '計算する金物無しの場合
         If frmDuctMitu.flexDuctList.Rows.Count = 2 Then
             ' Rows 0 and 1 sit above the data, so a count of 2 means there are no data rows. In
-            ' that case the totals already in row 1 are left unchanged.
+            ' that case the totals in row 1 are set to zero.
+            frmDuctMitu.flexDuctList.Item(1, 7) = Format(0, "###,##0")
+            frmDuctMitu.flexDuctList.Item(1, 9) = Format(0, "###,##0")
+            frmDuctMitu.flexDuctList.Item(1, 11) = Format(0, "###,##0")
             Exit Sub
         End If
 
