@@ -611,14 +611,13 @@ Partial Module basMituTotal
 
 
         ' intFYVB goes into the FYVB filter of the part queries; if no option is checked it stays
-        ' 0. Option 2 returns at once, but the grid was already cut back at the start. That leaves
-        ' the estimate with no joint rows and without the amount calculation at the end.
+        ' 0. Option 2 (なし) adds no joint rows and goes straight to the amount calculation at the end.
         If frmDuctMitu.optFYVB_0.Checked = True Then intFYVB = 0
         If frmDuctMitu.optFYVB_1.Checked = True Then intFYVB = 1
         '//溶接の時、脚なしが無いので弄る
         If frmDuctMitu.optFYVB_2.Checked = True Then
             intFYVB = -1
-            Exit Sub
+            GoTo OutIF2
         End If
 
 
@@ -1491,7 +1490,7 @@ OutIF1:
             ' tbl_Tugite part name. The per-group path never makes this substitution.
             gcmdMstHinAuto.CommandText = "select * from tblHinHood " & _
                                          "WHERE FY_Hinban=?"
-            If mintFDType = 1 Then gcmdMstHinAuto.CommandText = gcmdMstHinAuto.CommandText & " and"
+            If mintFDType = 1 Then gcmdMstHinAuto.CommandText = gcmdMstHinAuto.CommandText & " and FY_Hinban_FD IS NOT NULL"
             ' Parameters are cleared before and after the query, so nothing left on the shared
             ' command is sent with this query or with the next one.
             gcmdMstHinAuto.Parameters.Clear()
