@@ -330,7 +330,7 @@ Partial Module basMituTotal
 			intGroopNo = CIntSafty(objTarget.Item(intRow, 7))
 			intSubNo = CIntSafty(objTarget.Item(intRow, 8))
 
-			gcmd.CommandText = "select * from tblPAC_Order" & "  WHERE BuzaiID=" & intSubNo & " ORDER BY HontID,BuzaiID"
+			gcmd.CommandText = "select * from tblPAC_Order" & "  WHERE HontID=" & intGroopNo & " AND BuzaiID=" & intSubNo & " ORDER BY HontID,BuzaiID"
 			gdbRD = gcmd.ExecuteReader
 			If Not gdbRD.HasRows Then
 			Else
