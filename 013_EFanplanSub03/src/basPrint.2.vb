@@ -99,10 +99,14 @@ Partial Module basPrint
                 intCut = 0
                 strEstHinban = CStr(gdbRDEst.Item("Hinban").ToString)
 
-                ' Codes of three or more characters are compared on their first two only, e.g.
-                ' "X1A" matches "X1".
+                ' Codes of three or more characters are compared on their first two only, or on
+                ' their first three when the third is a digit, e.g. "X1A" matches "X1" and "W10" stays "W10".
                 If strEstHinban.Length >= 3 Then
-                    strEstHinban = strEstHinban.Substring(0, 2)
+                    If Char.IsDigit(strEstHinban(2)) Then
+                        strEstHinban = strEstHinban.Substring(0, 3)
+                    Else
+                        strEstHinban = strEstHinban.Substring(0, 2)
+                    End If
                 End If
 
 
