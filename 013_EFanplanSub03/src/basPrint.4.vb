@@ -345,8 +345,11 @@ MovNext001:
                     D_C1(intHanniStart).Hinban = basSetData.GetHinban_P(gdbRD.Item("Hinban").ToString)  '挽板
                     D_C1(intHanniStart).daisu = 1 '台数
                     D_C1(intHanniStart).keisiki = gdbRD.Item("KikiName")    '形式
-                    ' This always replaces KikiName, even when SetHinmei returns an empty string.
-                    D_C1(intHanniStart).keisiki = basSetData.SetHinmei(gdbRD.Item("Hinban").ToString)
+                    ' The name from SetHinmei replaces KikiName only when it is not empty.
+                    strHinName = basSetData.SetHinmei(gdbRD.Item("Hinban").ToString)
+                    If strHinName <> "" Then
+                        D_C1(intHanniStart).keisiki = strHinName
+                    End If
 
                     D_C1(intHanniStart).tanka = basSetData.CalcTaskPrice(gdbRD.Item("Tanka"))    '単価
                     D_C1(intHanniStart).tankaDef = gdbRD.Item("Tanka") '単価(基準）
@@ -553,6 +556,8 @@ ERROR_Renamed:
         ' When ErrMsg returns True, execution continues after the failing statement. The function
         ' can then return True with a partly filled list. Otherwise it returns False.
         If ErrMsg(Err.Number, "Get_TourokuDATA") Then Resume Next
+        If Not gdbRD Is Nothing AndAlso Not gdbRD.IsClosed Then gdbRD.Close()
+        If Not gdbRDMst Is Nothing AndAlso Not gdbRDMst.IsClosed Then gdbRDMst.Close()
         Get_TourokuDATA = False
     End Function
 
