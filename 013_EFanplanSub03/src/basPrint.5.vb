@@ -64,13 +64,13 @@ Partial Module basPrint
                 D_C1(intCnt).RoomID = 460          '12/08/29
                 D_C1(intCnt).Hinban = Syu2(intCnt) '12/08/29
                 D_C1(intCnt).kisyu_no = 50
-                D_C1(intCheck).keisiki = "ダクト用部材"
+                D_C1(intCnt).keisiki = "ダクト用部材"
             Else '機種部材の場合
                 D_C1(intCnt).rec_no = 450          '12/08/29
                 D_C1(intCnt).RoomID = 450          '12/08/29
                 D_C1(intCnt).Hinban = Syu2(intCnt) '12/08/29
                 D_C1(intCnt).kisyu_no = 1
-                D_C1(intCheck).keisiki = "部材"
+                D_C1(intCnt).keisiki = "部材"
             End If
             D_C1(intCnt).Keitou = Keitou
 
@@ -111,16 +111,14 @@ DB_PROC_Err:
                 If intSw = 1 Then           '右詰め
                     strString = New String(CChar(strMoji), intSpc) & Trim(strMojiretu)
                 Else                        '中央寄せ
-                    ' intSpc / 2 is a Double, converted with banker's rounding. An intSpc of 3
-                    ' gives 2 on each side (one over the width), and 5 gives 2 on each side (one
-                    ' short).
-                    strString = New String(CChar(strMoji), intSpc / 2) & Trim(strMojiretu) & New String(CChar(strMoji), intSpc / 2)
+                    ' The left side gets intSpc \ 2 and the right side gets the rest. An intSpc of
+                    ' 3 gives 1 and 2, and 5 gives 2 and 3.
+                    strString = New String(CChar(strMoji), intSpc \ 2) & Trim(strMojiretu) & New String(CChar(strMoji), intSpc - intSpc \ 2)
                 End If
             End If
         Else
-            ' When the text already fills the width, Left cuts by characters on the untrimmed
-            ' text, not by AnsiLenB width.
-            strString = VB.Left(strMojiretu, intKeta)
+            ' When the text already fills the width, the trimmed text is cut to intKeta bytes.
+            strString = AnsiLeftB(Trim(strMojiretu), intKeta)
         End If
         lrm_string = strString
         On Error GoTo 0
