@@ -131,6 +131,9 @@ Partial Module basPrint
                 strTBLCodeName = "tbl_PAC_Order_BuzaiCode_20"
             Case 51
                 strTBLCodeName = "tbl_PAC_Order_BuzaiCode_30"
+            Case Else
+                gcnMstSpec.Close()
+                Exit Function
         End Select
 
         ' A table name cannot be a parameter, so it is joined into the text. The code value itself
