@@ -336,9 +336,8 @@ L99:
     End Function
 
     ''' <summary>
-    ''' Like the other lookups ordered by Hinban alone, this reads the first row in Hinban order.
-    ''' That row need not be the one whose Hinban equals the input, whereas the price lookups put
-    ''' the exact row first. No row gives "".
+    ''' Like the price lookups, this puts the row whose Hinban equals the input first, then the
+    ''' rest in Hinban order, and reads only the first row. No row gives "".
     ''' </summary>
     Public Function SetHinmei(ByRef strHinban As String) As String
 
@@ -352,7 +351,8 @@ L99:
 
         cmd.Connection = gcnMstDatabase
         '検索 2012/09/14
-        cmd.CommandText = "select * from MstHin0New WHERE (Hinban='" & Replace(Trim(strHinban), "'", "''") & "' OR MainPN='" & Replace(Trim(strHinban), "'", "''") & "') order by Hinban"
+        cmd.CommandText = "select * from MstHin0New WHERE (Hinban='" & Replace(Trim(strHinban), "'", "''") & "' OR MainPN='" & Replace(Trim(strHinban), "'", "''") & "') " &
+            "ORDER BY IIf(Hinban='" & Replace(Trim(strHinban), "'", "''") & "',0,1), Hinban"
 
         RD = cmd.ExecuteReader
         If RD.HasRows = False Then
@@ -506,10 +506,8 @@ L99:
         strProduceEnd = Trim(RD("ProduceEnd").ToString)
         strproduce_End = strProduceEnd
         intFlgStock = CIntSafty(RD("flg_stock").ToString)
-        If strReleaseDate <> ("") Then
-            ' CDate throws when ReleaseDate holds text that is not a date; getReleaseDate returns
-            ' a placeholder in that case instead.
-            dtReleaseDate = CDate(strReleaseDate)
+        If strReleaseDate <> ("") AndAlso Date.TryParse(strReleaseDate, dtReleaseDate) Then
+            ' ReleaseDate text that is not a date is handled like a blank date.
             strReleaseDate = Format(dtReleaseDate, "yyyy/MM/dd")
             strRetReleaseDate = strReleaseDate
         Else
@@ -520,11 +518,11 @@ L99:
             strRetReleaseDate = ""
         End If
 
-        If strProduceEnd <> ("") Then
-            dtProduceEnd = CDate(strProduceEnd)
+        If strProduceEnd <> ("") AndAlso Date.TryParse(strProduceEnd, dtProduceEnd) Then
             strProduceEnd = Format(dtProduceEnd, "yyyy/MM/dd")
             strRetProduceEnd = strProduceEnd
         Else
+            strproduce_End = ""
             dtProduceEnd = CDate(strNow)
             strProduceEnd = Format(dtProduceEnd, "yyyy/MM/dd")
             strRetProduceEnd = ""
@@ -1529,7 +1527,7 @@ L99:
                 'ﾀｽｸ１～３を取得するため2016/04/から対応
                 strArrMainPN = strMainPN_D.Split("/")
                 If blnIsData = False And strArrMainPN(1) <> ("") Then
-                    gcmdMst.CommandText = "select * from MstHinS5 WHERE MainPN='" & Replace(strMainPN_D, "'", "''") & "' AND LVMainPN='/" & Replace(strArrMainPN(1), "'", "''") & "'"
+                    gcmdMst.CommandText = "select * from MstHinS5 WHERE MainPN='" & Replace(strArrMainPN(0), "'", "''") & "' AND LVMainPN='/" & Replace(strArrMainPN(1), "'", "''") & "'"
                     gdbRDMst = gcmdMst.ExecuteReader
                     Do Until gdbRDMst.Read() = False
                         If L_W.Hz = 50 Then
