@@ -132,11 +132,11 @@ Module basSub03
     End Function
 
     Public Function MituConvertRoomIDToTblBuzaiK(ByVal intFlexRoomID As Short) As Short
-        ' Maps a list room ID to the parts-table ID. Zero or less gives 0, IDs over 1000 and 300
+        ' Maps a list room ID to the parts-table ID. Zero or less gives 0, IDs of 1000 and over and 300
         ' to 999 pass through, 50 to 299 lose 50 (60 becomes 10), and below 50 stays as is.
         If intFlexRoomID <= 0 Then Return 0
 
-        If intFlexRoomID > 1000 Then Return intFlexRoomID
+        If intFlexRoomID >= 1000 Then Return intFlexRoomID
 
         If intFlexRoomID >= 300 And intFlexRoomID < 1000 Then Return intFlexRoomID
 
