@@ -1766,7 +1766,6 @@ Partial Friend Class frmDuctMitu
             End If
             ' Only columns can be resized by the user, so a row set to height zero cannot be
             ' dragged back open. Row 5 is the F2TF row.
-            .Rows(5).HeightDisplay = 0
         End With
         'ダクト必要長さグリッド：色変更スタイル設定
         whiteType = flexNeedLen.Styles.Add("WhiteStyle")
