@@ -271,6 +271,7 @@ nxtCol_F:
         Select Case e.Row
             Case 0, 1
                 e.Cancel = True
+                Exit Sub
             Case Else
 
         End Select
