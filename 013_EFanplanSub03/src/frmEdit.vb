@@ -406,6 +406,7 @@ Friend Class frmEdit
 						lngTmpPr = CLngSafty(strArr(2))
 
 						Me.flexBuzai.SetData(e.Row, 3, strHinSpell)
+						Me.mstrPreHinban = Trim(strHinSpell)
 						Me.flexBuzai.SetData(e.Row, 4, strHinKanji)
 						Me.flexBuzai.SetData(e.Row, 7, Format(lngTmpPr, "###,##0"))
 
