@@ -699,7 +699,8 @@ cmdKensaku_Click_Exit:
                     If intRowCountRW > 1 Then
                         strHinban = strHENKAN(0)
                         strHinmei = strHENKAN(1)
-                        tanka = CLngSafty(strHENKAN(2))
+                        If intRowCountRW > 2 Then tanka = CLngSafty(strHENKAN(2))
+                        mstrPreHinban = Trim(strHinban)
                         Me.flexBuzai.SetData(e.Row, 3, strHinban)
                         Me.flexBuzai.SetData(e.Row, 4, strHinmei)
                         Me.flexBuzai.SetData(e.Row, 7, Format(tanka, "###,##0"))
