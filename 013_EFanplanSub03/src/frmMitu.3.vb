@@ -312,8 +312,8 @@ Partial Friend Class frmMitu
         gdbRD.Close()
 
         ' shtMaxRow is the last appended row, or the original last row if every record merged.
-        ' That row is dropped when its block cell is blank.
-        If Trim(GetMituCellTrim(shtMaxRow, 0)) = "" Then
+        ' That row is dropped when it is empty.
+        If IsMituFlexRowEmpty(shtMaxRow) Then
             flexMitu.Rows.Count = flexMitu.Rows.Count - 1
         End If
 
@@ -451,10 +451,10 @@ Partial Friend Class frmMitu
             If strCandHinban <> "" Then
                 If strWorkHinban <> strCandHinban Then
                     ' Either number may contain the other, so AB-12 matches AB-12W. A row with a
-                    ' blank column 3 also passes, because InStr with an empty search string
-                    ' returns 1.
-                    If InStr(strWorkHinban, strCandHinban) = 0 And _
-                       InStr(strCandHinban, strWorkHinban) = 0 Then
+                    ' blank column 3 does not match.
+                    If strWorkHinban = "" Or _
+                       (InStr(strWorkHinban, strCandHinban) = 0 And _
+                       InStr(strCandHinban, strWorkHinban) = 0) Then
                         Continue For
                     End If
                 End If
