@@ -187,7 +187,7 @@ NextPersistMituAddEstimateRow:
                     strGrid = Trim(GetMituCellTrim(intRow, 3))
                     If strHinban <> "" Then
                         ' Part numbers match loosely: equal, or either one contains the other.
-                        If strGrid <> strHinban And InStr(strGrid, strHinban) = 0 And InStr(strHinban, strGrid) = 0 Then GoTo NextOutFlgStockRow
+                        If strGrid = "" Or (strGrid <> strHinban And InStr(strGrid, strHinban) = 0 And InStr(strHinban, strGrid) = 0) Then GoTo NextOutFlgStockRow
                     Else
                         strHinName = Trim(gdbRD("HinName").ToString)
                         If strHinName <> Trim(GetMituCellTrim(intRow, 4)) Then GoTo NextOutFlgStockRow
@@ -222,7 +222,7 @@ NextOutFlgStockRow:
                     If intSyu > 0 And CIntSafty(GetMituCellTrim(intRow, 16)) <> intSyu Then GoTo NextOutFlgKStockRow
                     strGrid = Trim(GetMituCellTrim(intRow, 3))
                     If strHinban <> "" Then
-                        If strGrid <> strHinban And InStr(strGrid, strHinban) = 0 And InStr(strHinban, strGrid) = 0 Then GoTo NextOutFlgKStockRow
+                        If strGrid = "" Or (strGrid <> strHinban And InStr(strGrid, strHinban) = 0 And InStr(strHinban, strGrid) = 0) Then GoTo NextOutFlgKStockRow
                     Else
                         strHinName = Trim(gdbRD("HinName").ToString)
                         If strHinName <> Trim(GetMituCellTrim(intRow, 4)) Then GoTo NextOutFlgKStockRow
@@ -293,8 +293,9 @@ NextOutFlgKStockRow:
         If strHinbanQuoted = "" Then Return ""
 
         If blnUseBuzaiK Then
-            ' Any row whose HinbanB equals, starts with or contains the value qualifies. The first
-            ' row read is used, and with no ORDER BY the database picks which one.
+            ' Any row whose HinbanB equals, starts with or contains the value qualifies. An exact
+            ' match is used when present; otherwise the first row read, and with no ORDER BY the
+            ' database picks which one.
             gcmd.CommandText = "SELECT HinbanB FROM tblBuzaiK WHERE RoomID=" & intRoomWhere & " AND Syu=" & intSyu & " AND (HinbanB='" & strHinbanQuoted & "' OR HinbanB LIKE '" & strHinbanQuoted & "%' OR HinbanB LIKE '%" & strHinbanQuoted & "%')"
         Else
             gcmd.CommandText = "SELECT HinbanB FROM tblBuzai WHERE RoomID=" & intRoomID & " AND RoomIDSub=" & intRoomIDSub & " AND KikiType=" & intKikiType & " AND Syu=" & intSyu & " AND (HinbanB='" & strHinbanQuoted & "' OR HinbanB LIKE '" & strHinbanQuoted & "%' OR HinbanB LIKE '%" & strHinbanQuoted & "%')"
@@ -302,8 +303,15 @@ NextOutFlgKStockRow:
 
         gdbRD = gcmd.ExecuteReader
         If gdbRD.HasRows Then
-            gdbRD.Read()
-            strResolvedHinban = Trim(gdbRD("HinbanB").ToString)
+            Dim strCandidate As String
+            Do While gdbRD.Read()
+                strCandidate = Trim(gdbRD("HinbanB").ToString)
+                If strResolvedHinban = "" Then strResolvedHinban = strCandidate
+                If strCandidate = Trim(strHinban) Then
+                    strResolvedHinban = strCandidate
+                    Exit Do
+                End If
+            Loop
         End If
         gdbRD.Close()
 
