@@ -74,7 +74,7 @@ Partial Friend Class frmMitu
                     ' Part numbers count as equal when they are identical or when one contains the
                     ' other. For example, "AB12" and "AB12-W" merge. InStr returns 0 when there is
                     ' no match, and 0 compares equal to False.
-                    If strFlexHinban2 <> strFlexHinban And InStr(strFlexHinban2, strFlexHinban) = False And InStr(strFlexHinban, strFlexHinban2) = False Then Continue For
+                    If strFlexHinban2 = "" Or (strFlexHinban2 <> strFlexHinban And InStr(strFlexHinban2, strFlexHinban) = False And InStr(strFlexHinban, strFlexHinban2) = False) Then Continue For
                 Else
                     If Trim(GetMituCellTrim(I, 4)) <> Trim(GetMituCellTrim(intLoop, 4)) Then Continue For
                 End If
@@ -140,7 +140,7 @@ Partial Friend Class frmMitu
                 strFlexHinban = Trim(GetMituCellTrim(intLoop, 3))
 
                 If strDbHinban <> "" Then
-                    If strFlexHinban <> strDbHinban And InStr(strFlexHinban, strDbHinban) = False And InStr(strDbHinban, strFlexHinban) = False Then Continue For
+                    If strFlexHinban = "" Or (strFlexHinban <> strDbHinban And InStr(strFlexHinban, strDbHinban) = False And InStr(strDbHinban, strFlexHinban) = False) Then Continue For
                 Else
                     If Trim(gdbRD("HinName").ToString()) <> Trim(GetMituCellTrim(intLoop, 4)) Then Continue For
                 End If
