@@ -23,7 +23,7 @@ Partial Friend Class frmMitu
             If Trim(flexMitu(i, 1)) = "" Then
                 k = 0
                 For s = 1 To flexMitu.Cols.Count - 1
-                    If Trim(flexMitu(i, 1)) <> "" Then
+                    If Trim(flexMitu(i, s)) <> "" Then
                         k = 1
                         Exit For
                     End If
@@ -249,7 +249,7 @@ Partial Friend Class frmMitu
                                     ' The insert fills only the key columns. Quantity, price and
                                     ' flag come from the UPDATE that follows, which must match the
                                     ' row just inserted.
-                                    gcmd.CommandText = "INSERT INTO tblBuzaiK (RoomID,HinName) values(" & CStr(Md) & ",'" & Replace(Trim(flexMitu(i, 4)), "'", "''") & "')"
+                                    gcmd.CommandText = "INSERT INTO tblBuzaiK (RoomID,HinName,Syu) values(" & CStr(Md) & ",'" & Replace(Trim(flexMitu(i, 4)), "'", "''") & "'," & CStr(syu) & ")"
                                 Else
                                     If flexMitu(i, 16) = 101 Or flexMitu(i, 16) = 102 Then
                                         If bb_id >= 300 And bb_id < 1000 Then '2016.10.14 空調換気など
@@ -275,6 +275,10 @@ Partial Friend Class frmMitu
                                 End If
                                 gcmd.CommandText = "UPDATE tblBuzaiK SET Daisu=" & CStr(CIntSafty(flexMitu(i, 6))) _
                                  & " ,Out_Flg=" & CStr(CIntSafty(flexMitu(i, 20))) & " WHERE HinbanB LIKE '" + Replace(hinbanB, "'", "''") + "%' AND RoomID=" & CStr(Md)
+                                If hinbanB = "" Then
+                                    gcmd.CommandText = "UPDATE tblBuzaiK SET Daisu=" & CStr(CIntSafty(flexMitu(i, 6))) _
+                                     & " ,Out_Flg=" & CStr(CIntSafty(flexMitu(i, 20))) & " WHERE HinName='" + Replace(Trim(flexMitu(i, 4)), "'", "''") + "' AND RoomID=" & CStr(Md)
+                                End If
 
                                 gcmd.ExecuteNonQuery()
                             ElseIf flexMitu(i, 16) = 101 Or flexMitu(i, 16) = 102 Then
