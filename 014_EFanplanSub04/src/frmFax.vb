@@ -455,6 +455,15 @@ L_0001_Retry:
 ErrorHandler:
         strMsg = "ExcelKanki ERR=" & Format(Err.Number, "") & vbCrLf & ErrorToString(Err.Number)
         MsgBox(strMsg, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, My.Application.Info.Title)
+        On Error GoTo -1
+        On Error Resume Next
+        xlsSheet = Nothing
+        If Not xlsBook Is Nothing Then
+            xlsBook.Close()
+            xlsBook = Nothing
+            Call Excel_App_Close()
+        End If
+        Me.Cursor = System.Windows.Forms.Cursors.Default
         On Error GoTo 0
         Exit Sub
 
@@ -572,10 +581,10 @@ ErrorHandler:
                 gdbRD.Close()
                 Exit Sub
             End If
-            ' Aite_New wins over Aite, and only Aite is trimmed. Sesyu is not cleared between
-            ' rows, so a row with both columns blank shows the previous row's name, or the
-            ' tblBukken name if it is the first row.
+            ' Aite_New wins over Aite, and only Aite is trimmed. Sesyu is cleared for each
+            ' row, so a row with both columns blank shows an empty name.
             Do While gdbRD.Read
+                Sesyu = ""
                 If Trim(gdbRD("Aite").ToString) <> "" Then
                     Sesyu = Trim(gdbRD("Aite").ToString)
                 End If
@@ -819,6 +828,7 @@ ErrorHandler:
                 ' and 2 gives 送信案内0 and 送信案内2.
                 sFind = "送信案内" & Trim(Str(i))
                 If ExSheetOpen2(strT, sFind, strT) = False Then
+                    Fax_Print = False
                     Exit Function
                 End If
 
@@ -864,10 +874,11 @@ ErrorHandler:
 
 ErrorHandler:
         ' When ErrMsg returns True, execution goes on with the next statement. Otherwise the
-        ' function ends with the True set at the start.
+        ' function ends returning False.
         If ErrMsg(Err.Number, "Fax_Print") Then
             Resume Next
         End If
+        Fax_Print = False
         On Error GoTo 0
 
     End Function
