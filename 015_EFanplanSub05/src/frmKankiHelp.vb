@@ -92,8 +92,8 @@ Public Class frmKankiHelp
             flexHelp.Cols(wCols).WidthDisplay = lblDummy.Width
 
             ' This hides the first column that has no title. For example, with 3 columns and 2
-            ' titles, wCnt is 2 and column 2 gets width 0.
-            wCnt = CShort(flexHelp.Cols.Count - (wTitleLine - 1))
+            ' titles, wCnt is 1 and column 2 gets width 0.
+            wCnt = CShort(flexHelp.Cols.Count - wTitleLine)
 
             If wCnt > 0 Then
                 flexHelp.Cols(wTitleLine).WidthDisplay = 0
