@@ -366,7 +366,7 @@ Partial Public Class frmKankiSub04
 
                     decCalcV2 = decCalcV2 + CDecSafty(Me.flexHood(j, flexHoodIndex.NeedQ_C))
                     ' 換気量Cを積算後、空白に戻す
-                    Me.flexHood(shtBefRow, 17) = ""
+                    Me.flexHood(j, 17) = ""
 
                 Next
 
@@ -387,10 +387,10 @@ Partial Public Class frmKankiSub04
         Next
 
         ' 換気量で風量が一致する場合
-        If Me.flexHood.Rows.Count > 2 Then
+        If Me.flexHood.Rows.Count > 1 Then
             ' When the For loop above completes, i equals Rows.Count, so i - 1 is the last data
             ' row. The loop closes a group only when the next HoodID differs, so the final group
-            ' is finished here. This needs at least two data rows. A single row with a non-zero
+            ' is finished here. This needs at least one data row. A single row with a non-zero
             ' HoodID has already had its D set in the loop.
             shtLastRow = i - 1
 
@@ -406,7 +406,7 @@ Partial Public Class frmKankiSub04
                 For j = shtBefRow To shtLastRow
                     decCalcV2 = decCalcV2 + CDecSafty(Me.flexHood(j, flexHoodIndex.NeedQ_C))
                     ' 換気量Cを積算後、空白に戻す
-                    Me.flexHood(shtBefRow, 17) = ""
+                    Me.flexHood(j, 17) = ""
 
                 Next
 
