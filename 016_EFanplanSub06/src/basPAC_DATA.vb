@@ -991,6 +991,10 @@ NextDataGet:
                             intGaikiDispFlg = 1
                     End Select
 
+                    sngSize_H = 0
+                    sngSize_W = 0
+                    sngSize_D = 0
+                    sngZyuryo = 0
                     strHinmei = frmMain.flexKouseiSpec.Item(intL_CNT, 0)
                     '品名(表示用) = 機器名 台数番号
                     Select Case intGaikiDispFlg
