@@ -46,10 +46,13 @@ Partial Module basPrint
 
         '無見積のデータはのぞく
         intRtn = 0
-        ' Items that return 1 here have no estimate; the call ends before any row, total or
-        ' page-break step runs.
+        ' Items that return 1 here have no estimate; no row or page-break step runs for them,
+        ' and the total is printed only when the item is the last one.
         intRtn = GetNoEstimate(D_C1(intCnt).Hinban)
-        If intRtn = 1 Then Exit Function
+        If intRtn = 1 Then
+            If intCnt < UBound(D_C1, 1) - 1 Then Exit Function
+            GoTo Kiki_Print_Total
+        End If
 
 
         '////////////////////////////////////////////
@@ -176,6 +179,7 @@ REISETU:
         End Select
 
 
+Kiki_Print_Total:
         '//合計行印刷
         If intCnt >= UBound(D_C1, 1) - 1 Then
             Call Kei_Print(0, intCnt)
@@ -251,11 +255,11 @@ Kiki_Print_Exit:
 ERROR_Renamed:
 
         ' Error 9 resets the line count to 5 and retries the failing statement.
-        If gintPrnSw = 2 And Err.Number = 9 Then
+        If gintPrnSw = 2 And Err.Number = 9 And gintLineCnt <> 5 Then
             gintLineCnt = 5
             Resume
         End If
-        If Err.Number = 9 Then
+        If Err.Number = 9 And gintLineCnt <> 5 Then
             'COMエラー
             gintLineCnt = 5
             Resume
@@ -307,6 +311,7 @@ ERROR_Renamed:
 
         Dim Pen As New System.Drawing.Pen(System.Drawing.Color.Black)
 
+        Pen.Dispose()
         Exit Sub
 
         Pen.Width = 0.3
@@ -397,6 +402,7 @@ ERROR_Renamed:
 
         Dim Pen As New System.Drawing.Pen(System.Drawing.Color.Black)
 
+        Pen.Dispose()
         Exit Sub
 
         Pen.Width = 0.3
