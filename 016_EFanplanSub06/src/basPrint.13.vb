@@ -482,7 +482,7 @@ next_optK:
                                             intKikiFlg_N = GetKikiFlg_N(gdbRD.Item("HinbanB").ToString)
                                             If IsSW(intKikiFlg_N) = 1 Then intSwFlg = 1 'スイッチ商品の場合
                                         End If
-                                        strName = gdbRD.Item("HinbanB")
+                                        strName = gdbRD.Item("HinbanB").ToString
                                         'ADD START  2003/7/14
                                         If IsDBNull(gdbRD.Item("HinbanB")) = False Then
                                             ' A HinbanB that contains this marker text is
@@ -590,11 +590,11 @@ next_optK2:
                     Dim dbRDReadRoom400 As OleDbDataReader
                     dbRDReadRoom400 = Nothing
                     ' A failed query leaves the reader as Nothing, and the extra rows for this
-                    ' room are skipped. After On Error GoTo 0 the L1 handler no longer applies, so
-                    ' later errors in this call go to the caller.
+                    ' room are skipped. After the query the L1 handler applies again to later
+                    ' errors in this call.
                     On Error Resume Next
                     dbRDReadRoom400 = ComReadRoom400.ExecuteReader()
-                    On Error GoTo 0
+                    On Error GoTo L1
                     If Not dbRDReadRoom400 Is Nothing Then
                         Do While dbRDReadRoom400.Read()
                             ' Zero-quantity and Out_Flg=1 rows are dropped here, not kept at daisu
@@ -658,6 +658,8 @@ L1:
         ElseIf ErrMsg(Err.Number, "Get_D_OptData") Then
             Resume Next
         End If
+        If Not gdbRDMstHinAuto Is Nothing AndAlso Not gdbRDMstHinAuto.IsClosed Then gdbRDMstHinAuto.Close()
+        If Not gdbRD Is Nothing AndAlso Not gdbRD.IsClosed Then gdbRD.Close()
 
     End Function
 	
