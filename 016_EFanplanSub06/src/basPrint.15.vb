@@ -360,6 +360,8 @@ ErrorHandler:
             Resume Next
         End If
         D_C1_SetNew = 0
+        If Not gdbRD Is Nothing AndAlso Not gdbRD.IsClosed Then gdbRD.Close()
+        If Not gdbRDMst Is Nothing AndAlso Not gdbRDMst.IsClosed Then gdbRDMst.Close()
 
         On Error GoTo 0
 
@@ -427,6 +429,7 @@ ErrorHandler:
         gcnMstSpec.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" _
                                             & gIni.strUserFolder & "\SpecDB.mdb"
         gcnMstSpec.Open()
+        Try
 
         cnMstSpec = New OleDbCommand
         cnMstSpec.Connection = gcnMstSpec
@@ -461,7 +464,9 @@ ErrorHandler:
             Loop
         End If
         gdbRD.Close()
-        gcnMstSpec.Close()
+        Finally
+            gcnMstSpec.Close()
+        End Try
     End Function
 
     ''' <summary>
