@@ -600,10 +600,11 @@ Get_TourokuDATA_S9_Over:
 					D_C1(p).rec_no = CStr(gdbRD("HontID"))
 					' DakutKei is indexed by floor minus one, so ZumenID or FloorID must be 1 to 9
 					' to give a floor name. FloorID wins when it is nonzero.
-					D_C1(p).Keitou = DakutKei(CDbl(gdbRD("ZumenID").ToString) - 1)
 					If CIntSafty(gdbRD("FloorID").ToString) <> 0 Then
 						intCST = CIntSafty(gdbRD("FloorID").ToString)
 						D_C1(p).Keitou = DakutKei(intCST - 1)
+					Else
+						D_C1(p).Keitou = DakutKei(CDbl(gdbRD("ZumenID").ToString) - 1)
 					End If
 					D_C1(p).RoomName = Trim(gdbRD("RoomName").ToString)
 					D_C1(p).RoomID = 200
