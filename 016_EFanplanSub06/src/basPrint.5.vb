@@ -136,14 +136,13 @@ SubErr:
 			ElseIf intSw = 1 Then 
 				strRet = New String(strMoji, intLen) & Trim(strMojiretu)
 			Else
-				' Each side gets intLen / 2 rounded to even. A shortfall of 3 gives 2 and 2, and a
-				' shortfall of 5 also gives 2 and 2.
-				strRet = New String(strMoji, intLen / 2) & Trim(strMojiretu) & New String(strMoji, intLen / 2)
+				' Each side gets half of intLen. With an odd shortfall the extra fill goes on the right.
+				strRet = New String(strMoji, intLen \ 2) & Trim(strMojiretu) & New String(strMoji, intLen - intLen \ 2)
 			End If
 			lrm_string = strRet
 		Else
-			' With no shortfall, the untrimmed input is cut to intKeta characters, not bytes.
-			lrm_string = Left(strMojiretu, intKeta)
+			' With no shortfall, the trimmed input is cut to intKeta bytes.
+			lrm_string = AnsiLeftB(Trim(strMojiretu), intKeta)
 		End If
 		On Error GoTo 0
 		Exit Function
@@ -176,9 +175,9 @@ SubErr:
         Dim strHinban As String
 		On Error GoTo SubErr
 
-		' Because the result is set up front, every early Exit Function below still returns True,
-		' including a failed sheet open or cover print.
-		Main_Print = True
+		' The result stays False until the whole print has completed, so every early Exit
+		' Function below returns False.
+		Main_Print = False
         gintP_End = 14
         ' Pz.X covers indices 0 to 14. Data_Init(2) clears 8 to 11.
         ReDim Pz.X(gintP_End)
@@ -345,7 +344,7 @@ SubErr:
 						End Select
 						Dim intErr As Integer
 						intErr = Err.Number
-						On Error GoTo 0
+						On Error GoTo SubErr
 						If intErr <> 0 Then mintEcoOut = 0
 					End If
 					'CVS  ヘッダー
@@ -525,7 +524,11 @@ SubErr:
                         Case 1
                             If mintNowGroup = 10 Then GoTo NEXT_J
                     End Select
-                If Kiki_Print(j) = -1 Then Exit Function
+                If Kiki_Print(j) = -1 Then
+                    If mintEcoOut = 1 Then mFnOut.Close()
+                    If mintEcoOutVA = 1 Then gcnVADatabase.Close()
+                    Exit Function
+                End If
 				If j = UBound(D_C1) - 1 And gintData_Back = 1 Then
 					' This moves j past the last index so the loop ends after this item.
 					j = j + 1
@@ -573,6 +576,7 @@ NEXT_J:
 		If mintEcoOutVA = 1 Then
 			gcnVADatabase.Close()
 		End If
+		Main_Print = True
 		On Error GoTo 0
         Exit Function
 SubErr:
