@@ -91,7 +91,7 @@ Partial Module basPrint
             ' plan takes the next odd slot. Other items start at slot 36. A slot index above 60
             ' raises an error that goes to ErrorHandler.
             If intFloorCHK <> -1 Then
-                If CIntSafty(H_D.Plan(intLoop)) = 500 Then
+                If CIntSafty(H_D.Plan(intLoop)) = 500 Or intFloorCHK = intKikiMax Then
                     tblKiki(intFloorCHK) = H_D.hinmei(intLoop)
                 Else
                     tblKiki(intFloorCHK + 1) = H_D.hinmei(intLoop)
