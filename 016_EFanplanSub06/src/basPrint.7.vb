@@ -137,8 +137,16 @@ Partial Module basPrint
                         Else
                             ' Other named items take slots from 36 upward, one new slot per item;
                             ' slots 18 to 35 are never filled on this path.
-                            intMax_Col = intMax_Col + 1
-                            intNum = intMax_Col
+                            If intMax_Col < 60 Then
+                                intMax_Col = intMax_Col + 1
+                                If CIntSafty(H_D.Plan(i)) = 500 Then
+                                    intNum = intMax_Col
+                                Else
+                                    intNum = intMax_Col - 1
+                                End If
+                            Else
+                                intNum = -1
+                            End If
                         End If
                     Else
                         intNum = -1
@@ -506,7 +514,7 @@ GC35:
 
                     ' Reads only the first tblDuctPipe row. The first code replaces strBuzaiCode,
                     ' or clears it when not listed. The second code is appended after a comma
-                    ' unless a substring search finds it already present.
+                    ' unless it equals the code already present.
                     If hishu = 1 Or hishu = 2 Then
                         'パイブがある機種でも外側取付けで使わない場合もある
                         '101004 追加
@@ -576,7 +584,7 @@ GC35:
                                             "X16", "X17", "X18", "X19", "X20", "X21", "X22", "X23", "X24", "X25", "X26", "X27", "X28", "X29", "X30", _
                                             "Z16", "Z17", "Z18", "Z19", "Z20", "Z21", "Z22", "Z23", "Z24", "Z25", "Z26", "Z27", "Z28", "Z29", "Z30", _
                                             "A0", "A1"
-                                        If strBuzaiCode <> "" And strBuzaiCode.IndexOf(strDuctCode) <> -1 Then
+                                        If strBuzaiCode <> "" And strBuzaiCode = strDuctCode Then
                                         Else
                                             If strBuzaiCode <> "" Then strBuzaiCode = strBuzaiCode & ","
                                             strBuzaiCode = strBuzaiCode & strDuctCode
