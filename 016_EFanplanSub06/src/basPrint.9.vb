@@ -285,7 +285,7 @@ Partial Module basPrint
 
         If strHinbanFlg <> "" Then
             str1 = Trim(strHinbanFlg)
-            Call PrintData(Pz.X(3), Pz.Y(gintLineCnt), str1)
+            Call PrintData(Pz.X(4), Pz.Y(gintLineCnt), str1)
         Else
             If Val(P_D.Kingaku) <> 0 Then
                 Call PrintData(Pz.X(4), Pz.Y(gintLineCnt), str1)
@@ -536,7 +536,7 @@ Partial Module basPrint
                 If str1 <> "" Then
                     gXls_Col = 2
                     gXls_Row = gintLineCnt + gintXls_P + 1
-                    Call PrintData(Pz.X(6), Pz.Y(gintLineCnt), str1)
+                    Call PrintData(Pz.X(6), Pz.Y(gintLineCnt + 1), str1)
                 End If
             End If
         End If
@@ -993,10 +993,9 @@ OptPrn:
                                 ' データベース構成の違いを暫定的に対応
                                 On Error Resume Next
                                 strData = gdbRD("DuctCode").ToString '---ダクトコード
-                                ' On Error GoTo 0 also clears the Kiki_E_Print_err handler for the
-                                ' rest of this call, so any later error goes to the caller instead
-                                ' of the handler below.
-                                On Error GoTo 0
+                                ' Error handling returns to the Kiki_E_Print_err handler after the
+                                ' read.
+                                On Error GoTo Kiki_E_Print_err
 
                                 If strData = strSpec1 Then
                                     dblSpecKei = dblSpecKei + CSngSafty(gdbRD("Dlen").ToString) 'ダクト長  
@@ -1004,7 +1003,7 @@ OptPrn:
 
                                 On Error Resume Next
                                 strData = gdbRD("DuctCode_1").ToString '---ダクトコード
-                                On Error GoTo 0
+                                On Error GoTo Kiki_E_Print_err
 
                                 If strData = strSpec1 Then
                                     dblSpecKei = dblSpecKei + CSngSafty(gdbRD("Dlen_1").ToString) 'ダクト長  
@@ -1309,13 +1308,13 @@ OptPrn:
 
 
 Kiki_E_Print_err:
-        ' Error 9 is subscript out of range. gintLineCnt is reset to 5 and the failing statement
-        ' is retried.
-        If gintPrnSw = 2 And Err.Number = 9 Then
+        ' Error 9 is subscript out of range. When gintLineCnt is not already 5, it is reset to 5
+        ' and the failing statement is retried.
+        If gintPrnSw = 2 And Err.Number = 9 And gintLineCnt <> 5 Then
             gintLineCnt = 5
             Resume
         End If
-        If Err.Number = 9 Then
+        If Err.Number = 9 And gintLineCnt <> 5 Then
             gintLineCnt = 5
             Resume
         End If
