@@ -48,6 +48,7 @@ Module basPrinter
         End Select
 
         objFont = New Font("ＭＳ 明朝", FontSize)
+        objFont.Dispose()
 
         For intI = 0 To intEndLine
             Select Case gintPrnSw
@@ -166,6 +167,7 @@ ErrorHandler:
             Case basCommon.ePrnSW.pCtv
             Case Else
         End Select
+        objPen.Dispose()
 
         Exit Sub
 
