@@ -118,9 +118,9 @@ Public Class frmEdit
             cmdTemp.CommandText = cmdTemp.CommandText & " AND RecNo=" & CStr(i + 1)
             cmdTemp.Parameters.Clear()
             cmdTemp.Parameters.AddWithValue("@Bikou", RTrim(D_In(i).Text))
-            ' Runtime errors are ignored from here to the end of the method. A failed UPDATE moves
-            ' on to the next line without a message.
-            On Error Resume Next
+            ' A runtime error from here to the end of the method is reported and the method stops.
+            ' A failed UPDATE does not go on to the next line.
+            On Error GoTo OK_Button_Click_ERR
             cmdTemp.ExecuteNonQuery()
             cmdTemp.Parameters.Clear()
         Next i
@@ -173,6 +173,15 @@ Public Class frmEdit
         Else
             D_In(0).Focus()
         End If
+        Exit Sub
+
+OK_Button_Click_ERR:
+        strChar = "OK_Button_Click ERR=" & Format(Err.Number, "") & vbCrLf & Err.Description
+        MsgBox(strChar, MsgBoxStyle.Exclamation, My.Application.Info.Title)
+        On Error Resume Next
+        cmdTemp.Parameters.Clear()
+        If frmSyoki.mstrType <> "MITU" Then gcnMstHeadDatabase.Close()
+        On Error GoTo 0
     End Sub
 
     Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click
