@@ -975,7 +975,7 @@ Partial Class frmSyoki
         Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.Color.AliceBlue
-        Me.CancelButton = Me.cmdRegist
+        Me.CancelButton = Me.cmdExit
         Me.ClientSize = New System.Drawing.Size(844, 589)
         Me.Controls.Add(Me.lblComent)
         Me.Controls.Add(Me.dgView)
