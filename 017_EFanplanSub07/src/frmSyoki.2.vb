@@ -180,6 +180,12 @@ InitializeForm_Error:
 
         ' The shared reader must be closed before the connection closes and before the next
         ' command runs on it.
+        For wrkColCnt = 7 To 15
+            D_In(wrkColCnt).Text = ""
+            FontColor_Chg(D_In(wrkColCnt), "Black", CShort(0))
+        Next
+        wrkColCnt = 0
+
         gdbRDHead = wrkCom.ExecuteReader
 
         'データあり？
@@ -383,15 +389,15 @@ cmdExit_Click_Error:
             comm.CommandText = comm.CommandText & " ,UNCHIN_1=?"
             comm.Parameters.AddWithValue("UNCHIN_1", Trim(D_In(3).Text))
             comm.CommandText = comm.CommandText & " ,KIGEN=?"
-            comm.Parameters.AddWithValue("KIGEN", Trim(D_In(4).Text))
+            comm.Parameters.AddWithValue("KIGEN", RTrim(D_In(4).Text))
             comm.CommandText = comm.CommandText & " ,JOKEN_0=?"
-            comm.Parameters.AddWithValue("JOKEN_0", Trim(D_In(5).Text))
+            comm.Parameters.AddWithValue("JOKEN_0", RTrim(D_In(5).Text))
             comm.CommandText = comm.CommandText & " ,JOKEN_1=?"
-            comm.Parameters.AddWithValue("JOKEN_1", Trim(D_In(6).Text))
+            comm.Parameters.AddWithValue("JOKEN_1", RTrim(D_In(6).Text))
 
             comm.CommandText = comm.CommandText & " WHERE RecNo=1"
 
-            On Error Resume Next
+            On Error GoTo cmdRegist_Click_ERROR
 
             comm.ExecuteNonQuery()
             comm.Parameters.Clear()
@@ -476,7 +482,7 @@ cmdExit_Click_Error:
                 comm.CommandText = comm.CommandText & " WHERE Pat_No=" & mintPtnNo
                 comm.CommandText = comm.CommandText & " AND RecNo=" & wrki - 6
 
-                On Error Resume Next
+                On Error GoTo cmdRegist_Click_ERROR
                 comm.ExecuteNonQuery()
                 comm.Parameters.Clear()
 
@@ -499,6 +505,7 @@ cmdExit_Click_Error:
             ' Tag is set before Close so that any cboPtn change raised from here on skips
             ' reloading.
             Me.Tag = cmdRegist.Name
+            On Error Resume Next
             gcnMstHeadDatabase.Close()
 
             On Error GoTo 0
