@@ -274,7 +274,7 @@ LabelD_In_KeyDown:
 
                 J = GetKaisyaData(txtCode.Text)
                 Select Case J
-                    ' -1 ends the window. 1 means the saved code is no longer in the company
+                    ' -1 ends the window. 0 means the saved code is no longer in the company
                     ' master, but the code is still kept after the message.
                     Case -1
 
@@ -282,7 +282,7 @@ LabelD_In_KeyDown:
                         Me.Close()
                         On Error GoTo 0
                         Exit Sub
-                    Case 1
+                    Case 0
                         strmsg = "出力指定初期設定が存在しますが、該当する会社コードが会社名登録マスター" & vbCrLf & "より既に削除されていると思われます。" & vbCrLf & "新たに出力指定初期設定を行ってください。"
                         MsgBox(strmsg, MsgBoxStyle.Information)
 
@@ -382,6 +382,7 @@ error_Renamed:
 
         Me.Cursor = System.Windows.Forms.Cursors.Default
         Me.Enabled = True
+        Me.Tag = ""
 
         strmsg = "Form_Activate ERR=" & Format(Err.Number, "") & vbCrLf & ErrorToString(Err.Number)
         MsgBox(strmsg, MsgBoxStyle.Exclamation, My.Application.Info.Title)
@@ -391,6 +392,8 @@ error_Renamed:
         On Error Resume Next
 
         FileClose(intFile)
+        If Not gdbRDHead Is Nothing Then gdbRDHead.Close()
+        If mstrType <> "MITU" Then gcnMstHeadDatabase.Close()
 
         On Error GoTo 0
     End Sub
