@@ -115,7 +115,7 @@ txtCode_LostFocus_Err:
 		cmdKAISYA.Parameters.AddWithValue("Code", strCode)
 		gdbRD = cmdKAISYA.ExecuteReader
 		If gdbRD.HasRows = False Then
-			GetKaisyaData = -1
+			GetKaisyaData = 0
 		Else
 			'   １レコード読み込み
 			gdbRD.Read()
@@ -125,13 +125,12 @@ txtCode_LostFocus_Err:
 			For i = 1 To 9
 				D_InK(i).Text = gdbRD.Item(i).ToString
 			Next 
+			GetKaisyaData = 1
 		End If
 		gdbRD.Close()
 		
 		'   データベース切断
 		gcnMstKaisyaDatabase.Close()
-		
-		GetKaisyaData = 1
 		
 		On Error GoTo 0
 		Exit Function
@@ -140,6 +139,9 @@ GetKaisyaData_Err:
 		Dim strMsg As String
 		strMsg = "GetKaisyaData ERR=" & Format(Err.Number, "") & vbCrLf & ErrorToString(Err.Number)
 		MsgBox(strMsg, MsgBoxStyle.Exclamation, My.Application.Info.Title)
+		If Not gdbRD Is Nothing AndAlso Not gdbRD.IsClosed Then gdbRD.Close()
+		If gcnMstKaisyaDatabase.State <> System.Data.ConnectionState.Closed Then gcnMstKaisyaDatabase.Close()
+		GetKaisyaData = -1
 		On Error GoTo 0
 	End Function
 	
@@ -277,6 +279,8 @@ SetKaisyaData_Err:
 		Dim strMsg As String
 		strMsg = "SetKaisyaData ERR=" & Format(Err.Number, "") & vbCrLf & ErrorToString(Err.Number)
 		MsgBox(strMsg, MsgBoxStyle.Exclamation, My.Application.Info.Title)
+		If Not gdbRD Is Nothing AndAlso Not gdbRD.IsClosed Then gdbRD.Close()
+		If gcnMstKaisyaDatabase.State <> System.Data.ConnectionState.Closed Then gcnMstKaisyaDatabase.Close()
 		On Error GoTo 0
 	End Function
 	
