@@ -222,7 +222,7 @@ ExitProc:
         decQ11 = 0
 
         For i = 1 To gintMaxAreaNo
-            decQ(0) = CDecSafty(frmMain.flexAreaCalcArea(i - 1).Item(flexAreaCalcRow.Area_Kyouyou, flexAreaCalcCol.Area_Calc))
+            decQ(0) = CDecSafty(frmMain.flexAreaCalcArea(i).Item(flexAreaCalcRow.Area_Kyouyou, flexAreaCalcCol.Area_Calc))
             decQ4 = decQ4 + decQ(0)
             decQ(2) = Area_Data(i - 1).Capacity
             ' decQ8 sums Capacity, so the average below is total capacity divided by total
