@@ -328,6 +328,7 @@ Module basSub08
             ' through gcmdMst or objConn. Routines that reuse gcmd or gdbRD, such as GetRunCost,
             ' must not be called here.
             gdbRD = gcmd.ExecuteReader()
+            Try
             If gdbRD.HasRows = False Then
             Else
 
@@ -348,9 +349,8 @@ Module basSub08
                     objConn.Connection = gcnDatabase
 
                     strHinban = gdbRD("Hinban").ToString
-                    ' Under Option Strict Off this string converts implicitly to Short, and a
-                    ' non-numeric value throws InvalidCastException.
-                    intNotch = gdbRD("SelectNotch").ToString
+                    ' CIntSafty converts the notch field, as for the other reads.
+                    intNotch = CIntSafty(gdbRD("SelectNotch").ToString)
 
                     '20101129追加    'SA温調機は元々は排気(RA)と同じ風量で曲線が描かれていたが途中から(PQ14改訂から)
                     intRoom = CLngSafty(gdbRD("Rotation").ToString)
@@ -358,11 +358,10 @@ Module basSub08
                     intKikiFlg_N = GetKikiFlg_N(strHinban)
                     Dim intHaikiSubID As Short
                     intHaikiSubID = 0
-                    ' CShort throws InvalidCastException on an empty or non-numeric notch field.
-                    ' CIntSafty is used elsewhere for these reads.
+                    ' CIntSafty is used for these notch reads, as elsewhere.
                     If IsGyoumu10(intKikiFlg_N) = 1 Then
-                        intNotch = CShort(gdbRD("RASelectNotch").ToString)
-                        intHaikiSubID = CShort(gdbRD("SASelectNotch").ToString)
+                        intNotch = CIntSafty(gdbRD("RASelectNotch").ToString)
+                        intHaikiSubID = CIntSafty(gdbRD("SASelectNotch").ToString)
                     End If
                     '
                     If intRoom = 1 Then
@@ -655,7 +654,9 @@ Module basSub08
 
                 Loop
             End If
-            gdbRD.Close()
+            Finally
+                gdbRD.Close()
+            End Try
 
         End If
 
