@@ -232,6 +232,7 @@ TOOLONG:
                     strExcelFromFileName = gIni.strMstaFolder
                     strExcelToFileName = "KankiMituE" & ".xls"
                 End If
+                On Error Resume Next
                 My.Computer.FileSystem.CopyFile(strExcelFromFileName & "\" & strExcelToFileName, gstrBookName, True)
 
                 ' Cleared so the check after the retried open sees only that open's result.
@@ -430,10 +431,16 @@ TOOLONG:
 
         Exit Sub
 Err_:
-        ' The handler only reports the error. Workbook and Excel are left as they are at that
-        ' point.
+        ' The handler reports the error, then closes the workbook unsaved and releases Excel.
         strResult = "ExcelDuct ERR=" & Format(Err.Number) & vbCrLf & ErrorToString(Err.Number)
         MsgBox(strResult, MsgBoxStyle.Exclamation, My.Application.Info.Title)
+        On Error GoTo -1
+        On Error Resume Next
+        xlsSheet = Nothing
+        If Not xlsBook Is Nothing Then xlsBook.Close(False)
+        xlsBook = Nothing
+        Call Excel_App_Close()
+        Me.Cursor = System.Windows.Forms.Cursors.Default
         On Error GoTo 0
     End Sub
 End Class
