@@ -108,7 +108,7 @@ Partial Friend Class frmMain
         ' of err_.
         On Error GoTo err_
 
-        Ene_Print = True
+        Ene_Print = False
         Dim strKenmei As String = ""
         gcmd.CommandText = "select * from tblBukken"
         gdbRD = gcmd.ExecuteReader
@@ -689,6 +689,7 @@ Lnexitpq:
         strARange = "A" & Trim(Str(shtKugiri)) & ":" & "J" & Trim(Str(i))
         xlsSheet.range(strARange).Delete()
 
+        Ene_Print = True
         On Error GoTo 0
         Exit Function
 
