@@ -145,9 +145,9 @@ Partial Module basDuctSheet_09
         If i = 9 Then
             ' The scan stops five rows short of the last row.
             For Row = intRowMin To intMaxRow - 5
-                Select Case frmMain.flexRA.Item(Row, intDm - 2)
+                Select Case frmMain.flexRA.Item(Row, intDm - 3)
                     Case "R"
-                        snnd = CSngSafty(frmMain.flexRA.Item(Row + 10, intDm))
+                        snnd = CSngSafty(frmMain.flexRA.Item(Row + 10, intDm - 1))
                         If snnd = 0 Then
                             i = 91
                         End If
@@ -157,8 +157,8 @@ Partial Module basDuctSheet_09
         End If
 
         intMaxRow = intMaxRow - 1
-        ' After this the marker column is 1 and the first data column is 3. The check above read
-        ' marker column 2 and data column 4.
+        ' After this the marker column is 1 and the first data column is 3. The check above reads
+        ' those same columns.
         intDm = intDm - 1
 
         '第2パス ダクト名称、追い番手入力、流量計算
@@ -194,7 +194,7 @@ Partial Module basDuctSheet_09
                     ' supplies the kind. intSyuCol remembers that column for the size read below.
                     If strSyu = "" Then
                         intFindCol = 0
-                        For intFindCol = intDm To intColHani
+                        For intFindCol = intDm To intColHani - 1
                             strSyu = frmMain.flexRA.Item(Row, intFindCol)
                             If strSyu <> "" Then
                                 intSyuCol = intFindCol
@@ -292,6 +292,7 @@ Partial Module basDuctSheet_09
                     End If
 
                     strPlanCol = flgPlanULWR
+                    If strPlanCol = "" Then strPlanCol = strModePES
                     intRetry = 0
                     If strSyuCode <> "" Then
 Tuika01:
