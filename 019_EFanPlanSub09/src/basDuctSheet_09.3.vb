@@ -129,7 +129,7 @@ Partial Module basDuctSheet_09
         intFYVB = 0
 
         '長さ
-        For i = 0 To 6
+        For i = 0 To 7
             tblCon_N(i) = 0
             tblCon_N2(i) = 0
             tblCon_S(i) = 0
