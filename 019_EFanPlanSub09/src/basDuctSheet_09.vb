@@ -23,7 +23,7 @@ Partial Module basDuctSheet_09
 
         On Error GoTo ErrorHandler
 
-        ' Stays True on every path, including the early exits when a table fails to load.
+        ' Set to True here; the early exits set it to False when a table fails to load.
         DuctDataCreate = True
 
         'ݒľvZ(ݒừl Bv)
@@ -93,11 +93,13 @@ Partial Module basDuctSheet_09
             System.Windows.Forms.Application.DoEvents()
 
             If ReadHontaiData(frmMain.flexSystem2) = False Then
+                DuctDataCreate = False
                 Exit Function
             End If
             System.Windows.Forms.Application.DoEvents()
             '@2010.01.25@ʓǗΉ
             If ReadBuzaiData(frmMain.flexBuzai) = False Then
+                DuctDataCreate = False
                 Exit Function
             End If
 
@@ -126,10 +128,12 @@ Partial Module basDuctSheet_09
             System.Windows.Forms.Application.DoEvents()
 
             If ReadPointData(frmMain.flexPoint) = False Then
+                DuctDataCreate = False
                 Exit Function
             End If
             System.Windows.Forms.Application.DoEvents()
             If ReadConnData(frmMain.flexConn) = False Then
+                DuctDataCreate = False
                 Exit Function
             End If
 
