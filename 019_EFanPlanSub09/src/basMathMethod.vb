@@ -29,11 +29,13 @@ Module basMathMethod
 		gcmd.CommandText = "select * from " & Fld_Name & " ORDER BY ID"
 		
 		gdbRD = gcmd.ExecuteReader()
+		Try
 		
 		If gdbRD.HasRows = False Then
 		Else
 			Do While gdbRD.Read()
 				
+				If n_Renamed > UBound(tblMathMethod) Then ReDim Preserve tblMathMethod(n_Renamed)
 				tblMathMethod(n_Renamed).ID = gdbRD("ID") ' ID
 				tblMathMethod(n_Renamed).Method = gdbRD("Method") ' Ë®àÁÆóÊñπÊ≥ï
 				tblMathMethod(n_Renamed).PositionS = gdbRD("PositionS") ' ÂÄãÊï∞
@@ -42,8 +44,10 @@ Module basMathMethod
 				n_Renamed = n_Renamed + 1
 			Loop 
 		End If
+		Finally
 		' Runs even when no rows came back, so the shared reader is always closed.
 		gdbRD.Close()
+		End Try
 		
 		Exit Sub
 		
