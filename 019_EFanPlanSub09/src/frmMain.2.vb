@@ -172,7 +172,7 @@ Excel_Open:
                     My.Computer.FileSystem.CreateDirectory(backup_gstrWorkNo)
                 End If
 
-                On Error GoTo 0
+                On Error Resume Next
 
                 If mintExcelVer >= 12 Then
                     'Excel2007の場合
