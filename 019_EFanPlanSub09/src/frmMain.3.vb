@@ -99,11 +99,14 @@ Partial Friend Class frmMain
                 Branchi = Trim(flexDuctSN.Item(i, 1)) 'コメントNo
                 intPoint3 = CIntSafty(flexDuctSN.Item(i, DuctSNIndex.RASA))
                 intChBranchi = flexSystem2.FindRow(CStr(intPoint), 1, 7, False, True, False)
-                ' FindRow returns -1 when no row in column 7 matches. Reading row -1 then
-                ' raises, the handler resumes at the next line, and intPoint4 keeps the
-                ' previous unit's value.
-                intPoint4 = CIntSafty(flexSystem2.Item(intChBranchi, HontaiIndex.BuzaiID))
-                intChCopy = flexBuzai.FindRow(CStr(intPoint4), 1, 2, False, True, False)
+                ' FindRow returns -1 when no row in column 7 matches. The part is then left
+                ' as 0 and no part row is looked up, so the heading has no name or memo.
+                intPoint4 = 0
+                intChCopy = -1
+                If intChBranchi >= 0 Then
+                    intPoint4 = CIntSafty(flexSystem2.Item(intChBranchi, HontaiIndex.BuzaiID))
+                    intChCopy = flexBuzai.FindRow(CStr(intPoint4), 1, 2, False, True, False)
+                End If
                 KHinmei = ""
                 KSetchi = ""
                 ' If FindRow gave -1 these reads fail and KHinmei and KSetchi stay empty. The
