@@ -43,10 +43,12 @@ Public Class diaGHinban
     Private Sub diaGHinban_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim g As System.Drawing.Graphics '描画先とするImageオブジェクトを作成する
         g = Me.PictureBox1.CreateGraphics
+        g.Dispose()
         Dim canvas As New Bitmap(32, 32)
         ' Drawing the icon into a bitmap kept as PictureBox1.Image makes it survive repaints.
         g = Graphics.FromImage(canvas)
         g.DrawIcon(System.Drawing.SystemIcons.Information, 0, 0)
+        g.Dispose()
         Me.PictureBox1.Image = canvas
         Me.Tag = "Initialize"
     End Sub
