@@ -526,7 +526,7 @@ Module basDuctCalc
                             ' and any positive gsngPr1Max then forces the second pass.
                             Dim sngPr1Max As Single = 0
 
-                            gcmdMst.CommandText = "select * from tbl_Hontai WHERE MainPN='" & Replace(strHinban, "'", "''") & "'"
+                            gcmdMst.CommandText = "select * from tbl_Hontai WHERE MainPN='" & Replace(GetMainPN(strHinban), "'", "''") & "'"
                             gdbRDMst = gcmdMst.ExecuteReader
 
                             If gdbRDMst.HasRows = False Then
