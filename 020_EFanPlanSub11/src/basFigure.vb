@@ -26,7 +26,7 @@ Module basFigure
                 ' Everything from "(50Hz)" on is dropped. Example: "Low(50Hz)/Low(60Hz)" becomes
                 ' "Low".
                 If InStr(strWork, "(50Hz)") > 0 Then
-                    strWork = AnsiLeftB(strWork, InStr(strWork, "(50Hz)") - 1)
+                    strWork = Strings.Left(strWork, InStr(strWork, "(50Hz)") - 1)
                 End If
                 cboNotch.Items.Add(strWork)
                 intCount += 1
@@ -40,7 +40,7 @@ Module basFigure
                     strWork = AnsiRightB(strWork, AnsiLenB(strWork) - 4)
                 End If
                 If InStr(strWork, "(50Hz)") > 0 Then
-                    strWork = AnsiLeftB(strWork, InStr(strWork, "(50Hz)") - 1)
+                    strWork = Strings.Left(strWork, InStr(strWork, "(50Hz)") - 1)
                 End If
                 cboNotch.Items.Add(strWork)
                 intCount += 1
@@ -54,7 +54,7 @@ Module basFigure
                     strWork = AnsiRightB(strWork, AnsiLenB(strWork) - 4)
                 End If
                 If InStr(strWork, "(50Hz)") > 0 Then
-                    strWork = AnsiLeftB(strWork, InStr(strWork, "(50Hz)") - 1)
+                    strWork = Strings.Left(strWork, InStr(strWork, "(50Hz)") - 1)
                 End If
                 cboNotch.Items.Add(strWork)
                 intCount += 1
@@ -68,7 +68,7 @@ Module basFigure
                     strWork = AnsiRightB(strWork, AnsiLenB(strWork) - 4)
                 End If
                 If InStr(strWork, "(50Hz)") > 0 Then
-                    strWork = AnsiLeftB(strWork, InStr(strWork, "(50Hz)") - 1)
+                    strWork = Strings.Left(strWork, InStr(strWork, "(50Hz)") - 1)
                 End If
                 cboNotch.Items.Add(strWork)
                 intCount += 1
@@ -82,7 +82,7 @@ Module basFigure
                     strWork = AnsiRightB(strWork, AnsiLenB(strWork) - 4)
                 End If
                 If InStr(strWork, "(50Hz)") > 0 Then
-                    strWork = AnsiLeftB(strWork, InStr(strWork, "(50Hz)") - 1)
+                    strWork = Strings.Left(strWork, InStr(strWork, "(50Hz)") - 1)
                 End If
                 cboNotch.Items.Add(strWork)
                 intCount += 1
@@ -96,7 +96,7 @@ Module basFigure
                     strWork = AnsiRightB(strWork, AnsiLenB(strWork) - 4)
                 End If
                 If InStr(strWork, "(50Hz)") > 0 Then
-                    strWork = AnsiLeftB(strWork, InStr(strWork, "(50Hz)") - 1)
+                    strWork = Strings.Left(strWork, InStr(strWork, "(50Hz)") - 1)
                 End If
                 cboNotch.Items.Add(strWork)
                 intCount += 1
@@ -110,7 +110,7 @@ Module basFigure
                     strWork = AnsiRightB(strWork, AnsiLenB(strWork) - 4)
                 End If
                 If InStr(strWork, "(50Hz)") > 0 Then
-                    strWork = AnsiLeftB(strWork, InStr(strWork, "(50Hz)") - 1)
+                    strWork = Strings.Left(strWork, InStr(strWork, "(50Hz)") - 1)
                 End If
                 cboNotch.Items.Add(strWork)
                 intCount += 1
@@ -124,7 +124,7 @@ Module basFigure
                     strWork = AnsiRightB(strWork, AnsiLenB(strWork) - 4)
                 End If
                 If InStr(strWork, "(50Hz)") > 0 Then
-                    strWork = AnsiLeftB(strWork, InStr(strWork, "(50Hz)") - 1)
+                    strWork = Strings.Left(strWork, InStr(strWork, "(50Hz)") - 1)
                 End If
                 cboNotch.Items.Add(strWork)
                 intCount += 1
@@ -138,7 +138,7 @@ Module basFigure
                     strWork = AnsiRightB(strWork, AnsiLenB(strWork) - 4)
                 End If
                 If InStr(strWork, "(50Hz)") > 0 Then
-                    strWork = AnsiLeftB(strWork, InStr(strWork, "(50Hz)") - 1)
+                    strWork = Strings.Left(strWork, InStr(strWork, "(50Hz)") - 1)
                 End If
                 cboNotch.Items.Add(strWork)
                 intCount += 1
@@ -152,7 +152,7 @@ Module basFigure
                     strWork = AnsiRightB(strWork, AnsiLenB(strWork) - 4)
                 End If
                 If InStr(strWork, "(50Hz)") > 0 Then
-                    strWork = AnsiLeftB(strWork, InStr(strWork, "(50Hz)") - 1)
+                    strWork = Strings.Left(strWork, InStr(strWork, "(50Hz)") - 1)
                 End If
                 cboNotch.Items.Add(strWork)
                 intCount += 1
@@ -166,7 +166,7 @@ Module basFigure
                     strWork = AnsiRightB(strWork, AnsiLenB(strWork) - 4)
                 End If
                 If InStr(strWork, "(50Hz)") > 0 Then
-                    strWork = AnsiLeftB(strWork, InStr(strWork, "(50Hz)") - 1)
+                    strWork = Strings.Left(strWork, InStr(strWork, "(50Hz)") - 1)
                 End If
                 cboNotch.Items.Add(strWork)
                 intCount += 1
@@ -180,7 +180,7 @@ Module basFigure
                     strWork = AnsiRightB(strWork, AnsiLenB(strWork) - 4)
                 End If
                 If InStr(strWork, "(50Hz)") > 0 Then
-                    strWork = AnsiLeftB(strWork, InStr(strWork, "(50Hz)") - 1)
+                    strWork = Strings.Left(strWork, InStr(strWork, "(50Hz)") - 1)
                 End If
                 cboNotch.Items.Add(strWork)
                 intCount += 1
@@ -194,7 +194,7 @@ Module basFigure
                     strWork = AnsiRightB(strWork, AnsiLenB(strWork) - 4)
                 End If
                 If InStr(strWork, "(50Hz)") > 0 Then
-                    strWork = AnsiLeftB(strWork, InStr(strWork, "(50Hz)") - 1)
+                    strWork = Strings.Left(strWork, InStr(strWork, "(50Hz)") - 1)
                 End If
                 cboNotch.Items.Add(strWork)
                 intCount += 1
@@ -208,7 +208,7 @@ Module basFigure
                     strWork = AnsiRightB(strWork, AnsiLenB(strWork) - 4)
                 End If
                 If InStr(strWork, "(50Hz)") > 0 Then
-                    strWork = AnsiLeftB(strWork, InStr(strWork, "(50Hz)") - 1)
+                    strWork = Strings.Left(strWork, InStr(strWork, "(50Hz)") - 1)
                 End If
                 cboNotch.Items.Add(strWork)
                 intCount += 1
@@ -222,7 +222,7 @@ Module basFigure
                     strWork = AnsiRightB(strWork, AnsiLenB(strWork) - 4)
                 End If
                 If InStr(strWork, "(50Hz)") > 0 Then
-                    strWork = AnsiLeftB(strWork, InStr(strWork, "(50Hz)") - 1)
+                    strWork = Strings.Left(strWork, InStr(strWork, "(50Hz)") - 1)
                 End If
                 cboNotch.Items.Add(strWork)
                 intCount += 1
@@ -236,7 +236,7 @@ Module basFigure
                     strWork = AnsiRightB(strWork, AnsiLenB(strWork) - 4)
                 End If
                 If InStr(strWork, "(50Hz)") > 0 Then
-                    strWork = AnsiLeftB(strWork, InStr(strWork, "(50Hz)") - 1)
+                    strWork = Strings.Left(strWork, InStr(strWork, "(50Hz)") - 1)
                 End If
                 cboNotch.Items.Add(strWork)
                 intCount += 1
@@ -1210,13 +1210,13 @@ NextNotch:
         strFloor(8) = L_W.Floor_9
 
         gcmd.CommandText = "select * from tblBuzaiD WHERE Kigou='D' OR Kigou='V'"
-        On Error Resume Next
+        On Error GoTo 0
         gdbRD = gcmd.ExecuteReader()
 
         If gdbRD.HasRows = True Then
 
             Do While gdbRD.Read
-                strFloorMst = Trim(gdbRD("FloorName"))
+                strFloorMst = Trim(gdbRD("FloorName").ToString)
                 intBuzaiID = CIntSafty(gdbRD("BuzaiID").ToString)
                 intHontID = CIntSafty(gdbRD("HontID").ToString)
                 intZumenID = CIntSafty(gdbRD("ZumenID").ToString)
@@ -1243,7 +1243,7 @@ NextNotch:
                     '   MSTでの床名が見つからなかった場合
                     If intBuzaiFloorID = 0 Then
                         cmdMst.CommandText = "select * from tblRoom WHERE ZumenID=" & intZumenID & " ORDER BY ZumenID,SeqNumber"
-                        On Error Resume Next
+                        On Error GoTo 0
                         dbRDMst = cmdMst.ExecuteReader
 
                         If dbRDMst.HasRows = True Then
@@ -1286,7 +1286,7 @@ NextNotch:
                     cmdMst = New OleDb.OleDbCommand
                     cmdMst.Connection = gcnDatabase
                     cmdMst.CommandText = "select * from tblRoom WHERE FloorID=" & intBuzaiFloorID & " ORDER BY FloorID"
-                    On Error Resume Next
+                    On Error GoTo 0
                     dbRDMst = cmdMst.ExecuteReader
 
                     If dbRDMst.HasRows = True Then
