@@ -116,7 +116,9 @@ Partial Module basPqPrintSpline
         Dim objTargetBit As System.Drawing.Bitmap
         ' A new bitmap is made on every call, replacing whatever was drawn before.
         objTargetBit = New System.Drawing.Bitmap(objTarget.Width, objTarget.Height)
+        Dim objOldImage As System.Drawing.Image = objTarget.Image
         objTarget.Image = objTargetBit
+        If objOldImage IsNot Nothing Then objOldImage.Dispose()
 
         Dim objTargetG As System.Drawing.Graphics
         objTargetG = System.Drawing.Graphics.FromImage(objTarget.Image)
@@ -855,6 +857,7 @@ Partial Module basPqPrintSpline
 
         objTargetG.Dispose()
         PenPQ.Dispose()
+        PenLine.Dispose()
     End Sub
 
 
