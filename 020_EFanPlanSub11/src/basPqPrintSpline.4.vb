@@ -109,15 +109,17 @@ Partial Module basPqPrintSpline
             gdbRD.Close()
             If strSR = "OA" Or strSR = "SA" Or strSR = "EA" Then
                 strSR_PAIR = ""
-            ElseIf strSR = "RA" Or strSR = "WC" Then
+            ElseIf strSR = "RA" Then
                 strSR_PAIR = "WC"
+            ElseIf strSR = "WC" Then
+                strSR_PAIR = "RA"
             Else
                 strSR_PAIR = ""
             End If
 
-            ' For an RA or WC point, the WC points of the same part are also counted, so both
-            ' outlet groups share one count. Points whose partner is 9999 or whose partner symbol
-            ' is Z are skipped.
+            ' For an RA or WC point, the points of the other group of the same part are also
+            ' counted, so both outlet groups share one count. Points whose partner is 9999 or
+            ' whose partner symbol is Z are skipped.
             If strSR <> "" Then
                 intDevCal = 0
 
