@@ -126,9 +126,9 @@ Module basPqPrintSpline
                         ' 0.
                         If gdbRDMst.Item("zeta3") <> 999 Then
                             sngP = gdbRDMst.Item("zeta3")
-                        ElseIf gdbRDMst.Item("zeta1") <> 999 Then
+                        ElseIf IsDBNull(gdbRDMst.Item("zeta1")) = False AndAlso gdbRDMst.Item("zeta1") <> 999 Then
                             sngP = gdbRDMst.Item("zeta1")
-                        ElseIf gdbRDMst.Item("zeta2") <> 999 Then
+                        ElseIf IsDBNull(gdbRDMst.Item("zeta2")) = False AndAlso gdbRDMst.Item("zeta2") <> 999 Then
                             sngP = gdbRDMst.Item("zeta2")
                         End If
                     End If
