@@ -187,18 +187,21 @@ Partial Module basPqPrintSpline
 
         '*******************************************************************************************************
         Dim g_Pen As New Pen(System.Drawing.Color.Blue) '，変数に生成
-        g_Pen.Width = intDrawWidth
         Select Case intDrawStyle
             Case 0
-                g_Pen.DashStyle = Drawing2D.DashStyle.Solid
+                g_Pen.Dispose()
                 g_Pen = New Pen(System.Drawing.Color.Blue)
+                g_Pen.DashStyle = Drawing2D.DashStyle.Solid
             Case 1
+                g_Pen.Dispose()
+                g_Pen = New Pen(System.Drawing.Color.Magenta)
                 g_Pen.DashStyle = Drawing2D.DashStyle.DashDot
-                g_Pen = New Pen(System.Drawing.Color.Magenta)
             Case 2
-                g_Pen.DashStyle = Drawing2D.DashStyle.Dash
+                g_Pen.Dispose()
                 g_Pen = New Pen(System.Drawing.Color.Magenta)
+                g_Pen.DashStyle = Drawing2D.DashStyle.Dash
         End Select
+        g_Pen.Width = intDrawWidth
 
         Dim g_Pen2 As New Pen(System.Drawing.Color.Black) '，変数に生成
         g_Pen2.Width = intDrawWidth
@@ -267,6 +270,7 @@ Partial Module basPqPrintSpline
         objGraphics.Dispose()
 
         g_Pen.Dispose()
+        g_Pen2.Dispose()
     End Sub
 
 
