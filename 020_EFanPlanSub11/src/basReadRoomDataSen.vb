@@ -371,7 +371,7 @@ Module basReadRoomDataSen
                 flexSelect.AllowMerging = AllowMergingEnum.Free
 
                 If i0 > 0 Then
-                    For intCol = intRow To intRow - i0
+                    For intCol = intRow - i0 To intRow - 1
                         flexSelect.Rows(intCol).AllowMerging = True
                     Next
                     For intCol = 0 To 2
@@ -574,7 +574,7 @@ Module basReadRoomDataSen
                         cellRG.Style = asT
 
                         If i0 = 1 Then
-                            Dim asT2 As CellStyle = flexSelect.Styles.Add("Blue")
+                            Dim asT2 As CellStyle = frmMain.flexOther.Styles.Add("Blue")
                             asT2.ForeColor = Color.Blue
                             Dim cellRG2 As CellRange = frmMain.flexOther.GetCellRange(intRow - 1, 4, intRow - 1, 12)
                             cellRG2.Style = asT2
@@ -606,7 +606,7 @@ Module basReadRoomDataSen
                 Loop
                 frmMain.flexOther.AllowMerging = AllowMergingEnum.Free
                 If i0 > 0 Then
-                    For intCol = intRow To intRow - i0
+                    For intCol = intRow - i0 To intRow - 1
                         frmMain.flexOther.Rows(intCol).AllowMerging = True
                     Next
                     For intCol = 1 To 1
