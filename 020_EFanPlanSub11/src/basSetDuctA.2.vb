@@ -12,8 +12,8 @@ Partial Friend Module basSetDuctA
         Dim Rowcnt As Short
         Dim dblA(8) As Decimal
         Dim dblK As Decimal
-        Dim dblFreeKtou(5) As Decimal '各クラス数分の面積集計エリア
-        Dim dblFreeQ(5) As Decimal
+        Dim dblFreeKtou(9) As Decimal '各クラス数分の面積集計エリア
+        Dim dblFreeQ(9) As Decimal
         Dim intRow As Short
         Dim intFloor As Short
         Dim intRet As Short
@@ -255,13 +255,13 @@ Partial Friend Module basSetDuctA
         ' Modes 0 and 3 stop here; per-floor totals are only built in modes 1 and 2.
         If intSw = 0 Or intSw = 3 Then Exit Sub
 
-        For Rowcnt = 0 To 5
+        For Rowcnt = 0 To 9
             dblFreeQ(Rowcnt) = 0
         Next Rowcnt
 
         For Rowcnt = 3 To frmMain.flexDuctA.Rows.Count - 1
-            ' A row whose floor label matches no floor name is counted in bucket 5.
-            intFloor = 5
+            ' A row whose floor label matches no floor name is counted in bucket 9.
+            intFloor = 9
 
             For intNumOfArea = 0 To 8
                 If frmMain.flexDuctA(Rowcnt, 0) = strFloorName(intNumOfArea) Then
