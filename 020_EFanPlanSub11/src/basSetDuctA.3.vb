@@ -270,6 +270,7 @@ Limit:
 		
 ErrorHandler: 
 		ReadHontaiData = False
+		If Not gdbRD Is Nothing AndAlso Not gdbRD.IsClosed Then gdbRD.Close()
 		MsgBox(Err.Description)
 	End Function
 End Module
