@@ -47,7 +47,7 @@ Partial Module basSetDuctA
 
             ' Legacy product codes are remapped here: Y1 to W0, Y0 to X2, Y2 to X3 and Y3 to X4.
             ' This column is trimmed before comparing.
-            Select Case Trim(objTarget.Item(i, 3))
+            Select Case Trim(gdbRD("Hinban").ToString)
                 Case "Y1"
                     objTarget.Item(i, 3) = "W0"
                 Case "Y0"
@@ -65,7 +65,7 @@ Partial Module basSetDuctA
             objTarget.Item(i, 7) = gdbRD("P1")
             ' Stored size is scaled by 1000, so 0.15 shows as 150. DsizeW and DsizeH below are
             ' scaled the same way.
-            objTarget.Item(i, 8) = gdbRD("Dsize") * 1000
+            If Not IsDBNull(gdbRD("Dsize")) Then objTarget.Item(i, 8) = gdbRD("Dsize") * 1000
 
             objTarget.Item(i, 9) = gdbRD("Dlen")
             objTarget.Item(i, 10) = gdbRD("Dpos")
