@@ -287,6 +287,7 @@ Partial Module basSetDuctA
         Dim BuzaiID As Short
         Dim SubNo As Short
         Dim strTBLName As String = "tblPointD"
+        Dim bErr As Boolean = False
 
         bRtn = False
 
@@ -339,17 +340,19 @@ Partial Module basSetDuctA
             ' cell values.
             gcmd.CommandText = gcmd.CommandText & " WHERE BuzaiID=" & BuzaiID & " AND SubNo=" & SubNo
 
-            ' A failing UPDATE is ignored and the loop goes on. That record keeps only the values
-            ' it had after the INSERT, or after an earlier duplicate row.
+            ' A failing UPDATE does not stop the loop, but the function then returns False. That
+            ' record keeps only the values it had after the INSERT, or after an earlier duplicate
+            ' row.
             Try
                 gcmd.ExecuteNonQuery()
             Catch ex As Exception
+                bErr = True
             End Try
 
         Next iCnt
 
-        ' True whenever the loop finishes, even if some UPDATEs failed.
-        bRtn = True
+        ' True only when the loop finishes with every UPDATE done.
+        bRtn = Not bErr
         Return bRtn
     End Function
 
