@@ -29,7 +29,7 @@ Module basSetDuctA
 
                     ' If several rows match, the last one read wins; if none match, the earlier
                     ' values stay.
-                    gsngDev(i) = CSng(gdbRD.Item("DevR"))
+                    gsngDev(i) = CSngSafty(gdbRD.Item("DevR").ToString)
                     gsngDevQTY(i) = CSngSafty(gdbRD.Item("DevRTY").ToString)
                 Loop
                 ' The reader is closed before the next device's query, because the connection
