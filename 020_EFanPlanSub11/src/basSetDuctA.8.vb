@@ -198,9 +198,9 @@ Partial Module basSetDuctA
         ' Columns 5, 2, 3 and 6 are the positions of VentCnt, Area, Height and NeedQ in
         ' DuctAIndex. Reordering that enum moves these cells, so the literal indexes must move
         ' with it.
-        decVent = frmMain.flexDuctA.Item(intRow, 5)
+        decVent = CDecSafty(frmMain.flexDuctA.Item(intRow, 5))
         If intVentChk = 1 Then
-            decHeight = frmMain.flexDuctA.Item(intRow, 3)
+            decHeight = CDecSafty(frmMain.flexDuctA.Item(intRow, 3))
             ' Decimal Case matching is exact. Only rates of exactly 0.3, 0.5 and 0.7 go through
             ' the height table.
             Select Case decVent
@@ -248,7 +248,7 @@ Partial Module basSetDuctA
                     End If
 
                 Case Else
-
+                    decQ = decVent
             End Select
         Else
             decQ = decVent
@@ -350,6 +350,7 @@ Partial Module basSetDuctA
             ElseIf intSelectNotch = 2 Then
                 intSelectNotch2 = 1
             End If
+            If intSelectNotch = 1 Or intSelectNotch = 2 Then intSelectNotch = intSelectNotch2
         ElseIf intNotchType = 1 Then
             intSelectNotch2 = 1
         End If
