@@ -120,6 +120,7 @@ Partial Module basSetDuctSheet
 								End If
 								'管渡り先がA点になっているパターン対策
 								cRow = frmMain.flexPoint.FindRow(CStr(intSakiAiteID), 1, 0, False, True, False)
+								If cRow = -1 Then cRow = frmMain.flexPoint.Rows.Count
 								' The scan runs to the last grid row, so it depends on the wanted
 								' sub number appearing in this part's rows before any later part's
 								' rows.
@@ -145,6 +146,7 @@ Partial Module basSetDuctSheet
 								End If
 								'管渡り先がA点になっているパターン対策
 								cRow = frmMain.flexPoint.FindRow(CStr(intSakiAiteID), 1, 0, False, True, False)
+								If cRow = -1 Then cRow = frmMain.flexPoint.Rows.Count
 								For j = cRow To frmMain.flexPoint.Rows.Count - 1
 									'UPGRADE_WARNING: オブジェクト frmMain.flexPoint(). に既定のプロパティが適用されました。詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm を参照してください。
 									If intSakiAiteSubNo = frmMain.flexPoint(j, 1) Then
@@ -206,6 +208,7 @@ Partial Module basSetDuctSheet
 								
 								'管渡り先がA点になっているパターン対策
 								cRow = frmMain.flexPoint.FindRow(CStr(intSakiAiteID), 1, 0, False, True, False)
+								If cRow = -1 Then cRow = frmMain.flexPoint.Rows.Count
 								For j = cRow To frmMain.flexPoint.Rows.Count - 1
 									'UPGRADE_WARNING: オブジェクト frmMain.flexPoint(). に既定のプロパティが適用されました。詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm を参照してください。
 									If intSakiAiteSubNo = frmMain.flexPoint(j, 1) Then
@@ -226,6 +229,7 @@ Partial Module basSetDuctSheet
 								End If
 								'管渡り先がA点になっているパターン対策
 								cRow = frmMain.flexPoint.FindRow(CStr(intSakiAiteID), 1, 0, False, True, False)
+								If cRow = -1 Then cRow = frmMain.flexPoint.Rows.Count
 								For j = cRow To frmMain.flexPoint.Rows.Count - 1
 									'UPGRADE_WARNING: オブジェクト frmMain.flexPoint(). に既定のプロパティが適用されました。詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm を参照してください。
 									If intSakiAiteSubNo = frmMain.flexPoint(j, 1) Then
