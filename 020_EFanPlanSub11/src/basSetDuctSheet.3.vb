@@ -198,7 +198,7 @@ Partial Module basSetDuctSheet
 
                 ' A blank field 10 skips both Volume_Flg fallbacks. Only the part-number query
                 ' further down can still fill sngZeta.
-                If Trim(lngCut(10)) = "" Then
+                If UBound(lngCut) < 10 OrElse Trim(lngCut(10)) = "" Then
 
                 ElseIf sngZeta = 0 Then
 
@@ -227,7 +227,7 @@ Partial Module basSetDuctSheet
                     gdbRDMst.Close()
                 End If
 
-                If Trim(lngCut(10)) = "" Then
+                If UBound(lngCut) < 10 OrElse Trim(lngCut(10)) = "" Then
 
                 ElseIf sngZeta = 0 Then
 
@@ -529,8 +529,8 @@ Partial Module basSetDuctSheet
                                     sngZeta = CSng(gdbRDMst.Item("zetaRA7"))
                             End Select
                         End If
-                        Exit Do
                     End If
+                    Exit Do
                 Loop
                 gdbRDMst.Close()
 
