@@ -423,7 +423,7 @@ Partial Module basSetDuctSheet
 				ElseIf dblChk05 <= CSng(dblHizumiHenkan) Then
 					dblHizumi = CDec(dblzhi_Buzai(inti))
 				Else
-					If intFlg = 1 Then
+					If intFlg = 1 AndAlso inti > 0 Then
 						dblHizumi = CDec(dblzhi_Buzai(inti - 1))
 					Else
 						dblHizumi = CDec(dblzhi_Buzai(inti))
