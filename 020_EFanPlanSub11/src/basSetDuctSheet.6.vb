@@ -212,15 +212,16 @@ Partial Module basSetDuctSheet
                 Next
             End If
 
-            If i <> j Then
+            If objTarget.Rows.Count > 1 Then
                 dblID = objTarget.Item(i, 0)
 
                 ' Matches the whole cell on column 2 from row 1, ignoring case and without
                 ' wrapping.
+                strHin = ""
                 ud = frmMain.flexBuzai.FindRow(CStr(dblID), 1, 2, False, True, False)
                 If ud <> -1 Then
-                    ' strHin is not reset per group. When the part is not found in flexBuzai, the
-                    ' group takes the previous group's product number.
+                    ' strHin is reset per group. When the part is not found in flexBuzai, the
+                    ' group has an empty product number.
                     strHin = frmMain.flexBuzai(ud, 3)
                 End If
 
@@ -357,10 +358,10 @@ Partial Module basSetDuctSheet
             End If
             ' The next group starts at row j, so the values written to row j in this pass are
             ' replaced when that group is processed.
-            i = j
-            If i + 1 > objTarget.Rows.Count - 1 Then
+            If i + r > objTarget.Rows.Count - 1 Then
                 Exit Do
             End If
+            i = j
         Loop
 
         '== UPDATE 2011/12/20
@@ -376,12 +377,13 @@ Partial Module basSetDuctSheet
     ''==========================================================
     Public Function UpdateDevData(ByRef objTarget As C1FlexGrid) As Boolean
         ' Saves every grid row from row 1 to tblDevD keyed by BuzaiID and AiteID, and returns True
-        ' once all rows are processed.
+        ' once all rows are saved.
         Dim fldname As String
         Dim i As Short
         Dim intBuzaiID As Short         '部材ID
         Dim intAiteID As Short          '相手部材ID
         Dim blnExist As Boolean
+        Dim blnFailed As Boolean
 
         fldname = "tblDevD"
         UpdateDevData = False
@@ -431,16 +433,17 @@ Partial Module basSetDuctSheet
                 gcmd.CommandText = gcmd.CommandText & " WHERE BuzaiID=" & intBuzaiID & " AND AiteID=" & intAiteID
                 Try
                     ' If the update fails, the record keeps the values it had before this update,
-                    ' and the loop goes on.
+                    ' the loop goes on and the function returns False.
                     gcmd.ExecuteNonQuery()
                 Catch ex As Exception
+                    blnFailed = True
                 End Try
                 ' Clearing here keeps the Hinban parameter from being sent with the next select or
                 ' insert on the shared command.
                 gcmd.Parameters.Clear()
 
             Next i
-            UpdateDevData = True
+            UpdateDevData = Not blnFailed
         End With
     End Function
 
