@@ -196,6 +196,8 @@ skip0:
 
                 sRow = frmMain.flexBuzai.FindRow(CStr(intSAKIBuzaiID), 1, 2, False, True, False)
                 If sRow = -1 Then
+                    sngHabaD = 0
+                    intHabaDpos = 0
                 Else
                     If intSw = 1 Then
                         sngHabaD = CSngSafty(frmMain.flexBuzai(sRow, 17))
@@ -215,9 +217,11 @@ skip0:
                 Dim shohin As String = ""
                 Dim dblRamda_tmp As Short = 0
 
-                shohin = Trim(frmMain.flexBuzai(sRow, 15))
-                dblRamda_tmp = CIntSafty(frmMain.flexBuzai(sRow, 8))
-                basSetData.getDuctMethod(shohin, dblRamda_tmp, intType, dbl_tmp)
+                If sRow <> -1 Then
+                    shohin = Trim(frmMain.flexBuzai(sRow, 15))
+                    dblRamda_tmp = CIntSafty(frmMain.flexBuzai(sRow, 8))
+                    basSetData.getDuctMethod(shohin, dblRamda_tmp, intType, dbl_tmp)
+                End If
 
                 ' Each pass adds the connector and the part, then subtracts the fitting allowance.
                 ' Example: 1000 + 50 + 800 - 30 = 1820.
