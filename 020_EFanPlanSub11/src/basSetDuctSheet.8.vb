@@ -85,11 +85,13 @@ Partial Module basSetDuctSheet
         '次のコネクタを求める
         CrossFlg = ""
         intCopyCnt = 0              'カウンター初期化：コピー列数カウンタ
+        Dim intRowB As Short = intRow
 
         If intSw = 1 Then intBCnt = 2
         ' With intSw = 0 only the inserted columns are walked, starting at intCol + 3. Column
         ' intCol itself is walked only by a call with intSw = 1.
         For intCopyCnt = 1 To intBCnt - 1    'コピー列数分ループ
+            intRow = intRowB
             If intSw = 1 Then
                 ColIdxC = intCol
                 RowIdxP = ColIdxC
@@ -168,6 +170,7 @@ Partial Module basSetDuctSheet
                                 Exit For
                             End If
                         Next
+                        If k = 0 Then frmMain.flexRA1.Item(0, ColIdxP2) = "E"
                     Else
                         frmMain.flexRA1.Item(0, ColIdxP2) = "E"     '次のコネクタ番号
                     End If
@@ -247,7 +250,7 @@ Partial Module basSetDuctSheet
                                 shtDposT = GetGrille_Dpos(strGTypeT, intBID, intType, 0, "", 0)
                                 intConnID = CIntSafty(frmMain.flexConn.Item(intRowC, 1))
                                 ' An offset of 0 is stored as Dpos = -1.
-                                If shtDposT = 0 Then
+                                If shtDposT <= 0 Then
                                     gcmd.CommandText = "UPDATE tblConnD SET Dpos=-1 WHERE BuzaiID_1=" & intBID & " AND BuzaiID_2=" & intConnID
                                     gcmd.ExecuteNonQuery()
                                 Else
