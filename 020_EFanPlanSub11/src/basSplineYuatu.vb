@@ -605,12 +605,10 @@ Module basSplineYuatu
             Next
 
             'SOLVE MATRIX EQUATION & INTEGRATE
-            matA(intCalcCnt - 1, intCalcCnt - 1) = matA(intCalcCnt - 1, intCalcCnt - 1) - matA(intCalcCnt - 2, intCalcCnt - 1) * matA(intCalcCnt - 1, intCalcCnt - 2)
-            gdblCalcV(intCalcCnt - 1) = gdblCalcV(intCalcCnt - 1) - gdblCalcV(intCalcCnt - 2) * matA(intCalcCnt - 1, intCalcCnt - 2)
             ' Natural spline: the second derivative U is 0 at both ends. U(0) is set here, and
             ' U(intCalcCnt) is never written, so it stays at the 0 it was created with.
             gdblCalcU(0) = 0
-            gdblCalcU(intCalcCnt - 1) = gdblCalcV(intCalcCnt - 1) / matA(intCalcCnt - 1, intCalcCnt - 1)
+            gdblCalcU(intCalcCnt - 1) = gdblCalcV(intCalcCnt - 1)
 
             For inti0 = intCalcCnt - 2 To 1 Step -1
                 gdblCalcU(inti0) = gdblCalcV(inti0) - matA(inti0, inti0 + 1) * gdblCalcU(inti0 + 1)
@@ -715,7 +713,7 @@ Module basSplineYuatu
                     '添字は00/02/22
                     '静圧マトリックス
 
-                    If inti9 <= intCalcCnt Then
+                    If inti9 >= 0 And inti9 <= intCalcCnt Then
 
 
                         ' 0on Start 2017/03/08
@@ -1294,7 +1292,7 @@ Exit2:
 
                 End Select
 
-                For j9 = 0 To gintCalcCntB(i9)
+                For j9 = 0 To gintPQ_CNTB(i9) - 1
                     If dblFr <= matZ1(j9).x Then
                         j9 = j9 - 1
                         Exit For
@@ -1303,7 +1301,10 @@ Exit2:
 
                 '################### SPLINE補間の計算部 ###################
 
-                fNewton = ((1 / gdblCalcH0(j9)) * ((gdblCalcU0(j9 + 1) / 6) * ((dblFr - matZ1(j9).x) ^ 3) - (gdblCalcU0(j9) / 6) * ((dblFr - matZ1(j9 + 1).x) ^ 3))) + (((matZ1(j9 + 1).y - matZ1(j9).y) / gdblCalcH0(j9) - (gdblCalcH0(j9) / 6) * (gdblCalcU0(j9 + 1) - gdblCalcU0(j9))) * dblFr) + ((gdblCalcH0(j9) / 6) * (gdblCalcU0(j9 + 1) * matZ1(j9).x - gdblCalcU0(j9) * matZ1(j9 + 1).x) - ((matZ1(j9 + 1).y * matZ1(j9).x - matZ1(j9).y * matZ1(j9 + 1).x) / gdblCalcH0(j9)))
+                fNewton = 0
+                If j9 >= 0 And j9 < gintPQ_CNTB(i9) - 1 Then
+                    fNewton = ((1 / gdblCalcH0(j9)) * ((gdblCalcU0(j9 + 1) / 6) * ((dblFr - matZ1(j9).x) ^ 3) - (gdblCalcU0(j9) / 6) * ((dblFr - matZ1(j9 + 1).x) ^ 3))) + (((matZ1(j9 + 1).y - matZ1(j9).y) / gdblCalcH0(j9) - (gdblCalcH0(j9) / 6) * (gdblCalcU0(j9 + 1) - gdblCalcU0(j9))) * dblFr) + ((gdblCalcH0(j9) / 6) * (gdblCalcU0(j9 + 1) * matZ1(j9).x - gdblCalcU0(j9) * matZ1(j9 + 1).x) - ((matZ1(j9 + 1).y * matZ1(j9).x - matZ1(j9).y * matZ1(j9 + 1).x) / gdblCalcH0(j9)))
+                End If
 
                 gsngCalcP1(i9) = fNewton
 
@@ -1407,13 +1408,13 @@ Exit4:
         Select Case intDrawStyle
             Case 0
                 objPen1.DashStyle = System.Drawing.Drawing2D.DashStyle.Solid
-                objPen1 = New System.Drawing.Pen(System.Drawing.Color.Blue)
+                objPen1.Color = System.Drawing.Color.Blue
             Case 1
                 objPen1.DashStyle = System.Drawing.Drawing2D.DashStyle.DashDot
-                objPen1 = New System.Drawing.Pen(System.Drawing.Color.Magenta)
+                objPen1.Color = System.Drawing.Color.Magenta
             Case 2
                 objPen1.DashStyle = System.Drawing.Drawing2D.DashStyle.Dash
-                objPen1 = New System.Drawing.Pen(System.Drawing.Color.Magenta)
+                objPen1.Color = System.Drawing.Color.Magenta
         End Select
 
         Dim objPen2 As New System.Drawing.Pen(System.Drawing.Color.Black)
@@ -1533,6 +1534,7 @@ Exit4:
 
         objSource.Dispose()
         objPen1.Dispose()
+        objPen2.Dispose()
 
     End Sub
 
