@@ -633,6 +633,7 @@ Friend Class frmHinPQDuct
             '標準リストに戻すでの対応
             If (mintRevSw = MODE_ONE) Then
                 If mstrDuctSyu <> "" Then
+                    intI = -1
                     For intJ = 0 To cboSyu.Items.Count - 1
                         If lstSyurui.Items.Item(intJ) = mstrDuctSyu Then
                             intI = intJ
@@ -641,7 +642,7 @@ Friend Class frmHinPQDuct
                     Next
                 End If
 
-                If intI = 0 Then
+                If intI = -1 Then
                     Call MsgBox("客先仕様に無いダクト種類を使用しています。" & vbCrLf & _
                                            "「標準リストに戻す」をONにします。", MsgBoxStyle.Information, "ダクト種類")
                     strKenka = mstrDuctSyu
@@ -877,14 +878,13 @@ Friend Class frmHinPQDuct
                                     mstrDuctSyu = "X4"
                             End Select
                             cboSyu.Text = gdbRD("Syu_1").ToString()
-                            mstrDuctSyu = gdbRD("DuctCode_1").ToString()
                             txtInput(InputCode.mcintMas).Text = gdbRD("Mas_1")
                             txtInput(InputCode.mcintP1).Text = gdbRD("P1_1")
                             txtInput(InputCode.mcintDlen).Text = gdbRD("Dlen_1")
                             txtInput(InputCode.mcintDpos).Text = gdbRD("Dpos_1")
                             txtInput(InputCode.mcintq0).Text = Format(CSngSafty(gdbRD("EffectQ").ToString), "0.00")
                             lblQ1.Text = Format(CSngSafty(gdbRD("EffectQ").ToString), "0.00")
-                            If IsDBNull(gdbRD("LH_1").ToString()) = False Then
+                            If IsDBNull(gdbRD("LH_1")) = False Then
                                 mintLH(mintMode) = CIntSafty(gdbRD("LH_1"))
                             Else
                                 mintLH(mintMode) = -1
@@ -929,7 +929,7 @@ Friend Class frmHinPQDuct
                         txtInput(InputCode.mcintq0).Text = Format(CSngSafty(gdbRD("EffectQ").ToString), "0.00")
 
                         lblQ1.Text = Format(CSngSafty(gdbRD("EffectQ").ToString), "0.00")
-                        If IsDBNull(gdbRD("LH").ToString()) = False Then
+                        If IsDBNull(gdbRD("LH")) = False Then
                             mintLH(mintMode) = CIntSafty(gdbRD("LH").ToString())
                         Else
                             mintLH(mintMode) = -1
