@@ -330,7 +330,7 @@ Partial Public Class frmHinPQDuctMulti
             '************************************************************
             '------ 　①Mergeの解除　→ 重複分を削除　→ Mergeの再生成
             .AllowMerging = C1.Win.C1FlexGrid.AllowMergingEnum.None
-            .AllowMerging = C1.Win.C1FlexGrid.AllowMergingEnum.FixedOnly
+            .AllowMerging = C1.Win.C1FlexGrid.AllowMergingEnum.Custom
             ' Ranges are cleared before they are added, so running this again does not stack
             ' duplicate merges.
             .MergedRanges.Clear()
