@@ -261,6 +261,7 @@ SetControls:
 		If mintRevSw = 1 Then
 
 			If mstrDuctSyu_0 <> "" Then
+				bytRevSw = -1
 
 				'前の選択と異なる場合は多重ループを抜ける
 				For ii = 0 To cboSyu_0.Items.Count - 1
@@ -275,6 +276,7 @@ SetControls:
 			End If
 
 			If mstrDuctSyu_1 <> "" Then
+				bytRevSw1 = -1
 
 				'前の選択と異なる場合は多重ループを抜ける
 				For ii = 0 To cboSyu_1.Items.Count - 1
@@ -289,6 +291,7 @@ SetControls:
 			End If
 
 			If mstrDuctSyu_2 <> "" Then
+				bytRevSw2 = -1
 
 				'前の選択と異なる場合は多重ループを抜ける
 				For ii = 0 To cboSyu_2.Items.Count - 1
@@ -303,10 +306,10 @@ SetControls:
 			End If
 
 
-			' An index of 0 counts as not found, whether there was no match or the match was the
-			' first entry. An empty saved type also leaves 0, so any one of the three triggers the
+			' An index of -1 counts as not found. It is set only for a saved type that is not
+			' empty, so any one of the three saved types without a match triggers the
 			' message.
-			If bytRevSw = 0 Or bytRevSw1 = 0 Or bytRevSw2 = 0 Then
+			If bytRevSw = -1 Or bytRevSw1 = -1 Or bytRevSw2 = -1 Then
 				Call MsgBox("客先仕様に無いダクト種類を使用しています。" & vbNewLine & "「標準リストに戻す」をONにします。", MsgBoxStyle.Information, "ダクト種類")
 
 				' The three types read by GetData are saved before checking chkKikiListPes and
