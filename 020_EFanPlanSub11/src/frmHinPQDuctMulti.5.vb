@@ -103,11 +103,11 @@ Partial Public Class frmHinPQDuctMulti
                     End If
                     mstrDuctSyu_0 = ""
                     ' Errors are ignored only while reading DuctCode_0, so a record without that
-                    ' column falls back to Syu_0. The default error handling is restored right
+                    ' column falls back to Syu_0. The RtnZero handler is restored right
                     ' after.
                     On Error Resume Next
                     mstrDuctSyu_0 = gdbRD.Item("DuctCode_0").ToString    '追加した項目を使用する 2011/09/05
-                    On Error GoTo 0
+                    On Error GoTo RtnZero
                     If mstrDuctSyu_0 = "" Then
                         'データ登録後に追加した項目が存在しない場合、以下に行く。
                         strDuctSyu = gdbRD.Item("Syu_0").ToString
@@ -144,7 +144,7 @@ Partial Public Class frmHinPQDuctMulti
                     mstrDuctSyu_1 = ""
                     On Error Resume Next
                     mstrDuctSyu_1 = gdbRD.Item("DuctCode_1").ToString    '追加した項目を使用する 2011/09/05
-                    On Error GoTo 0
+                    On Error GoTo RtnZero
                     If mstrDuctSyu_1 = "" Then
                         'データ登録後に追加した項目が存在しない場合、以下に行く。
                         strDuctSyu = gdbRD.Item("Syu_1").ToString
@@ -171,7 +171,7 @@ Partial Public Class frmHinPQDuctMulti
                     mstrDuctSyu_2 = ""
                     On Error Resume Next
                     mstrDuctSyu_2 = gdbRD.Item("DuctCode_2").ToString    '追加した項目を使用する 2011/09/05
-                    On Error GoTo 0
+                    On Error GoTo RtnZero
                     If mstrDuctSyu_2 = "" Then
                         'データ登録後に追加した項目が存在しない場合、以下に行く。
                         strDuctSyu = gdbRD.Item("Syu_2").ToString
@@ -194,7 +194,7 @@ Partial Public Class frmHinPQDuctMulti
                     lblQ1.Text = Format(CSngSafty(gdbRD.Item("EffectQ").ToString), "0.00")
 
                     '2008/11/10 追加 辺1による条件追加
-                    If Not IsDBNull(gdbRD.Item("LH").ToString) Then
+                    If Not IsDBNull(gdbRD.Item("LH")) Then
                         ' LH is stored per mode, under the same index as cmdQhi.
                         mintLH(mintMode) = gdbRD.Item("LH").ToString
                     Else
@@ -230,13 +230,13 @@ RtnZero:
                 ' continue only if ErrMsg returns True.
                 If Err.Number = -2147417851 Then
                     'コントロールの生成により対応　'実装済み
-                    On Error GoTo 0
+                    On Error GoTo RtnZero
                     Resume Next
                 ElseIf Err.Number = 5 Then
                     Resume Next
                 Else
                     If ErrMsg(Err.Number, "ReadDuctPipeData") = True Then
-                        On Error GoTo 0
+                        On Error GoTo RtnZero
                         Resume Next
                     End If
                 End If
