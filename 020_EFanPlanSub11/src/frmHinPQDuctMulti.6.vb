@@ -404,8 +404,10 @@ NextCnt1:
         End If
         ' mCalcSw is 1 only during this one calculation call and is set back to 0 right after.
         mCalcSw = 1
-        ' mintLH(mintMode) must index an existing cmdNoti button here.
-        cmdCalc_Click(cmdNoti(mintLH(mintMode)), New System.EventArgs())
+        ' A value of -1 means no position is chosen; then no calculation is run.
+        If mintLH(mintMode) <> -1 Then
+            cmdCalc_Click(cmdNoti(mintLH(mintMode)), New System.EventArgs())
+        End If
         mCalcSw = 0
 
         ' Focus moves to the zeta box when zeta is entered by hand, otherwise to the duct type
