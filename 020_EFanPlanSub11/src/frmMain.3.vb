@@ -191,6 +191,7 @@ Partial Friend Class frmMain
                     My.Computer.FileSystem.CopyFile(strMasterFolder & "\" & strBook, gstrBookName, True)
                     ' The old error is cleared here so the next Open is judged only on its own
                     ' result.
+                    On Error Resume Next
                     Err.Number = 0
                 Else
                     Exit Do
@@ -362,6 +363,13 @@ L1:
 ExcelDuct_Err:
         strMSG = "ExcelDuct ERR=" & Format(Err.Number) & vbCrLf & ErrorToString(Err.Number)
         MsgBox(strMSG, MsgBoxStyle.Exclamation, My.Application.Info.Title)
+        On Error GoTo -1
+        On Error Resume Next
+        xlsSheet = Nothing
+        If Not xlsBook Is Nothing Then xlsBook.Close(False)
+        xlsBook = Nothing
+        If Not xlsApp Is Nothing Then Call Excel_App_Close()
+        Me.Cursor = System.Windows.Forms.Cursors.Default
         On Error GoTo 0
     End Sub
 #End Region
