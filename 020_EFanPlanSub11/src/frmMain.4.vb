@@ -63,7 +63,7 @@ Partial Friend Class frmMain
                             strEXCEL_NO = "空調機ダクト一覧表(p_" & j & ")"
                             If ExSheetOpen2(strSheetGroup, strEXCEL_NO, strSheetName) = False Then
                                 ' A failed open stops every remaining page and both types. The
-                                ' result set to True at the start stays as it is.
+                                ' result is then set to False.
                                 GoTo End_Duct_Print
                             End If
                         Else
@@ -343,19 +343,20 @@ Partial Friend Class frmMain
 Err_Renamed:
         ' This error code resumes straight away without a message.
         If Err.Number = -2147417851 Then
-            On Error GoTo 0
+            On Error GoTo Err_Renamed
             Resume Next
         End If
         ' Each branch resumes at the statement after the one that failed. One failed cell write
         ' skips only that write and does not stop the print.
         If ErrMsg(Err.Number, "Duct_Print") = True Then
-            On Error GoTo 0
+            On Error GoTo Err_Renamed
             Resume Next
         End If
-        On Error GoTo 0
+        On Error GoTo Err_Renamed
         Resume Next
 
 End_Duct_Print:     'EXCELシートオープン失敗
+        Duct_Print = False
     End Function
 
 End Class
