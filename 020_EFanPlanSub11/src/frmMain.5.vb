@@ -261,6 +261,7 @@ Partial Friend Class frmMain
                 ' the room code on every row, so this room's points need not be next to each
                 ' other.
                 cntGrid15 = flexPoint.FindRow(CStr(MKaisou), 1, 0, False, True, False)        'flexPoint:ポイントデータグリッド
+                If cntGrid15 = -1 Then cntGrid15 = flexPoint.Rows.Count
 
                 For p = cntGrid15 To flexPoint.Rows.Count - 1
                     If flexPoint(p, 0) = MKaisou Then
