@@ -115,7 +115,7 @@ Module basKanri
 
         gcmdKen.CommandText = "select * from tblKenmei"
 
-        On Error Resume Next
+        On Error GoTo 0
         gdbRD = gcmdKen.ExecuteReader
         iCnt = 0
         frmMain.dgView.ColumnCount = 0
@@ -608,12 +608,12 @@ PlanNameEtr:
             ReDim H_D.Hinban(cnt_h)
             ReDim H_D.Plan(cnt_h)
             For L = 0 To cnt_h
-                H_D.bangou(cnt_h) = 0
-                H_D.hinmei(cnt_h) = ""
-                H_D.suryou(cnt_h) = 0
-                H_D.Kingaku(cnt_h) = 0
-                H_D.Hinban(cnt_h) = ""
-                H_D.Plan(cnt_h) = ""
+                H_D.bangou(L) = 0
+                H_D.hinmei(L) = ""
+                H_D.suryou(L) = 0
+                H_D.Kingaku(L) = 0
+                H_D.Hinban(L) = ""
+                H_D.Plan(L) = ""
             Next L
 
             cnt_h = 0
