@@ -80,19 +80,24 @@ Public Class frmColorName
         Dim muchiWidthBOL As Integer
         Dim search_result() As String = {}
         Dim gr As System.Drawing.Graphics = Nothing
+        Dim imgOld As System.Drawing.Image = Nothing
 
         'グラフィックス作成
         Select Case strSyu
             Case "B"
+                imgOld = picZukei_B.Image
                 picZukei_B.Image = New Bitmap(picZukei_B.Width, picZukei_B.Height)
                 gr = Graphics.FromImage(picZukei_B.Image)
             Case "C"
+                imgOld = picZukei_C.Image
                 picZukei_C.Image = New Bitmap(picZukei_C.Width, picZukei_C.Height)
                 gr = Graphics.FromImage(picZukei_C.Image)
             Case "P"
+                imgOld = picZukei_P.Image
                 picZukei_P.Image = New Bitmap(picZukei_P.Width, picZukei_P.Height)
                 gr = Graphics.FromImage(picZukei_P.Image)
         End Select
+        If imgOld IsNot Nothing Then imgOld.Dispose()
         hdc = gr.GetHdc
 
         'セッティング
@@ -220,7 +225,7 @@ Public Class frmColorName
     Private Sub frmColorName_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         Dim i As System.Int16
         Dim strKigou As String
-        Dim drColorname As OleDb.OleDbDataReader
+        Dim drColorname As OleDb.OleDbDataReader = Nothing
 
         If Me.Tag <> "Initialize" Then Exit Sub
 
@@ -237,6 +242,7 @@ Public Class frmColorName
 
         ' The Jet 4.0 provider is available only to 32-bit processes.
         cnAdoAccess = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & gIni.strUserFolder & "\RunCostDB.mdb"
+        Try
         With cnAccess
             .ConnectionString = cnAdoAccess
             .Open()
@@ -247,36 +253,38 @@ Public Class frmColorName
         drColorname = cmAccess.ExecuteReader()
         ' An empty table gives the defaults Yellow, Yellow and Purple.
         If drColorname.HasRows = False Then
-            MstrColorName_B = "Yellow"
-            MstrColorName_C = "Yellow"
-            MstrColorName_P = "Purple"
+            mstrColorCodeName_B = "Yellow"
+            mstrColorCodeName_C = "Yellow"
+            mstrColorCodeName_P = "Purple"
         Else
             Do While drColorname.Read()
                 strKigou = drColorname.Item("Kigou").ToString
                 Select Case strKigou
                     Case "B"
-                        MstrColorName_B = drColorname.Item("ColorName").ToString
+                        mstrColorCodeName_B = drColorname.Item("ColorName").ToString
                     Case "C"
-                        MstrColorName_C = drColorname.Item("ColorName").ToString
+                        mstrColorCodeName_C = drColorname.Item("ColorName").ToString
                         ' For the chamber, a stored "Cyan" is shown as Yellow and "CyanNew" as
                         ' Cyan. OK_Button_Click writes Cyan back as "CyanNew", so both sides must
                         ' change together.
-                        If MstrColorName_C = "Cyan" Then
-                            MstrColorName_C = "Yellow"
-                        ElseIf MstrColorName_C = "CyanNew" Then
-                            MstrColorName_C = "Cyan"
+                        If mstrColorCodeName_C = "Cyan" Then
+                            mstrColorCodeName_C = "Yellow"
+                        ElseIf mstrColorCodeName_C = "CyanNew" Then
+                            mstrColorCodeName_C = "Cyan"
                         End If
                     Case "P"
-                        MstrColorName_P = drColorname.Item("ColorName").ToString
+                        mstrColorCodeName_P = drColorname.Item("ColorName").ToString
                 End Select
             Loop
         End If
-        drColorname.Close()
-        cnAccess.Close()
+        Finally
+            If drColorname IsNot Nothing Then drColorname.Close()
+            cnAccess.Close()
+        End Try
 
         ' A name that matches no entry leaves every button in the group unchecked.
         For i = 0 To 4
-            If MstrColorName_B = strColorName_B(i) Then
+            If mstrColorCodeName_B = strColorName_B(i) Then
                 optColorCode_B(i).Checked = True
                 Exit For
             End If
@@ -284,7 +292,7 @@ Public Class frmColorName
         DispImage("B")
 
         For i = 0 To 4
-            If MstrColorName_C = strColorName_C(i) Then
+            If mstrColorCodeName_C = strColorName_C(i) Then
                 optColorCode_C(i).Checked = True
                 Exit For
             End If
@@ -292,7 +300,7 @@ Public Class frmColorName
         DispImage("C")
 
         For i = 0 To 5
-            If MstrColorName_P = strColorName_P(i) Then
+            If mstrColorCodeName_P = strColorName_P(i) Then
                 optColorCode_P(i).Checked = True
                 Exit For
             End If
@@ -336,6 +344,7 @@ Public Class frmColorName
         Dim tableName As String = ""
 
         cnAdoAccess = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & gIni.strUserFolder & "\RunCostDB.mdb"
+        Try
         With cnAccess
             .ConnectionString = cnAdoAccess
             .Open()
@@ -393,7 +402,9 @@ Public Class frmColorName
             cmAccess.Parameters.AddWithValue("@ColorName", strColorName)
             cmAccess.ExecuteNonQuery()
         End If
-        cnAccess.Close()
+        Finally
+            cnAccess.Close()
+        End Try
         Me.DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()
     End Sub
