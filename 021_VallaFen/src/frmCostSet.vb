@@ -24,20 +24,20 @@ Public Class frmCostSet
         Dim Tax As Single = 0
         Dim TaxDispFlg As Short = 0
 
-        RunCost = CSng(txtRunCost.Text)
-        If RunCost = 0 Then
+        Single.TryParse(txtRunCost.Text, RunCost)
+        If RunCost <= 0 Then
             MsgBox("電気代の設定が「0」です。", MsgBoxStyle.Exclamation, "電気代")
             txtRunCost.Focus()
             Exit Sub
         End If
 
-        Tax = CSng(txtTax.Text)
+        Single.TryParse(txtTax.Text, Tax)
         If Tax > 100 Then
             MsgBox("消費税率が 100％ 以上の設定になっています。", MsgBoxStyle.Exclamation, "消費税率")
             txtTax.Focus()
             Exit Sub
         End If
-        If Tax = 0 Then
+        If Tax <= 0 Then
             MsgBox("消費税率の設定が「0」です。", MsgBoxStyle.Exclamation, "消費税率")
             txtTax.Focus()
             Exit Sub
@@ -239,7 +239,9 @@ Public Class frmCostSet
 
         Select Case e.KeyCode
             Case Keys.Enter, Keys.Down
-                If optDisp_0.Checked = True Then
+                If Not optDisp_0.CanFocus Then
+                    OK_Button.Focus()
+                ElseIf optDisp_0.Checked = True Then
                     optDisp_0.Focus()
                 Else
                     optDisp_1.Focus()
