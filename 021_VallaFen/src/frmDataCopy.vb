@@ -146,6 +146,8 @@ Friend Class frmDataCopy
 		If FolderBrowserDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
 			gIni.strDataCopyFolder = FolderBrowserDialog1.SelectedPath
 			txtFileName.Text = FolderBrowserDialog1.SelectedPath
+		Else
+			txtFileName.Text = ""
 		End If
 		
 		If Trim(txtFileName.Text) <> "" Then
@@ -264,6 +266,13 @@ Friend Class frmDataCopy
 				On Error Resume Next
 				
 				My.Computer.FileSystem.CopyFile(strCopyFilePath, gIni.strDataCopyFolder & "\" & strZipOutPath, True)
+				If Err.Number <> 0 Then
+					mstrMsg = "物件データの出力に失敗しました。" & vbNewLine & Err.Description & vbNewLine & "物件データ出力処理を中止します。"
+					On Error GoTo 0
+					MsgBox(mstrMsg, MsgBoxStyle.Exclamation, Me.Text)
+					flexBukken.Focus()
+					Exit Sub
+				End If
 				My.Computer.FileSystem.DeleteFile(strCopyFilePath)
 				My.Computer.FileSystem.DeleteDirectory(strZipPath, FileIO.DeleteDirectoryOption.DeleteAllContents)
 				
