@@ -252,6 +252,9 @@ SearchMiss:
                 flexDuctLenListCALROLIA(shtSeq, DuctList.ID) = mintStartID + (shtSeq - 1)
                 flexDuctLenListCALROLIA(shtSeq, DuctList.SyuruiName) = gdbRDMstHinAuto("SyuruiName")
                 flexDuctLenListCALROLIA(shtSeq, DuctList.Syu) = gdbRDMstHinAuto("Syu")
+                If flexDuctLenListCALROLIA(shtSeq, DuctList.Syu) = "Y1" Then flexDuctLenListCALROLIA(shtSeq, DuctList.Syu) = "W0"
+                If flexDuctLenListCALROLIA(shtSeq, DuctList.Syu) = "Y0" Then flexDuctLenListCALROLIA(shtSeq, DuctList.Syu) = "X2"
+                If flexDuctLenListCALROLIA(shtSeq, DuctList.Syu) = "Z" Then flexDuctLenListCALROLIA(shtSeq, DuctList.Syu) = "Z0"
                 flexDuctLenListCALROLIA(shtSeq, DuctList.Code) = gdbRDMstHinAuto("Code")
                 flexDuctLenListCALROLIA(shtSeq, DuctList.Code_S) = gdbRDMstHinAuto("Code")
                 If gdbRDMstHinAuto("Method") = 1 Then flexDuctLenListCALROLIA(shtSeq, DuctList.Method) = "0.5m単位切上げ"
@@ -446,6 +449,7 @@ SearchMissCALROLIA:
             ' table uses.
             If flexDuctLenList(shtRowCount, DuctList.Syu) = "Y1" Then flexDuctLenList(shtRowCount, DuctList.Syu) = "W0"
             If flexDuctLenList(shtRowCount, DuctList.Syu) = "Y0" Then flexDuctLenList(shtRowCount, DuctList.Syu) = "X2"
+            If flexDuctLenList(shtRowCount, DuctList.Syu) = "Z" Then flexDuctLenList(shtRowCount, DuctList.Syu) = "Z0"
             flexDuctLenList(shtRowCount, DuctList.Code) = gdbRDMstHinAuto("Code")
             flexDuctLenList(shtRowCount, DuctList.Code_S) = gdbRDMstHinAuto("Code")
             If gdbRDMstHinAuto("Method") = 1 Then flexDuctLenList(shtRowCount, DuctList.Method) = "0.5m単位切上げ"
