@@ -19,9 +19,12 @@ Public Class frmFloorLenSet
 
         sngFloorLen = 0.0#
 
-        ' Empty or non-numeric text throws here, before the database is opened, so nothing is
+        ' Empty or non-numeric text is rejected here, before the database is opened, so nothing is
         ' written.
-        sngFloorLen = CType(txtFloorLen.Text, Single)
+        If Single.TryParse(txtFloorLen.Text, sngFloorLen) = False Then
+            txtFloorLen.Focus()
+            Exit Sub
+        End If
 
         strDbFile = "RunCostDB.mdb"
         strConnection = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & gIni.strUserFolder & "\" & strDbFile
