@@ -2,6 +2,8 @@ Imports System.Data.OleDb
 
 Public Class frmFloorName
 
+    Private mstrBeforeEdit As String = ""
+
     '************************************************************************************************
     '　機能　：　[ 登 録 ]ボタンクリック
     '　備考　：　
@@ -50,7 +52,7 @@ Public Class frmFloorName
 
         ' 系統（階数）名称が重複チェック（大文字と小文字の違いも検出）
 
-        For intI = 5 To 9 - 1
+        For intI = 1 To 9 - 1
 
             intN = intI
 
@@ -113,6 +115,7 @@ Public Class frmFloorName
 
         ' This only updates and never inserts, so it relies on rows with IDs 1 to 9 already
         ' existing. Grid row n is saved to ID n.
+        Try
         For intIndex1 = 1 To 9
             intMaxID = intIndex1
             ' OLE DB binds ? placeholders by position, not by name. The two parameters must be
@@ -123,8 +126,10 @@ Public Class frmFloorName
             clsOLECom.Parameters.AddWithValue("@ID", intMaxID)
             intUpdate = clsOLECom.ExecuteNonQuery
         Next intIndex1
+        Finally
         '接続を閉じる
         clsOLEDB.Close()
+        End Try
 
         ' Setting DialogResult before Close is what lets the caller see that the names were saved.
         Me.DialogResult = Windows.Forms.DialogResult.OK
@@ -167,7 +172,7 @@ Public Class frmFloorName
 
             Dim clsOLEDBConB As New OleDbConnection
             Dim clsOLECom As New OleDbCommand
-            Dim clsDR As OleDbDataReader
+            Dim clsDR As OleDbDataReader = Nothing
             Dim blnOleOpen As Boolean = False
             Dim strConect As String
 
@@ -219,6 +224,7 @@ Public Class frmFloorName
             clsOLECom.CommandText = strTarget
 
             ' レコードセットオブジェクト
+            Try
             clsDR = clsOLECom.ExecuteReader()
 
             If clsDR.HasRows = False Then
@@ -238,11 +244,13 @@ Public Class frmFloorName
 
             End While
 
+            Finally
             ' データセットを閉じる
-            clsDR.Close()
+            If clsDR IsNot Nothing Then clsDR.Close()
 
             ' データベースを閉じる
             clsOLEDBConB.Close()
+            End Try
 
             For intIndex As Short = 1 To 4
 
@@ -378,6 +386,7 @@ Public Class frmFloorName
                     MsgBox("系統（階数）名称に ブランクは設定できません。", MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, "系統（階数）名称設定")
 
                     ' Edit Clear
+                    flexFloorName(e.Row, e.Col) = mstrBeforeEdit
                     e.Cancel = True
 
                     Exit Sub
@@ -424,6 +433,7 @@ Public Class frmFloorName
         Select Case e.Col
             Case 4
 
+                mstrBeforeEdit = CStr(flexFloorName(e.Row, e.Col))
                 flexFloorName.ImeMode = Windows.Forms.ImeMode.On
 
             Case Else
