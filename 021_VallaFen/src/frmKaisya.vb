@@ -153,6 +153,7 @@ Err_Renamed:
 		Dim strInfo As String
 		Dim blnOK As Boolean
 		
+		On Error GoTo Err_Renamed
 		If lstKaisya.Items.Item(0) = "（未登録）" Then
 			strInfo = "登録デ－タはありません。"
 			MsgBox(strInfo, MsgBoxStyle.Exclamation, My.Application.Info.Title)
@@ -162,6 +163,13 @@ Err_Renamed:
 		blnOK = GetKaisyaData(lstKaisya.Items.Item(lstKaisya.SelectedIndex))
 		D_In(mciD_CODE).Text = lstKaisya.Items.Item(lstKaisya.SelectedIndex)
 	    D_In(1).Focus()
+		On Error GoTo 0
+		Exit Sub
+		
+Err_Renamed: 
+		strInfo = "cmdEdit_Click ERR=" & Format(Err.Number, "") & vbCrLf & ErrorToString(Err.Number)
+		MsgBox(strInfo, MsgBoxStyle.Exclamation, My.Application.Info.Title)
+		On Error GoTo 0
     End Sub
 	
 	Private Sub cmdExit_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdExit.Click
@@ -315,7 +323,7 @@ Err_Renamed:
 
         ' Keeps the text on entry; D_InClear resets it to "".
         D_In(intIndex).Tag = D_In(intIndex).Text
-        strDType = VB.Left(Trim(CStr(intIndex)), 1)
+        strDType = VB.Left(Trim(mstrInFormat(intIndex)), 1)
         Select Case strDType
             Case "9", "-"
                 '半角英数モード
@@ -475,9 +483,9 @@ Err_Renamed:
             ModeDisp(mintRunMode, lblShow)
 
             Me.Tag = ""
+            ' Loaded once here; register and delete reload the list themselves.
+            DataCountChk()
         End If
-        ' Runs on every activation, so the list is refreshed each time the form regains focus.
-        DataCountChk()
         Me.Cursor = System.Windows.Forms.Cursors.Default
         Me.Enabled = True
         cmdAdd.Focus()
