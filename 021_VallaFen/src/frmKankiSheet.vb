@@ -160,7 +160,7 @@ ErrorHandler:
 					Next 
 					FileClose(FileNo)
 				End If
-				On Error GoTo 0
+				On Error GoTo ErrHandler
 			End If
 
 			strPath = gIni.strUserFolder & "\MstKanki_E.DAT"
