@@ -40,10 +40,10 @@ Friend Class frmOption
 		Exit Sub
 		
 LocalError: 
-		On Error GoTo 0
 		' When ErrMsg returns True, execution resumes at the statement after the one that failed.
 		' Otherwise the handler ends.
 		If ErrMsg(Err.Number, "cmdData_Click") = True Then Resume Next
+		On Error GoTo 0
 	End Sub
 	
 	
@@ -70,8 +70,8 @@ LocalError:
 		On Error GoTo 0
 		Exit Sub
 LocalError: 
-		On Error GoTo 0
 		If ErrMsg(Err.Number, "cmdEcoIn_Click") = True Then Resume Next
+		On Error GoTo 0
 	End Sub
 	
 	
@@ -99,8 +99,8 @@ LocalError:
 		On Error GoTo 0
 		Exit Sub
 LocalError: 
-		On Error GoTo 0
 		If ErrMsg(Err.Number, "cmdEcoOut_Click") = True Then Resume Next
+		On Error GoTo 0
 	End Sub
 	
 	
@@ -227,8 +227,8 @@ LocalError:
 		On Error GoTo 0
 		Exit Sub
 LocalError: 
-		On Error GoTo 0
 		If ErrMsg(Err.Number, "cmdPict_Click") = True Then Resume Next
+		On Error GoTo 0
 	End Sub
 	
 	'*******************************************************************************
@@ -314,7 +314,7 @@ LocalError:
 		On Error GoTo 0
 		Exit Sub
 LocalError: 
-		On Error GoTo 0
 		If ErrMsg(Err.Number, "cmdPQ_Click") = True Then Resume Next
+		On Error GoTo 0
 	End Sub
 End Class
