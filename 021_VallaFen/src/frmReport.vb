@@ -151,6 +151,7 @@ Friend Class frmReport
 						' Answering No goes back to the dialog. Cancelling the dialog leaves the
 						' method with nothing written.
 						If intErrNumber = MsgBoxResult.No Then
+							Me.txtFileName.Text = ""
 							GoTo CONTINUE_DO_1
 						End If
 					End If
@@ -239,6 +240,7 @@ CONTINUE_DO_1:
 			strization = strization & "納期,住居形態,棟数"
 			PrintLine(GenlogFileNameout2, strization)
 		End If
+		On Error GoTo ERR_DATAOUT
 		Select Case flgStr
 			Case STR_NODOUBLE
 				flexBukken.Col = 1
@@ -285,6 +287,7 @@ CONTINUE_DO_1:
 					End If
 				Next flgFirst
 		End Select
+		On Error GoTo 0
 		Me.Enabled = True
 		' Both handles must be closed before the temp file is copied over the target and deleted.
 		FileClose(intFnOut)
@@ -294,6 +297,13 @@ CONTINUE_DO_1:
 		Me.lblMess.Text = ""
 
 		intErrNumber = MsgBox("データ出力完了！！", MsgBoxStyle.Information, "物件情報出力")
+		Exit Sub
+ERR_DATAOUT:
+		Me.Enabled = True
+		FileClose(intFnOut)
+		FileClose(GenlogFileNameout2)
+		Me.Cursor = System.Windows.Forms.Cursors.Default
+		intErrNumber = MsgBox(Err.Description, MsgBoxStyle.Exclamation, My.Application.Info.Title)
 	End Sub
 
 	Private Sub cmdSelect_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdSelect_1.Click, cmdSelect_0.Click
@@ -331,10 +341,12 @@ CONTINUE_DO_1:
 	Private Sub flexBukken_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles flexBukken.Click
 		Select Case flexBukken.Col
 			Case 1
-				If flexBukken.Item(flexBukken.MouseRow, 1) = True Then
-					flexBukken.Item(flexBukken.MouseRow, 1) = False
-				Else
-					flexBukken.Item(flexBukken.MouseRow, 1) = True
+				If flexBukken.MouseRow > 0 Then
+					If flexBukken.Item(flexBukken.MouseRow, 1) = True Then
+						flexBukken.Item(flexBukken.MouseRow, 1) = False
+					Else
+						flexBukken.Item(flexBukken.MouseRow, 1) = True
+					End If
                 End If
 
             Case 2
@@ -480,7 +492,8 @@ CONTINUE_DO_1:
         ' The plan number comes from hidden column 6.
         basFanPlanning.L_W.PlanNo = basCommon.CIntSafty(flexBukken.Item(intRow, 6))
 
-        ' From here, errors while opening the databases and reading are skipped. Note that the On
+        ' From here, errors while opening the databases and reading are skipped, but a query that
+        ' fails ends the row unwritten. Note that the On
         ' Error GoTo 0 inside the loops below turns that off again.
         On Error Resume Next
 
@@ -491,6 +504,7 @@ CONTINUE_DO_1:
         '入力書類で未履歴の項目を読み込み
         gcmd.CommandText = "SELECT * FROM tblBukken"
         gdbRD = gcmd.ExecuteReader
+        If gdbRD Is Nothing OrElse gdbRD.IsClosed Then GoTo DATAOUT_FAIL
         ' If the table has several rows, the values from the last row remain.
         If gdbRD.HasRows Then
             While gdbRD.Read()
@@ -528,6 +542,7 @@ CONTINUE_DO_1:
         '購入希望者情報集計兼用紙のデータを読み込み
         gcmd.CommandText = "SELECT * FROM tblNots01"
         gdbRD = gcmd.ExecuteReader
+        If gdbRD Is Nothing OrElse gdbRD.IsClosed Then GoTo DATAOUT_FAIL
         If gdbRD.HasRows Then
             While gdbRD.Read()
                 strKobetuData(5) = gdbRD("2").ToString                                                                  '施主名
@@ -544,6 +559,9 @@ CONTINUE_DO_1:
                 intIdx = InStr(strWork, "県")
                 If intIdx = 0 Then
                     intIdx = InStr(strWork, "都")
+                    If Microsoft.VisualBasic.Left(strWork, 3) = "京都府" Then
+                        intIdx = 3
+                    End If
                 End If
                 If intIdx = 0 Then
                     intIdx = InStr(strWork, "府")
@@ -580,6 +598,7 @@ CONTINUE_DO_1:
         '集計兼用紙の登録データーをチェック、あればデータで更新
         gcmd.CommandText = "SELECT * FROM tblBukken"
         gdbRD = gcmd.ExecuteReader
+        If gdbRD Is Nothing OrElse gdbRD.IsClosed Then GoTo DATAOUT_FAIL
         If gdbRD.HasRows Then
             While gdbRD.Read()
                 If Trim(gdbRD("Sesyu").ToString) <> "" Then
@@ -721,6 +740,15 @@ CONTINUE_DO_1:
         Me.Cursor = System.Windows.Forms.Cursors.Default
 
         DataOut = True
+        Exit Function
+DATAOUT_FAIL:
+        If gcnDatabase.State = ConnectionState.Open Then
+            gcnDatabase.Close()
+            If gstrTargetKenDataSource = gcnDatabase.DataSource Then
+                System.IO.Directory.SetLastWriteTime(gstrTargetKenFolder, gdtKenFolderUpdate)
+            End If
+        End If
+        Me.Cursor = System.Windows.Forms.Cursors.Default
 
     End Function
 
