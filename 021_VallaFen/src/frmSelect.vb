@@ -132,6 +132,10 @@ Friend Class frmSelect
 		Else
 			strYYYY1 = Space(4)
 		End If
+		If Not (strYYYY2 = "未指定") Then
+		Else
+			strYYYY2 = Space(4)
+		End If
 		If Not (strYYYY2 = "本日") Then
 		Else
 			strYYYY2 = strYYYY
