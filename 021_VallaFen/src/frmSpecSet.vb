@@ -20,7 +20,9 @@ Public Class frmSpecSet
             Exit Sub
         End If
 
-        SetSpecSet()
+        If SetSpecSet() = False Then
+            Exit Sub
+        End If
 
         Me.DialogResult = Windows.Forms.DialogResult.OK
 
@@ -161,7 +163,7 @@ Public Class frmSpecSet
         Dim intCount As Short
         Dim gcmMstSpec As OleDb.OleDbCommand
 
-        On Error Resume Next
+        On Error GoTo GetSpecSet_Err
 
         'マスターデータベースから取得
         gcnMstSpec.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & gIni.strMstaFolder & "\" & "SpecDB.mdb"
@@ -324,6 +326,16 @@ Public Class frmSpecSet
 
         GetSpecSet = True
         On Error GoTo 0
+        Exit Function
+
+GetSpecSet_Err:
+        MsgBox("出力スペックの取得に失敗しました。" & vbCrLf & Err.Description, MsgBoxStyle.Exclamation, "出力スペックの設定")
+        Resume GetSpecSet_Close
+GetSpecSet_Close:
+        On Error Resume Next
+        gdbRD.Close()
+        gcnMstSpec.Close()
+        On Error GoTo 0
 
     End Function
 
@@ -345,7 +357,7 @@ Public Class frmSpecSet
 
         SetSpecSet = False
 
-        On Error Resume Next
+        On Error GoTo SetSpecSet_Err
 
         'インストールフォルダのDBからコピー
         My.Computer.FileSystem.CopyFile(gIni.strMstaFolder & "\" & "SpecDB.mdb", gIni.strUserFolder & "\" & "SpecDB.mdb", True)
@@ -440,6 +452,16 @@ Public Class frmSpecSet
         gcnMstSpec.Close()
 
         SetSpecSet = True
+        On Error GoTo 0
+        Exit Function
+
+SetSpecSet_Err:
+        MsgBox("出力スペックの登録に失敗しました。" & vbCrLf & Err.Description, MsgBoxStyle.Exclamation, "出力スペックの設定")
+        Resume SetSpecSet_Close
+SetSpecSet_Close:
+        On Error Resume Next
+        gdbRD.Close()
+        gcnMstSpec.Close()
         On Error GoTo 0
 
     End Function
