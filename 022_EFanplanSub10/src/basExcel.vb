@@ -217,7 +217,7 @@ Module basExcel
         Next i
 
         'エクセルシート検索
-        For i = 1 To gintSheetCnt
+        For i = 1 To xlsBook.WorkSheets.Count
             xlsSheet = xlsBook.WorkSheets(i)
             If xlsSheet.Name = strName & " (2)" Then
                 'エクセルシート名修正
