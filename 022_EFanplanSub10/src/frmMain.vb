@@ -106,6 +106,7 @@ Friend Class frmMain
             ' and stops.
             If mblnTrans = False Then
                 mblnTrans = True
+                Call Excel_App_Close()
                 'エラーだった場合は、書き込み可にしたファイルをテンポラリフォルダにコピーし、
                 'そのファイルをオープンする
 
@@ -246,6 +247,12 @@ Friend Class frmMain
             End If
             '-----
 
+        Else
+            If mblnTrans = True Then
+                On Error Resume Next
+                My.Computer.FileSystem.CopyFile(gstrBookName, gstrBookNameSave, True)
+                On Error GoTo 0
+            End If
         End If
 
         Exit Sub
@@ -253,8 +260,18 @@ Friend Class frmMain
 ExcelAttent_Err:
         strTemp = "ExcelAttent ERR=" & Format(Err.Number, "") & vbCrLf & ErrorToString(Err.Number)
         MsgBox(strTemp, MsgBoxStyle.Exclamation, My.Application.Info.Title)
+        Call CloseAttentBook()
         On Error GoTo 0
         Exit Sub
+    End Sub
+
+    Private Sub CloseAttentBook()
+        On Error Resume Next
+        xlsSheet = Nothing
+        If Not xlsBook Is Nothing Then xlsBook.Close(SaveChanges:=False)
+        xlsBook = Nothing
+        Call Excel_App_Close()
+        On Error GoTo 0
     End Sub
 
     Private Sub frmMain_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
@@ -354,6 +371,7 @@ ExcelAttent_Err:
         SheetName = "B留意項目"
 
         If ExSheetOpen2(SheetName, "留意項目", SheetName) = False Then
+            Attention_Print = False
             Exit Function
         End If
 
@@ -374,6 +392,7 @@ ErrerTrap:
             Resume Next
         End If
 
+        Attention_Print = False
         On Error GoTo 0
         Exit Function
 
