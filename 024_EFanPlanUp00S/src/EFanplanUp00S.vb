@@ -149,6 +149,8 @@ Partial Public Class EFanplanUp00S
                         If optSyori_1.Checked = True Then
                             buff = "0000/00/00 00:00:00"
                         End If
+                    Case Else
+                        Continue For
                 End Select
 
 
@@ -158,7 +160,7 @@ Partial Public Class EFanplanUp00S
                         Dim fname1 As String
                         fname1 = mstrTempDir & System.IO.Path.DirectorySeparatorChar & zipItem.FileName
                         My.Computer.FileSystem.CopyFile(fname1, fname, True)
-                    Catch ex As C1.C1Zip.ZipFileException
+                    Catch ex As Exception
                         errMessage = "このファイルは使用できません。"
                         List1.Items.Add(fnames & vbTab & "(" & count & ")" & vbTab & "×" & " " & errMessage)
                         Continue For
@@ -394,6 +396,7 @@ Partial Public Class EFanplanUp00S
         Try
             m_Zip.Open(tmpFilename)
         Catch
+            Cancel()
             Exit Sub
         End Try
 
