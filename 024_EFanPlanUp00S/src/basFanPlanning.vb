@@ -367,7 +367,7 @@ Module basFanPlanning
     Public Const CCHFORMNAME As Short = 32
     Public Const GMEM_MOVEABLE As Short = &H2s
     Public Const GMEM_ZEROINIT As Short = &H40s
-    Public Const GHND As Boolean = (GMEM_MOVEABLE Or GMEM_ZEROINIT)
+    Public Const GHND As Short = (GMEM_MOVEABLE Or GMEM_ZEROINIT)
     ''' <summary>
     ''' These are bits for dmFields. A DEVMODE member is read only when its bit is set.
     ''' </summary>
