@@ -42,7 +42,7 @@ Friend Class frmJYOHO2
                         j = InStr(sAll1, "*")
                         ' Takes the two characters before the first "*", so "Version 12*" gives
                         ' 12. A "*" earlier in the line shifts this.
-                        info_max = Val(Mid$(sAll1, j - 2, 2))
+                        If j > 2 Then info_max = Val(Mid$(sAll1, j - 2, 2))
                     End If
                 End If
             Else
@@ -55,6 +55,7 @@ Friend Class frmJYOHO2
 ' Reached after a normal read and on any open or read error, so lines read before an error stay
 ' listed.
 fopen_err1:
+        FileClose(fno)
 
         ' An empty file also returns 0, so Load shows the not-found message for it too.
         If List1.Items.Count = 0 Then Exit Function
