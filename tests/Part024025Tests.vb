@@ -94,6 +94,24 @@ Public Class Part024025Tests
         End Using
         Assert.Equal("-9", File.ReadAllText(Path.Combine(strRoot, "User", "SUBUp00S.DAT")).Trim())
     End Sub
+
+    ''' <summary>024-2, failure: an update zip that cannot be opened is answered -9, not as an install of 0 files.</summary>
+    <Fact>
+    Public Sub Up00S_BrokenZip_RepliesMinus9()
+        Dim strRoot As String = MakeRunFolderWithExes()
+        Dim strTemp As String = Path.Combine(strRoot, "Tmp", "tmp_up")
+        Directory.CreateDirectory(strTemp)
+        File.WriteAllText(Path.Combine(strTemp, "UPDATE.ZIP"), "not a zip")
+        File.WriteAllText(Path.Combine(strRoot, "User", "SUBUp00S.DAT"), Path.Combine(strRoot, "UPDATE1.VDU3") & vbCrLf & "0" & vbCrLf & "0" & vbCrLf)
+        Using p As Process = StartExe(strRoot, "EFanPlanUp00S.exe")
+            Try
+                Assert.True(p.WaitForExit(60000), "024 did not finish")
+            Finally
+                If Not p.HasExited Then p.Kill()
+            End Try
+        End Using
+        Assert.Equal("-9", File.ReadAllText(Path.Combine(strRoot, "User", "SUBUp00S.DAT")).Trim())
+    End Sub
     ''' <summary>The first shown window of the process whose title passes the test.</summary>
     Private Shared Function WaitWin(ByVal p As Process, ByVal fnTitle As Func(Of String, Boolean), Optional ByVal intSeconds As Integer = 60) As String
         Dim dtEnd As Date = Now.AddSeconds(intSeconds)
