@@ -376,6 +376,7 @@ Module basSpline
             Else
                 FuryoKADO = Point(N).x
                 sngFuryo = FuryoKADO
+                sngSeiatu = VV
             End If
 
         Else
