@@ -570,15 +570,13 @@ Module basSplineYuatu
             klUA(i, i + 1) = klUA(i, i + 1) / klUA(i, i)
             klUZ(i) = klUZ(i) / klUA(i, i)
         Next
-        klUA(n - 1, n - 1) = klUA(n - 1, n - 1) - klUA(n - 2, n - 1) * klUA(n - 1, n - 2)
-        klUZ(n - 1) = klUZ(n - 1) - klUZ(n - 2) * klUA(n - 1, n - 2)
 
         '　解
         klNN(0) = 0#
 
         ' klNN(n) is never assigned and stays 0 from Dim. Together with klNN(0) this gives zero
         ' curvature at both ends.
-        klNN(n - 1) = klUZ(n - 1) / klUA(n - 1, n - 1)
+        klNN(n - 1) = klUZ(n - 1)
         For i = n - 2 To 1 Step -1
             klNN(i) = klUZ(i) - klUA(i, i + 1) * klNN(i + 1)
         Next
