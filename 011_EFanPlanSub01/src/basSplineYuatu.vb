@@ -648,7 +648,7 @@ Module basSplineYuatu
                 ' An X past this slot's last data point leaves the row zero, but PJ still advances
                 ' so the later indices stay aligned with slot 0. The zero X values at the end are
                 ' what the backward scans in calcYuatu trim off.
-                If kn <= n Then
+                If kn >= 0 And kn <= n Then
                     cr32 = 1 / klUE(kn) * (klNN(kn + 1) / 6 * (cr31 - ptDat(kn).x) ^ 3 - klNN(kn) / 6 * (cr31 - ptDat(kn + 1).x) ^ 3) + ((ptDat(kn + 1).y - ptDat(kn).y) / klUE(kn) - klUE(kn) / 6 * (klNN(kn + 1) - klNN(kn))) * cr31 + klUE(kn) / 6 * (klNN(kn + 1) * ptDat(kn).x - klNN(kn) * ptDat(kn + 1).x) - (ptDat(kn + 1).y * ptDat(kn).x - ptDat(kn).y * ptDat(kn + 1).x) / klUE(kn)
                     klDX(PJ, 0) = cr32
                     klDX(PJ, 1) = cr31
