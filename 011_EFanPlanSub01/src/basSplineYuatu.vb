@@ -1077,9 +1077,12 @@ OEXESS:
                         Exit Do
                     End If
                     msi = msi + 1
-                Loop Until msi > gintCalcCntB(msCNT)
+                Loop Until msi > gintPQ_CNTB(msCNT) - 1
 
-                msi_3 = 1 / hb(msi) * (uu(msi + 1) / 6 * (ss - x(msi).x) ^ 3 - uu(msi) / 6 * (ss - x(msi + 1).x) ^ 3) + ((x(msi + 1).y - x(msi).y) / hb(msi) - hb(msi) / 6 * (uu(msi + 1) - uu(msi))) * ss + hb(msi) / 6 * (uu(msi + 1) * x(msi).x - uu(msi) * x(msi + 1).x) - (x(msi + 1).y * x(msi).x - x(msi).y * x(msi + 1).x) / hb(msi)
+                msi_3 = 0
+                If msi >= 0 And msi < gintPQ_CNTB(msCNT) - 1 Then
+                    msi_3 = 1 / hb(msi) * (uu(msi + 1) / 6 * (ss - x(msi).x) ^ 3 - uu(msi) / 6 * (ss - x(msi + 1).x) ^ 3) + ((x(msi + 1).y - x(msi).y) / hb(msi) - hb(msi) / 6 * (uu(msi + 1) - uu(msi))) * ss + hb(msi) / 6 * (uu(msi + 1) * x(msi).x - uu(msi) * x(msi + 1).x) - (x(msi + 1).y * x(msi).x - x(msi).y * x(msi + 1).x) / hb(msi)
+                End If
 
                 gsngCalcP1(msCNT) = msi_3
                 rr = rr + msi_3
