@@ -219,6 +219,7 @@ Partial Public Class frmHinPQDuctMulti
 			' ダクト種類とリストボックスの関係を確認する
 			If mintRevSw = 1 Then
 				If mstrDuctSyu_0 <> "" Then
+					intSyu_0 = -1
 					For i = 0 To cboSyu_0.Items.Count - 1
 						If (lstSyurui.Items(i) = mstrDuctSyu_0) Then
 							intSyu_0 = i
@@ -227,6 +228,7 @@ Partial Public Class frmHinPQDuctMulti
 					Next
 				End If
 				If mstrDuctSyu_1 <> "" Then
+					intSyu_1 = -1
 					For i = 0 To cboSyu_1.Items.Count - 1
 						If (lstSyurui.Items(i) = mstrDuctSyu_1) Then
 							intSyu_1 = i
@@ -235,6 +237,7 @@ Partial Public Class frmHinPQDuctMulti
 					Next
 				End If
 				If mstrDuctSyu_2 <> "" Then
+					intSyu_2 = -1
 					For i = 0 To cboSyu_2.Items.Count - 1
 						If (lstSyurui.Items(i) = mstrDuctSyu_2) Then
 							intSyu_2 = i
@@ -242,9 +245,9 @@ Partial Public Class frmHinPQDuctMulti
 						End If
 					Next
 				End If
-				' If any of the three indexes is still 0, the message is shown and the standard
-				' list is switched on.
-				If intSyu_0 = 0 Or intSyu_1 = 0 Or intSyu_2 = 0 Then
+				' If any of the three saved types has no list entry (index -1), the message is shown
+				' and the standard list is switched on.
+				If intSyu_0 = -1 Or intSyu_1 = -1 Or intSyu_2 = -1 Then
 					Call MsgBox("客先仕様に無いダクト種類を使用しています。" & vbCrLf & "「標準リストに戻す」をONにします。", MsgBoxStyle.Information, "ダクト種類")
 					' The three types are kept across setting the check box, so they hold the same
 					' values afterwards.
