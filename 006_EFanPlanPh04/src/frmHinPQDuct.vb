@@ -748,9 +748,9 @@ Friend Class frmHinPQDuct
 			strHin2 = ""
 			'mainform呼び出しからのときはわたすはずの値がとんでくる
 			If mintRevSw = 1 Then
-				' intIx stays 0 when the saved code is not in the current list. Index 0 is also
-				' the manual entry item.
+				' intIx is -1 when the saved code is not in the current list.
 				If mstrDuctSyu <> "" Then
+					intIx = -1
 					For wk1 = 0 To cboSyu.Items.Count - 1
 						If lstSyurui.Items(wk1) = mstrDuctSyu Then
 							intIx = wk1
@@ -758,7 +758,7 @@ Friend Class frmHinPQDuct
 						End If
 					Next
 				End If
-				If intIx = 0 Then
+				If intIx = -1 Then
 					MsgBox("客先仕様に無いダクト種類を使用しています。" + vbCrLf + "「標準リストに戻す」をONにします。", MsgBoxStyle.Information, "ダクト種類")
 					' The code is kept aside before the checkbox is set and written back
 					' afterwards. This keeps the saved code through the list reload that
