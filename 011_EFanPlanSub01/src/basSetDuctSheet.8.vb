@@ -6,6 +6,7 @@ Partial Module basSetDuctSheet
         Dim TableName As String
         Dim flgEx As Boolean
         Dim flgRet As Boolean
+        Dim blnFailed As Boolean
 
         flgRet = False
 
@@ -50,14 +51,15 @@ Partial Module basSetDuctSheet
             gcmd.Parameters.Clear()
             gcmd.Parameters.AddWithValue("@Hinban", hinbanValue)
             ' A failed update leaves that record with only its IDs; the loop continues and the
-            ' function still returns True.
+            ' function returns False.
             Try
                 gcmd.ExecuteNonQuery()
             Catch ex As Exception
+                blnFailed = True
             End Try
             gcmd.Parameters.Clear()
         Next
-        flgRet = True
+        flgRet = Not blnFailed
         Return flgRet
     End Function
 End Module
