@@ -512,9 +512,8 @@ Partial Module basSetDuctSheet
                             End Select
                         End If
 
-                        Exit Do
-
                     End If
+                    Exit Do
 
                 Loop
                 gdbRDMst.Close()
