@@ -153,4 +153,21 @@ Public Class Part020Tests
         Assert.Equal("-9", File.ReadAllText(Path.Combine(strRoot, "User", "SUB11.DAT")).Trim())
         Assert.False(Directory.Exists(Path.Combine(strRoot, "Work", "T1", "Doc")))
     End Sub
+
+    ''' <summary>
+    ''' 020's spline of a part's P-Q points (basSplineYuatu, linked into 006/007/019): y = x³ sampled at Q 0 to 3 gets the
+    ''' natural cubic spline's second derivatives 4.8 and 16.8 at the two inner points, the curve the losses are read from.
+    ''' </summary>
+    <Fact>
+    Public Sub PartSpline_HasTheNaturalSplineCurvature()
+        Dim dblU(1) As Double
+        OnUi(Sub()
+                 Global.EFanPlanSub11.basSplineYuatu.gintPQ_CNTB(0) = 4
+                 Global.EFanPlanSub11.basSplineYuatu.mSplineforYuatu(New Single() {0, 1, 2, 3}, New Single() {0, 1, 8, 27}, 0)
+                 dblU(0) = Global.EFanPlanSub11.basSplineYuatu.gdblCalcUB0(1)
+                 dblU(1) = Global.EFanPlanSub11.basSplineYuatu.gdblCalcUB0(2)
+             End Sub)
+        Assert.Equal(4.8, dblU(0), 6)
+        Assert.Equal(16.8, dblU(1), 6)
+    End Sub
 End Class
