@@ -405,4 +405,21 @@ Public Class Part011Tests
         End Using
         Assert.Equal(File.ReadAllText(Path.Combine(strRoot, "Msta", "MstKanki_E.DAT")), File.ReadAllText(Path.Combine(strRoot, "User", "MstKanki_E.DAT")))
     End Sub
+
+    ''' <summary>
+    ''' 011's spline of a part's P-Q points (basSplineYuatu): y = x³ sampled at Q 0 to 3 gets the natural cubic spline's
+    ''' second derivatives 4.8 and 16.8 at the two inner points, the curve the losses are read from.
+    ''' </summary>
+    <Fact>
+    Public Sub PartSpline_HasTheNaturalSplineCurvature()
+        Dim dblU(1) As Double
+        OnUi(Sub()
+                 Global.EFanPlanSub01.basSplineYuatu.gintPQ_CNTB(0) = 4
+                 Global.EFanPlanSub01.basSplineYuatu.mSplineforYuatu(New Single() {0, 1, 2, 3}, New Single() {0, 1, 8, 27}, 0)
+                 dblU(0) = Global.EFanPlanSub01.basSplineYuatu.gdblCalcUB0(1)
+                 dblU(1) = Global.EFanPlanSub01.basSplineYuatu.gdblCalcUB0(2)
+             End Sub)
+        Assert.Equal(4.8, dblU(0), 6)
+        Assert.Equal(16.8, dblU(1), 6)
+    End Sub
 End Class
