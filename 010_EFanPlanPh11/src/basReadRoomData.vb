@@ -278,8 +278,8 @@ Module basReadRoomData
         If flexRoom.Rows.Count > 1 Then
             i = flexRoom.Rows.Count - 1
             ' The For limit is evaluated once, so the live check against i ends the loop; the
-            ' extra 50 leaves room for rows inserted below.
-            For ik As Short = 1 To i + 50
+            ' largest Short leaves room for rows inserted below.
+            For ik As Short = 1 To Short.MaxValue
                 If ik > i Then Exit For
                 intFlag = 0
                 lngRoomID = flexRoom.GetData(ik, 22)
