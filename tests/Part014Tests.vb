@@ -174,6 +174,19 @@ Public Class Part014Tests
         Assert.False(File.Exists(Path.Combine(strRoot, "Work", mcstrKanriNo, mcstrKanriNo & "Work.XLS")), "the work book was not deleted")
     End Sub
 
+    ''' <summary>014-1: a saved recipient with no company name (only 担当 and FAX) is listed with an empty name, not the previous row's.</summary>
+    <Fact>
+    Public Sub Recipients_RowWithoutCompany_ListedBlank()
+        Dim strRoot As String = MakeRun("'A設備','田中','03-1111'", "'','佐藤','06-2222'")
+        Dim strNames As String = ""
+        OnUi(Sub()
+                 Dim f As Global.EFanplanSub04.frmFax = OpenFax(strRoot)
+                 strNames = String.Join("|", f.lsvAite.Items.Cast(Of ListViewItem).Select(Function(it) it.SubItems(1).Text))
+                 CloseFax(f)
+             End Sub)
+        Assert.Equal("鈴木工務店|A設備|", strNames)
+    End Sub
+
     ''' <summary>014-1: started by 010 with the project handed over, it opens and seeds the first recipient row.</summary>
     <Fact>
     Public Sub Start_LoadsTheRecipientsOfTheProject()
