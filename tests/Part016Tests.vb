@@ -75,6 +75,17 @@ Public Class Part016Tests
                      "VF-100A,GR-100W,VF-150B,DU-100|78,700", strRead)
     End Sub
 
+    ''' <summary>016-2: the customer handed over (ABC, 3 bytes) is centred in 50 bytes before 殿: 23 spaces before, 24 after.</summary>
+    <Fact>
+    Public Sub Mode2_CoverCustomerCentredInItsWidth()
+        Dim strRoot As String = MakeRun(String.Join(vbCrLf, {mcstrKanriNo, "2", "1", "ABC", " ", " "}) & vbCrLf)
+        RunToEnd(strRoot)
+        Dim book As ExcelStandIn.XlWorkbook = New ExcelStandIn.XlApplication().Workbooks.Open(Path.Combine(strRoot, "Work", mcstrKanriNo, "Doc", mcstrKanriNo & "見積書.XLSX"))
+        Dim strName As String = CStr(book.WorkSheets("表紙").Cells(7, 1).Value)
+        book.Close()
+        Assert.Equal(Space(23) & "ABC" & Space(24) & "殿", strName)
+    End Sub
+
     ''' <summary>
     ''' 016-2: with the tblMituSitei row that 010's 保存 leaves (OutChkTbl only, the other flags as the table gives
     ''' them) the cover is written without the Hyosi Mid Print error and prints the project name.
