@@ -217,11 +217,11 @@ Partial Module basPrint
 
                     intBuzaiID = CIntSafty(.Item(intI, 3))
 
-                    ' Only the first tblPAC_Order row for the BuzaiID is examined. Column 9 takes
+                    ' Only the first tblPAC_Order row for the HontID and BuzaiID is examined. Column 9 takes
                     ' its Order_No only when that row's FloorID equals this grid row's FloorID;
                     ' otherwise 999 stays.
                     gcmd.CommandText = "select * from tblPAC_Order " & _
-                                    " WHERE BuzaiID=" & intBuzaiID & _
+                                    " WHERE HontID=" & intHontID & " AND BuzaiID=" & intBuzaiID & _
                                     " ORDER BY HontID,BuzaiID"
                     gdbRD = gcmd.ExecuteReader
                     If gdbRD.HasRows = False Then
