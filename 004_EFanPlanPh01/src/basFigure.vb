@@ -953,8 +953,7 @@ Module basFigure
 
     ''' <summary>
     ''' Sets the floor ID and floor name of every D or V part in tblBuzaiD. It writes them to the
-    ''' part and to the tblHinbanK rows of its group. Under On Error Resume Next a failing statement
-    ''' is skipped and the next one runs, up to the end of the routine.
+    ''' part and to the tblHinbanK rows of its group.
     ''' </summary>
     Public Sub SetFloorID_80()
         Dim intFloorID As Short = 0
@@ -980,7 +979,7 @@ Module basFigure
 
         gcmd.CommandText = "select * from tblBuzaiD WHERE Kigou='D' OR Kigou='V'"
 
-        On Error Resume Next
+        On Error GoTo 0
         Dim dbRd As OleDb.OleDbDataReader = gcmd.ExecuteReader
 
         If dbRd.HasRows Then
@@ -1015,7 +1014,7 @@ Module basFigure
                         cmdRoom.CommandText = "select * from tblRoom " & _
                             "WHERE ZumenID=" & intZumenID & _
                             " ORDER BY ZumenID,SeqNumber"
-                        On Error Resume Next
+                        On Error GoTo 0
                         Dim dbRdRoom As OleDb.OleDbDataReader = cmdRoom.ExecuteReader
                         If dbRdRoom.HasRows Then
                             While dbRdRoom.Read
@@ -1064,7 +1063,7 @@ Module basFigure
                     cmdRoom.CommandText = "select * from tblRoom " & _
                         "WHERE FloorID=" & intFloorID & _
                         " ORDER BY FloorID"
-                    On Error Resume Next
+                    On Error GoTo 0
 
                     Dim dbRdRoom As OleDb.OleDbDataReader = cmdRoom.ExecuteReader
                     If dbRdRoom.HasRows Then
