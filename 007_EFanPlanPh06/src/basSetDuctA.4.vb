@@ -38,7 +38,7 @@ Partial Module basSetDuctA
 			objTarget.Item(j, 3) = gdbRD.Item("Hinban")
 			
 			' 類似部材品番チェック
-			Select Case Trim(objTarget.Item(j, 3))
+			Select Case Trim(gdbRD.Item("Hinban").ToString)
 				Case "Y1"
 					objTarget.Item(j, 3) = "W0"
 				Case "Y0"
@@ -54,7 +54,7 @@ Partial Module basSetDuctA
 			objTarget.Item(j, 6) = gdbRD.Item("Name")
 			objTarget.Item(j, 7) = gdbRD.Item("P1")
 			' The stored size is scaled by 1000, so 0.1 becomes 100.
-			objTarget.Item(j, 8) = gdbRD.Item("Dsize") * 1000
+			If Not IsDBNull(gdbRD.Item("Dsize")) Then objTarget.Item(j, 8) = gdbRD.Item("Dsize") * 1000
 			objTarget.Item(j, 9) = gdbRD.Item("Dlen")
 			objTarget.Item(j, 10) = gdbRD.Item("Dpos")
 			objTarget.Item(j, 11) = gdbRD.Item("Mas")
