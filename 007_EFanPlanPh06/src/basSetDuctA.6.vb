@@ -119,7 +119,7 @@ Partial Module basSetDuctA
                     .CommandText = "select * from tblDevQ WHERE HontaiID=" & intHontID & " AND RASA=" & intRASA & " AND BuzaiID=" & intBuzaiID & " ORDER BY HontaiID,RASA,BuzaiID"
                     gdbRD = .ExecuteReader()
                     Do While gdbRD.Read
-                        gsngDev(i) = gdbRD("DevR")
+                        gsngDev(i) = CSngSafty(gdbRD("DevR").ToString)
                         gsngDevQTY(i) = CSngSafty(gdbRD("DevRTY").ToString)
                     Loop
                     gdbRD.Close()
