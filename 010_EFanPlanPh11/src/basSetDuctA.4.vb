@@ -50,7 +50,7 @@ Partial Module basSetDuctA
 
             ' Y codes map as Y1 to W0, Y0 to X2, Y2 to X3 and Y3 to X4. The value is trimmed
             ' first.
-            Select Case Trim(objTarget.Item(iRow, 3))
+            Select Case Trim(gdbRD("Hinban").ToString)
                 Case "Y1"
                     objTarget.Item(iRow, 3) = "W0"
                 Case "Y0"
@@ -65,7 +65,7 @@ Partial Module basSetDuctA
             objTarget.Item(iRow, 6) = gdbRD("Name")
             objTarget.Item(iRow, 7) = gdbRD("P1")
             ' Scaled by 1000, e.g. Dsize 0.15 gives 150.
-            objTarget.Item(iRow, 8) = gdbRD("Dsize") * 1000
+            If Not IsDBNull(gdbRD("Dsize")) Then objTarget.Item(iRow, 8) = gdbRD("Dsize") * 1000
             objTarget.Item(iRow, 9) = gdbRD("Dlen")
             objTarget.Item(iRow, 10) = gdbRD("Dpos")
             objTarget.Item(iRow, 11) = gdbRD("Mas")
