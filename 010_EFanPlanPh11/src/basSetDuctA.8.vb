@@ -155,11 +155,11 @@ Partial Module basSetDuctA
         Loop
         gdbRD.Close()
 
-        decNeedQuser = frmMain.flexDuctA.Item(intRow, DuctAIndex.mcintDuctA_VentCnt)
+        decNeedQuser = CDecSafty(frmMain.flexDuctA.Item(intRow, DuctAIndex.mcintDuctA_VentCnt))
         decNeedQ = decNeedQuser
 
         If intAKDFlg = 1 Then
-            decHeight = frmMain.flexDuctA.Item(intRow, DuctAIndex.mcintDuctA_Height)
+            decHeight = CDecSafty(frmMain.flexDuctA.Item(intRow, DuctAIndex.mcintDuctA_Height))
             ' Only the rates 0.3, 0.5 and 0.7 change with height, and each band uses a strict "<",
             ' so a height exactly on a bound falls into the lower-rate band. For example, a rate
             ' of 0.5 with a height of 4.0 m gives 0.3, and a height of exactly 3.9 m also gives
