@@ -130,10 +130,10 @@ Partial Module basPqPrintSpline
                 If gdbRDMst("zeta3") <> 999 Then
                     sngP = gdbRDMst("zeta3")
                 Else
-                    If gdbRDMst("zeta1") <> 999 Then
+                    If IsDBNull(gdbRDMst("zeta1")) = False AndAlso gdbRDMst("zeta1") <> 999 Then
                         sngP = gdbRDMst("zeta1")
                     Else
-                        If gdbRDMst("zeta2") <> 999 Then
+                        If IsDBNull(gdbRDMst("zeta2")) = False AndAlso gdbRDMst("zeta2") <> 999 Then
                             sngP = gdbRDMst("zeta2")
                         End If
                     End If
