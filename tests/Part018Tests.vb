@@ -146,6 +146,37 @@ Public Class Part018Tests
         book.Close()
         Assert.Equal("FY-CF01,,20.00,100.00|,●,20.00,100.00", strRead)
     End Sub
+
+    ''' <summary>
+    ''' 018-3 plan 80 with a part saved without a size (tblBuzaiD Dsize NULL, a grille): 020's ReadBuzaiData leaves its size
+    ''' cell empty and the book is still written with the fan and its exhaust airflow 100 (issue 90).
+    ''' </summary>
+    <Fact>
+    Public Sub Mode0_Plan80_PartWithoutSize_StillWritesEnergyWorkbook()
+        Dim strRoot As String = MakeRun(String.Join(vbCrLf, {mcstrKanriNo, "0", "80", " ", " ", " ", "1", "1"}) & vbCrLf)
+        Sqlite(Path.Combine(strRoot, "Work", mcstrKanriNo, "EFanPlan.mdb"),
+               "UPDATE tblPlan SET PlanNo=80; INSERT INTO tblHinbanD (BuzaiID,HontID,Hinban,Syu,KikiType,ZumenID,RAQ1,SAQ1,SelectNotch) VALUES (1,1,'FY-CF01',0,2,1,100,0,1);" &
+               "INSERT INTO tblBuzaiD (Kigou,BuzaiID,HontID,Hinban,ZumenID,RoomName,FloorName,Dsyu,Dsize,Dlen,Mas,P1,Dpos) VALUES ('D',1,1,'FY-CF01',1,'','1F','',0.1,0,0,0,0)," &
+               "('R',2,1,'N1',1,'居間','1F','N1',0.1,3,0.02,0.3,1),('G',3,1,'GR-100W',1,'居間','1F','',NULL,0,0,1.5,0);" &
+               "INSERT INTO tblPointD (BuzaiID,SubNo,Kigou,SR,AiteBuzaiID,AiteSubNo,Dsize) VALUES (1,1,'D','RA',2,1,0.1),(2,1,'R','',1,1,0.1),(2,2,'R','',3,1,0.1),(3,1,'G','',2,2,0.1);")
+        Using p As Process = StartExe(strRoot, "EFanPlanSub08.exe")
+            Try
+                Dim strEnd As String = Part019Tests.KeysOn(p, "一次エネルギー消費量入力値一覧表", "Return")
+                Assert.True(strEnd <> "", "the end message did not come")
+                Assert.True(Part019Tests.KeysOn(p, "一次エネルギー消費量入力値一覧表", "Tab space", strEnd) <> "", "no offer to open the book")
+                Assert.True(p.WaitForExit(30000), "the program did not end")
+            Finally
+                If Not p.HasExited Then p.Kill()
+            End Try
+        End Using
+        Dim strBooks() As String = Directory.GetFiles(Path.Combine(strRoot, "Work", mcstrKanriNo, "Doc"), mcstrKanriNo & "一次エネルギー消費量入力値一覧表.*")
+        Assert.Single(strBooks)
+        Dim book As ExcelStandIn.XlWorkbook = New ExcelStandIn.XlApplication().Workbooks.Open(strBooks(0))
+        Dim list As ExcelStandIn.XlWorksheet = book.WorkSheets("省エネ内訳")
+        Dim strRead As String = CStr(list.Cells(12, 2).Value) & "," & CStr(list.Cells(12, 5).Value)
+        book.Close()
+        Assert.Equal("FY-CF01,100.00", strRead)
+    End Sub
     ''' <summary>018-3 mistake: without the template KankiMituE in Msta the build stops at the code's "Excel変換" message, writes no book and replies -9.</summary>
     <Fact>
     Public Sub Mode0_WithoutTemplate_MessageAndNoBook()
