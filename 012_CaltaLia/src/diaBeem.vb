@@ -236,13 +236,13 @@ Public Class diaBeem
             Exit Sub
         End If
 
-        ' With width 0, Width - 193 would be negative, which SplitterDistance rejects.
-        If SplitContainer1.Width = 0 Then
+        ' Below 193 plus the panel minimum, Width - 193 would be out of range, which SplitterDistance rejects.
+        If SplitContainer1.Width < mintPanelWidth + SplitContainer1.Panel1MinSize Then
         Else
             SplitContainer1.SplitterDistance = SplitContainer1.Width - mintPanelWidth
         End If
 
-        If SplitContainer2.Width = 0 Then
+        If SplitContainer2.Width < mintPanelWidth + SplitContainer2.Panel1MinSize Then
         Else
             SplitContainer2.SplitterDistance = SplitContainer2.Width - mintPanelWidth
         End If
