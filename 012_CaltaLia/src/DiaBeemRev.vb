@@ -242,13 +242,13 @@ Public Class DiaBeemRev
         ' -1 arrives from the forced reselect in Activated and is skipped.
         If intIDX = -1 Then Exit Sub
 
-        ' Keeps the right-hand input panel mintPanelWidth px wide. It is skipped at width 0
-        ' because the distance would be negative.
-        If SplitContainer1.Width = 0 Then
+        ' Keeps the right-hand input panel mintPanelWidth px wide. It is skipped when the container
+        ' is too narrow, because the distance would be out of range.
+        If SplitContainer1.Width < mintPanelWidth + SplitContainer1.Panel1MinSize Then
         Else
             SplitContainer1.SplitterDistance = SplitContainer1.Width - mintPanelWidth
         End If
-        If SplitContainer2.Width = 0 Then
+        If SplitContainer2.Width < mintPanelWidth + SplitContainer2.Panel1MinSize Then
         Else
             SplitContainer2.SplitterDistance = SplitContainer2.Width - mintPanelWidth
         End If
