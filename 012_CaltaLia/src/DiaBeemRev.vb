@@ -643,8 +643,9 @@ Public Class DiaBeemRev
             Dim intMouseY As Integer
             Dim intX As Integer
             Dim intY As Integer
-            intX = e.X
-            intY = e.Y
+            Dim ptLead As System.Drawing.Point = .PointToClient(Me.PointToScreen(e.Location))
+            intX = ptLead.X
+            intY = ptLead.Y
             intMouseX = c2bX(intX)
             intMouseY = c2bY(intY)
 
