@@ -2070,8 +2070,9 @@ ERR_PROC:
             ' Same scaling as in leadMain_MouseUpEvent, but the pointer position comes from the
             ' form's wheel event. The wheel acts only while leadMain has focus, and Focus() at the
             ' end keeps it there for the next notch.
-            Dim intMouseX As Integer = e.X
-            Dim intMouseY As Integer = e.Y
+            Dim ptLead As System.Drawing.Point = .PointToClient(Me.PointToScreen(e.Location))
+            Dim intMouseX As Integer = ptLead.X
+            Dim intMouseY As Integer = ptLead.Y
             Dim intSX As Integer = c2bX(intMouseX)
             Dim intSY As Integer = c2bY(intMouseY)
             Dim intNewWidth As Integer, intNewHeight As Integer
