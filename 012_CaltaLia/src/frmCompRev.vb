@@ -430,7 +430,8 @@ Public Class frmCompRev
 
     Private Sub frmCompRev_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseWheel
         If Not LEADMain.Focused Then Exit Sub
-        ZoomAt(e.X, e.Y, e.Delta > 0)
+        Dim ptLead As System.Drawing.Point = LEADMain.PointToClient(Me.PointToScreen(e.Location))
+        ZoomAt(ptLead.X, ptLead.Y, e.Delta > 0)
         LEADMain.Focus()
     End Sub
 
