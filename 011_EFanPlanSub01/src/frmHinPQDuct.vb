@@ -663,7 +663,7 @@ Friend Class frmHinPQDuct
                             txtInput(InputCode.mcintDpos).Text = CStr(gdbRD.Item("Dpos_1")) '冬季評価時ダクト 曲り数
                             txtInput(InputCode.mcintq0).Text = Format(CSngSafty(gdbRD.Item("EffectQ").ToString), "0.00") 'q0
                             lblQ1.Text = Format(CSngSafty(gdbRD.Item("EffectQ").ToString), "0.00") 'Effect
-                            If IsDBNull(gdbRD.Item("LH_1").ToString) = False Then mintLH(mintMode) = CIntSafty(gdbRD.Item("LH_1")) Else mintLH(mintMode) = -1
+                            If IsDBNull(gdbRD.Item("LH_1")) = False Then mintLH(mintMode) = CIntSafty(gdbRD.Item("LH_1")) Else mintLH(mintMode) = -1
 
                             '手入力ζの場合はZeta値を読み込む
                             If mintZetaHand = 1 Then
