@@ -367,6 +367,29 @@ Public Class Part012Tests
         Assert.Equal("右 2°補正済み|True", strSeen)
         Assert.True(intDark > 10, "the angle box shows no number")
     End Sub
+    ''' <summary>012-13: 傾き補正 to the left (2.0° left gives 358°, here 330°): the turned 200×100 drawing fills its canvas, its corner near (190,90) lands at (209,83) (issue 90).</summary>
+    <Fact>
+    Public Sub Tilt_LeftTurnLandsInsideTheCanvas()
+        Dim strRoot As String = MakeRunFolder()
+        Dim strOrg As String = Path.Combine(strRoot, "Tmp", "tilt_org.png")
+        Using bmp As New Bitmap(200, 100)
+            Using g As Graphics = Graphics.FromImage(bmp)
+                g.Clear(Color.Black)
+            End Using
+            bmp.Save(strOrg, Imaging.ImageFormat.Png)
+        End Using
+        Dim intRed As Integer = -1
+        OnUi(Sub()
+                 Using f As New Global.CaltaLia.frmTiltWork()
+                     f.mstrFileNameOrg = strOrg
+                     f.msngTilt = 330D
+                     Click(f, "frmTiltWork_Load", f)
+                     Click(f, "cmdSyori_Click", f.cmdSyori)
+                     intRed = DirectCast(f.picTilt.Image, Bitmap).GetPixel(209, 83).R
+                 End Using
+             End Sub)
+        Assert.True(intRed < 100, "the turned drawing is shifted out of its canvas (red " & intRed & ")")
+    End Sub
     ''' <summary>
     ''' 012-2: 読込ﾌｧｲﾙの種類変更, cancelled, keeps the mode and the image; with 画像ファイル chosen it asks for the file
     ''' again and loads the one picked in the file dialog (a 200×100 drawing).
