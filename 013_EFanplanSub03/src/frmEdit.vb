@@ -403,7 +403,7 @@ Friend Class frmEdit
 
 						strHinSpell = strArr(0)
 						strHinKanji = strArr(1)
-						lngTmpPr = CLngSafty(strArr(2))
+						If lngUP > 2 Then lngTmpPr = CLngSafty(strArr(2))
 
 						Me.flexBuzai.SetData(e.Row, 3, strHinSpell)
 						Me.mstrPreHinban = Trim(strHinSpell)
