@@ -205,7 +205,7 @@ Partial Friend Class frmMitu
                         strFlexHinban = Trim(GetMituCellTrim(intLoop, 3))
 
                         If strDbHinban <> "" Then
-                            If strFlexHinban <> strDbHinban And InStr(strFlexHinban, strDbHinban) = False And InStr(strDbHinban, strFlexHinban) = False Then Continue For
+                            If strFlexHinban = "" Or (strFlexHinban <> strDbHinban And InStr(strFlexHinban, strDbHinban) = False And InStr(strDbHinban, strFlexHinban) = False) Then Continue For
                         Else
                             If Trim(gdbRD("HinName").ToString()) <> Trim(GetMituCellTrim(intLoop, 4)) Then Continue For
                         End If
@@ -253,7 +253,7 @@ Partial Friend Class frmMitu
                     strFlexHinban = Trim(GetMituCellTrim(intLoop, 3))
 
                     If strDbHinban <> "" Then
-                        If strFlexHinban <> strDbHinban And InStr(strFlexHinban, strDbHinban) = False And InStr(strDbHinban, strFlexHinban) = False Then Continue For
+                        If strFlexHinban = "" Or (strFlexHinban <> strDbHinban And InStr(strFlexHinban, strDbHinban) = False And InStr(strDbHinban, strFlexHinban) = False) Then Continue For
                     Else
                         If Trim(gdbRD("HinName").ToString()) <> Trim(GetMituCellTrim(intLoop, 4)) Then Continue For
                     End If
