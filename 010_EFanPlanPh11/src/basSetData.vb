@@ -1727,7 +1727,7 @@ LAB_GetEff:
             If MainPN_D.IndexOf("/") > 0 Then
                 MainPN_k = MainPN_D.Split("/")
                 If flgFind = False And MainPN_k(1) <> "" Then
-                    gdbRDMst = CreateCommand(gcmdMst, "select * from MstHinS5 WHERE MainPN=? AND LVMainPN=?", MainPN_D, "/" & MainPN_k(1)).ExecuteReader
+                    gdbRDMst = CreateCommand(gcmdMst, "select * from MstHinS5 WHERE MainPN=? AND LVMainPN=?", MainPN_k(0), "/" & MainPN_k(1)).ExecuteReader
                     Do While gdbRDMst.Read
                         If L_W.Hz = 50 Then
                             If Not IsDBNull(gdbRDMst("EffectK50")) Then sngRet = gdbRDMst("EffectK50")
