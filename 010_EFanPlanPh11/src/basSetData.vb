@@ -678,16 +678,14 @@ LAB_ERR:
             dbRDHint0.Read()
             strCheck_stock = Trim(dbRDHint0("Check_stock").ToString)
             strReleaseDate = Trim(dbRDHint0("ReleaseDate").ToString)
-            ' ReleaseDate and ProduceEnd must hold parsable dates when they are not empty, because
-            ' they are converted implicitly below.
+            ' ReleaseDate and ProduceEnd text that is not a date is handled like an empty date.
             strProductEnd = Trim(dbRDHint0("ProduceEnd").ToString)
             '20230315 変更
             strProductEnd2 = strProductEnd
 
             intFlg_stock = CIntSafty(dbRDHint0("flg_stock").ToString)
 
-            If strReleaseDate <> "" Then
-                dtReleaseDate = strReleaseDate
+            If strReleaseDate <> "" AndAlso Date.TryParse(strReleaseDate, dtReleaseDate) Then
                 strReleaseDate = Format(dtReleaseDate, "yyyy/MM/dd")
                 strReleaseMonth = strReleaseDate
             Else
@@ -699,11 +697,11 @@ LAB_ERR:
                 strReleaseMonth = ""
             End If
 
-            If strProductEnd <> "" Then
-                dtProductEnd = strProductEnd
+            If strProductEnd <> "" AndAlso Date.TryParse(strProductEnd, dtProductEnd) Then
                 strProductEnd = Format(dtProductEnd, "yyyy/MM/dd")
                 strProductEndMonth = strProductEnd
             Else
+                strProductEnd2 = ""
                 dtProductEnd = strToday
                 strProductEnd = Format(dtProductEnd, "yyyy/MM/dd")
                 strProductEndMonth = ""
