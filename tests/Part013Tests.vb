@@ -167,6 +167,40 @@ Public Class Part013Tests
              End Sub)
         Assert.Equal("3,0,7,200|2,1,7,800", strResult)
     End Sub
+    ''' <summary>
+    ''' 013 basSetData (issue 90): 単価・品名 of VF-100A, while another part (VF-100, sorting first) has VF-100A as its
+    ''' MainPN, gives VF-100A's own name beside its own price.
+    ''' </summary>
+    <Fact>
+    Public Sub SetHinmeiTanka_AnotherPartsMainPN_NameOfExactRow()
+        Dim strRoot As String = MakeRun(False)
+        Sqlite(Path.Combine(strRoot, "Msta", "MstHinE.mdb"), "INSERT INTO MstHin0New (Hinban, Hinban_P, MainPN, Hinmei, Hinmei_L, Tanka1, TDate1, ReleaseDate) VALUES ('VF-100', 'VF-100', 'VF-100A', '別の品', '別の品', 9000, '2024/04/01', '2024/04/01')")
+        Dim strHinmei As String = ""
+        Dim lngTanka As Integer
+        OnUi(Sub()
+                 PointIni(Global.EFanplanSub03.basFanPlanning.gIni, strRoot)
+                 Global.EFanplanSub03.basFanPlanning.gcnMstDatabase.Close()
+                 Global.EFanplanSub03.basSetData.SetHinmeiTanka("VF-100A", lngTanka, strHinmei)
+             End Sub)
+        Assert.Equal("天井換気扇 100φ", strHinmei)
+    End Sub
+
+    ''' <summary>
+    ''' 013 basSetData (issue 90): 生産区分 of a part whose ReleaseDate holds text that is not a date (未定) is given as for
+    ''' a part without a date, instead of failing.
+    ''' </summary>
+    <Fact>
+    Public Sub SeisanKbn_ReleaseDateNotADate_AsWithoutDate()
+        Dim strRoot As String = MakeRun(False)
+        Sqlite(Path.Combine(strRoot, "Msta", "MstHinE.mdb"), "UPDATE MstHin0New SET ReleaseDate=NULL WHERE Hinban='VF-100A'; UPDATE MstHin0New SET ReleaseDate='未定' WHERE Hinban='VF-150B'")
+        Dim strKbn As String = ""
+        OnUi(Sub()
+                 PointIni(Global.EFanplanSub03.basFanPlanning.gIni, strRoot)
+                 Global.EFanplanSub03.basFanPlanning.gcnMstDatabase.Close()
+                 strKbn = Global.EFanplanSub03.basSetData.getSeisanKbn("VF-100A") & "|" & Global.EFanplanSub03.basSetData.getSeisanKbn("VF-150B")
+             End Sub)
+        Assert.Equal(strKbn.Split("|"c)(0), strKbn.Split("|"c)(1))
+    End Sub
     ''' <summary>Opens frmMitu in-process as 010's 見積 start opens it (settings pointed at the run folder, KanriNo handed over) and waits for the lines.</summary>
     Private Shared Function OpenMitu(ByVal strRoot As String, Optional ByVal intRows As Integer = 5) As Global.EFanplanSub03.frmMitu
         PointIni(Global.EFanplanSub03.basFanPlanning.gIni, strRoot)
