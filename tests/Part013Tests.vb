@@ -201,6 +201,30 @@ Public Class Part013Tests
              End Sub)
         Assert.Equal(strKbn.Split("|"c)(0), strKbn.Split("|"c)(1))
     End Sub
+    ''' <summary>
+    ''' 013 frmEdit (issue 90): in 明細データ編集 a part pasted tab-separated (number, name, price) whose number is not in
+    ''' the master keeps the pasted name and price.
+    ''' </summary>
+    <Fact>
+    Public Sub EditBlock_TabPastedPart_KeepsNameAndPrice()
+        Dim strRoot As String = MakeRun(True)
+        Dim strRow As String = ""
+        OnUi(Sub()
+                 Dim f As Global.EFanplanSub03.frmMitu = OpenMitu(strRoot)
+                 f.flexMitu.Row = 1
+                 Using dlg As New DialogAnswers("明細データ編集", "-")
+                     OnEditDialog(dlg, Sub(frm)
+                                           Dim e As Global.EFanplanSub03.frmEdit = CType(frm, Global.EFanplanSub03.frmEdit)
+                                           e.flexBuzai.Item(1, 3) = "ZZ-1" & vbTab & "手入力品" & vbTab & "1200"
+                                           e.GetType().GetMethod("flexBuzai_AfterEdit", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(e, {e.flexBuzai, New C1.Win.C1FlexGrid.RowColEventArgs(1, 3)})
+                                           strRow = e.flexBuzai.Item(1, 3) & "," & e.flexBuzai.Item(1, 4) & "," & e.flexBuzai.Item(1, 7)
+                                       End Sub, "cmdExit")
+                     Part014Tests.Press(f, "cmdSyori_Click", f.cmdSyori_0)
+                 End Using
+                 CloseMitu(f)
+             End Sub)
+        Assert.Equal("ZZ-1,手入力品,1,200", strRow)
+    End Sub
     ''' <summary>Opens frmMitu in-process as 010's 見積 start opens it (settings pointed at the run folder, KanriNo handed over) and waits for the lines.</summary>
     Private Shared Function OpenMitu(ByVal strRoot As String, Optional ByVal intRows As Integer = 5) As Global.EFanplanSub03.frmMitu
         PointIni(Global.EFanplanSub03.basFanPlanning.gIni, strRoot)
