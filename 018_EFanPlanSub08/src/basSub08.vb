@@ -851,7 +851,7 @@ Module basSub08
                 If strHinbanD.IndexOf("/") > 0 Then
                     strLVMainPN = strHinbanD.Split("/"c)
                     If blnMst1 = False And strLVMainPN(1) <> "" Then
-                        gcmdMst.CommandText = "select * from MstHinS5 WHERE MainPN='" & Replace(strHinbanD, "'", "''") & "' AND LVMainPN='/" & Replace(strLVMainPN(1), "'", "''") & "'"
+                        gcmdMst.CommandText = "select * from MstHinS5 WHERE MainPN='" & Replace(strLVMainPN(0), "'", "''") & "' AND LVMainPN='/" & Replace(strLVMainPN(1), "'", "''") & "'"
                         gdbRDMst = gcmdMst.ExecuteReader()
                         Do While gdbRDMst.Read = True
                             If L_W.Hz = 50 Then
