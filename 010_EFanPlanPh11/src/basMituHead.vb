@@ -438,7 +438,7 @@ Module basMituHead
         If My.Computer.FileSystem.FileExists(strFileName) = True Then
             intFF = FreeFile()
             FileOpen(intFF, strFileName, OpenMode.Input, OpenAccess.Read, OpenShare.LockReadWrite, 256)
-            strBufData = LineInput(intFF)
+            If EOF(intFF) = 0 Then strBufData = LineInput(intFF)
             vAry = strBufData.Split(",")
             FileClose(intFF)
 
