@@ -234,8 +234,8 @@ Partial Module basDuctSheet_09
                 ' searched to cover the rest.
                 If intBJSw = 1 Then
                     '1000mmの個数計算
-                    If tblDaiMax(0) = 1 Then
-                        ' With a maximum of exactly 1, that single piece 0 is fixed.
+                    If tblDaiMax(0) <= 1 Then
+                        ' With a maximum of 1 or less, that many pieces 0 are fixed.
                         TmpDaiMax = tblDaiMax(0)
                         i = 0
                         ' sngDlen is ByRef, so the caller's variable keeps the shortened length
