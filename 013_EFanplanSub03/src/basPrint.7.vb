@@ -167,6 +167,9 @@ ErrorHandler:
 				'ƒoƒCƒg‚Å‘ª‚è‚ÜD
 				intChk = AnsiLenB(RTrim(strWork))
 				If intChk > intLen - 1 Then
+					If intChk > intLen Then
+						strWork = Mid(RTrim(strMoji) & Space(intLen), intmojisu + 1, intLenW + intj - 1)
+					End If
 					Exit For
 				End If
 			Next 
@@ -175,7 +178,7 @@ ErrorHandler:
 			'–¢‚¾Š”‚ê“ü‚é—p‚ÌŒ©ãŒÀ‚ğ‚¢‚­‚Â€”¸‚¦‚Ä­
 			intmojisu = intmojisu + Len(RTrim(tblKanjiString(inti)))
 			
-			If intmojisu >= AnsiLenB(RTrim(strMoji)) Then
+			If intmojisu >= Len(RTrim(strMoji)) Then
 				'ˆê“ìM‚é‚ÅI—¹!!ƒ²“ü‚é‚Æ‚±‚È‚¢
 				Exit For
 			End If
