@@ -225,6 +225,27 @@ Public Class Part013Tests
              End Sub)
         Assert.Equal("ZZ-1,手入力品,1,200", strRow)
     End Sub
+    ''' <summary>
+    ''' Issue 90: with every data row gone from the duct list, recalculating the totals shows 0 in row 1
+    ''' instead of the old column totals.
+    ''' </summary>
+    <Fact>
+    Public Sub DuctDialog_NoDataRows_TotalsBecomeZero()
+        Dim strResult As String = ""
+        OnUi(Sub()
+                 Dim f As Global.EFanplanSub03.frmDuctMitu = Global.EFanplanSub03.My.MyProject.Forms.frmDuctMitu
+                 With f.flexDuctList
+                     .Cols.Count = 13
+                     .Rows.Count = 2
+                     .Item(1, 7) = "4,800" : .Item(1, 9) = "7,200" : .Item(1, 11) = "7,200"
+                 End With
+                 Global.EFanplanSub03.basMituTotal.CalcDuctKin()
+                 strResult = f.flexDuctList.Item(1, 7) & "|" & f.flexDuctList.Item(1, 9) & "|" & f.flexDuctList.Item(1, 11)
+                 Global.EFanplanSub03.My.MyProject.Forms.frmDuctMitu = Nothing
+             End Sub)
+        Assert.Equal("0|0|0", strResult)
+    End Sub
+
     ''' <summary>Opens frmMitu in-process as 010's 見積 start opens it (settings pointed at the run folder, KanriNo handed over) and waits for the lines.</summary>
     Private Shared Function OpenMitu(ByVal strRoot As String, Optional ByVal intRows As Integer = 5) As Global.EFanplanSub03.frmMitu
         PointIni(Global.EFanplanSub03.basFanPlanning.gIni, strRoot)
