@@ -246,6 +246,40 @@ Public Class Part013Tests
         Assert.Equal("0|0|0", strResult)
     End Sub
 
+    ''' <summary>
+    ''' Issue 90: with 継手 なし (optFYVB_2) the joint rows are dropped, none are added (not even the FY joint
+    ''' NJ-100 that fits the N 100φ ducts), and row 1 is totalled again from the duct rows alone.
+    ''' </summary>
+    <Fact>
+    Public Sub DuctDialog_NoJoints_DropsJointRowsAndRetotals()
+        Dim strRoot As String = MakeRun(True)
+        Dim strResult As String = ""
+        OnUi(Sub()
+                 PointIni(Global.EFanplanSub03.basFanPlanning.gIni, strRoot)
+                 Global.EFanplanSub03.basCommon.OpenKenDB(mcstrKanriNo, Path.Combine(strRoot, "Work"))
+                 Global.EFanplanSub03.basCommon.OpenMstDB()
+                 Global.EFanplanSub03.basFigure.OpenAutoPESDB()
+                 Dim f As Global.EFanplanSub03.frmDuctMitu = Global.EFanplanSub03.My.MyProject.Forms.frmDuctMitu
+                 With f.flexDuctList
+                     .Cols.Count = 13
+                     .Rows.Count = 4
+                     .Item(1, 11) = "9,200"
+                     .Item(2, 0) = "" : .Item(2, 1) = "NB-100-2" : .Item(2, 3) = 2800 : .Item(2, 10) = 3 : .Item(2, 11) = 8400
+                     .Item(3, 0) = "T1" : .Item(3, 1) = "NJ-100" : .Item(3, 3) = 400 : .Item(3, 10) = 2 : .Item(3, 11) = 800
+                 End With
+                 Global.EFanplanSub03.basMituTotal.intLEnd = 2
+                 Global.EFanplanSub03.basMituTotal.tblCon_N(2) = 2
+                 f.optFYVB_2.Checked = True
+                 Global.EFanplanSub03.basMituTotal.SetTugite(1)
+                 Global.EFanplanSub03.basMituTotal.tblCon_N(2) = 0
+                 strResult = f.flexDuctList.Rows.Count & "|" & f.flexDuctList.Item(1, 11)
+                 Global.EFanplanSub03.My.MyProject.Forms.frmDuctMitu = Nothing
+                 Global.EFanplanSub03.basFanPlanning.gcnDatabase.Close()
+                 Global.EFanplanSub03.basFanPlanning.gcnMstDatabase.Close()
+                 Global.EFanplanSub03.basFigure.gcnMstHinAutoPESDatabase.Close()
+             End Sub)
+        Assert.Equal("3|8,400", strResult)
+    End Sub
     ''' <summary>Opens frmMitu in-process as 010's 見積 start opens it (settings pointed at the run folder, KanriNo handed over) and waits for the lines.</summary>
     Private Shared Function OpenMitu(ByVal strRoot As String, Optional ByVal intRows As Integer = 5) As Global.EFanplanSub03.frmMitu
         PointIni(Global.EFanplanSub03.basFanPlanning.gIni, strRoot)
