@@ -280,6 +280,24 @@ Public Class Part013Tests
              End Sub)
         Assert.Equal("3|8,400", strResult)
     End Sub
+    ''' <summary>
+    ''' Issue 90: the estimate-total list (Get_TourokuDATA_EST) gives each kind found in tblEstCalc its type text on
+    ''' its own entry: the FY-0 and VB parts are both 部材.
+    ''' </summary>
+    <Fact>
+    Public Sub EstimateKinds_EachEntryGetsItsTypeText()
+        Dim strRoot As String = MakeRun(False)
+        Sqlite(Path.Combine(strRoot, "Work", "ESTCalc.mdb"), "INSERT INTO tblEstCalc (Syu,Hinban,Daisu) VALUES ('FY-0','GR-100W',1),('VB','DU-100',1);")
+        Dim strResult As String = ""
+        OnUi(Sub()
+                 PointIni(Global.EFanplanSub03.basFanPlanning.gIni, strRoot)
+                 Global.EFanplanSub03.basPrint.OpenEstDB()
+                 Global.EFanplanSub03.basPrint.Get_TourokuDATA_EST()
+                 strResult = Global.EFanplanSub03.basMituTotal.D_C1(0).keisiki & "|" & Global.EFanplanSub03.basMituTotal.D_C1(1).keisiki
+                 Global.EFanplanSub03.basMituTotal.gcnEstDatabase.Close()
+             End Sub)
+        Assert.Equal("部材|部材", strResult)
+    End Sub
     ''' <summary>Opens frmMitu in-process as 010's 見積 start opens it (settings pointed at the run folder, KanriNo handed over) and waits for the lines.</summary>
     Private Shared Function OpenMitu(ByVal strRoot As String, Optional ByVal intRows As Integer = 5) As Global.EFanplanSub03.frmMitu
         PointIni(Global.EFanplanSub03.basFanPlanning.gIni, strRoot)
