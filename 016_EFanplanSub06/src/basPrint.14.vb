@@ -202,6 +202,9 @@ IsKanji2_Err:
 				
 				intTmp = basCommon.AnsiLenB(VB.RTrim(strTMP0))
 				If intTmp > (intLen - 1) Then
+					If intTmp > intLen Then
+						strTMP0 = Mid(VB.RTrim(strMoji) & Space(intLen), strIDX + 1, intCnt + intTMPIdx - 1)
+					End If
 					Exit For
 				End If
 			Next 
@@ -209,7 +212,7 @@ IsKanji2_Err:
 			'空白クリア、変数に格納
 			tblKanjiString(intIDX) = LRString(0, CShort(intLen), " ", VB.RTrim(strTMP0))
 			strIDX = strIDX + VB.Len(VB.RTrim(tblKanjiString(intIDX)))
-			If strIDX >= basCommon.AnsiLenB(VB.RTrim(strMoji)) Then
+			If strIDX >= VB.Len(VB.RTrim(strMoji)) Then
 				Exit For
 			End If
 		Next 
@@ -262,6 +265,9 @@ IsKanji2_Err:
 				Dim intTmp As Integer
 				intTmp = basCommon.AnsiLenB(VB.RTrim(strTMP0))
 				If intTmp > (intLen - 1) Then
+					If intTmp > intLen Then
+						strTMP0 = Mid(VB.RTrim(strMoji) & Space(intLen), strIDX + 1, intCnt + intTMPIdx - 1)
+					End If
 					Exit For
 				End If
 			Next 
@@ -269,7 +275,7 @@ IsKanji2_Err:
 			'空白クリア、変数に格納
 			tblKanjiString(intIDX) = LRString(0, CShort(intLen), " ", VB.RTrim(strTMP0))
 			strIDX = strIDX + VB.Len(VB.RTrim(tblKanjiString(intIDX)))
-			If strIDX >= basCommon.AnsiLenB(VB.RTrim(strMoji)) Then
+			If strIDX >= VB.Len(VB.RTrim(strMoji)) Then
 				Exit For
 			End If
 		Next 
