@@ -24,7 +24,7 @@ Public Class Part002Tests
             End Try
         End Using
     End Sub
-    ''' <summary>002-2 (issue 86): a user RunCostDB.mdb without tblCost still starts to the 初期設定 page, and tblColorName is still added.</summary>
+    ''' <summary>002-2: a user RunCostDB.mdb without tblCost still starts to the 初期設定 page, and tblColorName is still added.</summary>
     <Fact>
     Public Sub Start_WithoutTheCostTableStillSeedsTheColorTable()
         Dim strRoot As String = MakeRunFolderWithExes()
@@ -101,7 +101,7 @@ Public Class Part002Tests
         Assert.Equal("CSV House|1", Sqlite(strDb, "select Kenmei||'|'||PowerSourceCode from tblBukken"))
     End Sub
 
-    ''' <summary>002-11 (issue 86): a project CSV whose first field is blank is still read into tblBukken.</summary>
+    ''' <summary>002-11: a project CSV whose first field is blank is still read into tblBukken.</summary>
     <Fact>
     Public Sub NewPlan_EcoMode_ReadsACsvWithBlankFirstField()
         Dim strRoot As String = MakeRunFolder()

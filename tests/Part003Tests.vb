@@ -397,7 +397,7 @@ Public Class Part003Tests
         Assert.True(blnFocused)
     End Sub
 
-    ''' <summary>003-10 (issue 86): Up in the first field of the detailed page (70) leaves the focus where it is; the key handler does not fail.</summary>
+    ''' <summary>003-10: Up in the first field of the detailed page (70) leaves the focus where it is; the key handler does not fail.</summary>
     <Fact>
     Public Sub Up_OnTheFirstDetailFieldStays()
         Dim strRoot As String = MakeRunFolder()

@@ -574,7 +574,7 @@ Public Class Part004Tests
     End Sub
 
     ''' <summary>
-    ''' 004-3/004-4 (issue 86): CaltaLia ends without leaving a reply (no SUB02.DAT): 図面読込 keeps the drawing's file name
+    ''' 004-3/004-4: CaltaLia ends without leaving a reply (no SUB02.DAT): 図面読込 keeps the drawing's file name
     ''' and counts no drawing; 図面差替 keeps the drawing, its selection and its scale.
     ''' </summary>
     <Fact>
@@ -779,7 +779,7 @@ Public Class Part004Tests
         End Using
     End Sub
 
-    ''' <summary>Issue 86: draws z on a picture at ratio 1 with no offset (plan 0) and returns the error the draw raised, "" if none.</summary>
+    ''' <summary>Draws z on a picture at ratio 1 with no offset (plan 0) and returns the error the draw raised, "" if none.</summary>
     Private Shared Function DrawError(ByVal z As Global.EFanPlanPh01.Zukei) As String
         With Global.EFanPlanPh01.basFanPlanning.L_W
             .Ratio = 1 : .OffsetX = 0 : .OffsetY = 0 : .PlanNo = 0
@@ -797,21 +797,21 @@ Public Class Part004Tests
         Return ""
     End Function
 
-    ''' <summary>Issue 86: a T-joint damper (type 54) whose string has 11 fields (no damper-type field) draws.</summary>
+    ''' <summary>A T-joint damper (type 54) whose string has 11 fields (no damper-type field) draws.</summary>
     <Fact>
     Public Sub Draw_DamperWithElevenFields()
         Dim z As New Global.EFanPlanPh01.Zukei With {.intType = 54, .lngValue1 = 200, .lngValue2 = 200, .lngValue5 = 120, .strStrings = "0,0,0,0,1,0,0,0,0,0,1"}
         Assert.Equal("", DrawError(z))
     End Sub
 
-    ''' <summary>Issue 86: a fan symbol drawn through DrawSymbolFan4 (type 8) with three L connection faces draws.</summary>
+    ''' <summary>A fan symbol drawn through DrawSymbolFan4 (type 8) with three L connection faces draws.</summary>
     <Fact>
     Public Sub Draw_FanWithThreeLFaces()
         Dim z As New Global.EFanPlanPh01.Zukei With {.intType = 8, .lngValue1 = 200, .lngValue2 = 200, .lngValue5 = 200, .intFaceCnt_L = 3, .strStrings = ""}
         Assert.Equal("", DrawError(z))
     End Sub
 
-    ''' <summary>Issue 86: a type 61 equipment symbol on a plan other than 80 (its string is not split) draws.</summary>
+    ''' <summary>A type 61 equipment symbol on a plan other than 80 (its string is not split) draws.</summary>
     <Fact>
     Public Sub Draw_Type61SymbolOffPlan80()
         Dim z As New Global.EFanPlanPh01.Zukei With {.intType = 61, .lngValue1 = 200, .lngValue2 = 200, .lngValue5 = 100, .strStrings = "1,V"}

@@ -333,7 +333,7 @@ Public Class Part006Tests
         Assert.Equal("False,True;False,True;True,True;(未使用),False,適合適合,適合適合,260.00,True", strShown)
     End Sub
 
-    ''' <summary>issue 71: Bed split by 詳細計算 into 8 + 2 m² (its tblRoomCalc rows as 005 saves them) is counted once: the judgement panel shows the need and count of the project without the split, rounded by tblMath_Method as 005 rounds them (Living 31.25 m³ to 31.3: 0.5 × 55.3 = 27.7).</summary>
+    ''' <summary>Bed split by 詳細計算 into 8 + 2 m² (its tblRoomCalc rows as 005 saves them) is counted once: the judgement panel shows the need and count of the project without the split, rounded by tblMath_Method as 005 rounds them (Living 31.25 m³ to 31.3: 0.5 × 55.3 = 27.7).</summary>
     <Fact>
     Public Sub Judgement_CountsADetailCalcRoomOnce()
         Dim strRoot As String = MakeRunFolder()
@@ -382,7 +382,7 @@ Public Class Part006Tests
         Assert.Equal("21,Ｑ－ｈｉシステム,1", Sqlite(strDb, "select PlanNo||','||PlanName||','||PlanGroupNo from tblPlan"))
     End Sub
 
-    ''' <summary>issue 60 (006-3): プラン変更 to Ｑ－ｈｉシステム, the change confirmed, then いいえ in 再自動選定: the old plan stays on the page, in L_W (the hand-over) and in tblPlan.</summary>
+    ''' <summary>006-3: プラン変更 to Ｑ－ｈｉシステム, the change confirmed, then いいえ in 再自動選定: the old plan stays on the page, in L_W (the hand-over) and in tblPlan.</summary>
     <Fact>
     Public Sub PlanChange_NoReselectionKeepsTheOldPlan()
         Dim strRoot As String = MakeRunFolder()
@@ -673,7 +673,7 @@ Public Class Part006Tests
         Assert.Equal("1|FV-S301|9|W0|フレキダクト", Sqlite(Path.Combine(strRoot, "Work", mcstrKanriNo, "EFanPlan.mdb"), "select RoomID||'|'||Hinban||'|'||cast(KikiFlg as integer)||'|'||DuctCode||'|'||Syu from tblDuctPipe"))
     End Sub
 
-    ''' <summary>006-15 (issue 86): on a fan with no stored extension, a duct type that takes a length tried and なし chosen again, OK closes at once (no length asked).</summary>
+    ''' <summary>006-15: on a fan with no stored extension, a duct type that takes a length tried and なし chosen again, OK closes at once (no length asked).</summary>
     <Fact>
     Public Sub DuctExtension_NoExtensionClosesOnOk()
         Dim strShown As String = OnHinban(MakeRunFolder(), Function(h)
@@ -952,7 +952,7 @@ Public Class Part006Tests
         Assert.Equal("0", Sqlite(strDb, "select count(*) from tblHinban"))
     End Sub
 
-    ''' <summary>006-32 (issue 86): プラン変更 with diaSymbolKill's default keeps the local equipment symbols, also when there are more than 301 of them.</summary>
+    ''' <summary>006-32: プラン変更 with diaSymbolKill's default keeps the local equipment symbols, also when there are more than 301 of them.</summary>
     <Fact>
     Public Sub PlanChange_KeepsManyLocalSymbols()
         Dim strRoot As String = MakeRunFolder()
@@ -1002,7 +1002,7 @@ Public Class Part006Tests
     End Sub
 
     ''' <summary>
-    ''' issue 53 (006-28 then 006-29): 保存 leaves the local row 台所 without a part as it showed it (no "#" in its part cell),
+    ''' 006-28 then 006-29: 保存 leaves the local row 台所 without a part as it showed it (no "#" in its part cell),
     ''' so leaving the page still asks about local rows without a part (局所換気の確認; キャンセル stays).
     ''' </summary>
     <Fact>
@@ -1022,7 +1022,7 @@ Public Class Part006Tests
         Assert.Equal(";True", strShown)
     End Sub
 
-    ''' <summary>issue 53 (006-8, 局所換気): with the local grid shown, the visible 品番変更 opens 品番情報 on its selected row 台所.</summary>
+    ''' <summary>006-8, 局所換気: with the local grid shown, the visible 品番変更 opens 品番情報 on its selected row 台所.</summary>
     <Fact>
     Public Sub LocalView_ChangePartOpensTheLocalRow()
         Dim strRoot As String = MakeRunFolder()
@@ -1048,7 +1048,7 @@ Public Class Part006Tests
     End Sub
 
     ''' <summary>
-    ''' issue 53 (006-8 with 006-28): on Living, saved without a part, 品番情報's 天井換気扇 VF-100A (the plan's own unit) lists
+    ''' 006-8 with 006-28: on Living, saved without a part, 品番情報's 天井換気扇 VF-100A (the plan's own unit) lists
     ''' the outdoor hoods of its hood type (the shipped FY-HD100, FY-HD100S) and no colour name (the part has no colour suffix);
     ''' FY-HD100, 適用 and 保存 write the unit and its hood.
     ''' </summary>
@@ -1137,7 +1137,7 @@ Public Class Part006Tests
     End Sub
 
     ''' <summary>
-    ''' issue 60 (006-18 then 006-28, 局所換気): the visible 機器クリア (Yes) on 台所's saved part VF-150B leaves the row as the
+    ''' 006-18 then 006-28, 局所換気: the visible 機器クリア (Yes) on 台所's saved part VF-150B leaves the row as the
     ''' loader gives a local row without a part, so 保存 goes on and writes 台所 without a part ("#").
     ''' </summary>
     <Fact>
@@ -1160,7 +1160,7 @@ Public Class Part006Tests
     End Sub
 
     ''' <summary>
-    ''' issue 60 (006-9, 局所換気): each unit 品番情報 offers 台所 (KF-100H, VF-100A, VF-150B) has its shipped flows: 選択
+    ''' 006-9, 局所換気: each unit 品番情報 offers 台所 (KF-100H, VF-100A, VF-150B) has its shipped flows: 選択
     ''' lists its notches with their exhaust flow, and no 風量取得 message shows.
     ''' </summary>
     <Fact>

@@ -48,7 +48,7 @@ Public Class Part007CalcTests
         End Using
     End Sub
 
-    ''' <summary>Issue 69: the 換気計算詳細 tab from the judgement (phase 11) shows the detail panel in the judgement's place.</summary>
+    ''' <summary>The 換気計算詳細 tab from the judgement (phase 11) shows the detail panel in the judgement's place.</summary>
     <Fact>
     Public Sub Phase11_DetailTab_HidesTheJudgement()
         Dim strRoot As String = MakeCalcProject("PhaseNo=11", 0)
@@ -83,7 +83,7 @@ Public Class Part007CalcTests
     End Sub
 
     ''' <summary>
-    ''' Issue 71: both rooms in 共用1, Bed split by 詳細計算 (tblRoomCalc, one row named Loft): the rows are read under Bed and
+    ''' Both rooms in 共用1, Bed split by 詳細計算 (tblRoomCalc, one row named Loft): the rows are read under Bed and
     ''' counted once, 必要換気量 the rooms' own (48 and 24 m³ at 0.5 回/h). A named row stopped Activated (RoomNameSet).
     ''' </summary>
     <Fact>

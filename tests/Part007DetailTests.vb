@@ -226,7 +226,7 @@ Public Class Part007DetailTests
     End Sub
 
     ''' <summary>
-    ''' issue 82, item 2: the branched 塩ビ管 (A0) duct drawn at 1/19.5 (0.82, 3.20 and 7.47 m): 保存 writes each length
+    ''' The branched 塩ビ管 (A0) duct drawn at 1/19.5 (0.82, 3.20 and 7.47 m): 保存 writes each length
     ''' rounded up to the half metre plus the masters' 0.5 m. The masters held A0 at 100 and 150, not at the 900 that
     ''' getDuctMethod looks A0 and A1 up at, so each took 1 m (2.0, 4.5, 8.5).
     ''' </summary>
@@ -246,7 +246,7 @@ Public Class Part007DetailTests
     End Sub
 
     ''' <summary>
-    ''' issue 45 (007-31 on a branched duct, no ratios entered): the sheet splits the fan's flow over the two routes at the
+    ''' 007-31 on a branched duct, no ratios entered: the sheet splits the fan's flow over the two routes at the
     ''' branch (the no-ratio calculation shares it by the branch's port counts, 64 m³/h each: 128.0 m³/h at 3.07 Pa), and its
     ''' rows carry their captions (風量, 圧力損失...: they were blank), as the sheet the detail keeps for undo (Work\UndoRAT.xls) shows.
     ''' </summary>
@@ -270,7 +270,7 @@ Public Class Part007DetailTests
     End Sub
 
     ''' <summary>
-    ''' issue 70: the planned unit's duct ends on the hood KH-600 (its part row as placing and 判定 leave it: 0.1 m, no ζ):
+    ''' The planned unit's duct ends on the hood KH-600 (its part row as placing and 判定 leave it: 0.1 m, no ζ):
     ''' the sheet takes the hood's ζ from its master (tbl_grille_KITCHEN zetaRA 0.8), so its loss moves the unit's point
     ''' (保存: 121.5 m³/h at 14.4 Pa, (0.8 + 0.2 + 0.3)·Pd; 126.5|6.01 while the hood's ζ was 0).
     ''' </summary>
@@ -310,7 +310,7 @@ Public Class Part007DetailTests
     End Sub
 
     ''' <summary>
-    ''' issue 79 on the branched duct, its branch a BY-100 (ζ 0.5): 最終風量分配率 60/40 stores the unit's mark (RAQdev 1)
+    ''' On the branched duct, its branch a BY-100 (ζ 0.5): 最終風量分配率 60/40 stores the unit's mark (RAQdev 1)
     ''' with its rows, so the detail's next start applies them (it split 62/62 until OK was pressed again); there the branch
     ''' keeps its loss (its base flow came only to duct columns: 0 Pa, 127.0 m³/h at 4.94 Pa): 125.0 m³/h at 9.05 Pa
     ''' (the branch 0.5·Pd at the whole flow, the trunk, Living's duct at its 60 %).
@@ -347,7 +347,7 @@ Public Class Part007DetailTests
     End Sub
 
     ''' <summary>
-    ''' issue 82: the branched duct's ends of two kinds, Living's the hood KH-600 (h, ζ 0.8) and Bed's the grille GR-100W
+    ''' The branched duct's ends of two kinds, Living's the hood KH-600 (h, ζ 0.8) and Bed's the grille GR-100W
     ''' (A, ζ 0), Bed's duct 20 m: the ends stand in one block, so each route is followed to the unit. With no ratios Bed's
     ''' route decides the point, 119.5 m³/h at 18.22 Pa (0 + 10.73 + 5.36 + 2.15 at 59.75 per route; it stayed at the hood's
     ''' 122.5|12.1, Bed's column empty below the ends); with 60/40 stored Bed takes its 40 %, 121.5 at 14.85 (its route at

@@ -503,7 +503,7 @@ Public Class Part007DialogTests
     End Sub
 
     ''' <summary>
-    ''' Issue 69: a unit placed with 描画(D) takes its floor's name (Floor_1) on its part row; 保存 writes it to tblBuzaiD, and phase
+    ''' A unit placed with 描画(D) takes its floor's name (Floor_1) on its part row; 保存 writes it to tblBuzaiD, and phase
     ''' 11's unit list (tblHinbanK.FloorNew, which 016's estimate needs) takes it from that row.
     ''' </summary>
     <Fact>
@@ -520,7 +520,7 @@ Public Class Part007DialogTests
     End Sub
 
     ''' <summary>
-    ''' Issue 69: a unit placed with 描画(D) beside the planned one, then the toolbar's 換気計算詳細: the outlets' split (tblDevD)
+    ''' A unit placed with 描画(D) beside the planned one, then the toolbar's 換気計算詳細: the outlets' split (tblDevD)
     ''' names both units. It was taken from the plan as last saved, so a unit placed or replaced since was missing or stale.
     ''' </summary>
     <Fact>
@@ -537,7 +537,7 @@ Public Class Part007DialogTests
     End Sub
 
     ''' <summary>
-    ''' Issue 69: a unit placed on the plan after a visit to 換気計算詳細 is in what 次へ writes (tblHinbanK, the estimate's
+    ''' A unit placed on the plan after a visit to 換気計算詳細 is in what 次へ writes (tblHinbanK, the estimate's
     ''' unit list); the detail's copy of the list, taken before, was written instead.
     ''' </summary>
     <Fact>

@@ -376,7 +376,7 @@ Public Class Part007PlanTests
     End Sub
 
     ''' <summary>
-    ''' Issue 78: 次へ from the plan (ChangePhase 2, no visit to the detail) writes the drawn duct's length and bend as the
+    ''' 次へ from the plan (ChangePhase 2, no visit to the detail) writes the drawn duct's length and bend as the
     ''' detail's entry takes them (1.0 m, one bend); it wrote 0, so 013, ダクト総長 and 換気計算書 had none.
     ''' </summary>
     <Fact>

@@ -88,7 +88,7 @@ Public Class Part007PropTests
     End Sub
 
     ''' <summary>
-    ''' issue 88 (frmPropX OK on a box with no box row yet): the row OK adds takes f and ζ of tbl_grille_VHS (VHS-150: 50, 1.2)
+    ''' frmPropX OK on a box with no box row yet: the row OK adds takes f and ζ of tbl_grille_VHS (VHS-150: 50, 1.2)
     ''' and 保存 writes them to tblBuzaiVHS; the scale went into column 4 over f, so f was 1 and ζ 0.
     ''' </summary>
     <Fact>
@@ -292,7 +292,7 @@ Public Class Part007PropTests
     End Sub
 
     ''' <summary>
-    ''' issue 14 (frmPropD スイッチ, 階数, 部屋名): a ceiling unit whose part names a switch type (tbl_Hontai.SWType S1: SW-1, SW-1C);
+    ''' frmPropD スイッチ, 階数, 部屋名: a ceiling unit whose part names a switch type (tbl_Hontai.SWType S1: SW-1, SW-1C);
     ''' SW-1C chosen (cboSW) and 1F Living; the floor changed to 2F drops the room of 1F (cboFloor: list and room ID cleared);
     ''' "Hall" typed into the room combo (cboRoom.Validated: the typed name is the room); OK and 保存 write them to tblBuzaiD.
     ''' </summary>
@@ -355,7 +355,7 @@ Public Class Part007PropTests
     End Sub
 
     ''' <summary>
-    ''' issues 13/14 (007-51/007-57 局所換気兼用 and 系統番号, 007-26 保存): the placed VF-100J (共用, notch 強) gets the local use
+    ''' 007-51/007-57 局所換気兼用 and 系統番号, 007-26 保存: the placed VF-100J (共用, notch 強) gets the local use
     ''' ticked with its notch 弱 and the system K-1; OK adds the magenta *局所 row below it; 保存 writes one tblHinbanD row whose
     ''' own notch stays 強 (1) with KeitouNo and Local_Sw, the local notch going to SelectNotch_L (2), as ReadHontaiData reads it back.
     ''' </summary>
@@ -386,7 +386,7 @@ Public Class Part007PropTests
     End Sub
 
     ''' <summary>
-    ''' issue 45 (007-70, 一括設定・壁 on a unit with local use): the planned unit as a pipe fan (KikiFlg_N 40201) with 局所換気兼用
+    ''' 007-70, 一括設定・壁 on a unit with local use: the planned unit as a pipe fan (KikiFlg_N 40201) with 局所換気兼用
     ''' (Local_Sw 1: the plan loader puts its *局所 row below it); its floor changed 1F -> 2F, 適用 and 保存 write 2F. The dialog
     ''' listed the *局所 row as a unit of its own, written after the unit with 1F.
     ''' </summary>
@@ -411,7 +411,7 @@ Public Class Part007PropTests
     End Sub
 
     ''' <summary>
-    ''' issue 45 (007-50 情報表示 on a grille, 007-7): the planned grille GR-100W opened with key I fills itself without being clicked
+    ''' 007-50 情報表示 on a grille, 007-7: the planned grille GR-100W opened with key I fills itself without being clicked
     ''' active (its title names the part; it kept the designer's frmPropA until clicked, then threw on the empty 図面の移動 list);
     ''' its room list offers 1F Living and 1F Bed; Bed chosen, OK (the ring-plate question answered OK) and 保存 write it.
     ''' </summary>
@@ -436,7 +436,7 @@ Public Class Part007PropTests
     End Sub
 
     ''' <summary>
-    ''' issue 45 (007-8/007-65 記号位置変更): on the planned grille, key K opens 凡例記号位置の調整 (filled without being clicked
+    ''' 007-8/007-65 記号位置変更: on the planned grille, key K opens 凡例記号位置の調整 (filled without being clicked
     ''' active) with the legend mark to drag drawn as its text says, a green square; it was drawn white on white.
     ''' </summary>
     <Fact>
@@ -454,7 +454,7 @@ Public Class Part007PropTests
     End Sub
 
     ''' <summary>
-    ''' issue 45 (007-48/007-69): with FDあり chosen (cboFD), 一括設定・壁's 室外端末 一括変更 on the planned unit as a pipe fan
+    ''' 007-48/007-69: with FDあり chosen (cboFD), 一括設定・壁's 室外端末 一括変更 on the planned unit as a pipe fan
     ''' (KikiFlg_N 40201) with its exhaust hood HD-100A opens the hood part choice, its filter set to duct size 100 and the project's FD type (the master's Hood_Dsize and
     ''' Hood_Fuzoku_FD codes; frmPropA's connection labels, which it reads); it threw (物件ファイル保存の確認 followed).
     ''' </summary>
@@ -483,7 +483,7 @@ Public Class Part007PropTests
     End Sub
 
     ''' <summary>
-    ''' issue 45 (007-49 情報表示 on a duct): frmPropDuct shows the duct's bends as the drawing gives them (曲がり数 1, as its
+    ''' 007-49 情報表示 on a duct: frmPropDuct shows the duct's bends as the drawing gives them (曲がり数 1, as its
     ''' length); the label kept its designer text Label1.
     ''' </summary>
     <Fact>
@@ -502,7 +502,7 @@ Public Class Part007PropTests
     End Sub
 
     ''' <summary>
-    ''' issue 69 (007-49 情報表示 on a duct): 形状 矩形ダクト with 200 × 100 and OK make the duct A1 (its kind 矩形ダクト, as
+    ''' 007-49 情報表示 on a duct: 形状 矩形ダクト with 200 × 100 and OK make the duct A1 (its kind 矩形ダクト, as
     ''' optKei_1 finds it in the master) and 保存 writes it with its sides in metres; the master had no A1, so it stayed A0.
     ''' </summary>
     <Fact>
@@ -525,7 +525,7 @@ Public Class Part007PropTests
     End Sub
 
     ''' <summary>
-    ''' issue 69 (007-49): 形状 矩形ダクト shows the rectangle's λ and ζ (tbl_duct A1 at 900); the master had no A1 row, so both went blank.
+    ''' 007-49: 形状 矩形ダクト shows the rectangle's λ and ζ (tbl_duct A1 at 900); the master had no A1 row, so both went blank.
     ''' </summary>
     <Fact>
     Public Sub PropDuct_RectangleChosen_ShowsItsLambdaAndZeta()
@@ -545,7 +545,7 @@ Public Class Part007PropTests
     End Sub
 
     ''' <summary>
-    ''' issue 45 (007-54 情報表示 on a filter unit J): the master's filter unit FU-100 (tbl_filterunit: filter F2, NOx N0) placed
+    ''' 007-54 情報表示 on a filter unit J: the master's filter unit FU-100 (tbl_filterunit: filter F2, NOx N0) placed
     ''' with its two ports opens frmPropJ with its filter kinds (フィルター, なし) and OK closes it; the master had no filter
     ''' unit nor filter codes, so Activated threw on the empty lists (cboFilter.SelectedIndex = 0) and 物件ファイル保存の確認 followed.
     ''' </summary>

@@ -138,7 +138,7 @@ Public Class Part007Tests
         End Using
     End Sub
 
-    ''' <summary>007-3 (issue 86): a right click on a drawing with no shape on it opens no error; 保存 still writes the plan.</summary>
+    ''' <summary>007-3: a right click on a drawing with no shape on it opens no error; 保存 still writes the plan.</summary>
     <Fact>
     Public Sub RightClick_OnAnEmptyDrawing_Save()
         Dim strRoot As String = MakeProject()
@@ -399,7 +399,7 @@ Public Class Part007Tests
     End Sub
 
     ''' <summary>
-    ''' 007-3/007-12 (issue 6, "007 draws a duct line"): the palette's ダクト100φ with 描画(D), then clicks from the unit's RA
+    ''' 007-3/007-12: the palette's ダクト100φ with 描画(D), then clicks from the unit's RA
     ''' port draw the duct on the plan segment by segment (the rubber band and the segments through the Windows drawing
     ''' calls); 保存 writes its two segments to tblZukeiD (zktBezier), its part to tblBuzaiD and its start, snapped onto the unit's RA port, to tblPointD.
     ''' </summary>
@@ -540,7 +540,7 @@ Public Class Part007Tests
     End Sub
 
     ''' <summary>
-    ''' Issue 69: with 不燃(VB) as the set duct kind (設定ダクト種類), the detail's first P-Q plot sets up the duct form without
+    ''' With 不燃(VB) as the set duct kind (設定ダクト種類), the detail's first P-Q plot sets up the duct form without
     ''' checking that kind against a size not yet read (no 「φ0 の 不燃(VB) はありません」), so the unit's operating point is shown.
     ''' </summary>
     <Fact>
@@ -603,7 +603,7 @@ Public Class Part007Tests
         Assert.Equal("VF-100J|　金　￥20,000.-（税込）", strRead)
     End Sub
 
-    ''' <summary>007-27 (issue 86): 202 hand-entered room items (tblBuzaiK kind 101) of rooms no longer planned; 次へ removes them and hands over.</summary>
+    ''' <summary>007-27: 202 hand-entered room items (tblBuzaiK kind 101) of rooms no longer planned; 次へ removes them and hands over.</summary>
     <Fact>
     Public Sub Phase11_Next_WithManyRoomItems_HandsOver()
         Dim strRoot As String = MakePlannedProject("PhaseNo=11")

@@ -367,7 +367,7 @@ Public Class Part012Tests
         Assert.Equal("右 2°補正済み|True", strSeen)
         Assert.True(intDark > 10, "the angle box shows no number")
     End Sub
-    ''' <summary>012-13: 傾き補正 to the left (2.0° left gives 358°, here 330°): the turned 200×100 drawing fills its canvas, its corner near (190,90) lands at (209,83) (issue 90).</summary>
+    ''' <summary>012-13: 傾き補正 to the left (2.0° left gives 358°, here 330°): the turned 200×100 drawing fills its canvas, its corner near (190,90) lands at (209,83).</summary>
     <Fact>
     Public Sub Tilt_LeftTurnLandsInsideTheCanvas()
         Dim strRoot As String = MakeRunFolder()

@@ -168,7 +168,7 @@ Public Class Part013Tests
         Assert.Equal("3,0,7,200|2,1,7,800", strResult)
     End Sub
     ''' <summary>
-    ''' 013 basSetData (issue 90): 単価・品名 of VF-100A, while another part (VF-100, sorting first) has VF-100A as its
+    ''' 013 basSetData: 単価・品名 of VF-100A, while another part (VF-100, sorting first) has VF-100A as its
     ''' MainPN, gives VF-100A's own name beside its own price.
     ''' </summary>
     <Fact>
@@ -186,7 +186,7 @@ Public Class Part013Tests
     End Sub
 
     ''' <summary>
-    ''' 013 basSetData (issue 90): 生産区分 of a part whose ReleaseDate holds text that is not a date (未定) is given as for
+    ''' 013 basSetData: 生産区分 of a part whose ReleaseDate holds text that is not a date (未定) is given as for
     ''' a part without a date, instead of failing.
     ''' </summary>
     <Fact>
@@ -202,7 +202,7 @@ Public Class Part013Tests
         Assert.Equal(strKbn.Split("|"c)(0), strKbn.Split("|"c)(1))
     End Sub
     ''' <summary>
-    ''' 013 frmEdit (issue 90): in 明細データ編集 a part pasted tab-separated (number, name, price) whose number is not in
+    ''' 013 frmEdit: in 明細データ編集 a part pasted tab-separated (number, name, price) whose number is not in
     ''' the master keeps the pasted name and price.
     ''' </summary>
     <Fact>
@@ -226,7 +226,7 @@ Public Class Part013Tests
         Assert.Equal("ZZ-1,手入力品,1,200", strRow)
     End Sub
     ''' <summary>
-    ''' Issue 90: with every data row gone from the duct list, recalculating the totals shows 0 in row 1
+    ''' With every data row gone from the duct list, recalculating the totals shows 0 in row 1
     ''' instead of the old column totals.
     ''' </summary>
     <Fact>
@@ -247,7 +247,7 @@ Public Class Part013Tests
     End Sub
 
     ''' <summary>
-    ''' Issue 90: with 継手 なし (optFYVB_2) the joint rows are dropped, none are added (not even the FY joint
+    ''' With 継手 なし (optFYVB_2) the joint rows are dropped, none are added (not even the FY joint
     ''' NJ-100 that fits the N 100φ ducts), and row 1 is totalled again from the duct rows alone.
     ''' </summary>
     <Fact>
@@ -281,7 +281,7 @@ Public Class Part013Tests
         Assert.Equal("3|8,400", strResult)
     End Sub
     ''' <summary>
-    ''' Issue 90: the estimate-total list (Get_TourokuDATA_EST) gives each kind found in tblEstCalc its type text on
+    ''' The estimate-total list (Get_TourokuDATA_EST) gives each kind found in tblEstCalc its type text on
     ''' its own entry: the FY-0 and VB parts are both 部材.
     ''' </summary>
     <Fact>
@@ -523,7 +523,7 @@ Public Class Part013Tests
     End Sub
 
     ''' <summary>
-    ''' Issue 69: for a free design (plan 80) OK writes the drawn ducts under their units (Syu 1, code and size in mm,
+    ''' For a free design (plan 80) OK writes the drawn ducts under their units (Syu 1, code and size in mm,
     ''' DlenNeed the length), the rows 010's ダクト総長 reads; a duct without a length and the old rows are left out.
     ''' </summary>
     <Fact>
@@ -552,7 +552,7 @@ Public Class Part013Tests
     End Sub
 
     ''' <summary>
-    ''' Issue 69: leaving a free design's phase 11 (007: Get_HyousiData with mintDuctCalcSw 1, then the duct dialog's OK)
+    ''' Leaving a free design's phase 11 (007: Get_HyousiData with mintDuctCalcSw 1, then the duct dialog's OK)
     ''' on a new plan puts the drawn N1 100φ duct's 3.5 m in 必要ダクト長さ and prices its pieces from the masters, so
     ''' OK stores the cheapest mix (two 2 m pieces) and the joint between them as the estimate's duct rows (RoomID 310).
     ''' </summary>

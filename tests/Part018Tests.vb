@@ -149,7 +149,7 @@ Public Class Part018Tests
 
     ''' <summary>
     ''' 018-3 plan 80 with a part saved without a size (tblBuzaiD Dsize NULL, a grille): 020's ReadBuzaiData leaves its size
-    ''' cell empty and the book is still written with the fan and its exhaust airflow 100 (issue 90).
+    ''' cell empty and the book is still written with the fan and its exhaust airflow 100.
     ''' </summary>
     <Fact>
     Public Sub Mode0_Plan80_PartWithoutSize_StillWritesEnergyWorkbook()

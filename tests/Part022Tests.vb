@@ -19,7 +19,7 @@ Public Class Part022Tests
     End Function
 
     ''' <summary>
-    ''' 022-1 (and the Excel stand-in path of issue 7): the sheet 留意項目 is made from the template with the
+    ''' 022-1 (and the Excel stand-in path): the sheet 留意項目 is made from the template with the
     ''' management number in O3 and the project name in C5, the B sheets are dropped, the workbook is saved;
     ''' read back through 022's own Excel_App_Open / CkExSheetName. 022-3: answering the closing question
     ''' ends the program.
