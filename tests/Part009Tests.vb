@@ -171,7 +171,7 @@ Public Class Part009Tests
     End Sub
 
     ''' <summary>
-    ''' 009-15/16: ｼﾝﾎﾞﾙｻｲｽﾞ変更 (shown here: the start hides it, frmMain.2.vb:232), answered No, changes nothing; answered Yes,
+    ''' 009-15/16: ｼﾝﾎﾞﾙｻｲｽﾞ変更 (shown here: the start hides it, frmMain.InitAndDisplayPage.vb:232), answered No, changes nothing; answered Yes,
     ''' starts the range mode (63) for scaling with the button lit; a second click ends it.
     ''' </summary>
     <Fact>

@@ -3,7 +3,7 @@ namespace AxTalsaZa
     using System;
 
     /// <summary>
-    /// The events' backing fields: the accessors in AxLEAD.2.cs add to and remove from the letter fields,
+    /// The events' backing fields: the accessors in AxLEAD.EventAccessors.cs add to and remove from the letter fields,
     /// and the RaiseOn... methods in AxTalsaZa.cs read them as On&lt;event&gt;.
     /// </summary>
     public partial class AxLEAD

@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 ''' <summary>
-''' 図形種類の定数。図形の読込・保存（basZumen.2/9、frmMain.9）がクラス名なしで使う名前で、値は
+''' 図形種類の定数。図形の読込・保存（basZumen.ReadZukeiData/LeadMouseUpUpdateZukei、frmMain.UpdatePointData）がクラス名なしで使う名前で、値は
 ''' Zukei.ZukeiType の同じ図形の項目と同じ。ZKT_* は保存・取消ファイル用の名前、zktSymbolFloorConnO/I と
 ''' zktSymbolAirInKitch は tblZukei に書く短い名前。
 ''' </summary>
@@ -133,7 +133,7 @@ Module basZukeiType
     Public Const zktSymbolAirInKitch As Short = Zukei.ZukeiType.zktSymbolAirInKitchen
 
     '*******************************************************
-    ' 機能：図を配置可能とするか？（008 basZumen.5.vb と同じ）
+    ' 機能：図を配置可能とするか？（008 basZumen.PasteSymbol.vb と同じ）
     ' 引数：intType
     ' 戻値：0:なし,1:範囲内,2:範囲内と範囲ボーダー線,3:範囲内と範囲線
     '*******************************************************

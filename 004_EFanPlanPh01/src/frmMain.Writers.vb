@@ -5,7 +5,7 @@ Imports C1.Win.C1FlexGrid
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
-    ' Project writers 004's and 007's frmMain share (moved from 004's frmMain.9/10/12; 007 links this file).
+    ' Project writers 004's and 007's frmMain share (moved from 004's frmMain pieces; 007 links this file).
 
     ''' <summary>
     ''' Same rebuild pattern as UpdatePointData, keyed on the pair BuzaiID_1, BuzaiID_2 read as

@@ -127,7 +127,7 @@ Partial Class frmHinban
     End Sub
 
     ''' <summary>
-    ''' The notch list (一覧) of flexHinban for the shown body, hood and switch, as 選択 builds it (frmHinban.7): one row per
+    ''' The notch list (一覧) of flexHinban for the shown body, hood and switch, as 選択 builds it (frmHinban.HinbanSelect): one row per
     ''' notch in use with a flow (name, exhaust/effective/supply, part name, part, count, hood, switch, price, kind, notch).
     ''' </summary>
     Private Sub GetItiran_Rev()

@@ -3,7 +3,7 @@ Option Explicit On
 
 ''' <summary>
 ''' The areas' judgement labels and views set up for the areas in use, moved unchanged out of InitSheetControl
-''' (basSetDuctA.8.vb), which calls it in place, so that 006 links it for its 共用換気 判定 panel.
+''' (basSetDuctA.InitSheetControl.vb), which calls it in place, so that 006 links it for its 共用換気 判定 panel.
 ''' </summary>
 Partial Module basSetDuctA
     Public Sub InitHanteiLabels()

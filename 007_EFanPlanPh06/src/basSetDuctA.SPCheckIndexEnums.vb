@@ -215,7 +215,7 @@ Partial Module basSetDuctA
         zetaSA = 31
         DsizeW = 32
         DsizeH = 33
-        ' Appended because the code uses them (frmMain.6, frmPropM, frmPropX, frmUnitSetKabe, 011's linked sheet);
+        ' Appended because the code uses them (frmMain.ReadData, frmPropM, frmPropX, frmUnitSetKabe, 011's linked sheet);
         ' a name that is an existing column under another name points at that column.
         ID = BuzaiID
         KikiID = HontID
@@ -324,7 +324,7 @@ Partial Module basSetDuctA
         Buzai_GF = 10
     End Enum
 
-    ' ConnIndex: one copy, in 013 basMituTotal.10.vb (linked).
+    ' ConnIndex: one copy, in 013 basMituTotal.DataTypes.vb (linked).
 
     Public Enum DuctAIndex
         mcintDuctA_Floor = 0

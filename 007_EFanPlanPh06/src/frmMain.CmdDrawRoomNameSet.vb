@@ -461,7 +461,7 @@ Partial Public Class frmMain
         flexBuzai.Item(intRow, BuzaiIndex.FloorID) = L_W.ZumenID
         flexBuzai.Item(intRow, BuzaiIndex.FloorName) = Choose(L_W.ZumenID, L_W.Floor_1, L_W.Floor_2, L_W.Floor_3, L_W.Floor_4, L_W.Floor_5, L_W.Floor_6, L_W.Floor_7, L_W.Floor_8, L_W.Floor_9)
         flexBuzai.Item(intRow, BuzaiIndex.AreaNo) = 1
-        ' 共用1 (51), as a part placed with no package row gets it (basZumen.8): frmPropD and frmUnitSet read the unit's apply kind here.
+        ' 共用1 (51), as a part placed with no package row gets it (basZumen.PasteSymbolPACSet): frmPropD and frmUnitSet read the unit's apply kind here.
         flexBuzai.Item(intRow, BuzaiIndex.ApplyKbn) = 51
 
         ' Its connection points (placed by Draw), not yet connected.

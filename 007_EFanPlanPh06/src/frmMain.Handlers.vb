@@ -372,7 +372,7 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' ｼﾝﾎﾞﾙｻｲｽﾞ変更 (_0) / ｼﾝﾎﾞﾙ一括移動 (_1): a range is dragged on the drawing (mode 63); the symbols in it are
-    ''' rescaled (mcintRangeSW 1: basZumen.14 asks frmRatio) or selected to be moved (0). A second click ends the
+    ''' rescaled (mcintRangeSW 1: basZumen.LeadPaintRubberBand asks frmRatio) or selected to be moved (0). A second click ends the
     ''' range mode. As phase 9's twin (008 frmMain.MoveZukeiAll.vb cmdMoveZukeiAll_Click).
     ''' </summary>
     Private Sub cmdMoveZukeiAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdMoveZukeiAll_0.Click, cmdMoveZukeiAll_1.Click
@@ -424,7 +424,7 @@ Partial Public Class frmMain
     Private Sub flexRA_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles flexRA.DoubleClick
     End Sub
 
-    ' Tables B and C keep nothing on leaving: empty as the first commit's flexSymbol_LostFocus (frmMain.23.vb); the grid ends an open edit itself.
+    ' Tables B and C keep nothing on leaving: empty as the first commit's flexSymbol_LostFocus (frmMain.ResizeFlexSymbolMenu.vb); the grid ends an open edit itself.
     Private Sub flexDuctB_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles flexDuctB.LostFocus
     End Sub
 

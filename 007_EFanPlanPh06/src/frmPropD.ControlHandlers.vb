@@ -248,7 +248,7 @@ Partial Public Class frmPropD
         cboNotch_L.Enabled = chkLocal.Checked
     End Sub
 
-    ' 部屋名適用: the sibling dialogs' handler is empty (frmPropD_QD.7.vb:53, frmPropD_QC.7.vb:56).
+    ' 部屋名適用: the sibling dialogs' handler is empty (frmPropD_QD.SetuzokuDispImage.vb:53, frmPropD_QC.SetuzokuDispImage.vb:56).
     Private Sub cmdRoom_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRoom.Click
     End Sub
 

@@ -42,7 +42,7 @@ Partial Public Class frmPropD_PAC
         Next i
         ' The connection grid starts header-only (Activated adds a row per port, as frmPropK's starts).
         flexSetuzoku.Rows.Count = 1
-        ' The composition grid likewise (its row 1 is the first part, frmPropD_PAC.3.vb:150), with the KouseiIndex columns
+        ' The composition grid likewise (its row 1 is the first part, frmPropD_PAC.OkButton.vb:150), with the KouseiIndex columns
         ' Activated fills; 5 on are kept out of sight.
         flexKousei.Rows.Count = 1
         flexKousei.Cols.Count = KouseiIndex.strLine13Rev + 1

@@ -12,7 +12,7 @@ Module basPlanZumenAdd
         Dim lopnColor As Integer
     End Structure
 
-    'ダクトプラン図のシンボル種類（値は Zukei.ZukeiType と同じ。010 basZumen.8 のシンボル一覧の番号）
+    'ダクトプラン図のシンボル種類（値は Zukei.ZukeiType と同じ。010 basZumen.DrawZumenSymbolList のシンボル一覧の番号）
     Public Enum eZukeiTypesDuctPlan As Short
         zktSymbolFan = Zukei.ZukeiType.zktSymbolFan
         zktSymbolFan2 = Zukei.ZukeiType.zktSymbolFan2
@@ -78,7 +78,7 @@ Module basPlanZumenAdd
     End Enum
 
     '*******************************************************
-    ' 機能：印刷シートへのテキスト図形の追加（010 basZumen.12 の AddZukeiTextMist/30/Coment と同じく追加するものなし）
+    ' 機能：印刷シートへのテキスト図形の追加（010 basZumen.UndoFileSet の AddZukeiTextMist/30/Coment と同じく追加するものなし）
     '*******************************************************
     Public Sub AddZukeiTextQhi()
     End Sub
@@ -133,7 +133,7 @@ Module basPlanZumenAdd
     '*******************************************************
     ' 機能：グリル・フードの行き先コード（Grille_Destination / Hood_Destination の CodeFigure）
     '       ダクトプラン図(tblZukeiD)の部材シンボルの文字列（カンマ区切り）の 7 番目が BuzaiID、
-    '       10 番目が向き（010 basZumen.2 と同じ読み方）。シンボルが無ければ 0
+    '       10 番目が向き（010 basZumen.ReadZukeiData と同じ読み方）。シンボルが無ければ 0
     '*******************************************************
     Public Function getGrilleDestination(ByVal intBuzaiID As Integer) As Short
         getGrilleDestination = GetZukeiDDirection(intBuzaiID)

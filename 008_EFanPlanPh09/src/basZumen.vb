@@ -147,7 +147,7 @@ Partial Module basZumen
     Public Function Polygon(ByVal hdc As Integer, ByRef lpPoint As POINTAPI, ByVal nCount As Integer) As Integer
         Return WinApi.Gdi32.Polygon(hdc, lpPoint, nCount)
     End Function
-    ' 010 の basZumen.10（009 が取り込む）が Rectangle(hdc, ...) と呼ぶ
+    ' 010 の basZumen.DrawZumenBackground2（009 が取り込む）が Rectangle(hdc, ...) と呼ぶ
     Public Function Rectangle(ByVal hdc As Integer, ByVal X1 As Integer, ByVal Y1 As Integer, ByVal X2 As Integer, ByVal Y2 As Integer) As Integer
         Return WinApi.Gdi32.Rectangle(hdc, X1, Y1, X2, Y2)
     End Function

@@ -106,7 +106,7 @@ Partial Public Class frmMain
 		cmdLabelPaste_1.Enabled = (Trim(txtLabelBoxCaption.Text) <> "")
 	End Sub
 
-	' 概要詳細ボタン (hidden from the start, frmMain.2.vb): as its twin in 008, cmdPreviewEdit_Click (frmMain.6.vb), it does nothing.
+	' 概要詳細ボタン (hidden from the start, frmMain.InitAndDisplayPage.vb): as its twin in 008, cmdPreviewEdit_Click (frmMain.LabelPaste.vb), it does nothing.
 	Private Sub cmdPreviewEdit_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPreviewEdit_1.Click
 	End Sub
 

@@ -3,7 +3,7 @@ Option Explicit On
 
 ''' <summary>
 ''' 図形種類とUndoファイルの行番号 (used by basZumen.UndoFileGet).
-''' enFigureType takes the numbers UndoFileSet (basZumen.12) writes for each zkt name; enUndoStep
+''' enFigureType takes the numbers UndoFileSet (basZumen.UndoFileSet) writes for each zkt name; enUndoStep
 ''' numbers the 27 lines UndoFileSet writes per shape, in its order (line 2 is the constant 2).
 ''' </summary>
 Module Enum_Renamed
@@ -105,7 +105,7 @@ Module Enum_Renamed
 End Module
 
 ''' <summary>
-''' 基準プラン番号. VT_120C_PLAN is 80: 004's Zukei.21 takes the same グリルなし branch at PlanNo = 80.
+''' 基準プラン番号. VT_120C_PLAN is 80: 004's Zukei.DrawSymbolAir takes the same グリルなし branch at PlanNo = 80.
 ''' </summary>
 Public Enum eKijun
     VT_120C_PLAN = 80

@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 Imports VB = Microsoft.VisualBasic
 
-' 010 の basZumen.16 / basZumen.13 から移した凡例ラベル処理（008・009 もこのファイルを取り込む）
+' 010 の basZumen.DrawLabelDuctSizeOld / basZumen.UndoFileGet から移した凡例ラベル処理（008・009 もこのファイルを取り込む）
 Partial Module basZumen
 
     '20起動名追加 2015/08/10 依頼No.49
