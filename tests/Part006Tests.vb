@@ -508,7 +508,7 @@ Public Class Part006Tests
     ''' <summary>
     ''' 006-27: 機器設定一覧表 → Excel (はい) copies the shipped KankiMituE.xls to Work\T006\Doc\T006機器設定一覧.XLS and fills
     ''' sheet 常時換気機器設定一覧 (the "B" template sheets removed): project, both rooms and their part VF-100A. The designer
-    ''' hides the button (Visible False, as the first commit has it), so its Click handler is called.
+    ''' hides the button (Visible False), so its Click handler is called.
     ''' </summary>
     <Fact>
     Public Sub Print_WritesTheEquipmentListWorkbook()

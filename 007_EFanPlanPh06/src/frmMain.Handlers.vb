@@ -424,7 +424,7 @@ Partial Public Class frmMain
     Private Sub flexRA_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles flexRA.DoubleClick
     End Sub
 
-    ' Tables B and C keep nothing on leaving: empty as the first commit's flexSymbol_LostFocus (frmMain.ResizeFlexSymbolMenu.vb); the grid ends an open edit itself.
+    ' Tables B and C keep nothing on leaving: empty as flexSymbol_LostFocus is (frmMain.ResizeFlexSymbolMenu.vb); the grid ends an open edit itself.
     Private Sub flexDuctB_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles flexDuctB.LostFocus
     End Sub
 
