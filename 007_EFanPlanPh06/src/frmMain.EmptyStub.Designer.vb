@@ -1,4 +1,0 @@
-Partial Class frmMain
-    Inherits System.Windows.Forms.Form
-
-End Class
