@@ -3,9 +3,8 @@ Option Strict On
 
 ''' <summary>
 ''' Safe conversions, Shift_JIS byte-string helpers, the error message box and the project database
-''' opener, moved from 012's basImageTool (where they were the only copy) so that every program builds
-''' this one copy. Since the move, AnsiMidB/AnsiLeftB decode as Shift_JIS (not the default code page)
-''' and OpenKenDB keeps gstrTargetKenDataSource/gstrTargetKenFolder/gdtKenFolderUpdate.
+''' opener that every program shares. AnsiMidB/AnsiLeftB decode as Shift_JIS (not the default code
+''' page) and OpenKenDB keeps gstrTargetKenDataSource/gstrTargetKenFolder/gdtKenFolderUpdate.
 ''' </summary>
 Partial Module basCommon
 

@@ -53,7 +53,7 @@ Partial Module basCommon
     End Enum
 
     ''' <summary>
-    ''' CDbl that gives 0 for text that is not a number. Moved from 012's diaBeem.
+    ''' CDbl that gives 0 for text that is not a number.
     ''' </summary>
     Public Function CDblSafty(ByRef vntValue As String) As Double
 
@@ -163,7 +163,6 @@ Partial Module basCommon
     ''' <summary>
     ''' Returns the folder part. "C:\a\b.jpg" gives "C:\a". "C:\b.jpg" gives "C:\", keeping the root
     ''' backslash. "D:" gives "D:\". A string without a backslash or slash gives "".
-    ''' Moved from 012's frmImage2JPG.
     ''' </summary>
     Public Function GetFilePath(ByVal strFullPath As String) As String
         Dim intPos As Short
@@ -188,7 +187,7 @@ Partial Module basCommon
 
     ''' <summary>
     ''' Returns the part after GetFilePath, allowing for a root folder that already ends in a
-    ''' backslash: "C:\a\b.jpg" and "C:\b.jpg" both give "b.jpg". Moved from 012's frmImage2JPG.
+    ''' backslash: "C:\a\b.jpg" and "C:\b.jpg" both give "b.jpg".
     ''' </summary>
     Public Function GetFileName(ByVal strFullPath As String) As String
         Dim strDir As String

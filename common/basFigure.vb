@@ -3,8 +3,7 @@ Option Explicit On
 
 ''' <summary>
 ''' The PES/SP automatic-estimate master databases (MstHinAutoPES.mdb, MstHinAutoSP.mdb) that most
-''' programs open. Moved here from 004's basFigure (020's basFigure held the same members), so every
-''' program builds this one copy; callers write basFigure.gcmdMstHinAuto or the bare names.
+''' programs open, shared by every program; callers write basFigure.gcmdMstHinAuto or the bare names.
 ''' </summary>
 Partial Module basFigure
     Public Const gcstrMstHinAutoPES As String = "MstHinAutoPES.mdb"
