@@ -143,7 +143,7 @@ Namespace ExcelStandIn
                 g.PageUnit = GraphicsUnit.Pixel
                 g.ScaleTransform(g.DpiX / 72, g.DpiY / 72)
             End If
-            If CStr(setup.LeftHeader).Contains("&G") AndAlso File.Exists(setup.LeftHeaderPicture.Filename) Then
+            If setup.LeftHeader.Contains("&G") AndAlso File.Exists(setup.LeftHeaderPicture.Filename) Then
                 ' Through a stream: MONO_IOMAP maps the caller's backslash path for File, not for libgdiplus.
                 Using fs As Stream = File.OpenRead(setup.LeftHeaderPicture.Filename), img As Image = Image.FromStream(fs)
                     Dim size As SizeF = XlShape.PointSize(img)
