@@ -93,7 +93,7 @@ Namespace Global.System.Data.OleDb
                     Do While rdSchema.Read()
                         Dim strName As String = rdSchema.GetString(0)
                         Dim strType As String = rdSchema.GetString(1).ToUpperInvariant()
-                        If Restricts(objRestrictions, 2, strName) AndAlso Restricts(objRestrictions, 3, strType) Then
+                        If MeetsRestriction(objRestrictions, 2, strName) AndAlso MeetsRestriction(objRestrictions, 3, strType) Then
                             dtSchema.Rows.Add(DBNull.Value, DBNull.Value, strName, strType)
                         End If
                     Loop
@@ -102,7 +102,7 @@ Namespace Global.System.Data.OleDb
             Return dtSchema
         End Function
 
-        Private Shared Function Restricts(ByVal objRestrictions() As Object, ByVal intIndex As Integer, ByVal strValue As String) As Boolean
+        Private Shared Function MeetsRestriction(ByVal objRestrictions() As Object, ByVal intIndex As Integer, ByVal strValue As String) As Boolean
             If objRestrictions Is Nothing OrElse objRestrictions.Length <= intIndex Then Return True
             If objRestrictions(intIndex) Is Nothing OrElse TypeOf objRestrictions(intIndex) Is DBNull Then Return True
             Return String.Compare(CStr(objRestrictions(intIndex)), strValue, True) = 0
