@@ -386,7 +386,7 @@ SetVerNoErr:
             .BookName = ""
             .PlanNo = 0
             .PlanName = ""
-            .PlanGroupNo = 1
+            .PlanGroupNo = EdPESType.ePES
             .PlanGroupNoPre = 0
             .PlanEditDate = ""
             .PlanFlg = ""
