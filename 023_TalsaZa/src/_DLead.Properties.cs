@@ -143,7 +143,7 @@ namespace TalsaZa
 		uint get_BitmapPalette([In]short iIndex);
 		void set_BitmapPalette([In]short iIndex, [In, ComAliasName("StdType.OLE_COLOR")]uint p1);
 
-		// Members the VB parts use that the wrapper did not list.
+		// Members the VB parts use; AxLEAD forwards them in AxLEAD.DrawProperties.cs.
 		bool AutoRubberBand { get; set; }
 		short PaintSizeMode { get; set; }
 		float PaintZoomFactor { get; set; }
