@@ -409,8 +409,8 @@ Partial Public Class frmMain
                frmAreaMathRev.mintOrg_Position <> frmAreaMathRev.mintNew_Position Then
                 intChkFlg = 1
             End If
-            tblMathMethod(i).Method = CShort(frmAreaMathRev.mintNew_Method)
-            tblMathMethod(i).PositionS = CShort(frmAreaMathRev.mintNew_Position)
+            tblMathMethod(i).Method = frmAreaMathRev.mintNew_Method
+            tblMathMethod(i).PositionS = frmAreaMathRev.mintNew_Position
 
             Select Case frmAreaMathRev.mintNew_Method
                 Case 1
