@@ -31,11 +31,11 @@ Public Class frmDuctSyu
     'The row's key: flexSelect columns 10/41 or flexOther columns 15/24, KikiType 0/1 (as frmDuctExtension).
     Private Sub GetRoomKey(ByRef intRoomId As Integer, ByRef intSub As Integer)
         If gintHinbanSw = 0 Then
-            intRoomId = CIntSafty(frmMain.flexSelect.Item(frmMain.flexSelect.Row, 10))
-            intSub = CIntSafty(frmMain.flexSelect.Item(frmMain.flexSelect.Row, 41))
+            intRoomId = CIntSafty(frmMain.flexSelect.Item(frmMain.flexSelect.Row, HinbanIndex.RoomID))
+            intSub = CIntSafty(frmMain.flexSelect.Item(frmMain.flexSelect.Row, HinbanIndex.RoomIDSub))
         Else
-            intRoomId = CIntSafty(frmMain.flexOther.Item(frmMain.flexOther.Row, 15))
-            intSub = CIntSafty(frmMain.flexOther.Item(frmMain.flexOther.Row, 24))
+            intRoomId = CIntSafty(frmMain.flexOther.Item(frmMain.flexOther.Row, OtherIndex.RoomID))
+            intSub = CIntSafty(frmMain.flexOther.Item(frmMain.flexOther.Row, OtherIndex.RoomIDSub))
         End If
     End Sub
 
