@@ -319,7 +319,7 @@ Partial Public Class frmMain
 
         If intCol = 8 Then
             '畳 → ㎡（1畳 = txtRoomMat ㎡）
-            flexRoom.Item(intRow, 9) = fRound_Cap(2, CDecSafty(CStr(flexRoom.Item(intRow, 8))) * CDecSafty(txtRoomMat.Text))
+            flexRoom.Item(intRow, flexRoomTextMatrixIndex.RoomArea) = fRound_Cap(2, CDecSafty(CStr(flexRoom.Item(intRow, flexRoomTextMatrixIndex.RoomAreaInputJou))) * CDecSafty(txtRoomMat.Text))
         End If
 
         '緩和後の換気回数、気積、必要有効換気量
@@ -412,20 +412,20 @@ Partial Public Class frmMain
             If intParent > 0 Then
                 intRow = getLast_Row(intParent) + 1
                 flexRoom.AddItem("", intRow)
-                flexRoom.Item(intRow, 31) = 1
-                flexRoom.Item(intRow, 6) = gdbRD("RoomName").ToString
-                flexRoom.Item(intRow, 9) = gdbRD("RoomArea")
-                flexRoom.Item(intRow, 10) = gdbRD("RoomHeight")
-                flexRoom.Item(intRow, 16) = gdbRD("RoomCapacity")
+                flexRoom.Item(intRow, flexRoomTextMatrixIndex.Syousai) = 1
+                flexRoom.Item(intRow, flexRoomTextMatrixIndex.RoomName) = gdbRD("RoomName").ToString
+                flexRoom.Item(intRow, flexRoomTextMatrixIndex.RoomArea) = gdbRD("RoomArea")
+                flexRoom.Item(intRow, flexRoomTextMatrixIndex.RoomHeight) = gdbRD("RoomHeight")
+                flexRoom.Item(intRow, flexRoomTextMatrixIndex.RoomCapacity) = gdbRD("RoomCapacity")
                 If CIntSafty(gdbRD("ApplyKbn").ToString) = 1 Then
-                    flexRoom.Item(intRow, 4) = "対象外"
+                    flexRoom.Item(intRow, flexRoomTextMatrixIndex.ApplyKbn) = "対象外"
                 End If
-                flexRoom.Item(intRow, 17) = ""
+                flexRoom.Item(intRow, flexRoomTextMatrixIndex.NeedQ) = ""
                 flexRoom.Item(intRow, 2) = gdbRD("FloorID")
-                flexRoom.Item(intRow, 1) = flexRoom.Item(intParent, 1)
-                flexRoom.Item(intRow, 3) = flexRoom.Item(intParent, 3)
-                flexRoom.Item(intRow, 23) = lngRoomID
-                flexRoom.Item(intRow, 24) = gdbRD("RoomIDSub")
+                flexRoom.Item(intRow, flexRoomTextMatrixIndex.Area) = flexRoom.Item(intParent, flexRoomTextMatrixIndex.Area)
+                flexRoom.Item(intRow, flexRoomTextMatrixIndex.ApplyKbnCode) = flexRoom.Item(intParent, flexRoomTextMatrixIndex.ApplyKbnCode)
+                flexRoom.Item(intRow, flexRoomTextMatrixIndex.RoomID) = lngRoomID
+                flexRoom.Item(intRow, flexRoomTextMatrixIndex.RoomIDSub) = gdbRD("RoomIDSub")
 
                 stl = flexRoom.Styles.Add("emp")
                 stl.DataType = System.Type.GetType("System.String")
@@ -465,7 +465,7 @@ Partial Public Class frmMain
                 rng = flexRoom.GetCellRange(intRow, 15, intRow, 17)
                 rng.Style = stlCalc
                 rng = flexRoom.GetCellRange(intRow, 21, intRow, 21)
-                If flexRoom.Item(intRow, 21) = "ﾍﾞｰｼﾞｭ色" Then
+                If flexRoom.Item(intRow, flexRoomTextMatrixIndex.ColorCode) = "ﾍﾞｰｼﾞｭ色" Then
                     rng.Style = stlGold
                 Else
                     rng.Style = stlWhite
@@ -489,21 +489,21 @@ Partial Public Class frmMain
             If CIntSafty(flexRoom.Item(intRow, flexRoomTextMatrixIndex.Syousai)) = 0 Then
                 strMsg = ""
                 intCol = 0
-                If Trim(flexRoom.Item(intRow, 6) & "") = "" Then
+                If Trim(flexRoom.Item(intRow, flexRoomTextMatrixIndex.RoomName) & "") = "" Then
                     strMsg = "部屋名が入力されていません。"
                     intCol = 6
-                ElseIf (flexRoom.Item(intRow, 11) = True Or flexRoom.Item(intRow, 12) = True) And _
+                ElseIf (flexRoom.Item(intRow, flexRoomTextMatrixIndex.KikiType_0) = True Or flexRoom.Item(intRow, flexRoomTextMatrixIndex.KikiType_1) = True) And _
                        CIntSafty(CStr(flexRoom.Item(intRow, flexRoomTextMatrixIndex.ApplyKbnCode))) <> 3 Then
-                    If CDecSafty(CStr(flexRoom.Item(intRow, 9))) <= 0 Then
+                    If CDecSafty(CStr(flexRoom.Item(intRow, flexRoomTextMatrixIndex.RoomArea))) <= 0 Then
                         strMsg = "床面積が入力されていません。"
                         intCol = 9
-                    ElseIf CDecSafty(CStr(flexRoom.Item(intRow, 10))) <= 0 Then
+                    ElseIf CDecSafty(CStr(flexRoom.Item(intRow, flexRoomTextMatrixIndex.RoomHeight))) <= 0 Then
                         strMsg = "天井高さが入力されていません。"
                         intCol = 10
                     End If
                 End If
                 If strMsg <> "" Then
-                    MsgBox(strMsg & vbCrLf & "　（" & flexRoom.Item(intRow, 5) & "　" & flexRoom.Item(intRow, 6) & "）", _
+                    MsgBox(strMsg & vbCrLf & "　（" & flexRoom.Item(intRow, flexRoomTextMatrixIndex.Floor) & "　" & flexRoom.Item(intRow, flexRoomTextMatrixIndex.RoomName) & "）", _
                            MsgBoxStyle.Information, "部屋設定")
                     flexRoom.Row = intRow
                     flexRoom.Col = intCol

@@ -197,8 +197,8 @@ Partial Public Class frmMain
         ' Saved rooms are deleted with their equipment at the next save.
         For intRow = 1 To flexRoom.Rows.Count - 1
             If CIntSafty(flexRoom.Item(intRow, flexRoomTextMatrixIndex.Syousai)) = 0 Then
-                If CLngSafty(CStr(flexRoom.Item(intRow, 23))) <> 0 Then
-                    lstDelRoom.Items.Add(flexRoom.Item(intRow, 23))
+                If CLngSafty(CStr(flexRoom.Item(intRow, flexRoomTextMatrixIndex.RoomID))) <> 0 Then
+                    lstDelRoom.Items.Add(flexRoom.Item(intRow, flexRoomTextMatrixIndex.RoomID))
                 End If
             End If
         Next
@@ -223,12 +223,12 @@ Partial Public Class frmMain
 
         For intRow = 1 To flexRoom.Rows.Count - 1
             If CIntSafty(flexRoom.Item(intRow, flexRoomTextMatrixIndex.Syousai)) = 0 Then
-                strName = Trim(flexRoom.Item(intRow, 6) & "")
+                strName = Trim(flexRoom.Item(intRow, flexRoomTextMatrixIndex.RoomName) & "")
                 If strName <> "" And Not colDone.Contains(strName) Then
                     colDone.Add(strName, strName)
                     intCnt = 0
                     For intR = intRow To flexRoom.Rows.Count - 1
-                        If CIntSafty(flexRoom.Item(intR, flexRoomTextMatrixIndex.Syousai)) = 0 And Trim(flexRoom.Item(intR, 6) & "") = strName Then
+                        If CIntSafty(flexRoom.Item(intR, flexRoomTextMatrixIndex.Syousai)) = 0 And Trim(flexRoom.Item(intR, flexRoomTextMatrixIndex.RoomName) & "") = strName Then
                             intCnt = intCnt + 1
                         End If
                     Next
@@ -236,9 +236,9 @@ Partial Public Class frmMain
                     If intCnt > 1 Then
                         intNo = 0
                         For intR = intRow To flexRoom.Rows.Count - 1
-                            If CIntSafty(flexRoom.Item(intR, flexRoomTextMatrixIndex.Syousai)) = 0 And Trim(flexRoom.Item(intR, 6) & "") = strName Then
+                            If CIntSafty(flexRoom.Item(intR, flexRoomTextMatrixIndex.Syousai)) = 0 And Trim(flexRoom.Item(intR, flexRoomTextMatrixIndex.RoomName) & "") = strName Then
                                 intNo = intNo + 1
-                                flexRoom.Item(intR, 6) = strName & intNo
+                                flexRoom.Item(intR, flexRoomTextMatrixIndex.RoomName) = strName & intNo
                             End If
                         Next
                     End If
@@ -273,7 +273,7 @@ Partial Public Class frmMain
                 ' A room with detail rows takes its height from them.
                 If getLast_Row(intRow) = intRow Then
                     If intFloor <= 0 Or CIntSafty(CStr(flexRoom.Item(intRow, 2))) = intFloor Then
-                        flexRoom.Item(intRow, 10) = decHeight
+                        flexRoom.Item(intRow, flexRoomTextMatrixIndex.RoomHeight) = decHeight
                         Call CalculateCapacity(intRow, 10)
                     End If
                 End If
@@ -292,7 +292,7 @@ Partial Public Class frmMain
 
         For intRow = 1 To flexRoom.Rows.Count - 1
             If CIntSafty(flexRoom.Item(intRow, flexRoomTextMatrixIndex.Syousai)) = 0 Then
-                flexRoom.Item(intRow, 14) = cboVenti.Text
+                flexRoom.Item(intRow, flexRoomTextMatrixIndex.Ventilation) = cboVenti.Text
             End If
         Next
         Call CalcFloor()
@@ -335,8 +335,8 @@ Partial Public Class frmMain
         intFloor = cboFloor.SelectedIndex + 1
         For intRow = 1 To flexRoom.Rows.Count - 1
             If CIntSafty(CStr(flexRoom.Item(intRow, 2))) = intFloor Then
-                flexRoom.Item(intRow, 19) = cboZumen.SelectedIndex + 1
-                flexRoom.Item(intRow, 20) = cboZumen.Text
+                flexRoom.Item(intRow, flexRoomTextMatrixIndex.ZumenID) = cboZumen.SelectedIndex + 1
+                flexRoom.Item(intRow, flexRoomTextMatrixIndex.ZumenName) = cboZumen.Text
             End If
         Next
         flexRoom.Focus()
@@ -370,7 +370,7 @@ Partial Public Class frmMain
         End If
 
         flexRoom.Row = getMoto_Row(flexRoom.Row)
-        If CDecSafty(CStr(flexRoom.Item(flexRoom.Row, 9))) <= 0 Then
+        If CDecSafty(CStr(flexRoom.Item(flexRoom.Row, flexRoomTextMatrixIndex.RoomArea))) <= 0 Then
             MsgBox("床面積を入力してから詳細計算して下さい。", MsgBoxStyle.Information, "部屋面積詳細計算")
             flexRoom.Col = 9
             flexRoom.Focus()
@@ -464,9 +464,9 @@ Partial Public Class frmMain
             ' The rooms read replace the saved ones, whose equipment was deleted.
             For intRow = 1 To flexRoom.Rows.Count - 1
                 If CIntSafty(flexRoom.Item(intRow, flexRoomTextMatrixIndex.Syousai)) = 0 Then
-                    If CLngSafty(CStr(flexRoom.Item(intRow, 23))) = 0 Then
+                    If CLngSafty(CStr(flexRoom.Item(intRow, flexRoomTextMatrixIndex.RoomID))) = 0 Then
                         mlngRoomID = mlngRoomID + 1
-                        flexRoom.Item(intRow, 23) = mlngRoomID
+                        flexRoom.Item(intRow, flexRoomTextMatrixIndex.RoomID) = mlngRoomID
                     End If
                 End If
             Next
@@ -495,7 +495,7 @@ Partial Public Class frmMain
             For intRow = 1 To flexRoom.Rows.Count - 1
                 i = CIntSafty(CStr(flexRoom.Item(intRow, 2)))
                 If i >= 1 And i <= 9 And CIntSafty(flexRoom.Item(intRow, flexRoomTextMatrixIndex.Syousai)) = 0 Then
-                    flexRoom.Item(intRow, 5) = lstFloor.Items(i - 1)
+                    flexRoom.Item(intRow, flexRoomTextMatrixIndex.Floor) = lstFloor.Items(i - 1)
                 End If
             Next
             For i = 1 To 9
