@@ -3,7 +3,7 @@ Option Explicit On
 
 ''' <summary>
 ''' 004's GetPow_MstHinSPEC, kept apart from the rest of basFigure so that 010 (which builds 020's basFigure)
-''' can build it too. Cut unchanged from basFigure.vb.
+''' can build it too.
 ''' </summary>
 Partial Module basFigure
 

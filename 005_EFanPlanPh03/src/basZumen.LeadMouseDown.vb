@@ -7,7 +7,7 @@ Partial Module basZumen
     ''' 図面から面積取得（frmMain2）のマウスダウン。部屋領域・除外領域の四角形を選び（モード 2）、
     ''' サイズ変更点（モード 32～39）かドラッグ（モード 30）に入る。領域の描画はモード 4/5 の
     ''' ラバーバンド（LEAD_RubberBand）、ズームはモード 1 のマウスアップ。
-    ''' Written after 004's LEAD_MouseDown (basZumen.LeadMouseDown.vb) for the modes this screen uses.
+    ''' Follows 004's LEAD_MouseDown (basZumen.LeadMouseDown.vb), for the modes this screen uses.
     ''' </summary>
     Public Sub LEAD_MouseDown(ByRef Button As Short, ByRef Shift As Short, ByRef X As Integer, ByRef Y As Integer)
         Dim objSizeHandle As SizeHandle = Nothing
@@ -123,7 +123,7 @@ Partial Module basZumen
 
     ''' <summary>
     ''' 物件の図面（tblZumen）を frmMain.flexZumen に読み込み、図面枚数を L_W.ZumenCnt にする。
-    ''' Taken from 010's basSetData.SetFlexZumen, which can not be linked alone.
+    ''' Fills the grid as 010's basSetData.SetFlexZumen does (that module can not be linked alone), after clearing its rows and columns.
     ''' </summary>
     Public Function SetFlexZumen() As Boolean
         Dim gridZumen As DataGridView
