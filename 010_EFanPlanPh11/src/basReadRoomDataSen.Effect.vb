@@ -1,4 +1,4 @@
-' CalcEffect and mintJudge_flg of basReadRoomDataSen.vb, moved unchanged into a file of their own so that
+' CalcEffect and mintJudge_flg of basReadRoomDataSen, in a file of their own so that
 ' 006 links them (basReadRoomDataSen.vb repeats 006's ReadRoomDataSen and can't be linked whole).
 Partial Module basReadRoomDataSen
     Public mintJudge_flg As Int16

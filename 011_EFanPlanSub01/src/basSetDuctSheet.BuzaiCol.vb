@@ -6,7 +6,7 @@ Partial Module basSetDuctSheet
     Public Enum BUZAI_Col As Integer
         BuzaiID = basSetDuctA.BuzaiIndex.BuzaiID
         Hinban = basSetDuctA.BuzaiIndex.Hinban
-        ' Appended: GetBuzaiHinban reads the summing kind ("R"/"RT"); no loader fills it, the next free column
+        ' GetBuzaiHinban reads the summing kind ("R"/"RT"); no loader fills it, the next free column
         SyukeiID = basSetDuctA.BuzaiIndex.AppHight + 1
     End Enum
 End Module

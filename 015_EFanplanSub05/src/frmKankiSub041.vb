@@ -1,8 +1,8 @@
 Option Strict Off
 Option Explicit On
 
-' フード・器具入力 (frmKankiSub04 cmdHoodAdd/cmdKiguAdd/cmdEdit, flexHood double-click). Written from its callers:
-' they set mintHoodCalcMode (1 new hood, 2 a hood of the list), mintToolCalcMode (1 new appliance, 2 the row's
+' フード・器具入力 (frmKankiSub04 cmdHoodAdd/cmdKiguAdd/cmdEdit, flexHood double-click). Its callers
+' set mintHoodCalcMode (1 new hood, 2 a hood of the list), mintToolCalcMode (1 new appliance, 2 the row's
 ' appliance), mlngNowHoodID/mlngNowHoodIDSub/mlngNowToolID and mintTargetRow, and read frmKankiSub04.flexHood back
 ' after OK (Calc_Q numbers and merges the rows). The row written holds what frmKankiSub04's Activated reads from
 ' flexRoomK: hood columns 1-7 and 15 (B = 断面積 × 面風速 × 3600), appliance columns 8-14, 16 and 18, and the

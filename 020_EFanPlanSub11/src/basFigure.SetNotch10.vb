@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 
 ' SetNotch10, kept apart from the rest of 020's basFigure (which repeats 004's) so that programs that build
-' 004's basFigure can build it too (018, 011, 010). Cut unchanged from basFigure.vb.
+' 004's basFigure can build it too (018, 011, 010).
 Partial Module basFigure
     ''' <summary>
     ''' Gyoumu12 equipment uses Gyoumu12 (intSyu 0) or Gyoumu12K (intSyu 1); any other intSyu fills

@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-' Moved unchanged out of basDuctCalc.vb: the P-Q point set-up and the values basPqPrint* and basSplineYuatu read, which other parts link
+' Part of basDuctCalc kept in its own file: the P-Q point set-up and the values basPqPrint* and basSplineYuatu read, which other parts link
 ' without the rest of basDuctCalc (named basPqPrint.* so the parts that link basPqPrint*.vb get it).
 Partial Module basDuctCalc
     Public gstrPQ_SQL As String ''最後に処理したSQL文

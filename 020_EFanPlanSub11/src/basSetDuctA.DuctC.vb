@@ -1,10 +1,10 @@
 Partial Module basSetDuctA
 
     ''' <summary>
-    ''' Table C (個別 rooms) of ProcessPageInCalcDuct, moved unchanged into its own routine with its grid columns taken by
+    ''' Table C (個別 rooms) of ProcessPageInCalcDuct, as a routine of its own with its grid columns taken by
     ''' the part's DuctCIndex/HontaiIndex/BuzaiIndex names, so 007 (whose table B comes from 010's ProcessPageInCalcDuct)
     ''' fills its own table-C layout with it. intRasa is tblBukken.DuctRASA and w the floor key left by table B, as
-    ''' ProcessPageInCalcDuct had them.
+    ''' ProcessPageInCalcDuct passes them.
     ''' </summary>
     Sub ProcessPageInCalcDuctC(ByVal intRasa As Short, ByVal w As Short)
 
