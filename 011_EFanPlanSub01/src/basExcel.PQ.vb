@@ -11,7 +11,7 @@ Partial Module basExcel
         プレ排出 = 1
     End Enum
 
-    ' flexSystem2 (HontaiIndex の列) から読むダクト記号: 品番 + 付加品番 (basExcel.12 と同じ組)
+    ' flexSystem2 (HontaiIndex の列) から読むダクト記号: 品番 + 付加品番 (basExcel.KankiCalcPrintDuct4 と同じ組)
     Public Enum drtIndex As Integer
         drsNAME = basSetDuctA.HontaiIndex.ProductNo
         drsEquipHyouzi = basSetDuctA.HontaiIndex.AddHinban

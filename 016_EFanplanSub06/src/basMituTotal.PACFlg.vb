@@ -3,7 +3,7 @@ Option Explicit On
 
 Partial Module basMituTotal
     ''' <summary>
-    ''' D_C1_SetNew (basPrint.15) marks each entry with its IsPAC count; 013's D_C1_DATA, linked
+    ''' D_C1_SetNew (basPrint.DC1SetNew) marks each entry with its IsPAC count; 013's D_C1_DATA, linked
     ''' here, has no such field.
     ''' </summary>
     Partial Public Structure D_C1_DATA

@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 
 ''' <summary>
-''' 011's GetNotiPipe (basExcel.13, linked here) lists the notches in frmHinPQDuct.cboNotch; this
+''' 011's GetNotiPipe (basExcel.GetNoti, linked here) lists the notches in frmHinPQDuct.cboNotch; this
 ''' program has no such form, and its frmMain holds the cboNotch it uses for the same list.
 ''' </summary>
 Friend Module basMainForm

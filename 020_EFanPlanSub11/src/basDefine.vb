@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 
 '---------------------------------------------------------------------
-'   定数・列挙 (callers: frmHinPQDuct, basPqPrint, basSetDuctSheet.4, basSetDuctA.5)
+'   定数・列挙 (callers: frmHinPQDuct, basPqPrint, basSetDuctSheet.GetBuzaiMasKU, basSetDuctA.ReadBuzaiPointData)
 '   No other file declares these; values are taken from the code that uses them.
 '---------------------------------------------------------------------
 Module basDefine
