@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 ''' <summary>
-''' プラン図（申請用・客先用）で呼ばれているが、どの部分にも無い定義と処理。009 もこのファイルを取り込む。
+''' プラン図（申請用・客先用）が呼ぶ定義と処理。009 もこのファイルを取り込む。
 ''' </summary>
 Module basPlanZumenAdd
 

@@ -3,7 +3,7 @@ Option Explicit On
 
 ''' <summary>
 ''' gWelrania: the special customer mode that 010's FAX-guide and annotation-sheet buttons test for
-''' ("MELBETEC"). No part sets it and no file of the product names where it comes from, so it stays
+''' ("MELBETEC"). Nothing sets it, so it stays
 ''' empty (the general mode), as gMesc.MescMode does without MESC.ctl.
 ''' </summary>
 Friend Class Welrania

@@ -3,7 +3,7 @@ Option Explicit On
 
 '---------------------------------------------------------------------
 '   定数・列挙 (callers: frmHinPQDuct, basPqPrint, basSetDuctSheet.GetBuzaiMasKU, basSetDuctA.ReadBuzaiPointData)
-'   No other file declares these; values are taken from the code that uses them.
+'   No other file declares these.
 '---------------------------------------------------------------------
 Module basDefine
 
