@@ -3,9 +3,8 @@ Option Explicit On
 
 Partial Module basSetDuctA
 
-	' flexSystem columns as frmPropM and frmUnitSetKabe name them; declared because the code uses them
-	' and no part declares them. A name flexSystem already has (HontaiIndex) points at that column;
-	' the others are appended after HontaiIndex's last column, in first-use order.
+	' flexSystem columns as frmPropM and frmUnitSetKabe name them. A name flexSystem already has
+	' (HontaiIndex) points at that column; the others follow HontaiIndex's last column.
 	Public Enum SystemIndex
 		BuzaiID = HontaiIndex.BuzaiID
 		KikiID = HontaiIndex.BuzaiID   ' the unit's part ID, as frmUnitSetKabe's rows and flexBuzai (BuzaiIndex.ID) hold it

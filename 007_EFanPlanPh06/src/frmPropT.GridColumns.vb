@@ -3,7 +3,7 @@ Option Explicit On
 
 Public Partial Class frmPropT
 
-    ' Columns of frmMain's grids under the names this dialog uses; declared because the code uses them.
+    ' Columns of frmMain's grids under the names this dialog uses.
     Private Enum setBuzai
         BuzaiID = BuzaiIndex.BuzaiID
         Hinban = BuzaiIndex.Hinban

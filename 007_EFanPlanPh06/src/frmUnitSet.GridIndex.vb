@@ -3,9 +3,9 @@ Option Explicit On
 
 Partial Public Class frmUnitSet
 
-	' Grid columns, declared because the code uses them: the numbers the code and the grid captions
-	' give (hood 2 径, 3 品番, 6 部材ID; grille 3 品番, 10 部材ID; duct 1 径, 3 図面番号, 4 部材ID, 5 the change mark UpdateUnitData reads);
-	' the rest in free columns or appended.
+	' Grid columns, at the numbers the code and the grid captions give (hood 2 径, 3 品番, 6 部材ID;
+	' grille 3 品番, 10 部材ID; duct 1 径, 3 図面番号, 4 部材ID, 5 the change mark UpdateUnitData reads);
+	' the rest in free columns or after the last.
 	Private Enum HoodIndex
 		Dsize = 2
 		KankiID = 8

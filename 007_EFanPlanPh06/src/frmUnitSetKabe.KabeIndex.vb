@@ -3,7 +3,7 @@ Option Explicit On
 
 Partial Class frmUnitSetKabe
 
-	' flexKabe columns, declared because the code uses them: the columns the code names by number (4 switch, 5 個別, 6 floor, 7 room, 10 room ID, 17 area, 18 ApplyKbn, 19 switch flag) keep them, the shown columns 1 and 2 the unit's and its hood's part numbers, the rest in first-use order
+	' flexKabe columns: 4 switch, 5 個別, 6 floor, 7 room, 10 room ID, 17 area, 18 ApplyKbn, 19 switch flag (columns the code also reads by number), the shown columns 1 and 2 the unit's and its hood's part numbers
 	Private Enum KabeIndex
 		HooMD = 14
 		ID = 8
@@ -57,7 +57,7 @@ Partial Class frmUnitSetKabe
 		YuatuYoyakuID = 31
 	End Enum
 
-	' frmMain.flexBuzaiYuatu columns under the names this form uses (basSetDuctA.BuzaiYuatuIndex), declared because the code uses them
+	' frmMain.flexBuzaiYuatu columns under the names this form uses (basSetDuctA.BuzaiYuatuIndex)
 	Private Enum Buzai_Yuatu_index
 		KikiID = BuzaiYuatuIndex.HontID
 		ShisakuID = BuzaiYuatuIndex.BuzaiID
