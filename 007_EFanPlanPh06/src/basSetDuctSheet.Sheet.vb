@@ -58,7 +58,7 @@ Partial Module basSetDuctSheet
                     ' The unit's bathroom ports (flexSystem BR1/BR2: "RA" and the port's number among its RA ports) mark theirs "BR".
                     If strSR = "RA" Then
                         intRA = intRA + 1
-                        If intSys > 0 AndAlso (CStr(frmMain.flexSystem.Item(intSys, 27) & "") = "RA" & intRA Or CStr(frmMain.flexSystem.Item(intSys, 28) & "") = "RA" & intRA) Then
+                        If intSys > 0 AndAlso (CStr(frmMain.flexSystem.Item(intSys, HontaiIndex.BR1) & "") = "RA" & intRA Or CStr(frmMain.flexSystem.Item(intSys, HontaiIndex.BR2) & "") = "RA" & intRA) Then
                             For j = j + 1 To colUp.Count
                                 gstrWC_BR(j + 2) = "BR"
                             Next j

@@ -160,7 +160,7 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub cmdDevQ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDevQ.Click
         If frmDevQ.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
-            Call DisplayDuctCalc(Trim(CStr(flexSystem2.Item(flexSystem2.Row, 1) & "")))
+            Call DisplayDuctCalc(Trim(CStr(flexSystem2.Item(flexSystem2.Row, HontaiIndex.ProductNo) & "")))
         End If
         frmDevQ.Dispose()
     End Sub
@@ -181,7 +181,7 @@ Partial Public Class frmMain
         gcmd.Parameters.Clear()
         flexSystem2.Item(flexSystem2.Row, IIf(SelectRASA = 0, HontaiIndex.RAQdev, HontaiIndex.SAQdev)) = 0
         flexSystem.Item(flexSystem2.Row, IIf(SelectRASA = 0, HontaiIndex.RAQdev, HontaiIndex.SAQdev)) = 0
-        Call DisplayDuctCalc(Trim(CStr(flexSystem2.Item(flexSystem2.Row, 1) & "")))
+        Call DisplayDuctCalc(Trim(CStr(flexSystem2.Item(flexSystem2.Row, HontaiIndex.ProductNo) & "")))
     End Sub
 
     ''' <summary>
@@ -195,7 +195,7 @@ Partial Public Class frmMain
                 flexBuzai.Item(i, BuzaiIndex.Dpos) = flexBuzai.Item(i, BuzaiIndex.DposZ)
             End If
         Next i
-        If L_W.PhaseNo = 10 AndAlso flexSystem2.Row > 0 Then Call DisplayDuctCalc(Trim(CStr(flexSystem2.Item(flexSystem2.Row, 1) & "")))
+        If L_W.PhaseNo = 10 AndAlso flexSystem2.Row > 0 Then Call DisplayDuctCalc(Trim(CStr(flexSystem2.Item(flexSystem2.Row, HontaiIndex.ProductNo) & "")))
     End Sub
 
     ''' <summary>
