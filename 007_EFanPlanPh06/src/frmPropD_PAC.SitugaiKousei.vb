@@ -186,19 +186,19 @@ Partial Public Class frmPropD_PAC
         If frmSelectBuzaiHitu.ShowDialog(Me) = DialogResult.OK And frmSelectBuzaiHitu.mintMultiSw = 2 And frmSelectBuzaiHitu.lstTokuHitu2.SelectedIndex >= 0 Then
             With frmMain.flexBuzai_Hitu2
                 For i = 1 To .Rows.Count - 1
-                    If CIntSafty(.Item(i, flexBuzai_Index.Bu_Flg)) = 1 And AnsiLenB(CStr(.Item(i, 9) & "")) = 4 Then
-                        .Item(i, 3) = (.Item(i, 9) = frmSelectBuzaiHitu.lstSyuCode2.Items(frmSelectBuzaiHitu.lstTokuHitu2.SelectedIndex))
+                    If CIntSafty(.Item(i, flexBuzai_Index.Bu_Flg)) = 1 And AnsiLenB(CStr(.Item(i, flexBuzai_Index.SyuCode2) & "")) = 4 Then
+                        .Item(i, flexBuzai_Index.SelectSw) = (.Item(i, flexBuzai_Index.SyuCode2) = frmSelectBuzaiHitu.lstSyuCode2.Items(frmSelectBuzaiHitu.lstTokuHitu2.SelectedIndex))
                     End If
                 Next i
                 For r = flexSelectBuzai.Rows.Count - 1 To 1 Step -1
                     If CIntSafty(flexSelectBuzai.Item(r, 3)) = 31 Then flexSelectBuzai.Rows.Remove(r)
                 Next r
                 For i = 1 To .Rows.Count - 1
-                    If CBool(.Item(i, 3)) Then
+                    If CBool(.Item(i, flexBuzai_Index.SelectSw)) Then
                         flexSelectBuzai.Rows.Count = flexSelectBuzai.Rows.Count + 1
                         r = flexSelectBuzai.Rows.Count - 1
                         flexSelectBuzai.Item(r, 0) = r : flexSelectBuzai.Item(r, 1) = r : flexSelectBuzai.Item(r, 2) = "必須" : flexSelectBuzai.Item(r, 3) = 31
-                        flexSelectBuzai.Item(r, 4) = .Item(i, 4)
+                        flexSelectBuzai.Item(r, 4) = .Item(i, flexBuzai_Index.Bu_Hinban)
                         flexSelectBuzai.Item(r, 5) = SetHinmei(.Item(i, flexBuzai_Index.Bu_Hinban))
                         flexSelectBuzai.Item(r, 6) = CIntSafty(.Item(i, flexBuzai_Index.Bu_Num))
                     End If

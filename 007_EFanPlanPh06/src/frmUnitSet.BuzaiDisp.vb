@@ -141,7 +141,7 @@ Partial Public Class frmUnitSet
                         flexDuct.Item(r, DuctIndex.SyuruiChk) = IIf(lstSyurui.Items.IndexOf(CStr(.Item(i, BuzaiIndex.Hinban) & "")) < 0, 1, 0)
                         flexDuct.Item(r, DuctIndex.ZumenID) = .Item(i, BuzaiIndex.Floor)
                         flexDuct.Item(r, DuctIndex.BuzaiID) = .Item(i, BuzaiIndex.BuzaiID)
-                        flexDuct.Item(r, 5) = 0
+                        flexDuct.Item(r, DuctIndex.RevSw) = 0
                 End Select
             Next i
         End With
