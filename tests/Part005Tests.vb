@@ -499,6 +499,23 @@ Public Class Part005Tests
         Assert.Equal("10.0|必要有効換気量(共用2);12.5", strShown)
     End Sub
 
+    ''' <summary>005-23: the 気積 row's total counts the individual rooms as its floor columns do: Living (共用1) 31.3 m³ and Bed (個別) 24.0 m³ give 55.3 in 1F and in 合計.</summary>
+    <Fact>
+    Public Sub ApplyKbn_CapacityTotalCountsIndividualRooms()
+        Dim strRoot As String = MakeRunFolder()
+        MakeProject(strRoot, mcstrRooms & " UPDATE tblRoom SET ApplyKbn = 2 WHERE RoomName = 'Bed';")
+        Dim strShown As String = ""
+        OnUi(Sub()
+                 Dim f As Ph03.frmMain = ShowPage(strRoot)
+                 Try
+                     strShown = CDec(f.flexAreaCalc(8, 1)).ToString("0.0") & "|" & CDec(f.flexAreaCalc(8, 10)).ToString("0.0")
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Equal("55.3|55.3", strShown)
+    End Sub
+
     ''' <summary>
     ''' Runs body while a timer answers the modal windows it opens, one step per window in turn: a step gets the
     ''' window opened last (once its first-time setup in Activated is done) and returns True when it acted. Steps

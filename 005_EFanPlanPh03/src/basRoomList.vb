@@ -289,7 +289,7 @@ Module basRoomList
             frmMain.flexAreaCalc.Item(4, 10) = decKyouyou(10)
             frmMain.flexAreaCalc.Item(5, 10) = decKisaiAri(10)
             frmMain.flexAreaCalc.Item(6, 10) = decKisaiNasi(10)
-            frmMain.flexAreaCalc.Item(8, 10) = decCapSum(10)
+            frmMain.flexAreaCalc.Item(8, 10) = decKiseki(10)
             frmMain.flexAreaCalc.Item(10, 10) = decNeed(10)
 
             wkValue = decNeed(10)
