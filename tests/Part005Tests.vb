@@ -247,6 +247,31 @@ Public Class Part005Tests
         Assert.Equal("2", Sqlite(strDb, "select count(*) from tblRoom"))
     End Sub
 
+    ''' <summary>005-25: saving after an edit that changes a room's needed Q, with equipment already chosen (tblHinban KikiType 0), tells the user to re-run 再自動選定 (部屋設定変更).</summary>
+    <Fact>
+    Public Sub Save_AfterNeededQChange_AsksForReselection()
+        Dim strRoot As String = MakeRunFolder()
+        MakeProject(strRoot, mcstrRooms & " INSERT INTO tblHinban (ZumenID, RoomID, Hinban, KikiType) VALUES (9, 1, 'FY-08PFE9D', 0);")
+        Dim strSeen As String = ""
+        OnUi(Sub()
+                 Dim f As Ph03.frmMain = ShowPage(strRoot)
+                 Try
+                     EditCell(f, f.flexRoom.FindRow("Bed", 1, 6, False, True, False), 9, "8")
+                     strSeen = Answer(Function(w)
+                                          If TypeOf w Is Ph03.frmSave Then
+                                              DirectCast(w, Ph03.frmSave).Cancel_Button.PerformClick()
+                                              Return True
+                                          End If
+                                          FindButton(w, "OK").PerformClick()
+                                          Return False
+                                      End Function, Sub() f.cmdSave.PerformClick())
+                 Finally
+                     ClosePage(f)
+                 End Try
+             End Sub)
+        Assert.Contains("部屋設定変更", strSeen)
+    End Sub
+
     ''' <summary>005-26: 次へ checks and saves the rooms and hands over to equipment setup (PhaseNo 7, EFanPlanPh04), closing 005.</summary>
     <Fact>
     Public Sub Next_HandsOverToEquipmentSetup()

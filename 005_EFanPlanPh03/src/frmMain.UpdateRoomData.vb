@@ -91,7 +91,7 @@ Partial Public Class frmMain
         Next bytCntS
 
         If mintRevSw = 1 Then
-            gcmd.CommandText = "SELECT * FROM tblHinban WHERE RoomID=" & lngRoomID & " AND KikiType=0"
+            gcmd.CommandText = "SELECT * FROM tblHinban WHERE KikiType=0"
             gdbRD = gcmd.ExecuteReader
             intFlg = gdbRD.Read
             gdbRD.Close()
