@@ -297,6 +297,33 @@ Public Class Part011Tests
     End Sub
 
     ''' <summary>
+    ''' 011-5 with no notch chosen for the second room (SelectNotch blank): its P-Q sheet is still written whole, the
+    ''' frequency in B59 and no notch name in C59, and the first room keeps its notch.
+    ''' </summary>
+    <Fact>
+    Public Sub Plan1_EquivalentLengthPqSheet_NoNotch()
+        Dim strRoot As String = MakeRun(Sub01("0", "1"), True)
+        Sqlite(Path.Combine(strRoot, "Work", mcstrKanriNo, "EFanPlan.mdb"),
+               "UPDATE tblHinban SET KikiFlg=0, SelectNotch=1; UPDATE tblHinban SET SelectNotch=NULL WHERE RoomID=2; INSERT INTO tblKankiSitei (Prt_2_1st,Prt_2_2nd,Prt_2_3rd,Prt_2_PQ24h) VALUES (1,1,1,1);")
+        Sqlite(Path.Combine(strRoot, "Msta", "MstHinE.mdb"),
+               "INSERT INTO tbl_fan_pq (PN,SAEA,Hz,notch,grille,QPa,data,d1,d2) VALUES ('VF-100A','EA',0,1,0,'Q',2,0,200),('VF-100A','EA',0,1,0,'P',2,150,0),('VF-150B','EA',0,1,0,'Q',2,0,250),('VF-150B','EA',0,1,0,'P',2,180,0);")
+        Using p As Process = StartExe(strRoot, "EFanPlanSub01.exe")
+            Try
+                Assert.True(EnterUntilExit(p), "the program did not end")
+            Finally
+                If Not p.HasExited Then p.Kill()
+            End Try
+        End Using
+        Dim app As New ExcelStandIn.XlApplication()
+        Dim book As ExcelStandIn.XlWorkbook = app.Workbooks.Open(Directory.GetFiles(Path.Combine(strRoot, "Work", mcstrKanriNo, "Doc"), mcstrKanriNo & "換気計算.*")(0))
+        Dim sh1 As Object = book.WorkSheets("(1)1F-居間(相当長)")
+        Dim sh2 As Object = book.WorkSheets("(2)2F-寝室(相当長)")
+        Dim strRead As String = CStr(sh1.Cells(59, 2).Value) & "," & CStr(sh1.Cells(59, 3).Value) & "|" & CStr(sh2.Cells(59, 2).Value) & "," & CStr(sh2.Cells(59, 3).Value) & "," & CStr(sh2.Cells(14, 7).Value) & "," & CStr(sh2.Cells(68, 2).Value)
+        book.Close()
+        Assert.Equal("50Hz,強|50Hz,,80.00,", strRead)
+    End Sub
+
+    ''' <summary>
     ''' 011-5/011-6 branch ducts: plan 1 with the 24h P-Q print chosen and the living-room fan on ducts (DuctSw2 1) with its
     ''' branch-duct row in tblDuctPipeMulti (one grille, A0 3 m to 居間), the shipped template and the seeded notch master:
     ''' PrintPQPipeMulti fills the hidden frmHinPQDuctMulti from that row and writes the sheet "(1)1F-居間" headed with the fan (exhaust: its P-Q rows, by MainPN_D, are EA): one room terminal, the room

@@ -674,9 +674,11 @@ Get12345HakidasiSimple8_9_Recalc:
 
                     DisplayPrePQ_NonDuct(strBefore, 0)
 
-                    ' shtLH must be a valid index into cboNotch.Items here. A blank LH column
-                    ' gives -1, which is not.
-                    strNotch = frmHinPQDuct.cboNotch.Items(shtLH).ToString
+                    ' A blank LH column gives -1: no notch is chosen, so no notch name is written.
+                    strNotch = ""
+                    If shtLH >= 0 Then
+                        strNotch = frmHinPQDuct.cboNotch.Items(shtLH).ToString
+                    End If
 
                     xlsSheet.cells(59, 3) = strNotch
 
@@ -713,7 +715,9 @@ Get12345HakidasiSimple8_9_Recalc:
 
                     ' Row 59 carries the frequency in B and the notch name in C.
                     xlsSheet.cells(shtPrintRow, 2) = CType(L_W.Hz, String) & "Hz"
-                    strPosition = frmHinPQDuct.cboNotch.Items(shtLH).ToString
+                    If shtLH >= 0 Then
+                        strPosition = frmHinPQDuct.cboNotch.Items(shtLH).ToString
+                    End If
 
                     xlsSheet.cells(shtPrintRow, 3) = strPosition
 
@@ -931,7 +935,10 @@ SheetNameOK_SPECIAL:
 
                     DisplayPrePQ_NonDuct(strBefore, 0)
 
-                    strNotch = frmHinPQDuct.cboNotch.Items(shtLH).ToString
+                    strNotch = ""
+                    If shtLH >= 0 Then
+                        strNotch = frmHinPQDuct.cboNotch.Items(shtLH).ToString
+                    End If
 
                     xlsSheet.cells(59, 3) = strNotch
 
@@ -962,7 +969,9 @@ SheetNameOK_SPECIAL:
                     strPosition = ""
 
                     xlsSheet.cells(shtPrintRow, 2) = CType(L_W.Hz, String) & "Hz"
-                    strPosition = frmHinPQDuct.cboNotch.Items(shtLH).ToString
+                    If shtLH >= 0 Then
+                        strPosition = frmHinPQDuct.cboNotch.Items(shtLH).ToString
+                    End If
 
                     xlsSheet.cells(shtPrintRow, 3) = strPosition
 
