@@ -123,7 +123,7 @@ Public Class Part015Tests
     ''' <summary>
     ''' 015-3: a second appliance (kerosene 1 kg/h: C 30·12.1·1 = 363) under the same hood makes C 279 + 363 = 642 > B 540,
     ''' so D is 642; editing the hood to 0.5 m/s (B 900) makes D 900; deleting the kerosene appliance (Yes) leaves one row
-    ''' with the gas cooker and D 900.
+    ''' with the gas cooker and D 900; deleting the gas cooker on the hood's own row (Yes) keeps the hood with no appliance.
     ''' </summary>
     <Fact>
     Public Sub Hoods_AddEditDelete()
@@ -164,14 +164,20 @@ Public Class Part015Tests
                            End Function,
                            Press("Yes", "はい", "はい(Y)"),
                            Function(w)
-                               strShown &= (d.flexHood.Rows.Count - 1) & "|" & d.txtCalcV2.Text & "|" & CStr(d.flexHood(1, 10))
+                               strShown &= (d.flexHood.Rows.Count - 1) & "|" & d.txtCalcV2.Text & "|" & CStr(d.flexHood(1, 10)) & ";"
+                               d.flexHood.Row = 1 : d.flexHood.Col = 10
+                               Return Later(w, d.cmdKiguDelete)
+                           End Function,
+                           Press("Yes", "はい", "はい(Y)"),
+                           Function(w)
+                               strShown &= (d.flexHood.Rows.Count - 1) & "|" & CStr(d.flexHood(1, 3)) & "|" & CStr(d.flexHood(1, 9)) & "|" & CStr(d.flexHood(1, 12))
                                Return Later(w, d.Cancel_Button)
                            End Function)
                  Finally
                      CloseHost(f)
                  End Try
              End Sub)
-        Assert.Equal("2|642.00;900.00;1|900.00|Gas cooker", strShown)
+        Assert.Equal("2|642.00;900.00;1|900.00|Gas cooker;1|Range hood|0|", strShown)
     End Sub
 
     ''' <summary>015-4: the parking garage of 600 m²: H 2.5 m gives Q = 25·A = 15000, H 3 m gives Q = 10·A·H = 18000, written to flexRoomK; OK with no area is refused.</summary>

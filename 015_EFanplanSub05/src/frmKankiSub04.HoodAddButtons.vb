@@ -336,8 +336,16 @@ Partial Public Class frmKankiSub04
 
                 If CIntSafty(Me.flexHood.Item(intSelectedRow, flexHoodIndex.HoodIDSub)) = 0 Then
 
+                    ' The hood's own row stays; only its fixture is cleared, as the dialog leaves a hood with no fixture.
                     intCnt = intSelectedRow
-                    Me.flexHood.Rows.Remove(intCnt)
+                    Me.flexHood.Item(intCnt, flexHoodIndex.ToolNo) = ""
+                    Me.flexHood.Item(intCnt, flexHoodIndex.ToolID) = 0
+                    Me.flexHood.Item(intCnt, flexHoodIndex.ToolName) = ""
+                    Me.flexHood.Item(intCnt, flexHoodIndex.GasName) = ""
+                    Me.flexHood.Item(intCnt, flexHoodIndex.Q1) = ""
+                    Me.flexHood.Item(intCnt, flexHoodIndex.Q2) = ""
+                    Me.flexHood.Item(intCnt, flexHoodIndex.P3) = ""
+                    Me.flexHood.Item(intCnt, flexHoodIndex.NeedQ_C) = ""
                 Else
                     intCnt = intSelectedRow
                     Me.flexHood.Rows.Remove(intCnt)
