@@ -149,36 +149,39 @@ Public Class Part012Tests
         Assert.True(intAfter > 240, "the start image was not restored: " & intAfter)
     End Sub
 
-    ''' <summary>012-18: 名前を付けて保存 writes the image as the JPEG named in the save dialog and remembers its folder in gIni.strImageFolder.</summary>
+    ''' <summary>012-18: 名前を付けて保存 writes the image as the JPEG or the bitmap picked in the save dialog and remembers its folder in gIni.strImageFolder.</summary>
     <Fact>
     Public Sub SaveAs_WritesTheFileAndRemembersTheFolder()
-        Dim strRoot As String = MakeRunFolder()
-        Dim strOut As String = Path.Combine(strRoot, "Pict", "saved.jpg")
-        Dim strFolder As String = ""
-        OnUi(Sub()
-                 Using f As Global.CaltaLia.frmImage2JPG = LoadForm(strRoot)
-                     Dim tmr As New Timer With {.Interval = 300}
-                     AddHandler tmr.Tick, Sub()
-                                              For Each w As Form In Application.OpenForms
-                                                  If w IsNot f AndAlso w.Visible Then
-                                                      tmr.Stop()
-                                                      FindAll(w).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = strOut
-                                                      FindAll(w).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Save").PerformClick()
-                                                      Exit For
-                                                  End If
-                                              Next
-                                          End Sub
-                     tmr.Start()
-                     Click(f, "cmdSave_Click", f.cmdSave)
-                     tmr.Stop()
-                     strFolder = Global.CaltaLia.basFanPlanning.gIni.strImageFolder
-                 End Using
-             End Sub)
-        Assert.True(File.Exists(strOut), "no file written")
-        Using img As Image = Image.FromStream(New MemoryStream(File.ReadAllBytes(strOut)))
-            Assert.Equal(Imaging.ImageFormat.Jpeg.Guid, img.RawFormat.Guid)
-        End Using
-        Assert.Equal(Path.Combine(strRoot, "Pict"), strFolder.Replace("\", "/").TrimEnd("/"c))
+        For Each strType As String In {"jpg", "bmp"}
+            Dim strRoot As String = MakeRunFolder()
+            Dim strOut As String = Path.Combine(strRoot, "Pict", "saved." & strType)
+            Dim strFolder As String = ""
+            OnUi(Sub()
+                     Using f As Global.CaltaLia.frmImage2JPG = LoadForm(strRoot)
+                         f.SaveFileDialog1.FilterIndex = If(strType = "bmp", 2, 1)
+                         Dim tmr As New Timer With {.Interval = 300}
+                         AddHandler tmr.Tick, Sub()
+                                                  For Each w As Form In Application.OpenForms
+                                                      If w IsNot f AndAlso w.Visible Then
+                                                          tmr.Stop()
+                                                          FindAll(w).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = strOut
+                                                          FindAll(w).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Save").PerformClick()
+                                                          Exit For
+                                                      End If
+                                                  Next
+                                              End Sub
+                         tmr.Start()
+                         Click(f, "cmdSave_Click", f.cmdSave)
+                         tmr.Stop()
+                         strFolder = Global.CaltaLia.basFanPlanning.gIni.strImageFolder
+                     End Using
+                 End Sub)
+            Assert.True(File.Exists(strOut), "no file written")
+            Using img As Image = Image.FromStream(New MemoryStream(File.ReadAllBytes(strOut)))
+                Assert.Equal(If(strType = "bmp", Imaging.ImageFormat.Bmp, Imaging.ImageFormat.Jpeg).Guid, img.RawFormat.Guid)
+            End Using
+            Assert.Equal(Path.Combine(strRoot, "Pict"), strFolder.Replace("\", "/").TrimEnd("/"c))
+        Next
     End Sub
 
     ''' <summary>012-20: キャンセル answers -9 in SUB02.DAT; the close writes SUB02A.DAT END and deletes the start copy.</summary>

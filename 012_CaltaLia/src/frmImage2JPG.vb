@@ -1678,7 +1678,7 @@ ErrHandler:
                         Case 2
                             strOutput = SaveFileDialog1.FileName
 
-                            leadMain.Save(strOutput, 10, intColorDepth, intQuality, 0)
+                            leadMain.Save(strOutput, 6, intColorDepth, intQuality, 0)
                     End Select
                     ' The chosen folder is remembered for the next file dialog.
                     gIni.strImageFolder = GetFilePath(SaveFileDialog1.FileName)

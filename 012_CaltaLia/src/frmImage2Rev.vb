@@ -533,7 +533,7 @@ Public Class frmImage2Rev
 
                         Case 2      'bmp
                             strName = SaveFileDialog1.FileName
-                            leadMain.Save(strName, 10, intColorDepth, intQuality, 0)
+                            leadMain.Save(strName, 6, intColorDepth, intQuality, 0)
                     End Select
                     ' Remembered so the next save dialog opens in this folder.
                     gIni.strImageFolder = GetFilePath(SaveFileDialog1.FileName)
