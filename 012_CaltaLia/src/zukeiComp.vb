@@ -157,19 +157,22 @@ Friend Class ZukeiComp
 		Dim hBrushColor As System.Drawing.Color
         Dim hPenOld, hPenNew As Integer
         Dim lngValue51 As Integer
+        Dim lngValue61 As Integer
 		Dim pt As POINTAPI
         Dim gra As System.Drawing.Graphics
         Dim intTabIdx As Short
 
-        ' The width is scaled by sngValue9 only for drawing and restored at the end. Any exit
-        ' before the restore leaves the scaled width in the field. For example, 200 * 1.5 draws
-        ' 300 wide. Only the width is scaled here; the height is not.
+        ' The width and height are scaled by sngValue9 only for drawing and restored at the end.
+        ' Any exit before the restore leaves the scaled extents in the fields. For example,
+        ' 200 * 1.5 draws 300 wide.
         lngValue51 = lngValue5
+        lngValue61 = lngValue6
 
         ' A zero scale is written back to the field as 1, so the stored value changes too.
         If sngValue9 = 0 Then sngValue9 = 1
 
         lngValue5 = CInt(lngValue5 * sngValue9)
+        lngValue6 = CInt(lngValue6 * sngValue9)
 
         hPenNew = CreatePen(PS_SOLID, 1, lngValue3)
         hPenOld = SelectObject(hdc, hPenNew)
@@ -215,6 +218,7 @@ Friend Class ZukeiComp
         SelectObject(hdc, hPenOld)
         DeleteObject(hPenNew)
         lngValue5 = lngValue51
+        lngValue6 = lngValue61
 
     End Sub
 
