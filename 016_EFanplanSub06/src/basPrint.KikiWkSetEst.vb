@@ -107,10 +107,11 @@ Partial Module basPrint
                 intBetuFlg = 0
                 strBetu = gdbRDEst.Item("Hinban").ToString
 
-                ' Codes of three or more characters are cut to their first two before matching;
-                ' shorter codes are compared whole.
+                ' Codes of three or more characters are cut to their first two before matching, or
+                ' to their first three when the third is a digit ("W10" stays "W10"); shorter codes
+                ' are compared whole.
                 If strBetu.Length >= 3 Then
-                    strBetu = strBetu.Substring(0, 2)
+                    strBetu = strBetu.Substring(0, If(Char.IsDigit(strBetu(2)), 3, 2))
                 End If
 
                 Select Case strBetu
