@@ -1436,7 +1436,7 @@ Partial Friend Class frmDuctMitu
 			.SetData(3, 0, "D2")
 			.SetData(4, 0, "F0")
 			' F2TF sits between F0 and F1 at row 5. Row 5 is the row whose height is set to 0
-			' further down.
+			' further down when eco mode is off.
 			.SetData(5, 0, "F2TF")
 			.SetData(6, 0, "F1")
 			.SetData(7, 0, "N0")
@@ -1762,14 +1762,12 @@ Partial Friend Class frmDuctMitu
 			.SetData(161, 1, SetCodeFiguretoName("DuctSyu", "N49"))
 			.SetData(162, 1, SetCodeFiguretoName("DuctSyu", "N50"))
 			
+			' This hides row 5 (F2TF) when gIni.intEcoMode is 0. A height of 0 only takes the
+			' row out of view; the row and its cells still exist and can be read or written by
+			' index.
 			If gIni.intEcoMode = 0 Then
 				.Rows(5).HeightDisplay = 0
 			End If
-			
-			' This hides row 5 (F2TF) whatever gIni.intEcoMode holds. A height of 0 only takes the
-			' row out of view; the row and its cells still exist and can be read or written by
-			' index.
-			.Rows(5).HeightDisplay = 0
 			
 		End With
 		
