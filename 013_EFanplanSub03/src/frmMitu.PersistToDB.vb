@@ -457,6 +457,7 @@ NextMituBuzaiK:
                             "Daisu=" & intDaisu & _
                             " ,Tanka=" & lngTanka & _
                             " WHERE RoomID=" & wRoomID & _
+                            " AND Syu=" & intSyu & _
                             " AND HinName='" & wHinbanB & "'"
                         DBUpdate = gcmd.ExecuteNonQuery
                         If DBUpdate = 0 Then     ' 無かったらインサート
@@ -488,8 +489,9 @@ NextMituFlexDaisu:
 		Dim lngTanka As Long
 
 		gcmd.CommandText = "SELECT Hinban,HinName,Syu,Daisu,Tanka FROM tblEstimateNEW WHERE Syu>=" & 100 & " AND Syu<=" & 102
-		gdbRD = gcmd.ExecuteReader
-		' The reader is closed before leaving, because it is shared through gdbRD.
+		gdbRD = New OleDb.OleDbCommand(gcmd.CommandText, gcnDatabase, gcmd.Transaction).ExecuteReader
+		' The reader is closed before leaving, because it is shared through gdbRD. It runs on its
+		' own command, so gcmd stays free for the updates below while it is open.
 		If gdbRD.HasRows = False Then
 			gdbRD.Close()
 			Exit Sub
