@@ -410,6 +410,27 @@ Public Class Part013Tests
     End Sub
 
     ''' <summary>
+    ''' 013-9, free design: a line without a part number is written to tblBuzaiK under its own Syu, even where the
+    ''' room holds the same name under another Syu (left as it was).
+    ''' </summary>
+    <Fact>
+    Public Sub Save_FreeDesign_NameOnlyLineKeptPerSyu()
+        Dim strRoot As String = MakeRun(True)
+        Dim strDb As String = Path.Combine(strRoot, "Work", mcstrKanriNo, "EFanPlan.mdb")
+        Sqlite(strDb, "INSERT INTO tblBuzaiK (RoomID,Syu,HinName,Daisu,Tanka) VALUES (1,100,'換気部材',5,100);")
+        OnUi(Sub()
+                 Dim f As Global.EFanplanSub03.frmMitu = OpenMitu(strRoot)
+                 f.GetType().GetField("mintMituBuzaiSaveMode", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, 1S)
+                 f.flexMitu.Rows.Count = 6
+                 f.flexMitu.Item(5, 4) = "換気部材" : f.flexMitu.Item(5, 6) = "2" : f.flexMitu.Item(5, 7) = "300"
+                 f.flexMitu.Item(5, 10) = "1" : f.flexMitu.Item(5, 16) = "101"
+                 f.GetType().GetMethod("PersistMituFlexDaisuToDB", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, Nothing)
+                 CloseMitu(f)
+             End Sub)
+        Assert.Equal("100|5|100" & vbLf & "101|2|300", Sqlite(strDb, "SELECT Syu,Daisu,Tanka FROM tblBuzaiK WHERE HinName='換気部材' ORDER BY Syu").Replace(vbCr, ""))
+    End Sub
+
+    ''' <summary>
     ''' 013-2, 013-6: 明細データ 編集 on the 1F block opens frmEdit with the fan and its grille; the grille's quantity
     ''' raised to 2 and a duct part added, 適用 writes the block back (the added part as an 追加部材 line).
     ''' </summary>
