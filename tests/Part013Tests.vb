@@ -410,6 +410,26 @@ Public Class Part013Tests
     End Sub
 
     ''' <summary>
+    ''' 013-9, error path: when 登録 fails partway (an amount beyond the Integer range), the estimate lines already
+    ''' in tblEstimateNew stay as they were, not emptied and partly rewritten.
+    ''' </summary>
+    <Fact>
+    Public Sub Save_FailsPartway_EstimateLinesKept()
+        Dim strRoot As String = MakeRun(True)
+        Dim strDb As String = Path.Combine(strRoot, "Work", mcstrKanriNo, "EFanPlan.mdb")
+        Sqlite(strDb, "INSERT INTO tblEstimateNew (Groop,BaseName,Floor,RoomName,SeqNumber,Hinban,HinName,Daisu,Tanka,Kingaku,Bikou,Syu,PAC_Flg) VALUES (2,'2F 追加換気','2F','2F 寝室',1,'VF-150B','天井換気扇 150φ',1,26000,26000,' ',100,0);")
+        OnUi(Sub()
+                 Dim f As Global.EFanplanSub03.frmMitu = OpenMitu(strRoot, 6)
+                 f.flexMitu.Item(5, 7) = "3000000000"                              '追加換気 1 × 3,000,000,000
+                 Using dlg As New DialogAnswers("EFanPlanSub03", "Yes")
+                     Part014Tests.Press(f, "cmdRegist_Click", f.cmdRegist)
+                 End Using
+                 CloseMitu(f)
+             End Sub)
+        Assert.Equal("2F 追加換気|VF-150B|1", Sqlite(strDb, "SELECT BaseName,Hinban,Daisu FROM tblEstimateNew"))
+    End Sub
+
+    ''' <summary>
     ''' 013-9, free design: a line without a part number is written to tblBuzaiK under its own Syu, even where the
     ''' room holds the same name under another Syu (left as it was).
     ''' </summary>

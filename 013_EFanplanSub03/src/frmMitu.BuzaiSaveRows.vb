@@ -93,7 +93,7 @@ Partial Friend Class frmMitu
         rdr = Nothing
 
         Try
-            cmdSelect = New OleDb.OleDbCommand("SELECT TOP 1 " & strColumn & " FROM " & strTable, gcnDatabase)
+            cmdSelect = New OleDb.OleDbCommand("SELECT TOP 1 " & strColumn & " FROM " & strTable, gcnDatabase, gcmd.Transaction)
             rdr = cmdSelect.ExecuteReader
             ' Any failure of the query returns False, so an unreadable table counts as empty.
             MituDbTableHasRows = rdr.HasRows

@@ -172,7 +172,7 @@ Partial Friend Class frmMitu
         '①既存の見積行（Syu=100～102）を削除 ②400番台建具を削除
         If IsMituFreeDesignBuzaiSave() Then Exit Sub
         Dim cmdClean As OleDb.OleDbCommand
-        cmdClean = New OleDb.OleDbCommand("", gcnDatabase)
+        cmdClean = New OleDb.OleDbCommand("", gcnDatabase, gcmd.Transaction)
         ' Resume Next lets the second DELETE run even if the first one fails.
         On Error Resume Next
         cmdClean.CommandText = "DELETE FROM tblBuzaiK WHERE Syu>=100 AND Syu<=102"
@@ -192,7 +192,7 @@ Partial Friend Class frmMitu
         '無料見積時：旧行（Syu>0）を削除する。
         If Not IsMituFreeDesignBuzaiSave() Then Exit Sub
         Dim cmdClean As OleDb.OleDbCommand
-        cmdClean = New OleDb.OleDbCommand("", gcnDatabase)
+        cmdClean = New OleDb.OleDbCommand("", gcnDatabase, gcmd.Transaction)
         On Error Resume Next
         cmdClean.CommandText = "DELETE FROM tblBuzai WHERE Syu>0"
         cmdClean.ExecuteNonQuery()

@@ -14,8 +14,9 @@ Partial Friend Class frmMitu
         Dim keikaku As Short
         Dim syu As Short = 0
         Dim Md As Short = 0
+        Dim trnSave As OleDbTransaction = Nothing
         ' Any runtime error from here on goes to the handler at the end. The handler reports the
-        ' error but does not undo writes already made.
+        ' error and rolls back the writes already made.
         On Error GoTo Err_Renamed
 
         '「項名」列に入力漏れがないかチェック
@@ -55,6 +56,8 @@ Partial Friend Class frmMitu
         ' Clears every unremoved row with Syu 50 to 200 so the loop below can insert or update
         ' each part row without leaving stale rows behind. Rows with Out_Flg = 1 survive, so
         ' removed parts stay on record across saves.
+        trnSave = gcnDatabase.BeginTransaction()
+        gcmd.Transaction = trnSave
         gcmd.CommandText = "delete from tblBuzai WHERE (Syu>=50 AND Syu<=200) AND Out_Flg<>1"
         gcmd.ExecuteNonQuery()
         ' The save-mode cache is set up here, before IsMituFreeDesignBuzaiSave reads it and before
@@ -517,13 +520,20 @@ Continue_I:
         Next
 
         ' The form closes only when every step succeeded. On an error it stays open, and
-        ' statements already executed remain.
+        ' statements already executed are rolled back.
+        trnSave.Commit()
+        trnSave = Nothing
+        gcmd.Transaction = Nothing
         Me.Close()
 
         On Error GoTo 0
         Exit Sub
 
 Err_Renamed:
+        If Not trnSave Is Nothing Then
+            trnSave.Rollback()
+            gcmd.Transaction = Nothing
+        End If
         Me.Cursor = System.Windows.Forms.Cursors.Default
         ' Shows the error number and its text, then leaves the form open for another attempt.
         str = "cmdRegist_Click ERR=" & Format(Err.Number) & vbCrLf & ErrorToString(Err.Number)
