@@ -170,4 +170,26 @@ Public Class Part020Tests
         Assert.Equal(4.8, dblU(0), 6)
         Assert.Equal(16.8, dblU(1), 6)
     End Sub
+
+    ''' <summary>
+    ''' 020's two-branch duct loss (CalcDuctPipeMulti, linked into 006/007): the hood's air direction comes from the
+    ''' two-branch form's unit; a type-13 unit left on the single-duct form does not turn this exhaust run (type 0, mode 1) into supply.
+    ''' </summary>
+    <Fact>
+    Public Sub PQMulti_DirectionFromTheTwoBranchForm()
+        Dim strRoot As String = MakeRunFolder()
+        Dim intRASA As Short = 0
+        OnUi(Sub()
+                 PointIni(Global.EFanPlanSub11.basFanPlanning.gIni, strRoot)
+                 Global.EFanPlanSub11.basCommon.OpenMstDB()
+                 Global.EFanPlanSub11.basFigure.OpenAutoPESDB()
+                 Global.EFanPlanSub11.My.MyProject.Forms.frmHinPQDuct.mintKikiType = 13
+                 Dim f As Global.EFanPlanSub11.frmHinPQDuctMulti = Global.EFanPlanSub11.My.MyProject.Forms.frmHinPQDuctMulti
+                 f.InitilizeControls()
+                 f.mintKikiType = 0
+                 f.mintMode = 1
+                 Global.EFanPlanSub11.basPqPrint.CalcDuctPipeMulti(-1, intRASA, 100, 0)
+             End Sub)
+        Assert.Equal(0S, intRASA)
+    End Sub
 End Class

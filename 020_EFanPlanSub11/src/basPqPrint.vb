@@ -739,7 +739,7 @@ ErrorHandler:
         If IsPaipe_All_In(frmHinPQDuctMulti.mintKikiFlg_N) = 1 Then
             intRASA = 1
         Else
-            If frmHinPQDuct.mintKikiType = 13 Then
+            If frmHinPQDuctMulti.mintKikiType = 13 Then
                 intRASA = frmHinPQDuctMulti.mintMode
             Else
                 If IsTen_In(frmHinPQDuctMulti.mintKikiFlg_N) = 1 Then
