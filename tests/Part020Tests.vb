@@ -192,4 +192,37 @@ Public Class Part020Tests
              End Sub)
         Assert.Equal(0S, intRASA)
     End Sub
+
+    ''' <summary>
+    ''' 020's P-Q chart (PQ_PlotPipeSpline): with two notches in the notch tag of frmMain.picPQ and P-Q points for both, the
+    ''' second notch's curve is drawn too (green dash-dot), not only the first.
+    ''' </summary>
+    <Fact>
+    Public Sub PQChart_DrawsTheSecondNotchCurve()
+        Dim strRoot As String = MakeRunFolder()
+        Dim intGreen As Integer = 0
+        OnUi(Sub()
+                 PointIni(Global.EFanPlanSub11.basFanPlanning.gIni, strRoot)
+                 Global.EFanPlanSub11.basCommon.OpenMstDB()
+                 Dim f As Global.EFanPlanSub11.frmMain = Global.EFanPlanSub11.My.MyProject.Forms.frmMain
+                 f.flexPQPoint.ColumnCount = 61
+                 For Each objRow As Object() In {New Object() {1, "Q", 0, 100, 200}, New Object() {1, "P", 100, 50, 0}, New Object() {2, "Q", 0, 60, 120}, New Object() {2, "P", 60, 30, 0}}
+                     Dim r As Integer = f.flexPQPoint.Rows.Add()
+                     f.flexPQPoint.Item(2, r).Value = "" : f.flexPQPoint.Item(3, r).Value = ""
+                     f.flexPQPoint.Item(5, r).Value = objRow(0) : f.flexPQPoint.Item(7, r).Value = 0 : f.flexPQPoint.Item(8, r).Value = objRow(1) : f.flexPQPoint.Item(9, r).Value = 3
+                     For i As Integer = 0 To 2
+                         f.flexPQPoint.Item(10 + i, r).Value = objRow(2 + i)
+                     Next
+                 Next
+                 f.picPQ.Tag = 2
+                 Global.EFanPlanSub11.basPqPrintSpline.DisplayPQPipeSpline(1, "PF100", 0, 0, 0)
+                 Dim bmp As System.Drawing.Bitmap = CType(f.picPQ.Image, System.Drawing.Bitmap)
+                 For x As Integer = 0 To bmp.Width - 1
+                     For y As Integer = 0 To bmp.Height - 1
+                         If bmp.GetPixel(x, y).ToArgb() = System.Drawing.Color.Green.ToArgb() Then intGreen += 1
+                     Next
+                 Next
+             End Sub)
+        Assert.True(intGreen > 0, "the second notch's curve was not drawn")
+    End Sub
 End Class

@@ -374,6 +374,7 @@ Partial Module basPqPrintSpline
                 objTargetG.DrawString(strTemp, fontMain, System.Drawing.Brushes.Black, sngStartX, sngStartY)
             End If
         End If
+        intRealMaisuu = frmMain.picPQ.Tag
         For intI = 2 To intRealMaisuu
             If GetPqPointSpline(intI, intHz, intRASA, sngMstQ, sngMstP, strHinban, sngBaseX0, sngBaseY0, 1) = True Then
                 intCalcSw2 = 1
