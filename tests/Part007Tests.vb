@@ -106,6 +106,26 @@ Public Class Part007Tests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' 007-1 with a branch whose text holds two fields (system row and item, as a pasted symbol stores it): the plan opens.
+    ''' The branch's part number was read from an eighth field it does not have (IndexOutOfRangeException).
+    ''' </summary>
+    <Fact>
+    Public Sub Start_BranchWithTwoFields_OpensThePlan()
+        Dim strRoot As String = MakeProject()
+        Sqlite(ProjectDb(strRoot),
+               "INSERT INTO tblZukeiD (ZumenID,ZumenType,ZukeiType,Strings,Value1,Value2,Value3,Value4,Value5,Value6,Value7,Value8,Value9,KikiType,Kigou,Hinban,RoomID,FaceCnt_L,ZukeiID,Scale_S,ColorCodeName) VALUES " &
+               "(1,0,'zktSymbolYKan','1,分岐',150,321,0,0,20,0,20,0,1.0,1,'B','YB-100',0,0,1,1.0,'');")
+        Using p As Process = StartPlanning(strRoot)
+            Try
+                Assert.True(Shown("描画(D)"), "the planning panel is not shown")
+                Assert.False(p.HasExited, "007 ended on the branch")
+            Finally
+                KillRun(strRoot)
+            End Try
+        End Using
+    End Sub
+
     ''' <summary>007-1, the mistake it checks: without a KanriNo in the hand-over it says to start from EFanPlan.exe and ends.</summary>
     <Fact>
     Public Sub Start_WithoutKanriNo_Refuses()

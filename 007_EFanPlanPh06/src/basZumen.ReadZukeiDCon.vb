@@ -113,13 +113,13 @@ Partial Module basZumen
 
         ' For these types, the part number is taken from the eighth comma-separated field of
         ' strStrings, index 7. This must happen before the master lookups below, since they search
-        ' by strHinban. An empty strHinban is left empty. A single field leaves it unchanged.
+        ' by strHinban. An empty strHinban is left empty. Fewer than eight fields leave it unchanged.
         If intSyu = 33 Or intSyu = 32 Or intSyu = 54 Then
             intCnt = 0
             ReDim strWork(-1)
             strWord = ""
             intCnt = SplitStringByDelimiter(zukeiWork.strStrings, strWork, ",")
-            If intCnt > 1 Then
+            If intCnt > 7 Then
                 strWord = strWork(7)
                 If zukeiWork.strHinban <> "" Then
                     If zukeiWork.strHinban <> strWord Then
