@@ -519,6 +519,7 @@ Partial Public Class frmPropK
                 lstRoom0.Items.Add(" （直接入力）")
                 lstRoomID0.Items.Add(0)
                 lstRoomIDNew.Items.Add(0)
+                cboRoom.Items.Add(" （直接入力）")
             End If
             For intRoomCnt = 0 To frmMain.lstRoom0(intFloor_No - 1).Items.Count - 1
                 '選択フロアーの部屋一覧を検出して部屋一覧に表示
