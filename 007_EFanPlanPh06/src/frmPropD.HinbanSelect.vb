@@ -367,7 +367,7 @@ Partial Public Class frmPropD
                 If intRA > 1 Then
                     flexSetuzoku(intRowCnt, 1) = intRA
                     If intRA = 2 Then
-                        flexSetuzoku(intRowCnt - 1, 1) = intRA - 1
+                        flexSetuzoku(flexSetuzoku.FindRow("RA", 2, 0, True, True, False), 1) = intRA - 1
                     End If
 
                 End If
@@ -378,7 +378,7 @@ Partial Public Class frmPropD
                 If intSA > 1 Then
                     flexSetuzoku(intRowCnt, 1) = intSA
                     If intSA = 2 Then
-                        flexSetuzoku(intRowCnt - 1, 1) = intSA - 1
+                        flexSetuzoku(flexSetuzoku.FindRow("SA", 2, 0, True, True, False), 1) = intSA - 1
                     End If
 
                 End If
@@ -388,7 +388,7 @@ Partial Public Class frmPropD
                 If intWC > 1 Then
                     flexSetuzoku(intRowCnt, 1) = intWC
                     If intWC = 2 Then
-                        flexSetuzoku(intRowCnt - 1, 1) = intWC - 1
+                        flexSetuzoku(flexSetuzoku.FindRow("WC", 2, 0, True, True, False), 1) = intWC - 1
                     End If
 
                 End If
@@ -398,7 +398,7 @@ Partial Public Class frmPropD
                 If intEA > 1 Then
                     flexSetuzoku(intRowCnt, 1) = intEA
                     If intEA = 2 Then
-                        flexSetuzoku(intRowCnt - 1, 1) = intEA - 1
+                        flexSetuzoku(flexSetuzoku.FindRow("EA", 2, 0, True, True, False), 1) = intEA - 1
                     End If
 
                 End If
@@ -408,7 +408,7 @@ Partial Public Class frmPropD
                 If intOA > 1 Then
                     flexSetuzoku(intRowCnt, 1) = intOA
                     If intOA = 2 Then
-                        flexSetuzoku(intRowCnt - 1, 1) = intOA - 1
+                        flexSetuzoku(flexSetuzoku.FindRow("OA", 2, 0, True, True, False), 1) = intOA - 1
                     End If
 
                 End If
