@@ -571,6 +571,51 @@ Public Class Part007PropTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' frmPropD 品番変更: VF-100J as a unit whose OA port shows as RA (KikiFlg_N 181200, IsZiaTen) with one RA and one SA port lists
+    ''' RA, SA, RA; picked again, its No column numbers the RA rows 1 and 2 and leaves the lone SA blank. The 1 went to the row just
+    ''' above the second RA (the SA row: SA 1) and the first RA stayed blank.
+    ''' </summary>
+    <Fact>
+    Public Sub PropD_PickedAgain_SecondPortOfATypeNumbersItsFirstRow()
+        Dim strRoot As String = Part007Tests.MakeProject()
+        Sqlite(Path.Combine(strRoot, "Msta", "MstHinE.mdb"), "UPDATE MstHin0New SET KikiFlg_N=181200 WHERE Hinban='VF-100J'; UPDATE tbl_Hontai SET KikiFlg_N=181200, SA_Max=1, SA1_SizeP=100, OA1_SizeP=100 WHERE MainPN='VF-100J';")
+        Try
+            Using p As Process = Part007Tests.StartPlanning(strRoot)
+                Part007Tests.PlaceUnit(p)
+                Xdotool("mousemove 933 119 click --repeat 2 --delay 80 1")
+                Assert.True(PumpUntil(Function()
+                                          For Each strId As String In Xdotool("search --onlyvisible --name frmPropD").Split(ChrW(10))
+                                              If strId.Trim() <> "" Then Xdotool("windowactivate " & strId.Trim())
+                                          Next
+                                          Return WaitWindow(p, "VF-100J の情報", 2)
+                                      End Function, 60), "frmPropD did not open on the unit")
+                Threading.Thread.Sleep(2000)
+                Part007Tests.ClickButton("品番変更")
+                Assert.True(WaitWindow(p, "品番決定", 60), "品番変更 did not open the part choice")
+                Part007Tests.ClickButton("OK")
+                Part007Tests.AnswerNotch(p)
+                Assert.True(PumpUntil(Function() CInt("0" & InkPixels("77x13+253+319")) > 0, 15), "the first RA row has no number")   ' No of row RA
+                Assert.Equal("0", InkPixels("77x14+253+334"))                                                                     ' No of row SA
+            End Using
+        Finally
+            Part007Tests.KillRun(strRoot)
+        End Try
+    End Sub
+
+    ''' <summary>How many dark (text) pixels the screen shows in the area (WxH+X+Y).</summary>
+    Private Shared Function InkPixels(ByVal strArea As String) As String
+        Dim strPng As String = Path.Combine(Path.GetTempPath(), "efp-007-" & Guid.NewGuid().ToString("N") & ".png")
+        Dim psi As New ProcessStartInfo("bash", "-c ""import -window root -crop " & strArea & " " & strPng & " && convert " & strPng & " -fx '(r<0.4&&g<0.4&&b<0.4)?1:0' -format '%[fx:round(mean*w*h)]' info:; rm -f " & strPng & """")
+        psi.UseShellExecute = False
+        psi.RedirectStandardOutput = True
+        Using prc As Process = Process.Start(psi)
+            Dim strOut As String = prc.StandardOutput.ReadToEnd()
+            prc.WaitForExit()
+            Return strOut.Trim()
+        End Using
+    End Function
+
     ''' <summary>How many green pixels (the legend mark's fill, RGB(0,128,0)) the screen shows.</summary>
     Private Shared Function GreenPixels() As String
         Dim strPng As String = Path.Combine(Path.GetTempPath(), "efp-007-" & Guid.NewGuid().ToString("N") & ".png")
