@@ -173,6 +173,8 @@ Public Class Part017Tests
         Using p As Process = StartExe(strRoot, "EFanPlanSub07.exe")
             Try
                 Assert.True(WaitWindow(p, "見積表紙登録"), "the cover window did not open")
+                ' Closed once loaded, as a user sees it (UTIL help text): an Alt+F4 taken in Activated's DoEvents leaves Mono's loop running.
+                Assert.True(WaitWindow(p, "備考パターンを編集する場合"), "the cover did not load")
                 For intTry As Integer = 1 To 3
                     CloseWindow(p)
                     If p.WaitForExit(10000) Then Exit For
